@@ -1,0 +1,6 @@
+Imports TELDARA.Controls
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class DonViDropDown
+    Inherits DropDownControl
+
+End Class

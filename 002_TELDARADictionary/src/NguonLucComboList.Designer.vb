@@ -1,0 +1,6 @@
+Imports C1.Win.C1List
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class NguonLucComboList
+    Inherits TELDARA.Controls.ComboListControl
+
+End Class

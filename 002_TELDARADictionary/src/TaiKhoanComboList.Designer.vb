@@ -1,0 +1,5 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class TaiKhoanComboList
+    Inherits TELDARA.Controls.ComboListControl
+
+End Class

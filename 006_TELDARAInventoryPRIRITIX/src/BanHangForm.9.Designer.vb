@@ -1,0 +1,4 @@
+Partial Class BanHangForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

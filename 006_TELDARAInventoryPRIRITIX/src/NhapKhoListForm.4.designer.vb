@@ -1,0 +1,4 @@
+Partial Class NhapKhoListForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

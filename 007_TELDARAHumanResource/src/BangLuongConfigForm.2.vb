@@ -1,0 +1,4 @@
+Partial Public Class BangLuongConfigForm
+    Inherits TELDARA.CoreLib.DetailFormBase
+
+End Class

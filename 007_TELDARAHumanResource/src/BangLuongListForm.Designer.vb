@@ -1,0 +1,348 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class BangLuongListForm
+    Inherits TELDARA.CoreLib.ListFormBase
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BangLuongListForm))
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.lblTU_NGAY = New System.Windows.Forms.Label()
+        Me.c1dTU_NGAY = New C1.Win.C1Input.C1DateEdit()
+        Me.c1dDEN_NGAY = New C1.Win.C1Input.C1DateEdit()
+        Me.lblDEN_NGAY = New System.Windows.Forms.Label()
+        Me.btnLoad = New TELDARA.Controls.ButtonControl()
+        Me.chkShowSubTotal = New TELDARA.Controls.CheckBoxControl()
+        Me.c1gList = New TELDARA.Controls.GridControl()
+        Me.btnClose = New System.Windows.Forms.ToolStripButton()
+        Me.btnCancel = New System.Windows.Forms.ToolStripButton()
+        Me.btnSave = New System.Windows.Forms.ToolStripButton()
+        Me.btnDelete = New System.Windows.Forms.ToolStripButton()
+        Me.btnEdit = New System.Windows.Forms.ToolStripButton()
+        Me.btnAdd = New System.Windows.Forms.ToolStripButton()
+        Me.btnOption = New System.Windows.Forms.ToolStripButton()
+        Me.btnRefresh = New System.Windows.Forms.ToolStripButton()
+        Me.btnHelp = New System.Windows.Forms.ToolStripButton()
+        Me.btnCopy = New System.Windows.Forms.ToolStripButton()
+        Me.btnPrint = New System.Windows.Forms.ToolStripButton()
+        Me.TableLayoutPanel1.SuspendLayout()
+        CType(Me.c1dTU_NGAY, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.c1dDEN_NGAY, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.btnLoad, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.chkShowSubTotal, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.c1gList, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.AutoSize = True
+        Me.TableLayoutPanel1.ColumnCount = 8
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel1.Controls.Add(Me.lblTU_NGAY, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.c1dTU_NGAY, 1, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.c1dDEN_NGAY, 3, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.lblDEN_NGAY, 2, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.btnLoad, 7, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.chkShowSubTotal, 6, 0)
+        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel1.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 2
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle())
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle())
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1272, 30)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'lblTU_NGAY
+        '
+        Me.lblTU_NGAY.AutoSize = True
+        Me.lblTU_NGAY.BackColor = System.Drawing.Color.Transparent
+        Me.lblTU_NGAY.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblTU_NGAY.Location = New System.Drawing.Point(3, 0)
+        Me.lblTU_NGAY.Name = "lblTU_NGAY"
+        Me.lblTU_NGAY.Size = New System.Drawing.Size(55, 30)
+        Me.lblTU_NGAY.TabIndex = 0
+        Me.lblTU_NGAY.Text = "Từ ngày:"
+        Me.lblTU_NGAY.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'c1dTU_NGAY
+        '
+        Me.c1dTU_NGAY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        '
+        '
+        '
+        Me.c1dTU_NGAY.Calendar.Font = New System.Drawing.Font("Tahoma", 8.0!)
+        Me.c1dTU_NGAY.Calendar.VisualStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.c1dTU_NGAY.Calendar.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.c1dTU_NGAY.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.c1dTU_NGAY.FormatType = C1.Win.C1Input.FormatTypeEnum.ShortDate
+        Me.c1dTU_NGAY.ImagePadding = New System.Windows.Forms.Padding(0)
+        Me.c1dTU_NGAY.Location = New System.Drawing.Point(64, 4)
+        Me.c1dTU_NGAY.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.c1dTU_NGAY.Name = "c1dTU_NGAY"
+        Me.c1dTU_NGAY.Size = New System.Drawing.Size(200, 22)
+        Me.c1dTU_NGAY.TabIndex = 1
+        Me.c1dTU_NGAY.Tag = Nothing
+        Me.c1dTU_NGAY.Value = New Date(2005, 9, 29, 0, 0, 0, 0)
+        Me.c1dTU_NGAY.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'c1dDEN_NGAY
+        '
+        Me.c1dDEN_NGAY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        '
+        '
+        '
+        Me.c1dDEN_NGAY.Calendar.Font = New System.Drawing.Font("Tahoma", 8.0!)
+        Me.c1dDEN_NGAY.Calendar.VisualStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.c1dDEN_NGAY.Calendar.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.c1dDEN_NGAY.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.c1dDEN_NGAY.FormatType = C1.Win.C1Input.FormatTypeEnum.ShortDate
+        Me.c1dDEN_NGAY.ImagePadding = New System.Windows.Forms.Padding(0)
+        Me.c1dDEN_NGAY.Location = New System.Drawing.Point(333, 4)
+        Me.c1dDEN_NGAY.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.c1dDEN_NGAY.Name = "c1dDEN_NGAY"
+        Me.c1dDEN_NGAY.Size = New System.Drawing.Size(200, 22)
+        Me.c1dDEN_NGAY.TabIndex = 3
+        Me.c1dDEN_NGAY.Tag = Nothing
+        Me.c1dDEN_NGAY.Value = New Date(2005, 9, 29, 0, 0, 0, 0)
+        Me.c1dDEN_NGAY.VisibleButtons = C1.Win.C1Input.DropDownControlButtonFlags.DropDown
+        '
+        'lblDEN_NGAY
+        '
+        Me.lblDEN_NGAY.AutoSize = True
+        Me.lblDEN_NGAY.BackColor = System.Drawing.Color.Transparent
+        Me.lblDEN_NGAY.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblDEN_NGAY.Location = New System.Drawing.Point(267, 0)
+        Me.lblDEN_NGAY.Margin = New System.Windows.Forms.Padding(0)
+        Me.lblDEN_NGAY.Name = "lblDEN_NGAY"
+        Me.lblDEN_NGAY.Size = New System.Drawing.Size(63, 30)
+        Me.lblDEN_NGAY.TabIndex = 2
+        Me.lblDEN_NGAY.Text = "Đến ngày:"
+        Me.lblDEN_NGAY.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'btnLoad
+        '
+        Me.btnLoad.Dock = System.Windows.Forms.DockStyle.Left
+        Me.btnLoad.Location = New System.Drawing.Point(1180, 3)
+        Me.btnLoad.Name = "btnLoad"
+        Me.btnLoad.Size = New System.Drawing.Size(88, 24)
+        Me.btnLoad.TabIndex = 5
+        Me.btnLoad.Text = "Nạp dữ liệu"
+        Me.btnLoad.UseVisualStyleBackColor = True
+        '
+        'chkShowSubTotal
+        '
+        Me.chkShowSubTotal.AutoSize = True
+        Me.chkShowSubTotal.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.chkShowSubTotal.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkShowSubTotal.Location = New System.Drawing.Point(1057, 3)
+        Me.chkShowSubTotal.Name = "chkShowSubTotal"
+        Me.chkShowSubTotal.Size = New System.Drawing.Size(117, 24)
+        Me.chkShowSubTotal.TabIndex = 4
+        Me.chkShowSubTotal.Text = "Hiện tổng cộng"
+        Me.chkShowSubTotal.UseVisualStyleBackColor = False
+        Me.chkShowSubTotal.Value = Nothing
+        '
+        'c1gList
+        '
+        Me.c1gList.AllowEditing = False
+        Me.c1gList.AllowFiltering = True
+        Me.c1gList.AutoSearch = C1.Win.C1FlexGrid.AutoSearchEnum.FromCursor
+        Me.c1gList.BypassNonEdit = True
+        Me.c1gList.CaptionTable = Nothing
+        Me.c1gList.ColumnInfo = resources.GetString("c1gList.ColumnInfo")
+        Me.c1gList.CultureCustomize = False
+        Me.c1gList.CultureType = TELDARA.Controls.GridControl.enmCultureType.Custom
+        Me.c1gList.CurrencyGroupSeparator = ","
+        Me.c1gList.DateEditButtons = ""
+        Me.c1gList.DateEditorEnabled = True
+        Me.c1gList.DecimalDigits = 2
+        Me.c1gList.DecimalSeparator = "."
+        Me.c1gList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.c1gList.ExportExcelHotKey = True
+        Me.c1gList.ExtendLastCol = True
+        Me.c1gList.IDCol = ""
+        Me.c1gList.IsBusy = False
+        Me.c1gList.KeyActionEnter = C1.Win.C1FlexGrid.KeyActionEnum.None
+        Me.c1gList.Location = New System.Drawing.Point(0, 30)
+        Me.c1gList.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
+        Me.c1gList.Name = "c1gList"
+        Me.c1gList.NumericEditButtons = ""
+        Me.c1gList.NumericEditorEnabled = True
+        Me.c1gList.Rows.Count = 25
+        Me.c1gList.Rows.DefaultSize = 24
+        Me.c1gList.ScrollAutoHide = True
+        Me.c1gList.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.c1gList.ScrollBarsEnter = System.Windows.Forms.ScrollBars.Both
+        Me.c1gList.ScrollBarsLeave = System.Windows.Forms.ScrollBars.None
+        Me.c1gList.ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.WithFocus
+        Me.c1gList.ShowCursor = True
+        Me.c1gList.Size = New System.Drawing.Size(1272, 623)
+        Me.c1gList.TabIndex = 1
+        '
+        'btnClose
+        '
+        Me.btnClose.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnClose.Image = CType(resources.GetObject("btnClose.Image"), System.Drawing.Image)
+        Me.btnClose.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(56, 22)
+        Me.btnClose.Text = "Đóng"
+        Me.btnClose.ToolTipText = "Đóng"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnCancel.Image = CType(resources.GetObject("btnCancel.Image"), System.Drawing.Image)
+        Me.btnCancel.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(77, 31)
+        Me.btnCancel.Text = "Hủy bỏ"
+        Me.btnCancel.Visible = False
+        '
+        'btnSave
+        '
+        Me.btnSave.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnSave.Image = CType(resources.GetObject("btnSave.Image"), System.Drawing.Image)
+        Me.btnSave.ImageTransparentColor = System.Drawing.Color.Black
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(73, 31)
+        Me.btnSave.Text = "Lưu"
+        Me.btnSave.Visible = False
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnDelete.Image = CType(resources.GetObject("btnDelete.Image"), System.Drawing.Image)
+        Me.btnDelete.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(94, 22)
+        Me.btnDelete.Text = "Xóa"
+        '
+        'btnEdit
+        '
+        Me.btnEdit.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnEdit.Image = CType(resources.GetObject("btnEdit.Image"), System.Drawing.Image)
+        Me.btnEdit.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnEdit.Name = "btnEdit"
+        Me.btnEdit.Size = New System.Drawing.Size(66, 22)
+        Me.btnEdit.Text = "Sửa"
+        '
+        'btnAdd
+        '
+        Me.btnAdd.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnAdd.Image = CType(resources.GetObject("btnAdd.Image"), System.Drawing.Image)
+        Me.btnAdd.ImageTransparentColor = System.Drawing.Color.Black
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Size = New System.Drawing.Size(77, 22)
+        Me.btnAdd.Text = "Thêm"
+        '
+        'btnOption
+        '
+        Me.btnOption.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btnOption.Image = CType(resources.GetObject("btnOption.Image"), System.Drawing.Image)
+        Me.btnOption.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnOption.Name = "btnOption"
+        Me.btnOption.Size = New System.Drawing.Size(23, 22)
+        Me.btnOption.Text = "Tùy chọn"
+        '
+        'btnRefresh
+        '
+        Me.btnRefresh.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btnRefresh.Image = CType(resources.GetObject("btnRefresh.Image"), System.Drawing.Image)
+        Me.btnRefresh.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnRefresh.Name = "btnRefresh"
+        Me.btnRefresh.Size = New System.Drawing.Size(23, 22)
+        Me.btnRefresh.Text = "Làm mới"
+        '
+        'btnHelp
+        '
+        Me.btnHelp.Image = CType(resources.GetObject("btnHelp.Image"), System.Drawing.Image)
+        Me.btnHelp.ImageTransparentColor = System.Drawing.Color.Black
+        Me.btnHelp.Name = "btnHelp"
+        Me.btnHelp.Size = New System.Drawing.Size(90, 22)
+        Me.btnHelp.Text = "Trợ giúp"
+        Me.btnHelp.Visible = False
+        '
+        'btnCopy
+        '
+        Me.btnCopy.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.btnCopy.Image = CType(resources.GetObject("btnCopy.Image"), System.Drawing.Image)
+        Me.btnCopy.ImageTransparentColor = System.Drawing.Color.Black
+        Me.btnCopy.Name = "btnCopy"
+        Me.btnCopy.Size = New System.Drawing.Size(102, 22)
+        Me.btnCopy.Text = "Sao chép"
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Image = CType(resources.GetObject("btnPrint.Image"), System.Drawing.Image)
+        Me.btnPrint.ImageTransparentColor = System.Drawing.Color.Black
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(57, 22)
+        Me.btnPrint.Text = "In"
+        '
+        'BangLuongListForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1272, 678)
+        Me.Controls.Add(Me.c1gList)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+        Me.Name = "BangLuongListForm"
+        Me.Text = "BangLuongListForm"
+        Me.Controls.SetChildIndex(Me.TableLayoutPanel1, 0)
+        Me.Controls.SetChildIndex(Me.c1gList, 0)
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.TableLayoutPanel1.PerformLayout()
+        CType(Me.c1dTU_NGAY, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.c1dDEN_NGAY, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.btnLoad, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.chkShowSubTotal, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.c1gList, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblTU_NGAY As System.Windows.Forms.Label
+    Friend WithEvents c1dTU_NGAY As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents c1dDEN_NGAY As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents lblDEN_NGAY As System.Windows.Forms.Label
+    Friend WithEvents c1gList As TELDARA.Controls.GridControl
+    Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnLoad As TELDARA.Controls.ButtonControl
+    Friend WithEvents chkShowSubTotal As TELDARA.Controls.CheckBoxControl
+End Class

@@ -1,0 +1,4 @@
+Partial Class BangTinhThueThuNhapChiTietForm
+    Inherits TELDARA.CoreLib.DetailFormBase
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class DanhSachHetHanHopDongForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

@@ -1,0 +1,54 @@
+Imports TELDARA.CoreLib
+
+Partial Public Class DanhSachHetHanHopDongForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    ''' <summary>
+    ''' Holds the most recently loaded table; it stays Nothing until BindingToGrid runs.
+    ''' </summary>
+    Dim _dt As DataTable
+
+    Private Sub BindingToGrid()
+        ' The date bounds are passed as the controls' displayed text, not as date values.
+        _dt = (New ThongKeNhanSu).Load_DanhSachNV_HetHanHD(TdateTungay.Text, TdateDenngay.Text)
+
+        With flexNhanVien
+            ' Redraw stays off while binding and sizing columns, so the grid repaints once; it
+            ' must be switched back on.
+            .Redraw = False
+            .DataSource = _dt
+            .AutoSizeColumns(Nothing, AutoSizeModeEnum.ColumnHeader)
+            .Redraw = True
+        End With
+
+        flexNhanVien.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+
+        lblCount.Text = _dt.Rows.Count.ToString
+    End Sub
+
+    Private Sub InitForm(sender As Object, e As EventArgs)
+        DanhSachNhanVienHetHanHDBC(Me, Me.ProgramID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+
+        flexNhanVien.Clear()
+
+        ' From the 5th on, the start date is three days back, which stays within the month (12th
+        ' gives 9/month/year); before the 5th, it is today.
+        If Today.Day >= 5 Then
+            TdateTungay.Value = Today.Day - 3 & "/" & Today.Month.ToString & "/" & Today.Year.ToString
+        Else
+            TdateTungay.Value = Today.Day.ToString + "/" + Today.Month.ToString + "/" + Today.Year.ToString
+        End If
+
+        TdateDenngay.Value = Today
+
+        BindingToGrid()
+    End Sub
+
+    Private Sub DanhSachHetHanHopDongForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+        ' The form can close before any table has been loaded.
+        If _dt IsNot Nothing Then
+            _dt.Dispose()
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,48 @@
+Imports TELDARA.CoreLib
+
+Imports TELDARA.Common
+Imports TELDARA.HumanResource.Common
+Imports TELDARA.Controls
+Imports TELDARA.Controls.GridControl
+
+Imports C1.Win.C1FlexGrid
+
+Imports System.Resources
+Partial Public Class DanhSachNghiViecForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Private m_isAllowEdit As Boolean
+
+#Region "Events"
+    Private Sub c1gDanhSach_NghiViec_RowColChange(sender As Object, e As EventArgs)
+        ' The ID is recorded only while editing is allowed, so otherwise m_ID_DT keeps its last
+        ' value.
+        If m_isAllowEdit Then
+            ' Row is -1 when the grid has no current row.
+            If c1gDanhSach_NghiViec.Row <> -1 Then
+                ' Fixed rows are headers. At least one data row must exist before reading the ID
+                ' cell.
+                If c1gDanhSach_NghiViec.Rows.Count - c1gDanhSach_NghiViec.Rows.Fixed > 0 Then
+                    m_ID_DT = CType(Me.c1gDanhSach_NghiViec.Rows(c1gDanhSach_NghiViec.Row)(ColumnID_DT), Integer)
+                End If
+            End If
+        End If
+    End Sub
+    Private Sub c1gDanhSach_NghiViec_SetupEditor(sender As Object, e As RowColEventArgs)
+    End Sub
+    Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs)
+        Dim s As String = ""
+        ' This compares the displayed text, so a cell holding only spaces is not treated as blank.
+        If Me.c1gDanhSach_NghiViec.GetDataDisplay(e.Row, e.Col).ToString() = s Then
+            MyBase.ShowError("hrs.Col_Cannot_Empty", c1gDanhSach_NghiViec.Cols(e.Col).Caption)
+        End If
+    End Sub
+#End Region
+
+#Region "Designer"
+    Friend WithEvents ErrorProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents IMG_Tree As System.Windows.Forms.ImageList
+#End Region
+
+
+End Class

@@ -1,0 +1,52 @@
+Imports TELDARA.CoreLib
+Imports TELDARA.CoreSystem
+Imports TELDARA.Extensions
+Imports TELDARA.Controls
+
+Imports C1.Win.C1FlexGrid
+
+Imports TELDARA.LogManager
+
+Partial Public Class DanhSachSapTangLuongForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Dim dt As DataTable
+
+    Private Sub Load_DanhSach()
+        dt = New ThongKeNhanSu().Load_DanhSachNV_SapTangLuong(c1d_BD.GetValue.ToDate, c1d_KT.GetValue.ToDate)
+        ' Drawing is suspended while the grid is rebound and its columns are auto-sized, then
+        ' switched back on.
+        flex.Redraw = False
+        flex.DataSource = dt
+        flex.AutoSizeCols(Nothing, AutoSizeModeEnum.AllCells)
+        flex.Redraw = True
+        flex.SelectionMode = SelectionModeEnum.Default
+        ' The count is the number of rows returned for the chosen range.
+        lblCount.Text = dt.Rows.Count.ToString
+    End Sub
+
+    Private Sub DanhSachSapTangLuongForm_Load(sender As Object, e As EventArgs)
+        Dim o As Date
+        Me.SetupForm(Me, Me.pnlHeader, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        flex.SetupGrid()
+        o = Date.Now
+        ' From the 5th onward the start date is three days back, so the day stays at 2 or more; on
+        ' the 12th it becomes "9/month/year", in day/month/year order.
+        If o.Day >= 5 Then
+            c1d_BD.Value = CStr(Date.Now.Day - 3) & "/" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
+        Else
+            c1d_BD.Value = "" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
+        End If
+        c1d_KT.Value = Date.Now
+        ' Runs only after both date boxes are set, because the query reads both of them.
+        Load_DanhSach()
+    End Sub
+
+    Private Sub DanhSachSapTangLuongForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+        If (Me.Owner IsNot Nothing) Then
+            ' Gives focus back to the owning form when this one closes.
+            Me.Owner.Select()
+        End If
+    End Sub
+
+End Class

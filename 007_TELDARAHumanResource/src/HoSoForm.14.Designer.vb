@@ -1,0 +1,4 @@
+Partial Class HoSoForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

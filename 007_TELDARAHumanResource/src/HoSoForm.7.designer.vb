@@ -1,0 +1,54 @@
+Partial Public Class HoSoForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Friend WithEvents c1gQHGD As TELDARA.Controls.GridControl
+    Friend WithEvents cmbQHE As TELDARA.Controls.BitsComboBox
+    Friend WithEvents GrpBo_ME_VCH As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNam_sinh_bo As System.Windows.Forms.TextBox
+    Friend WithEvents txtDia_chi_vo_chong As System.Windows.Forms.TextBox
+    Friend WithEvents txtNam_mat_me As System.Windows.Forms.TextBox
+    Friend WithEvents txtHo_ten_bo As System.Windows.Forms.TextBox
+    Friend WithEvents txtDia_chi_me As System.Windows.Forms.TextBox
+    Friend WithEvents txtHo_ten_me As System.Windows.Forms.TextBox
+    Friend WithEvents txtDia_chi_bo As System.Windows.Forms.TextBox
+    Friend WithEvents txtNghe_nghiep_vo_chong As System.Windows.Forms.TextBox
+    Friend WithEvents txtNghe_nghiep_me As System.Windows.Forms.TextBox
+    Friend WithEvents txtNam_sinh_me As System.Windows.Forms.TextBox
+    Friend WithEvents txtNam_mat_vo_chong As System.Windows.Forms.TextBox
+    Friend WithEvents txtHo_ten_vo_chong As System.Windows.Forms.TextBox
+    Friend WithEvents txtNam_sinh_vo_chong As System.Windows.Forms.TextBox
+    Friend WithEvents txtNghe_nghiep_bo As System.Windows.Forms.TextBox
+    Friend WithEvents txtNam_mat_bo As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents c1tpgThongtin_khac As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents GrpTGL As System.Windows.Forms.GroupBox
+    Friend WithEvents RptUSD As System.Windows.Forms.RadioButton
+    Friend WithEvents RptVND As System.Windows.Forms.RadioButton
+    Friend WithEvents C1Date_Ngay_TGL As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents GrpPhu_Cap As System.Windows.Forms.GroupBox
+    Friend WithEvents Label99 As System.Windows.Forms.Label
+    Friend WithEvents Label98 As System.Windows.Forms.Label
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,177 @@
+Partial Public Class HoSoForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    ''' <summary>
+    ''' Copies the form into bit2NhanSuHoSo; it must be set before this runs. Text fields are
+    ''' trimmed, so whitespace-only input is stored as an empty string.
+    ''' </summary>
+    Private Sub LoadValueToDataRecord()
+        With Me.bit2NhanSuHoSo
+            .MaHoSo = Trim(Me.txtMaHoSo.Text)
+            .HoTen = Trim(Me.txtHoTen.Text)
+            .BiDanh = Trim(Me.txtBiDanh.Text)
+            ' Stores 1 when rbnNam is checked and 0 otherwise; LoadValueToUI treats any nonzero
+            ' value as rbnNam.
+            .GioiTinh = CInt(IIf(Me.rbnNam.Checked, 1, 0))
+            .LaDangVien = CInt(IIf(Me.rbnLaDangVien.Checked, 1, 0))
+            ' A blank date is not written, so the field keeps whatever value the record already
+            ' had rather than being reset.
+            If Not Me.txtNgaySinh.ValueIsDbNull Then
+                .NgaySinh = CDate(Me.txtNgaySinh.Value)
+            End If
+            ' IIf evaluates both branches before choosing, and an empty or non-numeric selection
+            ' is stored as 0. LoadValueToUI reads 0 as "no selection", so an unselected list
+            ' round-trips as 0.
+            .NoiSinhID = CInt(IIf(IsNumeric(Me.cboNoiSinh.SelectedValue), Me.cboNoiSinh.SelectedValue, 0))
+            .QueQuanID = CInt(IIf(IsNumeric(Me.cboQueQuan.SelectedValue), Me.cboQueQuan.SelectedValue, 0))
+            .DanTocID = CInt(IIf(IsNumeric(Me.cboDanToc.SelectedValue), Me.cboDanToc.SelectedValue, 0))
+            .TonGiaoID = CInt(IIf(IsNumeric(Me.cboTonGiao.SelectedValue), Me.cboTonGiao.SelectedValue, 0))
+            .QuocTichID = CInt(IIf(IsNumeric(Me.cboQuocTich.SelectedValue), Me.cboQuocTich.SelectedValue, 0))
+            .PhongBanID = CInt(IIf(IsNumeric(Me.cboPhongBan.SelectedValue), Me.cboPhongBan.SelectedValue, 0))
+            .ChucVuID = CInt(IIf(IsNumeric(Me.cboChucVu.SelectedValue), Me.cboChucVu.SelectedValue, 0))
+            .SoSoBHXH = Trim(Me.txtSoSoBHXH.Text)
+            .TrinhDoHocVanID = CInt(IIf(IsNumeric(Me.cboTrinhDoHocVan.SelectedValue), Me.cboTrinhDoHocVan.SelectedValue, 0))
+            .TrinhDoChuyenMonID = CInt(IIf(IsNumeric(Me.cboTrinhDoChuyenMon.SelectedValue), Me.cboTrinhDoChuyenMon.SelectedValue, 0))
+            .NgoaiNguID = CInt(IIf(IsNumeric(Me.cboNgoaiNgu.SelectedValue), Me.cboNgoaiNgu.SelectedValue, 0))
+            .SoCMTND = Trim(Me.txtSoCMTND.Text)
+            .NoiCapCMTHD = Trim(Me.txtNoiCapCMTHD.Text)
+            If Not Me.txtNgayCapCMTND.ValueIsDbNull Then
+                .NgayCapCMTND = CDate(Me.txtNgayCapCMTND.Value)
+            End If
+            .DienThoaiDiDong = Trim(Me.txtDienThoaiDiDong.Text)
+            .Email = Trim(Me.txtEmail.Text)
+            .DiaChiThuongTru = Trim(Me.txtDiaChiThuongTru.Text)
+            .DiaChiTamTru = Trim(Me.txtDiaChiTamTru.Text)
+            .SoTaiKhoan = Trim(Me.txtSoTaiKhoan.Text)
+            .MaSoThue = Trim(Me.txtMaSoThue.Text)
+            .BacLuong = CInt(Me.cboBacLuong.SelectedValue)
+            If Not Me.txtNgayVaoLam.ValueIsDbNull Then
+                .NgayVaoLam = CDate(Me.txtNgayVaoLam.Value)
+            End If
+            .GhiChu = Trim(Me.txtGhiChu.Text)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Fills the form from bit2NhanSuHoSo, the reverse of LoadValueToDataRecord. Every control is
+    ''' assigned, including the empty cases, so nothing shown for a previous record is left behind.
+    ''' </summary>
+    Private Sub LoadValueToUI()
+        With Me.bit2NhanSuHoSo
+            Me.txtMaHoSo.Text = .MaHoSo
+            Me.txtHoTen.Text = .HoTen
+            Me.txtBiDanh.Text = .BiDanh
+            ' Any nonzero value checks rbnNam; only 0 checks rbnNu.
+            If .GioiTinh <> 0 Then
+                Me.rbnNam.Checked = True
+            Else
+                Me.rbnNu.Checked = True
+            End If
+            If .LaDangVien <> 0 Then
+                Me.rbnLaDangVien.Checked = True
+            Else
+                Me.rbnKhongLaDangVien.Checked = True
+            End If
+            ' Dates on or before 1/1/1753, including an unset Date (1/1/0001), show as blank
+            ' instead of as a value.
+            If .NgaySinh > #1/1/1753# Then
+                Me.txtNgaySinh.Value = .NgaySinh
+            Else
+                Me.txtNgaySinh.ValueIsDbNull = True
+            End If
+            ' An ID of 0 means none, so the list is cleared instead of looked up.
+            If .NoiSinhID <> 0 Then
+                Me.cboNoiSinh.SelectedValue = .NoiSinhID
+            Else
+                Me.cboNoiSinh.SelectedIndex = -1
+                Me.cboNoiSinh.SelectedIndex = -1
+            End If
+            If .QueQuanID <> 0 Then
+                Me.cboQueQuan.SelectedValue = .QueQuanID
+            Else
+                Me.cboQueQuan.SelectedIndex = -1
+                Me.cboQueQuan.SelectedIndex = -1
+            End If
+            If .DanTocID <> 0 Then
+                Me.cboDanToc.SelectedValue = .DanTocID
+            Else
+                Me.cboDanToc.SelectedIndex = -1
+                Me.cboDanToc.SelectedIndex = -1
+            End If
+            If .TonGiaoID <> 0 Then
+                Me.cboTonGiao.SelectedValue = .TonGiaoID
+            Else
+                Me.cboTonGiao.SelectedIndex = -1
+                Me.cboTonGiao.SelectedIndex = -1
+            End If
+            If .QuocTichID <> 0 Then
+                Me.cboQuocTich.SelectedValue = .QuocTichID
+            Else
+                Me.cboQuocTich.SelectedIndex = -1
+                Me.cboQuocTich.SelectedIndex = -1
+            End If
+            If .PhongBanID <> 0 Then
+                Me.cboPhongBan.SelectedValue = .PhongBanID
+            Else
+                Me.cboPhongBan.SelectedValue = -1
+                Me.cboPhongBan.SelectedValue = -1
+            End If
+            If .ChucVuID <> 0 Then
+                Me.cboChucVu.SelectedValue = .ChucVuID
+            Else
+                Me.cboChucVu.SelectedIndex = -1
+                Me.cboChucVu.SelectedIndex = -1
+                ' Clearing the selection alone does not empty text the user typed into the box, so
+                ' the text is reset too.
+                Me.cboChucVu.Text = ""
+            End If
+            Me.txtSoSoBHXH.Text = .SoSoBHXH
+            If .TrinhDoHocVanID <> 0 Then
+                Me.cboTrinhDoHocVan.SelectedValue = .TrinhDoHocVanID
+            Else
+                Me.cboTrinhDoHocVan.SelectedIndex = -1
+                Me.cboTrinhDoHocVan.SelectedIndex = -1
+            End If
+            If .TrinhDoChuyenMonID <> 0 Then
+                Me.cboTrinhDoChuyenMon.SelectedValue = .TrinhDoChuyenMonID
+            Else
+                Me.cboTrinhDoChuyenMon.SelectedIndex = -1
+                Me.cboTrinhDoChuyenMon.SelectedIndex = -1
+            End If
+            If .NgoaiNguID <> 0 Then
+                Me.cboNgoaiNgu.SelectedValue = .NgoaiNguID
+            Else
+                Me.cboNgoaiNgu.SelectedIndex = -1
+                Me.cboNgoaiNgu.SelectedIndex = -1
+                Me.cboNgoaiNgu.Text = ""
+            End If
+            Me.txtSoCMTND.Text = .SoCMTND
+            Me.txtNoiCapCMTHD.Text = .NoiCapCMTHD
+            If .NgayCapCMTND > #1/1/1753# Then
+                Me.txtNgayCapCMTND.Value = .NgayCapCMTND
+            Else
+                Me.txtNgayCapCMTND.ValueIsDbNull = True
+            End If
+            Me.txtDienThoaiDiDong.Text = .DienThoaiDiDong
+            Me.txtEmail.Text = .Email
+            Me.txtDiaChiThuongTru.Text = .DiaChiThuongTru
+            Me.txtDiaChiTamTru.Text = .DiaChiTamTru
+            Me.txtSoTaiKhoan.Text = .SoTaiKhoan
+            Me.txtMaSoThue.Text = .MaSoThue
+            If .BacLuong <> 0 Then
+                Me.cboBacLuong.SelectedIndex = .BacLuong
+            Else
+                Me.cboBacLuong.SelectedIndex = -1
+                Me.cboBacLuong.SelectedIndex = -1
+                Me.cboBacLuong.Text = ""
+            End If
+            If .NgayVaoLam > #1/1/1753# Then
+                Me.txtNgayVaoLam.Value = .NgayVaoLam
+            Else
+                Me.txtNgayVaoLam.ValueIsDbNull = True
+            End If
+            Me.txtGhiChu.Text = .GhiChu
+        End With
+    End Sub
+
+End Class

@@ -1,0 +1,13 @@
+Partial Class QuaTrinhBHXHForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Private WithEvents trvBP As Controls.TreeViewControl
+    Private WithEvents lblNV As Label
+    Private WithEvents cmbID_DV As Controls.BitsComboBox
+    Private WithEvents cmbID_TRAM As Controls.BitsComboBox
+    Private WithEvents lblMA_BHYT As Label
+    Private WithEvents lblNGAY_BATDAU As Label
+    Private WithEvents lblGHI_CHU As Label
+    Private WithEvents lblNGAY_BHYT As Label
+    Private WithEvents lblNGAY_BHXH As Label
+End Class

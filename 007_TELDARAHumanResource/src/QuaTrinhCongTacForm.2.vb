@@ -1,0 +1,195 @@
+Imports TELDARA.CoreLib
+Imports TELDARA.CoreSystem
+Imports TELDARA.Controls
+Imports TELDARA.Dictionary
+Imports TELDARA.LogManager
+Imports C1.Win.C1FlexGrid
+
+Partial Public Class QuaTrinhCongTacForm
+    Inherits FormBase16
+
+    Private lkQd6XWD5vd As ThongTinNhanSuClass
+
+    Private RU8d6JVKse9 As BoPhanClass
+
+    ''' <summary>
+    ''' Each loader below exits while this flag is False and clears it while it rebinds, so it
+    ''' is not rerun during its own rebinding. It must be True again before the next loader in
+    ''' the chain is called.
+    ''' </summary>
+    Private dfed6hEqrOb As Boolean
+    Private sLrd6NHBKCY As DataTable
+
+    Private Function KiemTraDonVi() As Boolean
+        Dim idDonVi As Integer = SystemInfo.ID_DV
+        Dim quyen As Integer = SystemInfo.Quyen
+        If idDonVi <> cboDonVi.SelectedValue Then
+            Return True
+        End If
+        cboDonVi.SelectedValue = idDonVi
+        Return quyen = 64
+    End Function
+
+    Public Sub LoadDonVi()
+        dfed6hEqrOb = False
+        Me.cboDonVi.DataSourceType = BitsComboBox.enmDataSourceType.Program
+        Me.cboDonVi.DictionaryForm = New String() {"TELDARA.Dictionary", "TELDARA.Dictionary.NhiemKyForm"}
+        Me.cboDonVi.ValueMember = "ID_DV"
+        Me.cboDonVi.DisplayMember = "Name"
+        Me.cboDonVi.DataSource = New DonViClass().LoadData()
+
+        If Me.cboDonVi.Items.Count > 0 Then
+            If m_ID_DV <> 0 Then
+                Me.cboDonVi.SetID(m_ID_DV)
+            End If
+
+            If Me.cboDonVi.SelectedIndex = -1 Then
+                Me.cboDonVi.SelectedIndex = 0
+            End If
+
+            ' With no unit but a record ID given, the unit selection is cleared, so LoadBoPhan
+            ' loads with unit ID 0.
+            If m_ID_DV = 0 Then
+                If m_ID_DT <> 0 Then
+                    Me.cboDonVi.SelectedIndex = -1
+                End If
+            End If
+        End If
+
+        ' This must be set before LoadBoPhan, or LoadBoPhan exits at once.
+        dfed6hEqrOb = True
+        LoadBoPhan()
+    End Sub
+
+    Public Sub LoadBoPhan()
+        If Not dfed6hEqrOb Then Exit Sub
+
+        dfed6hEqrOb = False
+        ' Stays 0 when no unit is selected.
+        m_ID_DV = 0
+        If Me.cboDonVi.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
+        End If
+
+        Dim dt As DataTable = Me.RU8d6JVKse9.LoadData(m_ID_DV)
+
+        Me.TreeView_Dep.Nodes.Clear()
+        Me.TreeView_Dep.AddTreeNode(dt, "ID_DT", "Type", "DanToc", Nothing)
+
+        If m_ID_BP <> 0 Then
+            Dim node As Object = Me.TreeView_Dep.SearchNode(m_ID_BP, Me.TreeView_Dep.Nodes, Nothing)
+            If node IsNot Nothing Then
+                Me.TreeView_Dep.SelectedNode = node
+            End If
+        End If
+
+        dfed6hEqrOb = True
+        Me.TreeView_Dep.ExpandAll()
+        Me.c1gDanhSach_Load()
+    End Sub
+
+    Public Property ID_DV() As Integer
+        Get
+            Return m_ID_DV
+        End Get
+        Set(value As Integer)
+            m_ID_DV = value
+        End Set
+    End Property
+
+    Public ReadOnly Property ID_BP() As Integer
+        Get
+            ' This getter overwrites m_ID_BP with the selected node's Type value, or with 0
+            ' when no node is selected.
+            m_ID_BP = 0
+            If Me.TreeView_Dep.SelectedNode IsNot Nothing Then
+                m_ID_BP = CInt(Nz(Me.TreeView_Dep.SelectedNode("Type"), 0))
+            End If
+            Return m_ID_BP
+        End Get
+    End Property
+
+    Public Sub c1gDanhSach_Load()
+        If Not dfed6hEqrOb Then Exit Sub
+
+        dfed6hEqrOb = False
+
+        'Load du lieu
+        '------------
+        Dim dtDonVi As DataTable = Me.lkQd6XWD5vd.LoadQuaTrinhCongTac(ID_DV, ID_BP)
+
+        Me.c1gDanhSach.Redraw = False
+        Me.c1gDanhSach.DataSource = dtDonVi
+        Me.c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.c1gDanhSach.Redraw = True
+        Me.c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+
+        ' This is restored before LoadChiTiet is called at the end of this method, or that
+        ' call would exit without loading anything.
+        dfed6hEqrOb = True
+
+        If m_ID_DT <> 0 Then
+            ' Selects the grid row whose ID_DT matches the previously loaded record.
+            Me.c1gDanhSach.Select(Me.c1gDanhSach.FindRow(m_ID_DT, Me.c1gDanhSach.Rows.Fixed, Me.c1gDanhSach.Cols("ID_DT").SafeIndex, False), Me.c1gDanhSach.Cols.Fixed + 1)
+        End If
+
+        Try
+            Me.lblTongSo.Text = dtDonVi.Rows.Count.ToString()
+        Catch ex As Exception
+            LogService.GetInstance().Logger.WriteException(ex)
+        End Try
+
+        Me.LoadChiTiet()
+    End Sub
+
+    Private Sub LoadChiTiet()
+        If Not dfed6hEqrOb Then Exit Sub
+
+        dfed6hEqrOb = False
+        m_ID_DT = 0
+
+        ' Row - 1 assumes one fixed header row, so grid row 3 maps to DataTable row 2.
+        If Me.c1gDanhSach.Row <> -1 AndAlso Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed > 0 Then
+            'Neu chon dong thi Sua
+            m_ID_DT = CInt(CType(Me.c1gDanhSach.DataSource, DataTable).Rows(Me.c1gDanhSach.Row - 1)("ID_DT"))
+            Me.cboBoPhan.SelID = CStr(CType(Me.c1gDanhSach.DataSource, DataTable).Rows(Me.c1gDanhSach.Row - 1)("ID_BP"))
+        Else
+            Me.cboBoPhan.SelID = ""
+        End If
+
+        sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT)
+        Me.c1gChiTiet.DataSource = sLrd6NHBKCY
+
+        ' A grid with a Tag is only resized. Otherwise InitGrid sets it up.
+        If Me.c1gChiTiet.Tag IsNot Nothing Then
+            Me.c1gChiTiet.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Else
+            Me.InitGrid(Me.c1gChiTiet, "")
+        End If
+
+        dfed6hEqrOb = True
+
+        ' VB's Or evaluates both sides, so IsLocked runs even when m_ID_DT is 0.
+        If m_ID_DT = 0 Or Me.IsLocked(m_ID_DT) Then
+            Me.EnableControls(False, Me.btnSua, Me.btnXoa)
+        Else
+            Me.EnableControls(True, Me.btnSua, Me.btnXoa)
+        End If
+
+        If sLrd6NHBKCY.Rows.Count > 0 Then
+            Me.EnableControls(True, Me.btnXoaChiTiet)
+        Else
+            Me.EnableControls(False, Me.btnXoaChiTiet)
+        End If
+    End Sub
+
+    Public Sub Clear()
+        ' Starts at 1 to skip the header row. It unhides every row and clears its style.
+        For cRow As Integer = 1 To Me.c1gChiTiet.Rows.Count - 1
+            If Not Me.c1gChiTiet.Rows(cRow).Visible Then
+                Me.c1gChiTiet.Rows(cRow).Visible = True
+            End If
+            Me.c1gChiTiet.Rows(cRow).Clear(ClearFlags.Style)
+        Next
+    End Sub
+End Class

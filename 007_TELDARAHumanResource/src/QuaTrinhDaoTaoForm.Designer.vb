@@ -1,0 +1,3 @@
+Partial Class QuaTrinhDaoTaoForm
+    Inherits TELDARA.CoreLib.FormBase16
+End Class

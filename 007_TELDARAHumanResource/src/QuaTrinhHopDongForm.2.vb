@@ -1,0 +1,212 @@
+Imports TELDARA.Controls
+Imports TELDARA.Dictionary
+Imports TELDARA.CoreLib
+Imports TELDARA.CoreSystem
+Imports C1.Win.C1FlexGrid
+Imports C1.Win.Ribbon
+Partial Public Class QuaTrinhHopDongForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Private bTS As ThongTinNhanSuClass
+    Private tBP As TELDARA.Dictionary.BoPhanClass
+    Private isDVSelected As Boolean
+    Private dtQuaTrinh As DataTable
+
+    Private Function bCheckValid() As Boolean
+        Dim ID_DV_User As Integer, iQuyen As Integer
+        Dim isReadOnly As Boolean
+
+        ID_DV_User = GetID_DVNguoiDung()
+        iQuyen = GetQuyenNguoiDung()
+        isReadOnly = False
+        bCheckValid = False
+
+        ' The result is True when the selected unit is not the user's own unit, or when the user's
+        ' rights value is 64. Otherwise it is False, and the user's unit is selected again.
+        If ID_DV_User = cbDonVi.SelectedValue Then
+            If isReadOnly Then
+                bCheckValid = True
+            Else
+                bCheckValid = False
+                cbDonVi.SelectedValue = ID_DV_User
+            End If
+            If iQuyen = 64 Then
+                bCheckValid = True
+            End If
+        Else
+            bCheckValid = True
+        End If
+
+        Return bCheckValid
+    End Function
+    Public Sub setDataMapDefault()
+        Dim tbl As DataTable, dgrdFlc As DataTable
+        Dim s() As String, fgrid As C1.Win.C1FlexGrid.CellStyle, dgrd As C1.Win.C1FlexGrid.CellStyle, s1() As String
+
+        tbl = New bit1LoaiHopDongNhanSu().LoadTable()
+
+        s = New String() {"TEN_LOAIHD", "NVD_SOTHANG", "MA_LOAIHD"}
+        fgrid = c1gQuaTrinh.Styles.Add("LoaiHD")
+        ' Display column 0 shows TEN_LOAIHD in place of the stored MA_LOAIHD key.
+        fgrid.DataMap = New MultiColumnDictionary(tbl, "MA_LOAIHD", s, 0)
+        c1gQuaTrinh.Cols("MA_LOAIHD").Style = fgrid
+
+        dgrdFlc = TELDARA.Dictionary.DataDictionary.GetTableDictionary("NS_NHOMNGHANH", False)
+        s1 = New String() {"MA_QUOC_GIA", "TEN_QUOC_GIA"}
+        dgrd = c1gQuaTrinh.Styles.Add("NhomNganh")
+        dgrd.DataMap = New MultiColumnDictionary(dgrdFlc, "MA_NHOM_NGANH", s1, 0)
+        c1gQuaTrinh.Cols("MA_NHOM_NGANH").Style = dgrd
+
+    End Sub
+    Public Sub LoadDonVi()
+        isDVSelected = False
+        Me.cbDonVi.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
+        cbDonVi.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
+        cbDonVi.ValueMember = "MA_DV"
+        cbDonVi.DisplayMember = "TEN_DV"
+        cbDonVi.Text = New TELDARA.Dictionary.DonViClass().strDonVi1
+        If cbDonVi.Items.Count > 0 Then
+            If m_ID_DV <> 0 Then
+                cbDonVi.SelectedValue = m_ID_DV
+            End If
+            ' If m_ID_DV is 0 or not in the list, the first unit is used.
+            If cbDonVi.SelectedIndex = -1 Then
+                cbDonVi.SelectedIndex = 0
+            End If
+        End If
+        isDVSelected = True
+        LoadBoPhan()
+    End Sub
+    Public Sub LoadBoPhan()
+        Dim tbl As DataTable
+        Dim node As Object
+
+        ' Every loader checks and clears this flag, then sets it again before calling the next
+        ' loader. A nested call made while the flag is False returns at once, so each step of the
+        ' reload chain runs only once.
+        If Not isDVSelected Then Exit Sub
+        isDVSelected = False
+        m_ID_DV = 0
+        If cbDonVi.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(cbDonVi.SelectedValue)
+        End If
+        tbl = tBP.GetListByDonVi(m_ID_DV)
+        cbBoPhan.Nodes.Clear()
+        cbBoPhan.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_CHA", Nothing)
+        If m_ID_BP <> 0 Then
+            node = cbBoPhan.SearchNode(m_ID_BP, cbBoPhan.Nodes, Nothing)
+            If node IsNot Nothing Then
+                cbBoPhan.SelectedNode = CType(node, TreeNode)
+            End If
+        End If
+        ' The flag must be True again before this call, or c1gDanhSach_Load would exit without
+        ' loading.
+        isDVSelected = True
+        cbBoPhan.ExpandAll()
+        c1gDanhSach_Load()
+    End Sub
+    Public Property ID_DV() As Integer
+        Get
+            ID_DV = m_ID_DV
+        End Get
+        Set(ByVal value As Integer)
+            m_ID_DV = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' This getter also overwrites m_ID_BP with the current tree selection, or 0 when nothing is
+    ''' selected. LoadBoPhan re-selects the department from that stored value.
+    ''' </summary>
+    Public ReadOnly Property ID_BP() As Integer
+        Get
+            m_ID_BP = 0
+            If cbBoPhan.SelectedData IsNot Nothing Then
+                m_ID_BP = CInt(NVL(cbBoPhan.SelectedData("ID_BP"), 0))
+            End If
+            ID_BP = m_ID_BP
+        End Get
+    End Property
+    Public Sub c1gDanhSach_Load()
+        Dim tb As DataTable
+
+        If Not isDVSelected Then Exit Sub
+        isDVSelected = False
+
+        tb = bTS.GetListSearch(ID_DV, ID_BP)
+
+        c1gDanhSach.Redraw = False
+        c1gDanhSach.DataSource = tb
+        c1gDanhSach.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
+        c1gDanhSach.Redraw = True
+
+        c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+
+        ' The flag is restored here so that LoadQuaTrinhHopDong below is not skipped.
+        isDVSelected = True
+        If m_ID_DT <> 0 Then
+            ' After a reload, the previously shown employee is selected again so the history grid
+            ' stays on the same person. The search starts below the fixed rows, in the ID_DT
+            ' column.
+            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
+        End If
+        txtSoLuong.Text = tb.Rows.Count.ToString()
+
+        LoadQuaTrinhHopDong()
+    End Sub
+
+    Private Sub LoadQuaTrinhHopDong()
+        If Not isDVSelected Then Exit Sub
+        isDVSelected = False
+
+        ' With no employee row, m_ID_DT stays 0 and the history is loaded for 0.
+        m_ID_DT = 0
+        If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+            m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
+            lblHoTen.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
+        Else
+            lblHoTen.Text = ""
+        End If
+
+        dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT)
+        c1gQuaTrinh.DataSource = dtQuaTrinh
+        If c1gQuaTrinh.DataSource IsNot Nothing Then
+            c1gQuaTrinh.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
+        Else
+            InitGrid(c1gQuaTrinh, "")
+        End If
+        c1gQuaTrinh.SelectionMode = SelectionModeEnum.Default
+
+        setDataMapDefault()
+
+        ' Employee editing is enabled only when an employee is selected.
+        If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
+            SetEnableControl(False, tbThongTinNhanSu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            SetEnableControl(True, tbThongTinNhanSu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+
+        ' Contract editing is enabled only when the employee has at least one contract row.
+        If dtQuaTrinh.Rows.Count > 0 Then
+            SetEnableControl(True, tbQuaTrinhCongTac, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            SetEnableControl(False, tbQuaTrinhCongTac, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+
+        isDVSelected = True
+        SetAction(faction)
+    End Sub
+
+    Private Sub SetDataObject(ByVal ID_HD As Integer, ByVal ID_NS As Integer)
+        bit2QTrHDLD = New bit2QTrHDLD()
+        With bit2QTrHDLD
+            .ID_DT = ID_NS
+            .SO_HD = c1gQuaTrinh(c1gQuaTrinh.Row, "SO_HD").ToString()
+            ' For an empty or blank end date, DEN_NGAY is left at its default.
+            If Not IsNothing(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY")) AndAlso Trim(CStr(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY"))) <> "" Then
+                .DEN_NGAY = CDate(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY").ToString())
+            End If
+            .GHI_CHU = c1gQuaTrinh(c1gQuaTrinh.Row, "GHI_CHU").ToString()
+            .NGUOI_KY = c1gQuaTrinh(c1gQuaTrinh.Row, "NGUOI_KY").ToString()
+        End With
+    End Sub
+End Class

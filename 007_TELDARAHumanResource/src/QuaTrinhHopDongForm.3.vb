@@ -1,0 +1,208 @@
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.CoreLib
+
+Partial Public Class QuaTrinhHopDongForm
+   Inherits FormBase16
+
+#Region " Khai báo biến & hằng số "
+   Private SFFdUsDCAZd As Boolean
+   Private CP7dU8kLmc6 As DataTable
+#End Region
+
+   Private Sub ThietLapTrangThai(ByVal iAction As Integer)
+       ' The flag is off while the form loads, so events raised by filling the controls do not
+       ' change button states.
+       If Not SFFdUsDCAZd Then Exit Sub
+       ' During actions 21 and 31 the unit and department pickers are locked, so the list cannot
+       ' be reloaded over unsaved edits.
+       If iAction = 21 Or iAction = 31 Then
+           grpDonVi.Enabled = False
+           trvBoPhan.Enabled = False
+           EnableControls(False, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(True, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           c1gDanhSach.AllowEditing = True
+           c1gDanhSach.AllowAddNew = True
+       Else
+           ' Commits any pending edit in the binding source before the grid becomes read-only.
+           bsHopDong.EndEdit()
+           EnableControls(True, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(False, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           grpDonVi.Enabled = True
+           trvBoPhan.Enabled = True
+           c1gDanhSach.AllowEditing = False
+           c1gDanhSach.AllowAddNew = False
+       End If
+   End Sub
+
+   Private Function KiemTraDuLieu() As Boolean
+       Dim strLoi As String
+       Dim iSoDongXoa As Short
+       Dim iSoDongTrong As Short
+       Dim k As Integer
+       Dim i As Integer
+       Dim strDong As String
+
+       strLoi = ""
+       iSoDongXoa = 0
+       iSoDongTrong = 0
+       ' Deleted rows are counted first so that row numbers in the message match the rows the
+       ' user can still see.
+       For k = 0 To CP7dU8kLmc6.Rows.Count - 1
+           If CP7dU8kLmc6.Rows(k).RowState = DataRowState.Deleted Then
+               iSoDongXoa += 1
+           End If
+       Next
+
+       For i = 0 To CP7dU8kLmc6.Rows.Count - 1
+           ' A deleted DataRow throws when its fields are read, so it is skipped.
+           If CP7dU8kLmc6.Rows(i).RowState <> DataRowState.Deleted Then
+               strDong = ""
+               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+                   ' Counts rows with this field empty; more than one adds an extra error at the
+                   ' end.
+                   iSoDongTrong += 1
+               End If
+               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+                   If i = 0 Then
+                       strDong = "" & CStr(i + 1) & ""
+                   Else
+                       ' For example, with one deleted row, index 3 is reported as row 3 (3 + 1 -
+                       ' 1).
+                       strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                   End If
+               End If
+               If CP7dU8kLmc6.Rows(i)("").ToString() = "" Then
+                   If i = 0 Then
+                       strDong = "" & CStr(i + 1) & ""
+                   Else
+                       strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                   End If
+               End If
+               If Not IsDBNull(CP7dU8kLmc6.Rows(i)("")) AndAlso Not IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+                   ' The row fails if the first date is later than the second; equal dates pass.
+                   If DateTime.Compare(CDate(CP7dU8kLmc6.Rows(i)("")), CDate(CP7dU8kLmc6.Rows(i)(""))) > 0 Then
+                       If i = 0 Then
+                           strDong = "" & CStr(i + 1) & ""
+                       Else
+                           strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                       End If
+                   End If
+               End If
+               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+                   If i = 0 Then
+                       strDong = "" & CStr(i + 1) & ""
+                   Else
+                       strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                   End If
+               End If
+               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+                   If i = 0 Then
+                       strDong = "" & CStr(i + 1) & ""
+                   Else
+                       strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                   End If
+               End If
+               If CP7dU8kLmc6.Rows(i)("").ToString() = "" Then
+                   If i = 0 Then
+                       strDong = "" & CStr(i + 1) & ""
+                   Else
+                       strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
+                   End If
+               End If
+               ' Each failing row is listed once, because every check overwrites strDong instead
+               ' of appending to it.
+               If strDong <> "" Then
+                   strLoi = strLoi & strDong
+                   If CP7dU8kLmc6.Rows(i).RowState = DataRowState.Added Then
+                       CP7dU8kLmc6.Rows(i)("") = m_ID_DT
+                   End If
+               End If
+           End If
+       Next
+
+       If iSoDongTrong > 1 Then
+           strLoi = strLoi & ""
+       End If
+       If strLoi <> "" Then
+           ' Returns False after listing all failing rows at once, instead of stopping at the
+           ' first error.
+           MessageBoxEx.Show("" & strLoi, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+           Return False
+       Else
+           Return True
+       End If
+   End Function
+
+   Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+       PhanQuyen(Me, cmdThem, cmdXoa, cmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+       ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
+       ' fill.
+       SFFdUsDCAZd = False
+       trvBoPhan.Select()
+       Me.LoadDonVi()
+       SFFdUsDCAZd = True
+   End Sub
+
+   Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+       ' Each shortcut fires only when its button is enabled, so it follows the same permissions
+       ' and state as the button.
+       If e.KeyCode = Keys.F12 And cmdLuu.Enabled Then
+           cmdLuu_Click(cmdLuu, e)
+       ElseIf e.KeyCode = Keys.F10 And cmdDong.Enabled Then
+           cmdDong_Click(cmdDong, e)
+       ElseIf e.Control And e.KeyCode = Keys.F8 And cmdXoa.Enabled Then
+           cmdXoa_Click(cmdXoa, e)
+       ElseIf e.KeyCode = Keys.F3 And cmdThem.Enabled Then
+           'Them
+           cmdThem_Click(cmdThem, e)
+       ElseIf e.KeyCode = Keys.Escape Then
+           If faction = 21 Or faction = 31 Then
+               ' While a cell editor is open, Escape only closes that editor instead of
+               ' cancelling every pending change.
+               If c1gDanhSach.Editor Is Nothing Then
+                   cmdHuy_Click(cmdHuy, e)
+               End If
+           Else
+               cmdDong_Click(cmdDong, e)
+           End If
+       End If
+   End Sub
+
+   Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+       If Not SFFdUsDCAZd Then Exit Sub
+       If KiemTraThayDoi() Then
+           LoadBoPhan()
+       Else
+           MessageBoxEx.ShowAutoClose("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+           ' Puts back the unit kept in Tag when KiemTraThayDoi returns False.
+           cboDonVi.SelectedValue = cboDonVi.Tag
+       End If
+   End Sub
+
+   Private Sub trvBoPhan_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+       c1gDanhSach_Load()
+   End Sub
+
+   Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
+       HienThiChiTiet()
+   End Sub
+
+   Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+       If faction = 21 Or faction = 31 Then
+           ' Answering No keeps the form open with its edits intact.
+           If MessageBoxEx.Show(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
+               e.Cancel = True
+           End If
+       End If
+   End Sub
+
+   Private Sub QuaTrinhHopDongForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+       If m_frmChiTiet IsNot Nothing Then
+           m_frmChiTiet.Dispose()
+       End If
+   End Sub
+
+   Private Sub cmdDong_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+       Me.Close()
+   End Sub
+End Class

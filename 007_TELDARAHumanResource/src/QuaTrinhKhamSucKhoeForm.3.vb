@@ -1,0 +1,237 @@
+Imports TELDARA.Report.Display
+Imports TELDARA.LogManager
+Imports TELDARA.Dictionary
+Imports C1.Win.C1FlexGrid
+Partial Public Class QuaTrinhKhamSucKhoeForm
+    Inherits CoreLib.FormBase16
+
+    Private mDQdVBhTLFM As Boolean
+
+    Private c71dVALsSdO As DataTable
+
+    Private Function CountValidRows() As Integer
+        Dim i As Integer = 0
+        ' Starts at 1, skipping the first grid row. A row counts only when both cells are non-null
+        ' and at least one trims to non-empty.
+        For k As Integer = 1 To grdQuaTrinh.Rows.Count - 1
+            If Not IsDBNull(grdQuaTrinh(k, "COL_272790")) Then
+                If Not IsDBNull(grdQuaTrinh(k, "COL_406404")) Then
+                    If Trim(CStr(grdQuaTrinh(k, "COL_272790"))) <> "" Or Trim(CStr(grdQuaTrinh(k, "COL_406404"))) <> "" Then
+                        i = i + 1
+                    End If
+                End If
+            End If
+        Next
+        Return i
+    End Function
+
+    Private Function ValidateRows() As Boolean
+        Dim result As Boolean
+        Dim thongBao As String = ""
+        Dim soDongXoa As Short = 0
+        Dim loi As String
+        ' Deleted rows are counted first so reported row numbers leave them out. With 2 deleted
+        ' rows, index 4 is shown as row 3.
+        For x As Integer = 0 To c71dVALsSdO.Rows.Count - 1
+            If c71dVALsSdO.Rows(x).RowState = DataRowState.Deleted Then
+                soDongXoa += 1S
+            End If
+        Next
+        For z As Integer = 0 To c71dVALsSdO.Rows.Count - 1
+            If c71dVALsSdO.Rows(z).RowState = DataRowState.Deleted Then Continue For
+            loi = ""
+            ' A blank second column replaces this message, so each row reports at most one error.
+            If IsDBNull(c71dVALsSdO.Rows(z)("COL_272790")) Then
+                loi = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa có dữ liệu. "
+            End If
+            If Trim(c71dVALsSdO.Rows(z)("COL_406404").ToString()) = "" Then
+                loi = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa nhập thông tin. "
+            End If
+            If loi <> "" Then
+                thongBao = thongBao & loi
+                ' Added rows that fail a check still get the parent id assigned.
+                If c71dVALsSdO.Rows(z).RowState = DataRowState.Added Then
+                    c71dVALsSdO.Rows(z)("TELDARA_ID_DT") = m_ID_DT
+                End If
+            End If
+        Next
+        If thongBao = "" Then
+            result = True
+        Else
+            ShowMessageBox("Dữ liệu không hợp lệ: " & thongBao, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1)
+            result = False
+        End If
+        Return result
+    End Function
+
+    Private Sub QuaTrinhKhamSucKhoeForm_Load(sender As Object, e As EventArgs)
+        SetPermission(Me, btnSua, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ' The flag stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged
+        ' ignores those changes.
+        mDQdVBhTLFM = False
+        grdDanhSach.Refresh()
+        grdQuaTrinh.Refresh()
+        LoadDonVi()
+        mDQdVBhTLFM = True
+    End Sub
+
+    Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        ' Each shortcut fires only while its own button has focus.
+        If e.KeyCode = Keys.F12 And btnLuu.Focused Then
+            btnLuu_Click(btnLuu, e)
+        ElseIf e.KeyCode = Keys.F10 And btnThoat.Focused Then
+            btnThoat_Click(btnThoat, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And btnXoa.Focused Then
+            btnXoa_Click(btnXoa, e)
+        ElseIf e.KeyCode = Keys.F3 And btnSua.Focused Then
+            btnSua_Click(btnSua, e)
+        ElseIf e.KeyCode = Keys.Escape Then
+            If Mode = 21 Or Mode = 31 Then
+                ' With a cell editor open, Escape leaves the form in edit mode instead of
+                ' cancelling.
+                If grdQuaTrinh.Editor Is Nothing Then
+                    btnHuy_Click(btnHuy, e)
+                End If
+            Else
+                btnThoat_Click(btnThoat, e)
+            End If
+        End If
+    End Sub
+
+    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If mDQdVBhTLFM Then
+            If CheckDonVi() Then
+                LoadBoPhan()
+            Else
+                ShowMessage("Vui lòng nhấn xem dữ liệu trước khi in mẫu báo cáo", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                ' A failed check restores the previous value kept in Tag.
+                cboDonVi.SelectedValue = cboDonVi.Tag
+            End If
+        End If
+    End Sub
+
+    Private Sub tvDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+        c1gDanhSach_Load()
+    End Sub
+
+    Private Sub grdDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
+        LoadQuaTrinh()
+    End Sub
+
+    Private Sub QuaTrinhKhamSucKhoeForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        If (Mode = 21 Or Mode = 31) Then
+
+            ' Answering No keeps the form open while in mode 21 or 31.
+            If (ShowMessageBox(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1) = DialogResult.No) Then
+                e.Cancel = True
+            End If
+
+        End If
+    End Sub
+
+
+    Private Sub QuaTrinhKhamSucKhoeForm_Disposed(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.Owner IsNot Nothing Then
+            Me.Owner.Activate()
+        End If
+    End Sub
+
+    Private Sub btnThoat_Click(sender As Object, e As EventArgs)
+        Me.Close()
+    End Sub
+
+    Private Sub btnXoa_Click(sender As Object, e As EventArgs)
+
+        ' An id of 0 means no person is selected.
+        If m_ID_DT = 0 Then
+            ShowMessageBox("Bạn chưa chọn ĐT/CS nào để xóa", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1)
+            Return
+        End If
+        If ShowMessageBox("Bạn có chắc như muốn xóa không : " & txtHoTen.Text & "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1) = DialogResult.Yes Then
+
+            ' Removes the whole history for this id, not just the selected row.
+            HRM_QTrTTSK.Delete_AllQTCT(m_ID_DT)
+            LoadQuaTrinh()
+        End If
+
+    End Sub
+
+    Private Sub btnSua_Click(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' An existing id must pass CheckQuaTrinhKhamSkBD before editing. An id of 0 enters mode 31
+        ' directly.
+        If m_ID_DT > 0 Then
+
+            If Me.bit2QTrHDLD.CheckQuaTrinhKhamSkBD(m_ID_DT) Then
+                Mode = 31
+            Else
+                ShowMessage("Thông tin quá trình này không cho phép sửa", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                Return
+            End If
+
+        Else
+
+            Mode = 31
+
+        End If
+
+        SetControlState(Me.Mode)
+    End Sub
+
+    Private Sub btnHuy_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ' RejectChanges restores edited and deleted rows and drops added ones.
+        If c71dVALsSdO IsNot Nothing Then
+            c71dVALsSdO.RejectChanges()
+        End If
+        grdDanhSach.Focus()
+        Mode = 0
+        SetControlState(Me.Mode)
+    End Sub
+
+    Private Sub btnLuu_Click(ByVal sender As Object, ByVal e As EventArgs)
+
+        Try
+
+            ' Commit any open cell edit and the binding's pending edit first, so GetChanges sees a
+            ' value still in the editor.
+            grdQuaTrinh.FinishEditing(False)
+            Me.BindingContext(c71dVALsSdO).EndCurrentEdit()
+
+            ' Nothing means no row was added, changed or deleted. The form stays in its current
+            ' mode and nothing is saved.
+            If c71dVALsSdO.GetChanges() Is Nothing Then
+                ShowMessage("Giá trị bảng khác Nothing. Vui lòng nhập dữ liệu trước khi lưu.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                SetControlState(Me.Mode)
+                Return
+            End If
+
+            ' On a validation failure the form stays in edit mode with the changes kept, so the
+            ' user can correct them.
+            If Not ValidateRows() Then Return
+
+            For i As Integer = 0 To c71dVALsSdO.Rows.Count - 1
+
+                ' Deleted rows are skipped because reading a field of a deleted DataRow throws.
+                If c71dVALsSdO.Rows(i).RowState = DataRowState.Deleted Then Continue For
+                If IsDBNull(c71dVALsSdO.Rows(i)("TELDARA_ID_DT")) Then _
+                    c71dVALsSdO.Rows(i)("TELDARA_ID_DT") = m_ID_DT
+
+            Next
+
+            ' Only a positive count is treated as success. Mode returns to 0 either way.
+            If UpdateDataTable("GET_ISTRANSFERS", c71dVALsSdO, Nothing) > 0 Then
+                ShowMessage("Lưu dữ liệu thành công.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                LoadQuaTrinh()
+            Else
+                ShowMessage("Giá trị bảng khác Nothing. Vui lòng nhập dữ liệu trước khi lưu.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            End If
+
+            Mode = 0
+            SetControlState(Me.Mode)
+
+        Catch ex As Exception
+            ShowMessage("Lỗi lưu thông tin chi tiết phần Căn cứ pháp lý." & ex.ToString(), 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            WriteToErrorLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+        End Try
+    End Sub
+End Class

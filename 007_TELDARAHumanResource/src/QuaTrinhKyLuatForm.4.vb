@@ -1,0 +1,58 @@
+Imports TELDARA.CoreLib
+Imports C1.Win.C1Command
+Imports TELDARA.Controls
+Imports TELDARA.CoreSystem
+Imports TELDARA.ExcelHelper
+Imports C1.C1Excel
+Imports TELDARA.Report
+Imports C1.Win.C1Report
+Imports TELDARA.LogManager
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.HumanResource.DanhMuc
+
+Partial Public Class QuaTrinhKyLuatForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+#Region " Các function sự kiện "
+
+
+#End Region
+
+
+    Private Sub gridNhanVien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Try
+            If gridNhanVien.AllowEditing Then
+                If gridNhanVien.AllowDelete Then
+                    If Not e.Control Then
+                        If Not e.Shift Then
+                            If e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete Then
+                                ' OrElse matters here: a DBNull ID is never compared with 0. A
+                                ' null or nonzero ID is removed at once; only an ID of 0 asks for
+                                ' confirmation.
+                                If IsDBNull(gridNhanVien(gridNhanVien.Row, "ID")) OrElse Not (gridNhanVien(gridNhanVien.Row, "ID") = 0) Then
+                                    gridNhanVien.Rows(gridNhanVien.Row).Clear(ClearFlags.All)
+                                    gridNhanVien.RemoveItem(gridNhanVien.Row)
+                                    ' Row is read again after RemoveItem, so the selection moves
+                                    ' to whichever row the grid now reports as current, in the
+                                    ' HoTen column.
+                                    gridNhanVien.Select(gridNhanVien.Row, gridNhanVien.Cols("HoTen").Index)
+                                Else
+                                    ' Button2 (No) is the default, so pressing Enter keeps the
+                                    ' row.
+                                    If MessageBoxEx.Show(CStr("Bạn có muốn xóa " & gridNhanVien(gridNhanVien.Row, "HoTen") & " khỏi " & lblTieuDe.Text & " ?" & " " & LANG.Items("Message.DoYouWantToDeleteRecord") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
+                                        gridNhanVien.RemoveItem(gridNhanVien.Row)
+                                        gridNhanVien.Select(gridNhanVien.Row, gridNhanVien.Cols("HoTen").Index)
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            ' Errors are logged, not rethrown, so a failed delete leaves the grid as it stands.
+            TELDARA.LogManager.LogManager.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+        End Try
+    End Sub
+
+End Class

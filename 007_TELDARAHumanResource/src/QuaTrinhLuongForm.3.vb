@@ -1,0 +1,212 @@
+Imports TELDARA.CoreLib
+Imports TELDARA.CoreLib.Utility
+Imports TELDARA.CoreLib.UserControls
+Imports C1.Win.C1FlexGrid
+Imports C1.Win.C1Command
+Imports C1.Win.C1SplitContainer.C1Splitter
+Imports C1.Win.C1Input
+Imports C1.C1Excel
+
+Partial Public Class QuaTrinhLuongForm
+    Inherits FormBase16
+
+#Region "Declarations"
+    Dim g1 As DataTable
+    Dim g2 As DataTable
+#End Region
+
+#Region "Init"
+
+    Private Sub ChangeStatus(ByVal iStatus As Integer)
+        SetStatus(iStatus)
+        ' Status 21 or 31 makes both detail grids editable. It also locks the employee tree
+        ' and grdFrom, so the selected record cannot change during an edit. Every other status
+        ' restores the read-only view.
+        If FormStatus = 21 Or FormStatus = 31 Then
+            EmployeeTreeView.Enabled = False
+            grdFrom.Enabled = False
+            grdDetails.AllowEditing = True
+            grdDetails.AllowAddNew = True
+            grdDetails2.AllowEditing = True
+            grdDetails2.AllowAddNew = True
+            grdDetails.Focus()
+            ' Puts the cursor in the current row, in the third column after the fixed columns.
+            grdDetails.Select(grdDetails.Row, grdDetails.Cols.Fixed + 2)
+            ' Save and cancel appear only while editing, and add, edit and delete only while
+            ' viewing.
+            SetButtonsVisible(False, tsThemMoi, tsSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetButtonsVisible(True, tsSave, tsHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            EmployeeTreeView.Enabled = True
+            grdFrom.Enabled = True
+            grdDetails.AllowEditing = False
+            grdDetails.AllowAddNew = False
+            grdDetails2.AllowEditing = False
+            grdDetails2.AllowAddNew = False
+            grdGroupDisplay.Refresh()
+            SetButtonsVisible(True, tsThemMoi, tsSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetButtonsVisible(False, tsSave, tsHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+    End Sub
+
+    Private Sub QuaTrinhLuongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Permissions are applied before LoadData runs.
+        SetPermission(Me, tsThemMoi, tsSua, tsSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        IsLoading = True
+        LoadData()
+        IsLoading = False
+    End Sub
+
+#End Region
+
+#Region "Các hàm kiểm tra bảng"
+
+    ''' <summary>
+    ''' Checks every non-deleted g1 row for a missing Ngayhl, or one outside the bounds from
+    ''' bit2QTrHDLD for m_ID_DT. Problems are gathered first and shown together in one message.
+    ''' An empty table returns True.
+    ''' </summary>
+    Private Function CheckDataTable1() As Boolean
+        Dim arrMsg As ArrayList
+        Dim iDeleted As Short
+        Dim strMsg As String
+        Dim dtNgayHieuLuc As DateTime
+        Dim dtNgayMax As DateTime
+        Dim dtNgay As DateTime
+        Dim j As Integer
+        Dim strAll As String
+
+        arrMsg = New ArrayList
+        iDeleted = 0
+        ' Deleted rows stay in the table until changes are accepted and their field values
+        ' cannot be read, so they are counted here and skipped in the checks below.
+        For i As Integer = 0 To g1.Rows.Count - 1
+            If g1.Rows(i).RowState = DataRowState.Deleted Then
+                iDeleted += 1
+            End If
+        Next
+
+        For i As Integer = 0 To g1.Rows.Count - 1
+            If g1.Rows(i).RowState <> DataRowState.Deleted Then
+                strMsg = ""
+                If IsDBNull(g1.Rows(i)("Ngayhl")) Then
+                    strMsg = "" & i + 1 - iDeleted & ""
+                    arrMsg.Add(strMsg)
+                End If
+                If Not IsDBNull(g1.Rows(i)("Ngayhl")) Then
+                    dtNgayHieuLuc = bit2QTrHDLD.Ngayhieuluc(m_ID_DT)
+                    ' MinValue means no lower bound was returned, and the lower-bound check is
+                    ' skipped. Comparing .Date ignores the time of day, so an Ngayhl on the
+                    ' effective date itself passes.
+                    If dtNgayHieuLuc.Date <> DateTime.MinValue Then
+                        dtNgay = CDate(g1.Rows(i)("Ngayhl"))
+                        If dtNgay.Date < dtNgayHieuLuc.Date Then
+                            strMsg = "" & i + 1 - iDeleted & ""
+                            arrMsg.Add(strMsg)
+                        End If
+                    End If
+                    dtNgayMax = bit2QTrHDLD.NgayhieuluckkThucMax(m_ID_DT)
+                    ' MinValue means no upper bound was returned, and the upper-bound check is
+                    ' skipped.
+                    If dtNgayMax.Date <> DateTime.MinValue Then
+                        dtNgay = CDate(g1.Rows(i)("Ngayhl"))
+                        If dtNgay.Date > dtNgayMax.Date Then
+                            strMsg = "" & i + 1 - iDeleted & ""
+                            arrMsg.Add(strMsg)
+                        End If
+                    End If
+                End If
+            End If
+        Next
+
+        ' Returns False when at least one problem was collected and True only when the list is
+        ' empty.
+        If arrMsg.Count > 0 Then
+            j = 0
+            strAll = ""
+            For j = 0 To arrMsg.Count - 1
+                strAll = strAll & "" & arrMsg(j).ToString()
+            Next
+            ImxMessageBox("" & strAll, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Runs the same date checks on g2 and adds further null checks on each non-deleted row. An
+    ''' empty table returns True.
+    ''' </summary>
+    Private Function CheckDataTable2() As Boolean
+        Dim arrMsg As ArrayList
+        Dim iDeleted As Short
+        Dim strMsg As String
+        Dim dtNgayHieuLuc As DateTime
+        Dim dtNgayMax As DateTime
+        Dim dtNgay As DateTime
+        Dim j As Integer
+        Dim strAll As String
+
+        arrMsg = New ArrayList
+        iDeleted = 0
+        For i As Integer = 0 To g2.Rows.Count - 1
+            If g2.Rows(i).RowState = DataRowState.Deleted Then
+                iDeleted += 1
+            End If
+        Next
+
+        ' Each check adds its own entry, so one row can appear in the message several times.
+        For i As Integer = 0 To g2.Rows.Count - 1
+            If g2.Rows(i).RowState <> DataRowState.Deleted Then
+                strMsg = ""
+                If IsDBNull(g2.Rows(i)("")) Then
+                    strMsg = "" & i + 1 - iDeleted & ""
+                    arrMsg.Add(strMsg)
+                End If
+                If Not IsDBNull(g2.Rows(i)("")) Then
+                    dtNgayHieuLuc = bit2QTrHDLD.Ngayhieuluc(m_ID_DT)
+                    If dtNgayHieuLuc.Date <> DateTime.MinValue Then
+                        dtNgay = CDate(g2.Rows(i)(""))
+                        If dtNgay.Date < dtNgayHieuLuc.Date Then
+                            strMsg = "" & i + 1 - iDeleted & ""
+                            arrMsg.Add(strMsg)
+                        End If
+                    End If
+                    dtNgayMax = bit2QTrHDLD.NgayhieuluckkThucMax(m_ID_DT)
+                    If dtNgayMax.Date <> DateTime.MinValue Then
+                        dtNgay = CDate(g2.Rows(i)(""))
+                        If dtNgay.Date > dtNgayMax.Date Then
+                            strMsg = "" & i + 1 - iDeleted & ""
+                            arrMsg.Add(strMsg)
+                        End If
+                    End If
+                End If
+                If IsDBNull(g2.Rows(i)("")) Then
+                    strMsg = "" & i + 1 - iDeleted & ""
+                    arrMsg.Add(strMsg)
+                End If
+                If IsDBNull(g2.Rows(i)("")) Then
+                    strMsg = "" & i + 1 - iDeleted & ""
+                    arrMsg.Add(strMsg)
+                End If
+                If IsDBNull(g2.Rows(i)("")) Then
+                    strMsg = "" & i + 1 - iDeleted & ""
+                    arrMsg.Add(strMsg)
+                End If
+            End If
+        Next
+
+        If arrMsg.Count > 0 Then
+            j = 0
+            strAll = ""
+            For j = 0 To arrMsg.Count - 1
+                strAll = strAll & "" & arrMsg(j).ToString()
+            Next
+            ImxMessageBox("" & strAll, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            Return False
+        End If
+        Return True
+    End Function
+
+#End Region
+End Class

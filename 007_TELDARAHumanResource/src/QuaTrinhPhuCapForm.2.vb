@@ -1,0 +1,177 @@
+Imports TELDARA.CoreLib
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.Controls
+Partial Public Class QuaTrinhPhuCapForm
+    Inherits FormBase16
+
+    Private m_thongtinnhansu As ThongTinNhanSuClass
+    Private m_BoPhan As Dictionary.BoPhanClass
+    Private m_bIsChuaChon As Boolean
+    Private dtSet As DataTable
+
+    Private Function ValidData() As Boolean
+        Dim iID_DV As Integer = G_ID_DONVI
+        Dim iQuyen As Integer = G_QUYEN
+        Dim bChon As Boolean = False
+        If Not iID_DV = cbo_id_donvi.SelectedValue Then
+            Return True
+        End If
+        If bChon Then Return True
+        cbo_id_donvi.SelectedValue = iID_DV
+        Return iQuyen = 64
+    End Function
+    Public Sub LoadDonVi()
+        ' The load chain runs LoadDonVi, LoadBoPhan, c1gDanhSach_Load, then LoadChiTiet. Each step
+        ' exits while this flag is False and clears it during its own work, so selection changes
+        ' raised mid-load do not start a second load.
+        m_bIsChuaChon = False
+        cbo_id_donvi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
+        cbo_id_donvi.ColumnHeaders = New String() {"Mã", "Tên đơn vị"}
+        cbo_id_donvi.ColumnwidthDefault = "75;150"
+        cbo_id_donvi.ValueMember = "ID"
+        cbo_id_donvi.DataSource = New Dictionary.DonViClass().LoadAll()
+        ' Keeps the unit in m_ID_DV if the list has it; otherwise the first unit is selected.
+        If cbo_id_donvi.Items.Count > 0 Then
+            If m_ID_DV <> 0 Then
+                cbo_id_donvi.Value = m_ID_DV
+            End If
+            If cbo_id_donvi.SelectedIndex = -1 Then
+                cbo_id_donvi.SelectedIndex = 0
+            End If
+        End If
+        ' Must be True before LoadBoPhan, which exits immediately otherwise.
+        m_bIsChuaChon = True
+        LoadBoPhan()
+    End Sub
+    Public Sub LoadBoPhan()
+        If m_bIsChuaChon = False Then Exit Sub
+        m_bIsChuaChon = False
+        m_ID_DV = 0
+        If cbo_id_donvi.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(cbo_id_donvi.SelectedValue)
+        End If
+        Dim dt As DataTable = m_BoPhan.LoadID_DV(m_ID_DV)
+        treeBoPhan.Nodes.Clear()
+        treeBoPhan.AddTreeNode(dt, "TEN", "ID", "ID_CHA", Nothing)
+        ' m_ID_BP holds the department from the last ID_BP read, so that department is reselected
+        ' after the tree is rebuilt.
+        If m_ID_BP <> 0 Then
+            Dim selectNode As Object = treeBoPhan.SearchNode(m_ID_BP, Me.treeBoPhan.Nodes, Nothing)
+            If Not selectNode Is Nothing Then
+                treeBoPhan.SelectedNode = CType(selectNode, TreeNode)
+            End If
+        End If
+        m_bIsChuaChon = True
+        treeBoPhan.ExpandAll()
+        c1gDanhSach_Load()
+    End Sub
+    Public Property ID_DV As Integer
+        Get
+            Return m_ID_DV
+        End Get
+        Set(ByVal value As Integer)
+            m_ID_DV = value
+        End Set
+    End Property
+    Public ReadOnly Property ID_BP As Integer
+        Get
+            ' Reading this property overwrites m_ID_BP with the selected node's ID, or 0 when no
+            ' node is selected.
+            m_ID_BP = 0
+            If Not Me.treeBoPhan.SelectedNode Is Nothing Then
+                m_ID_BP = CIntDef(Me.treeBoPhan.SelectedNode("ID"), 0)
+            End If
+
+            Return m_ID_BP
+        End Get
+    End Property
+    Public Sub c1gDanhSach_Load()
+        If Not m_bIsChuaChon Then Exit Sub
+        m_bIsChuaChon = False
+        Dim dt As DataTable
+        dt = m_thongtinnhansu.LoadDanhSach(ID_DV, ID_BP)
+        c1gDanhSach.Redraw = False
+        c1gDanhSach.DataSource = dt
+        G_SET_SIZE_COLUMN(c1gDanhSach, Nothing, AutoSizeModeEnum.AllCells)
+        c1gDanhSach.Redraw = True
+        c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+        m_bIsChuaChon = True
+        ' Reselects the previous employee before LoadChiTiet resets m_ID_DT.
+        If m_ID_DT <> 0 Then
+            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
+        End If
+        lblCount.Text = dt.Rows.Count.ToString
+        LoadChiTiet()
+    End Sub
+    Private Sub LoadChiTiet()
+        If Not m_bIsChuaChon Then Exit Sub
+        m_bIsChuaChon = False
+        m_ID_DT = 0
+        ' Needs at least one data row beyond the fixed rows; otherwise m_ID_DT stays 0 and the
+        ' history for ID 0 is loaded.
+        If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+            m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
+            lblHoTen.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
+        Else
+            lblHoTen.Text = ""
+        End If
+        dtSet = Me.bit2QTrPhuCap.LoadID_DT(m_ID_DT)
+        c1gDanhSach1.DataSource = dtSet
+        G_SET_SIZE_COLUMN(c1gDanhSach1, Nothing, AutoSizeModeEnum.AllCells)
+        ' Add and edit need a selected employee; delete needs at least one history row.
+        If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
+            SetEnabled(False, btnThem, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            SetEnabled(True, btnThem, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+        If dtSet.Rows.Count > 0 Then
+            SetEnabled(True, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            SetEnabled(False, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+        m_bIsChuaChon = True
+    End Sub
+    Public Sub Clear()
+        Dim i As Integer
+        ' Starts at row 1, so row 0 is left as is; hidden rows are shown again and only their
+        ' content is cleared.
+        For i = 1 To c1gDanhSach1.Rows.Count - 1
+            If Not c1gDanhSach1.Rows(i).Visible Then
+                c1gDanhSach1.Rows(i).Visible = True
+            End If
+            c1gDanhSach1.Rows(i).Clear(ClearFlags.Content)
+        Next
+    End Sub
+    Private Sub GanDuLieu(ByVal iRow As Integer, ByVal iID_DT As Integer)
+        ' Replaces the object LoadChiTiet loads through.
+        Me.bit2QTrPhuCap = New bit2QTrPhuCap()
+        With Me.bit2QTrPhuCap
+            .ID_DT = iID_DT
+            .ID = CLng(c1gDanhSach1(c1gDanhSach1.Row, "ID_PHUCAP"))
+        End With
+    End Sub
+    Private Sub LoadControl(ByVal stateControl As Integer)
+        FormState = stateControl
+        ' States 21 and 31 lock the tree and the employee list, open the history grid for editing
+        ' and show only save and cancel.
+        If FormState = 21 Or FormState = 31 Then
+            treeBoPhan.Enabled = False
+            c1gDanhSach.Enabled = False
+            c1gDanhSach1.AllowEditing = True
+            c1gDanhSach1.AllowAddNew = True
+            c1gDanhSach1.Focus()
+            c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols.Fixed + 2)
+            SetVisible(False, btnThem, btnXoa, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(True, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            treeBoPhan.Enabled = True
+            c1gDanhSach.Enabled = True
+            c1gDanhSach1.AllowEditing = False
+            c1gDanhSach1.AllowAddNew = False
+            pnlDanhSach.Select()
+            SetVisible(True, btnThem, btnXoa, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(False, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+    End Sub
+
+End Class

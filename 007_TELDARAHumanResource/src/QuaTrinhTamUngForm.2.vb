@@ -1,0 +1,28 @@
+Imports TELDARA.CoreLib
+Imports TELDARA.Extensions
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.Dictionary
+Imports TELDARA.Controls
+
+Partial Public Class QuaTrinhTamUngForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+#Region "--- WinForm"
+    Private Sub LoadBoPhan(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Both grids are emptied first so rows from the previously selected department do not
+        ' linger once the tree is rebuilt.
+        grdMaster.Clear()
+        grdDetail.Clear()
+        Dim data As DataTable = New BoPhanClass().GetBoPhan()
+        TreeViewControl1.Nodes.Clear()
+        ' The table from GetBoPhan must carry the Key, PartName and ParentID columns named here,
+        ' so renaming one breaks the tree build.
+        TreeViewControl1.AddTreeNode(data, "Key", "PartName", "ParentID", CType(TreeViewControl1.SelectedNode, TreeNodeEx))
+        TreeViewControl1.SelectedNode = Nothing
+        Call EnableControls(True)
+        TreeViewControl1.Enabled = True
+    End Sub
+    Private Sub TreeViewControl1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+    End Sub
+#End Region
+End Class

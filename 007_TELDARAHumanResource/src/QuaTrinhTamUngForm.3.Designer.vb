@@ -1,0 +1,4 @@
+Partial Class QuaTrinhTamUngForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

@@ -1,0 +1,159 @@
+Imports TELDARA.CoreLib
+Imports TELDARA.CoreSystem
+Imports TELDARA.Dictionary
+Imports C1.Win.C1FlexGrid
+
+Partial Public Class QuaTrinhThaiSanForm
+    Inherits FormBase16
+
+    Dim rbdt As DataTable
+
+    ''' <summary>
+    ''' Modes 21 and 31 open the grid for editing and allow only save or cancel. Any other mode
+    ''' locks the grid and restores add, edit, delete, print and exit.
+    ''' </summary>
+    Private Sub Change_state_childform(ByVal e As Integer)
+        Me.Change_state_form(e)
+        If Me.FunctionMode = 21 Or Me.FunctionMode = 31 Then
+            Me.btnIn.Enabled = False
+            Me.btnThoat.Enabled = False
+            Me.tabQuaTrinhThaiSan.AllowEditing = True
+            Me.tabQuaTrinhThaiSan.AllowAddNew = True
+            Me.tabQuaTrinhThaiSan.AllowEditing = True
+            Me.tabQuaTrinhThaiSan.AllowAddNew = True
+            Me.tabQuaTrinhThaiSan.Focus()
+            ' Places the cursor in the third non-fixed column of the current row.
+            Me.tabQuaTrinhThaiSan.Select(Me.tabQuaTrinhThaiSan.Row, Me.tabQuaTrinhThaiSan.Cols.Fixed + 2)
+            Me.Enable_controls(False, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.Enable_controls(True, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            Me.btnIn.Enabled = True
+            Me.btnThoat.Enabled = True
+            Me.tabQuaTrinhThaiSan.AllowEditing = False
+            Me.tabQuaTrinhThaiSan.AllowAddNew = False
+            Me.tabQuaTrinhThaiSan.AllowEditing = False
+            Me.tabQuaTrinhThaiSan.AllowAddNew = False
+            Me.btnThem.Select()
+            Me.Enable_controls(True, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.Enable_controls(False, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Returns True when no remaining row has a problem, including an empty table. Otherwise it
+    ''' shows all problems in one message, in row order, and returns False.
+    ''' </summary>
+    Private Function Is_valid_Detail_quatrinhthaisan() As Boolean
+        Dim isValid As Boolean
+        Dim msg As String
+        Dim soDongXoa As Short
+        Dim i, k As Integer
+        Dim rowMsg As String
+
+        msg = ""
+        soDongXoa = 0
+        ' Deleted rows stay in Rows until changes are accepted, so they are counted first. For
+        ' rows after index 0 the count is subtracted from the shown row number: with one deleted
+        ' row, index 3 shows as row 3.
+        For k = 0 To rbdt.Rows.Count - 1
+            If rbdt.Rows(k).RowState = DataRowState.Deleted Then
+                soDongXoa += 1
+            End If
+        Next k
+
+        For i = 0 To rbdt.Rows.Count - 1
+            ' Reading a field of a deleted DataRow throws, so deleted rows are skipped entirely.
+            If rbdt.Rows(i).RowState <> DataRowState.Deleted Then
+                rowMsg = ""
+
+                If IsDBNull(rbdt.Rows(i)("")) Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                End If
+
+                If Not IsDBNull(rbdt.Rows(i)("")) Then
+                    ' DateDiff counts whole days up to Now, so a date of today or later gives 0 or
+                    ' less and is flagged.
+                    If DateDiff(DateInterval.Day, CDate(rbdt.Rows(i)("")), Now) <= 0 Then
+                        If i <> 0 Then
+                            rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                        Else
+                            rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                        End If
+                    End If
+                End If
+
+                ' ToString on DBNull yields an empty string, so this catches both null and blank
+                ' values.
+                If rbdt.Rows(i)("").ToString() = "" Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                End If
+
+                ' The null test comes first because CDbl on DBNull throws. Zero and negative
+                ' values are both flagged.
+                If IsDBNull(rbdt.Rows(i)("")) Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                ElseIf CDbl(rbdt.Rows(i)("")) <= 0 Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                End If
+
+                If IsDBNull(rbdt.Rows(i)("")) Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                ElseIf CDbl(rbdt.Rows(i)("")) <= 0 Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                End If
+
+                If IsDBNull(rbdt.Rows(i)("")) Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                ElseIf CDbl(rbdt.Rows(i)("")) <= 0 Then
+                    If i <> 0 Then
+                        rowMsg = rowMsg & "" & CStr(i + 1 - soDongXoa) & ""
+                    Else
+                        rowMsg = rowMsg & "" & CStr(i + 1) & ""
+                    End If
+                End If
+
+                If rowMsg <> "" Then
+                    msg = msg & rowMsg
+                End If
+            End If
+        Next i
+
+        If msg = "" Then
+            isValid = True
+        Else
+            ShowMessage("" & msg, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            isValid = False
+        End If
+        Return isValid
+
+    End Function
+
+End Class

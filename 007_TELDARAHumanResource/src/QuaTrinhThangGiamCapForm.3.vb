@@ -1,0 +1,144 @@
+Imports TELDARA.Controls
+Imports TELDARA.CoreLib
+Imports TELDARA.ExcelHelper
+Imports TELDARA.Report.Common
+Partial Public Class QuaTrinhThangGiamCapForm
+    Inherits FormBase16
+#Region "Field"
+    Private m_Loaded As Boolean
+    Private m_DataTable As DataTable
+
+#End Region
+
+#Region "Method"
+    Private Sub LoadBind(iIndex As Integer, iID As Integer)
+        With HRM_QTrThangCap
+            .ID_DoiTuong = iID
+            ' IsDBNull is tested before CStr because CStr of DBNull throws. A null or blank
+            ' cell leaves the existing property value unchanged.
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
+                .NgayHieuLuc = CDate(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            End If
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
+                .NgayHieuLuc = CDate(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            End If
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
+                .HeSoLuong = CDbl(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            End If
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
+                .HeSoLuong = CDbl(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            End If
+            ' For text fields, a null cell leaves the value unchanged, while a blank cell
+            ' writes an empty string.
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
+                .SoQuyetDinh = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            End If
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
+                .NoiDung = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            End If
+            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
+                .GhiChu = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            End If
+        End With
+    End Sub
+    Private Sub ToggleButton(iMode As Integer)
+        SetMode(iMode)
+        ' In modes 21 and 31 the grid is editable and add, edit and delete are off, so only
+        ' Save or Cancel ends the edit.
+        If Mode = 21 Or Mode = 31 Then
+            cmdAdd.Enabled = False
+            cmdEdit.Enabled = False
+            cmdDelete.Enabled = False
+            fgQuaTrinh.AllowEditing = True
+            fgQuaTrinh.AllowAddNew = True
+            fgQuaTrinh.Focus()
+            ' The cursor goes to the third non-fixed column of the current row.
+            fgQuaTrinh.Select(fgQuaTrinh.Row, fgQuaTrinh.Cols.Fixed + 2)
+            SetOn(False, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetOn(True, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            cmdAdd.Enabled = True
+            cmdEdit.Enabled = True
+            cmdDelete.Enabled = True
+            fgQuaTrinh.AllowEditing = False
+            fgQuaTrinh.AllowAddNew = False
+            cmdClose.Select()
+            SetOn(True, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetOn(False, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+    End Sub
+    Private Function CountRows() As Integer
+        Dim iCount As Integer = 0
+        ' Row 0 is skipped. A row counts when both fields are non-null and at least one
+        ' trimmed value is non-empty.
+        For iRow As Integer = 1 To fgQuaTrinh.Rows.Count - 1
+            If Not IsDBNull(fgQuaTrinh(iRow, "")) AndAlso Not IsDBNull(fgQuaTrinh(iRow, "")) Then
+                If Trim(CStr(fgQuaTrinh(iRow, ""))) <> "" Or Trim(CStr(fgQuaTrinh(iRow, ""))) <> "" Then
+                    iCount += 1
+                End If
+            End If
+        Next
+        Return iCount
+    End Function
+    Private Function AfterCheck() As Boolean
+        Dim arrMsg As ArrayList = New ArrayList
+        Dim iDeleted As Short = 0
+        Dim sMsg As String
+        ' Deleted rows are counted first because the row numbers in the messages depend on
+        ' this total.
+        For x As Integer = 0 To m_DataTable.Rows.Count - 1
+            If m_DataTable.Rows(x).RowState = DataRowState.Deleted Then
+                iDeleted += 1
+            End If
+        Next
+        For z As Integer = 0 To m_DataTable.Rows.Count - 1
+            ' Fields of a Deleted DataRow cannot be read (DeletedRowInaccessibleException), so
+            ' deleted rows are skipped before any field access.
+            If m_DataTable.Rows(z).RowState <> DataRowState.Deleted Then
+                sMsg = ""
+                If Not IsDBNull(m_DataTable.Rows(z)("")) Then
+                    bit2QTrHDLD.Init(m_ID_DT)
+                End If
+                ' Both values must be non-null before CStr. They are compared as trimmed text,
+                ' so equal strings produce a report.
+                If Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Trim(CStr(m_DataTable.Rows(z)(""))) = Trim(CStr(m_DataTable.Rows(z)(""))) Then
+                    ' The reported number is the 1-based position minus every deleted row in
+                    ' the table. For example, z = 4 with 2 deleted rows gives 3.
+                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
+                    arrMsg.Add(sMsg)
+                End If
+                ' A null in this field is reported as a missing value.
+                If IsDBNull(m_DataTable.Rows(z)("")) Then
+                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
+                    arrMsg.Add(sMsg)
+                End If
+            End If
+        Next
+        ' Every report is joined into one dialog, and any report makes the check return False.
+        If arrMsg.Count > 0 Then
+            Dim n As Integer = 0
+            Dim sText As String = ""
+            For n = 0 To arrMsg.Count - 1
+                sText = sText & "" & arrMsg(n).ToString()
+            Next
+            Msg("" & sText, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            Return False
+        End If
+        Return True
+    End Function
+#End Region
+
+#Region "Form Event"
+    Private Sub QuaTrinhThangGiamCapForm_Shown(sender As Object, e As EventArgs)
+        InitButtons(Me, cmdPrint, cmdExport, cmdSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        ' m_Loaded stays False while LoadDonVi runs and becomes True only after it returns.
+        m_Loaded = False
+        cmdDelete.Refresh()
+        fgQuaTrinh.Refresh()
+        LoadDonVi()
+        m_Loaded = True
+    End Sub
+
+#End Region
+
+End Class

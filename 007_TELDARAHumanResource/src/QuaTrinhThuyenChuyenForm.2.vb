@@ -1,0 +1,187 @@
+Imports TELDARA.Dictionary
+Imports TELDARA.CoreLib
+Imports TELDARA.Controls
+Imports TELDARA.Extensions
+Imports TELDARA.LogManager
+
+Partial Public Class QuaTrinhThuyenChuyenForm
+    Inherits FormBase16
+
+#Region " Khai bao bien toan cuc "
+    Dim _ThongTinNhanSu As ThongTinNhanSuClass
+    Dim _BoPhan As BoPhanClass
+    ''' <summary>
+    ''' Guard flag for the load chain. Each loader returns at once while it is False, and sets
+    ''' it False while it repopulates controls, so loads set off during repopulation do nothing.
+    ''' </summary>
+    Dim blnByAction As Boolean
+    Dim dt_QuaTrinh As DataTable
+#End Region
+
+    Private Function IsValid() As Boolean
+        Dim id As Integer
+        Dim val As Integer
+        Dim blnChanged As Boolean
+        Dim blnValid As Boolean
+
+        id = GetDonViID()
+        val = GetValidateResult()
+        blnChanged = False
+        blnValid = False
+
+        If id = CBCtrlDonVi.SelectedValue Then
+            If blnChanged Then
+                blnValid = True
+            Else
+                blnValid = False
+                CBCtrlDonVi.SelectedValue = id
+            End If
+            If val = 64 Then
+                blnValid = True
+            End If
+        Else
+            blnValid = True
+        End If
+
+        Return blnValid
+    End Function
+
+    Sub Clear()
+        Dim LoopVar As Integer
+        Dim UpperBound As Integer
+
+        ' Starts at row 1, so row 0 is left as is. Rows are unhidden and only their content is
+        ' cleared.
+        UpperBound = c1gQuaTrinh.Rows.Count - 1
+        LoopVar = 1
+        Do While LoopVar <= UpperBound
+            If Not c1gQuaTrinh.Rows(LoopVar).Visible Then
+                c1gQuaTrinh.Rows(LoopVar).Visible = True
+            End If
+            c1gQuaTrinh.Rows(LoopVar).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+            LoopVar = LoopVar + 1
+        Loop
+    End Sub
+
+    Sub LoadDonVi()
+        blnByAction = False
+        CBCtrlDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
+        CBCtrlDonVi.DMField = New String() {"ID", "TEN"}
+        CBCtrlDonVi.DMFieldHint = "Tên"
+        CBCtrlDonVi.DisplayMember = ""
+        CBCtrlDonVi.DataSource = New DonViClass().LoadData()
+        If CBCtrlDonVi.Items.Count > 0 Then
+            If m_ID_DV <> 0 Then
+                CBCtrlDonVi.Value = m_ID_DV
+            End If
+            If CBCtrlDonVi.SelectedIndex = -1 Then
+                CBCtrlDonVi.SelectedIndex = 0
+            End If
+        End If
+        ' Set back to True only after the combo is filled and positioned, then LoadBoPhan is
+        ' called once, explicitly, for the final unit.
+        blnByAction = True
+        LoadBoPhan()
+    End Sub
+
+    Sub LoadBoPhan()
+        Dim dtBoPhan As DataTable
+        Dim tnNode As Object
+        Try
+            If Not blnByAction Then
+                Exit Sub
+            End If
+            blnByAction = False
+            m_ID_DV = 0
+            If CBCtrlDonVi.SelectedIndex <> -1 Then
+                m_ID_DV = CBCtrlDonVi.SelectedValue
+            End If
+            dtBoPhan = _BoPhan.IDChung(m_ID_DV)
+            CBCtrlBoPhan.Nodes.Clear()
+            CBCtrlBoPhan.AddTreeNode(dtBoPhan, "", "ID", "Bộ phận")
+            ' The previous department is reselected only if its node exists in the new unit's
+            ' tree.
+            If m_ID_BP <> 0 Then
+                tnNode = CBCtrlBoPhan.SearchNode(m_ID_BP, CBCtrlBoPhan.Nodes)
+                If tnNode IsNot Nothing Then
+                    CBCtrlBoPhan.SelectedNode = tnNode
+                End If
+            End If
+            ' Must be True before c1gDanhSach_Load, which does nothing otherwise.
+            blnByAction = True
+            CBCtrlBoPhan.ExpandAll()
+            c1gDanhSach_Load()
+        Catch ex As Exception
+            _Log.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
+        End Try
+    End Sub
+
+    Public Sub c1gDanhSach_Load()
+        ' This local hides the field of the same name, so the employee list does not replace
+        ' the history table kept in the field.
+        Dim dt_QuaTrinh As DataTable
+        If blnByAction Then
+            blnByAction = False
+            m_ID_BP = 0
+            Dim hrm_thu As New bit2NhanSuHoSo
+            If CBCtrlBoPhan.SelectedItem IsNot Nothing Then
+                m_ID_BP = CBCtrlBoPhan.SelectedItem("ID")
+            End If
+            dt_QuaTrinh = _ThongTinNhanSu.LoadData(m_ID_DV, m_ID_BP)
+            ' Redraw stays off while binding and auto-sizing, so the grid repaints once.
+            c1gDanhSach.Redraw = False
+            c1gDanhSach.DataSource = dt_QuaTrinh
+            c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+            c1gDanhSach.Redraw = True
+            c1gDanhSach.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+            ' Restored before Select so the following LoadQuaTrinh is not skipped.
+            blnByAction = True
+            If m_ID_DT <> 0 Then
+                ' The search for the remembered employee ID starts below the fixed rows in the
+                ' column named "". The cell selected is the first scrollable column.
+                c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("").Index, False), c1gDanhSach.Cols.Fixed + 1)
+            End If
+            lblTongSo.Text = dt_QuaTrinh.Rows.Count.ToString()
+            LoadQuaTrinh()
+        End If
+    End Sub
+
+    Private Sub LoadQuaTrinh()
+        If Not blnByAction Then
+            Exit Sub
+        End If
+        blnByAction = False
+        ' Stays 0 when no row is current or the grid has only fixed rows. Add and Excel import
+        ' are then disabled below.
+        m_ID_DT = 0
+        Try
+            If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+                m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, ""))
+                MemMaHoSo.Caption = CStr(c1gDanhSach(c1gDanhSach.RowSel, "MAHS"))
+            Else
+                MemMaHoSo.Caption = ""
+            End If
+
+            dt_QuaTrinh = HRM_QTrThuyenChuyen.LoadID_DT(m_ID_DT)
+            c1gQuaTrinh.DataSource = dt_QuaTrinh
+            c1gQuaTrinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+            blnByAction = True
+
+            If m_ID_DT = 0 Or KTRA_XET_HS_THUOC_HDR(m_ID_DT) Then
+                SetControlsEnabled(False, btnThem, btnNhapExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Else
+                SetControlsEnabled(True, btnThem, btnNhapExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            End If
+
+            ' Delete is enabled only when the employee has at least one transfer record.
+            If dt_QuaTrinh.Rows.Count > 0 Then
+                SetControlsEnabled(True, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Else
+                SetControlsEnabled(False, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            End If
+        Catch ex As Exception
+            _Log.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,125 @@
+Imports TELDARA.HumanResource.QuaTrinhThuyenChuyen
+
+Partial Public Class QuaTrinhThuyenChuyenForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Private _vw As DataTable
+
+    ''' <summary>
+    ''' Copies the grid's current row, not row idx, into the transfer record. A field whose cell is
+    ''' null, blank or of the wrong type keeps whatever value the record already held.
+    ''' </summary>
+    Private Sub DisplayDetail(ByVal j As Integer, ByVal idx As Integer)
+        With HRM_QTrThuyenChuyen
+            .ID_DT = idx
+            ' AndAlso stops at the first failing test, so CStr and CInt never see DBNull, and
+            ' IsNumeric keeps CInt from throwing on text.
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso IsNumeric(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU"))) <> "" Then
+                .ID_DON_VI_CU = CInt(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso IsNumeric(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI"))) <> "" Then
+                .ID_DON_VI_MOI = CInt(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso IsDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH"))) <> "" Then
+                .NGAY_QUYET_DINH = CDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso IsDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC"))) <> "" Then
+                .NGAY_HIEU_LUC = CDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY"))
+            End If
+            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU"))
+            End If
+        End With
+    End Sub
+
+    Private Sub UpdateControl(e As Integer)
+        Me.LoadData(e)
+        ' Kinds 21 and 31 open the grid for editing and adding rows. Every other kind leaves it
+        ' read-only.
+        If Me.KieuTuyenDung = 21 Or Me.KieuTuyenDung = 31 Then
+            Me.btnPrint.Enabled = False
+            Me.btnExport.Enabled = False
+            ' In editing mode Print, Export, Close, New, Edit and Delete are all off, so only Save
+            ' and Cancel stay available.
+            Me.btnClose.Enabled = False
+            Me.grdQTrThuyenChuyen.AllowEditing = True
+            Me.grdQTrThuyenChuyen.AllowAddNew = True
+            Me.grdQTrThuyenChuyen.Focus()
+            ' Puts the cursor on the third column after the fixed columns.
+            Me.grdQTrThuyenChuyen.Select(Me.grdQTrThuyenChuyen.Row, Me.grdQTrThuyenChuyen.Cols.Fixed + 2)
+            Me.UpdateControls(False, Me.btnNew, Me.btnEdit, Me.btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.UpdateControls(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Else
+            Me.btnPrint.Enabled = True
+            Me.btnExport.Enabled = True
+            Me.btnClose.Enabled = True
+            Me.grdQTrThuyenChuyen.AllowEditing = False
+            Me.grdQTrThuyenChuyen.AllowAddNew = False
+            Me.TabBase1.Select()
+            Me.UpdateControls(True, Me.btnNew, Me.btnEdit, Me.btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.UpdateControls(False, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        End If
+    End Sub
+
+    Private Function IsValid() As Boolean
+        Dim lstLoi As New ArrayList()
+        Dim soDongXoa As Short = 0
+        ' Deleted rows are counted first so the row numbers shown in messages leave them out.
+        For x As Integer = 0 To Me._vw.Rows.Count - 1
+            If Me._vw.Rows(x).RowState = DataRowState.Deleted Then
+                soDongXoa += 1
+            End If
+        Next
+        For z As Integer = 0 To Me._vw.Rows.Count - 1
+            ' Reading Item on a deleted row throws, so deleted rows are skipped.
+            If Me._vw.Rows(z).RowState <> DataRowState.Deleted Then
+                Dim message As String = ""
+                ' ToString on DBNull gives "", so a missing date is caught here as blank.
+                If Trim(Me._vw.Rows(z).Item("NGAY_QUYET_DINH").ToString()) = "" Then
+                    ' The whole deleted count is subtracted. With two deleted rows, the row at
+                    ' index 4 is reported as row 3.
+                    message = "Dòng " & CStr(z + 1 - soDongXoa) & ": [Ngày ký quyết định] bị trống."
+                    lstLoi.Add(message)
+                End If
+                If Not IsDBNull(Me._vw.Rows(z).Item("NGAY_QUYET_DINH")) Then
+                    Me.bit2QTrHDLD.Load(m_ID_DT)
+                End If
+                ' Compares the trimmed text forms and only runs when both units are set. A missing
+                ' unit is reported by the checks below.
+                If Not IsDBNull(Me._vw.Rows(z).Item("ID_DON_VI_CU")) AndAlso Not IsDBNull(Me._vw.Rows(z).Item("ID_DON_VI_MOI")) AndAlso Trim(CStr(Me._vw.Rows(z).Item("ID_DON_VI_CU"))) = Trim(CStr(Me._vw.Rows(z).Item("ID_DON_VI_MOI"))) Then
+                    message = "Lỗi dòng " & CStr(z + 1 - soDongXoa) & ": đơn vị chuyển đến trùng với đơn vị hiện tại."
+                    lstLoi.Add(message)
+                End If
+                If IsDBNull(Me._vw.Rows(z).Item("ID_DON_VI_CU")) Then
+                    message = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa chọn đơn vị hiện tại."
+                    lstLoi.Add(message)
+                End If
+                If IsDBNull(Me._vw.Rows(z).Item("ID_DON_VI_MOI")) Then
+                    message = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa chọn đơn vị chuyển đến."
+                    lstLoi.Add(message)
+                End If
+            End If
+        Next
+        ' Every problem is collected first and then shown in one box, one per line.
+        If lstLoi.Count > 0 Then
+            Dim i As Integer
+            Dim ten_trung As String = ""
+            For i = 0 To lstLoi.Count - 1
+                ten_trung = ten_trung & vbCrLf & lstLoi(i).ToString()
+            Next
+            teldara_system.HrmMsgBox("Vui lòng kiểm tra lại thông tin:" & ten_trung, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1)
+            Return False
+        End If
+        Return True
+    End Function
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class QuaTrinhThuyenChuyenForm
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

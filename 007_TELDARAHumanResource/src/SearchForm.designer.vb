@@ -1,0 +1,39 @@
+Partial Class SearchForm
+    Inherits TELDARA.CoreLib.FormBase16
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtLy_do_XNgu As System.Windows.Forms.TextBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents C1DateDang_CT As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents C1DateDang_DB As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtChi_BDang As System.Windows.Forms.TextBox
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents txtNoi_VDang As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents C1DateNgay_V_Doan As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtNoi_Vdoan As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents btnPrint_VB As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents grpTT_HN As System.Windows.Forms.GroupBox
+    Friend WithEvents optChua_GD As System.Windows.Forms.RadioButton
+    Friend WithEvents optCo_GD As System.Windows.Forms.RadioButton
+    Friend WithEvents txtBi_danh As System.Windows.Forms.TextBox
+    Friend WithEvents txtHo_ten As System.Windows.Forms.TextBox
+    Friend WithEvents txtMa_DT As System.Windows.Forms.TextBox
+    Friend WithEvents cmbDV As TELDARA.Controls.BitsComboBox
+    Friend WithEvents grpGioi_tinh As System.Windows.Forms.GroupBox
+    Friend WithEvents optNu As System.Windows.Forms.RadioButton
+    Friend WithEvents optNam As System.Windows.Forms.RadioButton
+    Friend WithEvents txtMa_HoSo As System.Windows.Forms.TextBox
+    Friend WithEvents grplinks As System.Windows.Forms.GroupBox
+    Friend WithEvents C1Tab As C1.Win.C1Command.C1DockingTab
+End Class

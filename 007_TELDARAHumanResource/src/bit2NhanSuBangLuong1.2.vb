@@ -1,0 +1,5 @@
+Imports TELDARA.CoreLib
+
+Partial Public Class bit2NhanSuBangLuong1 : Inherits bit2_NhanSu_BangLuong1
+
+End Class

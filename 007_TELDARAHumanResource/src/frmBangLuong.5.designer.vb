@@ -1,0 +1,4 @@
+Partial Class frmBangLuong
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

@@ -1,0 +1,5 @@
+Partial Class frmBangLuong
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+End Class

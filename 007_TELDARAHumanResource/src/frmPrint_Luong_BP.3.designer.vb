@@ -1,0 +1,4 @@
+Partial Class frmPrint_Luong_BP
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

@@ -1,0 +1,15 @@
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.LogManager
+Partial Class frmQuy_Luong
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblNV As System.Windows.Forms.Label
+End Class

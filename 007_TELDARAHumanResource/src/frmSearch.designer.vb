@@ -1,0 +1,51 @@
+Partial Class frmSearch
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Friend WithEvents cmbField2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbField1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmbOperatorb3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbOperatorb2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbOperatorb1 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtHo_khau_tt As System.Windows.Forms.TextBox
+    Friend WithEvents txtNgay_sinh As System.Windows.Forms.TextBox
+    Friend WithEvents txtHo_ten As System.Windows.Forms.TextBox
+    Friend WithEvents txtSBD As System.Windows.Forms.TextBox
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents btnNew_search As System.Windows.Forms.Button
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents lblHokhau_thuongtru As System.Windows.Forms.Label
+    Friend WithEvents lblNgay_sinh As System.Windows.Forms.Label
+    Friend WithEvents lblHo_ten As System.Windows.Forms.Label
+    Friend WithEvents lblSBD As System.Windows.Forms.Label
+    Friend WithEvents lblMa_sv As System.Windows.Forms.Label
+    Friend WithEvents lblToantu_logic As System.Windows.Forms.Label
+    Friend WithEvents lblDieu_kien4 As System.Windows.Forms.Label
+    Friend WithEvents lblDieu_kien3 As System.Windows.Forms.Label
+    Friend WithEvents lblDieu_kien2 As System.Windows.Forms.Label
+    Friend WithEvents lblDieu_kien1 As System.Windows.Forms.Label
+    Friend WithEvents lblValues2 As System.Windows.Forms.Label
+    Friend WithEvents lblValues1 As System.Windows.Forms.Label
+    Friend WithEvents lblOperators As System.Windows.Forms.Label
+    Friend WithEvents lblFields As System.Windows.Forms.Label
+    Friend WithEvents cmbFieldGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMa_sv As System.Windows.Forms.TextBox
+    Friend WithEvents btnHo_so As System.Windows.Forms.Button
+    Friend WithEvents ErrPro As System.Windows.Forms.ErrorProvider
+    Friend WithEvents cmbID_hien_thi As System.Windows.Forms.ComboBox
+    Friend WithEvents btnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents lblNhom_hien_thi As System.Windows.Forms.Label
+    Friend WithEvents lblNhom_tim As System.Windows.Forms.Label
+    Friend WithEvents lblTon_so_sv As System.Windows.Forms.Label
+    Friend WithEvents lblSo_sv As System.Windows.Forms.Label
+    Friend WithEvents btnSimpleSearch As System.Windows.Forms.Button
+    Friend WithEvents btnAdvanceSearch As Button
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents btnPrint_VB As Button
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmbangtinhluong
+    Inherits TELDARA.CoreLib.FormBase16
+
+End Class

@@ -1,0 +1,85 @@
+Imports TELDARA.CoreSystem
+Imports TELDARA.CoreSystem.Languages
+Imports TELDARA.Controls
+Imports TELDARA.Report.Common
+Imports C1.Win.C1FlexGrid
+Imports TELDARA.CoreSystem.CoreObject
+Imports TELDARA.CoreSystem.[Interface]
+Imports TELDARA.Dictionary
+
+Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
+    Inherits TELDARA.CoreLib.FormBase16
+
+    Private Sub frmNhanSuDenTuoiNghiHuu_Report_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Today has no time part, so the date starts at midnight.
+        C1dTU_NGAY_BH.Value = Today
+        rdTIENG_VIET.Checked = True
+    End Sub
+
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.F12 Then
+            ' F12 passes btnOK as sender, so printing runs as if the OK button were clicked.
+            PrintReport(btnOK, e)
+        ElseIf e.KeyCode = Keys.Escape Then
+            CloseForm(btnClose, e)
+        Else
+            ' Any key other than F12 or Escape goes to tab navigation; sender is cast to Form, so
+            ' this handler must be attached to a form.
+            HandleNextTab(CType(sender, Form), e)
+        End If
+    End Sub
+
+    Private Sub LoadDepartments(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim a As New TELDARA.Dictionary.BoPhanClass
+        a.SelectList(Me, sender, _departmentTable, "MA_LOAI_HD", "", Nothing, False, 0)
+    End Sub
+
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Late-bound call: sender must expose IsToString and Value at run time. An emptied code
+        ' resets to 0 and clears the name, so no stale name stays shown.
+        If sender.IsToString = "" Then
+            sender.Value = 0
+            txtTEN_BP.Text = ""
+        End If
+    End Sub
+
+    Private Sub RefreshView(ByVal sender As Object, ByVal e As System.EventArgs)
+        If sender.IsToString = "" Then
+            sender.Value = 0
+            txtTEN_DT.Text = ""
+        End If
+    End Sub
+
+    Private Sub LoadEmployees(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim a As New bit2NhanSuHoSo_Class
+        a.SelectList(Me, sender, _detailTable, "MA_NV", "TEN_NV", Nothing, False)
+    End Sub
+
+#Region " Internal Variables "
+
+#End Region 'Internal Variables
+
+#Region " UI Events "
+
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+    Private Sub EnsureDefaultText(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Only an empty title gets the default text; a typed title is kept.
+        If txtTEN_BC.Text = "" Then
+            txtTEN_BC.Text = "Nhập mã đơn vị"
+        End If
+    End Sub
+
+#End Region 'UI Events
+
+#Region " Private Methods (Helper) "
+
+#End Region 'Private Methods (Helper)
+
+#Region " Private Methods (Biz) "
+
+#End Region 'Private Methods (Biz)
+
+End Class
