@@ -1,0 +1,4 @@
+Namespace CoreLib
+    Friend Module Placeholder
+    End Module
+End Namespace
