@@ -1,0 +1,507 @@
+-- 003_TELDARAReportCommon: report lists, report groups, report texts, and the ledger reports,
+-- voucher search and error check that 003 runs. MariaDB dialect.
+-- Table functions (dbo.fnX(...) in FROM) are written as procedures fnX returning one result set.
+-- Procedure parameters carry the callers' names without '@'; columns inside the bodies are
+-- always qualified, since an unqualified name means the parameter.
+-- The ledger itself is read through BITvSoCai (002's file), one row per posting:
+--   ID_PS, ID_PSCT, ID_VAT, ID_LOAI_CT, ID_DV, NGAY_CT, SO_CT, ONG_BA, DIEN_GIAI,
+--   MA_TK_NO, MA_TK_CO, TIEN, TIEN_NT, ID_TT, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP,
+--   ID_KHO, ID_LO, ID_HDONG, SO_LUONG, GIA.
+
+-- ---------------------------------------------------------------- report tables
+CREATE TABLE IF NOT EXISTS bit9ReportGroups (
+  GroupID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ParentID INT NULL DEFAULT 0,
+  GroupCode VARCHAR(50) NULL,
+  GroupName VARCHAR(255) NULL,
+  SubSystemID INT NULL DEFAULT 0,
+  IsContainer BIT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS bit9Reports (
+  ReportID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ReportGID CHAR(36) NULL,
+  ReportIndex INT NULL DEFAULT 0,
+  ReportCode VARCHAR(50) NULL,
+  ReportTitle VARCHAR(255) NULL,
+  ReportList TEXT NULL,
+  ReportName VARCHAR(255) NULL,
+  ReportSource VARCHAR(255) NULL,
+  ReportSourceSub VARCHAR(255) NULL,
+  ReportFile VARCHAR(255) NULL,
+  ReportGroupID INT NULL DEFAULT 0,
+  ReportBody LONGTEXT NULL,
+  ReportFileContent LONGBLOB NULL,
+  ReportReadOnly BIT NULL DEFAULT 0,
+  ReportUI VARCHAR(100) NULL,
+  ReportDescription VARCHAR(255) NULL,
+  ReportTag VARCHAR(100) NULL,
+  DateCreate DATETIME NULL,
+  DateModified DATETIME NULL,
+  UserID INT NULL DEFAULT 0,
+  BranchID INT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS bit9ReportVars (
+  VarID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  VarGID CHAR(36) NULL,
+  VarName VARCHAR(100) NULL,
+  VarType INT NULL DEFAULT 0,
+  VarValue TEXT NULL,
+  VarDescription VARCHAR(255) NULL
+);
+
+-- Reports filed under a report group (ReportsClass counts them per GroupID before a group goes).
+CREATE TABLE IF NOT EXISTS bit9ReportMain (
+  ReportID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  GroupID INT NULL DEFAULT 0,
+  ReportCode VARCHAR(50) NULL,
+  ReportName VARCHAR(255) NULL
+);
+
+-- ---------------------------------------------------------------- ledger by account side
+-- One row per side of a posting: the debit side gives PS_NO, the credit side PS_CO, and
+-- MA_TK_DU is the other side's account.
+CREATE OR REPLACE VIEW BITvSoCaiChiTiet AS
+  SELECT s.ID_PS, s.ID_PSCT, s.ID_VAT, s.ID_LOAI_CT, s.ID_DV, s.NGAY_CT, s.SO_CT, s.ONG_BA, s.DIEN_GIAI,
+         s.MA_TK_NO AS MA_TK, s.MA_TK_CO AS MA_TK_DU, s.TIEN AS PS_NO, 0 AS PS_CO,
+         s.TIEN_NT AS PS_NO_NT, 0 AS PS_CO_NT, s.ID_TT, s.ID_DT, s.ID_SP, s.ID_KM, s.ID_VV, s.ID_YTP,
+         s.ID_KHO, s.ID_LO, s.ID_HDONG, s.SO_LUONG, s.GIA, 64 AS ID_LPS
+  FROM BITvSoCai s
+  UNION ALL
+  SELECT s.ID_PS, s.ID_PSCT, s.ID_VAT, s.ID_LOAI_CT, s.ID_DV, s.NGAY_CT, s.SO_CT, s.ONG_BA, s.DIEN_GIAI,
+         s.MA_TK_CO, s.MA_TK_NO, 0, s.TIEN,
+         0, s.TIEN_NT, s.ID_TT, s.ID_DT, s.ID_SP, s.ID_KM, s.ID_VV, s.ID_YTP,
+         s.ID_KHO, s.ID_LO, s.ID_HDONG, s.SO_LUONG, s.GIA, 65
+  FROM BITvSoCai s;
+
+DELIMITER //
+
+-- True when posting row x passes the common filters (0 or NULL means no filter). Account codes
+-- match by prefix, so a parent account takes in its children.
+DROP FUNCTION IF EXISTS fnLocSoCai //
+CREATE FUNCTION fnLocSoCai(x_ID_DV INT, x_ID_DT INT, x_ID_SP INT, x_ID_KM INT, x_ID_VV INT, x_ID_YTP INT,
+                           x_ID_TT INT, ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT,
+                           ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT) RETURNS TINYINT DETERMINISTIC
+BEGIN
+  RETURN (IFNULL(ID_DV,0) = 0 OR x_ID_DV = ID_DV)
+     AND (IFNULL(ID_DT,0) = 0 OR x_ID_DT = ID_DT)
+     AND (IFNULL(ID_SP,0) = 0 OR x_ID_SP = ID_SP)
+     AND (IFNULL(ID_KM,0) = 0 OR x_ID_KM = ID_KM)
+     AND (IFNULL(ID_VV,0) = 0 OR x_ID_VV = ID_VV)
+     AND (IFNULL(ID_YTP,0) = 0 OR x_ID_YTP = ID_YTP)
+     AND (IFNULL(ID_TT,0) = 0 OR x_ID_TT = ID_TT)
+     AND (IFNULL(ID_NHOM_DT,0) = 0 OR EXISTS (SELECT 1 FROM bit1DoiTuong d WHERE d.ID_DT = x_ID_DT AND d.ID_NHOM_DT = ID_NHOM_DT))
+     AND (IFNULL(ID_NHOM_SP,0) = 0 OR EXISTS (SELECT 1 FROM bit1NguonLuc n WHERE n.ID_NL = x_ID_SP AND n.ID_NHOM_NL = ID_NHOM_SP));
+END //
+
+-- True when account code ma lies in the comma-separated list of codes (prefix match); an
+-- empty list matches every account.
+DROP FUNCTION IF EXISTS fnTrongDanhSachTK //
+CREATE FUNCTION fnTrongDanhSachTK(ma VARCHAR(50), ds TEXT) RETURNS TINYINT DETERMINISTIC
+BEGIN
+  DECLARE rest TEXT DEFAULT TRIM(IFNULL(ds,''));
+  DECLARE one VARCHAR(50);
+  IF rest = '' THEN RETURN 1; END IF;
+  WHILE rest <> '' DO
+    SET one = TRIM(SUBSTRING_INDEX(rest, ',', 1));
+    IF one <> '' AND ma LIKE CONCAT(one, '%') THEN RETURN 1; END IF;
+    IF LOCATE(',', rest) = 0 THEN SET rest = ''; ELSE SET rest = SUBSTRING(rest, LOCATE(',', rest) + 1); END IF;
+  END WHILE;
+  RETURN 0;
+END //
+
+-- First day of the accounting year that holds NGAY_THANG for the unit (bit1KyKeToan, 002),
+-- or 1 January of that year when no period is set up.
+-- (fnNgayDauKy is named by 002 too and so belongs to 002's file; defined there.)
+
+-- ---------------------------------------------------------------- account ledger
+-- Opening row (DIEN_GIAI 'Số dư đầu kỳ') then each posting side in the period, with running
+-- balance DU_CUOI left for the report (Accumulated) to compute.
+DROP PROCEDURE IF EXISTS spSoChiTietTaiKhoan //
+CREATE PROCEDURE spSoChiTietTaiKhoan(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), MA_TKDUs TEXT,
+    ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
+BEGIN
+  SELECT 0 AS ID_PS, 0 AS ID_LOAI_CT, CAST(TU_NGAY AS DATETIME) AS NGAY_CT, '' AS SO_CT, 'Số dư đầu kỳ' AS DIEN_GIAI,
+         IFNULL(MA_TK,'') AS MA_TK, '' AS TEN_TK, '' AS MA_TK_DU, '' AS TEN_TKDU, '' AS TEN_TK_DU,
+         GREATEST(IFNULL(SUM(c.PS_NO - c.PS_CO),0),0) AS PS_NO, GREATEST(IFNULL(SUM(c.PS_CO - c.PS_NO),0),0) AS PS_CO,
+         IFNULL(SUM(c.PS_NO - c.PS_CO),0) AS DU_CUOI, 0 AS ID_LPS
+  FROM BITvSoCaiChiTiet c
+  WHERE c.NGAY_CT < TU_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+    AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
+    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+  UNION ALL
+  SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, IFNULL(t.TEN_TK,''),
+         c.MA_TK_DU, IFNULL(du.TEN_TK,''), IFNULL(du.TEN_TK,''), c.PS_NO, c.PS_CO, 0, c.ID_LPS
+  FROM BITvSoCaiChiTiet c
+  LEFT JOIN bit1TaiKhoan t ON t.MA_TK = c.MA_TK
+  LEFT JOIN bit1TaiKhoan du ON du.MA_TK = c.MA_TK_DU
+  WHERE c.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+    AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
+    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+  ORDER BY NGAY_CT, SO_CT, ID_PS;
+END //
+
+-- The same ledger narrowed further by a second object, goods, item or case.
+DROP PROCEDURE IF EXISTS spSoChiTietTaiKhoan2 //
+CREATE PROCEDURE spSoChiTietTaiKhoan2(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), MA_TKDUs TEXT,
+    ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT,
+    ID_DT2 INT, ID_SP2 INT, ID_KM2 INT, ID_VV2 INT)
+BEGIN
+  SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, IFNULL(t.TEN_TK,'') AS TEN_TK,
+         c.MA_TK_DU, IFNULL(du.TEN_TK,'') AS TEN_TKDU, IFNULL(du.TEN_TK,'') AS TEN_TK_DU, c.PS_NO, c.PS_CO, 0 AS DU_CUOI, c.ID_LPS
+  FROM BITvSoCaiChiTiet c
+  LEFT JOIN bit1TaiKhoan t ON t.MA_TK = c.MA_TK
+  LEFT JOIN bit1TaiKhoan du ON du.MA_TK = c.MA_TK_DU
+  WHERE c.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+    AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
+    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+    AND fnLocSoCai(0, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, 0, 0, 0, ID_DT2, ID_SP2, ID_KM2, ID_VV2, 0, 0, 0, 0)
+  ORDER BY c.NGAY_CT, c.SO_CT, c.ID_PS;
+END //
+
+-- ---------------------------------------------------------------- stock ledger
+-- A posting whose debit account is a stock account (15x) with a warehouse is a receipt, one
+-- whose credit account is one is an issue. The opening row sums what came before TU_NGAY.
+DROP PROCEDURE IF EXISTS spSoChiTietKho //
+CREATE PROCEDURE spSoChiTietKho(TU_NGAY DATETIME, DEN_NGAY DATETIME, ID_DV INT, ID_KHO INT, ID_NL INT,
+    ID_NHOM_NL INT, BIT_LOAI_NL INT, ID_HDONG INT, ID_LO INT)
+BEGIN
+  DROP TEMPORARY TABLE IF EXISTS tmpSoKho;
+  CREATE TEMPORARY TABLE tmpSoKho AS
+    SELECT s.ID_PS, s.ID_LOAI_CT, s.NGAY_CT, s.SO_CT, s.DIEN_GIAI, s.ID_KHO, s.ID_SP AS ID_NL, s.ID_LO, s.GIA,
+           CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_NHAP,
+           CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_NHAP,
+           CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_XUAT,
+           CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_XUAT
+    FROM BITvSoCai s
+    LEFT JOIN bit1NguonLuc n ON n.ID_NL = s.ID_SP
+    WHERE IFNULL(s.ID_KHO,0) <> 0 AND (s.MA_TK_NO LIKE '15%' OR s.MA_TK_CO LIKE '15%')
+      AND s.NGAY_CT <= DEN_NGAY
+      AND (IFNULL(ID_DV,0) = 0 OR s.ID_DV = ID_DV)
+      AND (IFNULL(ID_KHO,0) = 0 OR s.ID_KHO = ID_KHO)
+      AND (IFNULL(ID_NL,0) = 0 OR s.ID_SP = ID_NL)
+      AND (IFNULL(ID_NHOM_NL,0) = 0 OR n.ID_NHOM_NL = ID_NHOM_NL)
+      AND (IFNULL(BIT_LOAI_NL,0) = 0 OR n.BIT_LOAI_NL = BIT_LOAI_NL)
+      AND (IFNULL(ID_HDONG,0) = 0 OR s.ID_HDONG = ID_HDONG)
+      AND (IFNULL(ID_LO,0) = 0 OR s.ID_LO = ID_LO);
+  SELECT 0 AS ID_PS, 0 AS ID_LOAI_CT, CAST(TU_NGAY AS DATETIME) AS NGAY_CT, '' AS SO_CT, 'Tồn đầu kỳ' AS DIEN_GIAI, 0 AS GIA,
+         IFNULL(SUM(k.SO_LUONG_NHAP - k.SO_LUONG_XUAT),0) AS SO_LUONG_NHAP, IFNULL(SUM(k.TIEN_NHAP - k.TIEN_XUAT),0) AS TIEN_NHAP,
+         0 AS SO_LUONG_XUAT, 0 AS TIEN_XUAT, 0 AS SO_LUONG_TON, 0 AS TIEN_TON
+  FROM tmpSoKho k WHERE k.NGAY_CT < TU_NGAY
+  UNION ALL
+  SELECT k.ID_PS, k.ID_LOAI_CT, k.NGAY_CT, k.SO_CT, k.DIEN_GIAI, k.GIA, k.SO_LUONG_NHAP, k.TIEN_NHAP,
+         k.SO_LUONG_XUAT, k.TIEN_XUAT, 0, 0
+  FROM tmpSoKho k WHERE k.NGAY_CT >= TU_NGAY
+  ORDER BY NGAY_CT, SO_CT, ID_PS;
+  DROP TEMPORARY TABLE IF EXISTS tmpSoKho;
+END //
+
+-- ---------------------------------------------------------------- voucher listing
+DROP PROCEDURE IF EXISTS spBangKeChiTietChungTu //
+CREATE PROCEDURE spBangKeChiTietChungTu(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK_NOs TEXT, MA_TK_COs TEXT,
+    ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
+BEGIN
+  SELECT s.ID_PS, s.ID_LOAI_CT, s.NGAY_CT, s.SO_CT, s.DIEN_GIAI, s.ONG_BA, IFNULL(d.TEN_DT,'') AS TEN_DT,
+         IFNULL(d.DIA_CHI,'') AS DIA_CHI, IFNULL(d.MS_THUE,'') AS MS_THUE, s.SO_LUONG, s.GIA, s.TIEN, s.TIEN_NT,
+         s.MA_TK_NO, s.MA_TK_CO
+  FROM BITvSoCai s
+  LEFT JOIN bit1DoiTuong d ON d.ID_DT = s.ID_DT
+  WHERE s.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY
+    AND fnTrongDanhSachTK(s.MA_TK_NO, MA_TK_NOs) AND fnTrongDanhSachTK(s.MA_TK_CO, MA_TK_COs)
+    AND fnLocSoCai(s.ID_DV, s.ID_DT, s.ID_SP, s.ID_KM, s.ID_VV, s.ID_YTP, s.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+  ORDER BY s.NGAY_CT, s.SO_CT, s.ID_PS;
+END //
+
+-- ---------------------------------------------------------------- voucher search
+-- The three search procedures take the same parameters. BIT_TCTK 1 searches MA_TK on the
+-- debit side only, 2 on the credit side only, anything else on either side.
+DROP PROCEDURE IF EXISTS spSearchTransactionRows //
+CREATE PROCEDURE spSearchTransactionRows(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), BIT_TCTK INT,
+    MA_TKDUs TEXT, ID_LOAI_CT INT, SO_CT VARCHAR(50), ONG_BA VARCHAR(255), DIEN_GIAI VARCHAR(255),
+    TIEN_MIN DECIMAL(28,4), TIEN_MAX DECIMAL(28,4), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT,
+    ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, ID_KHO INT, ID_LO INT, ID_NL INT)
+BEGIN
+  DROP TEMPORARY TABLE IF EXISTS tmpTimKiem;
+  CREATE TEMPORARY TABLE tmpTimKiem AS
+    SELECT s.* FROM BITvSoCai s
+    WHERE s.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY
+      AND (IFNULL(MA_TK,'') = ''
+           OR (IFNULL(BIT_TCTK,0) <> 2 AND s.MA_TK_NO LIKE CONCAT(MA_TK,'%') AND fnTrongDanhSachTK(s.MA_TK_CO, MA_TKDUs))
+           OR (IFNULL(BIT_TCTK,0) <> 1 AND s.MA_TK_CO LIKE CONCAT(MA_TK,'%') AND fnTrongDanhSachTK(s.MA_TK_NO, MA_TKDUs)))
+      AND (IFNULL(ID_LOAI_CT,0) = 0 OR s.ID_LOAI_CT = ID_LOAI_CT)
+      AND (IFNULL(SO_CT,'') = '' OR s.SO_CT LIKE CONCAT('%', SO_CT, '%'))
+      AND (IFNULL(ONG_BA,'') = '' OR s.ONG_BA LIKE CONCAT('%', ONG_BA, '%'))
+      AND (IFNULL(DIEN_GIAI,'') = '' OR s.DIEN_GIAI LIKE CONCAT('%', DIEN_GIAI, '%'))
+      AND (IFNULL(TIEN_MIN,0) = 0 OR s.TIEN >= TIEN_MIN)
+      AND (IFNULL(TIEN_MAX,0) = 0 OR s.TIEN <= TIEN_MAX)
+      AND (IFNULL(ID_KHO,0) = 0 OR s.ID_KHO = ID_KHO)
+      AND (IFNULL(ID_LO,0) = 0 OR s.ID_LO = ID_LO)
+      AND (IFNULL(ID_NL,0) = 0 OR s.ID_SP = ID_NL)
+      AND fnLocSoCai(s.ID_DV, s.ID_DT, s.ID_SP, s.ID_KM, s.ID_VV, s.ID_YTP, s.ID_TT,
+                     ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP);
+END //
+
+-- Summary: one row per voucher.
+DROP PROCEDURE IF EXISTS spSearchTransaction //
+CREATE PROCEDURE spSearchTransaction(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), BIT_TCTK INT,
+    MA_TKDUs TEXT, ID_LOAI_CT INT, SO_CT VARCHAR(50), ONG_BA VARCHAR(255), DIEN_GIAI VARCHAR(255),
+    TIEN_MIN DECIMAL(28,4), TIEN_MAX DECIMAL(28,4), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT,
+    ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, ID_KHO INT, ID_LO INT, ID_NL INT)
+BEGIN
+  CALL spSearchTransactionRows(TU_NGAY, DEN_NGAY, MA_TK, BIT_TCTK, MA_TKDUs, ID_LOAI_CT, SO_CT, ONG_BA, DIEN_GIAI,
+       TIEN_MIN, TIEN_MAX, ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP, ID_KHO, ID_LO, ID_NL);
+  SELECT t.ID_PS, MIN(t.ID_LOAI_CT) AS ID_LOAI_CT, MIN(t.ID_DV) AS ID_DV, MIN(t.NGAY_CT) AS NGAY_CT, MIN(t.SO_CT) AS SO_CT,
+         MIN(t.ONG_BA) AS ONG_BA, MIN(t.DIEN_GIAI) AS DIEN_GIAI, SUM(t.TIEN) AS TIEN, SUM(t.TIEN_NT) AS TIEN_NT
+  FROM tmpTimKiem t GROUP BY t.ID_PS;
+  DROP TEMPORARY TABLE IF EXISTS tmpTimKiem;
+END //
+
+-- Detail: one row per account side, as in the account ledger.
+DROP PROCEDURE IF EXISTS spSearchTransactionDetails //
+CREATE PROCEDURE spSearchTransactionDetails(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), BIT_TCTK INT,
+    MA_TKDUs TEXT, ID_LOAI_CT INT, SO_CT VARCHAR(50), ONG_BA VARCHAR(255), DIEN_GIAI VARCHAR(255),
+    TIEN_MIN DECIMAL(28,4), TIEN_MAX DECIMAL(28,4), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT,
+    ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, ID_KHO INT, ID_LO INT, ID_NL INT)
+BEGIN
+  CALL spSearchTransactionRows(TU_NGAY, DEN_NGAY, MA_TK, BIT_TCTK, MA_TKDUs, ID_LOAI_CT, SO_CT, ONG_BA, DIEN_GIAI,
+       TIEN_MIN, TIEN_MAX, ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP, ID_KHO, ID_LO, ID_NL);
+  SELECT t.ID_PS, t.ID_PSCT, t.ID_VAT, t.ID_LOAI_CT, t.ID_DV, t.NGAY_CT, t.SO_CT, t.ONG_BA, t.DIEN_GIAI,
+         t.MA_TK_NO AS MA_TK, t.MA_TK_CO AS MA_TK_DU, t.TIEN AS PS_NO, 0 AS PS_CO, t.ID_DT, t.ID_SP, t.ID_KM, t.ID_VV, t.ID_YTP, 64 AS ID_LPS
+  FROM tmpTimKiem t
+  UNION ALL
+  SELECT t.ID_PS, t.ID_PSCT, t.ID_VAT, t.ID_LOAI_CT, t.ID_DV, t.NGAY_CT, t.SO_CT, t.ONG_BA, t.DIEN_GIAI,
+         t.MA_TK_CO, t.MA_TK_NO, 0, t.TIEN, t.ID_DT, t.ID_SP, t.ID_KM, t.ID_VV, t.ID_YTP, 65
+  FROM tmpTimKiem t;
+  DROP TEMPORARY TABLE IF EXISTS tmpTimKiem;
+END //
+
+-- Listing: every posting row with its goods, warehouse and lot, and a CHON box for replacing.
+DROP PROCEDURE IF EXISTS spSearchTransactionFullDetails //
+CREATE PROCEDURE spSearchTransactionFullDetails(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), BIT_TCTK INT,
+    MA_TKDUs TEXT, ID_LOAI_CT INT, SO_CT VARCHAR(50), ONG_BA VARCHAR(255), DIEN_GIAI VARCHAR(255),
+    TIEN_MIN DECIMAL(28,4), TIEN_MAX DECIMAL(28,4), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT,
+    ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, ID_KHO INT, ID_LO INT, ID_NL INT)
+BEGIN
+  CALL spSearchTransactionRows(TU_NGAY, DEN_NGAY, MA_TK, BIT_TCTK, MA_TKDUs, ID_LOAI_CT, SO_CT, ONG_BA, DIEN_GIAI,
+       TIEN_MIN, TIEN_MAX, ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP, ID_KHO, ID_LO, ID_NL);
+  SELECT CAST(0 AS UNSIGNED) AS CHON, t.ID_PS, t.ID_PSCT, t.ID_VAT, t.ID_LOAI_CT, t.ID_DV, t.NGAY_CT, t.SO_CT, t.ONG_BA,
+         t.DIEN_GIAI, t.MA_TK_NO, t.MA_TK_CO, t.SO_LUONG, t.GIA, t.TIEN, t.TIEN_NT, t.ID_DT, t.ID_SP, t.ID_KM, t.ID_VV,
+         t.ID_YTP, t.ID_KHO, t.ID_LO
+  FROM tmpTimKiem t;
+  DROP TEMPORARY TABLE IF EXISTS tmpTimKiem;
+END //
+
+-- ---------------------------------------------------------------- error check
+-- BIT_LOAI_TK sums the kinds to check (BIT_TKA): 1 no contra account, 2 posting on an account
+-- that has sub-accounts, 4 object (CN), 8 goods (CS), 16 item (CP), 32 case (VV) and
+-- 64 cost factor (YTP) missing where the account asks for it.
+DROP PROCEDURE IF EXISTS spCheckAccountingTransactions //
+CREATE PROCEDURE spCheckAccountingTransactions(TU_NGAY DATETIME, DEN_NGAY DATETIME, ID_DV INT, BIT_LOAI_TK INT)
+BEGIN
+  SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, c.MA_TK_DU, c.PS_NO, c.PS_CO,
+         TRIM(CONCAT_WS('; ',
+           IF((BIT_LOAI_TK & 1) <> 0 AND IFNULL(c.MA_TK_DU,'') = '', 'Thiếu tài khoản đối ứng', NULL),
+           IF((BIT_LOAI_TK & 2) <> 0 AND EXISTS (SELECT 1 FROM bit1TaiKhoan con WHERE con.ID_TK_ME = t.ID_TK), CONCAT('Tài khoản ', c.MA_TK, ' có tài khoản chi tiết'), NULL),
+           IF((BIT_LOAI_TK & 4) <> 0 AND t.CN = 1 AND IFNULL(c.ID_DT,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu đối tượng'), NULL),
+           IF((BIT_LOAI_TK & 8) <> 0 AND t.CS = 1 AND IFNULL(c.ID_SP,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu sản phẩm'), NULL),
+           IF((BIT_LOAI_TK & 16) <> 0 AND t.CP = 1 AND IFNULL(c.ID_KM,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu khoản mục'), NULL),
+           IF((BIT_LOAI_TK & 32) <> 0 AND t.VV = 1 AND IFNULL(c.ID_VV,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu vụ việc'), NULL),
+           IF((BIT_LOAI_TK & 64) <> 0 AND t.YTP = 1 AND IFNULL(c.ID_YTP,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu yếu tố phí'), NULL)
+         )) AS DIEN_GIAI_LOI
+  FROM BITvSoCaiChiTiet c
+  LEFT JOIN bit1TaiKhoan t ON t.MA_TK = c.MA_TK
+  WHERE c.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY AND (IFNULL(ID_DV,0) = 0 OR c.ID_DV = ID_DV)
+  HAVING DIEN_GIAI_LOI <> ''
+  ORDER BY NGAY_CT, ID_LOAI_CT, SO_CT;
+END //
+
+-- ---------------------------------------------------------------- balances (table functions)
+-- Opening (DK), period postings (PSN/PSC) and closing (CK) of the accounts under MA_TK.
+-- Debit-side balances add up in DKN/CKN, credit-side ones in DKC/CKC, account by account.
+DROP PROCEDURE IF EXISTS fnTongHopPhatSinhTaiKhoan //
+CREATE PROCEDURE fnTongHopPhatSinhTaiKhoan(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), ID_DV INT,
+    ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
+BEGIN
+  SELECT IFNULL(SUM(a.DK),0) AS DK, IFNULL(SUM(GREATEST(a.DK,0)),0) AS DKN, IFNULL(SUM(GREATEST(-a.DK,0)),0) AS DKC,
+         IFNULL(SUM(a.PSN),0) AS PSN, IFNULL(SUM(a.PSC),0) AS PSC,
+         IFNULL(SUM(a.DK + a.PSN - a.PSC),0) AS CK, IFNULL(SUM(GREATEST(a.DK + a.PSN - a.PSC,0)),0) AS CKN,
+         IFNULL(SUM(GREATEST(a.PSC - a.PSN - a.DK,0)),0) AS CKC,
+         IFNULL(SUM(a.DK_NT),0) AS DK_NT, IFNULL(SUM(a.PSN_NT),0) AS PSN_NT, IFNULL(SUM(a.PSC_NT),0) AS PSC_NT,
+         IFNULL(SUM(a.DK_NT + a.PSN_NT - a.PSC_NT),0) AS CK_NT
+  FROM (SELECT c.MA_TK,
+               SUM(CASE WHEN c.NGAY_CT < TU_NGAY THEN c.PS_NO - c.PS_CO ELSE 0 END) AS DK,
+               SUM(CASE WHEN c.NGAY_CT >= TU_NGAY THEN c.PS_NO ELSE 0 END) AS PSN,
+               SUM(CASE WHEN c.NGAY_CT >= TU_NGAY THEN c.PS_CO ELSE 0 END) AS PSC,
+               SUM(CASE WHEN c.NGAY_CT < TU_NGAY THEN c.PS_NO_NT - c.PS_CO_NT ELSE 0 END) AS DK_NT,
+               SUM(CASE WHEN c.NGAY_CT >= TU_NGAY THEN c.PS_NO_NT ELSE 0 END) AS PSN_NT,
+               SUM(CASE WHEN c.NGAY_CT >= TU_NGAY THEN c.PS_CO_NT ELSE 0 END) AS PSC_NT
+        FROM BITvSoCaiChiTiet c
+        WHERE c.NGAY_CT <= DEN_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+          AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                         ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+        GROUP BY c.MA_TK) a;
+END //
+
+-- Closing balance at DEN_NGAY, debit and credit parts summed account by account.
+DROP PROCEDURE IF EXISTS fnCuoiKyTaiKhoan //
+CREATE PROCEDURE fnCuoiKyTaiKhoan(DEN_NGAY DATETIME, MA_TK VARCHAR(50), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT,
+    ID_VV INT, ID_YTP INT, ID_LO INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
+BEGIN
+  SELECT IFNULL(SUM(GREATEST(a.DU,0)),0) AS CKN, IFNULL(SUM(GREATEST(-a.DU,0)),0) AS CKC,
+         IFNULL(SUM(GREATEST(a.DU_NT,0)),0) AS CKN_NT, IFNULL(SUM(GREATEST(-a.DU_NT,0)),0) AS CKC_NT
+  FROM (SELECT c.MA_TK, SUM(c.PS_NO - c.PS_CO) AS DU, SUM(c.PS_NO_NT - c.PS_CO_NT) AS DU_NT
+        FROM BITvSoCaiChiTiet c
+        WHERE c.NGAY_CT <= DEN_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+          AND (IFNULL(ID_LO,0) = 0 OR c.ID_LO = ID_LO)
+          AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                         ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
+        GROUP BY c.MA_TK) a;
+END //
+
+-- Postings of the accounts under MA_TK from the start of the accounting year to DEN_NGAY.
+DROP PROCEDURE IF EXISTS fnPhatSinhTaiKhoan //
+CREATE PROCEDURE fnPhatSinhTaiKhoan(DEN_NGAY DATETIME, MA_TK VARCHAR(50), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT,
+    ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
+BEGIN
+  SELECT IFNULL(SUM(c.PS_NO),0) AS PS_NO, IFNULL(SUM(c.PS_CO),0) AS PS_CO,
+         IFNULL(SUM(c.PS_NO_NT),0) AS PS_NO_NT, IFNULL(SUM(c.PS_CO_NT),0) AS PS_CO_NT
+  FROM BITvSoCaiChiTiet c
+  WHERE c.NGAY_CT BETWEEN fnNgayDauKy(DEN_NGAY, ID_DV) AND DEN_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
+    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP);
+END //
+
+-- As fnPhatSinhTaiKhoan for lists of accounts and contra accounts; the _LK columns carry every
+-- posting up to DEN_NGAY (accumulated since the books began).
+DROP PROCEDURE IF EXISTS fnPhatSinhTaiKhoan_Advanced //
+CREATE PROCEDURE fnPhatSinhTaiKhoan_Advanced(DEN_NGAY DATETIME, MA_TKs TEXT, MA_TKDUs TEXT, ID_DV INT, ID_DT INT,
+    ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, BIT_LPS INT)
+BEGIN
+  DECLARE dau DATETIME DEFAULT fnNgayDauKy(DEN_NGAY, ID_DV);
+  SELECT IFNULL(SUM(CASE WHEN c.NGAY_CT >= dau THEN c.PS_NO ELSE 0 END),0) AS PSN,
+         IFNULL(SUM(CASE WHEN c.NGAY_CT >= dau THEN c.PS_CO ELSE 0 END),0) AS PSC,
+         IFNULL(SUM(CASE WHEN c.NGAY_CT >= dau THEN c.PS_NO_NT ELSE 0 END),0) AS PSN_NT,
+         IFNULL(SUM(CASE WHEN c.NGAY_CT >= dau THEN c.PS_CO_NT ELSE 0 END),0) AS PSC_NT,
+         IFNULL(SUM(c.PS_NO),0) AS PSN_LK, IFNULL(SUM(c.PS_CO),0) AS PSC_LK,
+         IFNULL(SUM(c.PS_NO_NT),0) AS PSN_LK_NT, IFNULL(SUM(c.PS_CO_NT),0) AS PSC_LK_NT
+  FROM BITvSoCaiChiTiet c
+  WHERE c.NGAY_CT <= DEN_NGAY AND fnTrongDanhSachTK(c.MA_TK, MA_TKs) AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
+    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
+                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP);
+END //
+
+-- Stock on hand at DEN_NGAY: quantity and value received less issued (stock accounts 15x).
+DROP PROCEDURE IF EXISTS fnCuoiKyKho //
+CREATE PROCEDURE fnCuoiKyKho(DEN_NGAY DATETIME, ID_DV INT, ID_KHO INT, ID_NL INT, BIT_LOAI_NL INT, ID_NHOM_NL INT,
+    ID_HDONG INT, ID_LO INT)
+BEGIN
+  SELECT s.ID_KHO, s.ID_SP AS ID_NL,
+         SUM(CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.SO_LUONG ELSE -s.SO_LUONG END) AS SO_LUONG,
+         SUM(CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.TIEN ELSE -s.TIEN END) AS TIEN,
+         SUM(CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.TIEN_NT ELSE -s.TIEN_NT END) AS TIEN_NT
+  FROM BITvSoCai s
+  LEFT JOIN bit1NguonLuc n ON n.ID_NL = s.ID_SP
+  WHERE IFNULL(s.ID_KHO,0) <> 0 AND (s.MA_TK_NO LIKE '15%' OR s.MA_TK_CO LIKE '15%') AND s.NGAY_CT <= DEN_NGAY
+    AND (IFNULL(ID_DV,0) = 0 OR s.ID_DV = ID_DV)
+    AND (IFNULL(ID_KHO,0) = 0 OR s.ID_KHO = ID_KHO)
+    AND (IFNULL(ID_NL,0) = 0 OR s.ID_SP = ID_NL)
+    AND (IFNULL(BIT_LOAI_NL,0) = 0 OR n.BIT_LOAI_NL = BIT_LOAI_NL)
+    AND (IFNULL(ID_NHOM_NL,0) = 0 OR n.ID_NHOM_NL = ID_NHOM_NL)
+    AND (IFNULL(ID_HDONG,0) = 0 OR s.ID_HDONG = ID_HDONG)
+    AND (IFNULL(ID_LO,0) = 0 OR s.ID_LO = ID_LO)
+  GROUP BY s.ID_KHO, s.ID_SP;
+END //
+
+-- ---------------------------------------------------------------- replace a value in postings
+-- Each takes the posting (ID_PS, and ID_PSCT/ID_VAT when not 0), the old value and the new one;
+-- only rows still holding the old value change. The count of changed rows is returned.
+DROP PROCEDURE IF EXISTS spRepalceID_DV //
+CREATE PROCEDURE spRepalceID_DV(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_DV INT, ID_DV_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_DV = ID_DV_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_DV = ID_DV;
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_LOAI_CT //
+CREATE PROCEDURE spRepalceID_LOAI_CT(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_LOAI_CT INT, ID_LOAI_CT_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_LOAI_CT = ID_LOAI_CT_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_LOAI_CT = ID_LOAI_CT;
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_DT //
+CREATE PROCEDURE spRepalceID_DT(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_DT INT, ID_DT_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_DT = ID_DT_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_DT = ID_DT;
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_SP //
+CREATE PROCEDURE spRepalceID_SP(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_SP INT, ID_SP_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_SP = ID_SP_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_SP = ID_SP;
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_KM //
+CREATE PROCEDURE spRepalceID_KM(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_KM INT, ID_KM_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_KM = ID_KM_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_KM = ID_KM;
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_VV //
+CREATE PROCEDURE spRepalceID_VV(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_VV INT, ID_VV_NEW INT)
+BEGIN
+  UPDATE BITvSoCai s SET s.ID_VV = ID_VV_NEW
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND s.ID_VV = ID_VV;
+END //
+-- Accounts: by code (MA_TK) or by id (ID_TK), on whichever side holds the old account; the new
+-- account is given by id.
+DROP PROCEDURE IF EXISTS spRepalceMA_TK //
+CREATE PROCEDURE spRepalceMA_TK(ID_PS INT, ID_PSCT INT, ID_VAT INT, MA_TK VARCHAR(50), ID_TK_NEW INT)
+BEGIN
+  DECLARE moi VARCHAR(50) DEFAULT (SELECT t.MA_TK FROM bit1TaiKhoan t WHERE t.ID_TK = ID_TK_NEW);
+  UPDATE BITvSoCai s SET s.MA_TK_NO = IF(s.MA_TK_NO = MA_TK, IFNULL(moi, ''), s.MA_TK_NO),
+                         s.MA_TK_CO = IF(s.MA_TK_CO = MA_TK, IFNULL(moi, ''), s.MA_TK_CO)
+  WHERE s.ID_PS = ID_PS AND (IFNULL(ID_PSCT,0) = 0 OR s.ID_PSCT = ID_PSCT) AND (IFNULL(ID_VAT,0) = 0 OR s.ID_VAT = ID_VAT)
+    AND (s.MA_TK_NO = MA_TK OR s.MA_TK_CO = MA_TK);
+END //
+DROP PROCEDURE IF EXISTS spRepalceID_TK //
+CREATE PROCEDURE spRepalceID_TK(ID_PS INT, ID_PSCT INT, ID_VAT INT, ID_TK INT, ID_TK_NEW INT)
+BEGIN
+  DECLARE cu VARCHAR(50) DEFAULT (SELECT t.MA_TK FROM bit1TaiKhoan t WHERE t.ID_TK = ID_TK);
+  CALL spRepalceMA_TK(ID_PS, ID_PSCT, ID_VAT, cu, ID_TK_NEW);
+END //
+
+DELIMITER ;
+
+-- ---------------------------------------------------------------- seed rows
+-- One report group with the account and stock ledgers; their definition files lie in the
+-- report folder (003_TELDARAReportCommon/Reports, the program's ReportFolder setting).
+INSERT INTO bit9ReportGroups (GroupID, ParentID, GroupCode, GroupName, SubSystemID, IsContainer)
+SELECT 1, 0, 'KT', 'Báo cáo kế toán', 0, 1 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportGroups WHERE GroupID = 1);
+INSERT INTO bit9ReportGroups (GroupID, ParentID, GroupCode, GroupName, SubSystemID, IsContainer)
+SELECT 2, 1, 'SO', 'Sổ chi tiết', 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportGroups WHERE GroupID = 2);
+
+INSERT INTO bit9Reports (ReportID, ReportGID, ReportIndex, ReportCode, ReportTitle, ReportList, ReportName, ReportSource,
+  ReportSourceSub, ReportFile, ReportGroupID, ReportReadOnly, ReportUI, ReportDescription, ReportTag, DateCreate, DateModified, UserID, BranchID)
+SELECT 1, '6f1c0a40-3b7e-4c55-9a0e-1d2f3a4b5c01', 1, 'SCTTK', 'Sổ chi tiết tài khoản', 'SoChiTietTaiKhoan', 'SoChiTietTaiKhoan',
+  'dbo.spSoChiTietTaiKhoan', '', '%ReportDir%\\SoChiTietTaiKhoan.flxr', 2, 1, 'btnSoChiTietTaiKhoan', 'Sổ chi tiết tài khoản', '',
+  NOW(), NOW(), 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9Reports WHERE ReportID = 1);
+INSERT INTO bit9Reports (ReportID, ReportGID, ReportIndex, ReportCode, ReportTitle, ReportList, ReportName, ReportSource,
+  ReportSourceSub, ReportFile, ReportGroupID, ReportReadOnly, ReportUI, ReportDescription, ReportTag, DateCreate, DateModified, UserID, BranchID)
+SELECT 2, '6f1c0a40-3b7e-4c55-9a0e-1d2f3a4b5c02', 2, 'SCTK', 'Sổ chi tiết hàng hóa vật tư', 'SoChiTietKho', 'SoChiTietKho',
+  'dbo.spSoChiTietKho', '', '%ReportDir%\\SoChiTietKho.flxr', 2, 1, 'btnSoChiTietKho', 'Sổ chi tiết hàng hóa vật tư', '',
+  NOW(), NOW(), 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9Reports WHERE ReportID = 2);
+
+INSERT INTO bit9ReportMain (ReportID, GroupID, ReportCode, ReportName)
+SELECT 1, 2, 'SCTTK', 'SoChiTietTaiKhoan' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportMain WHERE ReportID = 1);
+INSERT INTO bit9ReportMain (ReportID, GroupID, ReportCode, ReportName)
+SELECT 2, 2, 'SCTK', 'SoChiTietKho' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportMain WHERE ReportID = 2);
