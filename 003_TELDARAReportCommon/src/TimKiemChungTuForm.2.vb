@@ -346,7 +346,7 @@ Partial Public Class TimKiemChungTuForm : Inherits FormBase16
                 ' Rows are ordered by date, then voucher number, then ID_LPS.
                 m_DataSource.DefaultView.Sort = "NGAY_CT,SO_CT,ID_LPS"
             End If
-            m_DataSource.LocalizeReportSourceSet()
+            ReportHelper.LocalizeReportSourceSet(m_DataSource)
 
             ' The grid is bound to DefaultView, not to the table, so the sort above is the order
             ' shown on screen.
