@@ -20,7 +20,7 @@ CREATE TABLE IF NOT EXISTS bit9ReportGroups (
 
 CREATE TABLE IF NOT EXISTS bit9Reports (
   ReportID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
-  ReportGID CHAR(36) NULL,
+  ReportGID UUID NULL,
   ReportIndex INT NULL DEFAULT 0,
   ReportCode VARCHAR(50) NULL,
   ReportTitle VARCHAR(255) NULL,
@@ -44,7 +44,7 @@ CREATE TABLE IF NOT EXISTS bit9Reports (
 
 CREATE TABLE IF NOT EXISTS bit9ReportVars (
   VarID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
-  VarGID CHAR(36) NULL,
+  VarGID UUID NULL,
   VarName VARCHAR(100) NULL,
   VarType INT NULL DEFAULT 0,
   VarValue TEXT NULL,
@@ -493,12 +493,12 @@ SELECT 2, 1, 'SO', 'Sổ chi tiết', 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 
 INSERT INTO bit9Reports (ReportID, ReportGID, ReportIndex, ReportCode, ReportTitle, ReportList, ReportName, ReportSource,
   ReportSourceSub, ReportFile, ReportGroupID, ReportReadOnly, ReportUI, ReportDescription, ReportTag, DateCreate, DateModified, UserID, BranchID)
 SELECT 1, '6f1c0a40-3b7e-4c55-9a0e-1d2f3a4b5c01', 1, 'SCTTK', 'Sổ chi tiết tài khoản', 'SoChiTietTaiKhoan', 'SoChiTietTaiKhoan',
-  'dbo.spSoChiTietTaiKhoan', '', '%ReportDir%\\SoChiTietTaiKhoan.flxr', 2, 1, 'btnSoChiTietTaiKhoan', 'Sổ chi tiết tài khoản', '',
+  'dbo.spSoChiTietTaiKhoan', '', '%ReportDir%/SoChiTietTaiKhoan.flxr', 2, 1, 'btnSoChiTietTaiKhoan', 'Sổ chi tiết tài khoản', '',
   NOW(), NOW(), 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9Reports WHERE ReportID = 1);
 INSERT INTO bit9Reports (ReportID, ReportGID, ReportIndex, ReportCode, ReportTitle, ReportList, ReportName, ReportSource,
   ReportSourceSub, ReportFile, ReportGroupID, ReportReadOnly, ReportUI, ReportDescription, ReportTag, DateCreate, DateModified, UserID, BranchID)
 SELECT 2, '6f1c0a40-3b7e-4c55-9a0e-1d2f3a4b5c02', 2, 'SCTK', 'Sổ chi tiết hàng hóa vật tư', 'SoChiTietKho', 'SoChiTietKho',
-  'dbo.spSoChiTietKho', '', '%ReportDir%\\SoChiTietKho.flxr', 2, 1, 'btnSoChiTietKho', 'Sổ chi tiết hàng hóa vật tư', '',
+  'dbo.spSoChiTietKho', '', '%ReportDir%/SoChiTietKho.flxr', 2, 1, 'btnSoChiTietKho', 'Sổ chi tiết hàng hóa vật tư', '',
   NOW(), NOW(), 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9Reports WHERE ReportID = 2);
 
 INSERT INTO bit9ReportMain (ReportID, GroupID, ReportCode, ReportName)
