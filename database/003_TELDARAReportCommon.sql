@@ -116,24 +116,16 @@ END //
 -- (fnNgayDauKy is named by 002 too and so belongs to 002's file; defined there.)
 
 -- ---------------------------------------------------------------- account ledger
--- Opening row (DIEN_GIAI 'Số dư đầu kỳ') then each posting side in the period, with running
--- balance DU_CUOI left for the report (Accumulated) to compute.
+-- Each posting side of the accounts under MA_TK in the period. The opening, movement and
+-- closing rows and the running balance DU_CUOI are added by the report (ReportsClass with
+-- HasOpeningValue/Accumulated, from fnCuoiKyTaiKhoan), so none are returned here.
 DROP PROCEDURE IF EXISTS spSoChiTietTaiKhoan //
 CREATE PROCEDURE spSoChiTietTaiKhoan(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK VARCHAR(50), MA_TKDUs TEXT,
     ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT, ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT)
 BEGIN
-  SELECT 0 AS ID_PS, 0 AS ID_LOAI_CT, CAST(TU_NGAY AS DATETIME) AS NGAY_CT, '' AS SO_CT, 'Số dư đầu kỳ' AS DIEN_GIAI,
-         IFNULL(MA_TK,'') AS MA_TK, '' AS TEN_TK, '' AS MA_TK_DU, '' AS TEN_TKDU, '' AS TEN_TK_DU,
-         GREATEST(IFNULL(SUM(c.PS_NO - c.PS_CO),0),0) AS PS_NO, GREATEST(IFNULL(SUM(c.PS_CO - c.PS_NO),0),0) AS PS_CO,
-         IFNULL(SUM(c.PS_NO - c.PS_CO),0) AS DU_CUOI, 0 AS ID_LPS
-  FROM BITvSoCaiChiTiet c
-  WHERE c.NGAY_CT < TU_NGAY AND c.MA_TK LIKE CONCAT(IFNULL(MA_TK,''), '%')
-    AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
-    AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
-                   ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
-  UNION ALL
-  SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, IFNULL(t.TEN_TK,''),
-         c.MA_TK_DU, IFNULL(du.TEN_TK,''), IFNULL(du.TEN_TK,''), c.PS_NO, c.PS_CO, 0, c.ID_LPS
+  SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, IFNULL(t.TEN_TK,'') AS TEN_TK,
+         c.MA_TK_DU, IFNULL(du.TEN_TK,'') AS TEN_TKDU, IFNULL(du.TEN_TK,'') AS TEN_TK_DU, c.PS_NO, c.PS_CO,
+         CAST(0 AS DECIMAL(28,4)) AS DU_CUOI, c.ID_LPS
   FROM BITvSoCaiChiTiet c
   LEFT JOIN bit1TaiKhoan t ON t.MA_TK = c.MA_TK
   LEFT JOIN bit1TaiKhoan du ON du.MA_TK = c.MA_TK_DU
@@ -141,7 +133,7 @@ BEGIN
     AND fnTrongDanhSachTK(c.MA_TK_DU, MA_TKDUs)
     AND fnLocSoCai(c.ID_DV, c.ID_DT, c.ID_SP, c.ID_KM, c.ID_VV, c.ID_YTP, c.ID_TT,
                    ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP)
-  ORDER BY NGAY_CT, SO_CT, ID_PS;
+  ORDER BY c.NGAY_CT, c.SO_CT, c.ID_PS;
 END //
 
 -- The same ledger narrowed further by a second object, goods, item or case.
@@ -151,7 +143,7 @@ CREATE PROCEDURE spSoChiTietTaiKhoan2(TU_NGAY DATETIME, DEN_NGAY DATETIME, MA_TK
     ID_DT2 INT, ID_SP2 INT, ID_KM2 INT, ID_VV2 INT)
 BEGIN
   SELECT c.ID_PS, c.ID_LOAI_CT, c.NGAY_CT, c.SO_CT, c.DIEN_GIAI, c.MA_TK, IFNULL(t.TEN_TK,'') AS TEN_TK,
-         c.MA_TK_DU, IFNULL(du.TEN_TK,'') AS TEN_TKDU, IFNULL(du.TEN_TK,'') AS TEN_TK_DU, c.PS_NO, c.PS_CO, 0 AS DU_CUOI, c.ID_LPS
+         c.MA_TK_DU, IFNULL(du.TEN_TK,'') AS TEN_TKDU, IFNULL(du.TEN_TK,'') AS TEN_TK_DU, c.PS_NO, c.PS_CO, CAST(0 AS DECIMAL(28,4)) AS DU_CUOI, c.ID_LPS
   FROM BITvSoCaiChiTiet c
   LEFT JOIN bit1TaiKhoan t ON t.MA_TK = c.MA_TK
   LEFT JOIN bit1TaiKhoan du ON du.MA_TK = c.MA_TK_DU
@@ -165,39 +157,30 @@ END //
 
 -- ---------------------------------------------------------------- stock ledger
 -- A posting whose debit account is a stock account (15x) with a warehouse is a receipt, one
--- whose credit account is one is an issue. The opening row sums what came before TU_NGAY.
+-- whose credit account is one is an issue. Only the period's rows: the opening stock and the
+-- running SO_LUONG_TON/TIEN_TON come from the report (fnCuoiKyKho, Accumulated).
 DROP PROCEDURE IF EXISTS spSoChiTietKho //
 CREATE PROCEDURE spSoChiTietKho(TU_NGAY DATETIME, DEN_NGAY DATETIME, ID_DV INT, ID_KHO INT, ID_NL INT,
     ID_NHOM_NL INT, BIT_LOAI_NL INT, ID_HDONG INT, ID_LO INT)
 BEGIN
-  DROP TEMPORARY TABLE IF EXISTS tmpSoKho;
-  CREATE TEMPORARY TABLE tmpSoKho AS
-    SELECT s.ID_PS, s.ID_LOAI_CT, s.NGAY_CT, s.SO_CT, s.DIEN_GIAI, s.ID_KHO, s.ID_SP AS ID_NL, s.ID_LO, s.GIA,
-           CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_NHAP,
-           CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_NHAP,
-           CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_XUAT,
-           CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_XUAT
-    FROM BITvSoCai s
-    LEFT JOIN bit1NguonLuc n ON n.ID_NL = s.ID_SP
-    WHERE IFNULL(s.ID_KHO,0) <> 0 AND (s.MA_TK_NO LIKE '15%' OR s.MA_TK_CO LIKE '15%')
-      AND s.NGAY_CT <= DEN_NGAY
-      AND (IFNULL(ID_DV,0) = 0 OR s.ID_DV = ID_DV)
-      AND (IFNULL(ID_KHO,0) = 0 OR s.ID_KHO = ID_KHO)
-      AND (IFNULL(ID_NL,0) = 0 OR s.ID_SP = ID_NL)
-      AND (IFNULL(ID_NHOM_NL,0) = 0 OR n.ID_NHOM_NL = ID_NHOM_NL)
-      AND (IFNULL(BIT_LOAI_NL,0) = 0 OR n.BIT_LOAI_NL = BIT_LOAI_NL)
-      AND (IFNULL(ID_HDONG,0) = 0 OR s.ID_HDONG = ID_HDONG)
-      AND (IFNULL(ID_LO,0) = 0 OR s.ID_LO = ID_LO);
-  SELECT 0 AS ID_PS, 0 AS ID_LOAI_CT, CAST(TU_NGAY AS DATETIME) AS NGAY_CT, '' AS SO_CT, 'Tồn đầu kỳ' AS DIEN_GIAI, 0 AS GIA,
-         IFNULL(SUM(k.SO_LUONG_NHAP - k.SO_LUONG_XUAT),0) AS SO_LUONG_NHAP, IFNULL(SUM(k.TIEN_NHAP - k.TIEN_XUAT),0) AS TIEN_NHAP,
-         0 AS SO_LUONG_XUAT, 0 AS TIEN_XUAT, 0 AS SO_LUONG_TON, 0 AS TIEN_TON
-  FROM tmpSoKho k WHERE k.NGAY_CT < TU_NGAY
-  UNION ALL
-  SELECT k.ID_PS, k.ID_LOAI_CT, k.NGAY_CT, k.SO_CT, k.DIEN_GIAI, k.GIA, k.SO_LUONG_NHAP, k.TIEN_NHAP,
-         k.SO_LUONG_XUAT, k.TIEN_XUAT, 0, 0
-  FROM tmpSoKho k WHERE k.NGAY_CT >= TU_NGAY
-  ORDER BY NGAY_CT, SO_CT, ID_PS;
-  DROP TEMPORARY TABLE IF EXISTS tmpSoKho;
+  SELECT s.ID_PS, s.ID_LOAI_CT, s.NGAY_CT, s.SO_CT, s.DIEN_GIAI, s.ID_DV, s.ID_KHO, s.ID_SP AS ID_NL, s.ID_LO, s.GIA,
+         CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_NHAP,
+         CASE WHEN s.MA_TK_NO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_NHAP,
+         CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.SO_LUONG ELSE 0 END AS SO_LUONG_XUAT,
+         CASE WHEN s.MA_TK_CO LIKE '15%' THEN s.TIEN ELSE 0 END AS TIEN_XUAT,
+         CAST(0 AS DECIMAL(28,4)) AS SO_LUONG_TON, CAST(0 AS DECIMAL(28,4)) AS TIEN_TON
+  FROM BITvSoCai s
+  LEFT JOIN bit1NguonLuc n ON n.ID_NL = s.ID_SP
+  WHERE IFNULL(s.ID_KHO,0) <> 0 AND (s.MA_TK_NO LIKE '15%' OR s.MA_TK_CO LIKE '15%')
+    AND s.NGAY_CT BETWEEN TU_NGAY AND DEN_NGAY
+    AND (IFNULL(ID_DV,0) = 0 OR s.ID_DV = ID_DV)
+    AND (IFNULL(ID_KHO,0) = 0 OR s.ID_KHO = ID_KHO)
+    AND (IFNULL(ID_NL,0) = 0 OR s.ID_SP = ID_NL)
+    AND (IFNULL(ID_NHOM_NL,0) = 0 OR n.ID_NHOM_NL = ID_NHOM_NL)
+    AND (IFNULL(BIT_LOAI_NL,0) = 0 OR n.BIT_LOAI_NL = BIT_LOAI_NL)
+    AND (IFNULL(ID_HDONG,0) = 0 OR s.ID_HDONG = ID_HDONG)
+    AND (IFNULL(ID_LO,0) = 0 OR s.ID_LO = ID_LO)
+  ORDER BY s.NGAY_CT, s.SO_CT, s.ID_PS;
 END //
 
 -- ---------------------------------------------------------------- voucher listing
