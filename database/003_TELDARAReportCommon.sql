@@ -111,9 +111,8 @@ BEGIN
   RETURN 0;
 END //
 
--- First day of the accounting year that holds NGAY_THANG for the unit (bit1KyKeToan, 002),
--- or 1 January of that year when no period is set up.
--- (fnNgayDauKy is named by 002 too and so belongs to 002's file; defined there.)
+-- fnNgayDauKy(NGAY_THANG, ID_DV), the first day of the accounting year (bit1KyKeToan), is named
+-- by 002 too and comes from 002's file.
 
 -- ---------------------------------------------------------------- account ledger
 -- Each posting side of the accounts under MA_TK in the period. The opening, movement and
