@@ -1,0 +1,178 @@
+Namespace CoreLib
+
+    ''' <summary>State of a data form: nothing, adding (21) or editing (31), the codes sysLog also uses.</summary>
+    Public Enum E_ACTION_STATE As Integer
+        None = 0
+        Add = 21
+        Edit = 31
+        Delete = 40
+    End Enum
+
+    ''' <summary>
+    ''' Base of the program's forms: the add/edit state, a busy flag, the reload request from
+    ''' forms it opened, and the permission check against the session user's rights.
+    ''' </summary>
+    Public Class FormBase
+        Inherits Form
+
+        ''' <summary>ActionState codes under the names the detail forms use.</summary>
+        Public Enum enmActionState As Integer
+            View = 0
+            Insert_Detail = 21
+            Update_Detail = 31
+        End Enum
+
+        ''' <summary>The form's title as the designer sets it; shown as its caption when that is empty.</summary>
+        <ComponentModel.Category("Appearance")>
+        Public Property Title As String
+            Get
+                Return m_Title
+            End Get
+            Set(ByVal value As String)
+                m_Title = value
+                If String.IsNullOrEmpty(Text) Then Text = value
+            End Set
+        End Property
+        Private m_Title As String = ""
+
+        ''' <summary>Actions of SetPermission's buttons, by position.</summary>
+        Private Shared ReadOnly ButtonActions As String() = {"CREATE", "UPDATE", "DELETE", "PRINT", "IMPORT", "EXPORT", "APPROVE", "COPY", "OTHER"}
+
+        ''' <summary>Namespace of the permission types whose full names buttons carry in their Tag.</summary>
+        Public Const PermissionTagPrefix As String = "TELDARA.CoreSystem.AppLoginClass16."
+
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property ActionState As Integer
+
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property IsBusy As Boolean
+
+        ''' <summary>Set (by Fx.SetReloadState or by name) when a form this one opened changed the data it shows.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property ReLoad As Boolean
+
+        ''' <summary>Set by the opener: the form closes itself after a successful save.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property CloseAfterSave As Boolean
+
+        ''' <summary>Values the opener gives the form by name; a missing name reads as Nothing.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property Parameters As New Hashtable(StringComparer.OrdinalIgnoreCase)
+
+        ''' <summary>Raised when the form changed data that other forms show.</summary>
+        Public Event DataChanged(ByVal e As DataActionEventArgs)
+
+        Protected Overridable Sub OnDataChanged(ByVal e As DataActionEventArgs)
+            RaiseEvent DataChanged(e)
+        End Sub
+
+        ''' <summary>Shows or hides each given control or tool/menu item (Nothing skipped).</summary>
+        Public Sub SetControlsVisible(ByVal visible As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                                      Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                                      Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                                      Optional ByVal c9 As Object = Nothing)
+            For Each item As Object In {c1, c2, c3, c4, c5, c6, c7, c8, c9}
+                If TypeOf item Is Control Then
+                    DirectCast(item, Control).Visible = visible
+                ElseIf TypeOf item Is ToolStripItem Then
+                    DirectCast(item, ToolStripItem).Visible = visible
+                End If
+            Next
+        End Sub
+
+        ''' <summary>F1: the program's help file at this form's topic, when the help file is installed.</summary>
+        Public Sub ActionHelp()
+            If IO.File.Exists(App.HelpFile) Then
+                Help.ShowHelp(Me, App.HelpFile, HelpNavigator.KeywordIndex, Me.GetType().Name)
+            Else
+                Fx.Alert(Me.Text, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            End If
+        End Sub
+
+        ''' <summary>The right code of an action on a form: "KhoForm_UPDATE" (namespace dropped).</summary>
+        Public Shared Function RightCode(ByVal formName As String, ByVal action As String) As String
+            Dim n As String = If(formName, "")
+            If n.Contains(".") Then n = n.Substring(n.LastIndexOf("."c) + 1)
+            Return n & "_" & action
+        End Function
+
+        ''' <summary>
+        ''' False when the user may not open the form (no READ right). Otherwise each given button
+        ''' (Button, ToolStripItem or any control; Nothing skipped) is enabled only when the user holds
+        ''' its action's right: by position CREATE, UPDATE, DELETE, PRINT, IMPORT, EXPORT, APPROVE, COPY, OTHER.
+        ''' </summary>
+        Public Function SetPermission(ByVal frm As Form, Optional ByVal b1 As Object = Nothing, Optional ByVal b2 As Object = Nothing,
+                                      Optional ByVal b3 As Object = Nothing, Optional ByVal b4 As Object = Nothing, Optional ByVal b5 As Object = Nothing,
+                                      Optional ByVal b6 As Object = Nothing, Optional ByVal b7 As Object = Nothing, Optional ByVal b8 As Object = Nothing,
+                                      Optional ByVal b9 As Object = Nothing) As Boolean
+            Dim buttons As Object() = {b1, b2, b3, b4, b5, b6, b7, b8, b9}
+            If frm Is Nothing Then frm = Me
+            Dim formName As String = frm.GetType().Name
+            If Not SessionHelper.HasRight(RightCode(formName, "READ")) Then Return False
+            If buttons IsNot Nothing Then
+                For i As Integer = 0 To Math.Min(buttons.Length, ButtonActions.Length) - 1
+                    SetEnabled(buttons(i), SessionHelper.HasRight(RightCode(formName, ButtonActions(i))))
+                Next
+            End If
+            Return True
+        End Function
+
+        Private Shared Sub SetEnabled(ByVal item As Object, ByVal allowed As Boolean)
+            If TypeOf item Is Control Then
+                DirectCast(item, Control).Enabled = allowed
+            ElseIf TypeOf item Is ToolStripItem Then
+                DirectCast(item, ToolStripItem).Enabled = allowed
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Disables every control and tool/menu item whose Tag names a permission type
+        ''' (TELDARA.CoreSystem.AppLoginClass16.C0311_READ …) that the user does not hold. The code
+        ''' checked is the Tag after the namespace ("C0311_READ", "C006_EXPORT_TT").
+        ''' </summary>
+        Public Sub ApplyPermissionTags(ByVal root As Control)
+            For Each c As Control In root.Controls
+                CheckTag(c, c.Tag)
+                If TypeOf c Is ToolStrip Then
+                    For Each item As ToolStripItem In DirectCast(c, ToolStrip).Items
+                        CheckItem(item)
+                    Next
+                End If
+                If c.ContextMenuStrip IsNot Nothing Then
+                    For Each item As ToolStripItem In c.ContextMenuStrip.Items
+                        CheckItem(item)
+                    Next
+                End If
+                ApplyPermissionTags(c)
+            Next
+        End Sub
+
+        Private Shared Sub CheckItem(ByVal item As ToolStripItem)
+            CheckTag(item, item.Tag)
+            If TypeOf item Is ToolStripDropDownItem Then
+                For Each child As ToolStripItem In DirectCast(item, ToolStripDropDownItem).DropDownItems
+                    CheckItem(child)
+                Next
+            End If
+        End Sub
+
+        Private Shared Sub CheckTag(ByVal item As Object, ByVal tag As Object)
+            Dim s As String = TryCast(tag, String)
+            If s Is Nothing OrElse Not s.StartsWith(PermissionTagPrefix, StringComparison.Ordinal) Then Return
+            If Not SessionHelper.HasRight(s.Substring(PermissionTagPrefix.Length)) Then SetEnabled(item, False)
+        End Sub
+
+        ''' <summary>Permission tags are checked once the form and its subclass have set them up.</summary>
+        Protected Overrides Sub OnShown(ByVal e As EventArgs)
+            MyBase.OnShown(e)
+            If Not DesignMode Then ApplyPermissionTags(Me)
+        End Sub
+
+    End Class
+
+    ''' <summary>The base of the parts' forms.</summary>
+    Public Class FormBase16
+        Inherits FormBase
+    End Class
+
+End Namespace

@@ -1,4 +1,0 @@
-Namespace CoreLib
-    Friend Module Placeholder
-    End Module
-End Namespace

@@ -1,0 +1,32 @@
+Imports TELDARA.CoreLib
+
+''' <summary>
+''' The main window: one menu per part, each holding the part's forms that no other form opens.
+''' </summary>
+Public Class MainForm
+    Inherits Form
+
+    Private ReadOnly mMenu As New MenuStrip()
+    Private ReadOnly mStatus As New StatusStrip()
+
+    Public Sub New()
+        Text = "TELDARA"
+        IsMdiContainer = True
+        Size = New Size(1024, 720)
+        WindowState = FormWindowState.Maximized
+        MainMenuStrip = mMenu
+        Controls.Add(mMenu)
+        Controls.Add(mStatus)
+        mStatus.Items.Add(String.Format("{0} ({1}) - {2}", SessionHelper.UserFullName, SessionHelper.UserName, SessionHelper.TEN_DV))
+    End Sub
+
+    ''' <summary>Adds an item to the part's menu that creates the form and shows it.</summary>
+    Private Sub AddForm(menu As String, caption As String, create As Func(Of Form))
+        Dim top As ToolStripMenuItem = mMenu.Items.OfType(Of ToolStripMenuItem).FirstOrDefault(Function(m) m.Text = menu)
+        If top Is Nothing Then
+            top = New ToolStripMenuItem(menu)
+            mMenu.Items.Add(top)
+        End If
+        top.DropDownItems.Add(caption, Nothing, Sub() create().Show())
+    End Sub
+End Class

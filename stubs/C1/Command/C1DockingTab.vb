@@ -1,0 +1,57 @@
+' Stand-in for ComponentOne C1Command (C1.Win.C1Command): C1DockingTab and C1DockingTabPage, a tab
+' control whose page change can be refused in SelectedIndexChanging.
+Namespace C1.Win.C1Command
+
+    Public Class SelectedIndexChangingEventArgs
+        Inherits System.ComponentModel.CancelEventArgs
+        Friend Sub New(newIndex As Integer)
+            Me.NewIndex = newIndex
+        End Sub
+        Public ReadOnly Property NewIndex As Integer
+    End Class
+
+    Public Delegate Sub SelectedIndexChangingEventHandler(sender As Object, e As SelectedIndexChangingEventArgs)
+
+    Public Class C1DockingTab
+        Inherits TabControl
+
+        ''' <summary>Space between tabs, in pixels.</summary>
+        Public Property TabsSpacing As Integer
+
+        Public Event SelectedIndexChanging As SelectedIndexChangingEventHandler
+
+        Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
+            Dim a As New SelectedIndexChangingEventArgs(e.TabPageIndex)
+            RaiseEvent SelectedIndexChanging(Me, a)
+            If a.Cancel Then e.Cancel = True
+            MyBase.OnSelecting(e)
+        End Sub
+    End Class
+
+    Public Class C1DockingTabPage
+        Inherits TabPage
+
+        Private _hiddenFrom As TabControl
+        Private _hiddenAt As Integer
+
+        ''' <summary>False takes the page's tab out of the tab control; True puts it back in its place.</summary>
+        Public Property TabVisible As Boolean
+            Get
+                Return _hiddenFrom Is Nothing
+            End Get
+            Set(value As Boolean)
+                If Not value AndAlso _hiddenFrom Is Nothing Then
+                    Dim tc As TabControl = TryCast(Parent, TabControl)
+                    If tc Is Nothing Then Return
+                    _hiddenAt = tc.TabPages.IndexOf(Me)
+                    _hiddenFrom = tc
+                    tc.TabPages.Remove(Me)
+                ElseIf value AndAlso _hiddenFrom IsNot Nothing Then
+                    _hiddenFrom.TabPages.Insert(Math.Min(_hiddenAt, _hiddenFrom.TabPages.Count), Me)
+                    _hiddenFrom = Nothing
+                End If
+            End Set
+        End Property
+    End Class
+
+End Namespace

@@ -1,4 +1,0 @@
-Namespace C1.Win.C1FlexGrid
-    Friend Module Placeholder
-    End Module
-End Namespace
