@@ -9,6 +9,9 @@ Namespace CoreLib
     ''' </summary>
     Public NotInheritable Class LocaleHelper
 
+        ''' <summary>The setting files of forms and reports (see LocaleFile).</summary>
+        Public Shared ReadOnly Property CurrentLocale As New LocaleFile()
+
         Private Shared m_Mode As Integer = -1
         Private Shared m_Texts As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
