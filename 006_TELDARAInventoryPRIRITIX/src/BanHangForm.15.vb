@@ -5,7 +5,6 @@ Imports TELDARA.Transaction
 Partial Public Class BanHangForm
     Inherits FormBase16
 
-    Public Property RefInfo As TransactionRef
 
     Private Sub LoadFormState()
 

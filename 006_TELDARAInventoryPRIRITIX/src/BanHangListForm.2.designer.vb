@@ -5,5 +5,5 @@ Partial Class BanHangListForm
     Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
     Friend WithEvents btnImport As ToolStripButton
     Friend WithEvents btnPrint2 As ToolStripButton
-    Friend WithEvents c1dDEN_NGAY As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents c1dDenNgay As C1.Win.C1Input.C1DateEdit
 End Class

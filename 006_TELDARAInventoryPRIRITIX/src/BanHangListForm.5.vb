@@ -9,9 +9,9 @@ Partial Public Class BanHangListForm
 
     Public WithEvents chkTienNT As System.Windows.Forms.CheckBox
     Public WithEvents chkSubTotal As System.Windows.Forms.CheckBox
-    Public WithEvents c1ddMA_KHO As C1.Win.C1Input.C1DropDownControl
-    Private WithEvents lblMA_KHO As System.Windows.Forms.Label
-    Private WithEvents txtTEN_KHO As C1.Win.C1Input.C1TextBox
+    Public WithEvents C1ddMAKHO As C1.Win.C1Input.C1DropDownControl
+    Private WithEvents lblMAKHO As System.Windows.Forms.Label
+    Private WithEvents txtTENKHO As C1.Win.C1Input.C1TextBox
     Public WithEvents chkChiTiet As System.Windows.Forms.CheckBox
     Public WithEvents chkLocNhanh As System.Windows.Forms.CheckBox
 
@@ -93,9 +93,9 @@ Partial Public Class BanHangListForm
         objInfo = objMA_KHO.SelectList(Me, sender, _salesTable, GetIndexedResource(17716), GetIndexedResource(12112), Nothing, 0, True)
 
         If objInfo IsNot Nothing Then
-            Call SetCurrentValue(txtTEN_KHO, objInfo(GetIndexedResource(17746)))
+            Call SetCurrentValue(txtTENKHO, objInfo(GetIndexedResource(17746)))
         Else
-            Call SetCurrentValue(txtTEN_KHO, "")
+            Call SetCurrentValue(txtTENKHO, "")
         End If
     End Sub
 
@@ -104,7 +104,7 @@ Partial Public Class BanHangListForm
         ' before the totals refresh.
         If CallByName(sender, GetIndexedResource(17594), CallType.Get) = "" Then
             Call CallByName(sender, GetIndexedResource(10314), CallType.Let, 0)
-            Call SetCurrentValue(txtTEN_KHO, "")
+            Call SetCurrentValue(txtTENKHO, "")
         End If
 
         Call Me.UpdateTotals(True)
@@ -130,7 +130,7 @@ Partial Public Class BanHangListForm
         objInfo = objMA_KHO.SelectList(Me, sender, _salesTable, GetIndexedResource(17716), GetIndexedResource(12112), CallByName(sender, GetIndexedResource(17036), CallType.Get).ToString(), 0, True)
 
         If objInfo IsNot Nothing Then
-            Call SetCurrentValue(txtTEN_KHO, objInfo(GetIndexedResource(17746)))
+            Call SetCurrentValue(txtTENKHO, objInfo(GetIndexedResource(17746)))
         Else
             ' When the entered warehouse code is not found, cancelling keeps the user on the
             ' control until a known code is picked.

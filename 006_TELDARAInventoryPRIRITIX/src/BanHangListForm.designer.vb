@@ -13,7 +13,7 @@ Partial Class BanHangListForm
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblLocked As System.Windows.Forms.Label
     Friend WithEvents lblUnLocked As System.Windows.Forms.Label
-    Friend WithEvents lblSoBanGhi As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblRecordCount As System.Windows.Forms.ToolStripLabel
     Friend WithEvents btnCopy As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator

@@ -17,13 +17,13 @@ Partial Public Class BanHangListForm
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     ''' <summary>
     ''' Being Private WithEvents, the grids' events can be handled with Handles only from within
     ''' this class.
     ''' </summary>
-    Private WithEvents c1gPSCT As TELDARA.Controls.GridControl
-    Private WithEvents c1gPSTH As TELDARA.Controls.GridControl
+    Private WithEvents grdPSCT As TELDARA.Controls.GridControl
+    Private WithEvents grdPSTH As TELDARA.Controls.GridControl
 
     ''' <summary>
     ''' These tables are not created here and stay Nothing until assigned.

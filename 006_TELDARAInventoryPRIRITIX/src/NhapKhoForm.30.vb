@@ -71,22 +71,6 @@ Partial Public Class NhapKhoForm
         End If
     End Sub
 
-    Private Sub HandleValidating(sender As Object, e As System.ComponentModel.CancelEventArgs)
-        ' Empty text passes validation without a lookup.
-        If CallByName(sender, LookupText(17594), CallType.Get) = "" Then Return
-        Dim tai_khoan As New TaiKhoanClass
-        Dim selectedValue As Object = CallByName(sender, LookupText(17036), CallType.Get)
-        Dim row As DataRow = tai_khoan.SelectList(Me, sender, _gridTable, LookupText(17790), LookupText(10558), selectedValue, AccountKind.Detail)
-        ' Writes back the value read before the lookup, so the property ends unchanged whatever
-        ' SelectList does to it.
-        CallByName(sender, LookupText(17036), CallType.Let, selectedValue)
-        ' No matching account cancels validation, which keeps focus in the field.
-        If row Is Nothing Then
-            CallByName(CallByName(sender, LookupText(17606), CallType.Get), LookupText(17628), CallType.Let, False)
-            e.Cancel = True
-        End If
-    End Sub
-
     Private Sub LoadAccountsSecondary(sender As Object, e As System.EventArgs)
         Dim tai_khoan As New TaiKhoanClass
         tai_khoan.SelectList(Me, sender, _gridTable, LookupText(17790), LookupText(10558), Nothing, AccountKind.Detail)

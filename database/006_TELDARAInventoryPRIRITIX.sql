@@ -1,0 +1,74 @@
+-- 006_TELDARAInventoryPRIRITIX: sales vouchers and warehouse receipts (MariaDB dialect).
+-- The part's own SQL text is kept in its hidden string table, so these tables are drawn from the
+-- field and control names the code shows (SO_CT, NGAY_CT, MA_KHO, TY_GIA, TIEN_CK_PB ...).
+-- Lines (bit2PSHangHoaSub1), VAT lines (bit2PSVAT) and assets (bit2PSTaiSan) are named by
+-- 002_TELDARADictionary and live in its file.
+
+CREATE TABLE IF NOT EXISTS bit2PSHangHoaMain (
+    ID_PS          INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+    ID_LOAI_CT     INT NOT NULL DEFAULT 0,
+    SO_CT          VARCHAR(50) NULL,
+    NGAY_CT        DATETIME NULL,
+    NGAY_HT        DATETIME NULL,
+    ID_DT          INT NOT NULL DEFAULT 0,
+    MA_DT          VARCHAR(50) NULL,
+    TEN_DT         VARCHAR(255) NULL,
+    ONG_BA         VARCHAR(255) NULL,
+    DIA_CHI        VARCHAR(255) NULL,
+    MS_THUE        VARCHAR(50) NULL,
+    ID_KHO         INT NOT NULL DEFAULT 0,
+    ID_KHO_NHAN    INT NOT NULL DEFAULT 0,
+    ID_TT          INT NOT NULL DEFAULT 0,
+    TY_GIA         DECIMAL(18,4) NOT NULL DEFAULT 1,
+    PP_TINH_GIA    INT NOT NULL DEFAULT 0,
+    SO_HDONG       VARCHAR(50) NULL,
+    ID_KM          INT NOT NULL DEFAULT 0,
+    ID_VV          INT NOT NULL DEFAULT 0,
+    ID_NV          INT NOT NULL DEFAULT 0,
+    ID_NVU         INT NOT NULL DEFAULT 0,
+    DIEN_GIAI      VARCHAR(500) NULL,
+    GHI_CHU        VARCHAR(500) NULL,
+    SO_INVOICE     VARCHAR(50) NULL,
+    NGAY_INVOICE   DATETIME NULL,
+    NGAY_TT        DATETIME NULL,
+    SO_TKHQ        VARCHAR(50) NULL,
+    NGAY_TKHQ      DATETIME NULL,
+    GIA_TRI_TKHQ   DECIMAL(18,4) NOT NULL DEFAULT 0,
+    LAI_SUAT       DECIMAL(18,4) NOT NULL DEFAULT 0,
+    ID_TK_NO_CK    INT NOT NULL DEFAULT 0,
+    ID_TK_CO_CK    INT NOT NULL DEFAULT 0,
+    PTR_CK         DECIMAL(18,4) NOT NULL DEFAULT 0,
+    TIEN_CK_PB     DECIMAL(18,4) NOT NULL DEFAULT 0,
+    DIEN_GIAI_CK   VARCHAR(500) NULL,
+    ID_TK_NO_CP    INT NOT NULL DEFAULT 0,
+    ID_TK_CO_CP    INT NOT NULL DEFAULT 0,
+    ID_DT_CP       INT NOT NULL DEFAULT 0,
+    ID_YTP         INT NOT NULL DEFAULT 0,
+    TIEN_CP_PB     DECIMAL(18,4) NOT NULL DEFAULT 0,
+    DIEN_GIAI_CP   VARCHAR(500) NULL,
+    TRANG_THAI     INT NOT NULL DEFAULT 0,
+    DA_DUYET       BIT NOT NULL DEFAULT 0,
+    DA_GHI_SO      BIT NOT NULL DEFAULT 0,
+    TT_HOA_DON     INT NOT NULL DEFAULT 0,
+    LOAI_THAM_CHIEU INT NOT NULL DEFAULT 0,
+    ID_PS_THAM_CHIEU INT NOT NULL DEFAULT 0,
+    CNSR_ID        CHAR(36) NULL,
+    SO_DINH_KEM    INT NOT NULL DEFAULT 0,
+    ID_DV          INT NOT NULL DEFAULT 0,
+    USER_ID        INT NOT NULL DEFAULT 0,
+    ModifiedDate   DATETIME NULL,
+    KEY IX_bit2PSHangHoaMain_LoaiNgay (ID_LOAI_CT, NGAY_CT),
+    KEY IX_bit2PSHangHoaMain_SoCT (SO_CT)
+);
+
+-- Lots of goods picked on receipt and sale lines (bit2LoHang.SelectList: SO_LO, EXPIREDATE).
+CREATE TABLE IF NOT EXISTS bit2LoHang (
+    ID_LO          INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+    ID_NL          INT NOT NULL DEFAULT 0,
+    SO_LO          VARCHAR(50) NOT NULL,
+    NGAY_SX        DATETIME NULL,
+    EXPIREDATE     DATETIME NULL,
+    GHI_CHU        VARCHAR(255) NULL,
+    ModifiedDate   DATETIME NULL,
+    UNIQUE KEY UX_bit2LoHang (ID_NL, SO_LO)
+);
