@@ -2,6 +2,5 @@ Partial Class frmNhanSuDenTuoiNghiHuu_Report
     Inherits TELDARA.CoreLib.FormBase16
 
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents rdTIENG_VIET As System.Windows.Forms.RadioButton
     Friend WithEvents rdENGLISH As System.Windows.Forms.RadioButton
 End Class

@@ -10,13 +10,13 @@ Imports TELDARA.Dictionary
 Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private Sub frmNhanSuDenTuoiNghiHuu_Report_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmNhanSuDenTuoiNghiHuu_Report_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Today has no time part, so the date starts at midnight.
-        C1dTU_NGAY_BH.Value = Today
-        rdTIENG_VIET.Checked = True
+        c1dTuNgayBh.Value = Today
+        rdVietnamese.Checked = True
     End Sub
 
-    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F12 Then
             ' F12 passes btnOK as sender, so printing runs as if the OK button were clicked.
             PrintReport(btnOK, e)
@@ -25,32 +25,32 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
         Else
             ' Any key other than F12 or Escape goes to tab navigation; sender is cast to Form, so
             ' this handler must be attached to a form.
-            HandleNextTab(CType(sender, Form), e)
+            Fx.HandleNextTAB(CType(sender, Form), e)
         End If
     End Sub
 
-    Private Sub LoadDepartments(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadDepartments(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.ModalButtonClick
         Dim a As New TELDARA.Dictionary.BoPhanClass
         a.SelectList(Me, sender, _departmentTable, "MA_LOAI_HD", "", Nothing, False, 0)
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.Validated
         ' Late-bound call: sender must expose IsToString and Value at run time. An emptied code
         ' resets to 0 and clears the name, so no stale name stays shown.
         If sender.IsToString = "" Then
             sender.Value = 0
-            txtTEN_BP.Text = ""
+            txtTenBp.Text = ""
         End If
     End Sub
 
-    Private Sub RefreshView(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshView(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddDoiTuong.Validated
         If sender.IsToString = "" Then
             sender.Value = 0
-            txtTEN_DT.Text = ""
+            txtTenDt.Text = ""
         End If
     End Sub
 
-    Private Sub LoadEmployees(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadEmployees(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddDoiTuong.ModalButtonClick
         Dim a As New bit2NhanSuHoSo_Class
         a.SelectList(Me, sender, _detailTable, "MA_NV", "TEN_NV", Nothing, False)
     End Sub
@@ -61,14 +61,14 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
 
 #Region " UI Events "
 
-    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub EnsureDefaultText(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EnsureDefaultText(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTenBc.TextChanged
         ' Only an empty title gets the default text; a typed title is kept.
-        If txtTEN_BC.Text = "" Then
-            txtTEN_BC.Text = "Nhập mã đơn vị"
+        If txtTenBc.Text = "" Then
+            txtTenBc.Text = "Nhập mã đơn vị"
         End If
     End Sub
 

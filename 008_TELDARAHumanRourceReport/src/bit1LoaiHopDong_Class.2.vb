@@ -1,0 +1,37 @@
+''' <summary>
+''' The column and parameter names and the SQL text that bit1LoaiHopDong_Class reads through DM.
+''' The contract types are the HR contract-type list (bit1LoaiHopDongNhanSu) and its procedures.
+''' </summary>
+Partial Public Class bit1LoaiHopDong_Class
+
+    Private Const c_ID_HDONG As String = "ID_HDONG"
+    Private Const c_MA_HDONG As String = "MA_HDONG"
+    Private Const c_TEN_HDONG As String = "TEN_HDONG"
+    Private Const c_P_ID_HDONG As String = "@ID_HDONG"
+    Private Const c_P_MA_HDONG As String = "@MA_HDONG"
+    Private Const c_P_TEN_HDONG As String = "@TEN_HDONG"
+
+    ''' <summary>
+    ''' The command for one operation: a procedure name or a SELECT with parameters.
+    ''' </summary>
+    Private Function DM(ByVal key As String) As String
+        Select Case key
+            Case "SELECT"
+                Return "spd_pub_select_bit1LoaiHopDongNhanSu"
+            Case "INSERT"
+                Return "spd_pub_ins_bit1LoaiHopDongNhanSu"
+            Case "UPDATE"
+                Return "spd_pub_upd_bit1LoaiHopDongNhanSu"
+            Case "DELETE"
+                Return "spd_pub_del_bit1LoaiHopDongNhanSu"
+            Case "RETURN_IDENT"
+                Return "SELECT @@IDENTITY"
+            Case "SELECT_BY_PK"
+                Return "SELECT COUNT(*) FROM bit1LoaiHopDongNhanSu WHERE ID_HDONG = @ID_HDONG"
+            Case "SELECT_EXIST"
+                Return "SELECT COUNT(*) FROM bit1LoaiHopDongNhanSu WHERE ID_HDONG = @ID_HDONG"
+        End Select
+        Throw New ArgumentException(key, "key")
+    End Function
+
+End Class
