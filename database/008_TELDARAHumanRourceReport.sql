@@ -24,11 +24,22 @@ SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.BI_DANH, h.GIOI_TINH, h.TT_HN, h.NGAY_SINH,
        h.ID_BP AS ID_PB, h.ID_DV
   FROM bit2NhanSuHoSo h;
 
--- The staff list the report forms print (frmNhanSuDanhSach_Report filters on MA_BP and MA_DT).
+-- Retirement ages (years) for men (GIOI_TINH <> 0) and women, read by NS_NHANSU.NGAY_NGHI_HUU.
+INSERT IGNORE INTO sysSetting (ID_DV, SECTION, NAME, FIELD, VALUE, DESCRIPTION) VALUES
+  (0, 'HRM', 'TuoiNghiHuuNam', 'Value', '60', 'Tuổi nghỉ hưu của nam'),
+  (0, 'HRM', 'TuoiNghiHuuNu', 'Value', '55', 'Tuổi nghỉ hưu của nữ');
+
+-- The staff list the report forms print (frmNhanSuDanhSach_Report filters on MA_BP and MA_DT,
+-- frmNhanSuDenTuoiNghiHuu_Report on NGAY_NGHI_HUU, the day a person reaches retirement age).
 CREATE OR REPLACE VIEW NS_NHANSU AS
 SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_HS, h.GIOI_TINH, h.NGAY_SINH, h.NOI_SINH, h.SO_CMT,
        h.NGAY_CAP_CMT, h.NOI_CAP_CMT, h.DIA_CHI, h.DIEN_THOAI, h.MOBILE, h.E_MAIL,
-       h.NGAY_VAO_CTY, h.ID_DV, h.ID_BP, b.MA_BP, b.TEN_BP
+       h.NGAY_VAO_CTY, h.ID_DV, h.ID_BP, b.MA_BP, b.TEN_BP,
+       DATE_ADD(h.NGAY_SINH, INTERVAL
+         (SELECT CAST(s.VALUE AS SIGNED) FROM sysSetting s
+           WHERE s.ID_DV = 0 AND s.SECTION = 'HRM' AND s.FIELD = 'Value'
+             AND s.NAME = CASE WHEN h.GIOI_TINH <> 0 THEN 'TuoiNghiHuuNam' ELSE 'TuoiNghiHuuNu' END)
+         YEAR) AS NGAY_NGHI_HUU
   FROM bit2NhanSuHoSo h
   LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP;
 

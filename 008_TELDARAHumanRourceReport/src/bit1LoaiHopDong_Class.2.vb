@@ -34,4 +34,13 @@ Partial Public Class bit1LoaiHopDong_Class
         Throw New ArgumentException(key, "key")
     End Function
 
+    ''' <summary>
+    ''' SelectList of the contract types, as the staff files' one: a list not loaded yet is loaded
+    ''' from the contract types.
+    ''' </summary>
+    Public Function SelectList(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByRef DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, Optional ByRef KeyValue As Object = Nothing, Optional ByVal ShowAll As Boolean = False) As DataRow
+        If DataSource Is Nothing Then DataSource = LoadTable()
+        Return bit2NhanSuHoSo_Class.SelectUnitRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, ShowAll)
+    End Function
+
 End Class

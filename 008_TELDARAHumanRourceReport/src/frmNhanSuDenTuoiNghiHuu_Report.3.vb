@@ -25,7 +25,7 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
         Else
             ' Any key other than F12 or Escape goes to tab navigation; sender is cast to Form, so
             ' this handler must be attached to a form.
-            Fx.HandleNextTAB(CType(sender, Form), e)
+            TELDARA.CoreLib.Fx.HandleNextTAB(CType(sender, Form), e)
         End If
     End Sub
 

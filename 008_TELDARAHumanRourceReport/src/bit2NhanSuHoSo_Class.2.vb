@@ -1,0 +1,25 @@
+''' <summary>
+''' SelectList of the staff files, for the report forms' staff boxes: the row whose key equals the
+''' typed value, else the row the user picks from the list (the dictionaries' pick list).
+''' </summary>
+Partial Public Class bit2NhanSuHoSo_Class
+
+    ''' <summary>
+    ''' A list not loaded yet is loaded from the staff files. ShowAll False keeps the staff of the
+    ''' session's unit and those of no unit, as the department list does.
+    ''' </summary>
+    Public Function SelectList(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByRef DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, Optional ByRef KeyValue As Object = Nothing, Optional ByVal ShowAll As Boolean = False) As DataRow
+        If DataSource Is Nothing Then DataSource = LoadTable()
+        Return SelectUnitRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, ShowAll)
+    End Function
+
+    ''' <summary>Shared by the report forms' lookup classes.</summary>
+    Friend Shared Function SelectUnitRow(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByVal DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, ByRef KeyValue As Object, ByVal ShowAll As Boolean) As DataRow
+        Dim filter As String = ""
+        If Not ShowAll AndAlso DataSource IsNot Nothing AndAlso DataSource.Columns.Contains("ID_DV") Then
+            filter = "ID_DV = 0 OR ID_DV = " & CInt(TELDARA.CoreLib.SessionHelper.ID_DV)
+        End If
+        Return TELDARA.Dictionary.SelectListForm.SelectRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, filter)
+    End Function
+
+End Class
