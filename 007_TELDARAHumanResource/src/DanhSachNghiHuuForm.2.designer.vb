@@ -156,6 +156,14 @@ Partial Class DanhSachNghiHuuForm
     End Sub
 
     Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Try
+            ' F8 and Delete work only while the delete button is enabled.
+            If btnXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                btnXoa_Click(sender, e)
+            End If
+        Catch ex As Exception
+            My.Application.Log.WriteException(ex)
+        End Try
         If e.KeyCode = Keys.F12 And Me.btLuu.Enabled Then
             btLuu_Click(Me.btLuu, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btThoat.Enabled Then

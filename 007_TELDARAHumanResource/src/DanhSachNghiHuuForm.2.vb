@@ -189,15 +189,4 @@ Partial Public Class DanhSachNghiHuuForm
             My.Application.Log.WriteException(ex)
         End Try
     End Sub
-
-    Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Try
-            ' F8 and Delete work only while the delete button is enabled.
-            If btnXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                btnXoa_Click(sender, e)
-            End If
-        Catch ex As Exception
-            My.Application.Log.WriteException(ex)
-        End Try
-    End Sub
 End Class

@@ -8,7 +8,6 @@ Partial Public Class DanhSachNghiHuuForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Dim bHasRowCol As Boolean
-    Private Shared Loai_BC As frmPrint_Options_QD_TB.LOAI_BAO_CAO
 
     Private Sub btnIn_Click(sender As Object, e As EventArgs)
         Try

@@ -9,8 +9,6 @@ Imports TELDARA.LogManager
 Partial Public Class DanhSachNghiViecForm
     Inherits FormBase16
 
-    Public m_ID_BP As Integer
-    Public m_ID_DT As Integer
     Dim m_XemDonVi As Boolean
     Dim dataview_dsNhanVienNghiViec As DataView
     Dim dataview_Monitor As DataView

@@ -75,13 +75,6 @@ Partial Public Class HoSoForm
         m_ID_DTs = mID_DTs
     End Sub
 
-    Private Sub HoSoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Setting_Load(False)
-        ctlThietLap.Enabled = True
-        ctlDaTa.Enabled = False
-        ctlKetqua.Enabled = False
-    End Sub
-
     ''' <summary>
     ''' Editing state: only the settings control stays enabled until a save re-enables data and
     ''' results.

@@ -56,6 +56,10 @@ Partial Public Class HoSoForm
         bNewInsert = False
         c1TabHSN.SelectedTab = c1tpgThongTinChung
         bNewInsert = True
+        Setting_Load(False)
+        ctlThietLap.Enabled = True
+        ctlDaTa.Enabled = False
+        ctlKetqua.Enabled = False
 
     End Sub
 

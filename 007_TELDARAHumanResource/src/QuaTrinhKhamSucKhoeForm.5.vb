@@ -117,7 +117,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
 #Region "Form"
 	'Xu ly form
-	Private Sub QuaTrinhKhamSucKhoeForm_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
+	Private Sub QuaTrinhKhamSucKhoeForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 		' This runs on Shown, after the form is first displayed; trvBP.SelectedNode must be
 		' set or the catch below reports the error.
 		Try

@@ -11,7 +11,7 @@ Imports TELDARA.CoreSystem.Utils
 Imports TELDARA.LogManager
 Imports TELDARA.Report.Common
 
-Imports teldara = TELDARA.Dictionary.DBTableStruct
+Imports DBTableStruct = TELDARA.Dictionary.DBTableStruct
 Imports TELDARA.Controls
 
 Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
@@ -29,14 +29,14 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
         s = New DataTable(Common.NhapLieuData)
 
         Dim HoTen_Column, Date_Column As DataColumn
-        HoTen_Column = New DataColumn(teldara.NHANSU_QT058.HO_TEN, GetType(System.String))
+        HoTen_Column = New DataColumn(DBTableStruct.NHANSU_QT058.HO_TEN, GetType(System.String))
         HoTen_Column.Caption = "Họ và tên"
-        Date_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.NGAY_TT, GetType(System.DateTime))
+        Date_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT, GetType(System.DateTime))
         Date_Column.Caption = "Ngày cập nhật"
         Dim BoPhan_Column, User_Column As DataColumn
-        BoPhan_Column = New DataColumn(teldara.DM_BO_PHAN.TEN, GetType(System.String))
+        BoPhan_Column = New DataColumn(DBTableStruct.DM_BO_PHAN.TEN, GetType(System.String))
         BoPhan_Column.Caption = "Bộ phận"
-        User_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.USER_NAME, GetType(System.String))
+        User_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME, GetType(System.String))
         User_Column.Caption = "Người cập nhật"
 
         s.Columns.AddRange(
@@ -46,8 +46,8 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
             }
         )
 
-        Dim e_Keys() As DataColumn = New DataColumn() {e.Columns(teldara.NHANSU_QT058.ID)}
-        Dim i_Keys() As DataColumn = New DataColumn() {i.Columns(teldara.DM_BO_PHAN.ID)}
+        Dim e_Keys() As DataColumn = New DataColumn() {e.Columns(DBTableStruct.NHANSU_QT058.ID)}
+        Dim i_Keys() As DataColumn = New DataColumn() {i.Columns(DBTableStruct.DM_BO_PHAN.ID)}
         ' Rows.Find below needs a primary key on each table. This changes the caller's tables, and
         ' it throws if an ID value is repeated or null.
         e.PrimaryKey = e_Keys
@@ -63,12 +63,12 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
 
             ' IIf evaluates every argument, but AndAlso stops before a DBNull is compared with "".
             ' A blank name is stored as DBNull, so blanks and nulls show the same.
-            row(teldara.NHANSU_QT058.HO_TEN) = IIf(Not IsDBNull(pRow(teldara.NHANSU_QT058.HO_TEN)) AndAlso pRow(teldara.NHANSU_QT058.HO_TEN) <> "", pRow(teldara.NHANSU_QT058.HO_TEN), DBNull.Value)
+            row(DBTableStruct.NHANSU_QT058.HO_TEN) = IIf(Not IsDBNull(pRow(DBTableStruct.NHANSU_QT058.HO_TEN)) AndAlso pRow(DBTableStruct.NHANSU_QT058.HO_TEN) <> "", pRow(DBTableStruct.NHANSU_QT058.HO_TEN), DBNull.Value)
             ' The update date comes from the employee row, so e must contain the NGAY_TT column.
-            row(teldara.QUY_TRINH_KT_KL.NGAY_TT) = IIf(Not IsDBNull(pRow(teldara.QUY_TRINH_KT_KL.NGAY_TT)), pRow(teldara.QUY_TRINH_KT_KL.NGAY_TT), DBNull.Value)
-            row(teldara.DM_BO_PHAN.TEN) = IIf(Not IsDBNull(oRow(teldara.DM_BO_PHAN.TEN)) AndAlso oRow(teldara.DM_BO_PHAN.TEN) <> "", oRow(teldara.DM_BO_PHAN.TEN), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT) = IIf(Not IsDBNull(pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT)), pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT), DBNull.Value)
+            row(DBTableStruct.DM_BO_PHAN.TEN) = IIf(Not IsDBNull(oRow(DBTableStruct.DM_BO_PHAN.TEN)) AndAlso oRow(DBTableStruct.DM_BO_PHAN.TEN) <> "", oRow(DBTableStruct.DM_BO_PHAN.TEN), DBNull.Value)
             ' Only the user name is taken from the passed row o.
-            row(teldara.QUY_TRINH_KT_KL.USER_NAME) = IIf(Not IsDBNull(o(teldara.QUY_TRINH_KT_KL.USER_NAME)) AndAlso o(teldara.QUY_TRINH_KT_KL.USER_NAME) <> "", o(teldara.QUY_TRINH_KT_KL.USER_NAME), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME) = IIf(Not IsDBNull(o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME)) AndAlso o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME) <> "", o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME), DBNull.Value)
 
             s.Rows.Add(row)
         End If
@@ -90,18 +90,18 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
         s = New DataTable(Common.FlexGridData)
 
         Dim SoQD_Column, HinhThuc_Column, NgayQD_Column As DataColumn
-        SoQD_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.SO_QD, GetType(String))
+        SoQD_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.SO_QD, GetType(String))
         SoQD_Column.Caption = "Số quyết định"
-        HinhThuc_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.HINH_THUC, GetType(String))
+        HinhThuc_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.HINH_THUC, GetType(String))
         HinhThuc_Column.Caption = "Hình thức"
-        NgayQD_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.NGAY_QD, GetType(DateTime))
+        NgayQD_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.NGAY_QD, GetType(DateTime))
         NgayQD_Column.Caption = "Ngày quyết định"
         Dim NoiDung_Column, CapQD_Column, GhiChu_Column As DataColumn
-        NoiDung_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.NOI_DUNG, GetType(String))
+        NoiDung_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.NOI_DUNG, GetType(String))
         NoiDung_Column.Caption = "Nội dung"
-        CapQD_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.CAP_QD, GetType(String))
+        CapQD_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.CAP_QD, GetType(String))
         CapQD_Column.Caption = "Cấp quyết định"
-        GhiChu_Column = New DataColumn(teldara.QUY_TRINH_KT_KL.GHI_CHU, GetType(String))
+        GhiChu_Column = New DataColumn(DBTableStruct.QUY_TRINH_KT_KL.GHI_CHU, GetType(String))
         GhiChu_Column.Caption = "Ghi chú"
 
         s.Columns.AddRange(New DataColumn() {SoQD_Column, HinhThuc_Column, NgayQD_Column, NoiDung_Column, CapQD_Column, GhiChu_Column})
@@ -110,13 +110,13 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
         For Each dr As DataRow In e.Rows
             Dim row As DataRow = s.NewRow()
 
-            row(teldara.QUY_TRINH_KT_KL.SO_QD) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.SO_QD)) AndAlso dr(teldara.QUY_TRINH_KT_KL.SO_QD) <> "", dr(teldara.QUY_TRINH_KT_KL.SO_QD), DBNull.Value)
-            row(teldara.QUY_TRINH_KT_KL.HINH_THUC) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.HINH_THUC)) AndAlso dr(teldara.QUY_TRINH_KT_KL.HINH_THUC) <> "", dr(teldara.QUY_TRINH_KT_KL.HINH_THUC), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.SO_QD) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.SO_QD)) AndAlso dr(DBTableStruct.QUY_TRINH_KT_KL.SO_QD) <> "", dr(DBTableStruct.QUY_TRINH_KT_KL.SO_QD), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.HINH_THUC) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.HINH_THUC)) AndAlso dr(DBTableStruct.QUY_TRINH_KT_KL.HINH_THUC) <> "", dr(DBTableStruct.QUY_TRINH_KT_KL.HINH_THUC), DBNull.Value)
             ' A date column can't hold "", so only DBNull is checked.
-            row(teldara.QUY_TRINH_KT_KL.NGAY_QD) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.NGAY_QD)), dr(teldara.QUY_TRINH_KT_KL.NGAY_QD), DBNull.Value)
-            row(teldara.QUY_TRINH_KT_KL.NOI_DUNG) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.NOI_DUNG)) AndAlso dr(teldara.QUY_TRINH_KT_KL.NOI_DUNG) <> "", dr(teldara.QUY_TRINH_KT_KL.NOI_DUNG), DBNull.Value)
-            row(teldara.QUY_TRINH_KT_KL.CAP_QD) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.CAP_QD)) AndAlso dr(teldara.QUY_TRINH_KT_KL.CAP_QD) <> "", dr(teldara.QUY_TRINH_KT_KL.CAP_QD), DBNull.Value)
-            row(teldara.QUY_TRINH_KT_KL.GHI_CHU) = IIf(Not IsDBNull(dr(teldara.QUY_TRINH_KT_KL.GHI_CHU)) AndAlso dr(teldara.QUY_TRINH_KT_KL.GHI_CHU) <> "", dr(teldara.QUY_TRINH_KT_KL.GHI_CHU), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.NGAY_QD) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.NGAY_QD)), dr(DBTableStruct.QUY_TRINH_KT_KL.NGAY_QD), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.NOI_DUNG) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.NOI_DUNG)) AndAlso dr(DBTableStruct.QUY_TRINH_KT_KL.NOI_DUNG) <> "", dr(DBTableStruct.QUY_TRINH_KT_KL.NOI_DUNG), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.CAP_QD) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.CAP_QD)) AndAlso dr(DBTableStruct.QUY_TRINH_KT_KL.CAP_QD) <> "", dr(DBTableStruct.QUY_TRINH_KT_KL.CAP_QD), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.GHI_CHU) = IIf(Not IsDBNull(dr(DBTableStruct.QUY_TRINH_KT_KL.GHI_CHU)) AndAlso dr(DBTableStruct.QUY_TRINH_KT_KL.GHI_CHU) <> "", dr(DBTableStruct.QUY_TRINH_KT_KL.GHI_CHU), DBNull.Value)
 
             s.Rows.Add(row)
         Next

@@ -12,8 +12,6 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
     ''' nested call made while loading returns without doing anything.
     ''' </summary>
     Private nhansu As ThongTinNhanSuClass
-    Public m_ID_BP As Integer
-    Public m_ID_DT As Integer
     Dim bp1 As BoPhanClass
     Private coCay_chon As Boolean
     Private dtChon As DataTable

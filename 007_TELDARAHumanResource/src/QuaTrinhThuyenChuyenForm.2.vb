@@ -18,34 +18,6 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     Dim dt_QuaTrinh As DataTable
 #End Region
 
-    Private Function IsValid() As Boolean
-        Dim id As Integer
-        Dim val As Integer
-        Dim blnChanged As Boolean
-        Dim blnValid As Boolean
-
-        id = GetDonViID()
-        val = GetValidateResult()
-        blnChanged = False
-        blnValid = False
-
-        If id = CBCtrlDonVi.SelectedValue Then
-            If blnChanged Then
-                blnValid = True
-            Else
-                blnValid = False
-                CBCtrlDonVi.SelectedValue = id
-            End If
-            If val = 64 Then
-                blnValid = True
-            End If
-        Else
-            blnValid = True
-        End If
-
-        Return blnValid
-    End Function
-
     Sub Clear()
         Dim LoopVar As Integer
         Dim UpperBound As Integer

@@ -21,6 +21,15 @@ Partial Public Class SearchForm
     ''' second picks Cancel or Close by FormStatus.
     ''' </summary>
     Private Sub SearchForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Delete Then
+            ' Delete removes a row only when editing and the detail grid has focus. Otherwise the
+            ' key is ignored here.
+            If CurrentMode = ControlMode.Insert Or CurrentMode = ControlMode.Copy Then
+                If grdDetail.Focused Then
+                    DeleteDetailRow()
+                End If
+            End If
+        End If
         If e.KeyCode = Keys.Escape Then
             CloseBtn_Click(CloseBtn, e)
         ElseIf e.KeyCode = Keys.F7 Then

@@ -160,18 +160,6 @@ Partial Public Class SearchForm
         End If
     End Sub
 
-    Private Sub SearchForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If e.KeyCode = Keys.Delete Then
-            ' Delete removes a row only when editing and the detail grid has focus. Otherwise the
-            ' key is ignored here.
-            If CurrentMode = ControlMode.Insert Or CurrentMode = ControlMode.Copy Then
-                If grdDetail.Focused Then
-                    DeleteDetailRow()
-                End If
-            End If
-        End If
-    End Sub
-
     Private Sub txtSearchKey_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         If e.KeyCode = Keys.Return Then
             ExecuteSearch()

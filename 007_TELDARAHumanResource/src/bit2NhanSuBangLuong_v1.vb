@@ -145,8 +145,6 @@ Partial Public Class bit2NhanSuBangLuong_v1
     Dim _PhuCapDienThoai As Decimal = 0
     Dim _ThuongLe As Decimal = 0
     Dim _ThuongTet As Decimal = 0
-    Dim _TruyThu As Decimal = 0
-    Dim _TruyLinh As Decimal = 0
     Dim _ThueTNCN As Decimal = 0
     Dim _KinhPhiCongDoan As Decimal = 0
     Dim _DoanPhi As Decimal = 0

@@ -1,6 +1,6 @@
 Imports TELDARA.CoreLib
 Imports TELDARA.Controls
-Imports c1 = C1.Win.C1FlexGrid
+Imports C1.Win.C1FlexGrid
 Imports TELDARA.CoreSystem
 Imports com = TELDARA.ExcelHelper
 Imports xls = C1.C1Excel

@@ -40,21 +40,6 @@ Partial Public Class frmCongThuc_TinhLuong
         End Select
     End Sub
 
-    Private Sub frmCongThuc_TinhLuong_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-        If _trangthai = ButtonStatus.Insert Or _trangthai = ButtonStatus.Update Then
-            ' Answering No keeps the form open and the unsaved entry intact.
-            If ShowMessage(_msgConfirmClose, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
-                e.Cancel = True
-            End If
-        End If
-    End Sub
-
-    Private Sub frmCongThuc_TinhLuong_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
-        If Me.vHelpForm IsNot Nothing Then
-            Me.vHelpForm.Close()
-        End If
-    End Sub
-
 #End Region
 
 #Region "Events"

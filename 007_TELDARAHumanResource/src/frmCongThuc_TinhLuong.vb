@@ -43,7 +43,6 @@ Partial Public Class frmCongThuc_TinhLuong
     Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
     Private IDCNV As Integer
-    Private Load_data As Boolean = False
     ''' <summary>
     ''' Each form instance owns its own helper objects; FormClosed disposes them.
     ''' </summary>
@@ -88,12 +87,13 @@ Partial Public Class frmCongThuc_TinhLuong
 #Region " Frm Events "
 
 
-    ''' <summary>
-    ''' FormClosing fires before FormClosed, so Load_data is already True by the time the helper
-    ''' objects below are disposed.
-    ''' </summary>
     Private Sub frmCongThuc_TinhLuong_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Load_data = True
+        If _trangthai = ButtonStatus.Insert Or _trangthai = ButtonStatus.Update Then
+            ' Answering No keeps the form open and the unsaved entry intact.
+            If ShowMessage(_msgConfirmClose, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
+                e.Cancel = True
+            End If
+        End If
     End Sub
 
 
@@ -103,6 +103,9 @@ Partial Public Class frmCongThuc_TinhLuong
     ''' used after the form closes.
     ''' </summary>
     Private Sub frmCongThuc_TinhLuong_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If Me.vHelpForm IsNot Nothing Then
+            Me.vHelpForm.Close()
+        End If
         clsCongThuc.Dispose()
         clsCongThuc_Sub.Dispose()
         bit_CongThuc.Dispose()

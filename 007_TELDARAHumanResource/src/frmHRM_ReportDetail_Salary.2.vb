@@ -5,15 +5,6 @@ Imports TELDARA.Report
 Partial Public Class frmHRM_ReportDetail_Salary
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txtReportDescription As System.Windows.Forms.TextBox
-    Friend WithEvents C1Rep As C1.C1Report.C1Report
-    Friend WithEvents DOpenFile As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
-    Friend WithEvents trvChi_Tiet As TELDARA.Controls.TreeViewControl
-    Friend WithEvents imgTree As System.Windows.Forms.ImageList
 
 #Region "Khai bao bien"
 
