@@ -96,7 +96,7 @@ Partial Public Class DanhSachNghiHuuForm
     ''' Null columns become "", DateTime.MinValue or 0. WorkStatus and PersonnelCode have no null
     ''' check, and CInt throws on DBNull.
     ''' </summary>
-    Private Sub RetireData(ByVal obj As TELDARA.Dictionary.HumanResource.bit2NhanSuNghiHuu, ByVal rowView As DataRowView)
+    Private Sub RetireData(ByVal obj As bit2NhanSuNghiHuu, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         With obj
             .Status = CInt(rowView.Item("WorkStatus"))
@@ -129,7 +129,7 @@ Partial Public Class DanhSachNghiHuuForm
         End With
     End Sub
 
-    Private Sub UpdateData(ByVal obj As TELDARA.Dictionary.HumanResource.bit2NhanSuHoSo, ByVal rowView As DataRowView)
+    Private Sub UpdateData(ByVal obj As bit2NhanSuHoSo, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         obj.Status = CInt(rowView.Item("WorkStatus"))
         obj.PersonnelCode = CInt(rowView.Item("PersonnelCode"))

@@ -17,7 +17,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 #Region "declare"
     Private m_ThongTinNhanSu As New ThongTinNhanSuClass
     Public HRM_QTrTTSK As New bit2QtrKhamSucKhoe
-    Public bit2QTrHDLD As New BO.bit2QTrHDLD
+    Public bit2QTrHDLD As New bit2QTrHDLD
     Public m_ID_DV As Integer = 0
     Public m_ID_BP As Integer = 0
     Public m_ID_DT As Integer = 0

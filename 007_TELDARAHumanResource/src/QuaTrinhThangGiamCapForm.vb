@@ -12,7 +12,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
 
     Private m_ThongTinNhanSu As New ThongTinNhanSuClass
-    Public HRM_QTrThangCap As New bit2QTrThangChuc
+    Public HRM_QTrThangCap As New bit2QTrTangGiamLuong
     Public bit2QTrHDLD As New bit2QTrHDLD
     ''' <summary>
     ''' These initializers run for every instance before the constructor body, so the

@@ -36,7 +36,7 @@ Partial Public Class frmTuyChonIn
     Private m_tblTarget_DiaDiem As DataTable
 
     Private mENM_CUR_Option As TUY_CHON
-    Private mReportOption As REPORT_OPTION
+    Private mReportOption As frmReport_Options.Options_Print
 
     Private m_ChonDonVi As DonViClass
     Private m_ChonBoPhan As BoPhanClass
