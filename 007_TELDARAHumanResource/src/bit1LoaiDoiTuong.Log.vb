@@ -1,0 +1,11 @@
+''' <summary>
+''' The kinds of change bit1LoaiDoiTuong writes to the system log: the log's codes 21 (add), 31 (edit) and
+''' 40 (delete), as the other classes pass them to LogHelper.SaveToDB.
+''' </summary>
+Partial Public Class bit1LoaiDoiTuong
+    Private Enum TELDARALogEvents
+        Insert = 21
+        Update = 31
+        Delete = 40
+    End Enum
+End Class
