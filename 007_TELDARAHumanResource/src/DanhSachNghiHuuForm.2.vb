@@ -96,7 +96,7 @@ Partial Public Class DanhSachNghiHuuForm
     ''' Null columns become "", DateTime.MinValue or 0. WorkStatus and PersonnelCode have no null
     ''' check, and CInt throws on DBNull.
     ''' </summary>
-    Private Sub RetireData(ByVal obj As TELDARA.Dictionary.HumanResource.bit2NhanSuNghiHuu, ByVal rowView As DataRowView)
+    Private Sub RetireData(ByVal obj As bit2NhanSuNghiHuu, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         With obj
             .Status = CInt(rowView.Item("WorkStatus"))
@@ -129,7 +129,7 @@ Partial Public Class DanhSachNghiHuuForm
         End With
     End Sub
 
-    Private Sub UpdateData(ByVal obj As TELDARA.Dictionary.HumanResource.bit2NhanSuHoSo, ByVal rowView As DataRowView)
+    Private Sub UpdateData(ByVal obj As bit2NhanSuHoSo, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         obj.Status = CInt(rowView.Item("WorkStatus"))
         obj.PersonnelCode = CInt(rowView.Item("PersonnelCode"))
@@ -186,17 +186,6 @@ Partial Public Class DanhSachNghiHuuForm
             SetState(CurrentState)
         Catch ex As Exception
             ShowNotify("Save failed: " & GetError(ex), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-            My.Application.Log.WriteException(ex)
-        End Try
-    End Sub
-
-    Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Try
-            ' F8 and Delete work only while the delete button is enabled.
-            If btnXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                btnXoa_Click(sender, e)
-            End If
-        Catch ex As Exception
             My.Application.Log.WriteException(ex)
         End Try
     End Sub
