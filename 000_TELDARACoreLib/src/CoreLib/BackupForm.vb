@@ -44,7 +44,7 @@ Namespace CoreLib
                 Fx.Alert("Đã sao lưu dữ liệu vào " & txtFile.Text.Trim(), 5, MessageBoxIcon.Information)
                 DialogResult = DialogResult.OK
             Catch ex As Exception
-                LogManager.LogService.Error("BackupForm", ex)
+                TELDARA.LogManager.LogService.Error("BackupForm", ex)
                 Fx.ThongBao(App.Message_Error & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 Cursor = Cursors.Default

@@ -258,6 +258,48 @@ Namespace CoreLib
         End Function
 #End Region
 
+#Region "Other names"
+        Public Shared Function ExecuteNonQuery(ByVal sql As String, Optional ByVal parameters As Object = Nothing, Optional ByVal showError As Boolean = False) As Integer
+            Return NonQuery(sql, parameters, False, showError)
+        End Function
+
+        Public Shared Function GetDataTable(ByVal sql As String, Optional ByVal showError As Boolean = False) As DataTable
+            Return Fill(sql, Nothing, False, showError)
+        End Function
+
+        ''' <summary>Every result set of the command, as the tables of a DataSet.</summary>
+        Public Shared Function LoadDataSet(ByVal sql As String, Optional ByVal showError As Boolean = False) As DataSet
+            Try
+                Using cmd As SqlCommand = CreateCommand(sql, Nothing, False)
+                    Dim ds As New DataSet()
+                    Using da As New SqlDataAdapter(cmd)
+                        da.Fill(ds)
+                    End Using
+                    Return ds
+                End Using
+            Catch ex As Exception
+                Fail(ex, showError)
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>The RETURN value of the procedure called with the parameters.</summary>
+        Public Shared Function Return_Value(ByVal procName As String, Optional ByVal parameters As Object = Nothing) As Object
+            Using cmd As SqlCommand = CreateCommand(procName, parameters, True)
+                Dim r As SqlParameter = cmd.Parameters.Add("@RETURN_VALUE", SqlDbType.Int)
+                r.Direction = ParameterDirection.ReturnValue
+                cmd.ExecuteNonQuery()
+                NoteWrite(procName, True)
+                Return r.Value
+            End Using
+        End Function
+
+        ''' <summary>The value, or defaultValue when it is Nothing or DBNull.</summary>
+        Public Shared Function Safe(ByVal value As Object, ByVal defaultValue As Object) As Object
+            Return If(value Is Nothing OrElse IsDBNull(value), defaultValue, value)
+        End Function
+#End Region
+
 #Region "Settings"
         ''' <summary>
         ''' The value of a setting (sysSetting) for the session's unit, else for all units (ID_DV 0).

@@ -292,6 +292,15 @@ Namespace CoreLib
             Return String.Join(separator.ToString(), parts)
         End Function
 
+        ''' <summary>The @names in a parameter list or SQL text, in order, each once ("@TU_NGAY,@DEN_NGAY").</summary>
+        Public Shared Function GetSqlParameters(ByVal text As String) As List(Of String)
+            Dim list As New List(Of String)
+            For Each m As Match In Regex.Matches(If(text, ""), "@[A-Za-z_][A-Za-z0-9_]*")
+                If Not list.Contains(m.Value) Then list.Add(m.Value)
+            Next
+            Return list
+        End Function
+
         ''' <summary>A key for a command and its parameter values (for caching its result).</summary>
         Public Shared Function GetCommandHash(ByVal sql As String, Optional ByVal parameters As Object = Nothing) As String
             Dim sb As New StringBuilder(If(sql, ""))

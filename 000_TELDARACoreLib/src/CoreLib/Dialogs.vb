@@ -45,6 +45,32 @@ Namespace CoreLib
             Fx.ThongBao(message, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, caption)
         End Sub
 
+        ''' <summary>Asks for a line of text (masked when isPassword); the typed text, or "" when cancelled.</summary>
+        Public Shared Function ThongBaoNhap(ByVal prompt As String, Optional ByVal value As String = "", Optional ByVal isPassword As Boolean = False,
+                                            Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Question) As String
+            Return If(InputForm.Ask(prompt, value, isPassword), "")
+        End Function
+
+        ''' <summary>
+        ''' Opens a new instance of the form registered for a function code (bit9FunctionMain.FxClass of
+        ''' that FxCode), giving it the ids saved by SessionHelper.SetSavedId as Parameters.
+        ''' </summary>
+        Public Shared Function ShowNewForm(ByVal fxCode As String, Optional ByVal owner As Object = Nothing) As Form
+            Dim className As String = Db.GetValue(Db.ExecuteScalar("SELECT FxClass FROM bit9FunctionMain WHERE FxCode = @FxCode", New DbParameter("@FxCode", fxCode)), "")
+            Dim t As Type = If(className = "", Nothing, Fx.FindType(className))
+            If t Is Nothing Then Throw New TypeLoadException("Không tìm thấy giao diện của chức năng " & fxCode)
+            Dim f As Form = DirectCast(Activator.CreateInstance(t), Form)
+            Dim fb As FormBase = TryCast(f, FormBase)
+            If fb IsNot Nothing Then
+                For Each kv As KeyValuePair(Of String, Object) In SessionHelper.SavedIds
+                    fb.Parameters(kv.Key) = kv.Value
+                Next
+            End If
+            Dim o As Form = TryCast(owner, Form)
+            If o IsNot Nothing Then f.Show(o) Else f.Show()
+            Return f
+        End Function
+
     End Class
 
 End Namespace

@@ -32,6 +32,7 @@ Namespace CoreLib
     ''' <summary>Which accounts a chart-of-accounts list shows.</summary>
     Public Enum eTKA As Integer
         All = 0
+        [Default] = 0
         DetailOnly = 1
     End Enum
 

@@ -15,6 +15,21 @@ Namespace CoreLib
     Public Class FormBase
         Inherits Form
 
+        ''' <summary>Form states: view, add (21), edit (31).</summary>
+        Public Enum enmFormState As Integer
+            fsView = 0
+            fsAdd = 21
+            fsEdit = 31
+        End Enum
+
+        ''' <summary>Shows an error: the message, and detail after it when given as text.</summary>
+        Public Sub ShowError(ByVal message As String, Optional ByVal detail As Object = Nothing,
+                             Optional ByVal icon As Object = MessageBoxIcon.Error, Optional ByVal alignment As Object = ContentAlignment.MiddleLeft)
+            Dim d As String = TryCast(detail, String)
+            Fx.ThongBao(message & If(String.IsNullOrEmpty(d), "", " " & d), MessageBoxButtons.OK,
+                        If(TypeOf icon Is MessageBoxIcon, DirectCast(icon, MessageBoxIcon), MessageBoxIcon.Error))
+        End Sub
+
         ''' <summary>ActionState codes under the names the detail forms use.</summary>
         Public Enum enmActionState As Integer
             View = 0
@@ -161,6 +176,162 @@ Namespace CoreLib
             If s Is Nothing OrElse Not s.StartsWith(PermissionTagPrefix, StringComparison.Ordinal) Then Return
             If Not SessionHelper.HasRight(s.Substring(PermissionTagPrefix.Length)) Then SetEnabled(item, False)
         End Sub
+
+        ''' <summary>Shows or hides and enables or disables a control or tool/menu item.</summary>
+        Public Sub SetControlPermission(ByVal item As Object, ByVal visible As Boolean, ByVal enabled As Boolean)
+            If TypeOf item Is Control Then
+                DirectCast(item, Control).Visible = visible
+                DirectCast(item, Control).Enabled = enabled
+            ElseIf TypeOf item Is ToolStripItem Then
+                DirectCast(item, ToolStripItem).Visible = visible
+                DirectCast(item, ToolStripItem).Enabled = enabled
+            End If
+        End Sub
+
+#Region "Template: the steps a form goes through, overridden by the forms"
+        ''' <summary>The name of the form's setting file and saved values (its full class name unless set).</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property SettingName As String
+            Get
+                Return If(String.IsNullOrEmpty(m_SettingName), Me.GetType().FullName, m_SettingName)
+            End Get
+            Set(ByVal value As String)
+                m_SettingName = value
+            End Set
+        End Property
+        Private m_SettingName As String
+
+        ''' <summary>Free text the opener hands over (a table name, a code …).</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property ParameterString As String = ""
+
+        ''' <summary>Whether the form offers copying the current record.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property CanCopy As Boolean
+
+        ''' <summary>The value the user last saved for a field of this form (SetDefaultValue), or defaultValue.</summary>
+        Public Function GetDefaultValue(ByVal fieldName As String, Optional ByVal defaultValue As Object = Nothing) As Object
+            Return App.Settings.GetValue(Of Object)(SettingName & "." & fieldName, defaultValue)
+        End Function
+
+        Public Sub SetDefaultValue(ByVal fieldName As String, ByVal value As Object)
+            App.Settings.SetValue(SettingName & "." & fieldName, value)
+        End Sub
+
+        ''' <summary>A section of the form's setting file (Settings\&lt;SettingName&gt;.json); Nothing when missing.</summary>
+        Public Function GetLocalizedToken(ByVal section As String) As Newtonsoft.Json.Linq.JToken
+            Return LocaleHelper.CurrentLocale.GetToken(LocaleHelper.CurrentLocale.Load(Me.GetType().Assembly, SettingName, False), section)
+        End Function
+
+        ' Run in this order when the form loads; ActionSaveSettings when it closes. Each returns
+        ' True to go on; the base versions do nothing.
+        Public Overridable Function ActionSetupEditors() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionLoadSettings() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionLoadData() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionSaveSettings() As Boolean
+            Return True
+        End Function
+
+        ' Commands of the forms' buttons and keys; the base versions do nothing and return True.
+        Public Overridable Function ActionAccept() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionCheckValid() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionValidateBeforeClose() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionPrint() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionExport() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionOption() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionStopProcess() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionAdd() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionCopy() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionSave() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionDelete() As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionApprove() As Boolean
+            Return True
+        End Function
+        ''' <summary>Puts the form in a state (ActionState code); the base records it.</summary>
+        Public Overridable Function ActionSetFormState(ByVal state As Integer) As Boolean
+            ActionState = state
+            Return True
+        End Function
+        ''' <summary>Opens the record's detail form for an action (21 add, 31 edit …).</summary>
+        Public Overridable Function ActionShowDetail(ByVal action As Integer) As Boolean
+            Return True
+        End Function
+        Public Overridable Function ActionShowDetail() As Boolean
+            Return ActionShowDetail(ActionState)
+        End Function
+
+        ' Keys the form reacts to when its own KeyDown handlers left them unhandled.
+        Public Overridable Sub ActionKey_ESC()
+        End Sub
+        Public Overridable Sub ActionKey_F2()
+        End Sub
+        Public Overridable Sub ActionKey_F6()
+        End Sub
+        Public Overridable Sub ActionKey_F10()
+        End Sub
+        Public Overridable Sub ActionKey_F12()
+        End Sub
+
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MyBase.OnLoad(e)
+            If DesignMode Then Return
+            If ActionSetupEditors() AndAlso ActionLoadSettings() Then ActionLoadData()
+        End Sub
+
+        ''' <summary>A form that another form told to reload (ReLoad) reads its data again when it is activated.</summary>
+        Protected Overrides Sub OnActivated(ByVal e As EventArgs)
+            MyBase.OnActivated(e)
+            If ReLoad AndAlso Not DesignMode Then
+                ReLoad = False
+                ActionLoadData()
+            End If
+        End Sub
+
+        Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+            MyBase.OnFormClosing(e)
+            If Not e.Cancel AndAlso Not DesignMode Then ActionSaveSettings()
+        End Sub
+
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            If e.Handled OrElse e.Modifiers <> Keys.None Then Return
+            Select Case e.KeyCode
+                Case Keys.Escape : ActionKey_ESC()
+                Case Keys.F2 : ActionKey_F2()
+                Case Keys.F6 : ActionKey_F6()
+                Case Keys.F10 : ActionKey_F10()
+                Case Keys.F12 : ActionKey_F12()
+            End Select
+        End Sub
+#End Region
 
         ''' <summary>Permission tags are checked once the form and its subclass have set them up.</summary>
         Protected Overrides Sub OnShown(ByVal e As EventArgs)

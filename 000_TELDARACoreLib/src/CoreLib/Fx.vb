@@ -8,6 +8,7 @@ Namespace CoreLib
         Button2 = 1
         Button3 = 2
         DefaultButton1 = 0
+        _1 = 0
         First = 0
         Second = 1
         Two = 1
@@ -20,6 +21,9 @@ Namespace CoreLib
     Public Module Fx
 
         ''' <summary>Alert kinds that callers pass where a duration is expected: each is that many seconds.</summary>
+        ''' <summary>App.Message_Error, also read unqualified.</summary>
+        Public Const Message_Error As String = App.Message_Error
+
         Public Enum MessageType As Integer
             Information = 5
             Warning = 7
@@ -175,6 +179,93 @@ Namespace CoreLib
                 DirectCast(control, Control).Text = If(value Is Nothing OrElse IsDBNull(value), "", value.ToString())
             End If
         End Sub
+
+        ''' <summary>Puts the report period in use (KyBaoCao) into two date editors (their Value).</summary>
+        Public Sub SetDateDefault(ByVal fromEditor As Object, ByVal toEditor As Object)
+            CoreSystem.KyBaoCao.ShowDate(fromEditor, toEditor)
+        End Sub
+
+        Private Function AsDate(ByVal value As Object) As Date
+            If TypeOf value Is Date Then Return DirectCast(value, Date)
+            Return Extensions.DataHelper.GetValue(value, Date.Today)
+        End Function
+
+        ''' <summary>The date as SQL text, yyyy-MM-dd (with the time, yyyy-MM-dd HH:mm:ss, when withTime).</summary>
+        Public Function ToSqlDate(ByVal value As Object, Optional ByVal withTime As Boolean = False) As String
+            Return AsDate(value).ToString(If(withTime, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd"), Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        Public Function ConvertStringToDate(ByVal value As Object) As String
+            Return ToSqlDate(value)
+        End Function
+
+        Public Function DateToSQL(ByVal value As Object) As String
+            Return ToSqlDate(value)
+        End Function
+
+        Public Function FormatDateSQL(ByVal value As Object) As String
+            Return ToSqlDate(value)
+        End Function
+
+        ''' <summary>The date as a report-formula literal: Date(yyyy,MM,dd).</summary>
+        Public Function CrystalDate(ByVal value As Object) As String
+            Dim d As Date = AsDate(value)
+            Return String.Format("Date({0},{1},{2})", d.Year, d.Month, d.Day)
+        End Function
+
+        ''' <summary>Shows (or, with an empty message, clears) the error mark of a control.</summary>
+        Public Sub SetErrPro(ByVal control As Control, ByVal provider As ErrorProvider, ByVal message As String,
+                             Optional ByVal alignment As ErrorIconAlignment = ErrorIconAlignment.MiddleRight)
+            If control Is Nothing OrElse provider Is Nothing Then Return
+            provider.SetIconAlignment(control, alignment)
+            provider.SetError(control, If(message, ""))
+        End Sub
+
+        Public Function ShowMessage(ByVal message As String,
+                                    Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK,
+                                    Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                    Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft,
+                                    Optional ByVal caption As String = "",
+                                    Optional ByVal defaultButton As eDefaultButton = eDefaultButton.Button1) As DialogResult
+            Return ThongBao(message, buttons, icon, alignment, caption, defaultButton)
+        End Function
+
+        ''' <summary>Moves the grid's cursor to the cell when isSelect (and the row is a data row); repaints it when refresh.</summary>
+        Public Sub C1Grid_OnSelect(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal isSelect As Boolean, ByVal row As Integer, ByVal col As Integer, Optional ByVal refresh As Boolean = True)
+            If grid Is Nothing Then Return
+            If isSelect AndAlso row >= grid.Rows.Fixed AndAlso row < grid.Rows.Count Then
+                grid.Select(row, Math.Max(col, grid.Cols.Fixed))
+            End If
+            If refresh Then grid.Invalidate()
+        End Sub
+
+        ''' <summary>The text between the first startTag and the following endTag (the whole text when the tags are empty or absent).</summary>
+        Public Function XmlTELDARA_GetQuoteContent(ByVal text As String, ByVal startTag As String, ByVal endTag As String) As String
+            If String.IsNullOrEmpty(text) Then Return ""
+            Dim a As Integer = If(String.IsNullOrEmpty(startTag), -1, text.IndexOf(startTag, StringComparison.Ordinal))
+            If a < 0 Then Return text
+            a += startTag.Length
+            Dim b As Integer = If(String.IsNullOrEmpty(endTag), -1, text.IndexOf(endTag, a, StringComparison.Ordinal))
+            Return If(b < 0, text.Substring(a), text.Substring(a, b - a))
+        End Function
+
+        ''' <summary>
+        ''' "key=value" entries (separated by entrySeparator, or by line breaks and ';' when it is
+        ''' empty) as a Hashtable; trimChars are trimmed from keys and values.
+        ''' </summary>
+        Public Function XmlTELDARA_ToHashTable(ByVal text As String, ByVal entrySeparator As String, ByVal keyValueSeparator As Char, Optional ByVal trimChars As String = "") As Hashtable
+            Dim ht As New Hashtable(StringComparer.OrdinalIgnoreCase)
+            If String.IsNullOrEmpty(text) Then Return ht
+            Dim entries As String() = If(String.IsNullOrEmpty(entrySeparator), text.Split(New String() {vbCrLf, vbLf, ";"}, StringSplitOptions.RemoveEmptyEntries),
+                                         text.Split(New String() {entrySeparator}, StringSplitOptions.RemoveEmptyEntries))
+            Dim trim As Char() = (If(trimChars, "") & " " & vbTab).ToCharArray()
+            For Each entry As String In entries
+                Dim i As Integer = entry.IndexOf(keyValueSeparator)
+                If i <= 0 Then Continue For
+                ht(entry.Substring(0, i).Trim(trim)) = entry.Substring(i + 1).Trim(trim)
+            Next
+            Return ht
+        End Function
 
         Friend Function FindType(ByVal fullName As String) As Type
             For Each a As Reflection.Assembly In AppDomain.CurrentDomain.GetAssemblies()

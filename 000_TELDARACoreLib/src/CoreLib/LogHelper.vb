@@ -22,6 +22,48 @@ Namespace CoreLib
             Delete = 40
         End Enum
 
+        ''' <summary>The same codes under the names ActionID, LogType.</summary>
+        Public Enum ActionID As Integer
+            Insert = 21
+            Edit = 31
+            Delete = 40
+        End Enum
+
+        Public Enum LogType As Integer
+            Add = 21
+            Edit = 31
+            Remove = 40
+        End Enum
+
+        ''' <summary>Kinds of file log entries (written as their names).</summary>
+        Public Enum Types As Integer
+            LOAD = 1
+            SAVE = 2
+            DELETE = 3
+        End Enum
+
+        ''' <summary>The shared log object: Instance.Logger writes errors to the log file.</summary>
+        Public Shared ReadOnly Property Instance As New LogHelper()
+
+        Public ReadOnly Property Logger As New LogWriter()
+
+        ''' <summary>
+        ''' Shows the system log entries of a record: the rows of sysLog whose key is the record's
+        ''' id or whose text names it ("=id" / ": id"), newest first.
+        ''' </summary>
+        Public Shared Sub Show_Log_Update(ByVal formName As String, ByVal id As Object, Optional ByVal idSub1 As Object = Nothing, Optional ByVal idSub2 As Object = Nothing)
+            Dim key As String = Convert.ToString(id)
+            Dim t As DataTable = Db.LoadTable("SELECT NGAY, USER_NAME, ACTION_ID, NOI_DUNG, TABLE_NAME, RECORD_KEY FROM sysLog " &
+                                              "WHERE RECORD_KEY = @KEY OR NOI_DUNG LIKE @P1 OR NOI_DUNG LIKE @P2 ORDER BY NGAY DESC",
+                                              New DbParameter() {New DbParameter("@KEY", key), New DbParameter("@P1", "%=" & key),
+                                                                 New DbParameter("@P2", "%: " & key)})
+            Using f As New Form With {.Text = "Lịch sử cập nhật", .StartPosition = FormStartPosition.CenterParent, .Size = New Size(760, 420)}
+                f.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = t, .ReadOnly = True, .AllowUserToAddRows = False,
+                                                      .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells})
+                f.ShowDialog(Form.ActiveForm)
+            End Using
+        End Sub
+
         Private Shared ReadOnly FileLock As New Object
 
         Public Shared Property LogFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs")

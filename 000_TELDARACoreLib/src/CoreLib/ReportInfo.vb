@@ -110,16 +110,43 @@ Namespace CoreLib
         Public Property Value0Description As String = ""
         Public Property Value2Description As String = ""
 
+        ' The program's fonts and formats, read unqualified by the report classes.
+        Protected Shared ReadOnly Property FontNormal As Font
+            Get
+                Return App.FontNormal
+            End Get
+        End Property
+        Protected Shared ReadOnly Property FontHeading1 As Font
+            Get
+                Return App.FontHeading1
+            End Get
+        End Property
+        Protected Shared ReadOnly Property FontHeading4 As Font
+            Get
+                Return App.FontHeading4
+            End Get
+        End Property
+        Protected Shared ReadOnly Property NumericFormat As String
+            Get
+                Return App.NumericFormat
+            End Get
+        End Property
+        Protected Shared ReadOnly Property CultureInfo As Globalization.CultureInfo
+            Get
+                Return App.CultureInfo
+            End Get
+        End Property
+
         ''' <summary>
         ''' Copies into this report the readable properties of source that TBase declares (and
         ''' this object can write); with skipEmpty, empty source values leave this object's values.
         ''' </summary>
         Public Sub CopyInfo(Of T As ReportInfo, TBase)(ByVal source As TBase, Optional ByVal skipEmpty As Boolean = False)
-            Extensions.Extensions.CopyInfo(Me, source, skipEmpty, GetType(TBase))
+            TELDARA.Extensions.Extensions.CopyInfo(Me, source, skipEmpty, GetType(TBase))
         End Sub
 
         Public Sub CopyInfo(ByVal source As ReportInfo, Optional ByVal skipEmpty As Boolean = False)
-            Extensions.Extensions.CopyInfo(Me, source, skipEmpty, GetType(ReportInfo))
+            TELDARA.Extensions.Extensions.CopyInfo(Me, source, skipEmpty, GetType(ReportInfo))
         End Sub
 
     End Class

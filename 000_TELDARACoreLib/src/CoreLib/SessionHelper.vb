@@ -111,6 +111,14 @@ Namespace CoreLib
             CurrencyID = Db.GetValue(Db.GetSysSetting("SYSTEM", "CurrencyID", "Value", 0, "Đồng tiền hạch toán (bit1TienTe.ID_TT)"), 0)
         End Sub
 
+        ''' <summary>The voucher kind and voucher last chosen for opening (read by Dialogs.ShowNewForm).</summary>
+        Public Shared ReadOnly Property SavedIds As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+
+        Public Shared Sub SetSavedId(ByVal idLoaiCt As Integer, ByVal idPs As Integer)
+            SavedIds("ID_LOAI_CT") = idLoaiCt
+            SavedIds("ID_PS") = idPs
+        End Sub
+
         ''' <summary>Whether the user holds the right of that code (an administrator holds every right).</summary>
         Public Shared Function HasRight(ByVal rightCode As String) As Boolean
             If IsAdmin Then Return True

@@ -124,6 +124,37 @@ Namespace Extensions
             Return GetValue(Of Integer)(value, defaultValue)
         End Function
 
+        ''' <summary>True for Nothing and DBNull.</summary>
+        Public Function IsNULL(ByVal value As Object) As Boolean
+            Return value Is Nothing OrElse IsDBNull(value)
+        End Function
+
+        ''' <summary>The parts of the text between separators, trimmed, without empty ones.</summary>
+        Public Function Split(ByVal value As String, ByVal separator As Char) As String()
+            If String.IsNullOrEmpty(value) Then Return New String() {}
+            Return value.Split(separator).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToArray()
+        End Function
+
+        Public Enum PascalCasingStyle As Integer
+            KeepAccents = 0
+            RemoveAccents = 1
+        End Enum
+
+        ''' <summary>
+        ''' The words of the text joined with capital initials, without spaces or signs (for file
+        ''' names): "Sổ chi tiết tài khoản" gives "SoChiTietTaiKhoan" with RemoveAccents.
+        ''' </summary>
+        <Extension()>
+        Public Function GetPascalCaseName(ByVal value As String, Optional ByVal style As PascalCasingStyle = PascalCasingStyle.RemoveAccents) As String
+            Dim text As String = If(style = PascalCasingStyle.RemoveAccents, TELDARA.StringExtensions.ToUnSignString(value), If(value, ""))
+            Dim sb As New System.Text.StringBuilder()
+            For Each word As String In System.Text.RegularExpressions.Regex.Split(text, "[^\p{L}\p{Nd}]+")
+                If word = "" Then Continue For
+                sb.Append(Char.ToUpper(word(0))).Append(word.Substring(1))
+            Next
+            Return sb.ToString()
+        End Function
+
         ''' <summary>Width and height of the text in the program's font, wrapped at maxWidth when it is above 0.</summary>
         Public Function CalculateTextSize(ByVal text As String, ByVal maxWidth As Integer) As Size
             Dim proposed As New Size(If(maxWidth > 0, maxWidth, Integer.MaxValue), Integer.MaxValue)

@@ -136,6 +136,14 @@ Namespace C1.Win.C1FlexGrid
             If _updateCount = 0 Then LayoutChanged()
         End Sub
 
+        ''' <summary>Keeps the cursor and selection inside the rows and columns that are left.</summary>
+        Friend Sub ClampCursor()
+            If _rows Is Nothing OrElse _cols Is Nothing Then Return
+            If _row >= _rows.Count Then _row = If(_rows.Count > _rows.Fixed, _rows.Count - 1, -1)
+            If _rowSel >= _rows.Count Then _rowSel = _row
+            If _col >= _cols.Count Then _col = If(_cols.Count > _cols.Fixed, _cols.Count - 1, -1)
+            If _colSel >= _cols.Count Then _colSel = _col
+        End Sub
         Friend Sub LayoutChanged()
             _layoutDirty = True
             Invalidate()

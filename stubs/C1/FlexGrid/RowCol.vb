@@ -244,6 +244,7 @@ Namespace C1.Win.C1FlexGrid
             For i As Integer = 0 To List.Count - 1
                 List(i)._index = i
             Next
+            Grid.ClampCursor()
             Grid.LayoutChanged()
         End Sub
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator

@@ -9,8 +9,8 @@ Namespace C1.Win.C1Input
     <Flags>
     Public Enum DropDownControlButtonFlags
         None = 0
-        UpDown = 1
-        DropDown = 2
+        DropDown = 1
+        UpDown = 2
         Modal = 4
     End Enum
 

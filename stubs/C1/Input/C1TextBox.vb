@@ -5,15 +5,16 @@ Imports System.Globalization
 
 Namespace C1.Win.C1Input
 
+    ''' <summary>Formats; the numbers are the ones the forms' designers saved (6 on numbers, 18 on dates).</summary>
     Public Enum FormatTypeEnum
         DefaultFormat = 0
-        CustomFormat = 1
-        GeneralNumber = 2
-        StandardNumber = 3
-        Percent = 4
-        ShortDate = 5
-        LongDate = 6
-        GeneralDate = 7
+        CustomFormat = 2
+        GeneralNumber = 3
+        StandardNumber = 6
+        Percent = 7
+        LongDate = 16
+        ShortDate = 18
+        GeneralDate = 20
     End Enum
 
     Public Enum VisualStyle
