@@ -97,6 +97,22 @@ CREATE TABLE IF NOT EXISTS sysSetting (
   PRIMARY KEY (ID_DV, SECTION, NAME, FIELD)
 );
 
+-- ---------------------------------------------------------------- program functions
+-- The forms a function code opens (Dialogs.ShowNewForm reads FxClass, the form's full class name).
+CREATE TABLE IF NOT EXISTS bit9FunctionMain (
+  FxID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  FxCode VARCHAR(50) NOT NULL,
+  FxName VARCHAR(255) NULL,
+  FxClass VARCHAR(255) NULL,
+  UNIQUE KEY UX_bit9FunctionMain_Code (FxCode)
+);
+
+-- Last codes given out per variable (DefaultValue), for automatic numbering.
+CREATE TABLE IF NOT EXISTS bit9AutoCodes (
+  VarName VARCHAR(100) NOT NULL PRIMARY KEY,
+  DefaultValue VARCHAR(100) NULL
+);
+
 -- ---------------------------------------------------------------- table functions
 -- dbo.fnUserRightDonViFull(@UserID): the units the user may work in (all for an administrator).
 DROP PROCEDURE IF EXISTS fnUserRightDonViFull;
@@ -138,6 +154,13 @@ INSERT INTO sysUser (USER_NAME, FULL_NAME, PASSWORD, IS_ADMIN, CAN_SWITCH_DV, AC
 
 INSERT IGNORE INTO sysUserDonVi (USER_ID, ID_DV)
   SELECT u.USER_ID, d.ID_DV FROM sysUser u CROSS JOIN bit1DonVi d WHERE u.USER_NAME = 'admin';
+
+-- The mail account of EmailClass.Load(0): the mail server on this machine.
+INSERT IGNORE INTO sysSetting (ID_DV, SECTION, NAME, FIELD, VALUE, DESCRIPTION) VALUES
+  (0, 'EMAIL', 'Account0', 'Host', '127.0.0.1', 'Máy chủ gửi thư'),
+  (0, 'EMAIL', 'Account0', 'Port', '1025', 'Cổng máy chủ gửi thư'),
+  (0, 'EMAIL', 'Account0', 'EnableSsl', '0', 'Gửi thư qua SSL'),
+  (0, 'EMAIL', 'Account0', 'FromEmailAddress', 'teldara@localhost', 'Địa chỉ người gửi');
 
 -- The home currency (bit1TienTe.ID_TT 1, seeded by 002 as VND).
 INSERT IGNORE INTO sysSetting (ID_DV, SECTION, NAME, FIELD, VALUE, DESCRIPTION)

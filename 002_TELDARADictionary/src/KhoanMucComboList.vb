@@ -144,7 +144,7 @@ Public Class KhoanMucComboList
             ' keeps focus here.
             Dim resultRow = Model.SelectList(OwnerForm, Me, DataSource, String.Join(";", ValueMember, DisplayMember), DisplayMember, strMatext)
             'Gán lại cột hiển thị và format
-            FormatColumns(Me, DisplayFields)
+            ControlExtentions.FormatColumns(Me, DisplayFields)
             '1. Nếu ko tìm thấy giá trị nào cả -> Cancel = True
             If resultRow Is Nothing Then
                 e.Cancel = True
@@ -162,7 +162,7 @@ Public Class KhoanMucComboList
             IsBusy = True
             Cursor = Cursors.WaitCursor
             Dim dt As DataTable = m_clsKhoanMuc.LoadTable
-            DisplayFields = SetupDataSource(Me, dt, DisplayColumns, ValueMember)
+            DisplayFields = ControlExtentions.SetupDataSource(Me, dt, DisplayColumns, ValueMember)
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(ex.Message)

@@ -63,7 +63,7 @@ Public Class KyBaoCaoComboList
         Try
             IsBusy = True
             Me.Cursor = Cursors.WaitCursor
-            SetupDataSource(Me, KyBaoCao.DataSource, "TEN_KBC:Kỳ báo cáo;TU_NGAY: Từ ngày; DEN_NGAY: Đến ngày", "ID_KBC")
+            Global.TELDARA.Controls.ControlExtentions.SetupDataSource(Me, KyBaoCao.DataSource, "TEN_KBC:Kỳ báo cáo;TU_NGAY: Từ ngày; DEN_NGAY: Đến ngày", "ID_KBC")
             ' Needs the columns created by SetupDataSource; if they are missing, the error goes to
             ' the Catch block below.
             Me.Columns("TU_NGAY").NumberFormat = "d"

@@ -149,7 +149,7 @@ Public Class NghiepVuComboList
             Dim lbl = Me.Text
             Dim dr = Model.SelectList(OwnerForm, Me, Me.DataSource, _
                String.Join(";", {ValueMember, DisplayMember}), DisplayMember, lbl, mBIT_NVU, 0)
-            FormatColumns(Me, DisplayFields)
+            ControlExtentions.FormatColumns(Me, DisplayFields)
             If dr Is Nothing Then
                 ' Closing the search list with no row keeps focus in the control.
                 e.Cancel = True
@@ -176,7 +176,7 @@ Public Class NghiepVuComboList
             If String.IsNullOrEmpty(ValueMember) Then
                 ValueMember = "ID_NVU"
             End If
-            DisplayFields = SetupDataSource(Me, dtb, DisplayColumns, ValueMember)
+            DisplayFields = ControlExtentions.SetupDataSource(Me, dtb, DisplayColumns, ValueMember)
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -278,7 +278,7 @@ Partial Public Class NguonLucForm
         ' The tree is cleared before rebuilding so nodes are not added twice.
         trvList.Nodes.Clear()
 
-        trvList.AddTreeNode(m_dtNNL, "TEN_NHOM_NL", "ID_NHOM_NL", "ID_NHOM_ME", Nothing)
+        trvList.AddTreeNode(m_dtNNL, "TEN_NHOM_NL", "ID_NHOM_NL", "ID_NHOM_ME")
 
     End Sub
 

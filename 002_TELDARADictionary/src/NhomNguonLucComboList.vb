@@ -159,9 +159,9 @@ Public Class NhomNguonLucComboList
         Try
             Me.IsBusy = True
             Me.Cursor = Cursors.WaitCursor
-            ' Rows depend on Us.NamLamViec and DataSourceType. Changing DataSourceType after
+            ' Rows depend on DataSourceType. Changing DataSourceType after
             ' loading does not reload the list.
-            Dim dt = m_clsNhomNguonLuc.LoadTable(Us.NamLamViec, DataSourceType)
+            Dim dt = m_clsNhomNguonLuc.LoadTable(DataSourceType)
 
             If String.IsNullOrEmpty(DisplayMember) Then
                 DisplayMember = "MA_NHOM_NL"

@@ -148,7 +148,7 @@ Public Class VuViecComboList
             ' keeps focus in the control.
             Dim resultRow = Model.SelectList(OwnerForm, Me, DataSource, String.Join(";", ValueMember, DisplayMember), DisplayMember, strMatext)
             'Gán lại cột hiển thị và format
-            FormatColumns(Me, DisplayFields)
+            ControlExtentions.FormatColumns(Me, DisplayFields)
             '1. Nếu ko tìm thấy giá trị nào cả -> Cancel = True
             If resultRow Is Nothing Then
                 e.Cancel = True
@@ -173,7 +173,7 @@ Public Class VuViecComboList
             If String.IsNullOrEmpty(ValueMember) Then
                 ValueMember = "ID_VV"
             End If
-            DisplayFields = SetupDataSource(Me, dt, DisplayColumns, ValueMember)
+            DisplayFields = ControlExtentions.SetupDataSource(Me, dt, DisplayColumns, ValueMember)
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(ex.Message)
