@@ -11,7 +11,7 @@ Namespace CoreLib
         Public Shared Property ProductName As String = "TELDARA"
         ''' <summary>0 shows the Vietnamese texts; other values pick the localized names where a table has them.</summary>
         Public Shared Property LanguageMode As Integer = 0
-        Public Shared Property CultureInfo As CultureInfo = CultureInfo.CurrentCulture
+        Public Shared Property CultureInfo As CultureInfo = CType(CultureInfo.CurrentCulture.Clone(), CultureInfo)
 
         Public Shared Property NumericFormat As String = "#,##0.##"
         Public Shared Property NumericFormatAdvanced As String = "#,##0.####"

@@ -102,6 +102,13 @@ Namespace CoreLib
         FinanceYear = 100
     End Enum
 
+    ''' <summary>What a DataChanged event reports (the ActionState codes).</summary>
+    Public Enum DataActions As Integer
+        Insert = 21
+        Update = 31
+        Delete = 40
+    End Enum
+
     ''' <summary>A change a form made: the object changed and the action (ActionState code or eSeverDataAction).</summary>
     Public Class DataActionEventArgs
         Inherits EventArgs
@@ -113,6 +120,12 @@ Namespace CoreLib
 
         Public ReadOnly Property Data As Object
         Public ReadOnly Property Action As Integer
+
+        Public ReadOnly Property DataAction As DataActions
+            Get
+                Return CType(Action, DataActions)
+            End Get
+        End Property
     End Class
 
 End Namespace

@@ -66,6 +66,39 @@ Namespace CoreLib
         <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property ReLoad As Boolean
 
+        ''' <summary>The form's caption on a tab (its Text).</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property TabText As String
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        ''' <summary>True until the form has been shown once.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property IsFirstThissRun As Boolean = True
+
+        ''' <summary>The grid the form's commands act on.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property ActiveGrid As Control
+
+        ''' <summary>The user's saved values of this form (keys without the form's SettingName).</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property FormSettings As FormSettings
+            Get
+                If m_FormSettings Is Nothing Then m_FormSettings = New FormSettings(SettingName)
+                Return m_FormSettings
+            End Get
+        End Property
+        Private m_FormSettings As FormSettings
+
+        Public Sub SetFormActionState(ByVal state As Integer)
+            ActionSetFormState(state)
+        End Sub
+
         ''' <summary>Set by the opener: the form closes itself after a successful save.</summary>
         <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property CloseAfterSave As Boolean
@@ -336,6 +369,7 @@ Namespace CoreLib
         ''' <summary>Permission tags are checked once the form and its subclass have set them up.</summary>
         Protected Overrides Sub OnShown(ByVal e As EventArgs)
             MyBase.OnShown(e)
+            IsFirstThissRun = False
             If Not DesignMode Then ApplyPermissionTags(Me)
         End Sub
 

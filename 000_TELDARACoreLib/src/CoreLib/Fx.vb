@@ -267,6 +267,40 @@ Namespace CoreLib
             Return ht
         End Function
 
+        ''' <summary>The value, or defaultValue when it is Nothing or DBNull.</summary>
+        Public Function Nz(ByVal value As Object, Optional ByVal defaultValue As Object = Nothing) As Object
+            Return If(value Is Nothing OrElse IsDBNull(value), defaultValue, value)
+        End Function
+
+        ''' <summary>The next code after the last one (see Db.AutoCode).</summary>
+        Public Function GenerateAutoCode(ByVal lastCode As String, ByVal separator As Char, ByVal incPos As Integer) As String
+            Return Db.AutoCode(lastCode, separator, incPos)
+        End Function
+
+        Public Function ShowMessageBox(ByVal message As String, Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK,
+                                       Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                       Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft,
+                                       Optional ByVal caption As String = "",
+                                       Optional ByVal defaultButton As eDefaultButton = eDefaultButton.Button1) As DialogResult
+            Return ThongBao(message, buttons, icon, alignment, caption, defaultButton)
+        End Function
+
+        Public Function MsgBoxA(ByVal message As String, Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK,
+                                Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft,
+                                Optional ByVal caption As String = "",
+                                Optional ByVal defaultButton As eDefaultButton = eDefaultButton.Button1) As DialogResult
+            Return ThongBao(message, buttons, icon, alignment, caption, defaultButton)
+        End Function
+
+        Public Function MsgBoxWarning(ByVal message As String, Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK,
+                                      Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Warning,
+                                      Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft,
+                                      Optional ByVal caption As String = "",
+                                      Optional ByVal defaultButton As eDefaultButton = eDefaultButton.Button1) As DialogResult
+            Return ThongBao(message, buttons, icon, alignment, caption, defaultButton)
+        End Function
+
         Friend Function FindType(ByVal fullName As String) As Type
             For Each a As Reflection.Assembly In AppDomain.CurrentDomain.GetAssemblies()
                 Dim t As Type = a.GetType(fullName, False, True)

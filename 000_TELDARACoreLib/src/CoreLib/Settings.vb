@@ -132,3 +132,71 @@ Namespace CoreLib
     End Class
 
 End Namespace
+
+Namespace CoreLib
+
+    ''' <summary>A form's saved values (App.Settings entries "&lt;SettingName&gt;.&lt;key&gt;"); Save writes changed Values back.</summary>
+    Public Class FormSettings
+        Private ReadOnly m_Prefix As String
+
+        Public Sub New(ByVal settingName As String)
+            m_Prefix = settingName & "."
+            For Each kv As KeyValuePair(Of String, String) In App.Settings.SettingValues
+                If kv.Key.StartsWith(m_Prefix, StringComparison.OrdinalIgnoreCase) Then Values(kv.Key.Substring(m_Prefix.Length)) = kv.Value
+            Next
+        End Sub
+
+        Public ReadOnly Property Values As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+
+        Public Sub Save()
+            For Each kv As KeyValuePair(Of String, String) In Values
+                App.Settings.SettingValues(m_Prefix & kv.Key) = kv.Value
+            Next
+            App.Settings.Save()
+        End Sub
+    End Class
+
+    ''' <summary>Db under the names DbHelper uses.</summary>
+    Public NotInheritable Class DbHelper
+        Public Shared Function GetValue(Of T)(ByVal value As Object, Optional ByVal defaultValue As T = Nothing) As T
+            Return Db.GetValue(value, defaultValue)
+        End Function
+
+        Public Shared Function IsNull(ByVal value As Object, ByVal defaultValue As Object) As Object
+            Return Fx.Nz(value, defaultValue)
+        End Function
+
+        Public Shared Sub MappingDataTable(ByVal source As DataTable, ByVal mappings As IEnumerable(Of MappingInfo), ByVal languageMode As Integer, Optional ByVal showError As Boolean = False)
+            Db.MappingDataTable(source, mappings, languageMode, showError)
+        End Sub
+    End Class
+
+    ''' <summary>The settings table (Db.GetSysSetting) and the home currency.</summary>
+    Public NotInheritable Class SystemSetting
+        Public Shared Function GetValue(ByVal section As String, ByVal name As String, ByVal field As String, Optional ByVal defaultValue As String = "", Optional ByVal description As String = "") As String
+            Return Db.GetSysSetting(section, name, field, defaultValue, description)
+        End Function
+
+        Public Shared ReadOnly Property CurrencyID As Integer
+            Get
+                Return SessionHelper.CurrencyID
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Lists of a form's setting file (see LocaleFile): JsonSetting.GetList(Of DataField)(formName, section).</summary>
+    Public NotInheritable Class JsonSetting
+        Public Shared Function GetList(Of T)(ByVal name As String, ByVal section As String) As List(Of T)
+            Return LocaleHelper.CurrentLocale.GetList(Of T)(name, section)
+        End Function
+    End Class
+
+    ''' <summary>Notices by message key: the key's text in the current language (the key itself when it has none).</summary>
+    Public NotInheritable Class AppMsg
+        Public Shared Sub ShowMsg(ByVal key As String, Optional ByVal seconds As Integer = 5, Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                  Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft)
+            Fx.Alert(LocaleHelper.GetLocalized(key, key), seconds, icon, alignment)
+        End Sub
+    End Class
+
+End Namespace
