@@ -155,15 +155,15 @@ Namespace C1.Win.FlexReport
             Emit(m_Report.Sections.Header, FirstRow(), m_Rows)
             If Not m_Flat AndAlso m_PageNo = 1 Then Emit(m_Report.Sections.PageHeader, FirstRow(), m_Rows)
             Dim groups As List(Of Group) = m_Report.Groups.List
-            Dim keys(groups.Count - 1) As Object
+            Dim keys As List(Of Object()) = m_Rows.Select(Function(r) groups.Select(Function(g) GroupKey(g, r)).ToArray()).ToList()
             Dim starts(groups.Count - 1) As Integer
+            Dim ends(groups.Count - 1) As Integer
             For i As Integer = 0 To m_Rows.Count - 1
                 If m_Report.Cancel Then Exit For
                 Dim row As DataRowView = m_Rows(i)
-                Dim rowKeys As Object() = groups.Select(Function(g) GroupKey(g, row)).ToArray()
                 Dim level As Integer = groups.Count
                 For g As Integer = 0 To groups.Count - 1
-                    If i = 0 OrElse ReportExpression.CompareValues(rowKeys(g), keys(g)) <> 0 Then level = g : Exit For
+                    If i = 0 OrElse ReportExpression.CompareValues(keys(i)(g), keys(i - 1)(g)) <> 0 Then level = g : Exit For
                 Next
                 If i > 0 Then
                     For g As Integer = groups.Count - 1 To level Step -1
@@ -172,9 +172,9 @@ Namespace C1.Win.FlexReport
                 End If
                 For g As Integer = level To groups.Count - 1
                     starts(g) = i
-                    keys(g) = rowKeys(g)
                     Dim e As Integer = i + 1
-                    While e < m_Rows.Count AndAlso SameGroup(rowKeys, groups, g, m_Rows(e)) : e += 1 : End While
+                    While e < m_Rows.Count AndAlso SameGroup(keys(i), keys(e), g) : e += 1 : End While
+                    ends(g) = e
                     For Each f In m_Running.Keys.ToList()
                         If f.RunningSum = RunningSumEnum.Group Then m_Running.Remove(f)
                     Next
@@ -182,9 +182,8 @@ Namespace C1.Win.FlexReport
                 Next
                 Dim scope As IList(Of DataRowView) = m_Rows
                 If groups.Count > 0 Then
-                    Dim s As Integer = starts(groups.Count - 1), e As Integer = i + 1
-                    While e < m_Rows.Count AndAlso SameGroup(rowKeys, groups, groups.Count - 1, m_Rows(e)) : e += 1 : End While
-                    scope = m_Rows.GetRange(s, e - s)
+                    Dim last As Integer = groups.Count - 1
+                    scope = m_Rows.GetRange(starts(last), ends(last) - starts(last))
                 End If
                 Emit(m_Report.Sections.Detail, row, scope)
             Next
@@ -196,9 +195,9 @@ Namespace C1.Win.FlexReport
             Emit(m_Report.Sections.Footer, If(m_Rows.Count > 0, m_Rows(m_Rows.Count - 1), Nothing), m_Rows)
         End Sub
 
-        Private Function SameGroup(keys As Object(), groups As List(Of Group), level As Integer, r As DataRowView) As Boolean
+        Private Shared Function SameGroup(a As Object(), b As Object(), level As Integer) As Boolean
             For g As Integer = 0 To level
-                If ReportExpression.CompareValues(GroupKey(groups(g), r), keys(g)) <> 0 Then Return False
+                If ReportExpression.CompareValues(a(g), b(g)) <> 0 Then Return False
             Next
             Return True
         End Function
@@ -259,7 +258,7 @@ Namespace C1.Win.FlexReport
             Dim subItems As New List(Of PageItem)
             For Each f As Field In sec.Fields.List
                 If Not f.Visible OrElse f.Left < 0 OrElse f.Top < 0 Then Continue For
-                Dim it As New PageItem With {.Rect = New RectangleF(CSng(f.Left), CSng(f.Top), CSng(f.Width), CSng(f.Height)), .Font = f.Font, .Align = f.Align,
+                Dim it As New PageItem With {.Rect = New RectangleF(CSng(f.Left), CSng(f.Top), CSng(f.Width), CSng(f.Height)), .Font = f.Font.Clone(), .Align = f.Align,
                     .BorderLeft = f.Border.Left.Visible, .BorderTop = f.Border.Top.Visible, .BorderRight = f.Border.Right.Visible, .BorderBottom = f.Border.Bottom.Visible,
                     .Padding = New RectangleF(CSng(f.MarginLeft), CSng(f.MarginTop), CSng(f.MarginRight), CSng(f.MarginBottom))}
                 If TypeOf f.Picture Is Image Then it.Image = DirectCast(f.Picture, Image)
