@@ -1,5 +1,6 @@
 ' Part of the report engine stand-in (see FlexReport.vb): reads and writes report definitions.
-' The definition format is the plainest XML form (the program's Reports/*.xml files use it):
+' The definition format is the plainest XML form (the program's Reports/*.xml files use it; a file may
+' also hold a single <Report> as its root):
 '   <Reports><Report><Name/>
 '     <ReportInfo><Title/><Subject/><Author/><Creator/></ReportInfo>
 '     <Layout><Orientation>Portrait|Landscape</Orientation><PaperSize>A4|A3|..|Custom</PaperSize>
@@ -25,13 +26,11 @@ Namespace C1.Win.FlexReport
         Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
 
         Function ReportNames(doc As XmlDocument) As String()
-            Return doc.SelectNodes("//Report/Name").Cast(Of XmlNode)().
-                Where(Function(n) n.ParentNode.ParentNode IsNot Nothing AndAlso n.ParentNode.ParentNode.Name = "Reports").
-                Select(Function(n) n.InnerText.Trim()).ToArray()
+            Return doc.SelectNodes("/Reports/Report/Name | /Report/Name").Cast(Of XmlNode)().Select(Function(n) n.InnerText.Trim()).ToArray()
         End Function
 
         Private Function FindReport(doc As XmlDocument, name As String) As XmlNode
-            For Each n As XmlNode In doc.SelectNodes("/Reports/Report")
+            For Each n As XmlNode In doc.SelectNodes("/Reports/Report | /Report")
                 If String.Equals(Txt(n, "Name"), name, StringComparison.OrdinalIgnoreCase) Then Return n
             Next
             Return Nothing
