@@ -283,6 +283,20 @@ Namespace C1.Win.FlexViewer
             Return MyBase.ProcessCmdKey(msg, keyData)
         End Function
 
+        Private m_Form As Form
+
+        ''' <summary>The ribbon's shortcut keys work from anywhere on the form (forms with KeyPreview).</summary>
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If m_Form IsNot Nothing Then RemoveHandler m_Form.KeyDown, AddressOf FormKeyDown
+            m_Form = FindForm()
+            If m_Form IsNot Nothing Then AddHandler m_Form.KeyDown, AddressOf FormKeyDown
+        End Sub
+
+        Private Sub FormKeyDown(sender As Object, e As KeyEventArgs)
+            If Not e.Handled AndAlso Ribbon.RunShortcut(e.KeyData) Then e.Handled = True
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
