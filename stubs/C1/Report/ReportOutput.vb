@@ -2,9 +2,9 @@
 ' printer), prints, and writes the PDF and HTML exports.
 ' Printer stand-in: with no printer installed (or TELDARA_PRINT_DIR set) each page is saved as a PNG file
 ' in TELDARA_PRINT_DIR (default: <temp>/TELDARA-Print), named <report>_<time>_p<n>.png.
-' PDF: written here by hand (PDF 1.4, standard Helvetica fonts, WinAnsi text: letters outside that
-' code page are written without their accents, e.g. "Sổ" -> "So"); one text line per field line, with
-' the field borders as lines and section backgrounds as filled boxes.
+' PDF: written here by hand (PDF 1.4): each field's text as text lines in an embedded TrueType font
+' (PdfFont.vb; when no font file is found, standard Helvetica with WinAnsi text, where letters outside
+' that code page lose their accents), field borders as lines, section backgrounds as filled boxes.
 ' HTML: one table; each printed section is a row, each field a cell (page headers/footers once).
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
@@ -141,27 +141,77 @@ Namespace C1.Win.FlexReport
 
     Friend Module PdfWriter
 
+        ''' <summary>One font of the document: an embedded TrueType font, or (none found) a standard one.</summary>
+        Private Class FontRes
+            Public Id As Integer
+            Public Ref As String
+            Public Ttf As PdfFont
+            Public Standard As String
+            Public ReadOnly Used As New SortedDictionary(Of Integer, Char)
+        End Class
+
+        Private Class Doc
+            Public ReadOnly Objects As New List(Of Byte())
+            Public ReadOnly Fonts As New Dictionary(Of String, FontRes)
+            Public ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
+
+            Public Function Reserve() As Integer
+                Objects.Add(Nothing)
+                Return Objects.Count
+            End Function
+
+            Public Sub SetObj(id As Integer, dict As String, Optional stream As Byte() = Nothing)
+                Dim enc As Encoding = Encoding.GetEncoding(1252)
+                Using ms As New MemoryStream
+                    Dim head As String = id.ToString(Inv) & " 0 obj" & vbLf
+                    If stream Is Nothing Then
+                        Dim b As Byte() = enc.GetBytes(head & dict & vbLf & "endobj" & vbLf)
+                        ms.Write(b, 0, b.Length)
+                    Else
+                        Dim b As Byte() = enc.GetBytes(head & dict.Substring(0, dict.Length - 2) & " /Length " & stream.Length.ToString(Inv) & " >>" & vbLf & "stream" & vbLf)
+                        ms.Write(b, 0, b.Length)
+                        ms.Write(stream, 0, stream.Length)
+                        b = enc.GetBytes(vbLf & "endstream" & vbLf & "endobj" & vbLf)
+                        ms.Write(b, 0, b.Length)
+                    End If
+                    Objects(id - 1) = ms.ToArray()
+                End Using
+            End Sub
+
+            Public Function GetFont(f As ReportFont) As FontRes
+                Dim key As String = If(f.Bold, "B", "") & If(f.Italic, "I", "")
+                Dim r As FontRes = Nothing
+                If Fonts.TryGetValue(key, r) Then Return r
+                r = New FontRes With {.Id = Reserve(), .Ref = "/F" & (Fonts.Count + 1).ToString(Inv), .Ttf = PdfFont.Find(f.Name, f.Bold, f.Italic)}
+                If r.Ttf Is Nothing Then r.Standard = "Helvetica" & If(key = "", "", "-" & If(f.Bold, "Bold", "") & If(f.Italic, "Oblique", ""))
+                Fonts(key) = r
+                Return r
+            End Function
+        End Class
+
         Sub Write(report As C1FlexReport, output As Stream)
-            Dim inv As CultureInfo = CultureInfo.InvariantCulture
-            Dim objects As New List(Of Byte())
+            Dim d As New Doc
+            Dim catalog As Integer = d.Reserve(), pagesId As Integer = d.Reserve()
             Dim pageIds As New List(Of Integer)
-            ' 1 catalog, 2 pages, 3-6 fonts, then per page: content, page.
-            Dim fonts As String() = {"Helvetica", "Helvetica-Bold", "Helvetica-Oblique", "Helvetica-BoldOblique"}
-            Dim body As New List(Of String) From {Nothing, Nothing}
-            For Each f In fonts
-                body.Add("<< /Type /Font /Subtype /Type1 /BaseFont /" & f & " /Encoding /WinAnsiEncoding >>")
-            Next
-            Dim streams As New Dictionary(Of Integer, Byte())
             For Each page As RenderedPage In report.Pages
-                Dim content As Byte() = PageContent(page)
-                body.Add(Nothing) : streams(body.Count) = content
-                Dim contentId As Integer = body.Count
-                body.Add(String.Format(inv, "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 {0:0.##} {1:0.##}] /Contents {2} 0 R /Resources << /Font << /F1 3 0 R /F2 4 0 R /F3 5 0 R /F4 6 0 R >> >> >>",
-                                       page.Width / 20, page.Height / 20, contentId))
-                pageIds.Add(body.Count)
+                Dim content As Byte() = PageContent(d, page)
+                Dim contentId As Integer = d.Reserve()
+                d.SetObj(contentId, "<< /Filter /FlateDecode >>", Zlib(content))
+                Dim pageId As Integer = d.Reserve()
+                Dim fontRefs As String = String.Join(" ", d.Fonts.Values.Select(Function(f) f.Ref & " " & f.Id.ToString(d.Inv) & " 0 R"))
+                d.SetObj(pageId, String.Format(d.Inv, "<< /Type /Page /Parent {0} 0 R /MediaBox [0 0 {1:0.##} {2:0.##}] /Contents {3} 0 R /Resources << /Font << {4} >> >> >>",
+                                               pagesId, page.Width / 20, page.Height / 20, contentId, fontRefs))
+                pageIds.Add(pageId)
             Next
-            body(0) = "<< /Type /Catalog /Pages 2 0 R >>"
-            body(1) = "<< /Type /Pages /Kids [" & String.Join(" ", pageIds.Select(Function(i) i.ToString(inv) & " 0 R")) & "] /Count " & pageIds.Count.ToString(inv) & " >>"
+            For Each f As FontRes In d.Fonts.Values
+                If f.Ttf Is Nothing Then
+                    d.SetObj(f.Id, "<< /Type /Font /Subtype /Type1 /BaseFont /" & f.Standard & " /Encoding /WinAnsiEncoding >>")
+                Else
+                    WriteTrueType(d, f)
+                End If
+            Next
+            d.SetObj(catalog, "<< /Type /Catalog /Pages " & pagesId.ToString(d.Inv) & " 0 R >>")
+            d.SetObj(pagesId, "<< /Type /Pages /Kids [" & String.Join(" ", pageIds.Select(Function(i) i.ToString(d.Inv) & " 0 R")) & "] /Count " & pageIds.Count.ToString(d.Inv) & " >>")
 
             Dim enc As Encoding = Encoding.GetEncoding(1252)
             Dim offsets As New List(Of Long)
@@ -170,28 +220,65 @@ Namespace C1.Win.FlexReport
                         output.Write(b, 0, b.Length) : pos += b.Length
                     End Sub
             w(enc.GetBytes("%PDF-1.4" & vbLf & "%" & ChrW(226) & ChrW(227) & ChrW(207) & ChrW(211) & vbLf))
-            For i As Integer = 0 To body.Count - 1
+            For Each o As Byte() In d.Objects
                 offsets.Add(pos)
-                Dim id As Integer = i + 1
-                If streams.ContainsKey(id) Then
-                    Dim data As Byte() = streams(id)
-                    w(enc.GetBytes(id.ToString(inv) & " 0 obj" & vbLf & "<< /Length " & data.Length.ToString(inv) & " >>" & vbLf & "stream" & vbLf))
-                    w(data)
-                    w(enc.GetBytes(vbLf & "endstream" & vbLf & "endobj" & vbLf))
-                Else
-                    w(enc.GetBytes(id.ToString(inv) & " 0 obj" & vbLf & body(i) & vbLf & "endobj" & vbLf))
-                End If
+                w(o)
             Next
             Dim xref As Long = pos
             Dim sb As New StringBuilder
-            sb.Append("xref" & vbLf & "0 " & (body.Count + 1).ToString(inv) & vbLf & "0000000000 65535 f " & vbLf)
-            For Each o In offsets : sb.Append(o.ToString("0000000000", inv) & " 00000 n " & vbLf) : Next
-            sb.Append("trailer" & vbLf & "<< /Size " & (body.Count + 1).ToString(inv) & " /Root 1 0 R >>" & vbLf & "startxref" & vbLf & xref.ToString(inv) & vbLf & "%%EOF" & vbLf)
+            sb.Append("xref" & vbLf & "0 " & (d.Objects.Count + 1).ToString(d.Inv) & vbLf & "0000000000 65535 f " & vbLf)
+            For Each o In offsets : sb.Append(o.ToString("0000000000", d.Inv) & " 00000 n " & vbLf) : Next
+            sb.Append("trailer" & vbLf & "<< /Size " & (d.Objects.Count + 1).ToString(d.Inv) & " /Root " & catalog.ToString(d.Inv) & " 0 R >>" & vbLf & "startxref" & vbLf & xref.ToString(d.Inv) & vbLf & "%%EOF" & vbLf)
             w(enc.GetBytes(sb.ToString()))
         End Sub
 
-        Private Function PageContent(page As RenderedPage) As Byte()
-            Dim inv As CultureInfo = CultureInfo.InvariantCulture
+        ''' <summary>Type0 font with Identity-H glyph numbers: the CID font, its descriptor, the embedded file, and a ToUnicode map for text extraction.</summary>
+        Private Sub WriteTrueType(d As Doc, f As FontRes)
+            Dim t As PdfFont = f.Ttf
+            Dim inv As CultureInfo = d.Inv
+            Dim cid As Integer = d.Reserve(), desc As Integer = d.Reserve(), file As Integer = d.Reserve(), toUni As Integer = d.Reserve()
+            Dim name As String = New String(t.Name.Where(Function(c) Char.IsLetterOrDigit(c) OrElse c = "-"c).ToArray())
+            d.SetObj(f.Id, String.Format(inv, "<< /Type /Font /Subtype /Type0 /BaseFont /{0} /Encoding /Identity-H /DescendantFonts [{1} 0 R] /ToUnicode {2} 0 R >>", name, cid, toUni))
+            Dim widths As String = String.Join(" ", f.Used.Keys.Select(Function(g) g.ToString(inv) & " [" & t.Width(g).ToString(inv) & "]"))
+            d.SetObj(cid, String.Format(inv, "<< /Type /Font /Subtype /CIDFontType2 /BaseFont /{0} /CIDSystemInfo << /Registry (Adobe) /Ordering (Identity) /Supplement 0 >> /FontDescriptor {1} 0 R /DW 600 /W [{2}] /CIDToGIDMap /Identity >>", name, desc, widths))
+            Dim k As Double = 1000.0 / t.UnitsPerEm
+            d.SetObj(desc, String.Format(inv, "<< /Type /FontDescriptor /FontName /{0} /Flags 32 /FontBBox [{1:0} {2:0} {3:0} {4:0}] /ItalicAngle 0 /Ascent {5:0} /Descent {6:0} /CapHeight {5:0} /StemV 80 /FontFile2 {7} 0 R >>",
+                                             name, t.BBox(0) * k, t.BBox(1) * k, t.BBox(2) * k, t.BBox(3) * k, t.Ascent * k, t.Descent * k, file))
+            d.SetObj(file, "<< /Filter /FlateDecode /Length1 " & t.Data.Length.ToString(inv) & " >>", Zlib(t.Data))
+            Dim cmap As New StringBuilder
+            cmap.Append("/CIDInit /ProcSet findresource begin 12 dict begin begincmap /CIDSystemInfo << /Registry (Adobe) /Ordering (UCS) /Supplement 0 >> def /CMapName /Adobe-Identity-UCS def /CMapType 2 def" & vbLf)
+            cmap.Append("1 begincodespacerange <0000> <FFFF> endcodespacerange" & vbLf)
+            Dim pairs = f.Used.ToList()
+            For i As Integer = 0 To pairs.Count - 1 Step 100
+                Dim chunk = pairs.Skip(i).Take(100).ToList()
+                cmap.Append(chunk.Count.ToString(inv) & " beginbfchar" & vbLf)
+                For Each p In chunk : cmap.AppendFormat(inv, "<{0:X4}> <{1:X4}>" & vbLf, p.Key, AscW(p.Value) And &HFFFF) : Next
+                cmap.Append("endbfchar" & vbLf)
+            Next
+            cmap.Append("endcmap CMapName currentdict /CMap defineresource pop end end" & vbLf)
+            d.SetObj(toUni, "<< >>", Encoding.ASCII.GetBytes(cmap.ToString()))
+        End Sub
+
+        ''' <summary>zlib data (FlateDecode): header, deflate, Adler-32.</summary>
+        Private Function Zlib(data As Byte()) As Byte()
+            Using ms As New MemoryStream
+                ms.WriteByte(&H78) : ms.WriteByte(&H9C)
+                Using ds As New Compression.DeflateStream(ms, Compression.CompressionMode.Compress, True)
+                    ds.Write(data, 0, data.Length)
+                End Using
+                Dim a As UInteger = 1, b As UInteger = 0
+                For Each x As Byte In data
+                    a = (a + x) Mod 65521UI
+                    b = (b + a) Mod 65521UI
+                Next
+                Dim adler As UInteger = (b << 16) Or a
+                ms.WriteByte(CByte(adler >> 24)) : ms.WriteByte(CByte((adler >> 16) And &HFFUI)) : ms.WriteByte(CByte((adler >> 8) And &HFFUI)) : ms.WriteByte(CByte(adler And &HFFUI))
+                Return ms.ToArray()
+            End Using
+        End Function
+
+        Private Function PageContent(d As Doc, page As RenderedPage) As Byte()
+            Dim inv As CultureInfo = d.Inv
             Dim sb As New StringBuilder
             Dim H As Single = page.Height / 20
             For Each it As PageItem In page.Items
@@ -205,10 +292,12 @@ Namespace C1.Win.FlexReport
                 If it.BorderRight Then Line(sb, x + wd, H - y, x + wd, H - y - ht)
                 If it.BorderBottom Then Line(sb, x, H - y - ht, x + wd, H - y - ht)
                 If String.IsNullOrEmpty(it.Text) OrElse it.Font Is Nothing Then Continue For
+                Dim font As FontRes = d.GetFont(it.Font)
                 Dim size As Single = If(it.Font.Size > 0, it.Font.Size, 9)
-                Dim fontRef As String = "/F" & (1 + If(it.Font.Bold, 1, 0) + If(it.Font.Italic, 2, 0)).ToString(inv)
-                Dim inner As Single = (it.Rect.Width - it.Padding.X - it.Padding.Width)
-                Dim lines As List(Of String) = WrapLines(it.Text, it.Font, inner)
+                Dim itemFont As ReportFont = it.Font
+                Dim measure As Func(Of String, Single) = Function(s) If(font.Ttf IsNot Nothing, font.Ttf.TextWidth(s, size), TextMetrics.MeasureWidth(s, itemFont) / 20)
+                Dim inner As Single = (it.Rect.Width - it.Padding.X - it.Padding.Width) / 20
+                Dim lines As List(Of String) = WrapLines(it.Text, measure, inner)
                 Dim lineH As Single = size * 1.2F
                 Dim n As String = it.Align.ToString()
                 Dim textH As Single = lines.Count * lineH
@@ -218,13 +307,22 @@ Namespace C1.Win.FlexReport
                     If n.EndsWith("Middle") Then top += (avail - textH) / 2 Else If n.EndsWith("Bottom") Then top += avail - textH
                 End If
                 For i As Integer = 0 To lines.Count - 1
-                    Dim lw As Single = TextMetrics.MeasureWidth(lines(i), it.Font) / 20
+                    Dim lw As Single = measure(lines(i))
                     Dim lx As Single = x + it.Padding.X / 20
                     If n.StartsWith("Center") Then lx = x + (wd - lw) / 2 Else If n.StartsWith("Right") Then lx = x + wd - it.Padding.Width / 20 - lw
                     Dim baseY As Single = H - (top + i * lineH + size)
-                    sb.AppendFormat(inv, "BT {0} {1:0.#} Tf {2:0.##} {3:0.##} Td (", fontRef, size, lx, baseY)
-                    sb.Append(PdfText(lines(i)))
-                    sb.Append(") Tj ET" & vbLf)
+                    sb.AppendFormat(inv, "BT {0} {1:0.#} Tf {2:0.##} {3:0.##} Td ", font.Ref, size, lx, baseY)
+                    If font.Ttf IsNot Nothing Then
+                        sb.Append("<")
+                        For Each ch As Char In lines(i)
+                            Dim g As Integer = font.Ttf.Glyph(ch)
+                            If Not font.Used.ContainsKey(g) Then font.Used(g) = ch
+                            sb.Append(g.ToString("X4", inv))
+                        Next
+                        sb.Append("> Tj ET" & vbLf)
+                    Else
+                        sb.Append("(" & PdfText(lines(i)) & ") Tj ET" & vbLf)
+                    End If
                 Next
             Next
             Return Encoding.GetEncoding(1252).GetBytes(sb.ToString())
@@ -234,13 +332,13 @@ Namespace C1.Win.FlexReport
             sb.AppendFormat(CultureInfo.InvariantCulture, "0.5 w {0:0.##} {1:0.##} m {2:0.##} {3:0.##} l S" & vbLf, x1, y1, x2, y2)
         End Sub
 
-        Function WrapLines(text As String, f As ReportFont, widthTwips As Single) As List(Of String)
+        Function WrapLines(text As String, measure As Func(Of String, Single), width As Single) As List(Of String)
             Dim result As New List(Of String)
             For Each para As String In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
                 Dim line As String = ""
                 For Each word As String In para.Split(" "c)
                     Dim candidate As String = If(line = "", word, line & " " & word)
-                    If line <> "" AndAlso TextMetrics.MeasureWidth(candidate, f) > widthTwips Then
+                    If line <> "" AndAlso measure(candidate) > width Then
                         result.Add(line) : line = word
                     Else
                         line = candidate
@@ -251,7 +349,7 @@ Namespace C1.Win.FlexReport
             Return result
         End Function
 
-        ''' <summary>Text for a PDF string in WinAnsi: accents the code page lacks are dropped, ( ) \ escaped.</summary>
+        ''' <summary>Text for a standard-font PDF string (WinAnsi): accents the code page lacks are dropped, ( ) \ escaped.</summary>
         Function PdfText(s As String) As String
             Dim enc As Encoding = Encoding.GetEncoding(1252, New EncoderExceptionFallback(), New DecoderExceptionFallback())
             Dim sb As New StringBuilder
