@@ -89,7 +89,7 @@ Namespace C1.Win.FlexReport
 
         Public Shared Widening Operator CType(f As System.Drawing.Font) As ReportFont
             If f Is Nothing Then Return Nothing
-            Return New ReportFont With {.Name = f.Name, .Size = f.SizeInPoints, .Bold = f.Bold, .Italic = f.Italic, .Underline = f.Underline}
+            Return New ReportFont With {.Name = If(String.IsNullOrEmpty(f.OriginalFontName), f.Name, f.OriginalFontName), .Size = f.SizeInPoints, .Bold = f.Bold, .Italic = f.Italic, .Underline = f.Underline}
         End Operator
 
         Public Shared Widening Operator CType(f As ReportFont) As System.Drawing.Font

@@ -406,24 +406,28 @@ Namespace C1.Win.FlexReport
             End SyncLock
         End Function
 
+        Private m_Graphics As Graphics
+
+        Private Function Measurer() As Graphics
+            If m_Graphics Is Nothing Then
+                m_Graphics = Graphics.FromImage(m_Bitmap)
+                m_Graphics.PageUnit = GraphicsUnit.Point
+            End If
+            Return m_Graphics
+        End Function
+
         Function MeasureHeight(text As String, f As ReportFont, widthTwips As Single) As Single
             If String.IsNullOrEmpty(text) Then Return 0
             SyncLock m_Bitmap
-                Using g As Graphics = Graphics.FromImage(m_Bitmap)
-                    g.PageUnit = GraphicsUnit.Point
-                    Dim sz As SizeF = g.MeasureString(text, GetFont(f), New SizeF(Math.Max(1, widthTwips / 20.0F), 100000))
-                    Return sz.Height * 20
-                End Using
+                Dim sz As SizeF = Measurer().MeasureString(text, GetFont(f), New SizeF(Math.Max(1, widthTwips / 20.0F), 100000))
+                Return sz.Height * 20
             End SyncLock
         End Function
 
         Function MeasureWidth(text As String, f As ReportFont) As Single
             If String.IsNullOrEmpty(text) Then Return 0
             SyncLock m_Bitmap
-                Using g As Graphics = Graphics.FromImage(m_Bitmap)
-                    g.PageUnit = GraphicsUnit.Point
-                    Return g.MeasureString(text, GetFont(f), New PointF(0, 0), StringFormat.GenericTypographic).Width * 20
-                End Using
+                Return Measurer().MeasureString(text, GetFont(f), New PointF(0, 0), StringFormat.GenericTypographic).Width * 20
             End SyncLock
         End Function
     End Module
