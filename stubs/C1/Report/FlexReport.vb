@@ -280,10 +280,6 @@ Namespace C1.Win.FlexReport
             Return field
         End Function
 
-        Public Sub Remove(field As Field)
-            m_List.Remove(field)
-        End Sub
-
         Friend Sub Clear()
             m_List.Clear()
         End Sub
@@ -353,12 +349,6 @@ Namespace C1.Win.FlexReport
         Default Public ReadOnly Property Item(name As String) As Section
             Get
                 Return Ordered().FirstOrDefault(Function(s) String.Equals(s.Name, name, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Ordered().Count
             End Get
         End Property
 
@@ -633,7 +623,7 @@ Namespace C1.Win.FlexReport
         ''' <summary>Page being rendered (during a render), else the number of pages.</summary>
         Public Property Page As Integer
 
-        Public ReadOnly Property PageCount As Integer
+        Friend ReadOnly Property PageCount As Integer
             Get
                 Return m_Pages.Count
             End Get

@@ -24,7 +24,6 @@ Namespace C1.Win.Ribbon
 
         Private m_Text As String = ""
         Private m_Visible As Boolean = True
-        Private m_Enabled As Boolean = True
 
         Friend Event Changed As EventHandler
 
@@ -48,15 +47,6 @@ Namespace C1.Win.Ribbon
             End Set
         End Property
 
-        Public Property Enabled As Boolean
-            Get
-                Return m_Enabled
-            End Get
-            Set(value As Boolean)
-                m_Enabled = value : OnChanged()
-            End Set
-        End Property
-
         Friend Sub OnChanged()
             RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
@@ -73,8 +63,8 @@ Namespace C1.Win.Ribbon
 
         Public Event Click As EventHandler
 
-        Public Sub PerformClick()
-            If Enabled Then RaiseEvent Click(Me, EventArgs.Empty)
+        Friend Sub PerformClick()
+            RaiseEvent Click(Me, EventArgs.Empty)
         End Sub
     End Class
 
@@ -218,7 +208,7 @@ Namespace C1.Win.Ribbon
                             Items.Add(New ToolStripSeparator())
                         ElseIf TypeOf it Is RibbonButton Then
                             Dim rb As RibbonButton = DirectCast(it, RibbonButton)
-                            Dim b As New ToolStripButton(rb.Text, rb.SmallImage) With {.Enabled = rb.Enabled, .ToolTipText = If(rb.ToolTip <> "", rb.ToolTip, rb.Text)}
+                            Dim b As New ToolStripButton(rb.Text, rb.SmallImage) With {.ToolTipText = If(rb.ToolTip <> "", rb.ToolTip, rb.Text)}
                             b.DisplayStyle = If(rb.SmallImage Is Nothing, ToolStripItemDisplayStyle.Text, ToolStripItemDisplayStyle.ImageAndText)
                             AddHandler b.Click, Sub(s, e) rb.PerformClick()
                             Items.Add(b)

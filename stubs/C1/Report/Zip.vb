@@ -19,23 +19,13 @@ Namespace C1.C1Zip
             m_Owner = owner
         End Sub
 
-        Public Property FileName As String = ""
-        Public Property SizeUncompressed As Long
+        Friend FileName As String = ""
+        Friend SizeUncompressed As Long
 
         ''' <summary>The entry's content.</summary>
         Public Function OpenReader() As Stream
             Return New MemoryStream(m_Owner.ReadEntry(Me), False)
         End Function
-    End Class
-
-    Public Class C1ZipEntryCollection
-        Inherits List(Of C1ZipEntry)
-
-        Default Public Overloads ReadOnly Property Item(name As String) As C1ZipEntry
-            Get
-                Return Find(Function(e) String.Equals(e.FileName, name, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
     End Class
 
     Public Class C1ZipFile
@@ -44,11 +34,9 @@ Namespace C1.C1Zip
         Private m_Data As Byte()
 
         Public Property Password As String = ""
-        Public ReadOnly Property Entries As New C1ZipEntryCollection
-        Public Property FileName As String = ""
+        Public ReadOnly Property Entries As New List(Of C1ZipEntry)
 
         Public Sub Open(fileName As String)
-            Me.FileName = fileName
             m_Data = File.ReadAllBytes(fileName)
             Entries.Clear()
             ' End of central directory: the last "PK 5 6" record.
