@@ -23,35 +23,35 @@ Partial Public Class QuaTrinhCongTacForm
     Private Function KiemTraDonVi() As Boolean
         Dim idDonVi As Integer = SystemInfo.ID_DV
         Dim quyen As Integer = SystemInfo.Quyen
-        If idDonVi <> cboDonVi.SelectedValue Then
+        If idDonVi <> ComboBox_HinhThucQuyetDinh_Id.SelectedValue Then
             Return True
         End If
-        cboDonVi.SelectedValue = idDonVi
+        ComboBox_HinhThucQuyetDinh_Id.SelectedValue = idDonVi
         Return quyen = 64
     End Function
 
     Public Sub LoadDonVi()
         dfed6hEqrOb = False
-        Me.cboDonVi.DataSourceType = BitsComboBox.enmDataSourceType.Program
-        Me.cboDonVi.DictionaryForm = New String() {"TELDARA.Dictionary", "TELDARA.Dictionary.NhiemKyForm"}
-        Me.cboDonVi.ValueMember = "ID_DV"
-        Me.cboDonVi.DisplayMember = "Name"
-        Me.cboDonVi.DataSource = New DonViClass().LoadData()
+        Me.ComboBox_HinhThucQuyetDinh_Id.DataSourceType = BitsComboBox.enmDataSourceType.Program
+        Me.ComboBox_HinhThucQuyetDinh_Id.DictionaryForm = New String() {"TELDARA.Dictionary", "TELDARA.Dictionary.NhiemKyForm"}
+        Me.ComboBox_HinhThucQuyetDinh_Id.ValueMember = "ID_DV"
+        Me.ComboBox_HinhThucQuyetDinh_Id.DisplayMember = "Name"
+        Me.ComboBox_HinhThucQuyetDinh_Id.DataSource = New DonViClass().LoadData()
 
-        If Me.cboDonVi.Items.Count > 0 Then
+        If Me.ComboBox_HinhThucQuyetDinh_Id.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                Me.cboDonVi.SetID(m_ID_DV)
+                Me.ComboBox_HinhThucQuyetDinh_Id.SetID(m_ID_DV)
             End If
 
-            If Me.cboDonVi.SelectedIndex = -1 Then
-                Me.cboDonVi.SelectedIndex = 0
+            If Me.ComboBox_HinhThucQuyetDinh_Id.SelectedIndex = -1 Then
+                Me.ComboBox_HinhThucQuyetDinh_Id.SelectedIndex = 0
             End If
 
             ' With no unit but a record ID given, the unit selection is cleared, so LoadBoPhan
             ' loads with unit ID 0.
             If m_ID_DV = 0 Then
                 If m_ID_DT <> 0 Then
-                    Me.cboDonVi.SelectedIndex = -1
+                    Me.ComboBox_HinhThucQuyetDinh_Id.SelectedIndex = -1
                 End If
             End If
         End If
@@ -67,24 +67,24 @@ Partial Public Class QuaTrinhCongTacForm
         dfed6hEqrOb = False
         ' Stays 0 when no unit is selected.
         m_ID_DV = 0
-        If Me.cboDonVi.SelectedIndex <> -1 Then
-            m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
+        If Me.ComboBox_HinhThucQuyetDinh_Id.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(Me.ComboBox_HinhThucQuyetDinh_Id.SelectedValue)
         End If
 
         Dim dt As DataTable = Me.RU8d6JVKse9.LoadData(m_ID_DV)
 
-        Me.TreeView_Dep.Nodes.Clear()
-        Me.TreeView_Dep.AddTreeNode(dt, "ID_DT", "Type", "DanToc", Nothing)
+        Me.TreeView_Grid.Nodes.Clear()
+        Me.TreeView_Grid.AddTreeNode(dt, "ID_DT", "Type", "DanToc", Nothing)
 
         If m_ID_BP <> 0 Then
-            Dim node As Object = Me.TreeView_Dep.SearchNode(m_ID_BP, Me.TreeView_Dep.Nodes, Nothing)
+            Dim node As Object = Me.TreeView_Grid.SearchNode(m_ID_BP, Me.TreeView_Grid.Nodes, Nothing)
             If node IsNot Nothing Then
-                Me.TreeView_Dep.SelectedNode = node
+                Me.TreeView_Grid.SelectedNode = node
             End If
         End If
 
         dfed6hEqrOb = True
-        Me.TreeView_Dep.ExpandAll()
+        Me.TreeView_Grid.ExpandAll()
         Me.c1gDanhSach_Load()
     End Sub
 
@@ -102,8 +102,8 @@ Partial Public Class QuaTrinhCongTacForm
             ' This getter overwrites m_ID_BP with the selected node's Type value, or with 0
             ' when no node is selected.
             m_ID_BP = 0
-            If Me.TreeView_Dep.SelectedNode IsNot Nothing Then
-                m_ID_BP = CInt(Nz(Me.TreeView_Dep.SelectedNode("Type"), 0))
+            If Me.TreeView_Grid.SelectedNode IsNot Nothing Then
+                m_ID_BP = CInt(Nz(Me.TreeView_Grid.SelectedNode("Type"), 0))
             End If
             Return m_ID_BP
         End Get
@@ -118,11 +118,11 @@ Partial Public Class QuaTrinhCongTacForm
         '------------
         Dim dtDonVi As DataTable = Me.lkQd6XWD5vd.LoadQuaTrinhCongTac(ID_DV, ID_BP)
 
-        Me.c1gDanhSach.Redraw = False
-        Me.c1gDanhSach.DataSource = dtDonVi
-        Me.c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        Me.c1gDanhSach.Redraw = True
-        Me.c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+        Me.Grid_Grid_TreeView.Redraw = False
+        Me.Grid_Grid_TreeView.DataSource = dtDonVi
+        Me.Grid_Grid_TreeView.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.Grid_Grid_TreeView.Redraw = True
+        Me.Grid_Grid_TreeView.SelectionMode = SelectionModeEnum.Default
 
         ' This is restored before LoadChiTiet is called at the end of this method, or that
         ' call would exit without loading anything.
@@ -130,7 +130,7 @@ Partial Public Class QuaTrinhCongTacForm
 
         If m_ID_DT <> 0 Then
             ' Selects the grid row whose ID_DT matches the previously loaded record.
-            Me.c1gDanhSach.Select(Me.c1gDanhSach.FindRow(m_ID_DT, Me.c1gDanhSach.Rows.Fixed, Me.c1gDanhSach.Cols("ID_DT").SafeIndex, False), Me.c1gDanhSach.Cols.Fixed + 1)
+            Me.Grid_Grid_TreeView.Select(Me.Grid_Grid_TreeView.FindRow(m_ID_DT, Me.Grid_Grid_TreeView.Rows.Fixed, Me.Grid_Grid_TreeView.Cols("ID_DT").SafeIndex, False), Me.Grid_Grid_TreeView.Cols.Fixed + 1)
         End If
 
         Try
@@ -149,31 +149,31 @@ Partial Public Class QuaTrinhCongTacForm
         m_ID_DT = 0
 
         ' Row - 1 assumes one fixed header row, so grid row 3 maps to DataTable row 2.
-        If Me.c1gDanhSach.Row <> -1 AndAlso Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed > 0 Then
+        If Me.Grid_Grid_TreeView.Row <> -1 AndAlso Me.Grid_Grid_TreeView.Rows.Count - Me.Grid_Grid_TreeView.Rows.Fixed > 0 Then
             'Neu chon dong thi Sua
-            m_ID_DT = CInt(CType(Me.c1gDanhSach.DataSource, DataTable).Rows(Me.c1gDanhSach.Row - 1)("ID_DT"))
-            Me.cboBoPhan.SelID = CStr(CType(Me.c1gDanhSach.DataSource, DataTable).Rows(Me.c1gDanhSach.Row - 1)("ID_BP"))
+            m_ID_DT = CInt(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_DT"))
+            Me.cboBoPhan.SelID = CStr(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_BP"))
         Else
             Me.cboBoPhan.SelID = ""
         End If
 
         sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT)
-        Me.c1gChiTiet.DataSource = sLrd6NHBKCY
+        Me.SGrid_Grid.DataSource = sLrd6NHBKCY
 
         ' A grid with a Tag is only resized. Otherwise InitGrid sets it up.
-        If Me.c1gChiTiet.Tag IsNot Nothing Then
-            Me.c1gChiTiet.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        If Me.SGrid_Grid.Tag IsNot Nothing Then
+            Me.SGrid_Grid.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         Else
-            Me.InitGrid(Me.c1gChiTiet, "")
+            Me.InitGrid(Me.SGrid_Grid, "")
         End If
 
         dfed6hEqrOb = True
 
         ' VB's Or evaluates both sides, so IsLocked runs even when m_ID_DT is 0.
         If m_ID_DT = 0 Or Me.IsLocked(m_ID_DT) Then
-            Me.EnableControls(False, Me.btnSua, Me.btnXoa)
+            Me.EnableControls(False, Me.btnSua, Me.ToolStripButton_Delete)
         Else
-            Me.EnableControls(True, Me.btnSua, Me.btnXoa)
+            Me.EnableControls(True, Me.btnSua, Me.ToolStripButton_Delete)
         End If
 
         If sLrd6NHBKCY.Rows.Count > 0 Then
@@ -185,11 +185,11 @@ Partial Public Class QuaTrinhCongTacForm
 
     Public Sub Clear()
         ' Starts at 1 to skip the header row. It unhides every row and clears its style.
-        For cRow As Integer = 1 To Me.c1gChiTiet.Rows.Count - 1
-            If Not Me.c1gChiTiet.Rows(cRow).Visible Then
-                Me.c1gChiTiet.Rows(cRow).Visible = True
+        For cRow As Integer = 1 To Me.SGrid_Grid.Rows.Count - 1
+            If Not Me.SGrid_Grid.Rows(cRow).Visible Then
+                Me.SGrid_Grid.Rows(cRow).Visible = True
             End If
-            Me.c1gChiTiet.Rows(cRow).Clear(ClearFlags.Style)
+            Me.SGrid_Grid.Rows(cRow).Clear(ClearFlags.Style)
         Next
     End Sub
 End Class

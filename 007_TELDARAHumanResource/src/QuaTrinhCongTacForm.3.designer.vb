@@ -13,7 +13,7 @@ Partial Public Class QuaTrinhCongTacForm
                 LoadBoPhan()
             Else
                 MessageBoxHelper.ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                cboDonVi.Text = CStr(cboDonVi.Tag)
+                ComboBox_HinhThucQuyetDinh_Id.Text = CStr(ComboBox_HinhThucQuyetDinh_Id.Tag)
             End If
         End If
     End Sub
@@ -79,7 +79,7 @@ Partial Public Class QuaTrinhCongTacForm
         Dim lastIndex As Integer
         Dim i As Integer
         Try
-            c1gQuaTrinh.FinishEditing(False)
+            SGrid_Grid.FinishEditing(False)
             Me.BindingContext(m_Table).EndCurrentEdit()
             If m_Table.GetChanges() Is Nothing Then
                 MessageBoxHelper.ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -113,15 +113,15 @@ Partial Public Class QuaTrinhCongTacForm
 
     Private Sub c1gQuaTrinh_KeyDown(sender As Object, e As KeyEventArgs)
         Try
-            If c1gQuaTrinh.AllowEditing Then
-                If c1gQuaTrinh.AllowDelete AndAlso Not e.Control AndAlso Not e.Shift AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                    If String.IsNullOrEmpty(CStr(c1gQuaTrinh(c1gQuaTrinh.Row, ""))) OrElse c1gQuaTrinh(c1gQuaTrinh.Row, "") Is Nothing Then
-                        c1gQuaTrinh.RemoveItem(c1gQuaTrinh.Row)
+            If SGrid_Grid.AllowEditing Then
+                If SGrid_Grid.AllowDelete AndAlso Not e.Control AndAlso Not e.Shift AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                    If String.IsNullOrEmpty(CStr(SGrid_Grid(SGrid_Grid.Row, ""))) OrElse SGrid_Grid(SGrid_Grid.Row, "") Is Nothing Then
+                        SGrid_Grid.RemoveItem(SGrid_Grid.Row)
                     Else
                         If MessageBoxHelper.Show(CStr("" & txtHoTen.Text & "" & bsQuaTrinh.Current("") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2) = DialogResult.Yes Then
-                            c1gQuaTrinh.RemoveItem(c1gQuaTrinh.Row)
+                            SGrid_Grid.RemoveItem(SGrid_Grid.Row)
                         Else
-                            c1gQuaTrinh.Select(c1gQuaTrinh.Row, c1gQuaTrinh.Col)
+                            SGrid_Grid.Select(SGrid_Grid.Row, SGrid_Grid.Col)
                         End If
                     End If
                 End If

@@ -14,22 +14,22 @@ Partial Public Class QuaTrinhCongTacForm
         With Me.bit2QTrCongTac
             .MaNhanVien = idNhanVien
             ' The start date cell must hold a date, since CDate throws on DBNull.
-            .TuNgay = CDate(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, ""))
+            .TuNgay = CDate(Me.SGrid_Grid(Me.SGrid_Grid.Row, ""))
             ' A missing end date leaves DenNgay unset rather than failing.
-            If Not IsDBNull(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) AndAlso Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) <> "" Then
-                .DenNgay = CDate(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, ""))
+            If Not IsDBNull(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) AndAlso Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) <> "" Then
+                .DenNgay = CDate(Me.SGrid_Grid(Me.SGrid_Grid.Row, ""))
             End If
-            If Not IsDBNull(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) Then
-                .NoiCongTac = IIf(Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) <> "", Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")), "")
+            If Not IsDBNull(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) Then
+                .NoiCongTac = IIf(Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) <> "", Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")), "")
             End If
-            If Not IsDBNull(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) Then
-                .ChucVu = IIf(Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) <> "", Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")), "")
+            If Not IsDBNull(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) Then
+                .ChucVu = IIf(Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) <> "", Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")), "")
             End If
-            If Not IsDBNull(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) Then
-                .CongViec = IIf(Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) <> "", Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")), "")
+            If Not IsDBNull(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) Then
+                .CongViec = IIf(Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) <> "", Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")), "")
             End If
-            If Not IsDBNull(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) Then
-                .GhiChu = IIf(Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")) <> "", Trim(Me.grdQuaTrinh(Me.grdQuaTrinh.Row, "")), "")
+            If Not IsDBNull(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) Then
+                .GhiChu = IIf(Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")) <> "", Trim(Me.SGrid_Grid(Me.SGrid_Grid.Row, "")), "")
             End If
         End With
     End Sub
@@ -40,31 +40,31 @@ Partial Public Class QuaTrinhCongTacForm
         ' with the employee and unit pickers locked so the selection cannot change mid-edit.
         If Me.ID = 21 Or Me.ID = 31 Then
             Me.cboNhanVien.Enabled = False
-            Me.cboDonVi.Enabled = False
-            Me.grdQuaTrinh.AllowEditing = True
-            Me.grdQuaTrinh.AllowAddNew = True
-            Me.grdQuaTrinh.Focus()
+            Me.ComboBox_HinhThucQuyetDinh_Id.Enabled = False
+            Me.SGrid_Grid.AllowEditing = True
+            Me.SGrid_Grid.AllowAddNew = True
+            Me.SGrid_Grid.Focus()
             ' The column is an offset from the fixed columns, not an absolute index.
-            Me.grdQuaTrinh.Select(Me.grdQuaTrinh.Row, Me.grdQuaTrinh.Cols.Fixed + 2)
-            Me.EnableControls(False, Me.btnThem, Me.btnXoa, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(True, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.SGrid_Grid.Select(Me.SGrid_Grid.Row, Me.SGrid_Grid.Cols.Fixed + 2)
+            Me.EnableControls(False, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.ToolStripButton_Save, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             Me.cboNhanVien.Enabled = True
-            Me.cboDonVi.Enabled = True
-            Me.grdQuaTrinh.AllowEditing = False
-            Me.grdQuaTrinh.AllowAddNew = False
+            Me.ComboBox_HinhThucQuyetDinh_Id.Enabled = True
+            Me.SGrid_Grid.AllowEditing = False
+            Me.SGrid_Grid.AllowAddNew = False
             Me.grdNhanVien.Refresh()
-            Me.EnableControls(True, Me.btnThem, Me.btnXoa, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(False, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(False, Me.ToolStripButton_Save, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 
     Private Function DemSoDong() As Integer
         Dim soDong As Integer = 0
         ' This starts at row 1, so it assumes a single fixed header row.
-        For dong As Integer = 1 To Me.grdQuaTrinh.Rows.Count - 1
-            If Not IsDBNull(Me.grdQuaTrinh(dong, "")) AndAlso Not IsDBNull(Me.grdQuaTrinh(dong, "")) Then
-                If Trim(Me.grdQuaTrinh(dong, "")) <> "" Or Trim(Me.grdQuaTrinh(dong, "")) <> "" Then
+        For dong As Integer = 1 To Me.SGrid_Grid.Rows.Count - 1
+            If Not IsDBNull(Me.SGrid_Grid(dong, "")) AndAlso Not IsDBNull(Me.SGrid_Grid(dong, "")) Then
+                If Trim(Me.SGrid_Grid(dong, "")) <> "" Or Trim(Me.SGrid_Grid(dong, "")) <> "" Then
                     soDong += 1
                 End If
             End If
@@ -120,30 +120,30 @@ Partial Public Class QuaTrinhCongTacForm
     End Function
 
     Private Sub QuaTrinhCongTacForm_Load(ByVal sender As Object, ByVal e As EventArgs)
-        Me.SetPermission(Me, Me.btnThem, Me.btnXoa, Me.btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Me.SetPermission(Me, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.ToolStripButton_Save, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' dfed6hEqrOb stays False through ClearItems and LoadDonVi and is True only after they
         ' finish.
         dfed6hEqrOb = False
-        Me.cboDonVi.ClearItems()
+        Me.ComboBox_HinhThucQuyetDinh_Id.ClearItems()
         LoadDonVi()
         dfed6hEqrOb = True
     End Sub
 
     Private Sub QuaTrinhCongTacForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         ' These conditions use And, not AndAlso, so every operand is evaluated.
-        If e.KeyCode = Keys.F12 And Me.btnLuu.Enabled Then
-            btnLuu_Click(Me.btnLuu, e)
+        If e.KeyCode = Keys.F12 And Me.ToolStripButton_Save.Enabled Then
+            btnLuu_Click(Me.ToolStripButton_Save, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnDong.Enabled Then
             btnDong_Click(Me.btnDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btnXoa.Enabled Then
-            btnXoa_Click(Me.btnXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And Me.btnThem.Enabled Then
-            btnThem_Click(Me.btnThem, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And Me.ToolStripButton_Delete.Enabled Then
+            btnXoa_Click(Me.ToolStripButton_Delete, e)
+        ElseIf e.KeyCode = Keys.F3 And Me.ToolStripButton_New.Enabled Then
+            btnThem_Click(Me.ToolStripButton_New, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Me.ID = 21 Or Me.ID = 31 Then
                 ' While a cell editor is open, Escape is left to the grid instead of cancelling
                 ' the edit.
-                If Me.grdQuaTrinh.Editor Is Nothing Then
+                If Me.SGrid_Grid.Editor Is Nothing Then
                     btnHuy_Click(Me.btnHuy, e)
                 End If
             Else
