@@ -58,21 +58,21 @@ Partial Public Class HistoryForm
             Me.SetFormState(False, btnAdd, btnEdit, btnCopy, btnDelete, btnSelect, Nothing, Nothing, Nothing, Nothing)
             Me.SetFormState(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-            Me.fgHistory.AllowEditing = True
+            Me.c1gList.AllowEditing = True
             If Me.CurrentMode = GUIFormActionMode.iAdd Then
-                Me.fgHistory.AllowAddNew = True
+                Me.c1gList.AllowAddNew = True
                 ' In Add mode the cursor goes to the last row, the new-row template, at the first
                 ' non-fixed column.
-                Me.fgHistory.Row = Me.fgHistory.Rows.Count - 1
-                Me.fgHistory.Col = Me.fgHistory.Cols.Fixed
+                Me.c1gList.Row = Me.c1gList.Rows.Count - 1
+                Me.c1gList.Col = Me.c1gList.Cols.Fixed
             End If
 
             ' Auto-search is off while editing, so typed keys go into the cell instead of jumping
             ' to a matching row.
-            Me.fgHistory.AutoSearch = AutoSearchEnum.None
-            Me.fgHistory.SelectionMode = SelectionModeEnum.Cell
-            If Me.fgHistory.AllowDelete Then
-                Me.fgHistory.AllowDelete = False
+            Me.c1gList.AutoSearch = AutoSearchEnum.None
+            Me.c1gList.SelectionMode = SelectionModeEnum.Cell
+            If Me.c1gList.AllowDelete Then
+                Me.c1gList.AllowDelete = False
             End If
         Else
             Me.SetFormState(True, btnAdd, btnEdit, btnCopy, btnDelete, btnSelect, Nothing, Nothing, Nothing, Nothing)
@@ -81,21 +81,21 @@ Partial Public Class HistoryForm
                 Me.SetFormState(False, btnSelect, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
-            Me.fgHistory.AllowAddNew = False
-            Me.fgHistory.AllowEditing = False
+            Me.c1gList.AllowAddNew = False
+            Me.c1gList.AllowEditing = False
             ' This reads btnDelete.Enabled after the SetFormState calls above, so those calls must
             ' come first.
-            Me.fgHistory.AllowDelete = btnDelete.Enabled
-            If Me.fgHistory.AllowDelete Then
-                Me.fgHistory.SelectionMode = SelectionModeEnum.RowRange
+            Me.c1gList.AllowDelete = btnDelete.Enabled
+            If Me.c1gList.AllowDelete Then
+                Me.c1gList.SelectionMode = SelectionModeEnum.RowRange
             Else
-                Me.fgHistory.SelectionMode = SelectionModeEnum.ListBox
+                Me.c1gList.SelectionMode = SelectionModeEnum.ListBox
             End If
 
-            Me.fgHistory.AutoSearch = AutoSearchEnum.FromTop
+            Me.c1gList.AutoSearch = AutoSearchEnum.FromTop
         End If
 
-        Me.fgHistory.AutoSizeCols()
+        Me.c1gList.AutoSizeCols()
     End Sub
 
     ''' <summary>
@@ -115,9 +115,9 @@ Partial Public Class HistoryForm
             Return String.Empty
         End If
 
-        For i = Me.fgHistory.Rows.Count - 1 To Me.fgHistory.Rows.Fixed Step -1
+        For i = Me.c1gList.Rows.Count - 1 To Me.c1gList.Rows.Fixed Step -1
             ' The new-row template is never treated as a duplicate.
-            If Me.fgHistory.Rows(i).IsNew Then
+            If Me.c1gList.Rows(i).IsNew Then
                 Continue For
             End If
             If i <> iRow Then
@@ -125,17 +125,17 @@ Partial Public Class HistoryForm
                 For j = 0 To Me.m_HistoryClass.UniqueKeys.Length - 1
                     ' The open editor's text has not been written to the cell yet, so the column
                     ' being edited is compared against that text.
-                    If Me.fgHistory.Cols(Me.m_HistoryClass.UniqueKeys(j)).Index = Me.fgHistory.Col AndAlso Me.fgHistory.Editor IsNot Nothing Then
-                        bCheckDupRow = Me.fgHistory(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.fgHistory.Editor.Text)
+                    If Me.c1gList.Cols(Me.m_HistoryClass.UniqueKeys(j)).Index = Me.c1gList.Col AndAlso Me.c1gList.Editor IsNot Nothing Then
+                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.c1gList.Editor.Text)
                     Else
-                        bCheckDupRow = Me.fgHistory(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.fgHistory(iRow, Me.m_HistoryClass.UniqueKeys(j)))
+                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.c1gList(iRow, Me.m_HistoryClass.UniqueKeys(j)))
                     End If
                     If bCheckDupRow = False Then
                         Exit For
                     End If
                 Next
                 If bCheckDupRow = True Then
-                    sCheckDup = sCheckDup & "[" & CStr(i - Me.fgHistory.Rows.Fixed + 1) & "] "
+                    sCheckDup = sCheckDup & "[" & CStr(i - Me.c1gList.Rows.Fixed + 1) & "] "
                     Return sCheckDup
                 End If
             End If
@@ -154,13 +154,13 @@ Partial Public Class HistoryForm
             sCheckEmpty = ""
 
             'check empty
-            For i = Me.fgHistory.Rows.Count - 1 To Me.fgHistory.Rows.Fixed Step -1
+            For i = Me.c1gList.Rows.Count - 1 To Me.c1gList.Rows.Fixed Step -1
                 iCheck = 0
                 sRowEmpty = ""
                 iNoKeys = Me.m_HistoryClass.NotNullKeys.Length - 1
                 For j = 0 To iNoKeys
-                    If Me.fgHistory.GetDataDisplay(i, Me.m_HistoryClass.NotNullKeys(j)) = "" Then
-                        Fx.AddString(sRowEmpty, Me.m_dicMessage.Item(CoreMsg.MsgBlock36) & Me.fgHistory.Cols(Me.m_HistoryClass.NotNullKeys(j)).Caption, Me.m_dicMessage.Item(CoreMsg.MsgBlock37))
+                    If Me.c1gList.GetDataDisplay(i, Me.m_HistoryClass.NotNullKeys(j)) = "" Then
+                        Fx.AddString(sRowEmpty, Me.m_dicMessage.Item(CoreMsg.MsgBlock36) & Me.c1gList.Cols(Me.m_HistoryClass.NotNullKeys(j)).Caption, Me.m_dicMessage.Item(CoreMsg.MsgBlock37))
                         iCheck = iCheck + 1
                     End If
                 Next
@@ -170,8 +170,8 @@ Partial Public Class HistoryForm
                     ' template is kept but is not reported either.
                     If iCheck = Me.m_HistoryClass.NotNullKeys.Length Then
                         'remove empty row
-                        If Not Me.fgHistory.Rows(i).IsNew Then
-                            Me.fgHistory.RemoveItem(i)
+                        If Not Me.c1gList.Rows(i).IsNew Then
+                            Me.c1gList.RemoveItem(i)
                         End If
                     ElseIf sRowEmpty <> "" Then
                         ' A row with only some required fields missing is reported. Its number is

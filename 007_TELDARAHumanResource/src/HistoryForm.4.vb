@@ -77,16 +77,16 @@ Partial Public Class HistoryForm
     Private Sub Form_KeyDown(sender As Object, i As KeyEventArgs)
         If i.KeyCode = Keys.F1 Then
             Call HelpKeyDown(Me)
-        ElseIf i.KeyCode = Keys.F3 And Me.btnF3.Enabled And Me.btnF3.Visible Then
-            btnF3_Click(Me.btnF3, i)
-        ElseIf i.KeyCode = Keys.F4 And Me.btnF4.Enabled And Me.btnF4.Visible Then
-            btnF4_Click(Me.btnF4, i)
+        ElseIf i.KeyCode = Keys.F3 And Me.btnEdit.Enabled And Me.btnEdit.Visible Then
+            btnF3_Click(Me.btnEdit, i)
+        ElseIf i.KeyCode = Keys.F4 And Me.btnAdd.Enabled And Me.btnAdd.Visible Then
+            btnF4_Click(Me.btnAdd, i)
         ElseIf i.KeyCode = Keys.F7 And Me.btnF7.Enabled Then
             btnF7_Click(Me.btnF7, i)
         ElseIf (i.Control AndAlso i.KeyCode = Keys.F8) And Not Me.btnF8.Enabled Then
             btnDelete_Click(Me.btnDelete, i)
-        ElseIf i.KeyCode = Keys.F10 And Not Me.btnF4.Enabled Then
-            btnF10_Click(Me.btnF10, i)
+        ElseIf i.KeyCode = Keys.F10 And Not Me.btnAdd.Enabled Then
+            btnF10_Click(Me.btnSave, i)
         ElseIf i.KeyCode = Keys.F11 Then
             If Me.WindowState <> FormWindowState.Maximized Then
                 Me.WindowState = FormWindowState.Maximized
@@ -97,14 +97,14 @@ Partial Public Class HistoryForm
             btnF12_Click(Me.btnF12, i)
         ElseIf i.KeyCode = Keys.Return Then
             ' Enter stays with the grid while it has focus and does not confirm the form.
-            If Not Me.Level = 21 And Not Me.Level = 31 And Not Me.c1Grid.Focused And Me.btnF10.Enabled Then
-                btnF10_Click(Me.btnF10, i)
+            If Not Me.Level = 21 And Not Me.Level = 31 And Not Me.c1gList.Focused And Me.btnSave.Enabled Then
+                btnF10_Click(Me.btnSave, i)
             End If
         ElseIf i.KeyCode = Keys.Escape Then
             If Me.Level = 21 Or Me.Level = 31 Then
                 ' While a cell editor is open, Escape goes to the editor and does not leave the
                 ' mode.
-                If Me.c1Grid.Editor Is Nothing Then
+                If Me.c1gList.Editor Is Nothing Then
                     btnF8_Click(Me.btnF8, i)
                 End If
             Else
@@ -135,23 +135,23 @@ Partial Public Class HistoryForm
         Try
             If Me.DialogResult = Windows.Forms.DialogResult.OK Then
                 ' An invalid value in the current cell cancels an OK close so it can be corrected.
-                If CheckCellError(Me.c1Grid, Me.c1Grid.Row, Me.c1Grid.Col) Then
+                If CheckCellError(Me.c1gList, Me.c1gList.Row, Me.c1gList.Col) Then
                     e.Cancel = True
                     Exit Sub
                 End If
 
-                If Me.c1Grid.Rows.Count - Me.c1Grid.Rows.Fixed > 0 Then
-                    iRow0 = Me.c1Grid.Row
+                If Me.c1gList.Rows.Count - Me.c1gList.Rows.Fixed > 0 Then
+                    iRow0 = Me.c1gList.Row
                     ' The upper bound is inclusive, so rows 3 to 5 give three elements.
-                    ReDim m_SelectedRows(Me.c1Grid.Selection.BottomRow - Me.c1Grid.Selection.TopRow)
+                    ReDim m_SelectedRows(Me.c1gList.Selection.BottomRow - Me.c1gList.Selection.TopRow)
 
                     iRow_bs1 = 0
-                    cellrange = Me.c1Grid.Selection
+                    cellrange = Me.c1gList.Selection
 
-                    For row0 = cellrange.TopRow To Me.c1Grid.Selection.BottomRow
+                    For row0 = cellrange.TopRow To Me.c1gList.Selection.BottomRow
                         ' DataIndex goes through DefaultView so grid rows map to the right records
                         ' under sorting or filtering.
-                        rowtemp = m_DataSource.DefaultView(Me.c1Grid.Rows(row0).DataIndex).Row
+                        rowtemp = m_DataSource.DefaultView(Me.c1gList.Rows(row0).DataIndex).Row
 
                         m_SelectedRows(iRow_bs1) = rowtemp
                         If row0 = iRow0 Then
@@ -231,7 +231,7 @@ Partial Public Class HistoryForm
 
     Private Sub btnF3_Click(sender As Object, e As EventArgs)
         ' Edit mode is entered only when data rows exist beyond the fixed header rows.
-        If Me.c1Grid.Rows.Count - Me.c1Grid.Rows.Fixed > 0 Then
+        If Me.c1gList.Rows.Count - Me.c1gList.Rows.Fixed > 0 Then
             SetFormStatus(31)
         End If
     End Sub

@@ -82,20 +82,20 @@ Partial Public Class QuanHeMoRong2Form
 
             Dim dtCapNhatSuaDuLieu As DataTable = oBoPhanClass.GetByDonVi(m_ID_DV)
 
-            tvdBoPhan.Nodes.Clear()
-            tvdBoPhan.AddTreeNode(dtCapNhatSuaDuLieu, "0", "ID", "TenBoPhan")
+            ucTreeView.Nodes.Clear()
+            ucTreeView.AddTreeNode(dtCapNhatSuaDuLieu, "0", "ID", "TenBoPhan")
 
             ' m_ID_BP still holds the last department read, so it is used here to reselect that
             ' department after the tree is rebuilt.
             If m_ID_BP <> 0 Then
-                Dim oNode As Object = tvdBoPhan.SearchNode(m_ID_BP, tvdBoPhan.Nodes)
+                Dim oNode As Object = ucTreeView.SearchNode(m_ID_BP, ucTreeView.Nodes)
                 If oNode IsNot Nothing Then
-                    tvdBoPhan.SelectedNode = oNode
+                    ucTreeView.SelectedNode = oNode
                 End If
             End If
 
             bLoadInitOK = True
-            tvdBoPhan.ExpandAll()
+            ucTreeView.ExpandAll()
             c1gDanhSach_Load()
         End If
     End Sub
@@ -114,8 +114,8 @@ Partial Public Class QuanHeMoRong2Form
     Public ReadOnly Property ID_BP As Integer
         Get
             m_ID_BP = 0
-            If tvdBoPhan.SelectedNode IsNot Nothing Then
-                m_ID_BP = CInt(If(tvdBoPhan.SelectedNode.Tag("ID"), 0))
+            If ucTreeView.SelectedNode IsNot Nothing Then
+                m_ID_BP = CInt(If(ucTreeView.SelectedNode.Tag("ID"), 0))
             End If
             Return m_ID_BP
         End Get

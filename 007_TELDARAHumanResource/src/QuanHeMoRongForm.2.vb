@@ -5,9 +5,9 @@ Partial Public Class QuanHeMoRongForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(QuanHeMoRongForm))
-        Me.tvListDept = New TELDARA.Controls.TreeViewControl()
+        Me.tvBoPhan = New TELDARA.Controls.TreeViewControl()
         Me.lblInfomation = New System.Windows.Forms.Label()
-        Me.txtKeywords = New TELDARA.Controls.BitsComboBox()
+        Me.m_ctrlDonVi = New TELDARA.Controls.BitsComboBox()
         Me.GridControl1 = New TELDARA.Controls.GridControl()
         Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
@@ -29,10 +29,10 @@ Partial Public Class QuanHeMoRongForm
         '
         'tvListDept
         '
-        Me.tvListDept.Location = New System.Drawing.Point(4, 99)
-        Me.tvListDept.Name = "tvListDept"
-        Me.tvListDept.Size = New System.Drawing.Size(216, 553)
-        Me.tvListDept.TabIndex = 2
+        Me.tvBoPhan.Location = New System.Drawing.Point(4, 99)
+        Me.tvBoPhan.Name = "tvListDept"
+        Me.tvBoPhan.Size = New System.Drawing.Size(216, 553)
+        Me.tvBoPhan.TabIndex = 2
         '
         'lblInfomation
         '
@@ -46,17 +46,17 @@ Partial Public Class QuanHeMoRongForm
         '
         'txtKeywords
         '
-        Me.txtKeywords.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
-        Me.txtKeywords.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
-        Me.txtKeywords.AutoFillStyle = TELDARA.Controls.BitsComboBox.enmAutoFillStyle.AutoFill
-        Me.txtKeywords.BorderStyle = TELDARA.Controls.BitsComboBox.enmBorderStyle.None
-        Me.txtKeywords.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtKeywords.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
-        Me.txtKeywords.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
-        Me.txtKeywords.Location = New System.Drawing.Point(4, 55)
-        Me.txtKeywords.Name = "txtKeywords"
-        Me.txtKeywords.Size = New System.Drawing.Size(218, 26)
-        Me.txtKeywords.TabIndex = 228
+        Me.m_ctrlDonVi.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+        Me.m_ctrlDonVi.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
+        Me.m_ctrlDonVi.AutoFillStyle = TELDARA.Controls.BitsComboBox.enmAutoFillStyle.AutoFill
+        Me.m_ctrlDonVi.BorderStyle = TELDARA.Controls.BitsComboBox.enmBorderStyle.None
+        Me.m_ctrlDonVi.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.m_ctrlDonVi.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.m_ctrlDonVi.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
+        Me.m_ctrlDonVi.Location = New System.Drawing.Point(4, 55)
+        Me.m_ctrlDonVi.Name = "txtKeywords"
+        Me.m_ctrlDonVi.Size = New System.Drawing.Size(218, 26)
+        Me.m_ctrlDonVi.TabIndex = 228
         '
         'GridControl1
         '
@@ -200,9 +200,9 @@ Partial Public Class QuanHeMoRongForm
         Me.ClientSize = New System.Drawing.Size(961, 661)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.GridControl1)
-        Me.Controls.Add(Me.txtKeywords)
+        Me.Controls.Add(Me.m_ctrlDonVi)
         Me.Controls.Add(Me.lblInfomation)
-        Me.Controls.Add(Me.tvListDept)
+        Me.Controls.Add(Me.tvBoPhan)
         Me.Name = "QuanHeMoRongForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Quan hệ mở rộng"

@@ -124,13 +124,13 @@ Partial Public Class QuanHeMoRongForm
                 m_ID_BP = CInt(tvBoPhan.SelectedRow("ID_BO_PHAN"))
             End If
             m_data = l_bit.LoadQHMR(m_ID_BP)
-            c1gDanhSach.DataSource = m_data
+            GridControl1.DataSource = m_data
 
-            c1gDanhSach.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.Column)
+            GridControl1.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.Column)
 
             If m_ID_DT <> 0 Then
                 ' Tìm nhân sự đang xem khi sửa
-                c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID").Index, False), c1gDanhSach.Cols.Fixed + 1)
+                GridControl1.Select(GridControl1.FindRow(m_ID_DT, GridControl1.Rows.Fixed, GridControl1.Cols("ID").Index, False), GridControl1.Cols.Fixed + 1)
             End If
             m_boolLoadBoPhan = True
 
@@ -150,16 +150,16 @@ Partial Public Class QuanHeMoRongForm
         If Me.CurrentMode = 21 Or Me.CurrentMode = 31 Then
             tvBoPhan.Enabled = False
             m_ctrlDonVi.Enabled = False
-            c1gDanhSach.AllowEditing = True
-            c1gDanhSach.AllowAddNew = True
-            c1gDanhSach.Focus()
+            GridControl1.AllowEditing = True
+            GridControl1.AllowAddNew = True
+            GridControl1.Focus()
             _SetStateControl(False, CVcmdThem, CVcmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             _SetStateControl(True, CVcmdLuu, CVcmdKhongLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             tvBoPhan.Enabled = True
             m_ctrlDonVi.Enabled = True
-            c1gDanhSach.AllowEditing = False
-            c1gDanhSach.AllowAddNew = False
+            GridControl1.AllowEditing = False
+            GridControl1.AllowAddNew = False
             ' Leaving an edit mode clears any validation marks left on the grid.
             ErrorProvider1.Clear()
             _SetStateControl(True, CVcmdThem, CVcmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -204,7 +204,7 @@ Partial Public Class QuanHeMoRongForm
     Private Sub QuanHeMoRongForm_Load(sender As Object, e As EventArgs)
         Me._SetEventControl(Me, CVcmdThem, CVcmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         m_boolLoadBoPhan = False
-        c1gDanhSach.FormatGrid()
+        GridControl1.FormatGrid()
         LoadDonVi()
         m_boolLoadBoPhan = True
     End Sub

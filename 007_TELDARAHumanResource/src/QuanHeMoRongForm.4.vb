@@ -16,7 +16,7 @@ Partial Public Class QuanHeMoRongForm
             If Me.FormStatus = 21 Or Me.FormStatus = 31 Then
                 ' Escape cancels the edit only when no cell editor is open, so the first Escape
                 ' just leaves the cell and keeps the other pending row changes.
-                If Me.c1gDanhSach.Editor Is Nothing Then btHuy_Click(btHuy, i)
+                If Me.GridControl1.Editor Is Nothing Then btHuy_Click(btHuy, i)
             Else
                 btDong_Click(btDong, i)
             End If
@@ -40,7 +40,7 @@ Partial Public Class QuanHeMoRongForm
             LoadBoPhan()
         Else
             MsgBoxInfo("Nhân viên chưa được phép phân quyền", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-            RefreshStatusGrid(Me.c1gDanhSach, Me.c1gDanhSach.Tag.ToString)
+            RefreshStatusGrid(Me.GridControl1, Me.GridControl1.Tag.ToString)
         End If
     End Sub
     Private Sub Tvloaibophan_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
@@ -53,8 +53,8 @@ Partial Public Class QuanHeMoRongForm
             If Me.FormStatus = 21 Or Me.FormStatus = 31 Then
                 ' While in status 21 or 31, the key columns stay read-only so existing rows keep
                 ' their identity.
-                Me.c1gDanhSach.Cols("NhanVienID").AllowEditing = False
-                Me.c1gDanhSach.Cols("HoDem").AllowEditing = False
+                Me.GridControl1.Cols("NhanVienID").AllowEditing = False
+                Me.GridControl1.Cols("HoDem").AllowEditing = False
             End If
         End If
     End Sub
@@ -75,7 +75,7 @@ Partial Public Class QuanHeMoRongForm
     Private Sub btXoaFormGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' A value of 0 means no row has been selected, so nothing is deleted.
         If Not m_ID_DT = 0 Then
-            If MsgBoxConfirm("Bạn có chắc muốn xóa dòng dữ liệu có mã (" & Me.c1gDanhSach(Me.c1gDanhSach.Row, "NhanVienID").Trim() & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+            If MsgBoxConfirm("Bạn có chắc muốn xóa dòng dữ liệu có mã (" & Me.GridControl1(Me.GridControl1.Row, "NhanVienID").Trim() & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then Exit Sub
             Me.bit2NhanSuQHMR.Delete(Me.m_ID_DT)
             c1gDanhSach_Load()
         Else
@@ -94,7 +94,7 @@ Partial Public Class QuanHeMoRongForm
         If Me.m_dtQHMR IsNot Nothing Then
             Me.m_dtQHMR.RejectChanges()
         End If
-        Me.c1gDanhSach.Refresh()
+        Me.GridControl1.Refresh()
         Me.FormStatus = 0
         XacNhanEnableControl(Me.FormStatus)
     End Sub
@@ -104,7 +104,7 @@ Partial Public Class QuanHeMoRongForm
             Dim arrRow As New ArrayList
             ' Close the cell editor and commit the pending edit first, or the last typed value is
             ' missing from GetChanges.
-            ShowEditing(Me.c1gDanhSach, False)
+            ShowEditing(Me.GridControl1, False)
             Me.BindingContext(Me.m_dtQHMR).EndCurrentEdit()
             If Me.m_dtQHMR.GetChanges() Is Nothing Then
                 MsgBoxInfo("Bạn cần tải dữ liệu mã số chấm công vào!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

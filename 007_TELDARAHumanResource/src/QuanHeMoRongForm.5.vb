@@ -11,8 +11,8 @@ Partial Public Class QuanHeMoRongForm
 
     Private Sub CauHinhPhanQuyenForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
-            If grdQuanHe.Focused Then
-                If Not grdQuanHe.AllowDelete Then Exit Sub
+            If GridControl1.Focused Then
+                If Not GridControl1.AllowDelete Then Exit Sub
                 If e.Control Then Exit Sub
                 If e.Alt Then Exit Sub
                 ' Only plain F8 or Delete count; any Ctrl or Alt combination is ignored.
@@ -20,14 +20,14 @@ Partial Public Class QuanHeMoRongForm
 
                 ' A row without an ID_Dt value is removed at once; only rows that carry an ID
                 ' ask for confirmation first.
-                If IsDBNull(grdQuanHe(grdQuanHe.Row, "ID_Dt")) OrElse grdQuanHe(grdQuanHe.Row, "ID_Dt") Is Nothing Then
-                    grdQuanHe.RemoveItem(grdQuanHe.Row)
-                ElseIf MessageBoxEx.Show("Bạn muốn xóa mối quan hệ với '" & grdQuanHe(grdQuanHe.Row, "Name") & "' ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
+                If IsDBNull(GridControl1(GridControl1.Row, "ID_Dt")) OrElse GridControl1(GridControl1.Row, "ID_Dt") Is Nothing Then
+                    GridControl1.RemoveItem(GridControl1.Row)
+                ElseIf MessageBoxEx.Show("Bạn muốn xóa mối quan hệ với '" & GridControl1(GridControl1.Row, "Name") & "' ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
                     ' On any answer but Yes, the row stays and the current cell is
                     ' re-selected.
-                    grdQuanHe.Select(grdQuanHe.Row, grdQuanHe.Col)
+                    GridControl1.Select(GridControl1.Row, GridControl1.Col)
                 Else
-                    grdQuanHe.RemoveItem(grdQuanHe.Row)
+                    GridControl1.RemoveItem(GridControl1.Row)
                 End If
             End If
         Catch ex As Exception
@@ -38,12 +38,12 @@ Partial Public Class QuanHeMoRongForm
     Private Sub QuanHeMoRongForm_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
         If Not quan_nhan_thuoc_DT Then Exit Sub
         If Not (MaChucNang = 21) And Not (MaChucNang = 31) Then Exit Sub
-        If grdQuanHe.Row = -1 Then Exit Sub
+        If GridControl1.Row = -1 Then Exit Sub
         ' Skips when only fixed header rows remain, so there is no data row to read.
-        If grdQuanHe.Rows.Count - grdQuanHe.Rows.Fixed <= 0 Then Exit Sub
+        If GridControl1.Rows.Count - GridControl1.Rows.Fixed <= 0 Then Exit Sub
 
         ' ID_Dt must hold a number here; CInt throws on DBNull.
-        m_ID_DT = CInt(grdQuanHe.Rows(grdQuanHe.Row)("ID_Dt"))
+        m_ID_DT = CInt(GridControl1.Rows(GridControl1.Row)("ID_Dt"))
     End Sub
 
     Private Sub QuanHeMoRongForm_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
@@ -54,7 +54,7 @@ Partial Public Class QuanHeMoRongForm
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             ' Exports the rows tied to the selected tree node, using the grid table's columns.
-            PrintExcel(GetDataRowsOnTable(CType(bsDanhSach.DataSource, DataTable), CType(NodeDangChon.Tag, DataRow)), GetListColumnsOnTable(CType(grdQuanHe.DataSource, DataTable)), "", "", CStr(GetTenDonVi()), "", "", "")
+            PrintExcel(GetDataRowsOnTable(CType(bsDanhSach.DataSource, DataTable), CType(NodeDangChon.Tag, DataRow)), GetListColumnsOnTable(CType(GridControl1.DataSource, DataTable)), "", "", CStr(GetTenDonVi()), "", "", "")
         Catch ex As Exception
             Logger.WriteLog(MethodBase.GetCurrentMethod().Name, ex)
             MessageBoxEx.Show(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -4,7 +4,7 @@ Partial Class QuanHeMoRongForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
-    Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+    Friend WithEvents btnShowAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents GridControl1 As TELDARA.Controls.GridControl
 End Class

@@ -7,11 +7,11 @@ Partial Public Class QuanHeMoRongForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnQuit As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnView As System.Windows.Forms.ToolStripButton
 
     Public bit2NhanSuQHMR As bit2NhanSuQHMR = New bit2NhanSuQHMR()
 
