@@ -13,14 +13,14 @@ Partial Public Class QuaTrinhDaoTaoForm
 
     Private Function CountFilledRows() As Integer
         Dim index As Integer = 0
-        Dim lastRow As Integer = C1DanhSach.Rows.Count - 1
+        Dim lastRow As Integer = c1gDanhSach.Rows.Count - 1
         ' Starting at 1 skips the fixed header row at index 0.
         For i As Integer = 1 To lastRow
             ' A row counts only when both cells are non-null and at least one of them is non-blank
             ' after trimming.
-            If Not IsDBNull(C1DanhSach(i, GetText(367080))) Then
-                If Not IsDBNull(C1DanhSach(i, GetText(367124))) Then
-                    If Trim(CStr(C1DanhSach(i, GetText(367080)))) <> "" Or Trim(CStr(C1DanhSach(i, GetText(367124)))) <> "" Then
+            If Not IsDBNull(c1gDanhSach(i, GetText(367080))) Then
+                If Not IsDBNull(c1gDanhSach(i, GetText(367124))) Then
+                    If Trim(CStr(c1gDanhSach(i, GetText(367080)))) <> "" Or Trim(CStr(c1gDanhSach(i, GetText(367124)))) <> "" Then
                         index = index + 1
                     End If
                 End If
@@ -95,30 +95,30 @@ Partial Public Class QuaTrinhDaoTaoForm
     End Function
 
     Private Sub QuaTrinhDaoTaoForm_OnInit(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.InitButtons(Me, btnThem, btnXoa, btnGhi, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Me.InitButtons(Me, btnAdd, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' The flag stays False while the grids and list load, so DonVi_SelectedNodeChanged ignores
         ' the selection events fired during setup.
         fN0dUTHUbPr = False
         FormatGrid(C1ChiTiet)
-        FormatGrid(C1DanhSach)
+        FormatGrid(c1gDanhSach)
         LoadDonVi()
         fN0dUTHUbPr = True
     End Sub
 
     Private Sub QuaTrinhDaoTaoForm_OnEditItemKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If e.KeyCode = Keys.F12 And btnGhi.Enabled Then
-            zkZd6Mc9ewV(btnGhi, e)
+        If e.KeyCode = Keys.F12 And btnSave.Enabled Then
+            zkZd6Mc9ewV(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnDong.Enabled Then
             btnDong_Click(btnDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And btnXoa.Enabled Then
-            btnXoa_Click(btnXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And btnThem.Enabled Then
-            btnThem_Click(btnThem, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And btnDelete.Enabled Then
+            btnXoa_Click(btnDelete, e)
+        ElseIf e.KeyCode = Keys.F3 And btnAdd.Enabled Then
+            btnThem_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If FormState = eFormState.Edit Or FormState = eFormState.Add Then
                 ' While a cell editor is open, Escape is left to the grid so it cancels only that
                 ' cell; a second Escape then cancels the whole edit.
-                If C1DanhSach.Editor Is Nothing Then
+                If c1gDanhSach.Editor Is Nothing Then
                     btnHuy_Click(btnHuy, e)
                 End If
             Else

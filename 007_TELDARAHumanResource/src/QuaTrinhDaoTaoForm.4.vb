@@ -9,7 +9,7 @@ Partial Public Class QuaTrinhDaoTaoForm
 
     Private Sub btnLuu_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
         Try
-            QuaTrinhDaoTaoGrid.FinishEditing(False)
+            c1gChiTiet.FinishEditing(False)
             ' Commits the pending grid edit and the binding edit first. Otherwise the last
             ' typed value is missing from GetChanges and the save reports no change.
             Me.BindingContext(moTraCuuTable).EndCurrentEdit()
@@ -50,25 +50,25 @@ Partial Public Class QuaTrinhDaoTaoForm
     '============
     Private Sub QuaTrinhDaoTaoGrid_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs)
         Try
-            If Not mControlGotFocus(QuaTrinhDaoTaoGrid) Then Exit Sub
-            If Not QuaTrinhDaoTaoGrid.AllowDelete Then Exit Sub
+            If Not mControlGotFocus(c1gChiTiet) Then Exit Sub
+            If Not c1gChiTiet.AllowDelete Then Exit Sub
             If i.Control Then Exit Sub
             If i.Alt Then Exit Sub
             If i.KeyCode = Keys.F8 Or i.KeyCode = Keys.Delete Then
                 ' A row with a non-blank, non-zero key is already saved, so the user is asked
                 ' before it is removed. A row without one is new and is dropped without
                 ' asking.
-                If Not String.IsNullOrEmpty(QuaTrinhDaoTaoGrid(QuaTrinhDaoTaoGrid.Row, "KeyColumn").ToString()) AndAlso QuaTrinhDaoTaoGrid(QuaTrinhDaoTaoGrid.Row, "KeyColumn") <> 0 Then
+                If Not String.IsNullOrEmpty(c1gChiTiet(c1gChiTiet.Row, "KeyColumn").ToString()) AndAlso c1gChiTiet(c1gChiTiet.Row, "KeyColumn") <> 0 Then
                     ' The second button is the default, so pressing Enter does not delete.
-                    If MessageBoxShow(CStr("ConfirmText1" & QuaTrinhDaoTaoGrid(QuaTrinhDaoTaoGrid.Row, "NameColumn") & "ConfirmText2" & QuaTrinhDaoTaoGrid(QuaTrinhDaoTaoGrid.Row, "DetailColumn") & "ConfirmText3" & lblNhanVien.Text & "ConfirmText4" & "ConfirmText5" & Me.CurrentEmployee.Data("EmployeeKey") & "ConfirmText6"), Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, System.Drawing.ContentAlignment.MiddleLeft, "", eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
-                        QuaTrinhDaoTaoGrid.RemoveItem(QuaTrinhDaoTaoGrid.Row)
+                    If MessageBoxShow(CStr("ConfirmText1" & c1gChiTiet(c1gChiTiet.Row, "NameColumn") & "ConfirmText2" & c1gChiTiet(c1gChiTiet.Row, "DetailColumn") & "ConfirmText3" & lblNhanVien.Text & "ConfirmText4" & "ConfirmText5" & Me.CurrentEmployee.Data("EmployeeKey") & "ConfirmText6"), Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, System.Drawing.ContentAlignment.MiddleLeft, "", eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
+                        c1gChiTiet.RemoveItem(c1gChiTiet.Row)
                         ' The same row index now holds the row that followed the removed one.
-                        QuaTrinhDaoTaoGrid.Select(QuaTrinhDaoTaoGrid.Row, QuaTrinhDaoTaoGrid.Cols("NameColumn").Index)
+                        c1gChiTiet.Select(c1gChiTiet.Row, c1gChiTiet.Cols("NameColumn").Index)
                     End If
                 Else
-                    QuaTrinhDaoTaoGrid.Rows(QuaTrinhDaoTaoGrid.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
-                    QuaTrinhDaoTaoGrid.RemoveItem(QuaTrinhDaoTaoGrid.Row)
-                    QuaTrinhDaoTaoGrid.Select(QuaTrinhDaoTaoGrid.Row, QuaTrinhDaoTaoGrid.Cols("NameColumn").Index)
+                    c1gChiTiet.Rows(c1gChiTiet.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
+                    c1gChiTiet.RemoveItem(c1gChiTiet.Row)
+                    c1gChiTiet.Select(c1gChiTiet.Row, c1gChiTiet.Cols("NameColumn").Index)
                 End If
             End If
         Catch ex As Exception

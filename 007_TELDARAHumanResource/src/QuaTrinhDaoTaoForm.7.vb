@@ -6,7 +6,7 @@ Partial Public Class QuaTrinhDaoTaoForm
 
     Private WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
     Private WithEvents ToolStrip As System.Windows.Forms.ToolStrip
-    Private WithEvents btnClose As System.Windows.Forms.ToolStripButton
+    Private WithEvents btnDong As System.Windows.Forms.ToolStripButton
     Private WithEvents btnCancel As System.Windows.Forms.ToolStripButton
     Private WithEvents btnSave As System.Windows.Forms.ToolStripButton
     Private WithEvents btnDelete As System.Windows.Forms.ToolStripButton

@@ -10,10 +10,10 @@ Partial Public Class QuaTrinhDaoTaoForm
     Friend WithEvents c1gDanhSach As GridControl
     Friend WithEvents LblQT_Daotao As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents c1gQTDT As GridControl
-    Friend WithEvents trvBP As TreeViewControl
+    Friend WithEvents c1gChiTiet As GridControl
+    Friend WithEvents ctrBoPhan As TreeViewControl
     Friend WithEvents lblNV As System.Windows.Forms.Label
-    Friend WithEvents cmbID_DV As BitsComboBox
+    Friend WithEvents ctrDonVi As BitsComboBox
 
     Dim ThongTinNS As New ThongTinNhanSuClass
     Public bit2QTrDaoTao As bit2QTrDaoTao

@@ -46,16 +46,16 @@ Partial Public Class QuaTrinhHopDongForm
         tbl = New bit1LoaiHopDongNhanSu().LoadTable()
 
         s = New String() {"TEN_LOAIHD", "NVD_SOTHANG", "MA_LOAIHD"}
-        fgrid = c1gQuaTrinh.Styles.Add("LoaiHD")
+        fgrid = c1gQTHDLD.Styles.Add("LoaiHD")
         ' Display column 0 shows TEN_LOAIHD in place of the stored MA_LOAIHD key.
         fgrid.DataMap = New MultiColumnDictionary(tbl, "MA_LOAIHD", s, 0)
-        c1gQuaTrinh.Cols("MA_LOAIHD").Style = fgrid
+        c1gQTHDLD.Cols("MA_LOAIHD").Style = fgrid
 
         dgrdFlc = TELDARA.Dictionary.DataDictionary.GetTableDictionary("NS_NHOMNGHANH", False)
         s1 = New String() {"MA_QUOC_GIA", "TEN_QUOC_GIA"}
-        dgrd = c1gQuaTrinh.Styles.Add("NhomNganh")
+        dgrd = c1gQTHDLD.Styles.Add("NhomNganh")
         dgrd.DataMap = New MultiColumnDictionary(dgrdFlc, "MA_NHOM_NGANH", s1, 0)
-        c1gQuaTrinh.Cols("MA_NHOM_NGANH").Style = dgrd
+        c1gQTHDLD.Cols("MA_NHOM_NGANH").Style = dgrd
 
     End Sub
     Public Sub LoadDonVi()
@@ -168,13 +168,13 @@ Partial Public Class QuaTrinhHopDongForm
         End If
 
         dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT)
-        c1gQuaTrinh.DataSource = dtQuaTrinh
-        If c1gQuaTrinh.DataSource IsNot Nothing Then
-            c1gQuaTrinh.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
+        c1gQTHDLD.DataSource = dtQuaTrinh
+        If c1gQTHDLD.DataSource IsNot Nothing Then
+            c1gQTHDLD.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
         Else
-            InitGrid(c1gQuaTrinh, "")
+            InitGrid(c1gQTHDLD, "")
         End If
-        c1gQuaTrinh.SelectionMode = SelectionModeEnum.Default
+        c1gQTHDLD.SelectionMode = SelectionModeEnum.Default
 
         setDataMapDefault()
 
@@ -200,13 +200,13 @@ Partial Public Class QuaTrinhHopDongForm
         bit2QTrHDLD = New bit2QTrHDLD()
         With bit2QTrHDLD
             .ID_DT = ID_NS
-            .SO_HD = c1gQuaTrinh(c1gQuaTrinh.Row, "SO_HD").ToString()
+            .SO_HD = c1gQTHDLD(c1gQTHDLD.Row, "SO_HD").ToString()
             ' For an empty or blank end date, DEN_NGAY is left at its default.
-            If Not IsNothing(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY")) AndAlso Trim(CStr(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY"))) <> "" Then
-                .DEN_NGAY = CDate(c1gQuaTrinh(c1gQuaTrinh.Row, "DEN_NGAY").ToString())
+            If Not IsNothing(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY")) AndAlso Trim(CStr(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY"))) <> "" Then
+                .DEN_NGAY = CDate(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY").ToString())
             End If
-            .GHI_CHU = c1gQuaTrinh(c1gQuaTrinh.Row, "GHI_CHU").ToString()
-            .NGUOI_KY = c1gQuaTrinh(c1gQuaTrinh.Row, "NGUOI_KY").ToString()
+            .GHI_CHU = c1gQTHDLD(c1gQTHDLD.Row, "GHI_CHU").ToString()
+            .NGUOI_KY = c1gQTHDLD(c1gQTHDLD.Row, "NGUOI_KY").ToString()
         End With
     End Sub
 End Class

@@ -17,18 +17,18 @@ Partial Public Class QuaTrinhHopDongForm
        ' be reloaded over unsaved edits.
        If iAction = 21 Or iAction = 31 Then
            grpDonVi.Enabled = False
-           trvBoPhan.Enabled = False
+           trvBP.Enabled = False
            EnableControls(False, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(True, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(True, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
            c1gDanhSach.AllowEditing = True
            c1gDanhSach.AllowAddNew = True
        Else
            ' Commits any pending edit in the binding source before the grid becomes read-only.
            bsHopDong.EndEdit()
            EnableControls(True, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(False, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(False, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
            grpDonVi.Enabled = True
-           trvBoPhan.Enabled = True
+           trvBP.Enabled = True
            c1gDanhSach.AllowEditing = False
            c1gDanhSach.AllowAddNew = False
        End If
@@ -134,11 +134,11 @@ Partial Public Class QuaTrinhHopDongForm
    End Function
 
    Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
-       PhanQuyen(Me, cmdThem, cmdXoa, cmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+       PhanQuyen(Me, cmdThem, cmdXoa, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
        ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
        ' fill.
        SFFdUsDCAZd = False
-       trvBoPhan.Select()
+       trvBP.Select()
        Me.LoadDonVi()
        SFFdUsDCAZd = True
    End Sub
@@ -146,10 +146,10 @@ Partial Public Class QuaTrinhHopDongForm
    Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
        ' Each shortcut fires only when its button is enabled, so it follows the same permissions
        ' and state as the button.
-       If e.KeyCode = Keys.F12 And cmdLuu.Enabled Then
-           cmdLuu_Click(cmdLuu, e)
-       ElseIf e.KeyCode = Keys.F10 And cmdDong.Enabled Then
-           cmdDong_Click(cmdDong, e)
+       If e.KeyCode = Keys.F12 And btnSave.Enabled Then
+           cmdLuu_Click(btnSave, e)
+       ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
+           cmdDong_Click(btnClose, e)
        ElseIf e.Control And e.KeyCode = Keys.F8 And cmdXoa.Enabled Then
            cmdXoa_Click(cmdXoa, e)
        ElseIf e.KeyCode = Keys.F3 And cmdThem.Enabled Then
@@ -163,7 +163,7 @@ Partial Public Class QuaTrinhHopDongForm
                    cmdHuy_Click(cmdHuy, e)
                End If
            Else
-               cmdDong_Click(cmdDong, e)
+               cmdDong_Click(btnClose, e)
            End If
        End If
    End Sub

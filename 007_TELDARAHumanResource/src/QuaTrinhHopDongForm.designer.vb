@@ -10,6 +10,6 @@ Partial Class QuaTrinhHopDongForm
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents ErrorProvider As System.Windows.Forms.ErrorProvider
 
 End Class

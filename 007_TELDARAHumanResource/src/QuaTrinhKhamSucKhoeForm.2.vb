@@ -19,10 +19,10 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     Private Function validateSave() As Boolean
         Dim idDonVi As Integer = GetID_DonViNguoiDung()
         Dim loaiNguoiDung As Integer = GetLoaiNguoiDung()
-        If Not idDonVi = cbo_TenDV.SelectedValue Then
+        If Not idDonVi = cboCorporationID.SelectedValue Then
             Return True
         End If
-        cbo_TenDV.Value = idDonVi
+        cboCorporationID.Value = idDonVi
         Return loaiNguoiDung = 64
     End Function
 
@@ -30,18 +30,18 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         ' Keeps LoadBoPhan from running while the unit list is bound and selected; it is
         ' called once, explicitly, at the end.
         Me.m_ready = False
-        cbo_TenDV.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
-        cbo_TenDV.VisibleColumns = New String() {"", ""}
-        cbo_TenDV.DisplayMember = ""
-        cbo_TenDV.ValueMember = ""
-        cbo_TenDV.DataSource = New DonViClass().GetDonVi()
-        If cbo_TenDV.Items.Count > 0 Then
+        cboCorporationID.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
+        cboCorporationID.VisibleColumns = New String() {"", ""}
+        cboCorporationID.DisplayMember = ""
+        cboCorporationID.ValueMember = ""
+        cboCorporationID.DataSource = New DonViClass().GetDonVi()
+        If cboCorporationID.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                cbo_TenDV.SelectedValue = m_ID_DV
+                cboCorporationID.SelectedValue = m_ID_DV
             End If
             ' If m_ID_DV is 0 or not in the list, the first unit is selected instead.
-            If cbo_TenDV.SelectedIndex = -1 Then
-                cbo_TenDV.SelectedIndex = 0
+            If cboCorporationID.SelectedIndex = -1 Then
+                cboCorporationID.SelectedIndex = 0
             End If
         End If
         Me.m_ready = True
@@ -59,23 +59,23 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Me.m_ready = False
         ' With no unit selected, 0 is passed on to the department lookup.
         m_ID_DV = 0
-        If cbo_TenDV.SelectedIndex <> -1 Then
-            m_ID_DV = CInt(cbo_TenDV.SelectedValue)
+        If cboCorporationID.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(cboCorporationID.SelectedValue)
         End If
         dtbBoPhan = boPhanBUS.GetBoPhanByDonVi(m_ID_DV)
-        Me.tvwPhongBan.Nodes.Clear()
-        Me.tvwPhongBan.AddTreeNode(dtbBoPhan, LanguageKey.TenDonVi, LanguageKey.ID_BP, LanguageKey.MaDonVi, Nothing)
+        Me.TreeViewMaDonVi.Nodes.Clear()
+        Me.TreeViewMaDonVi.AddTreeNode(dtbBoPhan, LanguageKey.TenDonVi, LanguageKey.ID_BP, LanguageKey.MaDonVi, Nothing)
         ' Selects the previously chosen department again after the tree is rebuilt, if it
         ' still exists.
         If m_ID_BP <> 0 Then
-            node = tvwPhongBan.SearchNode(m_ID_BP, tvwPhongBan.Nodes, Nothing)
+            node = TreeViewMaDonVi.SearchNode(m_ID_BP, TreeViewMaDonVi.Nodes, Nothing)
             If Not node Is Nothing Then
-                tvwPhongBan.SelectedNode = CType(node, TreeNode)
+                TreeViewMaDonVi.SelectedNode = CType(node, TreeNode)
             End If
         End If
         ' Must be restored before c1gDanhSach_Load, which returns early while it is False.
         Me.m_ready = True
-        tvwPhongBan.ExpandAll()
+        TreeViewMaDonVi.ExpandAll()
         c1gDanhSach_Load()
     End Sub
 
@@ -93,8 +93,8 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             ' Reading this property also overwrites m_ID_BP: 0 when no node is selected or its
             ' ID_BP is null.
             m_ID_BP = 0
-            If Not Me.tvwPhongBan.SelectedNode Is Nothing Then
-                m_ID_BP = CInt(IsNull(Me.tvwPhongBan.SelectedNode("ID_BP"), 0))
+            If Not Me.TreeViewMaDonVi.SelectedNode Is Nothing Then
+                m_ID_BP = CInt(IsNull(Me.TreeViewMaDonVi.SelectedNode("ID_BP"), 0))
             End If
             Return m_ID_BP
         End Get
@@ -107,16 +107,16 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         End If
         Me.m_ready = False
         dtb = thongTin.LoadGrid(ID_DV, ID_BP)
-        c1gDanhSach.Redraw = False
-        c1gDanhSach.DataSource = dtb
-        FormatGrid(c1gDanhSach, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
-        c1gDanhSach.Redraw = True
-        c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+        GridControl.Redraw = False
+        GridControl.DataSource = dtb
+        FormatGrid(GridControl, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
+        GridControl.Redraw = True
+        GridControl.SelectionMode = SelectionModeEnum.Default
         Me.m_ready = True
         ' Selects the previously chosen record again by its IDQtrKhamSucKhoe; LoadQuaTrinh
         ' then replaces m_ID_DT with the current row's ID.
         If m_ID_DT <> 0 Then
-            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("IDQtrKhamSucKhoe").Index, False), c1gDanhSach.Cols.Fixed + 1)
+            GridControl.Select(GridControl.FindRow(m_ID_DT, GridControl.Rows.Fixed, GridControl.Cols("IDQtrKhamSucKhoe").Index, False), GridControl.Cols.Fixed + 1)
         End If
         lblTongSo.Text = dtb.Rows.Count.ToString()
         LoadQuaTrinh()
@@ -129,39 +129,39 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         m_ready = False
         m_ID_DT = 0
         ' No current row, or only fixed rows, leaves m_ID_DT at 0 and clears the result text.
-        If Me.c1gDanhSach.Row = -1 OrElse c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed <= 0 Then
+        If Me.GridControl.Row = -1 OrElse GridControl.Rows.Count - GridControl.Rows.Fixed <= 0 Then
             Me.txtKetQua.Text = ""
         Else
-            m_ID_DT = CInt(c1gDanhSach.GetData(c1gDanhSach.Row, "IDQtrKhamSucKhoe"))
-            Me.txtKetQua.Text = CStr(c1gDanhSach.GetData(c1gDanhSach.RowSel, "ketqua"))
+            m_ID_DT = CInt(GridControl.GetData(GridControl.Row, "IDQtrKhamSucKhoe"))
+            Me.txtKetQua.Text = CStr(GridControl.GetData(GridControl.RowSel, "ketqua"))
         End If
         dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT)
-        c1gQuaTrinh.DataSource = dtQuaTrinh
-        FormatGrid(c1gQuaTrinh, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
+        GridChiTiet.DataSource = dtQuaTrinh
+        FormatGrid(GridChiTiet, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
         If m_ID_DT = 0 Or IsDBNull(m_ID_DT) Then
             ' Add and delete need a selected record; edit needs at least one history row.
-            UpdateSubFormControl(False, btnThem, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            UpdateSubFormControl(False, ToolStripButton6, ToolStripButton4, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            UpdateSubFormControl(True, btnThem, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            UpdateSubFormControl(True, ToolStripButton6, ToolStripButton4, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         If dtQuaTrinh.Rows.Count > 0 Then
-            UpdateSubFormControl(True, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            UpdateSubFormControl(True, ToolStripButton5, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            UpdateSubFormControl(False, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            UpdateSubFormControl(False, ToolStripButton5, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         m_ready = True
     End Sub
 
     Public Sub Clear()
         Dim key, number As Integer
-        number = c1gQuaTrinh.Rows.Count - 1
+        number = GridChiTiet.Rows.Count - 1
         ' Starts at 1 to skip the header row; rows are emptied and shown again but not
         ' removed.
         For key = 1 To number
-            If Not c1gQuaTrinh.Rows(key).Visible Then
-                c1gQuaTrinh.Rows(key).Visible = True
+            If Not GridChiTiet.Rows(key).Visible Then
+                GridChiTiet.Rows(key).Visible = True
             End If
-            c1gQuaTrinh.Rows(key).Clear(ClearFlags.Content)
+            GridChiTiet.Rows(key).Clear(ClearFlags.Content)
         Next
     End Sub
 
@@ -171,8 +171,8 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         HRM_QTrTTSK = New bit2QtrKhamSucKhoe
         With HRM_QTrTTSK
             .IDQtrKhamSucKhoe = value
-            .ID_DT = CLng(c1gQuaTrinh.GetData(c1gQuaTrinh.Row, LanguageKey.ID_DT))
-            .ID_NV = CStr(c1gQuaTrinh.GetData(c1gQuaTrinh.Row, LanguageKey.ID_NV))
+            .ID_DT = CLng(GridChiTiet.GetData(GridChiTiet.Row, LanguageKey.ID_DT))
+            .ID_NV = CStr(GridChiTiet.GetData(GridChiTiet.Row, LanguageKey.ID_NV))
         End With
     End Sub
 
@@ -181,22 +181,22 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         ' In modes 21 and 31 the tree and employee grid are locked, so the person cannot
         ' change during an edit, and only Save and Cancel are shown.
         If GetMode = 21 Or GetMode = 31 Then
-            Me.tvwPhongBan.Enabled = False
-            Me.c1gDanhSach.Enabled = False
-            Me.c1gQuaTrinh.AllowEditing = True
-            Me.c1gQuaTrinh.AllowAddNew = True
-            Me.c1gQuaTrinh.Focus()
-            Me.c1gQuaTrinh.Select(c1gQuaTrinh.Row, c1gQuaTrinh.Cols.Fixed + 2)
-            SetControlsVisible(False, btnThem, btnSua, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetControlsVisible(True, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.TreeViewMaDonVi.Enabled = False
+            Me.GridControl.Enabled = False
+            Me.GridChiTiet.AllowEditing = True
+            Me.GridChiTiet.AllowAddNew = True
+            Me.GridChiTiet.Focus()
+            Me.GridChiTiet.Select(GridChiTiet.Row, GridChiTiet.Cols.Fixed + 2)
+            SetControlsVisible(False, ToolStripButton6, ToolStripButton5, ToolStripButton4, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetControlsVisible(True, ToolStripButton3, ToolStripButton2, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            Me.tvwPhongBan.Enabled = True
-            Me.c1gDanhSach.Enabled = True
-            Me.c1gQuaTrinh.AllowEditing = False
-            Me.c1gQuaTrinh.AllowAddNew = False
+            Me.TreeViewMaDonVi.Enabled = True
+            Me.GridControl.Enabled = True
+            Me.GridChiTiet.AllowEditing = False
+            Me.GridChiTiet.AllowAddNew = False
             Me.ErrorProvider1.Clear()
-            SetControlsVisible(True, btnThem, btnSua, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetControlsVisible(False, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetControlsVisible(True, ToolStripButton6, ToolStripButton5, ToolStripButton4, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetControlsVisible(False, ToolStripButton3, ToolStripButton2, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 End Class

@@ -13,10 +13,10 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Dim i As Integer = 0
         ' Starts at 1, skipping the first grid row. A row counts only when both cells are non-null
         ' and at least one trims to non-empty.
-        For k As Integer = 1 To grdQuaTrinh.Rows.Count - 1
-            If Not IsDBNull(grdQuaTrinh(k, "COL_272790")) Then
-                If Not IsDBNull(grdQuaTrinh(k, "COL_406404")) Then
-                    If Trim(CStr(grdQuaTrinh(k, "COL_272790"))) <> "" Or Trim(CStr(grdQuaTrinh(k, "COL_406404"))) <> "" Then
+        For k As Integer = 1 To GridChiTiet.Rows.Count - 1
+            If Not IsDBNull(GridChiTiet(k, "COL_272790")) Then
+                If Not IsDBNull(GridChiTiet(k, "COL_406404")) Then
+                    If Trim(CStr(GridChiTiet(k, "COL_272790"))) <> "" Or Trim(CStr(GridChiTiet(k, "COL_406404"))) <> "" Then
                         i = i + 1
                     End If
                 End If
@@ -65,35 +65,35 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     End Function
 
     Private Sub QuaTrinhKhamSucKhoeForm_Load(sender As Object, e As EventArgs)
-        SetPermission(Me, btnSua, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        SetPermission(Me, ToolStripButton5, ToolStripButton4, ToolStripButton3, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' The flag stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
         mDQdVBhTLFM = False
         grdDanhSach.Refresh()
-        grdQuaTrinh.Refresh()
+        GridChiTiet.Refresh()
         LoadDonVi()
         mDQdVBhTLFM = True
     End Sub
 
     Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         ' Each shortcut fires only while its own button has focus.
-        If e.KeyCode = Keys.F12 And btnLuu.Focused Then
-            btnLuu_Click(btnLuu, e)
-        ElseIf e.KeyCode = Keys.F10 And btnThoat.Focused Then
-            btnThoat_Click(btnThoat, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And btnXoa.Focused Then
-            btnXoa_Click(btnXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And btnSua.Focused Then
-            btnSua_Click(btnSua, e)
+        If e.KeyCode = Keys.F12 And ToolStripButton3.Focused Then
+            btnLuu_Click(ToolStripButton3, e)
+        ElseIf e.KeyCode = Keys.F10 And ToolStripButton1.Focused Then
+            btnThoat_Click(ToolStripButton1, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And ToolStripButton4.Focused Then
+            btnXoa_Click(ToolStripButton4, e)
+        ElseIf e.KeyCode = Keys.F3 And ToolStripButton5.Focused Then
+            btnSua_Click(ToolStripButton5, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Mode = 21 Or Mode = 31 Then
                 ' With a cell editor open, Escape leaves the form in edit mode instead of
                 ' cancelling.
-                If grdQuaTrinh.Editor Is Nothing Then
-                    btnHuy_Click(btnHuy, e)
+                If GridChiTiet.Editor Is Nothing Then
+                    btnHuy_Click(ToolStripButton2, e)
                 End If
             Else
-                btnThoat_Click(btnThoat, e)
+                btnThoat_Click(ToolStripButton1, e)
             End If
         End If
     End Sub
@@ -194,7 +194,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
             ' Commit any open cell edit and the binding's pending edit first, so GetChanges sees a
             ' value still in the editor.
-            grdQuaTrinh.FinishEditing(False)
+            GridChiTiet.FinishEditing(False)
             Me.BindingContext(c71dVALsSdO).EndCurrentEdit()
 
             ' Nothing means no row was added, changed or deleted. The form stays in its current

@@ -121,7 +121,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 		' This runs on Shown, after the form is first displayed; trvBP.SelectedNode must be
 		' set or the catch below reports the error.
 		Try
-			GetList(QueryList(CType(trvBP.DataSource, DataTable), CType(cmbID_DV.DataSource, DataTable), CType(trvBP.SelectedNode.Tag, DataRow)), GetListTitle(dtAll), "", "", GetListText, "HuyenCongTac.khamSucKhoe", "HuyenCongTac.ngayKhamSucKhoe",
+			GetList(QueryList(CType(TreeViewMaDonVi.DataSource, DataTable), CType(cboCorporationID.DataSource, DataTable), CType(TreeViewMaDonVi.SelectedNode.Tag, DataRow)), GetListTitle(dtAll), "", "", GetListText, "HuyenCongTac.khamSucKhoe", "HuyenCongTac.ngayKhamSucKhoe",
 			 "")
 		Catch ex As Exception
 			' Logged first so the entry exists even if showing the message fails.

@@ -1,13 +1,13 @@
 Partial Class QuaTrinhKhamSucKhoeForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents btnDelete As ToolStripButton
-    Friend WithEvents btnEdit As ToolStripButton
-    Friend WithEvents btnAdd As ToolStripButton
-    Friend WithEvents btnPrint As ToolStripButton
-    Friend WithEvents btnHelp As ToolStripButton
-    Friend WithEvents btnOption As ToolStripButton
-    Friend WithEvents btnRefresh As ToolStripButton
-    Friend WithEvents lblCount As ToolStripLabel
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents ToolStripButton5 As ToolStripButton
+    Friend WithEvents ToolStripButton6 As ToolStripButton
+    Friend WithEvents ToolStripButton7 As ToolStripButton
+    Friend WithEvents ToolStripButton8 As ToolStripButton
+    Friend WithEvents ToolStripButton9 As ToolStripButton
+    Friend WithEvents ToolStripButton10 As ToolStripButton
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
     Friend WithEvents ErrorProvider1 As ErrorProvider
 End Class

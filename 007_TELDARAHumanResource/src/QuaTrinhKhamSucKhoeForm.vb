@@ -12,7 +12,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
 
 #Region "declare"
     Private m_ThongTinNhanSu As New ThongTinNhanSuClass

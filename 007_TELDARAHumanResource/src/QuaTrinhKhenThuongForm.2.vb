@@ -164,8 +164,8 @@ Partial Public Class QuaTrinhKhenThuongForm
             Me.lkPathQuaTrinhKhenThuong.Text = ""
         End If
         dt_data = Me.bit2QTrKhenThuong.LoadID_DT(m_ID_DT)
-        Me.c1gQuaTrinhKhenThuong.DataSource = dt_data
-        Me.c1gQuaTrinhKhenThuong.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.c1gList.DataSource = dt_data
+        Me.c1gList.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         ' Add and Save need an employee. Delete needs at least one award row.
         If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
             EnableControls(False, Me.btnThem, Me.btnLuu)
@@ -182,11 +182,11 @@ Partial Public Class QuaTrinhKhenThuongForm
 
     Public Sub Clear()
         ' Starts at 1, leaving row 0 as the header. Rows are unhidden and emptied but not removed.
-        For i As Integer = 1 To Me.c1gQuaTrinhKhenThuong.Rows.Count - 1
-            If Not Me.c1gQuaTrinhKhenThuong.Rows(i).Visible Then
-                Me.c1gQuaTrinhKhenThuong.Rows(i).Visible = True
+        For i As Integer = 1 To Me.c1gList.Rows.Count - 1
+            If Not Me.c1gList.Rows(i).Visible Then
+                Me.c1gList.Rows(i).Visible = True
             End If
-            Me.c1gQuaTrinhKhenThuong.Rows(i).Clear(ClearFlags.Content)
+            Me.c1gList.Rows(i).Clear(ClearFlags.Content)
         Next
     End Sub
 
@@ -198,9 +198,9 @@ Partial Public Class QuaTrinhKhenThuongForm
         Me.bit2QTrKhenThuong = New bit2QTrKhenThuong()
         With Me.bit2QTrKhenThuong
             .ID_DT = id_DT
-            .ID = CLng(Me.c1gQuaTrinhKhenThuong(Me.c1gQuaTrinhKhenThuong.Row, "KT_ID"))
-            If Not IsNothing(Me.c1gQuaTrinhKhenThuong(Me.c1gQuaTrinhKhenThuong.Row, "KT_FILE")) AndAlso Trim(CStr(Me.c1gQuaTrinhKhenThuong(Me.c1gQuaTrinhKhenThuong.Row, "KT_FILE"))) <> "" Then
-                .DuongDanFile = CStr(Me.c1gQuaTrinhKhenThuong(Me.c1gQuaTrinhKhenThuong.Row, "KT_FILE"))
+            .ID = CLng(Me.c1gList(Me.c1gList.Row, "KT_ID"))
+            If Not IsNothing(Me.c1gList(Me.c1gList.Row, "KT_FILE")) AndAlso Trim(CStr(Me.c1gList(Me.c1gList.Row, "KT_FILE"))) <> "" Then
+                .DuongDanFile = CStr(Me.c1gList(Me.c1gList.Row, "KT_FILE"))
             End If
         End With
     End Sub

@@ -28,7 +28,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         Try
             ' Commit the cell being edited and the current binding edit first, or the last
             ' typed value is missing from GetChanges.
-            C1Flex.FinishEditing(False)
+            c1gList.FinishEditing(False)
             Me.BindingContext(mData).EndCurrentEdit()
 
             If mData.GetChanges() Is Nothing Then
@@ -75,9 +75,9 @@ Partial Public Class QuaTrinhKhenThuongForm
     <MethodImpl(MethodImplOptions.NoInlining)>
     Private Sub Grid_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         Try
-            If C1Flex.AllowDelete Then
+            If c1gList.AllowDelete Then
                 ' Only an unmodified F8 or Delete on the focused grid removes a row.
-                If Not C1Flex.Focused Then
+                If Not c1gList.Focused Then
                     Exit Sub
                 End If
                 If e.Control Then
@@ -89,16 +89,16 @@ Partial Public Class QuaTrinhKhenThuongForm
                 If Not (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                     Exit Sub
                 End If
-                If C1Flex.AllowDelete And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                If c1gList.AllowDelete And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                     ' A row whose column is empty goes without asking; otherwise the prompt
                     ' defaults to the second button.
-                    If IsDBNull(C1Flex(C1Flex.Row, GetText(379228))) OrElse C1Flex(C1Flex.Row, GetText(379228)) Is Nothing Then
-                        C1Flex.RemoveItem(C1Flex.Row)
-                    ElseIf ShowMessage(GetText(620672) & C1Flex(C1Flex.Row, GetText(372148)) & GetText(462118) & lblHoTen.Text & GetText(462154) & GetText(462188) & cboNhanVien.SelectedItem(GetText(47672)) & GetText(462196), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
-                        C1Flex.RemoveItem(C1Flex.Row)
+                    If IsDBNull(c1gList(c1gList.Row, GetText(379228))) OrElse c1gList(c1gList.Row, GetText(379228)) Is Nothing Then
+                        c1gList.RemoveItem(c1gList.Row)
+                    ElseIf ShowMessage(GetText(620672) & c1gList(c1gList.Row, GetText(372148)) & GetText(462118) & lblHoTen.Text & GetText(462154) & GetText(462188) & cboNhanVien.SelectedItem(GetText(47672)) & GetText(462196), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
+                        c1gList.RemoveItem(c1gList.Row)
                     Else
                         ' On refusal the row stays and the current cell is selected again.
-                        C1Flex.Select(C1Flex.Row, C1Flex.Col)
+                        c1gList.Select(c1gList.Row, c1gList.Col)
                     End If
                 End If
             End If

@@ -13,10 +13,10 @@ Partial Public Class QuaTrinhKhenThuongForm
     Friend WithEvents LblQT_Daotao As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
-    Friend WithEvents c1gQTKT As TELDARA.Controls.GridControl
-    Friend WithEvents trvBP As TELDARA.Controls.TreeViewControl
+    Friend WithEvents c1gList As TELDARA.Controls.GridControl
+    Friend WithEvents tvBoPhan As TELDARA.Controls.TreeViewControl
     Friend WithEvents lblNV As System.Windows.Forms.Label
-    Friend WithEvents cmbID_DV As TELDARA.Controls.BitsComboBox
+    Friend WithEvents luDonVi As TELDARA.Controls.BitsComboBox
     Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
 
     Private objThongTinNhanSu As ThongTinNhanSuClass = New ThongTinNhanSuClass
