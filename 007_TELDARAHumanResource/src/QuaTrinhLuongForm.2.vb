@@ -121,7 +121,7 @@ Partial Public Class QuaTrinhLuongForm
             dt_KN.Rows.Add(row_Co)
 
             KN_Columns = New String() {Internal_LanguageID(626500)}
-            Me.c1gQuaTrinhLuong.Styles(Internal_LanguageID(626566)).DataMap = New MultiColumnDictionary(dt_KN, Internal_LanguageID(417372), KN_Columns, 0)
+            Me._GridMain.Styles(Internal_LanguageID(626566)).DataMap = New MultiColumnDictionary(dt_KN, Internal_LanguageID(417372), KN_Columns, 0)
             dt_KN.DefaultView.Sort = Internal_LanguageID(626500)
 
         ElseIf tabIndex = Me.tabKiemNhiem.TabIndex Then
@@ -203,17 +203,17 @@ Partial Public Class QuaTrinhLuongForm
 
             If tabIndex = Me.tabQuaTrinhLuong.TabIndex Then
                 DT_QTrinhLuong = HRM_QTTGL.LoadID_DT(m_ID_DT)
-                Me.c1gQuaTrinhLuong.DataSource = DT_QTrinhLuong
+                Me._GridMain.DataSource = DT_QTrinhLuong
 
-                If Me.c1gQuaTrinhLuong.GridLayout IsNot Nothing Then
-                    Me.c1gQuaTrinhLuong.RestoreLayout(Nothing, AutoSizeModeEnum.AllCells)
+                If Me._GridMain.GridLayout IsNot Nothing Then
+                    Me._GridMain.RestoreLayout(Nothing, AutoSizeModeEnum.AllCells)
                 Else
-                    Me.InitGrid(Me.c1gQuaTrinhLuong, "")
-                    Me.c1gQuaTrinhLuong.AutoSizeCols()
+                    Me.InitGrid(Me._GridMain, "")
+                    Me._GridMain.AutoSizeCols()
                 End If
 
                 Me.setDataMapDefault()
-                Me.setStyleID_MUCDH(Internal_LanguageID(626646), Me.c1gQuaTrinhLuong)
+                Me.setStyleID_MUCDH(Internal_LanguageID(626646), Me._GridMain)
 
                 ' Edit is on only when the employee has at least one row on this tab.
                 If DT_QTrinhLuong.Rows.Count > 0 Then

@@ -25,33 +25,33 @@ Partial Public Class QuaTrinhLuongForm
         If FormStatus = 21 Or FormStatus = 31 Then
             EmployeeTreeView.Enabled = False
             grdFrom.Enabled = False
-            grdDetails.AllowEditing = True
-            grdDetails.AllowAddNew = True
+            _GridMain.AllowEditing = True
+            _GridMain.AllowAddNew = True
             grdDetails2.AllowEditing = True
             grdDetails2.AllowAddNew = True
-            grdDetails.Focus()
+            _GridMain.Focus()
             ' Puts the cursor in the current row, in the third column after the fixed columns.
-            grdDetails.Select(grdDetails.Row, grdDetails.Cols.Fixed + 2)
+            _GridMain.Select(_GridMain.Row, _GridMain.Cols.Fixed + 2)
             ' Save and cancel appear only while editing, and add, edit and delete only while
             ' viewing.
-            SetButtonsVisible(False, tsThemMoi, tsSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetButtonsVisible(False, btnThem, btnSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsVisible(True, tsSave, tsHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             EmployeeTreeView.Enabled = True
             grdFrom.Enabled = True
-            grdDetails.AllowEditing = False
-            grdDetails.AllowAddNew = False
+            _GridMain.AllowEditing = False
+            _GridMain.AllowAddNew = False
             grdDetails2.AllowEditing = False
             grdDetails2.AllowAddNew = False
             grdGroupDisplay.Refresh()
-            SetButtonsVisible(True, tsThemMoi, tsSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetButtonsVisible(True, btnThem, btnSua, tsXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsVisible(False, tsSave, tsHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 
     Private Sub QuaTrinhLuongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Permissions are applied before LoadData runs.
-        SetPermission(Me, tsThemMoi, tsSua, tsSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        SetPermission(Me, btnThem, btnSua, tsSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         IsLoading = True
         LoadData()
         IsLoading = False

@@ -81,19 +81,19 @@ Partial Public Class QuaTrinhLuongForm
     Private Sub c1Flex_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
         ' And binds tighter than Or, so this exits when the grid is read-only or the status is
         ' neither 21 nor 31.
-        If Me.c1gQTTGL.ReadOnly Or Not (Me.FormStatus = 21) And Not (Me.FormStatus = 31) Then
+        If Me._GridMain.ReadOnly Or Not (Me.FormStatus = 21) And Not (Me.FormStatus = 31) Then
             Exit Sub
         End If
         ' A negative row means there is no current row to check.
-        If (Me.c1gQTTGL.Row < 0) Then
+        If (Me._GridMain.Row < 0) Then
             Exit Sub
         End If
-        Dim ma As String = c1gQTTGL.Cols(e.Col).Name.Trim()
+        Dim ma As String = _GridMain.Cols(e.Col).Name.Trim()
         Try
             If String.Compare(ma, "MaHeSoLuong", False) = 0 Then
 
                 Dim fbase = New bit1HeSoLuong()
-                Dim r As DataRow = fbase.SelectList(Me, sender, dtHeSoLuong, "MaHeSoLuong", "MaHeSoLuong", c1gQTTGL.Editor.Text, False)
+                Dim r As DataRow = fbase.SelectList(Me, sender, dtHeSoLuong, "MaHeSoLuong", "MaHeSoLuong", _GridMain.Editor.Text, False)
                 If (r IsNot Nothing) Then
                     Exit Sub
                 End If

@@ -15,7 +15,7 @@ Partial Public Class QuaTrinhLuongForm
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
     Friend WithEvents c1tpMain As C1.Win.C1Command.C1DockingTab
     Friend WithEvents C1TP_HSLC As C1.Win.C1Command.C1DockingTabPage
-    Friend WithEvents c1gQTTGL As TELDARA.Controls.GridControl
+    Friend WithEvents _GridMain As TELDARA.Controls.GridControl
     Friend WithEvents C1TP_HSLTN As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
 
@@ -50,8 +50,8 @@ Partial Public Class QuaTrinhLuongForm
         ' Same rule as the other constructor: the tree is filled only on a non-zero result.
         If BoPhan.GetListTrvBoPhanCombo("") <> 0 Then trvBPInit()
 #Enable Warning BC42016 ' Chuyển đổi ngầm ẩn từ "Integer" thành "String".
-        c1gQTTGL.DoubleBuffered = True
-        c1gQTTGLTN.DoubleBuffered = True
+        _GridMain.DoubleBuffered = True
+        grdDetails2.DoubleBuffered = True
         rCount = 0
         initgridQTTGL()
         initGridPhu()
@@ -78,8 +78,8 @@ Partial Public Class QuaTrinhLuongForm
 #Disable Warning BC42016 ' Chuyển đổi ngầm ẩn từ "Integer" thành "String".
         If BoPhan.GetListTrvBoPhanCombo("") <> 0 Then trvBPInit()
 #Enable Warning BC42016 ' Chuyển đổi ngầm ẩn từ "Integer" thành "String".
-        c1gQTTGL.DoubleBuffered = True
-        c1gQTTGLTN.DoubleBuffered = True
+        _GridMain.DoubleBuffered = True
+        grdDetails2.DoubleBuffered = True
         rCount = 0
         ' The grids can only be configured after InitializeComponent has created them.
         initgridQTTGL()

@@ -30,12 +30,12 @@ Partial Public Class QuaTrinhNghiPhepForm
         Dim cboLoaiNghiPhepTable As DataTable = New bit1LoaiNghiPhep().LoadTable_NP()
         Dim colNames As String() = New String() {"Ma", "Ten", "ID_Ref"}
 
-        Dim colLoaiNghiPhepData As CellStyle = grdQuaTrinh.Styles("LoaiNghiPhep")
+        Dim colLoaiNghiPhepData As CellStyle = C1NSNghiPhep.Styles("LoaiNghiPhep")
         ' Cells show the code list's Ma and Ten for each ID_Ref value.
         colLoaiNghiPhepData.DataMap = New MultiColumnDictionary(
             cboLoaiNghiPhepTable, "ID_Ref", colNames, 0)
 
-        grdQuaTrinh.Cols("ID_Ref").Style = colLoaiNghiPhepData
+        C1NSNghiPhep.Cols("ID_Ref").Style = colLoaiNghiPhepData
     End Sub
 
     Public Sub LoadDonVi()
@@ -185,8 +185,8 @@ Partial Public Class QuaTrinhNghiPhepForm
             colSoNgay.DefaultValue = 0
             colSoNgay.Caption = "Số ngày nghỉ"
             dtQuaTrinh.Columns.Add(colSoNgay)
-            Me.grdQuaTrinh.DataSource = dtQuaTrinh
-            Me.grdQuaTrinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.All)
+            Me.C1NSNghiPhep.DataSource = dtQuaTrinh
+            Me.C1NSNghiPhep.AutoSizeColumns(Nothing, AutoSizeModeEnum.All)
             ' Runs after binding, because the ID_Ref column exists only once the grid has a data
             ' source.
             Me.setDataMapDefault()

@@ -78,11 +78,11 @@ Partial Public Class QuaTrinhNghiPhepForm
 	Public Sub Clear()
 		Dim i As Integer
 		' Row 0 is skipped; only row style is cleared, cell data stays.
-		For i = 1 To C1Flex.Rows.Count - 1
-			If Not C1Flex.Rows(i).Visible Then
-				C1Flex.Rows(i).Visible = True
+		For i = 1 To C1NSNghiPhep.Rows.Count - 1
+			If Not C1NSNghiPhep.Rows(i).Visible Then
+				C1NSNghiPhep.Rows(i).Visible = True
 			End If
-			C1Flex.Rows(i).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
+			C1NSNghiPhep.Rows(i).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
 		Next i
 	End Sub
 
@@ -96,19 +96,19 @@ Partial Public Class QuaTrinhNghiPhepForm
 		If Me.Mode = 21 Or Me.Mode = 31 Then
 			Btn_Them.Enabled = False
 			Btn_Xoa.Enabled = False
-			C1Flex.AllowEditing = True
-			C1Flex.AllowAddNew = True
+			C1NSNghiPhep.AllowEditing = True
+			C1NSNghiPhep.AllowAddNew = True
 			C1FlexChiTiet.AllowEditing = True
 			C1FlexChiTiet.AllowAddNew = True
-			C1Flex.Focus()
-			C1Flex.Select(C1Flex.Row, C1Flex.Cols.Fixed + 2)
+			C1NSNghiPhep.Focus()
+			C1NSNghiPhep.Select(C1NSNghiPhep.Row, C1NSNghiPhep.Cols.Fixed + 2)
 			SetEnableControls(False, Tb_SoPhuLuc, Tb_NgayHieuLucPL, Ddtb_CoDuyetDK)
 			SetEnableControls(True, Tb_SoNgayPhepCongThem, Tb_GhiChu)
 		Else
 			Btn_Them.Enabled = True
 			Btn_Xoa.Enabled = True
-			C1Flex.AllowEditing = False
-			C1Flex.AllowAddNew = False
+			C1NSNghiPhep.AllowEditing = False
+			C1NSNghiPhep.AllowAddNew = False
 			C1FlexChiTiet.AllowEditing = False
 			C1FlexChiTiet.AllowAddNew = False
 			ErrorProvider1.Clear()
@@ -123,9 +123,9 @@ Partial Public Class QuaTrinhNghiPhepForm
 		Try
 			With _qtNghiPhepController
 				.ID_DT = idDT
-				.Loai = C1Flex(rFlex, "Loai")
-				.SoNgayPhepCongThem = C1Flex(rFlex, "SoNgayPhepCongThem")
-				.GhiChu = C1Flex(rFlex, "GhiChu")
+				.Loai = C1NSNghiPhep(rFlex, "Loai")
+				.SoNgayPhepCongThem = C1NSNghiPhep(rFlex, "SoNgayPhepCongThem")
+				.GhiChu = C1NSNghiPhep(rFlex, "GhiChu")
 			End With
 		Catch ex As Exception
 			Utilities.Class_LogHelperEx.GetInFor().Logger.Error(ex)

@@ -14,8 +14,8 @@ Partial Public Class QuaTrinhNghiPhepForm
 
     Private Sub QuaTrinhNghiPhepForm_Load(sender As Object, e As EventArgs)
         Me.c1gNgayPhep.SetDefaultStyle()
-        Me.c1gNghiPhep.SetDefaultStyle()
-        Me.c1gDanhSach.SetDefaultStyle()
+        Me.C1NSNghiPhep.SetDefaultStyle()
+        Me.grdDanhSach.SetDefaultStyle()
         ' The selection handlers act only while IsChanging is True, so they stay idle right after
         ' load.
         Me.IsChanging = False
@@ -128,14 +128,14 @@ Partial Public Class QuaTrinhNghiPhepForm
 
     Private Sub c1gNghiPhep_KeyDown(sender As Object, e As KeyEventArgs)
         Try
-            If Me.c1gNghiPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                If String.IsNullOrEmpty(CStr(Me.c1gNghiPhep(Me.c1gNghiPhep.Row, ""))) OrElse Me.c1gNghiPhep(Me.c1gNghiPhep.Row, "") Is Nothing Then
-                    Me.c1gNghiPhep.RemoveItem(Me.c1gNghiPhep.Row)
-                ElseIf MessageBoxEx.Show("" & Me.c1gNghiPhep(Me.c1gNghiPhep.Row, "") & "" & Me.c1gNghiPhep(Me.c1gNghiPhep.Row, "") & "" & Me.lblHoTen.Text & "" & "" & Me.objNgonNgu.Data("") & "" _
+            If Me.C1NSNghiPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                If String.IsNullOrEmpty(CStr(Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, ""))) OrElse Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") Is Nothing Then
+                    Me.C1NSNghiPhep.RemoveItem(Me.C1NSNghiPhep.Row)
+                ElseIf MessageBoxEx.Show("" & Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") & "" & Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") & "" & Me.lblHoTen.Text & "" & "" & Me.objNgonNgu.Data("") & "" _
                         , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
-                    Me.c1gNghiPhep.Select(Me.c1gNghiPhep.Row, Me.c1gNghiPhep.Col)
+                    Me.C1NSNghiPhep.Select(Me.C1NSNghiPhep.Row, Me.C1NSNghiPhep.Col)
                 Else
-                    Me.c1gNghiPhep.RemoveItem(Me.c1gNghiPhep.Row)
+                    Me.C1NSNghiPhep.RemoveItem(Me.C1NSNghiPhep.Row)
                 End If
             End If
         Catch ex As Exception

@@ -24,18 +24,18 @@ Partial Public Class QuaTrinhNghiPhepForm
         Dim sColName As String
 
         ' This only warns and does not return, so the sum still runs on the grid selection.
-        If Me.c1TabMain.SelectedTab.Name <> Me.C1TP_QTNghiPhep.Name Then
+        If Me.tabMain.SelectedTab.Name <> Me.C1TP_QTNghiPhep.Name Then
             ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End If
         dTotal = 0
-        iColFrom = Me.c1gQTNghiPhep.Selection.LeftCol
-        iColTo = Me.c1gQTNghiPhep.Selection.RightCol
+        iColFrom = Me.C1NSNghiPhep.Selection.LeftCol
+        iColTo = Me.C1NSNghiPhep.Selection.RightCol
         ' Both bounds are inclusive, so a single selected cell gives one pass.
-        For iRow = Me.c1gQTNghiPhep.Selection.TopRow To Me.c1gQTNghiPhep.Selection.BottomRow
+        For iRow = Me.C1NSNghiPhep.Selection.TopRow To Me.C1NSNghiPhep.Selection.BottomRow
             For iCol = iColFrom To iColTo
-                sColName = Me.c1gQTNghiPhep.Cols(iCol).Name.ToString
+                sColName = Me.C1NSNghiPhep.Cols(iCol).Name.ToString
                 If sColName = "" Then
-                    dTotal = dTotal + Me.c1gQTNghiPhep(iRow, "")
+                    dTotal = dTotal + Me.C1NSNghiPhep(iRow, "")
                 End If
             Next
         Next
@@ -53,17 +53,17 @@ Partial Public Class QuaTrinhNghiPhepForm
         Dim iRow As Integer
         Dim iCol As Integer
 
-        If Me.c1TabMain.SelectedTab.Name <> Me.C1TP_QTNghiPhep.Name Then
+        If Me.tabMain.SelectedTab.Name <> Me.C1TP_QTNghiPhep.Name Then
             ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End If
         dDenominator = 0
         dNumerator = 0
-        iColFrom = Me.c1gQTNghiPhep.Selection.LeftCol
-        iColTo = Me.c1gQTNghiPhep.Selection.RightCol
-        For iRow = Me.c1gQTNghiPhep.Selection.TopRow To Me.c1gQTNghiPhep.Selection.BottomRow
+        iColFrom = Me.C1NSNghiPhep.Selection.LeftCol
+        iColTo = Me.C1NSNghiPhep.Selection.RightCol
+        For iRow = Me.C1NSNghiPhep.Selection.TopRow To Me.C1NSNghiPhep.Selection.BottomRow
             For iCol = iColFrom To iColTo
-                dDenominator = dDenominator + Me.c1gQTNghiPhep(iRow, "")
-                dNumerator = dNumerator + Me.c1gQTNghiPhep(iRow, "")
+                dDenominator = dDenominator + Me.C1NSNghiPhep(iRow, "")
+                dNumerator = dNumerator + Me.C1NSNghiPhep(iRow, "")
             Next
         Next
         ' Double division never throws: a zero denominator gives Infinity or NaN, and 3 / 12 shows

@@ -13,11 +13,11 @@ Partial Public Class QuaTrinhPhuCapForm
         Dim iID_DV As Integer = G_ID_DONVI
         Dim iQuyen As Integer = G_QUYEN
         Dim bChon As Boolean = False
-        If Not iID_DV = cbo_id_donvi.SelectedValue Then
+        If Not iID_DV = cmbDonVi.SelectedValue Then
             Return True
         End If
         If bChon Then Return True
-        cbo_id_donvi.SelectedValue = iID_DV
+        cmbDonVi.SelectedValue = iID_DV
         Return iQuyen = 64
     End Function
     Public Sub LoadDonVi()
@@ -25,18 +25,18 @@ Partial Public Class QuaTrinhPhuCapForm
         ' exits while this flag is False and clears it during its own work, so selection changes
         ' raised mid-load do not start a second load.
         m_bIsChuaChon = False
-        cbo_id_donvi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
-        cbo_id_donvi.ColumnHeaders = New String() {"Mã", "Tên đơn vị"}
-        cbo_id_donvi.ColumnwidthDefault = "75;150"
-        cbo_id_donvi.ValueMember = "ID"
-        cbo_id_donvi.DataSource = New Dictionary.DonViClass().LoadAll()
+        cmbDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
+        cmbDonVi.ColumnHeaders = New String() {"Mã", "Tên đơn vị"}
+        cmbDonVi.ColumnwidthDefault = "75;150"
+        cmbDonVi.ValueMember = "ID"
+        cmbDonVi.DataSource = New Dictionary.DonViClass().LoadAll()
         ' Keeps the unit in m_ID_DV if the list has it; otherwise the first unit is selected.
-        If cbo_id_donvi.Items.Count > 0 Then
+        If cmbDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                cbo_id_donvi.Value = m_ID_DV
+                cmbDonVi.Value = m_ID_DV
             End If
-            If cbo_id_donvi.SelectedIndex = -1 Then
-                cbo_id_donvi.SelectedIndex = 0
+            If cmbDonVi.SelectedIndex = -1 Then
+                cmbDonVi.SelectedIndex = 0
             End If
         End If
         ' Must be True before LoadBoPhan, which exits immediately otherwise.
@@ -47,8 +47,8 @@ Partial Public Class QuaTrinhPhuCapForm
         If m_bIsChuaChon = False Then Exit Sub
         m_bIsChuaChon = False
         m_ID_DV = 0
-        If cbo_id_donvi.SelectedIndex <> -1 Then
-            m_ID_DV = CInt(cbo_id_donvi.SelectedValue)
+        If cmbDonVi.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(cmbDonVi.SelectedValue)
         End If
         Dim dt As DataTable = m_BoPhan.LoadID_DV(m_ID_DV)
         treeBoPhan.Nodes.Clear()
@@ -90,15 +90,15 @@ Partial Public Class QuaTrinhPhuCapForm
         m_bIsChuaChon = False
         Dim dt As DataTable
         dt = m_thongtinnhansu.LoadDanhSach(ID_DV, ID_BP)
-        c1gDanhSach.Redraw = False
-        c1gDanhSach.DataSource = dt
-        G_SET_SIZE_COLUMN(c1gDanhSach, Nothing, AutoSizeModeEnum.AllCells)
-        c1gDanhSach.Redraw = True
-        c1gDanhSach.SelectionMode = SelectionModeEnum.Default
+        c1gDanhSach1.Redraw = False
+        c1gDanhSach1.DataSource = dt
+        G_SET_SIZE_COLUMN(c1gDanhSach1, Nothing, AutoSizeModeEnum.AllCells)
+        c1gDanhSach1.Redraw = True
+        c1gDanhSach1.SelectionMode = SelectionModeEnum.Default
         m_bIsChuaChon = True
         ' Reselects the previous employee before LoadChiTiet resets m_ID_DT.
         If m_ID_DT <> 0 Then
-            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
+            c1gDanhSach1.Select(c1gDanhSach1.FindRow(m_ID_DT, c1gDanhSach1.Rows.Fixed, c1gDanhSach1.Cols("ID_DT").Index, False), c1gDanhSach1.Cols.Fixed + 1)
         End If
         lblCount.Text = dt.Rows.Count.ToString
         LoadChiTiet()
@@ -109,9 +109,9 @@ Partial Public Class QuaTrinhPhuCapForm
         m_ID_DT = 0
         ' Needs at least one data row beyond the fixed rows; otherwise m_ID_DT stays 0 and the
         ' history for ID 0 is loaded.
-        If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
-            m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
-            lblHoTen.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
+        If c1gDanhSach1.Row <> -1 AndAlso c1gDanhSach1.Rows.Count - c1gDanhSach1.Rows.Fixed > 0 Then
+            m_ID_DT = CInt(c1gDanhSach1(c1gDanhSach1.Row, "ID_DT"))
+            lblHoTen.Text = CStr(c1gDanhSach1(c1gDanhSach1.RowSel, "HO_TEN"))
         Else
             lblHoTen.Text = ""
         End If
@@ -120,14 +120,14 @@ Partial Public Class QuaTrinhPhuCapForm
         G_SET_SIZE_COLUMN(c1gDanhSach1, Nothing, AutoSizeModeEnum.AllCells)
         ' Add and edit need a selected employee; delete needs at least one history row.
         If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
-            SetEnabled(False, btnThem, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(False, tbbNew, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            SetEnabled(True, btnThem, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(True, tbbNew, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         If dtSet.Rows.Count > 0 Then
-            SetEnabled(True, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(True, tbbDrop, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            SetEnabled(False, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(False, tbbDrop, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
         m_bIsChuaChon = True
     End Sub
@@ -156,20 +156,20 @@ Partial Public Class QuaTrinhPhuCapForm
         ' and show only save and cancel.
         If FormState = 21 Or FormState = 31 Then
             treeBoPhan.Enabled = False
-            c1gDanhSach.Enabled = False
+            c1gDanhSach1.Enabled = False
             c1gDanhSach1.AllowEditing = True
             c1gDanhSach1.AllowAddNew = True
             c1gDanhSach1.Focus()
             c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols.Fixed + 2)
-            SetVisible(False, btnThem, btnXoa, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(False, tbbNew, tbbDrop, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetVisible(True, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             treeBoPhan.Enabled = True
-            c1gDanhSach.Enabled = True
+            c1gDanhSach1.Enabled = True
             c1gDanhSach1.AllowEditing = False
             c1gDanhSach1.AllowAddNew = False
             pnlDanhSach.Select()
-            SetVisible(True, btnThem, btnXoa, btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(True, tbbNew, tbbDrop, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetVisible(False, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub

@@ -16,12 +16,12 @@ Partial Public Class QuaTrinhPhuCapForm
 
 #Region "Form Events"
     Private Sub QuaTrinhPhuCapForm_Load(ByVal e As System.Object, ByVal i As System.EventArgs)
-        InitToolBar(Me, btnEdit, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        InitToolBar(Me, btnEdit, tbbDrop, tbbSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' DatachangeControl stays False while the lists load, so cboDonVi_SelectedValueChanged
         ' ignores the value changes that loading causes.
         DatachangeControl = False
         FormatControl(TreeDonVi)
-        FormatControl(FlexNhanVien)
+        FormatControl(c1gDanhSach1)
         LoadDonVi()
         DatachangeControl = True
     End Sub
@@ -33,8 +33,8 @@ Partial Public Class QuaTrinhPhuCapForm
             ' Escape, with no editor open, cancels the edit. Outside edit mode, Escape closes the
             ' form.
             If _editmode = 21 Or _editmode = 31 Then
-                If FlexNhanVien.Editor Is Nothing Then
-                    btnCancel_Click(btnCancel, i)
+                If c1gDanhSach1.Editor Is Nothing Then
+                    btnCancel_Click(tbbUndo, i)
                 End If
             Else
                 btnClose_Click(btnClose, i)
@@ -48,16 +48,16 @@ Partial Public Class QuaTrinhPhuCapForm
         End If
         ' Shift+F8 deletes the whole history. FlexNhanVien_KeyDown ignores Shift, so plain F8
         ' there removes a single row.
-        If i.Shift And i.KeyCode = Keys.F8 And btnDelete.Enabled Then
-            btnDelete_Click(btnDelete, i)
+        If i.Shift And i.KeyCode = Keys.F8 And tbbDrop.Enabled Then
+            btnDelete_Click(tbbDrop, i)
             Exit Sub
         End If
         If i.KeyCode = Keys.F10 And btnClose.Enabled Then
             btnClose_Click(btnClose, i)
             Exit Sub
         End If
-        If i.KeyCode = Keys.F12 And btnSave.Enabled Then
-            Call btnSave_Click(btnSave, i)
+        If i.KeyCode = Keys.F12 And tbbSave.Enabled Then
+            Call btnSave_Click(tbbSave, i)
             Exit Sub
         End If
     End Sub
@@ -128,7 +128,7 @@ Partial Public Class QuaTrinhPhuCapForm
         Try
             ' The open cell edit and the binding's current edit must be committed first. Otherwise
             ' GetChanges and the save would miss the value still being typed.
-            FlexNhanVien.FinishEditing(False)
+            c1gDanhSach1.FinishEditing(False)
             Me.BindingContext(dtQuaTrinhPhuCap).EndCurrentEdit()
 
             ' With nothing changed, the form stays in its current edit mode.
@@ -172,8 +172,8 @@ Partial Public Class QuaTrinhPhuCapForm
 
     Private Sub FlexNhanVien_KeyDown(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs)
         Try
-            If FlexNhanVien.AllowEditing Then
-                If Not FlexNhanVien.AllowDelete Then
+            If c1gDanhSach1.AllowEditing Then
+                If Not c1gDanhSach1.AllowDelete Then
                     Exit Sub
                 End If
                 ' Shift and Control combinations are left untouched here.
@@ -187,19 +187,19 @@ Partial Public Class QuaTrinhPhuCapForm
                 If i.KeyCode = Keys.F8 Or i.KeyCode = Keys.Delete Then
                     ' Only a row with a nonzero ID asks for confirmation. A row without an ID is
                     ' removed straight away.
-                    If Not String.IsNullOrEmpty(CStr(FlexNhanVien(FlexNhanVien.Row, "ID"))) AndAlso FlexNhanVien(FlexNhanVien.Row, "ID") <> 0 Then
-                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & FlexNhanVien(FlexNhanVien.Row, "TenPhuCap") & " của " & cboNhanVien.Text & " " & "trong " & cboLoaiPhuCap.SelectedItem("Ten") & " hay không?" _
+                    If Not String.IsNullOrEmpty(CStr(c1gDanhSach1(c1gDanhSach1.Row, "ID"))) AndAlso c1gDanhSach1(c1gDanhSach1.Row, "ID") <> 0 Then
+                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & c1gDanhSach1(c1gDanhSach1.Row, "TenPhuCap") & " của " & cboNhanVien.Text & " " & "trong " & cboLoaiPhuCap.SelectedItem("Ten") & " hay không?" _
                             , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
                             Exit Sub
                         End If
-                        FlexNhanVien.RemoveItem(FlexNhanVien.Row)
+                        c1gDanhSach1.RemoveItem(c1gDanhSach1.Row)
                         ' After removal, the selection moves to the TenPhuCap cell of the row that
                         ' now takes its place.
-                        FlexNhanVien.Select(FlexNhanVien.Row, FlexNhanVien.Cols("TenPhuCap").Index)
+                        c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols("TenPhuCap").Index)
                     Else
-                        FlexNhanVien.Rows(FlexNhanVien.Row).Clear(ClearFlags.All)
-                        FlexNhanVien.RemoveItem(FlexNhanVien.Row)
-                        FlexNhanVien.Select(FlexNhanVien.Row, FlexNhanVien.Cols("TenPhuCap").Index)
+                        c1gDanhSach1.Rows(c1gDanhSach1.Row).Clear(ClearFlags.All)
+                        c1gDanhSach1.RemoveItem(c1gDanhSach1.Row)
+                        c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols("TenPhuCap").Index)
                     End If
                 End If
             End If

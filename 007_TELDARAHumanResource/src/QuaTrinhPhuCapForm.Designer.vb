@@ -1,13 +1,13 @@
 Partial Class QuaTrinhPhuCapForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbDrop As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbPrint As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents epError As System.Windows.Forms.ErrorProvider
 End Class

@@ -9,16 +9,16 @@ Partial Public Class QuaTrinhPhuCapForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents trvBP As TELDARA.Controls.TreeViewControl
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
-    Friend WithEvents c1gQTPC As TELDARA.Controls.GridControl
+    Friend WithEvents c1gDanhSach1 As TELDARA.Controls.GridControl
+    Friend WithEvents ogData As TELDARA.Controls.GridControl
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents LblQT_Daotao As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents lblNV As System.Windows.Forms.Label
-    Friend WithEvents cmbID_DV As TELDARA.Controls.BitsComboBox
-    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmbDonVi As TELDARA.Controls.BitsComboBox
+    Friend WithEvents toolbar As System.Windows.Forms.ToolStrip
     Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbbSave As System.Windows.Forms.ToolStripButton
 
     Private w_ThongTinNS As ThongTinNhanSuClass
 

@@ -59,8 +59,8 @@ Partial Public Class QuaTrinhTamUngForm
             dtTamUng = GetDataTable("", False)
             b8ZdAanSObO(dtTamUng)
             aaZdmwPKJ3m = False
-            grTamUng.DataSource = dtTamUng
-            AutoSizeGrid(grTamUng, Nothing, AutoSizeModeEnum.Both)
+            GridTamUng.DataSource = dtTamUng
+            AutoSizeGrid(GridTamUng, Nothing, AutoSizeModeEnum.Both)
             Me.m_ID_DT = 0
             Me.fLAN = 0
             lblNhanVien.Text = ""
@@ -106,13 +106,13 @@ Partial Public Class QuaTrinhTamUngForm
         b8ZdAanSObO(dtTamUng)
         ' This is held False only around the rebinding of grTamUng.
         aaZdmwPKJ3m = False
-        grTamUng.DataSource = dtTamUng
-        AutoSizeGrid(grTamUng, Nothing, AutoSizeModeEnum.Both)
+        GridTamUng.DataSource = dtTamUng
+        AutoSizeGrid(GridTamUng, Nothing, AutoSizeModeEnum.Both)
         aaZdmwPKJ3m = True
         ' The first advance row sets fLAN. All three areas are enabled only when a record exists.
         ' An employee with no records gets only tb_NANG_LUONG.
-        If grTamUng(1, "") <> 0 Then
-            Me.fLAN = CInt(grTamUng(1, ""))
+        If GridTamUng(1, "") <> 0 Then
+            Me.fLAN = CInt(GridTamUng(1, ""))
             SetControlsEnabled(True, True, True)
         Else
             Me.fLAN = 0
@@ -122,8 +122,8 @@ Partial Public Class QuaTrinhTamUngForm
                 SetControlsEnabled(False, False, False)
             End If
         End If
-        grTamUng.Select(grTamUng.Rows.Fixed, grTamUng.Cols.Fixed)
-        grTamUng.AllowEditing = False
+        GridTamUng.Select(GridTamUng.Rows.Fixed, GridTamUng.Cols.Fixed)
+        GridTamUng.AllowEditing = False
         BZ5dm56Z7DT = True
     End Sub
 

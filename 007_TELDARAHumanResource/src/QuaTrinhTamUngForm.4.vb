@@ -53,10 +53,10 @@ Partial Public Class QuaTrinhTamUngForm
         ' Keep this flag off while fg is rebound and reselected, so fg_AfterRowColChange ignores
         ' the row changes this causes. It is set back on at the end.
         Me.aaZdmwPKJ3m = False
-        If Me.fgDanhSach.Row >= Me.fgDanhSach.Rows.Fixed And Me.fgDanhSach(Me.fgDanhSach.Row, "IDTT") <> 0 Then
-            Me.m_ID_DT = WeKnow.SafeCell_Int32(Me.fgDanhSach(Me.fgDanhSach.Row, "IDTT"))
-            Me.lblLienKet.Text = CStr(Me.fgDanhSach(Me.fgDanhSach.Row, "Name"))
-        ElseIf Me.fgDanhSach.Row >= Me.fgDanhSach.Rows.Fixed And Me.fgDanhSach(Me.fgDanhSach.Row, "IDTT") = 0 Then
+        If Me.grNhanVien.Row >= Me.grNhanVien.Rows.Fixed And Me.grNhanVien(Me.grNhanVien.Row, "IDTT") <> 0 Then
+            Me.m_ID_DT = WeKnow.SafeCell_Int32(Me.grNhanVien(Me.grNhanVien.Row, "IDTT"))
+            Me.lblLienKet.Text = CStr(Me.grNhanVien(Me.grNhanVien.Row, "Name"))
+        ElseIf Me.grNhanVien.Row >= Me.grNhanVien.Rows.Fixed And Me.grNhanVien(Me.grNhanVien.Row, "IDTT") = 0 Then
             Me.m_ID_DT = 0
             Me.lblLienKet.Text = ""
         End If
@@ -86,9 +86,9 @@ Partial Public Class QuaTrinhTamUngForm
         If Not Me.BZ5dm56Z7DT Then Exit Sub
         ' A move onto an employee row whose IDTT is 0 is cancelled, so the selection never lands
         ' on a blank row.
-        If e.OldRange.TopRow = e.NewRange.TopRow Or e.NewRange.TopRow <= Me.fgDanhSach.Rows.Fixed Then Exit Sub
-        If Me.fgDanhSach(e.NewRange.TopRow, "IDTT") = 0 Then
-            Me.fgDanhSach.Rows(e.NewRange.TopRow - 1).Selected = False
+        If e.OldRange.TopRow = e.NewRange.TopRow Or e.NewRange.TopRow <= Me.grNhanVien.Rows.Fixed Then Exit Sub
+        If Me.grNhanVien(e.NewRange.TopRow, "IDTT") = 0 Then
+            Me.grNhanVien.Rows(e.NewRange.TopRow - 1).Selected = False
             e.Cancel = True
         End If
     End Sub
@@ -106,7 +106,7 @@ Partial Public Class QuaTrinhTamUngForm
     End Sub
 
     Private Sub fg_BeforeRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
-        If e.OldRange.TopRow = e.NewRange.TopRow Or e.NewRange.TopRow <= Me.fgDanhSach.Rows.Fixed Then Exit Sub
+        If e.OldRange.TopRow = e.NewRange.TopRow Or e.NewRange.TopRow <= Me.grNhanVien.Rows.Fixed Then Exit Sub
         ' This applies the same rule to the entry grid: a row with STT 0 cannot be selected.
         If Me.fg(e.NewRange.TopRow, "STT") = 0 Then
             Me.fg.Rows(e.NewRange.TopRow - 1).Selected = False

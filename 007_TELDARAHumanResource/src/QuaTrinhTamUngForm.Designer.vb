@@ -23,13 +23,13 @@ Partial Class QuaTrinhTamUngForm
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents TabView As System.Windows.Forms.TabPage
-    Friend WithEvents C1Tam_Ung As TELDARA.Controls.GridControl
+    Friend WithEvents GridTamUng As TELDARA.Controls.GridControl
     Friend WithEvents TabUpdate As System.Windows.Forms.TabPage
     Friend WithEvents lblNV As System.Windows.Forms.Label
     Friend WithEvents TabTGL As System.Windows.Forms.TabControl
-    Friend WithEvents C1CBo As TELDARA.Controls.GridControl
-    Friend WithEvents LblQT_Daotao As System.Windows.Forms.Label
-    Friend WithEvents trvBP As TELDARA.Controls.TreeViewControl
+    Friend WithEvents grNhanVien As TELDARA.Controls.GridControl
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents TreeViewControl1 As TELDARA.Controls.TreeViewControl
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lblPBan As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
@@ -37,16 +37,16 @@ Partial Class QuaTrinhTamUngForm
     Friend WithEvents txtVN As System.Windows.Forms.TextBox
     Friend WithEvents txtNT As System.Windows.Forms.TextBox
     Friend WithEvents txtTY_GIA As System.Windows.Forms.TextBox
-    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents stButtonClose As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolItemSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolItemDelete As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolItemNew As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolItemHelp As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
-    Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolItemRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripLabel1 As System.Windows.Forms.ToolStripLabel
 End Class
