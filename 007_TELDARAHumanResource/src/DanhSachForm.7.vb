@@ -95,7 +95,7 @@ Partial Public Class DanhSachForm
             Me.grdChiTiet2.AllowEditing = laSua
         End If
     End Sub
-    Private Sub DanhSachForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DanhSachForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ds As DataSet
         Me.KhoiTaoForm(Me, Me.btnThem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Me.ucThongTin.Initialize()
@@ -127,7 +127,7 @@ Partial Public Class DanhSachForm
         ' State 0 is not an edit state, so the form opens in browse mode.
         SetTrangThai(0)
     End Sub
-    Private Sub DanhSachForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DanhSachForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Shortcuts fire only when their button is enabled, so they follow the button states set
         ' by SetTrangThai.
         If e.KeyCode = Keys.F12 And Me.btnLuu.Enabled And Me.btnLuu.Visible Then
@@ -150,7 +150,7 @@ Partial Public Class DanhSachForm
             ProcessFormKey(CType(sender, Form), e)
         End If
     End Sub
-    Private Sub DanhSachForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub DanhSachForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
             ' Answering No keeps the form open. Outside the edit states the form closes without
             ' asking.
@@ -160,7 +160,7 @@ Partial Public Class DanhSachForm
         End If
     End Sub
 
-    Private Sub DanhSachForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub DanhSachForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Me.frmChiTiet IsNot Nothing Then
             Me.frmChiTiet.Dispose()
         End If

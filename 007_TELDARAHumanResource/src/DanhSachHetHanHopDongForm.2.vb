@@ -85,7 +85,7 @@ Partial Public Class DanhSachHetHanHopDongForm
     End Sub
 
 #Region "Events"
-    Private Sub lnkQuaTrinhCongTac_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhCongTac_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQuaTrinhCongTac.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
@@ -121,7 +121,7 @@ Partial Public Class DanhSachHetHanHopDongForm
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQHMR_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQHMR_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQHMR.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
@@ -135,18 +135,18 @@ Partial Public Class DanhSachHetHanHopDongForm
 #End Region
 
 #Region "Methods"
-    Private Sub dNgay_HD_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub dNgay_HD_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles dNgay_HD.Validating
         ' Copies the calendar's selected range into the from/to pickers, which btnIn_Click reads
         ' for the report.
         c1d_BD.Value = dNgay_HD.SelectionRange.Start
         c1d_KT.Value = dNgay_HD.SelectionEnd
     End Sub
 
-    Private Sub DanhSachHetHanHopDongForm_Closed(sender As Object, e As EventArgs)
+    Private Sub DanhSachHetHanHopDongForm_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         Call ReleaseForm()
     End Sub
 
-    Private Sub btnIn_Click(sender As Object, e As System.EventArgs)
+    Private Sub btnIn_Click(sender As Object, e As System.EventArgs) Handles btnIn.Click
         Me.Cursor = Cursors.WaitCursor
         ' The same two dates go into the procedure arguments and into Tu_ngay/Den_ngay. Change
         ' them together.

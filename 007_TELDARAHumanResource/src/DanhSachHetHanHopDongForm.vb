@@ -44,7 +44,7 @@ Partial Public Class DanhSachHetHanHopDongForm
         BindingToGrid()
     End Sub
 
-    Private Sub DanhSachHetHanHopDongForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub DanhSachHetHanHopDongForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' The form can close before any table has been loaded.
         If _dt IsNot Nothing Then
             _dt.Dispose()

@@ -147,7 +147,7 @@ Partial Class DanhSachNghiHuuForm
         End If
     End Sub
 
-    Private Sub DanhSachNghiHuuForm_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DanhSachNghiHuuForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Me.InitToolbar(Me, Me.btThem, Me.btRutChonNV, Me.btLuu)
         isLoad = False
         Me.c1gNhanVien.Clear()
@@ -155,7 +155,7 @@ Partial Class DanhSachNghiHuuForm
         isLoad = True
     End Sub
 
-    Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         Try
             ' F8 and Delete work only while the delete button is enabled.
             If btnXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then

@@ -11,7 +11,7 @@ Partial Public Class DanhSachNghiHuuForm
     ''' Only the Insert and Update states prompt. Answering No cancels the close, and Yes closes
     ''' without saving the pending edits.
     ''' </summary>
-    Private Sub DanhSachNghiHuuForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub DanhSachNghiHuuForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If CurrentState = eFormState.Insert Or CurrentState = eFormState.Update Then
             If ShowMessage(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
@@ -48,7 +48,7 @@ Partial Public Class DanhSachNghiHuuForm
         SetState(CurrentState)
     End Sub
 
-    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThem.Click
         CurrentState = eFormState.Insert
         SetState(CurrentState)
         AddNewRow()

@@ -153,7 +153,7 @@ Partial Public Class DanhSachNghiViecForm
         m_XemDonVi = True
     End Sub
 
-    Private Sub DanhSachNghiViecForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DanhSachNghiViecForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F12 And Me.btnLuu.Enabled Then
             btnLuu_Click(Me.btnLuu, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnThoat.Enabled Then

@@ -14,7 +14,7 @@ Partial Public Class DanhSachNghiViecForm
     Private m_isAllowEdit As Boolean
 
 #Region "Events"
-    Private Sub c1gDanhSach_NghiViec_RowColChange(sender As Object, e As EventArgs)
+    Private Sub c1gDanhSach_NghiViec_RowColChange(sender As Object, e As EventArgs) Handles c1gDanhSach_NghiViec.RowColChange
         ' The ID is recorded only while editing is allowed, so otherwise m_ID_DT keeps its last
         ' value.
         If m_isAllowEdit Then
@@ -28,9 +28,9 @@ Partial Public Class DanhSachNghiViecForm
             End If
         End If
     End Sub
-    Private Sub c1gDanhSach_NghiViec_SetupEditor(sender As Object, e As RowColEventArgs)
+    Private Sub c1gDanhSach_NghiViec_SetupEditor(sender As Object, e As RowColEventArgs) Handles c1gDanhSach_NghiViec.SetupEditor
     End Sub
-    Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs)
+    Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs) Handles c1gDanhSach_NghiViec.ValidateEdit
         Dim s As String = ""
         ' This compares the displayed text, so a cell holding only spaces is not treated as blank.
         If Me.c1gDanhSach_NghiViec.GetDataDisplay(e.Row, e.Col).ToString() = s Then

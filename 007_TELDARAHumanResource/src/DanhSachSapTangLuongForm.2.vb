@@ -25,7 +25,7 @@ Partial Public Class DanhSachSapTangLuongForm
         lblCount.Text = dt.Rows.Count.ToString
     End Sub
 
-    Private Sub DanhSachSapTangLuongForm_Load(sender As Object, e As EventArgs)
+    Private Sub DanhSachSapTangLuongForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim o As Date
         Me.SetupForm(Me, Me.pnlHeader, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         flex.SetupGrid()
@@ -42,7 +42,7 @@ Partial Public Class DanhSachSapTangLuongForm
         Load_DanhSach()
     End Sub
 
-    Private Sub DanhSachSapTangLuongForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub DanhSachSapTangLuongForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If (Me.Owner IsNot Nothing) Then
             ' Gives focus back to the owning form when this one closes.
             Me.Owner.Select()

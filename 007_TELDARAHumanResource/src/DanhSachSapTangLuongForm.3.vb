@@ -17,27 +17,27 @@ Partial Public Class DanhSachSapTangLuongForm
     ''' <summary>
     ''' All link handlers share GotoQuaTrinh.
     ''' </summary>
-    Private Sub lnkQTPC_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTPC_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTPC.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTBHXH_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTBHXH_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTBHXH.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTKL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        GotoQuaTrinh(sender)
-    End Sub
-
-    Private Sub lnkQTNP_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        GotoQuaTrinh(sender)
-    End Sub
-    Private Sub lnkQTKSK_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        GotoQuaTrinh(sender)
-    End Sub
-    Private Sub lnkQTDT_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTKL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTKL.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQHMR_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTNP_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTNP.LinkClicked
+        GotoQuaTrinh(sender)
+    End Sub
+    Private Sub lnkQTKSK_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTKSK.LinkClicked
+        GotoQuaTrinh(sender)
+    End Sub
+    Private Sub lnkQTDT_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTDT.LinkClicked
+        GotoQuaTrinh(sender)
+    End Sub
+
+    Private Sub lnkQHMR_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQHMR.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
     Private Sub lnkQTL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -130,17 +130,17 @@ Partial Public Class DanhSachSapTangLuongForm
     End Sub
 
 
-    Private Sub dNgay_HD_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub dNgay_HD_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dNgay_HD.Validating
         ' Copies the calendar selection into the two date boxes that the print button reads.
         c1d_BD.Value = dNgay_HD.SelectionRange.Start
         c1d_KT.Value = dNgay_HD.SelectionEnd
     End Sub
 
-    Private Sub btnDuyet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDuyet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDuyet.Click
         LoadData()
     End Sub
 
-    Private Sub btnIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIn.Click
         Me.Cursor = Cursors.WaitCursor
         ' The range reaches the report twice: as text inside the data source command and as typed
         ' From and To dates.

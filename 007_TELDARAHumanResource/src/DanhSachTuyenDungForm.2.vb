@@ -218,7 +218,7 @@ Partial Public Class DanhSachTuyenDungForm
 
     End Sub
 
-    Private Sub DanhSachTuyenDungForm_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub DanhSachTuyenDungForm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
 
         RegisterShortcuts(Me, btnXem, btnChonTatCa, btnChon, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
@@ -238,7 +238,7 @@ Partial Public Class DanhSachTuyenDungForm
     ''' The checks run in order and the first match wins. Each key acts only while its button is
     ''' enabled.
     ''' </summary>
-    Private Sub DanhSachTuyenDungForm_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DanhSachTuyenDungForm_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.F12 And btnChon.Enabled Then
             Chon_PhimTat(btnChon, e)

@@ -24,7 +24,7 @@ Partial Public Class DanhSachTuyenDungForm
         c1gDanhSach_Load()
     End Sub
     'Sự kiện Closing
-    Private Sub DanhSachTuyenDungForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub DanhSachTuyenDungForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only Edit and Delete ask before closing. Answering No keeps the form open.
         If TrangThai = FormState.Edit Or TrangThai = FormState.Delete Then
             If HopThoai(CauHoiThoat(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1) = DialogResult.No Then
@@ -169,7 +169,7 @@ Partial Public Class DanhSachTuyenDungForm
         End Try
     End Sub
 
-    Private Sub grdDanhSach_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub grdDanhSach_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdDanhSach.KeyDown
         Try
             ' Delete and F8 work only while the delete menu item is enabled.
             If mnuXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then

@@ -38,7 +38,7 @@ Partial Public Class DanhSachTuyenDungForm
         End Try
         Return strDieuKien
     End Function
-    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs) Handles trvBP.DoubleClick
         If m_Loaded Then
             ' Row -1 means no current row; the next check ensures at least one data row beyond the
             ' fixed header rows.
@@ -50,7 +50,7 @@ Partial Public Class DanhSachTuyenDungForm
         End If
     End Sub
 
-    Private Sub btnThem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnThem_Click(sender As System.Object, e As System.EventArgs) Handles btnThem.Click
         If m_Loaded Then
             If optTheoBP.Checked Then
                 ThemTuyen(cmbID_DV, True)
@@ -61,7 +61,7 @@ Partial Public Class DanhSachTuyenDungForm
         End If
     End Sub
 
-    Private Sub btnEdit_Click(sender As Object, e As EventArgs)
+    Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         If m_Loaded Then
             If Not optTheoBP.Checked Then
                 ThemTuyen(cmbID_DV, False)

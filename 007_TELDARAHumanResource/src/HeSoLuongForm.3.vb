@@ -25,7 +25,7 @@ Partial Public Class HeSoLuongForm
         End If
     End Sub
 
-    Private Sub HeSoLuongForm_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub HeSoLuongForm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         SetupC1FlexGrid(flexList)
         LoadGrid()
         Call Load_Combo()
@@ -97,7 +97,7 @@ Partial Public Class HeSoLuongForm
 
 
     '---GENERATE_FORMCLOSING_START
-    Private Sub HeSoLuongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HeSoLuongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '---GENERATE_FORMCLOSING_END
         If Action = 21 Or Action = 31 Then
             ' The default button is No, so pressing Enter keeps the form open and the edits
@@ -108,7 +108,7 @@ Partial Public Class HeSoLuongForm
         End If
     End Sub
 
-    Private Sub HeSoLuongForm_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub HeSoLuongForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If Not ExcelReportControl Is Nothing Then
             ExcelReportControl.Dispose()
         End If

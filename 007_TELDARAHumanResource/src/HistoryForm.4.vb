@@ -12,7 +12,7 @@ Partial Public Class HistoryForm
 
     Private m_History As HistoryClass
 
-    Private Sub Form_Load(sender As Object, e As EventArgs)
+    Private Sub Form_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         If m_TableName = "" Then
             If Me.Variables("m_viewName") Is Nothing Then
@@ -74,7 +74,7 @@ Partial Public Class HistoryForm
         SetFormStatus(0)
     End Sub
 
-    Private Sub Form_KeyDown(sender As Object, i As KeyEventArgs)
+    Private Sub Form_KeyDown(sender As Object, i As KeyEventArgs) Handles Me.KeyDown
         If i.KeyCode = Keys.F1 Then
             Call HelpKeyDown(Me)
         ElseIf i.KeyCode = Keys.F3 And Me.btnEdit.Enabled And Me.btnEdit.Visible Then
@@ -116,7 +116,7 @@ Partial Public Class HistoryForm
 
     End Sub
 
-    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.Closing
         Dim iRow0 As Integer
         Dim iRow_bs1 As Integer
         Dim rowtemp As DataRow
@@ -174,11 +174,11 @@ Partial Public Class HistoryForm
 
     End Sub
 
-    Private Sub Form_Shown(sender As Object, e As EventArgs)
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
     End Sub
 
-    Private Sub Form_FormClosed(sender As Object, e As EventArgs)
+    Private Sub Form_FormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed
 
         If Not Me.MdiParent Is Nothing Then
             MDIUnloadFormMenu(MdiParent)

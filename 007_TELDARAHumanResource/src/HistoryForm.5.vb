@@ -122,7 +122,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
         lblTotal.Text = String.Format(DICTIONARY.TOTAL_RECORD, m_DataSource.Rows.Count)
     End Sub
 
-    Private Sub c1gList_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub c1gList_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles c1gList.AfterEdit
         If sender.Cols(e.Col).Name = m_SearchColumn Then
             m_SearchValue = sender.Rows(e.Row)(e.Col)
         End If
@@ -146,7 +146,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
         Next
     End Sub
 
-    Private Sub c1gList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c1gList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gList.KeyDown
         If c1gList.Row = -1 Then Return
         If c1gList.Rows(c1gList.Row).IsNode Then Exit Sub
         ' Ctrl+F8 removes the row only from the grid and only in action states 21 and 31.
@@ -177,11 +177,11 @@ Partial Public Class HistoryForm : Inherits FormBase16
         End If
     End Sub
 
-    Private Sub c1gList_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub c1gList_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles c1gList.SetupEditor
 
     End Sub
 
-    Private Sub c1gList_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub c1gList_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles c1gList.ValidateEdit
         ' An empty result means no duplicate. Otherwise the edit is cancelled and the cell
         ' stays in edit mode.
         Dim strL_ValidData As String = CheckDuplicate(e.Row)

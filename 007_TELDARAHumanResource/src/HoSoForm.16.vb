@@ -12,7 +12,7 @@ Partial Public Class HoSoForm
         frm.Show()
     End Sub
 
-    Private Sub HoSoForm_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub HoSoForm_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If Visible Then
             ' The combos are refilled each time the screen is shown again.
             fillCombo()

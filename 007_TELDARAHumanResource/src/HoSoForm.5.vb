@@ -41,7 +41,7 @@ Partial Public Class HoSoForm
     End Sub
 
 
-    Private Sub HoSoForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub HoSoForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
 
         fgLyLich.Clear()
         fgSoYeu.Clear()
@@ -63,14 +63,14 @@ Partial Public Class HoSoForm
 
     End Sub
 
-    Private Sub HoSoForm_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HoSoForm_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         ' Focus is passed to the report form when one exists.
         If oHoSoReportVlb1 IsNot Nothing Then
             oHoSoReportVlb1.Focus()
         End If
     End Sub
 
-    Private Sub HoSoForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HoSoForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         ' Function keys fire a button only when it is visible and enabled. F10 checks visibility
         ' only. Other keys go to ProcessKeyDown.

@@ -166,7 +166,7 @@ Partial Public Class LichNghiForm
         End With
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
         Reset()
         m_Mode = MenuSelection.ADD_NEW
         MakeButtons(m_Mode)

@@ -6,7 +6,7 @@ Imports TELDARA.CoreLib
 Partial Public Class LichNghiForm
    Inherits TELDARA.CoreLib.FormBase16
 
-   Private Sub c1gLich_Nghi_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub c1gLich_Nghi_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1gLich_Nghi.RowColChange
       Dim o As String
       Dim s As String()
 
@@ -78,7 +78,7 @@ Partial Public Class LichNghiForm
       c1gLich_Nghi.AllowAddNew = False
    End Sub
 
-   Private Sub btnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub btnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColor.Click
       ' Cancelling keeps the current colour.
       If ColorDialog1.ShowDialog() = DialogResult.OK Then
          lblColor.BackColor = ColorDialog1.Color

@@ -97,7 +97,7 @@ Partial Public Class QuaTrinhBHXHForm : Inherits FormBase16
         LoadDonVi()
     End Sub
 
-    Private Sub QuaTrinhBHXHForm_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub QuaTrinhBHXHForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
         ' Key checks use And rather than AndAlso, so both sides are always evaluated. The first
         ' matching branch wins, and F8 also needs the extra test on e.
@@ -143,7 +143,7 @@ Partial Public Class QuaTrinhBHXHForm : Inherits FormBase16
         BZ2dTJE6IwI()
     End Sub
 
-    Private Sub QuaTrinhBHXHForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub QuaTrinhBHXHForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing in state 21 or 31 asks first. Only a No answer reaches the call that takes e and
         ' True; any other answer skips it.
         If b0vIvHFKd9KJEEZAAj6x(Me) = 21 Or b0vIvHFKd9KJEEZAAj6x(Me) = 31 Then

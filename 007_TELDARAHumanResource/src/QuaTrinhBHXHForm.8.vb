@@ -61,7 +61,7 @@ Partial Public Class QuaTrinhBHXHForm
         Return dtResult
     End Function
 
-    Private Sub QuaTrinhBHXHForm_Load(sender As Object, e As EventArgs)
+    Private Sub QuaTrinhBHXHForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             ' The width list and the alignment list each hold eight entries. They map in order to
             ' Column1 through Column8, so adding or reordering a column means changing both lists.

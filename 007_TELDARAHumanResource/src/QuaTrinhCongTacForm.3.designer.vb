@@ -26,7 +26,7 @@ Partial Public Class QuaTrinhCongTacForm
         LoadQuaTrinhCongTac()
     End Sub
 
-    Private Sub QuaTrinhCongTacForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub QuaTrinhCongTacForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Me.Mode = 21 Or Me.Mode = 31 Then
             If MessageBoxHelper.Show(CommonMessage.ConfirmExit(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2) = DialogResult.No Then
                 e.Cancel = True
@@ -55,7 +55,7 @@ Partial Public Class QuaTrinhCongTacForm
         End If
     End Sub
 
-    Private Sub btnSua_Click(sender As Object, e As EventArgs)
+    Private Sub btnSua_Click(sender As Object, e As EventArgs) Handles btnSua.Click
         If m_ID_DT > 0 Then
             If Not Me.bit2QTrHDLD.CheckExist(m_ID_DT) Then
                 MessageBoxHelper.ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -119,7 +119,7 @@ Partial Public Class QuaTrinhCongTacForm
         Return ketQua
     End Function
 
-    Private Sub QuaTrinhCongTacForm_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub QuaTrinhCongTacForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Me.SetPermission(Me, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.ToolStripButton_Save, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' dfed6hEqrOb stays False through ClearItems and LoadDonVi and is True only after they
         ' finish.
@@ -129,7 +129,7 @@ Partial Public Class QuaTrinhCongTacForm
         dfed6hEqrOb = True
     End Sub
 
-    Private Sub QuaTrinhCongTacForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub QuaTrinhCongTacForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' These conditions use And, not AndAlso, so every operand is evaluated.
         If e.KeyCode = Keys.F12 And Me.ToolStripButton_Save.Enabled Then
             btnLuu_Click(Me.ToolStripButton_Save, e)

@@ -157,13 +157,13 @@ Partial Public Class QuaTrinhDaoTaoForm
         End If
     End Sub
 
-    Private Sub QuaTrinhDaoTaoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub QuaTrinhDaoTaoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If C1SearchPanel IsNot Nothing Then
             SetupSearchPanel(C1SearchPanel)
         End If
     End Sub
 
-    Private Sub btnDong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDong.Click
         Me.Close()
     End Sub
 

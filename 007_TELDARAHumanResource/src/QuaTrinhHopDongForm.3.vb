@@ -133,7 +133,7 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Function
 
-   Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
        PhanQuyen(Me, cmdThem, cmdXoa, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
        ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
        ' fill.
@@ -143,7 +143,7 @@ Partial Public Class QuaTrinhHopDongForm
        SFFdUsDCAZd = True
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+   Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
        ' Each shortcut fires only when its button is enabled, so it follows the same permissions
        ' and state as the button.
        If e.KeyCode = Keys.F12 And btnSave.Enabled Then
@@ -183,11 +183,11 @@ Partial Public Class QuaTrinhHopDongForm
        c1gDanhSach_Load()
    End Sub
 
-   Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
+   Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs) Handles c1gDanhSach.AfterRowColChange
        HienThiChiTiet()
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+   Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
        If faction = 21 Or faction = 31 Then
            ' Answering No keeps the form open with its edits intact.
            If MessageBoxEx.Show(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
@@ -196,7 +196,7 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub QuaTrinhHopDongForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
        If m_frmChiTiet IsNot Nothing Then
            m_frmChiTiet.Dispose()
        End If

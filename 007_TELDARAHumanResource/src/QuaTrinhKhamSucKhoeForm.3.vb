@@ -64,7 +64,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Return result
     End Function
 
-    Private Sub QuaTrinhKhamSucKhoeForm_Load(sender As Object, e As EventArgs)
+    Private Sub QuaTrinhKhamSucKhoeForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         SetPermission(Me, ToolStripButton5, ToolStripButton4, ToolStripButton3, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' The flag stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
@@ -75,7 +75,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         mDQdVBhTLFM = True
     End Sub
 
-    Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' Each shortcut fires only while its own button has focus.
         If e.KeyCode = Keys.F12 And ToolStripButton3.Focused Then
             btnLuu_Click(ToolStripButton3, e)
@@ -118,7 +118,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         LoadQuaTrinh()
     End Sub
 
-    Private Sub QuaTrinhKhamSucKhoeForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub QuaTrinhKhamSucKhoeForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If (Mode = 21 Or Mode = 31) Then
 
             ' Answering No keeps the form open while in mode 21 or 31.
@@ -130,7 +130,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     End Sub
 
 
-    Private Sub QuaTrinhKhamSucKhoeForm_Disposed(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub QuaTrinhKhamSucKhoeForm_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
         If Me.Owner IsNot Nothing Then
             Me.Owner.Activate()
         End If

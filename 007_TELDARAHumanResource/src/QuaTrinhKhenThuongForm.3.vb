@@ -97,7 +97,7 @@ Partial Public Class QuaTrinhKhenThuongForm
     ''' Keeps bCheckInputs_Change False while the grids and department list are filled, so the
     ''' TextChanged handler does not reload units halfway through loading.
     ''' </summary>
-    Private Sub Me_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Me_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         InitButtons(Me, Me, btnEdit, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         bCheckInputs_Change = False
         FormatGrid(c1gDanhSach)
@@ -105,7 +105,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         LoadDonVi()
         bCheckInputs_Change = True
     End Sub
-    Private Sub Me_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Each shortcut works only while its button is visible, which ties it to the current mode.
         If e.KeyCode = Keys.F12 And btnSave.Visible Then
             ActionPanel1_ClickSave(btnSave, e) : Exit Sub
@@ -149,11 +149,11 @@ Partial Public Class QuaTrinhKhenThuongForm
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles c1gDanhSach.AfterRowColChange
         LoadQuaTrinh()
     End Sub
 
-    Private Sub Me_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Me_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If FormState = 21 Or FormState = 31 Then
             ' Answering No keeps the form open with its edits.
             If ShowMsg(C_MSG_HAS_CHANGE, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then

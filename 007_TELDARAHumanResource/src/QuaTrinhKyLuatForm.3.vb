@@ -58,7 +58,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Return False
     End Function
 
-    Private Sub QuaTrinhKyLuatForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuaTrinhKyLuatForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         KhoiTaoNutLenh(Me, Me, btnSoQTCT, btnXoaTatCa, btnGhi, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' Loaded stays False while the grids and unit list are filled, so the combo's change
         ' handler ignores values set during startup.
@@ -117,7 +117,7 @@ Partial Public Class QuaTrinhKyLuatForm
         LoadDuLieu()
     End Sub
 
-    Private Sub QuaTrinhKyLuatForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub QuaTrinhKyLuatForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' In modes 21 and 31, answering No cancels the close.
         If Me.CurrentType = 21 Or Me.CurrentType = 31 Then
             If MessageBox.Show(GetCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
@@ -126,7 +126,7 @@ Partial Public Class QuaTrinhKyLuatForm
         End If
     End Sub
 
-    Private Sub QuaTrinhKyLuatForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuaTrinhKyLuatForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         If Me.Loader IsNot Nothing Then
             Me.Loader.Dispose()
         End If

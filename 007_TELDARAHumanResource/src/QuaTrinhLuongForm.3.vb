@@ -49,7 +49,7 @@ Partial Public Class QuaTrinhLuongForm
         End If
     End Sub
 
-    Private Sub QuaTrinhLuongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuaTrinhLuongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Permissions are applied before LoadData runs.
         SetPermission(Me, btnThem, btnSua, tsSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         IsLoading = True

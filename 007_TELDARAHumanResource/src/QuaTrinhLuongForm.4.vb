@@ -19,7 +19,7 @@ Partial Public Class QuaTrinhLuongForm
     ''' Shortcuts: F12 saves, F10 closes, Shift+F8 deletes, F3 adds. Each one only acts while its
     ''' button is enabled.
     ''' </summary>
-    Private Sub QuaTrinhLuongForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub QuaTrinhLuongForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.F12 And btnLuu.Enabled Then
             btnLuu_Click(btnLuu, e)
@@ -55,7 +55,7 @@ Partial Public Class QuaTrinhLuongForm
         Update1RowFlexgrid()
     End Sub
 
-    Private Sub QuaTrinhLuongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub QuaTrinhLuongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Only states 21 and 31 hold unsaved edits. Answering No keeps the form open. btnThoat and
         ' the shortcuts also close through here, so they get the same prompt.
@@ -67,7 +67,7 @@ Partial Public Class QuaTrinhLuongForm
 
     End Sub
 
-    Private Sub btnThoat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnThoat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThoat.Click
         Me.Close()
     End Sub
 
@@ -111,7 +111,7 @@ Partial Public Class QuaTrinhLuongForm
 
     End Sub
 
-    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThem.Click
         ' State 31 is treated as an edit state by the close prompt and the Escape key.
         FormStatus = 31
         SetControlStatus(FormStatus)

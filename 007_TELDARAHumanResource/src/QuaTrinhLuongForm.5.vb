@@ -11,7 +11,7 @@ Partial Public Class QuaTrinhLuongForm
 	Inherits FormBase16
 	Private m_dtMaQD As DataTable
 
-	Private Sub _GridMain_KeyDown(ByVal sender As System.Object, ByVal e As KeyEventArgs)
+	Private Sub _GridMain_KeyDown(ByVal sender As System.Object, ByVal e As KeyEventArgs) Handles _GridMain.KeyDown
 		Try
 			If isFormEnable(_GridMain) Then
 				If Not _GridMain.AllowDelete Then Exit Sub
@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhLuongForm
 		End Try
 	End Sub
 
-	Private Sub QuaTrinhLuongForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+	Private Sub QuaTrinhLuongForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
 		' Focus goes back to the owner form when one exists.
 		If Me.Owner IsNot Nothing Then
 			Me.Owner.Activate()
@@ -90,7 +90,7 @@ Partial Public Class QuaTrinhLuongForm
 		setStyleDataSource(mStyle, m_dtMaQD.DefaultView)
 	End Sub
 
-	Private Sub _GridMain_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs)
+	Private Sub _GridMain_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles _GridMain.AfterEdit
 		Dim zColTag As String
 		Dim zDataView As DataView
 		Dim zPos As Integer

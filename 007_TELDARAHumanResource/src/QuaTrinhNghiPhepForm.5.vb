@@ -12,7 +12,7 @@ Partial Public Class QuaTrinhNghiPhepForm
 
     Dim IsChanging As Boolean
 
-    Private Sub QuaTrinhNghiPhepForm_Load(sender As Object, e As EventArgs)
+    Private Sub QuaTrinhNghiPhepForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.c1gNgayPhep.SetDefaultStyle()
         Me.C1NSNghiPhep.SetDefaultStyle()
         Me.grdDanhSach.SetDefaultStyle()
@@ -22,7 +22,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         LoadDonVi()
     End Sub
 
-    Private Sub cboDonVi_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboDonVi_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboDonVi.SelectedIndexChanged
         If Me.IsChanging Then
             If KiemTraDuLieu() Then
                 ' Modes 21 and 31 keep the current department list.
@@ -103,7 +103,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         SetMode(Me.Mode)
     End Sub
 
-    Private Sub c1gNgayPhep_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub c1gNgayPhep_KeyDown(sender As Object, e As KeyEventArgs) Handles c1gNgayPhep.KeyDown
         Try
             ' Rows are removed only while the grid allows editing and the key is F8 or Delete.
             If Me.c1gNgayPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then

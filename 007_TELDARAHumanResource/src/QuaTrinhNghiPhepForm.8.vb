@@ -15,7 +15,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     ''' Adds up one column over the selected rows; selected cells in other columns are skipped by
     ''' the name check.
     ''' </summary>
-    Private Sub btnTongTGNghi_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnTongTGNghi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTongTGNghi.Click
         Dim dTotal As Double
         Dim iColFrom As Integer
         Dim iColTo As Integer
@@ -45,7 +45,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     ''' <summary>
     ''' Shows the ratio of two column sums over the selected rows.
     ''' </summary>
-    Private Sub TrungBToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TrungBToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrungBToolStripMenuItem.Click
         Dim dDenominator As Double
         Dim dNumerator As Double
         Dim iColFrom As Integer

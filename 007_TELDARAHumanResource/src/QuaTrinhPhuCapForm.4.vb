@@ -15,7 +15,7 @@ Partial Public Class QuaTrinhPhuCapForm
 #End Region
 
 #Region "Form Events"
-    Private Sub QuaTrinhPhuCapForm_Load(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub QuaTrinhPhuCapForm_Load(ByVal e As System.Object, ByVal i As System.EventArgs) Handles Me.Load
         InitToolBar(Me, btnEdit, tbbDrop, tbbSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' DatachangeControl stays False while the lists load, so cboDonVi_SelectedValueChanged
         ' ignores the value changes that loading causes.
@@ -26,7 +26,7 @@ Partial Public Class QuaTrinhPhuCapForm
         DatachangeControl = True
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs)
+    Private Sub QuaTrinhPhuCapForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If i.KeyCode = Keys.Escape Then
             ' In edit mode, the first Escape only closes an open grid cell editor. A second
@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhPhuCapForm
         End If
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_FormClosing(ByVal e As System.Object, ByVal i As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub QuaTrinhPhuCapForm_FormClosing(ByVal e As System.Object, ByVal i As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing during an edit needs a Yes. No is the default button, so pressing Enter keeps
         ' the form open.
         If _editmode = 21 Or _editmode = 31 Then
@@ -72,7 +72,7 @@ Partial Public Class QuaTrinhPhuCapForm
         End If
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_FormClosed(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub QuaTrinhPhuCapForm_FormClosed(ByVal e As System.Object, ByVal i As System.EventArgs) Handles Me.FormClosed
         If Me.Owner IsNot Nothing Then
             Me.Owner.Activate()
         End If
@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhPhuCapForm
 #End Region
 
 #Region "Form Method"
-    Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnClose.Click
         Close()
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class QuaTrinhPhuCapForm
         LoadQuaTrinhPhuCap()
     End Sub
 
-    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As System.EventArgs) Handles btnEdit.Click
         ' The DaKyHopDong check runs only when m_ID_DT is positive. When it is 0, edit mode is
         ' entered without it.
         If m_ID_DT > 0 Then

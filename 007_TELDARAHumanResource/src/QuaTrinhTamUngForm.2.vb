@@ -22,7 +22,7 @@ Partial Public Class QuaTrinhTamUngForm
         Call EnableControls(True)
         TreeViewControl1.Enabled = True
     End Sub
-    Private Sub TreeViewControl1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Private Sub TreeViewControl1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles TreeViewControl1.Paint
     End Sub
 #End Region
 End Class

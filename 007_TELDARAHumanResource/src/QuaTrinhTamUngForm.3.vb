@@ -38,7 +38,7 @@ Partial Public Class QuaTrinhTamUngForm
         If lnk_EMPLOYEE_NAME IsNot Nothing Then Me.lnk_EMPLOYEE_NAME.Link_Close()
     End Sub
 
-    Private Sub QuaTrinhTamUngForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuaTrinhTamUngForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         LoadData()
     End Sub
 

@@ -27,7 +27,7 @@ Partial Class QuaTrinhTamUngForm
     ''' Recomputes the same product when focus leaves the field. Nothing happens unless RptUSD is
     ''' checked, so a local amount typed directly is kept.
     ''' </summary>
-    Private Sub txtNT_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtNT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNT.Leave
         If RptUSD.Checked Then
             If Trim(txtNT.Text) <> "" And Trim(txtTY_GIA.Text) <> "" Then
                 ' CDbl throws on non-numeric text, so both fields must pass IsNumeric first.
@@ -40,7 +40,7 @@ Partial Class QuaTrinhTamUngForm
         End If
     End Sub
 
-    Private Sub txtTY_GIA_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTY_GIA_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTY_GIA.Leave
         If RptUSD.Checked Then
             If Trim(txtNT.Text) <> "" And Trim(txtTY_GIA.Text) <> "" Then
                 If IsNumeric(txtNT.Text) And IsNumeric(txtTY_GIA.Text) Then
@@ -50,7 +50,7 @@ Partial Class QuaTrinhTamUngForm
         End If
     End Sub
 
-    Private Sub txtNT_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtNT_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNT.TextChanged
         If RptUSD.Checked Then
             ' Clear first so that an old product never stays beside a blank or non-numeric amount
             ' or rate.
@@ -69,7 +69,7 @@ Partial Class QuaTrinhTamUngForm
     ''' Same rule as txtNT_TextChanged, run when the rate changes, so either field can be typed
     ''' first.
     ''' </summary>
-    Private Sub txtTY_GIA_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTY_GIA_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTY_GIA.TextChanged
         If RptUSD.Checked Then
             txtVN.Text = ""
             If Trim(txtNT.Text) <> "" And Trim(txtTY_GIA.Text) <> "" Then

@@ -102,7 +102,7 @@ Partial Public Class QuaTrinhThaiSanForm
         Return bKetQua
     End Function
 
-    Private Sub QuaTrinhThaiSanForm_Load(sender As Object, e As EventArgs)
+    Private Sub QuaTrinhThaiSanForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         FPGrid3.SetGridStyle()
         c1gDanhSach.SetGridStyle()
         ' While this flag is False, the unit-change and grid-selection handlers do nothing, so

@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
      End Sub
 
-     Private Sub QuaTrinhThaiSanForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs)
+     Private Sub QuaTrinhThaiSanForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
          If qYI0eBAygXDPAPCgDnXm(i) = Keys.F12 And wKu96aAn8MQvQ2eev7Jx(zTcrAyAV15B8UG9BctcI(Me)) Then
              btnGhi_Click(zTcrAyAV15B8UG9BctcI(Me), i)

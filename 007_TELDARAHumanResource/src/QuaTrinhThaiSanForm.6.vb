@@ -14,7 +14,7 @@ Partial Public Class QuaTrinhThaiSanForm
     ''' Shows, in a short message, the ratio of summed NghiL to summed NghiOm over the rows selected
     ''' in c1gQTThaiSan.
     ''' </summary>
-    Private Sub TrungBToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TrungBToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrungBToolStripMenuItem.Click
 
         'Tính tổng
         Dim g As Double = 0

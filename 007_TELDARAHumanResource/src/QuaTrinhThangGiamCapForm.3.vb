@@ -129,7 +129,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
 #End Region
 
 #Region "Form Event"
-    Private Sub QuaTrinhThangGiamCapForm_Shown(sender As Object, e As EventArgs)
+    Private Sub QuaTrinhThangGiamCapForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         InitButtons(Me, cmdPrint, cmdExport, cmdSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' m_Loaded stays False while LoadDonVi runs and becomes True only after it returns.
         m_Loaded = False

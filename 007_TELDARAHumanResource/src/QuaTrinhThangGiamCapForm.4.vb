@@ -88,7 +88,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         End If
 
     End Sub
-    Private Sub btnDelete_Click(sender As Object, e As System.EventArgs)
+    Private Sub btnDelete_Click(sender As Object, e As System.EventArgs) Handles btnDelete.Click
         ' Zero means no record is selected, so nothing is deleted.
         If m_ID_DT = 0 Then
             MessageBox2.Show(SMSG.SMSG_00001, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second)
@@ -115,7 +115,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
 
     End Sub
 
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         If cnPass IsNot Nothing Then
             ' Restores cnPass to its last accepted state and drops rows added since then.
             cnPass.RejectChanges()

@@ -86,7 +86,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         End If
     End Sub
 
-    Private Sub treeView_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub treeView_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView.AfterSelect
         c1gDanhSach_Load()
     End Sub
 

@@ -128,7 +128,7 @@ Partial Public Class QuanHeMoRong2Form
         Return bResult
         '=====================================================
     End Function
-    Private Sub QuanHeMoRong2Form_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuanHeMoRong2Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '=====================================================
         PhanQuyen(Me, Me, btnThem, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' This stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged does
@@ -140,7 +140,7 @@ Partial Public Class QuanHeMoRong2Form
         bChangeSelectNode = True
         '=====================================================
     End Sub
-    Private Sub QuanHeMoRong2Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub QuanHeMoRong2Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         '=====================================================
         If e.KeyCode = Keys.F12 And btnLuu.Visible Then
             btnLuu_Click(btnLuu, e)
@@ -161,7 +161,7 @@ Partial Public Class QuanHeMoRong2Form
         End If
         '=====================================================
     End Sub
-    Private Sub QuanHeMoRong2Form_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub QuanHeMoRong2Form_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
         '=====================================================
         If Asc(e.KeyChar) = 27 Then
             If FormStatus = 31 Or FormStatus = 21 Then
@@ -204,7 +204,7 @@ Partial Public Class QuanHeMoRong2Form
     End Sub
 #End Region
 #Region "DontKnow"
-    Private Sub QuanHeMoRong2Form_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub QuanHeMoRong2Form_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         '=====================================================
         If (FormStatus = 21 Or FormStatus = 31) Then
             If ThongBao(MsgXacNhanThoat(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then e.Cancel = True

@@ -10,7 +10,7 @@ Partial Public Class QuanHeMoRong2Form
 #End Region
 
 #Region "Procedure xu ly ribbon bar"
-    Private Sub btnDelete_Click(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub btnDelete_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnDelete.Click
         With Me
             If .m_ID_DT = 0 Then
                 Call ShowMsg("Bạn phải chọn nhân viên trước!", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
@@ -27,14 +27,14 @@ Partial Public Class QuanHeMoRong2Form
         End With
     End Sub
 
-    Private Sub btnAdd_Click(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub btnAdd_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnAdd.Click
         With Me
             .SetTinhTrang(31)
             .SetTrangThaiToolbar(.TinhTrang)
         End With
     End Sub
 
-    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnEdit.Click
         With Me
             ' AcceptChanges marks every current row unchanged, so a later Save sends only edits
             ' made after this point.
@@ -83,7 +83,7 @@ Partial Public Class QuanHeMoRong2Form
         End With
     End Sub
 
-    Private Sub c1gQHMR_KeyDown(ByVal e As Object, ByVal i As KeyEventArgs)
+    Private Sub c1gQHMR_KeyDown(ByVal e As Object, ByVal i As KeyEventArgs) Handles c1gQHMR.KeyDown
         With Me
             Try
                 ' Acts only on plain F8 or Delete, with no Ctrl or Alt, while the list grid is

@@ -201,7 +201,7 @@ Partial Public Class QuanHeMoRongForm
         Return True
     End Function
 
-    Private Sub QuanHeMoRongForm_Load(sender As Object, e As EventArgs)
+    Private Sub QuanHeMoRongForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me._SetEventControl(Me, CVcmdThem, CVcmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         m_boolLoadBoPhan = False
         GridControl1.FormatGrid()

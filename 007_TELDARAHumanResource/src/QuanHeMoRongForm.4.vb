@@ -32,7 +32,7 @@ Partial Public Class QuanHeMoRongForm
             End If
         End If
     End Sub
-    Private Sub QuanHeMoRongForm_Activated(sender As Object, e As System.EventArgs)
+    Private Sub QuanHeMoRongForm_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         ' Activated fires every time the form regains focus, so this work runs only while
         ' m_loading is set.
         If Not m_loading Then Exit Sub
@@ -166,7 +166,7 @@ Partial Public Class QuanHeMoRongForm
         End Try
     End Sub
 
-    Private Sub QuanHeMoRongForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub QuanHeMoRongForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Me.WorkerThread IsNot Nothing Then
             Me.WorkerThread.Abort()
         End If

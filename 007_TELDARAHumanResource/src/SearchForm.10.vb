@@ -176,13 +176,13 @@ Partial Public Class SearchForm
         End If
     End Sub
 
-    Private Sub SearchForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub SearchForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Me.ToBeSuppressedForm IsNot Nothing Then
             Me.ToBeSuppressedForm.Dispose()
         End If
     End Sub
 
-    Private Sub SearchForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SearchForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.action_status = 21 Or Me.action_status = 31 Then
             ' Answering No keeps the screen open with its unsaved entries.
             If ShowMessageBox(GetCancelConfirmMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then

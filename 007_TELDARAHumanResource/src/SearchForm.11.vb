@@ -20,7 +20,7 @@ Partial Public Class SearchForm
     ''' Escape goes through both If chains. The first calls CloseBtn_Click every time, and the
     ''' second picks Cancel or Close by FormStatus.
     ''' </summary>
-    Private Sub SearchForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub SearchForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Delete Then
             ' Delete removes a row only when editing and the detail grid has focus. Otherwise the
             ' key is ignored here.
@@ -76,7 +76,7 @@ Partial Public Class SearchForm
         End If
     End Sub
 
-    Private Sub SearchForm_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SearchForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         ' The table built for Company_Grid is also the result grid's data source, so both grids
         ' share one DataTable instance.
         _p_CompanyDataTable = InitialGrid(Company_Grid)

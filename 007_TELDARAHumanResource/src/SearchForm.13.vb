@@ -166,7 +166,7 @@ Partial Public Class SearchForm
         End If
     End Sub
 
-    Private Sub SearchForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SearchForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
     End Sub
 
 #End Region

@@ -13,7 +13,7 @@ Partial Public Class frmSearch
 
     End Sub
 
-    Private Sub frmSearch_Shown(sender As Object, e As EventArgs)
+    Private Sub frmSearch_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
     End Sub
 End Class
