@@ -55,7 +55,7 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
 
         Source = New bit1ChucVu().LoadTable()
         Columns = New String() {DecryptString(195678), DecryptString(195694)}
-        temp = c1gQuaTrinh.Styles.Add(DecryptString(624074))
+        temp = grdQuaTrinh.Styles.Add(DecryptString(624074))
         ' The two position columns get separate styles over the same table. Each maps the stored
         ' key to a display text, shown from column index 1 of the list.
         temp.DataMap = New MultiColumnDictionary(
@@ -64,14 +64,14 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             Columns,
             1)
         Source.DefaultView.Sort = DecryptString(195694)
-        c1gQuaTrinh.Cols(DecryptString(390312)).Style = temp
-        style2 = c1gQuaTrinh.Styles.Add(DecryptString(624102))
+        grdQuaTrinh.Cols(DecryptString(390312)).Style = temp
+        style2 = grdQuaTrinh.Styles.Add(DecryptString(624102))
         style2.DataMap = New MultiColumnDictionary(
             Source,
             DecryptString(195662),
             Columns,
             1)
-        c1gQuaTrinh.Cols(DecryptString(390334)).Style = style2
+        grdQuaTrinh.Cols(DecryptString(390334)).Style = style2
 
     End Sub
 
@@ -118,20 +118,20 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             End If
             dt = bp1.LoadTable(m_ID_DV)
 
-            tvBoPhan.Nodes.Clear()
-            tvBoPhan.AddTreeNode(dt, DecryptString(47672), DecryptString(13638), DecryptString(50660))
+            tvwDonVi.Nodes.Clear()
+            tvwDonVi.AddTreeNode(dt, DecryptString(47672), DecryptString(13638), DecryptString(50660))
 
             If m_ID_BP <> 0 Then
-                mdv = tvBoPhan.SearchNode(m_ID_BP, tvBoPhan.Nodes)
+                mdv = tvwDonVi.SearchNode(m_ID_BP, tvwDonVi.Nodes)
                 If Not mdv Is Nothing Then
-                    tvBoPhan.SelectedNode = mdv
+                    tvwDonVi.SelectedNode = mdv
                 End If
             End If
             ' The guard is restored before the staff list loads, or c1gDanhSach_Load would skip
             ' its work.
             coCay_chon = True
 
-            tvBoPhan.ExpandAll()
+            tvwDonVi.ExpandAll()
             Call c1gDanhSach_Load()
         End If
 
@@ -145,14 +145,14 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             coCay_chon = False
             m_ID_BP = 0
             Dim hoSo As New bit2NhanSuHoSo()
-            If tvBoPhan.SelectedDataRow IsNot Nothing Then
-                m_ID_BP = CInt(tvBoPhan.SelectedDataRow(DecryptString(13638)))
+            If tvwDonVi.SelectedDataRow IsNot Nothing Then
+                m_ID_BP = CInt(tvwDonVi.SelectedDataRow(DecryptString(13638)))
             End If
             DT = nhansu.LoadTable(m_ID_DV, m_ID_BP)
-            With c1gDanhSach
+            With grdNhanVien
                 .Redraw = False
                 .DataSource = DT
-                AutoSizeEx(c1gDanhSach, Nothing, AutoSizeModeEnum.Fill)
+                AutoSizeEx(grdNhanVien, Nothing, AutoSizeModeEnum.Fill)
                 .Redraw = True
                 .SelectionMode = SelectionModeEnum.Default
             End With
@@ -161,7 +161,7 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
 
         ' Reselects the preset employee after the list is reloaded.
         If m_ID_DT <> 0 Then
-            With c1gDanhSach
+            With grdNhanVien
                 .Select(.FindRow(m_ID_DT, .Rows.Fixed, .Cols(DecryptString(6688)).Index, False), .Cols.Fixed + 1)
             End With
         End If
@@ -177,16 +177,16 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             ' rows.
             m_ID_DT = 0
             Try
-                If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
-                    m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, DecryptString(6688)))
-                    txtQuyetDinh.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, DecryptString(46698)))
+                If grdNhanVien.Row <> -1 AndAlso grdNhanVien.Rows.Count - grdNhanVien.Rows.Fixed > 0 Then
+                    m_ID_DT = CInt(grdNhanVien(grdNhanVien.Row, DecryptString(6688)))
+                    txtQuyetDinh.Text = CStr(grdNhanVien(grdNhanVien.RowSel, DecryptString(46698)))
                 Else
                     txtQuyetDinh.Text = ""
                 End If
 
                 dtChon = HRM_QTrThangCap.LoadID_DT(m_ID_DT)
-                c1gQuaTrinh.DataSource = dtChon
-                AutoSizeEx(c1gQuaTrinh, Nothing, AutoSizeModeEnum.Fill)
+                grdQuaTrinh.DataSource = dtChon
+                AutoSizeEx(grdQuaTrinh, Nothing, AutoSizeModeEnum.Fill)
                 setDataMapDefault()
 
                 If m_ID_DT = 0 Or IsDBNull(m_ID_DT) Then
@@ -215,11 +215,11 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
     Public Sub Clear()
         Dim r As Integer
         ' Starts at 1 to skip the header row. Re-enables editing and drops per-row styles.
-        For r = 1 To c1gQuaTrinh.Rows.Count - 1
-            If Not c1gQuaTrinh.Rows(r).AllowEditing Then
-                c1gQuaTrinh.Rows(r).AllowEditing = True
+        For r = 1 To grdQuaTrinh.Rows.Count - 1
+            If Not grdQuaTrinh.Rows(r).AllowEditing Then
+                grdQuaTrinh.Rows(r).AllowEditing = True
             End If
-            c1gQuaTrinh.Rows(r).Clear(ClearFlags.Style)
+            grdQuaTrinh.Rows(r).Clear(ClearFlags.Style)
         Next
 
     End Sub

@@ -16,28 +16,28 @@ Partial Public Class QuaTrinhThangGiamCapForm
             .ID_DoiTuong = iID
             ' IsDBNull is tested before CStr because CStr of DBNull throws. A null or blank
             ' cell leaves the existing property value unchanged.
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
-                .NgayHieuLuc = CDate(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) AndAlso Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "" Then
+                .NgayHieuLuc = CDate(grdQuaTrinh(grdQuaTrinh.Row, ""))
             End If
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
-                .NgayHieuLuc = CDate(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) AndAlso Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "" Then
+                .NgayHieuLuc = CDate(grdQuaTrinh(grdQuaTrinh.Row, ""))
             End If
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
-                .HeSoLuong = CDbl(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) AndAlso Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "" Then
+                .HeSoLuong = CDbl(grdQuaTrinh(grdQuaTrinh.Row, ""))
             End If
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) AndAlso Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "" Then
-                .HeSoLuong = CDbl(fgQuaTrinh(fgQuaTrinh.Row, ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) AndAlso Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "" Then
+                .HeSoLuong = CDbl(grdQuaTrinh(grdQuaTrinh.Row, ""))
             End If
             ' For text fields, a null cell leaves the value unchanged, while a blank cell
             ' writes an empty string.
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
-                .SoQuyetDinh = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) Then
+                .SoQuyetDinh = CStr(IIf(Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "", Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))), ""))
             End If
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
-                .NoiDung = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) Then
+                .NoiDung = CStr(IIf(Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "", Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))), ""))
             End If
-            If Not IsDBNull(fgQuaTrinh(fgQuaTrinh.Row, "")) Then
-                .GhiChu = CStr(IIf(Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))) <> "", Trim(CStr(fgQuaTrinh(fgQuaTrinh.Row, ""))), ""))
+            If Not IsDBNull(grdQuaTrinh(grdQuaTrinh.Row, "")) Then
+                .GhiChu = CStr(IIf(Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))) <> "", Trim(CStr(grdQuaTrinh(grdQuaTrinh.Row, ""))), ""))
             End If
         End With
     End Sub
@@ -49,19 +49,19 @@ Partial Public Class QuaTrinhThangGiamCapForm
             cmdAdd.Enabled = False
             cmdEdit.Enabled = False
             cmdDelete.Enabled = False
-            fgQuaTrinh.AllowEditing = True
-            fgQuaTrinh.AllowAddNew = True
-            fgQuaTrinh.Focus()
+            grdQuaTrinh.AllowEditing = True
+            grdQuaTrinh.AllowAddNew = True
+            grdQuaTrinh.Focus()
             ' The cursor goes to the third non-fixed column of the current row.
-            fgQuaTrinh.Select(fgQuaTrinh.Row, fgQuaTrinh.Cols.Fixed + 2)
+            grdQuaTrinh.Select(grdQuaTrinh.Row, grdQuaTrinh.Cols.Fixed + 2)
             SetOn(False, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetOn(True, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             cmdAdd.Enabled = True
             cmdEdit.Enabled = True
             cmdDelete.Enabled = True
-            fgQuaTrinh.AllowEditing = False
-            fgQuaTrinh.AllowAddNew = False
+            grdQuaTrinh.AllowEditing = False
+            grdQuaTrinh.AllowAddNew = False
             cmdClose.Select()
             SetOn(True, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetOn(False, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -71,9 +71,9 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Dim iCount As Integer = 0
         ' Row 0 is skipped. A row counts when both fields are non-null and at least one
         ' trimmed value is non-empty.
-        For iRow As Integer = 1 To fgQuaTrinh.Rows.Count - 1
-            If Not IsDBNull(fgQuaTrinh(iRow, "")) AndAlso Not IsDBNull(fgQuaTrinh(iRow, "")) Then
-                If Trim(CStr(fgQuaTrinh(iRow, ""))) <> "" Or Trim(CStr(fgQuaTrinh(iRow, ""))) <> "" Then
+        For iRow As Integer = 1 To grdQuaTrinh.Rows.Count - 1
+            If Not IsDBNull(grdQuaTrinh(iRow, "")) AndAlso Not IsDBNull(grdQuaTrinh(iRow, "")) Then
+                If Trim(CStr(grdQuaTrinh(iRow, ""))) <> "" Or Trim(CStr(grdQuaTrinh(iRow, ""))) <> "" Then
                     iCount += 1
                 End If
             End If
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         ' m_Loaded stays False while LoadDonVi runs and becomes True only after it returns.
         m_Loaded = False
         cmdDelete.Refresh()
-        fgQuaTrinh.Refresh()
+        grdQuaTrinh.Refresh()
         LoadDonVi()
         m_Loaded = True
     End Sub

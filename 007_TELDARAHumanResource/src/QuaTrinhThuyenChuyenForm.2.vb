@@ -24,30 +24,30 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
         ' Starts at row 1, so row 0 is left as is. Rows are unhidden and only their content is
         ' cleared.
-        UpperBound = c1gQuaTrinh.Rows.Count - 1
+        UpperBound = grdQuaTrinhThuyenChuyen.Rows.Count - 1
         LoopVar = 1
         Do While LoopVar <= UpperBound
-            If Not c1gQuaTrinh.Rows(LoopVar).Visible Then
-                c1gQuaTrinh.Rows(LoopVar).Visible = True
+            If Not grdQuaTrinhThuyenChuyen.Rows(LoopVar).Visible Then
+                grdQuaTrinhThuyenChuyen.Rows(LoopVar).Visible = True
             End If
-            c1gQuaTrinh.Rows(LoopVar).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
+            grdQuaTrinhThuyenChuyen.Rows(LoopVar).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
             LoopVar = LoopVar + 1
         Loop
     End Sub
 
     Sub LoadDonVi()
         blnByAction = False
-        CBCtrlDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
-        CBCtrlDonVi.DMField = New String() {"ID", "TEN"}
-        CBCtrlDonVi.DMFieldHint = "Tên"
-        CBCtrlDonVi.DisplayMember = ""
-        CBCtrlDonVi.DataSource = New DonViClass().LoadData()
-        If CBCtrlDonVi.Items.Count > 0 Then
+        cmbIDThuyenChuyen.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
+        cmbIDThuyenChuyen.DMField = New String() {"ID", "TEN"}
+        cmbIDThuyenChuyen.DMFieldHint = "Tên"
+        cmbIDThuyenChuyen.DisplayMember = ""
+        cmbIDThuyenChuyen.DataSource = New DonViClass().LoadData()
+        If cmbIDThuyenChuyen.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                CBCtrlDonVi.Value = m_ID_DV
+                cmbIDThuyenChuyen.Value = m_ID_DV
             End If
-            If CBCtrlDonVi.SelectedIndex = -1 Then
-                CBCtrlDonVi.SelectedIndex = 0
+            If cmbIDThuyenChuyen.SelectedIndex = -1 Then
+                cmbIDThuyenChuyen.SelectedIndex = 0
             End If
         End If
         ' Set back to True only after the combo is filled and positioned, then LoadBoPhan is
@@ -65,8 +65,8 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             End If
             blnByAction = False
             m_ID_DV = 0
-            If CBCtrlDonVi.SelectedIndex <> -1 Then
-                m_ID_DV = CBCtrlDonVi.SelectedValue
+            If cmbIDThuyenChuyen.SelectedIndex <> -1 Then
+                m_ID_DV = cmbIDThuyenChuyen.SelectedValue
             End If
             dtBoPhan = _BoPhan.IDChung(m_ID_DV)
             CBCtrlBoPhan.Nodes.Clear()
@@ -135,8 +135,8 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             End If
 
             dt_QuaTrinh = HRM_QTrThuyenChuyen.LoadID_DT(m_ID_DT)
-            c1gQuaTrinh.DataSource = dt_QuaTrinh
-            c1gQuaTrinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+            grdQuaTrinhThuyenChuyen.DataSource = dt_QuaTrinh
+            grdQuaTrinhThuyenChuyen.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
             blnByAction = True
 
             If m_ID_DT = 0 Or KTRA_XET_HS_THUOC_HDR(m_ID_DT) Then

@@ -14,29 +14,29 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             .ID_DT = idx
             ' AndAlso stops at the first failing test, so CStr and CInt never see DBNull, and
             ' IsNumeric keeps CInt from throwing on text.
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso IsNumeric(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU"))) <> "" Then
-                .ID_DON_VI_CU = CInt(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_CU"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso IsNumeric(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU"))) <> "" Then
+                .ID_DON_VI_CU = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso IsNumeric(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI"))) <> "" Then
-                .ID_DON_VI_MOI = CInt(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "ID_DON_VI_MOI"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso IsNumeric(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI"))) <> "" Then
+                .ID_DON_VI_MOI = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso IsDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH"))) <> "" Then
-                .NGAY_QUYET_DINH = CDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_QUYET_DINH"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso IsDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH"))) <> "" Then
+                .NGAY_QUYET_DINH = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso IsDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC"))) <> "" Then
-                .NGAY_HIEU_LUC = CDate(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGAY_HIEU_LUC"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso IsDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))) <> "" Then
+                .NGAY_HIEU_LUC = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "SO_QUYET_DINH"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "LY_DO"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "NGUOI_KY"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))
             End If
-            If Not IsDBNull(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU")) AndAlso Trim(CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQTrThuyenChuyen(Me.grdQTrThuyenChuyen.Row, "GHI_CHU"))
+            If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))) <> "" Then
+                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))
             End If
         End With
     End Sub
@@ -51,21 +51,21 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             ' In editing mode Print, Export, Close, New, Edit and Delete are all off, so only Save
             ' and Cancel stay available.
             Me.btnClose.Enabled = False
-            Me.grdQTrThuyenChuyen.AllowEditing = True
-            Me.grdQTrThuyenChuyen.AllowAddNew = True
-            Me.grdQTrThuyenChuyen.Focus()
+            Me.grdQuaTrinhThuyenChuyen.AllowEditing = True
+            Me.grdQuaTrinhThuyenChuyen.AllowAddNew = True
+            Me.grdQuaTrinhThuyenChuyen.Focus()
             ' Puts the cursor on the third column after the fixed columns.
-            Me.grdQTrThuyenChuyen.Select(Me.grdQTrThuyenChuyen.Row, Me.grdQTrThuyenChuyen.Cols.Fixed + 2)
-            Me.UpdateControls(False, Me.btnNew, Me.btnEdit, Me.btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.grdQuaTrinhThuyenChuyen.Select(Me.grdQuaTrinhThuyenChuyen.Row, Me.grdQuaTrinhThuyenChuyen.Cols.Fixed + 2)
+            Me.UpdateControls(False, Me.btnNew, Me.btnEdit, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.UpdateControls(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             Me.btnPrint.Enabled = True
             Me.btnExport.Enabled = True
             Me.btnClose.Enabled = True
-            Me.grdQTrThuyenChuyen.AllowEditing = False
-            Me.grdQTrThuyenChuyen.AllowAddNew = False
+            Me.grdQuaTrinhThuyenChuyen.AllowEditing = False
+            Me.grdQuaTrinhThuyenChuyen.AllowAddNew = False
             Me.TabBase1.Select()
-            Me.UpdateControls(True, Me.btnNew, Me.btnEdit, Me.btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.UpdateControls(True, Me.btnNew, Me.btnEdit, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.UpdateControls(False, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub

@@ -13,7 +13,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         ' unit list; it is set back to True once loading ends.
         Me.add = False
         Me.pnlChiTiet.BringToFront()
-        Me.c1Grid.BringToFront()
+        Me.grdQuaTrinhThuyenChuyen.BringToFront()
 
         Me.LoadDonVi()
         Me.add = True
@@ -35,7 +35,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             ' editor is open, so a first Escape can end the cell edit without dropping the form's
             ' changes.
             If Me.FormState = 21 Or Me.FormState = 31 Then
-                If Me.c1Grid.Editor Is Nothing Then
+                If Me.grdQuaTrinhThuyenChuyen.Editor Is Nothing Then
                     LSTC_Huy(Me.btnHuy, e)
                 End If
             Else
@@ -48,17 +48,17 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     Private Sub _KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
         Try
-            If Me.c1Grid.AllowEditing Then
+            If Me.grdQuaTrinhThuyenChuyen.AllowEditing Then
                 ' Shift+F8 is left to the form-level handler, which deletes all records. Plain F8
                 ' or Delete removes only the current row.
-                If Me.c1Grid.AllowDelete AndAlso Not e.Shift AndAlso Not e.Control AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                If Me.grdQuaTrinhThuyenChuyen.AllowDelete AndAlso Not e.Shift AndAlso Not e.Control AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                     ' A row with an empty key cell is removed without asking.
-                    If String.IsNullOrEmpty(CStr(Me.c1Grid(Me.c1Grid.Row, ""))) OrElse Me.c1Grid(Me.c1Grid.Row, "") Is Nothing Then
-                        Me.c1Grid.RemoveItem(Me.c1Grid.Row)
-                    ElseIf Show_MsgBox("" & Me.HRM_CanBo.ho_ten & "" & Me.Portal.HRM_Language("") & "" & Me.c1Grid(Me.c1Grid.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                        Me.c1Grid.RemoveItem(Me.c1Grid.Row)
+                    If String.IsNullOrEmpty(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, ""))) OrElse Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") Is Nothing Then
+                        Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
+                    ElseIf Show_MsgBox("" & Me.HRM_CanBo.ho_ten & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                        Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
                     Else
-                        Me.c1Grid.Select(Me.c1Grid.Row, Me.c1Grid.Col)
+                        Me.grdQuaTrinhThuyenChuyen.Select(Me.grdQuaTrinhThuyenChuyen.Row, Me.grdQuaTrinhThuyenChuyen.Col)
                     End If
                 End If
             End If
@@ -154,7 +154,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         Try
             ' Commits the open cell editor and then the pending binding edit. Without both, the
             ' last typed value is missing from GetChanges.
-            Me.c1Grid.FinishEditing(False)
+            Me.grdQuaTrinhThuyenChuyen.FinishEditing(False)
             Me.BindingContext(Me.dtLSTC).EndCurrentEdit()
 
             If Me.dtLSTC.GetChanges() Is Nothing Then

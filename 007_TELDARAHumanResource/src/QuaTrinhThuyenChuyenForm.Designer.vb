@@ -4,7 +4,7 @@ Partial Class QuaTrinhThuyenChuyenForm
     Friend WithEvents btnClose As ToolStripButton
     Friend WithEvents btnCancel As ToolStripButton
     Friend WithEvents btnSave As ToolStripButton
-    Friend WithEvents btnDelete As ToolStripButton
+    Friend WithEvents btnXoa As ToolStripButton
     Friend WithEvents btnEdit As ToolStripButton
     Friend WithEvents btnAdd As ToolStripButton
     Friend WithEvents btnPrint As ToolStripButton
