@@ -20,7 +20,7 @@ Partial Public Class QuaTrinhBHXHForm
 	Public WithEvents btnOption As ToolStripButton
 	Public WithEvents btnRefresh As ToolStripButton
 	Private WithEvents c1gDanhSach As TELDARA.Controls.GridControl
-	Private WithEvents c1gQTBHXH As TELDARA.Controls.GridControl
+	Private WithEvents grvQuaTrinhBHXH As TELDARA.Controls.GridControl
 
 	''' <summary>
 	''' Returns 0 when the table is Nothing instead of throwing, so the count can be read before

@@ -24,12 +24,12 @@ Partial Public Class QuaTrinhBHXHForm
     Private Sub SetComboBox()
         Dim dtCombo As DataTable
         dtCombo = CType(ComboDanhMuc("DM_DonVi", False), DataTable)
-        cboIdCompany.SetDataSourceType(BitsComboBox.enmDataSourceType.Datasource)
-        cboIdCompany.AddColumnNameForComboBox(New String() {"Ma_DonVi", "Ten_DonVi"})
+        cboDonVi.SetDataSourceType(BitsComboBox.enmDataSourceType.Datasource)
+        cboDonVi.AddColumnNameForComboBox(New String() {"Ma_DonVi", "Ten_DonVi"})
         ' The selected value is ID_Company, the key the required-field check tests for Nothing.
-        cboIdCompany.ValueMember = "ID_Company"
-        cboIdCompany.DisplayMember = "Ten_DonVi"
-        SetDataSourceForCombo(cboIdCompany, dtCombo)
+        cboDonVi.ValueMember = "ID_Company"
+        cboDonVi.DisplayMember = "Ten_DonVi"
+        SetDataSourceForCombo(cboDonVi, dtCombo)
     End Sub
 
 #Region "Xu ly nut Save"
@@ -59,7 +59,7 @@ Partial Public Class QuaTrinhBHXHForm
             intState = 4
         ElseIf DateGhiGiam.IsEmpty Then
             intState = 5
-        ElseIf cboIdCompany.SelectedValue Is Nothing Then
+        ElseIf cboDonVi.SelectedValue Is Nothing Then
             intState = 6
         End If
 
@@ -86,8 +86,8 @@ Partial Public Class QuaTrinhBHXHForm
                 SetFocusControl(DateGhiGiam)
             Case 6
                 strMsg = "Đơn vị không hợp lệ. Vui lòng chọn đơn vị."
-                SetErrorProvider(cboIdCompany, ErrorProvider1, "Vui lòng chọn đơn vị.", ErrorIconAlignment.MiddleLeft)
-                SetFocusControl(cboIdCompany)
+                SetErrorProvider(cboDonVi, ErrorProvider1, "Vui lòng chọn đơn vị.", ErrorIconAlignment.MiddleLeft)
+                SetFocusControl(cboDonVi)
             Case 0
                 strMsg = ""
         End Select

@@ -1,9 +1,9 @@
 Partial Class QuaTrinhBHXHForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private WithEvents trvBP As Controls.TreeViewControl
+    Private WithEvents BoPhanMainControl As Controls.TreeViewControl
     Private WithEvents lblNV As Label
-    Private WithEvents cmbID_DV As Controls.BitsComboBox
+    Private WithEvents cboDonVi As Controls.BitsComboBox
     Private WithEvents cmbID_TRAM As Controls.BitsComboBox
     Private WithEvents lblMA_BHYT As Label
     Private WithEvents lblNGAY_BATDAU As Label

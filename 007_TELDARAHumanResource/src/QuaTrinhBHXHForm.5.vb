@@ -166,25 +166,25 @@ Partial Public Class QuaTrinhBHXHForm
 
     Private Sub FlexChiTiet_EnterCell(ByVal sender As Object, ByVal e As RangeEventArgs)
         If Not Me.sVidonsYNaO Then Exit Sub
-        If Me.FlexChiTiet.Row <> -1 Then
+        If Me.grvQuaTrinhBHXH.Row <> -1 Then
             ' Fixed header rows are excluded, so an empty grid leaves m_ID_QTBHXH unchanged.
-            If Me.FlexChiTiet.Rows.Count - Me.FlexChiTiet.Rows.Fixed > 0 Then
+            If Me.grvQuaTrinhBHXH.Rows.Count - Me.grvQuaTrinhBHXH.Rows.Fixed > 0 Then
                 ' An unsaved row has no ID and sets m_ID_QTBHXH to 0.
-                If IsDBNull(Me.FlexChiTiet(Me.FlexChiTiet.Row, "ID")) OrElse Me.FlexChiTiet(Me.FlexChiTiet.Row, "ID") Is Nothing Then
+                If IsDBNull(Me.grvQuaTrinhBHXH(Me.grvQuaTrinhBHXH.Row, "ID")) OrElse Me.grvQuaTrinhBHXH(Me.grvQuaTrinhBHXH.Row, "ID") Is Nothing Then
                     Me.m_ID_QTBHXH = 0
                 Else
-                    Me.m_ID_QTBHXH = CInt(Me.FlexChiTiet(Me.FlexChiTiet.Row, "ID"))
+                    Me.m_ID_QTBHXH = CInt(Me.grvQuaTrinhBHXH(Me.grvQuaTrinhBHXH.Row, "ID"))
                 End If
             End If
         End If
         ' Recorded even when Row is -1 or a fixed row.
-        Me.jgNdoioEEAo = Me.FlexChiTiet.Col
-        Me.Xd3do4dt5rE = Me.FlexChiTiet.Row
+        Me.jgNdoioEEAo = Me.grvQuaTrinhBHXH.Col
+        Me.Xd3do4dt5rE = Me.grvQuaTrinhBHXH.Row
     End Sub
 
     Private Sub FlexChiTiet_BeforeEdit(ByVal sender As Object, ByVal e As RangeEventArgs)
         ' Kept apart from the EnterCell pair, so the two pairs can differ.
-        Me.IxodoGunmBQ = Me.FlexChiTiet.Col
-        Me.rUIdoqSXW1G = Me.FlexChiTiet.Row
+        Me.IxodoGunmBQ = Me.grvQuaTrinhBHXH.Col
+        Me.rUIdoqSXW1G = Me.grvQuaTrinhBHXH.Row
     End Sub
 End Class

@@ -45,11 +45,11 @@ Partial Public Class QuaTrinhBHXHForm : Inherits TELDARA.CoreLib.FormBase16
         m_BoPhan = New BoPhanClass()
         ' Must run after InitializeComponent, because trvBP and the combo boxes are created there
         ' and would still be Nothing before it.
-        LoadTree(trvBP, , True)
+        LoadTree(BoPhanMainControl, , True)
         m_Table1 = Nothing
         m_Table2 = Nothing
         m_Table3 = Nothing
-        LoadCombo(Me.cmbID_DV)
+        LoadCombo(Me.cboDonVi)
         LoadCombo_DV()
         LoadCombo_QTBHXH()
         m_ID_BHXH = 0
@@ -73,11 +73,11 @@ Partial Public Class QuaTrinhBHXHForm : Inherits TELDARA.CoreLib.FormBase16
         bit2NhanSuBHXH = New bit2NhanSuBHXH
         lstDanhSach = New bit2NhanSuHoSo()
         m_BoPhan = New BoPhanClass()
-        LoadTree(trvBP, , True)
+        LoadTree(BoPhanMainControl, , True)
         m_Table1 = Nothing
         m_Table2 = Nothing
         m_Table3 = Nothing
-        LoadCombo(Me.cmbID_DV)
+        LoadCombo(Me.cboDonVi)
         LoadCombo_DV()
         LoadCombo_QTBHXH()
         m_ID_BHXH = 0

@@ -5,7 +5,7 @@ Partial Class QuaTrinhThaiSanForm
     Private WithEvents Label1 As System.Windows.Forms.Label
     Private WithEvents trvBP As TELDARA.Controls.TreeViewControl
     Private WithEvents lblNV As System.Windows.Forms.Label
-    Private WithEvents cmbID_DV As TELDARA.Controls.BitsComboBox
+    Private WithEvents obbDonVi As TELDARA.Controls.BitsComboBox
     Private WithEvents Label3 As System.Windows.Forms.Label
     Private WithEvents Label4 As System.Windows.Forms.Label
     Private WithEvents lblSoBHXH As System.Windows.Forms.Label
@@ -23,8 +23,8 @@ Partial Class QuaTrinhThaiSanForm
     Private WithEvents btnClose As System.Windows.Forms.ToolStripButton
     Private WithEvents btnCancel As System.Windows.Forms.ToolStripButton
     Private WithEvents btnSave As System.Windows.Forms.ToolStripButton
-    Private WithEvents btnDelete As System.Windows.Forms.ToolStripButton
-    Private WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Private WithEvents tbtXoa As System.Windows.Forms.ToolStripButton
+    Private WithEvents tbtSua As System.Windows.Forms.ToolStripButton
     Private WithEvents btnAdd As System.Windows.Forms.ToolStripButton
     Private WithEvents btnPrint As System.Windows.Forms.ToolStripButton
     Private WithEvents btnHelp As System.Windows.Forms.ToolStripButton

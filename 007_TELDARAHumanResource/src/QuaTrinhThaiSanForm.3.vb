@@ -103,7 +103,7 @@ Partial Public Class QuaTrinhThaiSanForm
     End Function
 
     Private Sub QuaTrinhThaiSanForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        FPGrid3.SetGridStyle()
+        grdLuoi.SetGridStyle()
         c1gDanhSach.SetGridStyle()
         ' While this flag is False, the unit-change and grid-selection handlers do nothing, so
         ' loading the lists does not trigger reloads.
@@ -188,15 +188,15 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private Sub FPGrid3_KeyDown(sender As Object, e As KeyEventArgs)
         Try
-            If FPGrid3.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+            If grdLuoi.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 ' A row whose value is empty is removed without asking. Any other row needs a Yes,
                 ' and on No the current cell is reselected.
-                If String.IsNullOrEmpty(CostConverter.ToString(FPGrid3.GetData(FPGrid3.Row, ""))) OrElse FPGrid3.GetData(FPGrid3.Row, "") Is Nothing Then
-                    FPGrid3.RemoveItem(FPGrid3.Row)
+                If String.IsNullOrEmpty(CostConverter.ToString(grdLuoi.GetData(grdLuoi.Row, ""))) OrElse grdLuoi.GetData(grdLuoi.Row, "") Is Nothing Then
+                    grdLuoi.RemoveItem(grdLuoi.Row)
                 ElseIf MessageBoxEx.Show("" & txtHoTen.Text & "" & cboBoPhan.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
-                    FPGrid3.Select(FPGrid3.Row, FPGrid3.Col)
+                    grdLuoi.Select(grdLuoi.Row, grdLuoi.Col)
                 Else
-                    FPGrid3.RemoveItem(FPGrid3.Row)
+                    grdLuoi.RemoveItem(grdLuoi.Row)
                 End If
             End If
         Catch ex As Exception
@@ -208,13 +208,13 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private Sub Grid3_KeyDown(sender As Object, e As KeyEventArgs)
         Try
-            If FPGrid3.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                If String.IsNullOrEmpty(CostConverter.ToString(FPGrid3.GetData(FPGrid3.Row, ""))) OrElse FPGrid3.GetData(FPGrid3.Row, "") Is Nothing Then
-                    FPGrid3.RemoveItem(FPGrid3.Row)
-                ElseIf MessageBoxEx.Show("" & FPGrid3.GetData(FPGrid3.Row, "") & "" & FPGrid3.GetData(FPGrid3.Row, "") & "" & txtHoTen.Text & "" & "" & cboBoPhan.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
-                    FPGrid3.Select(FPGrid3.Row, FPGrid3.Col)
+            If grdLuoi.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+                If String.IsNullOrEmpty(CostConverter.ToString(grdLuoi.GetData(grdLuoi.Row, ""))) OrElse grdLuoi.GetData(grdLuoi.Row, "") Is Nothing Then
+                    grdLuoi.RemoveItem(grdLuoi.Row)
+                ElseIf MessageBoxEx.Show("" & grdLuoi.GetData(grdLuoi.Row, "") & "" & grdLuoi.GetData(grdLuoi.Row, "") & "" & txtHoTen.Text & "" & "" & cboBoPhan.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
+                    grdLuoi.Select(grdLuoi.Row, grdLuoi.Col)
                 Else
-                    FPGrid3.RemoveItem(FPGrid3.Row)
+                    grdLuoi.RemoveItem(grdLuoi.Row)
                 End If
             End If
         Catch ex As Exception

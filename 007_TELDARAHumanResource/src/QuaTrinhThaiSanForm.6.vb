@@ -22,16 +22,16 @@ Partial Public Class QuaTrinhThaiSanForm
 
         ' The selected columns only set how many times each row is counted. The values are always
         ' read from the NghiOm and NghiL columns by name.
-        Dim fromIndex As Integer = GetRangeSelect(Me.c1gQTThaiSan).LeftCol
-        Dim toIndex As Integer = GetRangeSelect(Me.c1gQTThaiSan).RightCol
-        For n As Integer = GetRangeSelect(Me.c1gQTThaiSan).TopRow To GetRangeSelect(Me.c1gQTThaiSan).BottomRow
+        Dim fromIndex As Integer = GetRangeSelect(Me.grdLuoi).LeftCol
+        Dim toIndex As Integer = GetRangeSelect(Me.grdLuoi).RightCol
+        For n As Integer = GetRangeSelect(Me.grdLuoi).TopRow To GetRangeSelect(Me.grdLuoi).BottomRow
             ' Both sums grow by the same column count per row, so the ratio does not change with
             ' how many columns are selected.
             For m As Integer = fromIndex To toIndex
                 'Tính tổng
-                g += GetRowCell(Me.c1gQTThaiSan, n, "NghiOm")
+                g += GetRowCell(Me.grdLuoi, n, "NghiOm")
                 'Tong thoi gian nghi
-                h += GetRowCell(Me.c1gQTThaiSan, n, "NghiL")
+                h += GetRowCell(Me.grdLuoi, n, "NghiL")
             Next
         Next
         Dim s As String

@@ -3,6 +3,6 @@ Partial Class QuaTrinhThaiSanForm
 
     Friend WithEvents c1dVaoCty As C1.Win.C1Input.C1DateEdit
     Friend WithEvents MenuSub_NghiOm As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents c1gQTThaiSan As TELDARA.Controls.GridControl
-    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents grdLuoi As TELDARA.Controls.GridControl
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
 End Class
