@@ -26,13 +26,13 @@ Partial Public Class HeSoLuongForm
     End Sub
 
     Private Sub HeSoLuongForm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-        SetupC1FlexGrid(flexList)
+        SetupC1FlexGrid(grdDetail)
         LoadGrid()
         Call Load_Combo()
-        If flexList.DataSource Is Nothing Then Exit Sub
+        If grdDetail.DataSource Is Nothing Then Exit Sub
         ' This stops when the current row is a fixed header row, so no data row is selected.
-        If flexList.Row < flexList.Rows.Fixed Then Exit Sub
-        HeSoLuong.LoadFromRow(flexList.Rows(flexList.Row))
+        If grdDetail.Row < grdDetail.Rows.Fixed Then Exit Sub
+        HeSoLuong.LoadFromRow(grdDetail.Rows(grdDetail.Row))
         ShowData()
     End Sub
 
@@ -45,8 +45,8 @@ Partial Public Class HeSoLuongForm
         IsNotFunction = False
         HeSoLuong = New bit1HeSoLuong
         dtHeSoLuong = HeSoLuong.List
-        FillDataToGrid(flexList, dtHeSoLuong)
-        InitC1FlexGrid(flexList, Nothing, AutoSizeModeEnum.ColWidth)
+        FillDataToGrid(grdDetail, dtHeSoLuong)
+        InitC1FlexGrid(grdDetail, Nothing, AutoSizeModeEnum.ColWidth)
         ' The value 12 is neither 21 nor 31, so Escape and closing treat the form as not
         ' editing.
         Action = 12
@@ -133,7 +133,7 @@ Partial Public Class HeSoLuongForm
     Private Sub Delete_click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Deleting needs at least one data row below the fixed rows, and a record whose group
         ' and type codes are both above zero.
-        If flexList.Rows.Count > flexList.Rows.Fixed Then
+        If grdDetail.Rows.Count > grdDetail.Rows.Fixed Then
             If HeSoLuong.MaNhomHSL > 0 And HeSoLuong.MaLoaiHSL > 0 Then
                 If ShowMessageBox("", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
                     ' A nonzero result from Delete counts as success, and only then is the
@@ -141,7 +141,7 @@ Partial Public Class HeSoLuongForm
                     If HeSoLuong.Delete(HeSoLuong.ID) <> 0 Then
                         Action = 0
                         SetFormStatus(Action)
-                        flexList.RemoveItem(flexList.Row)
+                        grdDetail.RemoveItem(grdDetail.Row)
                         If Not ExcelReportControl Is Nothing Then
                             ExcelReportControl.IsChanged = True
                         End If
@@ -162,12 +162,12 @@ Partial Public Class HeSoLuongForm
             ' ID is updated.
             If HeSoLuong.ID = 0 Then
                 dem = dem + HeSoLuong.Insert()
-                flexList.Rows.Add()
-                SetRowData(flexList.Rows(flexList.Rows.Count - 1), HeSoLuong)
-                flexList.AutoSizeCols()
+                grdDetail.Rows.Add()
+                SetRowData(grdDetail.Rows(grdDetail.Rows.Count - 1), HeSoLuong)
+                grdDetail.AutoSizeCols()
             Else
                 dem = dem + HeSoLuong.Update()
-                flexList.AutoSizeCols()
+                grdDetail.AutoSizeCols()
             End If
 
             ' Reload, reset and report flagging happen only when Insert or Update returned a
@@ -192,8 +192,8 @@ Partial Public Class HeSoLuongForm
         If Action = 21 Or Action = 31 Then
             If ShowMessageBox(MsgUnsavedData(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
                 Action = 0
-                If flexList.Row > flexList.Rows.Fixed And flexList.Row < flexList.Rows.Count - 1 Then
-                    HeSoLuong.LoadFromRow(flexList.Rows(flexList.Row))
+                If grdDetail.Row > grdDetail.Rows.Fixed And grdDetail.Row < grdDetail.Rows.Count - 1 Then
+                    HeSoLuong.LoadFromRow(grdDetail.Rows(grdDetail.Row))
                     ShowData()
                 Else
                     HeSoLuong.Clear()

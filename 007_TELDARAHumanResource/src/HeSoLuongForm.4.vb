@@ -24,9 +24,9 @@ Partial Public Class HeSoLuongForm
         ' A column move within the same row keeps the user's unsaved edits.
         If e.OldRange.TopRow = e.NewRange.TopRow Then Exit Sub
         ' Exits when only fixed rows exist, e.g. 1 fixed row and Count 1 gives 0 < 1.
-        If Me.c1gBac_Ngach_HSL.Rows.Count - 1 < Me.c1gBac_Ngach_HSL.Rows.Fixed Then Exit Sub
+        If Me.grdDetail.Rows.Count - 1 < Me.grdDetail.Rows.Fixed Then Exit Sub
         With Me.DTNGACHLUONG
-            .GetFromGridHSL(Me.c1gBac_Ngach_HSL.Rows(Me.c1gBac_Ngach_HSL.Row))
+            .GetFromGridHSL(Me.grdDetail.Rows(Me.grdDetail.Row))
         End With
         DisPlayHSL()
     End Sub

@@ -46,12 +46,12 @@ Partial Public Class HeSoLuongForm
 
     Friend WithEvents Label2 As Label
 
-    Friend WithEvents c1gBac_Ngach_HSL As TELDARA.Controls.GridControl
+    Friend WithEvents grdDetail As TELDARA.Controls.GridControl
     Friend WithEvents TSKT As System.Windows.Forms.Label
     Friend WithEvents cmbNgach As TELDARA.Controls.BitsComboBox
     Friend WithEvents cmbID_BAC_LUONG As TELDARA.Controls.BitsComboBox
     Friend WithEvents txtHE_SO_LUONG As C1.Win.C1Input.C1NumericEdit
-    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
@@ -59,7 +59,7 @@ Partial Public Class HeSoLuongForm
     Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdHelp As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblCount As System.Windows.Forms.ToolStripLabel

@@ -13,7 +13,7 @@ Partial Class LichNghiForm
     Friend WithEvents txtMA_LICH_NGHI As System.Windows.Forms.TextBox
     Friend WithEvents C1dNGAY As C1.Win.C1Input.C1DateEdit
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents c1gLich_Nghi As TELDARA.Controls.GridControl
+    Friend WithEvents flx1 As TELDARA.Controls.GridControl
     Friend WithEvents c1nHS_LUONG As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents txtDIEN_GIAI As System.Windows.Forms.TextBox

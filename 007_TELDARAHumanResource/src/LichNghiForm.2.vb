@@ -24,8 +24,8 @@ Partial Public Class LichNghiForm
             FieldDIEN_GIAI.ReadOnly = False
 
             ' The grid is never editable; entries change only through the fields above it.
-            dgrList.AllowEditing = False
-            dgrList.AllowDelete = False
+            flx1.AllowEditing = False
+            flx1.AllowDelete = False
         Else
             ' Disable Edit at First
             SetButtonsEnabled(True, btnAdd, btnEdit, btnDelete, btnCopy, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -38,9 +38,9 @@ Partial Public Class LichNghiForm
             FieldDIEN_GIAI.ReadOnly = True
             FieldDIEN_GIAI.ReadOnly = True
 
-            dgrList.AllowEditing = False
-            dgrList.AllowDelete = False
-            dgrList.Enabled = True
+            flx1.AllowEditing = False
+            flx1.AllowDelete = False
+            flx1.Enabled = True
         End If
     End Sub
 
@@ -72,14 +72,14 @@ Partial Public Class LichNghiForm
     End Sub
 
     Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs)
-        dgrList.Clear()
+        flx1.Clear()
         m_Mode = MenuSelection.VIEW
         dt = CType(fOBJ.GetDataTable(), DataTable)
-        dgrList.DataSource = dt
-        dgrList.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        dgrList.AutoSizeRows()
-        dgrList.SetupGrid(False, -1, -1, True)
-        dgrList.Cols(0).Visible = True
+        flx1.DataSource = dt
+        flx1.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        flx1.AutoSizeRows()
+        flx1.SetupGrid(False, -1, -1, True)
+        flx1.Cols(0).Visible = True
         CopyMode = True
     End Sub
 
@@ -172,7 +172,7 @@ Partial Public Class LichNghiForm
         MakeButtons(m_Mode)
         ' The grid stays disabled while adding so the selection cannot change under the new entry;
         ' the view branch of MakeButtons enables it again.
-        dgrList.Enabled = False
+        flx1.Enabled = False
     End Sub
 
 End Class

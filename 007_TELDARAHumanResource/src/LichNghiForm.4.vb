@@ -6,7 +6,7 @@ Imports TELDARA.CoreLib
 Partial Public Class LichNghiForm
    Inherits TELDARA.CoreLib.FormBase16
 
-   Private Sub c1gLich_Nghi_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1gLich_Nghi.RowColChange
+   Private Sub c1gLich_Nghi_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles flx1.RowColChange
       Dim o As String
       Dim s As String()
 
@@ -15,45 +15,45 @@ Partial Public Class LichNghiForm
       Reset()
 
       ' More than one row means there is at least one row past the first.
-      If c1gLich_Nghi.Rows.Count > 1 Then
-         fOBJ.ID = CInt(IsNull(c1gLich_Nghi(c1gLich_Nghi.Row, ""), 0))
-         txtMA_LICH_NGHI.Text = c1gLich_Nghi(c1gLich_Nghi.Row, "").ToString()
-         txtTEN_LICH_NGHI.Text = c1gLich_Nghi(c1gLich_Nghi.Row, "").ToString()
-         C1dNGAY.Value = c1gLich_Nghi(c1gLich_Nghi.Row, "")
-         c1nHS_LUONG.Value = c1gLich_Nghi(c1gLich_Nghi.Row, "")
-         txtDIEN_GIAI.Text = CStr(c1gLich_Nghi(c1gLich_Nghi.Row, ""))
+      If flx1.Rows.Count > 1 Then
+         fOBJ.ID = CInt(IsNull(flx1(flx1.Row, ""), 0))
+         txtMA_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
+         txtTEN_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
+         C1dNGAY.Value = flx1(flx1.Row, "")
+         c1nHS_LUONG.Value = flx1(flx1.Row, "")
+         txtDIEN_GIAI.Text = CStr(flx1(flx1.Row, ""))
 
-         If c1gLich_Nghi(c1gLich_Nghi.Row, "") = True Then
+         If flx1(flx1.Row, "") = True Then
             rdLAP_NGAY.Checked = True
          Else
             rdLAP_NGAY.Checked = False
          End If
 
-         If c1gLich_Nghi(c1gLich_Nghi.Row, "") = True Then
+         If flx1(flx1.Row, "") = True Then
             rdLAP_THU.Checked = True
          Else
             rdLAP_THU.Checked = False
          End If
 
-         If c1gLich_Nghi(c1gLich_Nghi.Row, "") = True Then
+         If flx1(flx1.Row, "") = True Then
             rdLAP_THANG.Checked = True
          Else
             rdLAP_THANG.Checked = False
          End If
 
-         If c1gLich_Nghi(c1gLich_Nghi.Row, "") = True Then
+         If flx1(flx1.Row, "") = True Then
             rdLAP_NAM.Checked = True
          Else
             rdLAP_NAM.Checked = False
          End If
 
-         If c1gLich_Nghi(c1gLich_Nghi.Row, "") = True Then
+         If flx1(flx1.Row, "") = True Then
             chkAP_DUNG.Checked = True
          Else
             chkAP_DUNG.Checked = False
          End If
 
-         o = c1gLich_Nghi(c1gLich_Nghi.Row, "").ToString()
+         o = flx1(flx1.Row, "").ToString()
 
          ' An empty colour string shows white.
          If o = "" Then
@@ -74,8 +74,8 @@ Partial Public Class LichNghiForm
       End If
 
       ' The grid stays read-only after every row change.
-      c1gLich_Nghi.AllowEditing = False
-      c1gLich_Nghi.AllowAddNew = False
+      flx1.AllowEditing = False
+      flx1.AllowAddNew = False
    End Sub
 
    Private Sub btnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColor.Click

@@ -13,10 +13,10 @@ Partial Public Class QuaTrinhKyLuatForm
 
     Private Function DemSoDong() As Integer
         Dim i As Integer = 0
-        For e As Integer = 1 To c1gNhapLieu.Rows.Count - 1
-            If IsDBNull(c1gNhapLieu(e, "")) Then Continue For
-            If IsDBNull(c1gNhapLieu(e, "")) Then Continue For
-            If Trim(c1gNhapLieu(e, "").ToString()) <> "" Or Trim(c1gNhapLieu(e, "").ToString()) <> "" Then
+        For e As Integer = 1 To c1QuaTrinhKyLuat.Rows.Count - 1
+            If IsDBNull(c1QuaTrinhKyLuat(e, "")) Then Continue For
+            If IsDBNull(c1QuaTrinhKyLuat(e, "")) Then Continue For
+            If Trim(c1QuaTrinhKyLuat(e, "").ToString()) <> "" Or Trim(c1QuaTrinhKyLuat(e, "").ToString()) <> "" Then
                 i = i + 1
             End If
         Next
@@ -64,7 +64,7 @@ Partial Public Class QuaTrinhKyLuatForm
         ' handler ignores values set during startup.
         Loaded = False
         KhoiTaoLuoi(C1DanhSach)
-        KhoiTaoLuoi(c1gNhapLieu)
+        KhoiTaoLuoi(c1QuaTrinhKyLuat)
         LoadDonVi()
         Loaded = True
     End Sub
@@ -84,7 +84,7 @@ Partial Public Class QuaTrinhKyLuatForm
             ' In modes 21 and 31, Escape returns to the list only when no cell editor is open. In
             ' any other mode it closes the form.
             If CurrentType = 21 Or CurrentType = 31 Then
-                If c1gNhapLieu.Editor Is Nothing Then
+                If c1QuaTrinhKyLuat.Editor Is Nothing Then
                     btnQuayLai_Click(btnQuayLai, e)
                 End If
             Else
@@ -174,7 +174,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Try
             ' Pending cell and binding edits are committed first; otherwise the last typed value
             ' is missing from GetChanges.
-            c1gNhapLieu.FinishEditing(False)
+            c1QuaTrinhKyLuat.FinishEditing(False)
             Me.BindingContext(dtTo).EndCurrentEdit()
             If dtTo.GetChanges() Is Nothing Then
                 ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

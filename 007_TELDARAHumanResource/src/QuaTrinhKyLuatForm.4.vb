@@ -21,27 +21,27 @@ Partial Public Class QuaTrinhKyLuatForm
 
     Private Sub gridNhanVien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
-            If gridNhanVien.AllowEditing Then
-                If gridNhanVien.AllowDelete Then
+            If c1gDanhSach.AllowEditing Then
+                If c1gDanhSach.AllowDelete Then
                     If Not e.Control Then
                         If Not e.Shift Then
                             If e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete Then
                                 ' OrElse matters here: a DBNull ID is never compared with 0. A
                                 ' null or nonzero ID is removed at once; only an ID of 0 asks for
                                 ' confirmation.
-                                If IsDBNull(gridNhanVien(gridNhanVien.Row, "ID")) OrElse Not (gridNhanVien(gridNhanVien.Row, "ID") = 0) Then
-                                    gridNhanVien.Rows(gridNhanVien.Row).Clear(ClearFlags.All)
-                                    gridNhanVien.RemoveItem(gridNhanVien.Row)
+                                If IsDBNull(c1gDanhSach(c1gDanhSach.Row, "ID")) OrElse Not (c1gDanhSach(c1gDanhSach.Row, "ID") = 0) Then
+                                    c1gDanhSach.Rows(c1gDanhSach.Row).Clear(ClearFlags.All)
+                                    c1gDanhSach.RemoveItem(c1gDanhSach.Row)
                                     ' Row is read again after RemoveItem, so the selection moves
                                     ' to whichever row the grid now reports as current, in the
                                     ' HoTen column.
-                                    gridNhanVien.Select(gridNhanVien.Row, gridNhanVien.Cols("HoTen").Index)
+                                    c1gDanhSach.Select(c1gDanhSach.Row, c1gDanhSach.Cols("HoTen").Index)
                                 Else
                                     ' Button2 (No) is the default, so pressing Enter keeps the
                                     ' row.
-                                    If MessageBoxEx.Show(CStr("Bạn có muốn xóa " & gridNhanVien(gridNhanVien.Row, "HoTen") & " khỏi " & lblTieuDe.Text & " ?" & " " & LANG.Items("Message.DoYouWantToDeleteRecord") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
-                                        gridNhanVien.RemoveItem(gridNhanVien.Row)
-                                        gridNhanVien.Select(gridNhanVien.Row, gridNhanVien.Cols("HoTen").Index)
+                                    If MessageBoxEx.Show(CStr("Bạn có muốn xóa " & c1gDanhSach(c1gDanhSach.Row, "HoTen") & " khỏi " & lblTieuDe.Text & " ?" & " " & LANG.Items("Message.DoYouWantToDeleteRecord") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
+                                        c1gDanhSach.RemoveItem(c1gDanhSach.Row)
+                                        c1gDanhSach.Select(c1gDanhSach.Row, c1gDanhSach.Cols("HoTen").Index)
                                     End If
                                 End If
                             End If

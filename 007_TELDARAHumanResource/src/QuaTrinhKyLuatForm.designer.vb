@@ -2,9 +2,9 @@ Partial Class QuaTrinhKyLuatForm
 
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents bXoa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents bSua As System.Windows.Forms.ToolStripButton
+    Friend WithEvents bThem As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOption As System.Windows.Forms.ToolStripButton
