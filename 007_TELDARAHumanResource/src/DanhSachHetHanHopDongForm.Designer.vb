@@ -17,7 +17,7 @@ Partial Class DanhSachHetHanHopDongForm
   Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
   Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
   Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-  Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+  Friend WithEvents grdHSNS As TELDARA.Controls.GridControl
   Friend WithEvents btnClose As System.Windows.Forms.Button
   Friend WithEvents btnEdit As System.Windows.Forms.Button
   Friend WithEvents btnCancel As System.Windows.Forms.Button

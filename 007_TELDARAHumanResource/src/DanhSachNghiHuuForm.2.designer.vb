@@ -26,12 +26,12 @@ Partial Class DanhSachNghiHuuForm
         _Quyen = UserInfo.Quyen
         _DaKiemTra = False
         _KetQua = False
-        If _ID_DV = Me.c1cbo_DonVi.SelectedValue Then
+        If _ID_DV = Me.cbxOrganization.SelectedValue Then
             If _DaKiemTra Then
                 _KetQua = True
             Else
                 _KetQua = False
-                Me.c1cbo_DonVi.Tag = _ID_DV
+                Me.cbxOrganization.Tag = _ID_DV
             End If
             If _Quyen = 64 Then
                 _KetQua = True
@@ -44,17 +44,17 @@ Partial Class DanhSachNghiHuuForm
 
     Public Sub LoadDonVi()
         isLoad = False
-        Me.c1cbo_DonVi.DataSourceType = enmDataSourceType.DataTable
-        Me.c1cbo_DonVi.ShowColumns(New String() {"", ""})
-        Me.c1cbo_DonVi.DisplayMember = "Ten"
-        Me.c1cbo_DonVi.ValueMember = "ID_DV"
-        Me.c1cbo_DonVi.DataSource = New DonViClass().GetList()
-        If Me.c1cbo_DonVi.Items.Count > 0 Then
+        Me.cbxOrganization.DataSourceType = enmDataSourceType.DataTable
+        Me.cbxOrganization.ShowColumns(New String() {"", ""})
+        Me.cbxOrganization.DisplayMember = "Ten"
+        Me.cbxOrganization.ValueMember = "ID_DV"
+        Me.cbxOrganization.DataSource = New DonViClass().GetList()
+        If Me.cbxOrganization.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                Me.c1cbo_DonVi.SelectedValue = m_ID_DV
+                Me.cbxOrganization.SelectedValue = m_ID_DV
             End If
-            If Me.c1cbo_DonVi.SelectedIndex = -1 Then
-                Me.c1cbo_DonVi.SelectedIndex = 0
+            If Me.cbxOrganization.SelectedIndex = -1 Then
+                Me.cbxOrganization.SelectedIndex = 0
             End If
         End If
         isLoad = True
@@ -66,22 +66,22 @@ Partial Class DanhSachNghiHuuForm
         Dim dt As DataTable
         If isLoad Then
             isLoad = False
-            If Me.c1cbo_DonVi.SelectedIndex = -1 Then
+            If Me.cbxOrganization.SelectedIndex = -1 Then
                 m_ID_DV = 0
             Else
-                m_ID_DV = CInt(Me.c1cbo_DonVi.SelectedValue)
+                m_ID_DV = CInt(Me.cbxOrganization.SelectedValue)
             End If
             dt = New BoPhanClass().GetList(m_ID_DV)
-            Me.c1trBoPhan.Nodes.Clear()
-            Me.c1trBoPhan.AddTreeNode(dt, "ten_root", "ID_BP", "ten")
+            Me.tvwDepartment.Nodes.Clear()
+            Me.tvwDepartment.AddTreeNode(dt, "ten_root", "ID_BP", "ten")
             If m_ID_BP <> 0 Then
-                nodeResult = Me.c1trBoPhan.SearchNode(m_ID_BP, Me.c1trBoPhan.Nodes)
+                nodeResult = Me.tvwDepartment.SearchNode(m_ID_BP, Me.tvwDepartment.Nodes)
                 If nodeResult IsNot Nothing Then
-                    Me.c1trBoPhan.SelectedNode = nodeResult
+                    Me.tvwDepartment.SelectedNode = nodeResult
                 End If
             End If
             isLoad = True
-            Me.c1trBoPhan.ExpandAll()
+            Me.tvwDepartment.ExpandAll()
             c1gDanhSach_Load()
         End If
     End Sub
@@ -90,10 +90,10 @@ Partial Class DanhSachNghiHuuForm
         Dim _col As DataColumn
         If isLoad Then
             isLoad = False
-            If Me.c1trBoPhan.SelectedItem Is Nothing Then
+            If Me.tvwDepartment.SelectedItem Is Nothing Then
                 m_ID_BP = 0
             Else
-                m_ID_BP = CInt(Me.c1trBoPhan.SelectedItem("ID_BP"))
+                m_ID_BP = CInt(Me.tvwDepartment.SelectedItem("ID_BP"))
             End If
             dt = HRM_DSNghiHuu.GetListNhanVien(m_ID_BP).DefaultView
             _col = New DataColumn("DaChon", GetType(Boolean))
@@ -101,14 +101,14 @@ Partial Class DanhSachNghiHuuForm
             dt.Table.Columns.Add(_col)
             dtNV = dt.Table.Copy().DefaultView
             dtNV.Table.Clear()
-            Me.c1gNhanVien.Redraw = False
-            Me.c1gNhanVien.DataSource = dt
-            Me.c1gNhanVien.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.ActiveCell)
-            Me.c1gNhanVien.Redraw = True
-            Me.c1gNhanVien.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+            Me.m_Grid.Redraw = False
+            Me.m_Grid.DataSource = dt
+            Me.m_Grid.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.ActiveCell)
+            Me.m_Grid.Redraw = True
+            Me.m_Grid.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
             isLoad = True
             If m_ID_DT <> 0 Then
-                Me.c1gNhanVien.Select(Me.c1gNhanVien.FindRow(m_ID_DT, Me.c1gNhanVien.Rows.Fixed, Me.c1gNhanVien.Cols("").Index, False), Me.c1gNhanVien.Cols.Fixed + 1)
+                Me.m_Grid.Select(Me.m_Grid.FindRow(m_ID_DT, Me.m_Grid.Rows.Fixed, Me.m_Grid.Cols("").Index, False), Me.m_Grid.Cols.Fixed + 1)
             End If
             Try
                 Me.lblTongSo.Text = dt.ToTable().Rows.Count.ToString()
@@ -122,35 +122,35 @@ Partial Class DanhSachNghiHuuForm
         Me.TrangThai = action
         If isLoad Then
             If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
-                Me.c1cbo_DonVi.Enabled = False
-                Me.c1trBoPhan.Enabled = False
-                Me.c1gNhanVien.Cols("DaChon").Visible = True
-                Me.c1gNhanVien.AllowEditing = True
-                Me.c1gNhanVien.AllowFiltering = True
-                Me.c1gNhanVien.AllowAddNew = False
-                Me.c1gNhanVien.Focus()
-                Me.SetEnabled(False, Me.btThem, Me.btIn)
-                Me.SetEnabled(True, Me.btLuu, Me.btHuy)
+                Me.cbxOrganization.Enabled = False
+                Me.tvwDepartment.Enabled = False
+                Me.m_Grid.Cols("DaChon").Visible = True
+                Me.m_Grid.AllowEditing = True
+                Me.m_Grid.AllowFiltering = True
+                Me.m_Grid.AllowAddNew = False
+                Me.m_Grid.Focus()
+                Me.SetEnabled(False, Me.btnNew, Me.btIn)
+                Me.SetEnabled(True, Me.btnSave, Me.btnUndo)
                 Me.SetVisible(True, Me.btChonNV, Me.btRutChonNV)
             Else
-                Me.c1gNhanVien.Cols("DaChon").Visible = False
-                Me.c1trBoPhan.Enabled = True
-                Me.c1cbo_DonVi.Enabled = True
-                Me.c1gNhanVien.AllowEditing = False
-                Me.c1gNhanVien.AllowFiltering = False
-                Me.c1gNhanVien.AllowAddNew = False
+                Me.m_Grid.Cols("DaChon").Visible = False
+                Me.tvwDepartment.Enabled = True
+                Me.cbxOrganization.Enabled = True
+                Me.m_Grid.AllowEditing = False
+                Me.m_Grid.AllowFiltering = False
+                Me.m_Grid.AllowAddNew = False
                 Me.txtGhiChu.Clear()
-                Me.SetEnabled(True, Me.btThem, Me.btIn)
-                Me.SetEnabled(False, Me.btLuu, Me.btHuy)
+                Me.SetEnabled(True, Me.btnNew, Me.btIn)
+                Me.SetEnabled(False, Me.btnSave, Me.btnUndo)
                 Me.SetVisible(False, Me.btChonNV, Me.btRutChonNV)
             End If
         End If
     End Sub
 
     Private Sub DanhSachNghiHuuForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        Me.InitToolbar(Me, Me.btThem, Me.btRutChonNV, Me.btLuu)
+        Me.InitToolbar(Me, Me.btnNew, Me.btRutChonNV, Me.btnSave)
         isLoad = False
-        Me.c1gNhanVien.Clear()
+        Me.m_Grid.Clear()
         LoadDonVi()
         isLoad = True
     End Sub
@@ -164,21 +164,21 @@ Partial Class DanhSachNghiHuuForm
         Catch ex As Exception
             My.Application.Log.WriteException(ex)
         End Try
-        If e.KeyCode = Keys.F12 And Me.btLuu.Enabled Then
-            btLuu_Click(Me.btLuu, e)
-        ElseIf e.KeyCode = Keys.F10 And Me.btThoat.Enabled Then
-            btThoat_Click(Me.btThoat, e)
+        If e.KeyCode = Keys.F12 And Me.btnSave.Enabled Then
+            btLuu_Click(Me.btnSave, e)
+        ElseIf e.KeyCode = Keys.F10 And Me.btnClose.Enabled Then
+            btThoat_Click(Me.btnClose, e)
         ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btRutChonNV.Enabled Then
             btRutChonNV_Click(Me.btRutChonNV, e)
-        ElseIf e.KeyCode = Keys.F3 And Me.btThem.Enabled Then
-            btThem_Click(Me.btThem, e)
+        ElseIf e.KeyCode = Keys.F3 And Me.btnNew.Enabled Then
+            btThem_Click(Me.btnNew, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
-                If Me.c1gNhanVien.Editor Is Nothing Then
-                    btHuy_Click(Me.btHuy, e)
+                If Me.m_Grid.Editor Is Nothing Then
+                    btHuy_Click(Me.btnUndo, e)
                 End If
             Else
-                btThoat_Click(Me.btThoat, e)
+                btThoat_Click(Me.btnClose, e)
             End If
         End If
     End Sub
@@ -189,7 +189,7 @@ Partial Class DanhSachNghiHuuForm
                 LoadBoPhan()
             Else
                 gmsgBox("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                Me.c1cbo_DonVi.SelectedValue = Me.c1cbo_DonVi.Tag
+                Me.cbxOrganization.SelectedValue = Me.cbxOrganization.Tag
             End If
         End If
     End Sub

@@ -48,7 +48,7 @@ Partial Public Class DanhSachNghiHuuForm
         SetState(CurrentState)
     End Sub
 
-    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThem.Click
+    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         CurrentState = eFormState.Insert
         SetState(CurrentState)
         AddNewRow()

@@ -24,7 +24,7 @@ Partial Public Class DanhSachNghiHuuForm
                 Dim bAdded As Boolean = False
                 ' Pending IDs are gathered only once the grid has been bound. Before that, only
                 ' the retirement list's IDs are collected.
-                If FlexDSNghiHuu.DataSource IsNot Nothing Then
+                If m_Grid.DataSource IsNot Nothing Then
                     strID = GetListValue(m_DSActived.ToTable, "ID", "")
                 End If
                 If m_DSNghiHuu.Count > 0 Then
@@ -44,7 +44,7 @@ Partial Public Class DanhSachNghiHuuForm
                 sl.SelectCheckedList(TBL.DefaultView, "Danh sách đối tượng nghỉ hưu", "THONG_TIN_DS_DOI_TUONG_NGHI_HUU")
                 If sl.DialogResult = Windows.Forms.DialogResult.OK Then
                     ' Commits any open grid edit before new rows are added to the view behind it.
-                    FlexDSNghiHuu.FinishEditing()
+                    m_Grid.FinishEditing()
                     If sl.CheckedList IsNot Nothing Then
                         m_DSActived.AllowNew = True
                         For Each R As DataRowView In sl.CheckedList
@@ -100,8 +100,8 @@ Partial Public Class DanhSachNghiHuuForm
                 ' Held False while rebinding, so a nested call to either method during the rebind
                 ' returns at once.
                 m_EndLoadUI = False
-                FlexDSNghiHuu.DataSource = m_DSActived
-                FlexDSNghiHuu.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
+                m_Grid.DataSource = m_DSActived
+                m_Grid.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
                 m_EndLoadUI = True
                 UpdateStatistic(Status1)
             Catch ex As Exception
@@ -214,8 +214,8 @@ Partial Public Class DanhSachNghiHuuForm
             Next
 
             m_EndLoadUI = False
-            FlexDSNghiHuu.DataSource = m_DSActived
-            FlexDSNghiHuu.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
+            m_Grid.DataSource = m_DSActived
+            m_Grid.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
             m_EndLoadUI = True
             UpdateStatistic(Status1)
         Catch ex As Exception

@@ -46,12 +46,12 @@ Partial Public Class DanhSachNghiHuuForm
 
     Private Sub Pheduyet_Changed(sender As Object, e As EventArgs)
         If Not bHasRowCol Then Exit Sub
-        If Me.c1gDanhSach.Row = -1 Then Exit Sub
+        If Me.m_Grid.Row = -1 Then Exit Sub
 
         ' Fixed header rows count in Rows.Count, so this exits when the grid has no data rows.
-        If Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed <= 0 Then Exit Sub
+        If Me.m_Grid.Rows.Count - Me.m_Grid.Rows.Fixed <= 0 Then Exit Sub
         ' btnIn_Click passes this value to the print options window.
-        m_ID_DT = CInt(Me.c1gDanhSach.Rows(Me.c1gDanhSach.Row)(colID_DT))
+        m_ID_DT = CInt(Me.m_Grid.Rows(Me.m_Grid.Row)(colID_DT))
     End Sub
 
 End Class

@@ -10,21 +10,21 @@ Partial Public Class DanhSachNghiHuuForm
 
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents trvBP As TELDARA.Controls.TreeViewControl
+    Friend WithEvents tvwDepartment As TELDARA.Controls.TreeViewControl
     Friend WithEvents btnClose As System.Windows.Forms.Button
-    Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnEdit As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnUndo As System.Windows.Forms.Button
     Friend WithEvents btnSave As System.Windows.Forms.Button
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
-    Friend WithEvents cmbID_DV As TELDARA.Controls.BitsComboBox
+    Friend WithEvents m_Grid As TELDARA.Controls.GridControl
+    Friend WithEvents cbxOrganization As TELDARA.Controls.BitsComboBox
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents lblCount As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblRecordCount As System.Windows.Forms.Label
+    Friend WithEvents lblRecordCaption As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents btnPrint As System.Windows.Forms.Button
-    Friend WithEvents btnThem As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
 
     Public HRM_DSNghiHuu As New bit2NhanSuNghiHuu
     Public bit2NhanSuDanhSach As New bit2NhanSuHoSo

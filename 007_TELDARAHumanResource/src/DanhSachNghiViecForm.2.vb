@@ -27,7 +27,7 @@ Partial Public Class DanhSachNghiViecForm
         Me.errProvider = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.lblCount = New System.Windows.Forms.Label()
-        Me.lblStatus = New System.Windows.Forms.Label()
+        Me.lblCount = New System.Windows.Forms.Label()
         Me.btnRefresh = New System.Windows.Forms.Button()
         Me.btnExportToExcel = New System.Windows.Forms.Button()
         Me.btnPrint = New System.Windows.Forms.Button()
@@ -141,12 +141,12 @@ Partial Public Class DanhSachNghiViecForm
         '
         'lblStatus
         '
-        Me.lblStatus.AutoSize = True
-        Me.lblStatus.BackColor = System.Drawing.Color.Transparent
-        Me.lblStatus.Location = New System.Drawing.Point(214, 513)
-        Me.lblStatus.Name = "lblStatus"
-        Me.lblStatus.Size = New System.Drawing.Size(0, 15)
-        Me.lblStatus.TabIndex = 241
+        Me.lblCount.AutoSize = True
+        Me.lblCount.BackColor = System.Drawing.Color.Transparent
+        Me.lblCount.Location = New System.Drawing.Point(214, 513)
+        Me.lblCount.Name = "lblStatus"
+        Me.lblCount.Size = New System.Drawing.Size(0, 15)
+        Me.lblCount.TabIndex = 241
         '
         'lblCount
         '
@@ -264,7 +264,7 @@ Partial Public Class DanhSachNghiViecForm
         Me.Controls.Add(Me.btnCloseForm)
         Me.Controls.Add(Me.btnExportToExcel)
         Me.Controls.Add(Me.btnRefresh)
-        Me.Controls.Add(Me.lblStatus)
+        Me.Controls.Add(Me.lblCount)
         Me.Controls.Add(Me.lblCount)
         Me.Controls.Add(Me.cboDonVi)
         Me.Controls.Add(Me.grdDanhSach)

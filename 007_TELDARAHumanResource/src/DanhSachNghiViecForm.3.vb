@@ -88,19 +88,19 @@ Partial Public Class DanhSachNghiViecForm
             Me.m_ID_DV = CInt(Me.cbDonVi.SelectedValue)
         End If
         Dim t As DataTable = DirectCast(New BoPhanClass, BoPhanClass).SelectAllBoPhan_CoNhanVien(Me.m_ID_DV)
-        lboTreeView.Nodes.Clear()
-        lboTreeView.AddTreeNode(t, BoPhanClass.codeBoPhan_CoNhanVien.ID_BoPhan, BoPhanClass.codeBoPhan_CoNhanVien.fld_FK_DonVi,
+        tvwDonVi.Nodes.Clear()
+        tvwDonVi.AddTreeNode(t, BoPhanClass.codeBoPhan_CoNhanVien.ID_BoPhan, BoPhanClass.codeBoPhan_CoNhanVien.fld_FK_DonVi,
                                   BoPhanClass.codeBoPhan_CoNhanVien.fld_TenBoPhan)
         ' Reselect the previous department only if it still exists under the new unit.
         ' Otherwise no node is selected and the grid loads for ID 0.
         If (m_ID_BP <> 0) Then
-            Dim n As Object = Me.lboTreeView.SearchNode(m_ID_BP, Me.lboTreeView.Nodes)
+            Dim n As Object = Me.tvwDonVi.SearchNode(m_ID_BP, Me.tvwDonVi.Nodes)
             If n IsNot Nothing Then
-                lboTreeView.SelectedNode = CType(n, TreeNode)
+                tvwDonVi.SelectedNode = CType(n, TreeNode)
             End If
         End If
         m_XemDonVi = True
-        lboTreeView.CollapseAll()
+        tvwDonVi.CollapseAll()
         Me.c1gDanhSach_Load()
     End Sub
 #End Region
@@ -113,10 +113,10 @@ Partial Public Class DanhSachNghiViecForm
         End If
         ' Guards against re-entry while the grid's DataSource is being replaced.
         m_XemDonVi = False
-        If Me.lboTreeView.SelectedNode Is Nothing Then
+        If Me.tvwDonVi.SelectedNode Is Nothing Then
             m_ID_BP = 0
         Else
-            m_ID_BP = CInt(Me.lboTreeView.SelectedNode.Tag(BoPhanClass.codeBoPhan_CoNhanVien.fld_FK_DonVi))
+            m_ID_BP = CInt(Me.tvwDonVi.SelectedNode.Tag(BoPhanClass.codeBoPhan_CoNhanVien.fld_FK_DonVi))
         End If
 
         Me.dataview_dsNhanVienNghiViec = New DataView(HRM_DSNghiViec.SelectAllNghiViec_byIDBoPhan(m_ID_BP))
@@ -129,8 +129,8 @@ Partial Public Class DanhSachNghiViecForm
         ' IsMakePhieu.
         Me.dataview_Monitor = New DataView(Me.dataview_dsNhanVienNghiViec.Table.Copy())
         Me.dataview_Monitor.Table.Clear()
-        Me.C1GDanhSach.DataSource = Me.dataview_dsNhanVienNghiViec.Table
-        Me.C1GDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.grdDanhSach.DataSource = Me.dataview_dsNhanVienNghiViec.Table
+        Me.grdDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         m_XemDonVi = True
 
         ' A failure while counting rows is only logged. The grid stays loaded.
@@ -146,18 +146,18 @@ Partial Public Class DanhSachNghiViecForm
 #Region "----------------sự kiện form ------------------"
 
     Private Sub frmDanhSachHopDongSatHach_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.InitFormButtons(Me, Me.btnThem, Me.btnXoaDong, Me.btnLuu)
+        Me.InitFormButtons(Me, Me.btnThem, Me.btnXoaDong, Me.btnSave)
         m_XemDonVi = False
-        Me.C1GDanhSach.SetDefaultStyle()
+        Me.grdDanhSach.SetDefaultStyle()
         Me.LoadDonVi()
         m_XemDonVi = True
     End Sub
 
     Private Sub DanhSachNghiViecForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F12 And Me.btnLuu.Enabled Then
-            btnLuu_Click(Me.btnLuu, e)
-        ElseIf e.KeyCode = Keys.F10 And Me.btnThoat.Enabled Then
-            btnThoat_Click(Me.btnThoat, e)
+        If e.KeyCode = Keys.F12 And Me.btnSave.Enabled Then
+            btnLuu_Click(Me.btnSave, e)
+        ElseIf e.KeyCode = Keys.F10 And Me.btnCloseForm.Enabled Then
+            btnThoat_Click(Me.btnCloseForm, e)
         ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btnXoaDong.Enabled Then
             btnXoaDong_Click(Me.btnXoaDong, e)
         ElseIf e.KeyCode = Keys.F3 And Me.btnThem.Enabled Then
@@ -168,11 +168,11 @@ Partial Public Class DanhSachNghiViecForm
             ' In run modes 21 and 31, the first Escape only closes an open cell editor. A
             ' second Escape cancels the edit. In other modes, Escape closes the form.
             If Me.m_RunMode = 21 Or Me.m_RunMode = 31 Then
-                If Me.C1GDanhSach.Editor Is Nothing Then
+                If Me.grdDanhSach.Editor Is Nothing Then
                     btnHuy_Click(Me.btnHuy, e)
                 End If
             Else
-                btnThoat_Click(Me.btnThoat, e)
+                btnThoat_Click(Me.btnCloseForm, e)
             End If
         End If
     End Sub
@@ -193,25 +193,25 @@ Partial Public Class DanhSachNghiViecForm
         ' in the middle of an edit.
         If Me.m_RunMode = 21 Or Me.m_RunMode = 31 Then
             Me.cbDonVi.Enabled = False
-            Me.lboTreeView.Enabled = False
-            Me.C1GDanhSach.Cols("IsMakePhieu").Visible = True
-            Me.C1GDanhSach.AllowEditing = True
-            Me.C1GDanhSach.AllowAddNew = True
-            Me.C1GDanhSach.AllowDelete = False
-            Me.C1GDanhSach.Focus()
+            Me.tvwDonVi.Enabled = False
+            Me.grdDanhSach.Cols("IsMakePhieu").Visible = True
+            Me.grdDanhSach.AllowEditing = True
+            Me.grdDanhSach.AllowAddNew = True
+            Me.grdDanhSach.AllowDelete = False
+            Me.grdDanhSach.Focus()
             Me.SetControlVisible(False, Me.btnThem)
-            Me.SetControlVisible(True, Me.btnLuu)
+            Me.SetControlVisible(True, Me.btnSave)
             Me.SetControlEnabled(True, Me.btnThemDong, Me.btnXoaDong, Me.btnHuy)
         Else
-            Me.C1GDanhSach.Cols("IsMakePhieu").Visible = False
-            Me.lboTreeView.Enabled = True
+            Me.grdDanhSach.Cols("IsMakePhieu").Visible = False
+            Me.tvwDonVi.Enabled = True
             Me.cbDonVi.Enabled = True
-            Me.C1GDanhSach.AllowEditing = False
-            Me.C1GDanhSach.AllowAddNew = False
-            Me.C1GDanhSach.AllowDelete = False
+            Me.grdDanhSach.AllowEditing = False
+            Me.grdDanhSach.AllowAddNew = False
+            Me.grdDanhSach.AllowDelete = False
             Me.btnRefresh.Focus()
             Me.SetControlVisible(True, Me.btnThem)
-            Me.SetControlVisible(False, Me.btnLuu)
+            Me.SetControlVisible(False, Me.btnSave)
             Me.SetControlEnabled(False, Me.btnThemDong, Me.btnXoaDong, Me.btnHuy)
         End If
     End Sub
@@ -250,8 +250,8 @@ Partial Public Class DanhSachNghiViecForm
     End Sub
 
     Private Sub miExpandAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If (LboTreeView IsNot Nothing) Then
-            LboTreeView.ExpandAll()
+        If (tvwDonVi IsNot Nothing) Then
+            tvwDonVi.ExpandAll()
         End If
     End Sub
 

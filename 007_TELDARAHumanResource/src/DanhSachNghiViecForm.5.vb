@@ -39,7 +39,7 @@ Partial Public Class DanhSachNghiViecForm
                 Dim changed As Boolean = False
                 ' Filter parts come from the IDs already in the grid and in dvLyDoNghi. When
                 ' neither applies, an empty filter is passed.
-                If Me.FlexGrid.DataSource IsNot Nothing Then filter = Me.dvDanhSachNV.ToTable().GetSQLFilter(NGHIVIEC.ID, "")
+                If Me.grdDanhSach.DataSource IsNot Nothing Then filter = Me.dvDanhSachNV.ToTable().GetSQLFilter(NGHIVIEC.ID, "")
                 If Me.dvLyDoNghi.Count > 0 Then
                     ' Joins the two parts with " And " only when the first part is not empty.
                     If filter <> "" Then
@@ -54,7 +54,7 @@ Partial Public Class DanhSachNghiViecForm
                 Dim SelectCheckedListClass As New TELDARA.CoreSystem.SelectCheckedListClass
                 SelectCheckedListClass.SelectCheckedList(dtNV.DefaultView, NGHIVIEC.HOTEN, NGHIVIEC.MANHANVIEN)
                 If SelectCheckedListClass.DialogResult = DialogResult.OK Then
-                    Me.FlexGrid.FinishEditing()
+                    Me.grdDanhSach.FinishEditing()
                     If SelectCheckedListClass.CheckedIDList IsNot Nothing Then
                         ' AllowNew is turned on only for this add and set back to False below,
                         ' even when nothing was checked.
@@ -114,8 +114,8 @@ Partial Public Class DanhSachNghiViecForm
                     Next
                 End If
                 Me.blnFillGrid = False
-                Me.FlexGrid.DataSource = Me.dvDanhSachNV
-                AutoSizeColWidth(Me.FlexGrid, Nothing, AutoSizeModeEnum.AllCells)
+                Me.grdDanhSach.DataSource = Me.dvDanhSachNV
+                AutoSizeColWidth(Me.grdDanhSach, Nothing, AutoSizeModeEnum.AllCells)
                 Me.blnFillGrid = True
                 RefreshButtonState(Me.ToolBar)
             Catch ex As Exception
@@ -231,8 +231,8 @@ Partial Public Class DanhSachNghiViecForm
             Next
 
             Me.blnFillGrid = False
-            Me.FlexGrid.DataSource = Me.dvDanhSachNV
-            AutoSizeColWidth(Me.FlexGrid, Nothing, AutoSizeModeEnum.AllCells)
+            Me.grdDanhSach.DataSource = Me.dvDanhSachNV
+            AutoSizeColWidth(Me.grdDanhSach, Nothing, AutoSizeModeEnum.AllCells)
             Me.blnFillGrid = True
             RefreshButtonState(Me.ToolBar)
         Catch ex As Exception

@@ -14,34 +14,34 @@ Partial Public Class DanhSachNghiViecForm
     Private m_isAllowEdit As Boolean
 
 #Region "Events"
-    Private Sub c1gDanhSach_NghiViec_RowColChange(sender As Object, e As EventArgs) Handles c1gDanhSach_NghiViec.RowColChange
+    Private Sub c1gDanhSach_NghiViec_RowColChange(sender As Object, e As EventArgs) Handles grdDanhSach.RowColChange
         ' The ID is recorded only while editing is allowed, so otherwise m_ID_DT keeps its last
         ' value.
         If m_isAllowEdit Then
             ' Row is -1 when the grid has no current row.
-            If c1gDanhSach_NghiViec.Row <> -1 Then
+            If grdDanhSach.Row <> -1 Then
                 ' Fixed rows are headers. At least one data row must exist before reading the ID
                 ' cell.
-                If c1gDanhSach_NghiViec.Rows.Count - c1gDanhSach_NghiViec.Rows.Fixed > 0 Then
-                    m_ID_DT = CType(Me.c1gDanhSach_NghiViec.Rows(c1gDanhSach_NghiViec.Row)(ColumnID_DT), Integer)
+                If grdDanhSach.Rows.Count - grdDanhSach.Rows.Fixed > 0 Then
+                    m_ID_DT = CType(Me.grdDanhSach.Rows(grdDanhSach.Row)(ColumnID_DT), Integer)
                 End If
             End If
         End If
     End Sub
-    Private Sub c1gDanhSach_NghiViec_SetupEditor(sender As Object, e As RowColEventArgs) Handles c1gDanhSach_NghiViec.SetupEditor
+    Private Sub c1gDanhSach_NghiViec_SetupEditor(sender As Object, e As RowColEventArgs) Handles grdDanhSach.SetupEditor
     End Sub
-    Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs) Handles c1gDanhSach_NghiViec.ValidateEdit
+    Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs) Handles grdDanhSach.ValidateEdit
         Dim s As String = ""
         ' This compares the displayed text, so a cell holding only spaces is not treated as blank.
-        If Me.c1gDanhSach_NghiViec.GetDataDisplay(e.Row, e.Col).ToString() = s Then
-            MyBase.ShowError("hrs.Col_Cannot_Empty", c1gDanhSach_NghiViec.Cols(e.Col).Caption)
+        If Me.grdDanhSach.GetDataDisplay(e.Row, e.Col).ToString() = s Then
+            MyBase.ShowError("hrs.Col_Cannot_Empty", grdDanhSach.Cols(e.Col).Caption)
         End If
     End Sub
 #End Region
 
 #Region "Designer"
     Friend WithEvents ErrorProvider As System.Windows.Forms.ErrorProvider
-    Friend WithEvents IMG_Tree As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList As System.Windows.Forms.ImageList
 #End Region
 
 

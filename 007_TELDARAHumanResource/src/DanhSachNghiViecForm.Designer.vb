@@ -3,5 +3,5 @@ Partial Class DanhSachNghiViecForm
 
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnSave As System.Windows.Forms.Button
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
 End Class

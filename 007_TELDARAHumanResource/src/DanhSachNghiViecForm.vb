@@ -7,15 +7,15 @@ Partial Public Class DanhSachNghiViecForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents trvBP As Controls.TreeViewControl
+    Friend WithEvents tvwDonVi As Controls.TreeViewControl
     Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
-    Friend WithEvents c1gDanhSach_NghiViec As Controls.GridControl
-    Friend WithEvents cmbID_DV As Controls.BitsComboBox
-    Friend WithEvents ErrorProvider1 As ErrorProvider
+    Friend WithEvents grdDanhSach As Controls.GridControl
+    Friend WithEvents cboDonVi As Controls.BitsComboBox
+    Friend WithEvents errProvider As ErrorProvider
     Friend WithEvents lblCount As Label
     Friend WithEvents Label2 As Label
-    Friend WithEvents btnCancel As Button
-    Friend WithEvents btnClose As Button
+    Friend WithEvents btnHuy As Button
+    Friend WithEvents btnCloseForm As Button
     Friend WithEvents btnThem As Button
     Friend WithEvents btnEdit As Button
 

@@ -4,13 +4,13 @@ Partial Class DanhSachSapTangLuongForm
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+    Friend WithEvents GrList As TELDARA.Controls.GridControl
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnEdit As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents imgTree As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList As System.Windows.Forms.ImageList
     Friend WithEvents btnchuyen As Button
     Friend WithEvents btnthem As Button
     Friend WithEvents btnbot As Button

@@ -13,7 +13,7 @@ Partial Public Class DanhSachSapTangLuongForm
     Dim dt As DataTable
 
     Private Sub Load_DanhSach()
-        dt = New ThongKeNhanSu().Load_DanhSachNV_SapTangLuong(c1d_BD.GetValue.ToDate, c1d_KT.GetValue.ToDate)
+        dt = New ThongKeNhanSu().Load_DanhSachNV_SapTangLuong(txtDateFrom.GetValue.ToDate, txtDateTo.GetValue.ToDate)
         ' Drawing is suspended while the grid is rebound and its columns are auto-sized, then
         ' switched back on.
         flex.Redraw = False
@@ -33,11 +33,11 @@ Partial Public Class DanhSachSapTangLuongForm
         ' From the 5th onward the start date is three days back, so the day stays at 2 or more; on
         ' the 12th it becomes "9/month/year", in day/month/year order.
         If o.Day >= 5 Then
-            c1d_BD.Value = CStr(Date.Now.Day - 3) & "/" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
+            txtDateFrom.Value = CStr(Date.Now.Day - 3) & "/" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
         Else
-            c1d_BD.Value = "" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
+            txtDateFrom.Value = "" & CStr(Date.Now.Month) & "/" & CStr(Date.Now.Year)
         End If
-        c1d_KT.Value = Date.Now
+        txtDateTo.Value = Date.Now
         ' Runs only after both date boxes are set, because the query reads both of them.
         Load_DanhSach()
     End Sub

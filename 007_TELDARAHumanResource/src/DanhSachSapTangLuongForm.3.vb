@@ -67,23 +67,23 @@ Partial Public Class DanhSachSapTangLuongForm
         Dim frm As Object
 
         ' Only fixed header rows left means the list is empty, so nothing can be opened.
-        If grdDanhSach.Rows.Count - grdDanhSach.Rows.Fixed = 0 Then
+        If GrList.Rows.Count - GrList.Rows.Fixed = 0 Then
             AutoCloseMessageBox.Show("Danh sách không có dữ liệu!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
         IDHoso = 0
         ' Row -1 means no row is selected, so IDHoso stays 0 and the check below stops.
-        If grdDanhSach.Row <> -1 AndAlso grdDanhSach.Rows.Count - grdDanhSach.Rows.Fixed > 0 Then
-            IDHoso = CInt(grdDanhSach(grdDanhSach.Row, "ID_HOSO"))
+        If GrList.Row <> -1 AndAlso GrList.Rows.Count - GrList.Rows.Fixed > 0 Then
+            IDHoso = CInt(GrList(GrList.Row, "ID_HOSO"))
         End If
         If IDHoso = 0 Then
             AutoCloseMessageBox.Show("Chưa chọn hồ sơ nhân viên!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
-        iID = CInt(grdDanhSach(grdDanhSach.Row, "ID"))
-        iID_QD = CInt(grdDanhSach(grdDanhSach.Row, "ID_QD"))
+        iID = CInt(GrList(GrList.Row, "ID"))
+        iID_QD = CInt(GrList(GrList.Row, "ID_QD"))
 
         frm = Nothing
         ' Every link routed here needs a Tag set, since ToString is called on it directly.
@@ -132,8 +132,8 @@ Partial Public Class DanhSachSapTangLuongForm
 
     Private Sub dNgay_HD_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dNgay_HD.Validating
         ' Copies the calendar selection into the two date boxes that the print button reads.
-        c1d_BD.Value = dNgay_HD.SelectionRange.Start
-        c1d_KT.Value = dNgay_HD.SelectionEnd
+        txtDateFrom.Value = dNgay_HD.SelectionRange.Start
+        txtDateTo.Value = dNgay_HD.SelectionEnd
     End Sub
 
     Private Sub btnDuyet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDuyet.Click
@@ -144,9 +144,9 @@ Partial Public Class DanhSachSapTangLuongForm
         Me.Cursor = Cursors.WaitCursor
         ' The range reaches the report twice: as text inside the data source command and as typed
         ' From and To dates.
-        CrystalReportViewerTemplateForm.View(New frmBaoCao1() With {.strDataSource = "CHR_DanhSachNhanVienKyNiem '" & c1d_BD.Value & "', '" & c1d_KT.Value & "'", _
-                                                                    .Tu_ngay = CDate(c1d_BD.Value), _
-                                                                    .Den_ngay = CDate(c1d_KT.Value), _
+        CrystalReportViewerTemplateForm.View(New frmBaoCao1() With {.strDataSource = "CHR_DanhSachNhanVienKyNiem '" & txtDateFrom.Value & "', '" & txtDateTo.Value & "'", _
+                                                                    .Tu_ngay = CDate(txtDateFrom.Value), _
+                                                                    .Den_ngay = CDate(txtDateTo.Value), _
                                                                     .Loai_bao_cao = "DanhSachNhanVienKyNiem"})
         Me.Cursor = Cursors.Default
     End Sub

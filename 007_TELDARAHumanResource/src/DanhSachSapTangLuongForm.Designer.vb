@@ -12,7 +12,7 @@ Partial Class DanhSachSapTangLuongForm
       Me.btnExport = New System.Windows.Forms.Button()
       Me.ImageList = New System.Windows.Forms.ImageList(Me.components)
       Me.btnSave = New System.Windows.Forms.Button()
-      Me.lblStatus = New System.Windows.Forms.Label()
+      Me.lblCount = New System.Windows.Forms.Label()
       Me.chkSelectAll = New System.Windows.Forms.CheckBox()
       Me.lblCount = New System.Windows.Forms.Label()
       Me.btnClose = New System.Windows.Forms.Button()
@@ -71,7 +71,7 @@ Partial Class DanhSachSapTangLuongForm
       '
       Me.grpCommand.Controls.Add(Me.btnExport)
       Me.grpCommand.Controls.Add(Me.btnSave)
-      Me.grpCommand.Controls.Add(Me.lblStatus)
+      Me.grpCommand.Controls.Add(Me.lblCount)
       Me.grpCommand.Controls.Add(Me.chkSelectAll)
       Me.grpCommand.Controls.Add(Me.lblCount)
       Me.grpCommand.Controls.Add(Me.btnClose)
@@ -132,12 +132,12 @@ Partial Class DanhSachSapTangLuongForm
       '
       'lblStatus
       '
-      Me.lblStatus.AutoSize = True
-      Me.lblStatus.BackColor = System.Drawing.Color.Transparent
-      Me.lblStatus.Location = New System.Drawing.Point(228, 17)
-      Me.lblStatus.Name = "lblStatus"
-      Me.lblStatus.Size = New System.Drawing.Size(0, 15)
-      Me.lblStatus.TabIndex = 243
+      Me.lblCount.AutoSize = True
+      Me.lblCount.BackColor = System.Drawing.Color.Transparent
+      Me.lblCount.Location = New System.Drawing.Point(228, 17)
+      Me.lblCount.Name = "lblStatus"
+      Me.lblCount.Size = New System.Drawing.Size(0, 15)
+      Me.lblCount.TabIndex = 243
       '
       'chkSelectAll
       '

@@ -58,8 +58,8 @@ Partial Public Class DanhSachSapTangLuongForm
     Friend WithEvents btnDuyet As System.Windows.Forms.Button
     Friend WithEvents lblDenNgay As System.Windows.Forms.Label
     Friend WithEvents lblTuNgay As System.Windows.Forms.Label
-    Friend WithEvents c1d_KT As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents c1d_BD As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtDateTo As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtDateFrom As C1.Win.C1Input.C1DateEdit
     Friend WithEvents btnIn As System.Windows.Forms.Button
 
     ''' <summary>

@@ -38,7 +38,7 @@ Partial Public Class DanhSachTuyenDungForm
         End Try
         Return strDieuKien
     End Function
-    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs) Handles trvBP.DoubleClick
+    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs) Handles tvBoPhan.DoubleClick
         If m_Loaded Then
             ' Row -1 means no current row; the next check ensures at least one data row beyond the
             ' fixed header rows.
@@ -52,9 +52,9 @@ Partial Public Class DanhSachTuyenDungForm
 
     Private Sub btnThem_Click(sender As System.Object, e As System.EventArgs) Handles btnThem.Click
         If m_Loaded Then
-            If optTheoBP.Checked Then
-                ThemTuyen(cmbID_DV, True)
-                ThemTuyen(trvBP, True)
+            If rdoTheoBoPhan.Checked Then
+                ThemTuyen(cboDonVi, True)
+                ThemTuyen(tvBoPhan, True)
             End If
             ' The grid reloads even when the unit option is unchecked.
             c1gDanhSach_Load()
@@ -63,9 +63,9 @@ Partial Public Class DanhSachTuyenDungForm
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         If m_Loaded Then
-            If Not optTheoBP.Checked Then
-                ThemTuyen(cmbID_DV, False)
-                ThemTuyen(trvBP, False)
+            If Not rdoTheoBoPhan.Checked Then
+                ThemTuyen(cboDonVi, False)
+                ThemTuyen(tvBoPhan, False)
             End If
             c1gDanhSach_Load()
         End If

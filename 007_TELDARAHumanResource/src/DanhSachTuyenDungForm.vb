@@ -15,22 +15,22 @@ Partial Public Class DanhSachTuyenDungForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents trvBP As TELDARA.Controls.TreeViewControl
+    Friend WithEvents tvBoPhan As TELDARA.Controls.TreeViewControl
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnEdit As System.Windows.Forms.Button
-    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnHuy As System.Windows.Forms.Button
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
-    Friend WithEvents cmbID_DV As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboDonVi As TELDARA.Controls.BitsComboBox
     Friend WithEvents lblCount As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btnPrint As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents optAll As System.Windows.Forms.RadioButton
-    Friend WithEvents optTheoBP As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoTatCa As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoTheoBoPhan As System.Windows.Forms.RadioButton
 
     Public HRM_DSTrangThai As bit2NhanSuTuyenDung
     Public bit2NhanSuDanhSach As bit2NhanSuHoSo
