@@ -1,7 +1,7 @@
 Partial Class HoSoForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents C1Date_Ngay_Vao_Cty As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtNgayVaoLam As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label75 As System.Windows.Forms.Label
     Friend WithEvents txtSoLyLich As System.Windows.Forms.TextBox
     Friend WithEvents txtSoTheDang As System.Windows.Forms.TextBox

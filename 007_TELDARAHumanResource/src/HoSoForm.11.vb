@@ -55,10 +55,10 @@ Partial Public Class HoSoForm
         sMsg = ""
         i = 0
 
-        If cbBacLuong.SelectedIndex = -1 Then
+        If cboBacLuong.SelectedIndex = -1 Then
             i += 1
             SetErrorIcon(cbDiaChiThuongTru, ErrorProvider1, MessageString.Item(567166), ErrorIconAlignment.MiddleLeft)
-            cbBacLuong.Focus()
+            cboBacLuong.Focus()
             sMsg = sMsg & MessageString.Item(567210)
         End If
 
@@ -112,10 +112,10 @@ Partial Public Class HoSoForm
             Return False
         End If
 
-        If dpNgayDuocCap.ValueIsDbNull Then
+        If dpCapNgay.ValueIsDbNull Then
             i += 1
-            SetErrorIcon(dpNgayDuocCap, ErrorProvider1, MessageString.Item(567402), ErrorIconAlignment.MiddleLeft)
-            dpNgayDuocCap.Focus()
+            SetErrorIcon(dpCapNgay, ErrorProvider1, MessageString.Item(567402), ErrorIconAlignment.MiddleLeft)
+            dpCapNgay.Focus()
             ShowSysMsg(MessageString.Item(567402), 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Return False
         End If
@@ -145,7 +145,7 @@ Partial Public Class HoSoForm
     Private Function IsWorkDetailEmpty() As Boolean
         Dim bResult As Boolean
 
-        If dpNgayKyHDLD.ValueIsDbNull And (txtSoNgayThuViec.ValueIsDbNull Or txtSoNgayThuViec.Value = 0) And (txtSoGioLamViec.ValueIsDbNull Or txtSoGioLamViec.Value = 0) And (txtSoNgayPhep.ValueIsDbNull Or txtSoNgayPhep.Value = 0) And cbBacLuong.SelectedValue = 0 And (txtHeSoLuong.ValueIsDbNull Or txtHeSoLuong.Value = 0) Then
+        If dpNgayKyHDLD.ValueIsDbNull And (txtSoNgayThuViec.ValueIsDbNull Or txtSoNgayThuViec.Value = 0) And (txtSoGioLamViec.ValueIsDbNull Or txtSoGioLamViec.Value = 0) And (txtSoNgayPhep.ValueIsDbNull Or txtSoNgayPhep.Value = 0) And cboBacLuong.SelectedValue = 0 And (txtHeSoLuong.ValueIsDbNull Or txtHeSoLuong.Value = 0) Then
             bResult = True
         Else
             bResult = False
@@ -193,7 +193,7 @@ Partial Public Class HoSoForm
         ' True only when the birth date, both issue dates, the ID number and the passport are all
         ' blank.
         If dpNgaySinh.ValueIsDbNull And dpCapNgay.ValueIsDbNull And Trim(txtIDnumber.Text) = "" Then
-            If dpNgayDuocCap.ValueIsDbNull And Trim(txtPassport.Text) = "" Then
+            If dpCapNgay.ValueIsDbNull And Trim(txtPassport.Text) = "" Then
                 bResult = True
             End If
         End If

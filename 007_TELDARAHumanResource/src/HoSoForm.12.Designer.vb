@@ -9,7 +9,7 @@ Partial Class HoSoForm
     Private WithEvents Label80 As System.Windows.Forms.Label
     Private WithEvents C1Date_BD_BHYT As C1.Win.C1Input.C1DateEdit
     Private WithEvents Label81 As System.Windows.Forms.Label
-    Private WithEvents txtMa_BHXH As System.Windows.Forms.TextBox
+    Private WithEvents txtSoSoBHXH As System.Windows.Forms.TextBox
     Private WithEvents Label79 As System.Windows.Forms.Label
     Private WithEvents C1DateNGAY_BATDAU As C1.Win.C1Input.C1DateEdit
     Private WithEvents C1Date_BD_BHXH As C1.Win.C1Input.C1DateEdit
@@ -41,5 +41,5 @@ Partial Class HoSoForm
     Private WithEvents lnkDefaultSetting As System.Windows.Forms.LinkLabel
     Private WithEvents chkMacDinh As System.Windows.Forms.CheckBox
     Private WithEvents mnuDanhSach As System.Windows.Forms.ContextMenu
-    Private WithEvents openPicture As System.Windows.Forms.OpenFileDialog
+    Private WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
 End Class

@@ -99,10 +99,10 @@ Partial Public Class HoSoForm
         If c1tsqtct.SelectedTabPage Is c1tpgTinhTrang Then
             ' Row -1 means no list row is selected; m_ID_DT then becomes 0 and edit mode is
             ' refused below.
-            If c1FgridDanhSach.Row = -1 Then
+            If grdThongKe.Row = -1 Then
                 m_ID_DT = 0
             Else
-                m_ID_DT = CInt(Nz(c1FgridDanhSach(c1FgridDanhSach.Row, "ID_DT"), 0))
+                m_ID_DT = CInt(Nz(grdThongKe(grdThongKe.Row, "ID_DT"), 0))
             End If
         End If
         ' On other tabs the ID already in m_ID_DT is edited as is.
@@ -135,10 +135,10 @@ Partial Public Class HoSoForm
             ' Any result of zero or more counts as success.
             If Me.bit2NhanSuHoSo.Delete(m_ID_DT) >= 0 Then
                 ' Searches column 1 from row 1; -1 means the deleted ID is not in the list.
-                i = c1FgridDanhSach.FindRow(m_ID_DT, 1, 1, True)
+                i = grdThongKe.FindRow(m_ID_DT, 1, 1, True)
 
                 If i <> -1 Then
-                    c1FgridDanhSach.RemoveItem(i)
+                    grdThongKe.RemoveItem(i)
                 End If
 
                 ' Leaves edit mode before reloading, so the tab shows read-only data.
@@ -189,8 +189,8 @@ Partial Public Class HoSoForm
                 c1tpgLylich_Delete()
                 ' Rows minus fixed rows is the count of data rows; with none left, the ID becomes
                 ' 0.
-                If c1FgridDanhSach.Rows.Count - c1FgridDanhSach.Rows.Fixed > 0 Then
-                    m_ID_DT = CInt(c1FgridDanhSach(c1FgridDanhSach.Row, "ID_DT"))
+                If grdThongKe.Rows.Count - grdThongKe.Rows.Fixed > 0 Then
+                    m_ID_DT = CInt(grdThongKe(grdThongKe.Row, "ID_DT"))
                 Else
                     m_ID_DT = 0
                 End If

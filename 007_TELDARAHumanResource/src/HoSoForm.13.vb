@@ -199,7 +199,7 @@ Partial Public Class HoSoForm
         _msTemp = New MemoryStream
         ' Saving in RawFormat keeps the image's own encoding. pic_Image.Image must be set
         ' here.
-        pic_Image.Image.Save(_msTemp, pic_Image.Image.RawFormat)
+        PicImage2.Image.Save(_msTemp, PicImage2.Image.RawFormat)
         _imgBuff = _msTemp.ToArray()
         _msTemp.Close()
         ' A new instance each time, so values from an earlier photo save cannot carry over.
@@ -229,7 +229,7 @@ Partial Public Class HoSoForm
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Picking the same file again does not reload the image.
             If Trim(OpenFileDialog1.FileName) <> "" And txtPath.Text.Trim <> OpenFileDialog1.FileName.Trim Then
-                With pic_Image
+                With PicImage2
                     ' Image.FromFile keeps the file open until the image is disposed.
                     .Image = Image.FromFile(OpenFileDialog1.FileName)
                     .SizeMode = PictureBoxSizeMode.StretchImage

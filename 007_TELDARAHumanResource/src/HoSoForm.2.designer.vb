@@ -3,7 +3,7 @@ Partial Class HoSoForm
 
     Friend WithEvents imlButtonFace1 As System.Windows.Forms.ImageList
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents c1TabMain As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tabCtrlMain As C1.Win.C1Command.C1DockingTab
     Friend WithEvents c1tpgDanhSach As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents grpFilter As System.Windows.Forms.GroupBox
     Friend WithEvents grpF1 As System.Windows.Forms.GroupBox
@@ -12,8 +12,8 @@ Partial Class HoSoForm
     Friend WithEvents Label37 As System.Windows.Forms.Label
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents C1DateNgay_sinh_den As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents C1DateNgay_sinh_tu As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpToDateTK As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpFromDateTK As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label32 As System.Windows.Forms.Label
     Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
     Friend WithEvents Label30 As System.Windows.Forms.Label
@@ -27,9 +27,9 @@ Partial Class HoSoForm
     Friend WithEvents cmbFVan_hoa As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label63 As System.Windows.Forms.Label
     Friend WithEvents grpF3 As System.Windows.Forms.GroupBox
-    Friend WithEvents cmbFPhuong_tt As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboLiveWardTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label57 As System.Windows.Forms.Label
-    Friend WithEvents cmbFHuyen_tt As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboLiveDistrictTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label59 As System.Windows.Forms.Label
 
 End Class

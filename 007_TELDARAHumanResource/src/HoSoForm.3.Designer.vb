@@ -1,21 +1,21 @@
 Partial Class HoSoForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents cmbFTinh_tt As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboLiveProvinceTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label60 As System.Windows.Forms.Label
     Friend WithEvents grpF2 As System.Windows.Forms.GroupBox
-    Friend WithEvents cmbFPhuong_qq As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboHomeWardTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label56 As System.Windows.Forms.Label
-    Friend WithEvents cmbFhuyen_qq As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboHomeDistrictTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label55 As System.Windows.Forms.Label
-    Friend WithEvents cmbFTinh_qq As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboHomeProvinceTK As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label54 As System.Windows.Forms.Label
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+    Friend WithEvents grdThongKe As TELDARA.Controls.GridControl
     Friend WithEvents c1tpgLylich As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents txtBi_danh As System.Windows.Forms.TextBox
-    Friend WithEvents txtTen_dt As System.Windows.Forms.TextBox
-    Friend WithEvents txtMa_dt As System.Windows.Forms.TextBox
-    Friend WithEvents txtMa_ho_so As System.Windows.Forms.TextBox
+    Friend WithEvents txtHoTen As System.Windows.Forms.TextBox
+    Friend WithEvents txtMaNhanVien As System.Windows.Forms.TextBox
+    Friend WithEvents txtSoHoSo As System.Windows.Forms.TextBox
     Friend WithEvents BtnMa_cb As System.Windows.Forms.Button
     Friend WithEvents lbMa_so As System.Windows.Forms.Label
     Friend WithEvents lbTen_thuonggoi As System.Windows.Forms.Label

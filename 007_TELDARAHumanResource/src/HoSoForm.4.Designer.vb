@@ -3,14 +3,14 @@ Partial Class HoSoForm
 
     Friend WithEvents txtchieucao As System.Windows.Forms.TextBox
     Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents C1DateNgay_cap As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents C1dNgay_sinh As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dpCapNgay As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dpNgaySinh As C1.Win.C1Input.C1DateEdit
     Friend WithEvents btnSelectPIC As System.Windows.Forms.Button
     Friend WithEvents GrpTt_bt As System.Windows.Forms.GroupBox
     Friend WithEvents optCo_gd As System.Windows.Forms.RadioButton
     Friend WithEvents optDocthan As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
-    Friend WithEvents picAnhthe As System.Windows.Forms.PictureBox
+    Friend WithEvents PicImage2 As System.Windows.Forms.PictureBox
     Friend WithEvents GrpLien_lac As System.Windows.Forms.GroupBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents txtGhi_chu As System.Windows.Forms.TextBox
@@ -24,17 +24,17 @@ Partial Class HoSoForm
     Friend WithEvents txtNoi_o As System.Windows.Forms.TextBox
     Friend WithEvents GrpQue_quan As System.Windows.Forms.GroupBox
     Friend WithEvents cmbID_Phuong_qq As TELDARA.Controls.BitsComboBox
-    Friend WithEvents cmbID_tinh_qq As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboQueQuan As TELDARA.Controls.BitsComboBox
     Friend WithEvents cmbID_huyen_qq As TELDARA.Controls.BitsComboBox
     Friend WithEvents lbTinh_TP_thuongtru As System.Windows.Forms.Label
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents txtDiachi_qq As System.Windows.Forms.TextBox
     Friend WithEvents lbDiachi_thuongtru As System.Windows.Forms.Label
     Friend WithEvents lbQuanhuyen_thuongtru As System.Windows.Forms.Label
-    Friend WithEvents txtSo_CMND As System.Windows.Forms.TextBox
+    Friend WithEvents txtIDnumber As System.Windows.Forms.TextBox
     Friend WithEvents lbSo_CMND As System.Windows.Forms.Label
-    Friend WithEvents cmbID_tinh_ns As TELDARA.Controls.BitsComboBox
-    Friend WithEvents cmbID_dan_toc As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboNoiSinh As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboDanToc As TELDARA.Controls.BitsComboBox
     Friend WithEvents lbNgaycap_CMND As System.Windows.Forms.Label
     Friend WithEvents txtNoicap_CMND As System.Windows.Forms.TextBox
     Friend WithEvents lbDan_toc As System.Windows.Forms.Label
@@ -42,5 +42,5 @@ Partial Class HoSoForm
     Friend WithEvents lbNoi_sinh As System.Windows.Forms.Label
     Friend WithEvents lbNoicap_CMND As System.Windows.Forms.Label
     Friend WithEvents lbNgay_sinh As System.Windows.Forms.Label
-    Friend WithEvents cmbTon_giao As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboTonGiao As TELDARA.Controls.BitsComboBox
 End Class

@@ -8,7 +8,7 @@ Partial Public Class HoSoForm
     Friend WithEvents optK_Dang As System.Windows.Forms.RadioButton
     Friend WithEvents optC_Dang As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
-    Friend WithEvents C1DateNgay_V_Doan As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpNgayVaoDoan As C1.Win.C1Input.C1DateEdit
     Friend WithEvents txtNoi_Vdoan As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
@@ -27,14 +27,14 @@ Partial Public Class HoSoForm
     Friend WithEvents Label47 As System.Windows.Forms.Label
     Friend WithEvents cmbID_HVI As TELDARA.Controls.BitsComboBox
     Friend WithEvents cmbID_HHAM As TELDARA.Controls.BitsComboBox
-    Friend WithEvents cmbID_CMON As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboTrinhDoChuyenMon As TELDARA.Controls.BitsComboBox
     Friend WithEvents lblTD_chuyen_mon As System.Windows.Forms.Label
-    Friend WithEvents cmbID_HVan As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboTrinhDoHocVan As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label28 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents Label39 As System.Windows.Forms.Label
-    Friend WithEvents cmbID_NNGU As TELDARA.Controls.BitsComboBox
-    Friend WithEvents cmbID_THOC As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboNgoaiNgu As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboTinHoc As TELDARA.Controls.BitsComboBox
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents Label50 As System.Windows.Forms.Label
     Friend WithEvents c1tpgQHGD As C1.Win.C1Command.C1DockingTabPage

@@ -32,7 +32,7 @@ Partial Public Class HoSoForm
         txtQUAN_HE_GIA_DINH.Text = fTen_DT
 
         dt = bit2NhanSuQHGD.Load_QHGD(m_ID_DT)
-        c1grdQHGD.DataSource = dt
+        c1FgridQuanhe.DataSource = dt
 
         dtArr = bit2NhanSuQHGD.GetData()
 
@@ -44,19 +44,19 @@ Partial Public Class HoSoForm
 
         ' An existing style of this name is reused, so repeated loads share one style instead
         ' of adding another.
-        If c1grdQHGD.Styles("EmptyDefaultStyle") Is Nothing Then
-            cs = c1grdQHGD.Styles.Add("EmptyDefaultStyle")
+        If c1FgridQuanhe.Styles("EmptyDefaultStyle") Is Nothing Then
+            cs = c1FgridQuanhe.Styles.Add("EmptyDefaultStyle")
         Else
-            cs = c1grdQHGD.Styles("EmptyDefaultStyle")
+            cs = c1FgridQuanhe.Styles("EmptyDefaultStyle")
         End If
         ' The data map shows QHGD_TEN_QHGD cells through the lookup table from GetData, keyed
         ' on QHGD_TEN_QHGD and displaying column index 0 of cols.
         cs.DataMap = New MultiColumnDictionary(dtArr, "QHGD_TEN_QHGD", cols, 0)
-        c1grdQHGD.Cols("QHGD_TEN_QHGD").Style = cs
+        c1FgridQuanhe.Cols("QHGD_TEN_QHGD").Style = cs
 
         ' Columns are sized after the data and the map are set, so widths fit the text as it
         ' is shown.
-        c1grdQHGD.AutoSizeCols(Nothing, AutoSizeModeEnum.AllCells)
+        c1FgridQuanhe.AutoSizeCols(Nothing, AutoSizeModeEnum.AllCells)
         SetTabState(CStr(c1tpgQHGD.Tag))
     End Sub
     Sub c1tpgThongtin_khac_Load()
@@ -179,10 +179,10 @@ Partial Public Class HoSoForm
         ' Fixed rows are left out of the count, so a grid with only header rows counts as
         ' empty. For example, 1 fixed row out of 1 row leaves 0 data rows. Row -1 means no row
         ' is selected.
-        If c1grdNhanVien.Rows.Count - c1grdNhanVien.Rows.Fixed > 0 AndAlso c1grdNhanVien.Row <> -1 Then
-            m_ID_DT = CInt(c1grdNhanVien(c1grdNhanVien.Row, "ID"))
-            fTen_DT = CStr(c1grdNhanVien(c1grdNhanVien.Row, "HO_TEN"))
-            iAsdkS4KtQk = CBool(c1grdNhanVien(c1grdNhanVien.Row, "KHOA"))
+        If grdThongKe.Rows.Count - grdThongKe.Rows.Fixed > 0 AndAlso grdThongKe.Row <> -1 Then
+            m_ID_DT = CInt(grdThongKe(grdThongKe.Row, "ID"))
+            fTen_DT = CStr(grdThongKe(grdThongKe.Row, "HO_TEN"))
+            iAsdkS4KtQk = CBool(grdThongKe(grdThongKe.Row, "KHOA"))
         Else
             ' An ID of 0 keeps the profile report from opening, because printing requires a
             ' positive ID.

@@ -1,7 +1,7 @@
 Partial Public Class HoSoForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Friend WithEvents c1gQHGD As TELDARA.Controls.GridControl
+    Friend WithEvents c1FgridQuanhe As TELDARA.Controls.GridControl
     Friend WithEvents cmbQHE As TELDARA.Controls.BitsComboBox
     Friend WithEvents GrpBo_ME_VCH As System.Windows.Forms.GroupBox
     Friend WithEvents txtNam_sinh_bo As System.Windows.Forms.TextBox

@@ -42,7 +42,7 @@ Partial Public Class HoSoForm
             .Load(e)
             ' A combo with no selection, or a non-numeric value, is stored as 0.
             .txtLoaiDV = IIf(IsNumeric(cboLoaiDV.SelectedValue), cboLoaiDV.SelectedValue, 0)                 'Loại đơn vị
-            .txtPhongBan = IIf(IsNumeric(cboPhongBan.SelectedValue), cboPhongBan.SelectedValue, 0)           'Phòng ban
+            .txtPhongBan = IIf(IsNumeric(cmbBP.SelectedValue), cmbBP.SelectedValue, 0)           'Phòng ban
             .txtChucVu = IIf(IsNumeric(cboChucVu.SelectedValue), cboChucVu.SelectedValue, 0)
             .txtGioiTinh = IIf(IsNumeric(cboGioiTinh.SelectedValue), cboGioiTinh.SelectedValue, 0)           'Giới tính
             .txtNoiSinh = IIf(IsNumeric(cboNoiSinh.SelectedValue), cboNoiSinh.SelectedValue, 0)              'Nơi sinh

@@ -5,7 +5,7 @@ Partial Class HoSoForm
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
     Friend WithEvents OpenFile As System.Windows.Forms.OpenFileDialog
     Friend WithEvents txtMuc_Luong As C1.Win.C1Input.C1NumericEdit
-    Friend WithEvents c1nHSL As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents c1NumHeSoLuong As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents c1nNLL As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents c1nPhan_Tram_hl As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents txtUDai As C1.Win.C1Input.C1NumericEdit
@@ -25,5 +25,5 @@ Partial Class HoSoForm
     Friend WithEvents txtCVu As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents txtTX As C1.Win.C1Input.C1NumericEdit
     Friend WithEvents txtNG As C1.Win.C1Input.C1NumericEdit
-    Friend WithEvents cmbID_quoc_tich As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cboQuocTich As TELDARA.Controls.BitsComboBox
 End Class

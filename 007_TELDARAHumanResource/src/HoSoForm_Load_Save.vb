@@ -16,8 +16,8 @@ Partial Public Class HoSoForm
             .LaDangVien = CInt(IIf(Me.rbnLaDangVien.Checked, 1, 0))
             ' A blank date is not written, so the field keeps whatever value the record already
             ' had rather than being reset.
-            If Not Me.txtNgaySinh.ValueIsDbNull Then
-                .NgaySinh = CDate(Me.txtNgaySinh.Value)
+            If Not Me.dpNgaySinh.ValueIsDbNull Then
+                .NgaySinh = CDate(Me.dpNgaySinh.Value)
             End If
             ' IIf evaluates both branches before choosing, and an empty or non-numeric selection
             ' is stored as 0. LoadValueToUI reads 0 as "no selection", so an unselected list
@@ -27,7 +27,7 @@ Partial Public Class HoSoForm
             .DanTocID = CInt(IIf(IsNumeric(Me.cboDanToc.SelectedValue), Me.cboDanToc.SelectedValue, 0))
             .TonGiaoID = CInt(IIf(IsNumeric(Me.cboTonGiao.SelectedValue), Me.cboTonGiao.SelectedValue, 0))
             .QuocTichID = CInt(IIf(IsNumeric(Me.cboQuocTich.SelectedValue), Me.cboQuocTich.SelectedValue, 0))
-            .PhongBanID = CInt(IIf(IsNumeric(Me.cboPhongBan.SelectedValue), Me.cboPhongBan.SelectedValue, 0))
+            .PhongBanID = CInt(IIf(IsNumeric(Me.cmbBP.SelectedValue), Me.cmbBP.SelectedValue, 0))
             .ChucVuID = CInt(IIf(IsNumeric(Me.cboChucVu.SelectedValue), Me.cboChucVu.SelectedValue, 0))
             .SoSoBHXH = Trim(Me.txtSoSoBHXH.Text)
             .TrinhDoHocVanID = CInt(IIf(IsNumeric(Me.cboTrinhDoHocVan.SelectedValue), Me.cboTrinhDoHocVan.SelectedValue, 0))
@@ -35,8 +35,8 @@ Partial Public Class HoSoForm
             .NgoaiNguID = CInt(IIf(IsNumeric(Me.cboNgoaiNgu.SelectedValue), Me.cboNgoaiNgu.SelectedValue, 0))
             .SoCMTND = Trim(Me.txtSoCMTND.Text)
             .NoiCapCMTHD = Trim(Me.txtNoiCapCMTHD.Text)
-            If Not Me.txtNgayCapCMTND.ValueIsDbNull Then
-                .NgayCapCMTND = CDate(Me.txtNgayCapCMTND.Value)
+            If Not Me.dpCapNgay.ValueIsDbNull Then
+                .NgayCapCMTND = CDate(Me.dpCapNgay.Value)
             End If
             .DienThoaiDiDong = Trim(Me.txtDienThoaiDiDong.Text)
             .Email = Trim(Me.txtEmail.Text)
@@ -75,9 +75,9 @@ Partial Public Class HoSoForm
             ' Dates on or before 1/1/1753, including an unset Date (1/1/0001), show as blank
             ' instead of as a value.
             If .NgaySinh > #1/1/1753# Then
-                Me.txtNgaySinh.Value = .NgaySinh
+                Me.dpNgaySinh.Value = .NgaySinh
             Else
-                Me.txtNgaySinh.ValueIsDbNull = True
+                Me.dpNgaySinh.ValueIsDbNull = True
             End If
             ' An ID of 0 means none, so the list is cleared instead of looked up.
             If .NoiSinhID <> 0 Then
@@ -111,10 +111,10 @@ Partial Public Class HoSoForm
                 Me.cboQuocTich.SelectedIndex = -1
             End If
             If .PhongBanID <> 0 Then
-                Me.cboPhongBan.SelectedValue = .PhongBanID
+                Me.cmbBP.SelectedValue = .PhongBanID
             Else
-                Me.cboPhongBan.SelectedValue = -1
-                Me.cboPhongBan.SelectedValue = -1
+                Me.cmbBP.SelectedValue = -1
+                Me.cmbBP.SelectedValue = -1
             End If
             If .ChucVuID <> 0 Then
                 Me.cboChucVu.SelectedValue = .ChucVuID
@@ -148,9 +148,9 @@ Partial Public Class HoSoForm
             Me.txtSoCMTND.Text = .SoCMTND
             Me.txtNoiCapCMTHD.Text = .NoiCapCMTHD
             If .NgayCapCMTND > #1/1/1753# Then
-                Me.txtNgayCapCMTND.Value = .NgayCapCMTND
+                Me.dpCapNgay.Value = .NgayCapCMTND
             Else
-                Me.txtNgayCapCMTND.ValueIsDbNull = True
+                Me.dpCapNgay.ValueIsDbNull = True
             End If
             Me.txtDienThoaiDiDong.Text = .DienThoaiDiDong
             Me.txtEmail.Text = .Email
