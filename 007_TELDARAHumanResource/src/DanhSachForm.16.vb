@@ -34,13 +34,13 @@ Partial Public Class DanhSachForm
         Dim ID As Integer
         Dim key As String
         ' With only fixed rows there is no data row, so reading Rows(1) below would fail.
-        If Me.c1gDanhSach.Rows.Count <= Me.c1gDanhSach.Rows.Fixed Then Exit Sub
+        If Me.dgList.Rows.Count <= Me.dgList.Rows.Fixed Then Exit Sub
         ' Only the first data row is checked, so a zero id there stops the action whatever row
         ' is selected.
-        If CInt(Me.c1gDanhSach.Rows(1)("UNREADABLE_COLUMN")) = 0 Then Exit Sub
+        If CInt(Me.dgList.Rows(1)("UNREADABLE_COLUMN")) = 0 Then Exit Sub
         ' The id comes from the selected row; an empty (DBNull) or non-numeric cell makes CInt
         ' throw.
-        ID = CInt(Me.c1gDanhSach.Rows(Me.c1gDanhSach.Row)("UNREADABLE_COLUMN"))
+        ID = CInt(Me.dgList.Rows(Me.dgList.Row)("UNREADABLE_COLUMN"))
         ' sender is late bound, so it must expose a Key member at run time; appending "" turns
         ' a Nothing key into an empty string, which falls through to Case Else.
         key = CStr(sender.Key & "")

@@ -13,6 +13,6 @@ Partial Class DanhSachForm
     Friend WithEvents btnQuaTrinhPhuCap As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnQuaTrinhKhamSucKhoe As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnQuanHeMoRong As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents c1TabMain As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tabMain As C1.Win.C1Command.C1DockingTab
     Friend WithEvents c1tpNhanSuHoSo As C1.Win.C1Command.C1DockingTabPage
 End Class

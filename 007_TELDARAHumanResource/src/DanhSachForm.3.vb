@@ -35,16 +35,16 @@ Partial Public Class DanhSachForm : Inherits CoreLib.FormBase16
     Public Sub GetCurrentID_DT()
         ' Row is -1 when nothing is selected and below Rows.Fixed on a header row; both clear the
         ' selection to 0 and empty strings rather than reading a cell.
-        If DataGridView1.Row < DataGridView1.Rows.Fixed Then
+        If dgList.Row < dgList.Rows.Fixed Then
             nhanSuHoSo.ID = 0
             nhanSuHoSo.Ma_NV = ""
             nhanSuHoSo.Ho_Ten = ""
             Return
         End If
         ' The ID, Ma_NV and Ho_Ten cells must hold values, because CInt and CStr throw on DBNull.
-        nhanSuHoSo.ID = CInt(DataGridView1(DataGridView1.Row, MyNames.ID))
-        nhanSuHoSo.Ma_NV = CStr(DataGridView1(DataGridView1.Row, MyNames.Ma_NV))
-        nhanSuHoSo.Ho_Ten = CStr(DataGridView1(DataGridView1.Row, MyNames.Ho_Ten))
+        nhanSuHoSo.ID = CInt(dgList(dgList.Row, MyNames.ID))
+        nhanSuHoSo.Ma_NV = CStr(dgList(dgList.Row, MyNames.Ma_NV))
+        nhanSuHoSo.Ho_Ten = CStr(dgList(dgList.Row, MyNames.Ho_Ten))
     End Sub
 
     Private Sub ResetView()

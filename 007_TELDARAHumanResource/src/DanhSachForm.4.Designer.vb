@@ -12,7 +12,7 @@ Partial Class DanhSachForm
     Friend WithEvents lblMA_DT As System.Windows.Forms.Label
     Friend WithEvents btnDeleteImage As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents picAnhThe_ActualSize As System.Windows.Forms.PictureBox
+    Friend WithEvents picAnhTheLon As System.Windows.Forms.PictureBox
     Friend WithEvents btnPrintHoSo2QuaTrinh As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents imgTree As System.Windows.Forms.ImageList
     Friend WithEvents btnViewImage As System.Windows.Forms.ToolStripButton

@@ -35,7 +35,7 @@ Partial Class DanhSachForm
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents C1DateEdit1 As C1.Win.C1Input.C1DateEdit
     Friend WithEvents btnSaveList As System.Windows.Forms.Button
-    Friend WithEvents trvList As C1.Win.TreeView.C1TreeView
+    Friend WithEvents tvDanhSach As C1.Win.TreeView.C1TreeView
     Friend WithEvents lnkSuc_khoe As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkKy_luat As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkKhen_thuong As System.Windows.Forms.LinkLabel

@@ -65,16 +65,16 @@ Partial Public Class DanhSachForm
         If laSua Then
             ' Auto-search is turned off while editing so typing goes into cells instead of moving
             ' the grid to a matching row.
-            Me.grdDanhSach.AutoSearch = AutoSearchEnum.None
+            Me.dgList.AutoSearch = AutoSearchEnum.None
             Me.BatDauSua()
-            Me.grdDanhSach.Focus()
+            Me.dgList.Focus()
         Else
-            Me.grdDanhSach.AutoSearch = AutoSearchEnum.FromCursor
+            Me.dgList.AutoSearch = AutoSearchEnum.FromCursor
             Me.txtTimKiem.Focus()
         End If
-        Me.grdDanhSach.AllowEditing = laSua
+        Me.dgList.AllowEditing = laSua
         Me.pnlNhap.Enabled = laSua
-        Me.grdDanhSach.Cols("").AllowEditing = laSua
+        Me.dgList.Cols("").AllowEditing = laSua
         ' The option box is cleared on every state change, so txtGhiChu always starts disabled.
         Me.chkTuyChon.Checked = False
         Me.txtGhiChu.Enabled = Me.chkTuyChon.Checked
@@ -83,14 +83,14 @@ Partial Public Class DanhSachForm
             If laSua Then
                 Me.grdChiTiet1.Focus()
             Else
-                Me.grdDanhSach.Focus()
+                Me.dgList.Focus()
             End If
             Me.grdChiTiet1.AllowEditing = laSua
         ElseIf loai = CStr(Me.LoaiB) Then
             If laSua Then
                 Me.grdChiTiet2.AllowEditing = laSua
             Else
-                Me.grdDanhSach.Focus()
+                Me.dgList.Focus()
             End If
             Me.grdChiTiet2.AllowEditing = laSua
         End If
@@ -114,12 +114,12 @@ Partial Public Class DanhSachForm
         ' The grid's own data is used when the layout file is missing, has no tables, or its first
         ' table has no rows.
         If _data Is Nothing OrElse _data.Rows.Count <= 0 Then
-            _data = CType(Me.grdDanhSach.LayDuLieu(), DataTable)
+            _data = CType(Me.dgList.LayDuLieu(), DataTable)
         End If
         Me.grdCauHinh.LayDuLieu()
         Me.grdCauHinh.DataSource = _data
         Me.grdCauHinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        Me.pnlTimKiem.GanLuoi(Me.grdDanhSach, Me.pnlTimKiem)
+        Me.pnlTimKiem.GanLuoi(Me.dgList, Me.pnlTimKiem)
         LoadComboData()
         Me.pnlTrai.MinWidth = 305
         Me.pnlTrai.Width = 305

@@ -5,8 +5,8 @@ Partial Class DanhSachForm
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnClose As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnLuu As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSua As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnPrintHRMInfo As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents btnPrintQuanHeMoRong As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnPrintQuaTrinhPhuCap As System.Windows.Forms.ToolStripMenuItem

@@ -26,11 +26,11 @@ Partial Public Class SearchForm
             Me.txtkeysearch.Clear()
             Me.txtkeysearch.ReadOnly = True
         End If
-        ShowItemCount(Me.lstKeySearch.Items.Count)
+        ShowItemCount(Me.lstCondition.Items.Count)
         If Me.action_status = 31 Then
             ' With nothing selected, the text box keeps its previous contents.
-            If Me.lstKeySearch.SelectedIndex > -1 Then
-                Me.txtkeysearch.Text = Me.lstKeySearch.SelectedItem.ToString()
+            If Me.lstCondition.SelectedIndex > -1 Then
+                Me.txtkeysearch.Text = Me.lstCondition.SelectedItem.ToString()
             End If
         End If
     End Sub
@@ -57,22 +57,22 @@ Partial Public Class SearchForm
             If Directory.Exists(path) Then
                 If File.Exists(path & "UNREADABLE_FILE") Then
                     reader = New StreamReader(path & "UNREADABLE_FILE")
-                    Me.lstKeySearch.Items.Clear()
+                    Me.lstCondition.Items.Clear()
                     While reader.Peek <> -1
-                        Me.lstKeySearch.Items.Add(reader.ReadLine())
+                        Me.lstCondition.Items.Add(reader.ReadLine())
                     End While
                     reader.Close()
                     i = 0
-                    If Me.lstKeySearch.Items.Count > 0 Then
+                    If Me.lstCondition.Items.Count > 0 Then
                         ' Walks backwards so removing a blank line does not shift entries still to
                         ' be checked.
-                        For i = Me.lstKeySearch.Items.Count - 1 To 0 Step -1
-                            If Me.lstKeySearch.Items(i).ToString() = "" Then
-                                Me.lstKeySearch.Items.Remove(Me.lstKeySearch.Items(i))
+                        For i = Me.lstCondition.Items.Count - 1 To 0 Step -1
+                            If Me.lstCondition.Items(i).ToString() = "" Then
+                                Me.lstCondition.Items.Remove(Me.lstCondition.Items(i))
                             End If
                         Next
                     End If
-                    ShowItemCount(Me.lstKeySearch.Items.Count)
+                    ShowItemCount(Me.lstCondition.Items.Count)
                 End If
             End If
         End If
@@ -94,9 +94,9 @@ Partial Public Class SearchForm
                     ' The file is recreated and the whole list written one entry per line. An
                     ' empty list leaves an empty file.
                     writer = New StreamWriter(path & "UNREADABLE_FILE")
-                    If Me.lstKeySearch.Items.Count > 0 Then
-                        For i = 0 To Me.lstKeySearch.Items.Count - 1
-                            writer.Write(Me.lstKeySearch.Items(i))
+                    If Me.lstCondition.Items.Count > 0 Then
+                        For i = 0 To Me.lstCondition.Items.Count - 1
+                            writer.Write(Me.lstCondition.Items(i))
                             writer.WriteLine()
                         Next
                         writer.Close()
@@ -107,9 +107,9 @@ Partial Public Class SearchForm
                 Else
                     Directory.CreateDirectory(path)
                     writer = New StreamWriter(path & "UNREADABLE_FILE")
-                    If Me.lstKeySearch.Items.Count > 0 Then
-                        For j = 0 To Me.lstKeySearch.Items.Count - 1
-                            writer.Write(Me.lstKeySearch.Items(j))
+                    If Me.lstCondition.Items.Count > 0 Then
+                        For j = 0 To Me.lstCondition.Items.Count - 1
+                            writer.Write(Me.lstCondition.Items(j))
                             writer.WriteLine()
                         Next
                         writer.Close()
@@ -127,14 +127,14 @@ Partial Public Class SearchForm
 
         If Me.action_status = 31 Then
             index = -1
-            If Me.lstKeySearch.SelectedIndex > -1 Then
-                index = Me.lstKeySearch.SelectedIndex
+            If Me.lstCondition.SelectedIndex > -1 Then
+                index = Me.lstCondition.SelectedIndex
                 ' Removing and then inserting at the same index keeps the entry in place. If the
                 ' text box is empty, the entry is dropped instead of replaced.
-                Me.lstKeySearch.Items.Remove(Me.lstKeySearch.SelectedItem)
+                Me.lstCondition.Items.Remove(Me.lstCondition.SelectedItem)
                 If Me.txtkeysearch.Text <> "" Then
                     If index > -1 Then
-                        Me.lstKeySearch.Items.Insert(index, Me.txtkeysearch.Text)
+                        Me.lstCondition.Items.Insert(index, Me.txtkeysearch.Text)
                     End If
                 End If
             End If
@@ -145,13 +145,13 @@ Partial Public Class SearchForm
             Me.action_status = 21
             btnSave_Click(sender, e)
             saved = 1
-            ShowItemCount(Me.lstKeySearch.Items.Count)
+            ShowItemCount(Me.lstCondition.Items.Count)
         End If
 
         If saved > 0 Then
             ShowNotification("UNREADABLE_MESSAGE_1", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             If Me.action_status = 21 Or Me.action_status = 31 Then
-                If Me.lstKeySearch.Items.Count <= 0 Then
+                If Me.lstCondition.Items.Count <= 0 Then
                     ShowMessageBox("UNREADABLE_MESSAGE_2", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 End If
             End If

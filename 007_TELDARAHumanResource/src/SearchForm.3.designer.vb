@@ -17,5 +17,5 @@ Partial Class SearchForm
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents C1Tab_TimKiemNangCao As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents lblDieu_kien As System.Windows.Forms.Label
-    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
 End Class

@@ -2,10 +2,10 @@ Partial Class SearchForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Friend WithEvents btnEdit As System.Windows.Forms.Button
-    Friend WithEvents btnSave As System.Windows.Forms.Button
-    Friend WithEvents btnHuy As System.Windows.Forms.Button
+    Friend WithEvents btnRegister As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents lstConditions As System.Windows.Forms.ListBox
+    Friend WithEvents lstCondition As System.Windows.Forms.ListBox
     Friend WithEvents txtValue2 As System.Windows.Forms.TextBox
     Friend WithEvents txtValue1 As System.Windows.Forms.TextBox
     Friend WithEvents cmbAddConditional As TELDARA.Controls.BitsComboBox
@@ -19,7 +19,7 @@ Partial Class SearchForm
     Friend WithEvents Label38 As System.Windows.Forms.Label
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Label40 As System.Windows.Forms.Label
-    Friend WithEvents txtDK As System.Windows.Forms.TextBox
+    Friend WithEvents txtkeysearch As System.Windows.Forms.TextBox
     Friend WithEvents Label42 As System.Windows.Forms.Label
     Friend WithEvents tolt1 As System.Windows.Forms.ToolTip
     Friend WithEvents chkChinhXac_Sau As System.Windows.Forms.CheckBox

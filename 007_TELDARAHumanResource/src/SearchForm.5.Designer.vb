@@ -27,7 +27,7 @@ Partial Class SearchForm
     Friend WithEvents optSoundLike As System.Windows.Forms.RadioButton
     Friend WithEvents optAbsolute As System.Windows.Forms.RadioButton
     Friend WithEvents cmbOPR_NGAY_CAP_CMT As TELDARA.Controls.BitsComboBox
-    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+    Friend WithEvents grdSearch As TELDARA.Controls.GridControl
     Friend WithEvents panelOption As System.Windows.Forms.Panel
     Friend WithEvents btnSaveOption As System.Windows.Forms.Button
     Friend WithEvents btnClosePanel As System.Windows.Forms.Button
