@@ -126,7 +126,7 @@ Partial Public Class DanhSachForm
         ' While the grid is still loading, the current person is set to 0 and nothing is reloaded,
         ' so no tab or panel loads while rows are being filled.
         If CBool(e.IsLoading) Then
-            bit2NhanSuHoSo.MaNhanSu = 0
+            bit2NhanSuHoSo.MA_DT = 0
         Else
             ' Only a change of the top row reloads data; moving between columns on the same row
             ' does nothing.
@@ -140,19 +140,19 @@ Partial Public Class DanhSachForm
                 ' reloads nothing.
                 Select Case s
                     Case tabHoSo.Name
-                        LoadHoSo(bit2NhanSuHoSo.MaNhanSu)
+                        LoadHoSo(bit2NhanSuHoSo.MA_DT)
                     Case tabDaoTao.Name
                         ' The training tab reloads only while the list grid is visible.
                         If c_1flexLietKeUngVien.Visible Then
-                            LoadDaoTao(bit2NhanSuHoSo.MaNhanSu)
+                            LoadDaoTao(bit2NhanSuHoSo.MA_DT)
                         End If
                     Case tabGiaDinh.Name
-                        LoadGiaDinh(bit2NhanSuHoSo.MaNhanSu)
+                        LoadGiaDinh(bit2NhanSuHoSo.MA_DT)
                 End Select
                 ' The detail panel reloads whichever tab is selected, but only while the panel is
                 ' shown.
                 If pnlChiTiet.Visible Then
-                    LoadChiTiet(bit2NhanSuHoSo.MaNhanSu)
+                    LoadChiTiet(bit2NhanSuHoSo.MA_DT)
                 End If
             End If
         End If

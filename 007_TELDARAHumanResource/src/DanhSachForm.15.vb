@@ -84,7 +84,7 @@ Partial Public Class DanhSachForm
             ' The current record's ID must be read first, because the photo is loaded for
             ' bNhanSuHoSo.ID_NhanSu.
             Me.GetCurrentID_DT()
-            Me.sAnhThe_Refresh(Me.bNhanSuHoSo.ID_NhanSu)
+            Me.sAnhThe_Refresh(Me.bNhanSuHoSo.ID_DT)
         Else
             ' Hiding the photo panel also hides the enlarged picture.
             Me.picAnhTheLon.Visible = Me.pnlAnhThe.Visible
@@ -159,7 +159,7 @@ Partial Public Class DanhSachForm
                 Me.picAnhThe.Tag = ""
             Else
                 ' lbl_HoTen also supplies the name shown in the delete confirmation.
-                Me.lbl_HoTen.Text = Me.bNhanSuHoSo.HoTen
+                Me.lbl_HoTen.Text = Me.bNhanSuHoSo.TEN_DT
                 Dim objbit2NhanSuAnhThe As bit2NhanSuAnhThe = New bit2NhanSuAnhThe()
                 odt = objbit2NhanSuAnhThe.LoadID_DT(ID_NhanSu)
                 If odt.Rows.Count > 0 Then
@@ -181,16 +181,16 @@ Partial Public Class DanhSachForm
     End Sub
     Private Sub LuuAnhThe_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.GetCurrentID_DT()
-        Me.sAnhThe_Addnew(Me.bNhanSuHoSo.ID_NhanSu)
+        Me.sAnhThe_Addnew(Me.bNhanSuHoSo.ID_DT)
     End Sub
 
     Private Sub XoaAnhThe_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.GetCurrentID_DT()
-        If Not DataHelper.IsEmpty(Me.bNhanSuHoSo.ID_NhanSu) Then
+        If Not DataHelper.IsEmpty(Me.bNhanSuHoSo.ID_DT) Then
             If Not IsNothing(Me.picAnhThe.Tag) Then
                 If MyLib.ShowMsgBox("Bạn có chắc muốn xóa ảnh thẻ của " & Me.lbl_HoTen.Text & "?", MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
                     Dim objbit2NhanSuAnhThe As bit2NhanSuAnhThe = New bit2NhanSuAnhThe()
-                    objbit2NhanSuAnhThe.Delete(Me.bNhanSuHoSo.ID_NhanSu)
+                    objbit2NhanSuAnhThe.Delete(Me.bNhanSuHoSo.ID_DT)
                     Me.picAnhThe.Image = Nothing
                     Me.picAnhThe.Tag = ""
                     Me.AnhThe_ShowActualSize()

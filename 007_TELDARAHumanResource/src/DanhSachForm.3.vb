@@ -36,15 +36,15 @@ Partial Public Class DanhSachForm : Inherits CoreLib.FormBase16
         ' Row is -1 when nothing is selected and below Rows.Fixed on a header row; both clear the
         ' selection to 0 and empty strings rather than reading a cell.
         If dgList.Row < dgList.Rows.Fixed Then
-            nhanSuHoSo.ID = 0
-            nhanSuHoSo.Ma_NV = ""
-            nhanSuHoSo.Ho_Ten = ""
+            nhanSuHoSo.ID_DT = 0
+            nhanSuHoSo.MA_DT = ""
+            nhanSuHoSo.TEN_DT = ""
             Return
         End If
         ' The ID, Ma_NV and Ho_Ten cells must hold values, because CInt and CStr throw on DBNull.
-        nhanSuHoSo.ID = CInt(dgList(dgList.Row, MyNames.ID))
-        nhanSuHoSo.Ma_NV = CStr(dgList(dgList.Row, MyNames.Ma_NV))
-        nhanSuHoSo.Ho_Ten = CStr(dgList(dgList.Row, MyNames.Ho_Ten))
+        nhanSuHoSo.ID_DT = CInt(dgList(dgList.Row, MyNames.ID))
+        nhanSuHoSo.MA_DT = CStr(dgList(dgList.Row, MyNames.Ma_NV))
+        nhanSuHoSo.TEN_DT = CStr(dgList(dgList.Row, MyNames.Ho_Ten))
     End Sub
 
     Private Sub ResetView()

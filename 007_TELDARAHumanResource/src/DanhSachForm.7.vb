@@ -18,19 +18,19 @@ Partial Public Class DanhSachForm
         Dim message As String
         message = ""
         errorCount = 0
-        If Trim(_bitNhanSuHoso.MaNhanSu) = "" Then
+        If Trim(_bitNhanSuHoso.MA_DT) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Trim(_bitNhanSuHoso.HoTen) = "" Then
+        If Trim(_bitNhanSuHoso.TEN_DT) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Trim(_bitNhanSuHoso.MaDonVi) = "" Then
+        If Trim(_bitNhanSuHoso.ID_DV) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Not _bitNhanSuHoso.KiemTraHopLe(_bitNhanSuHoso.HoTen, _bitNhanSuHoso.NhanSuID) Then
+        If Not _bitNhanSuHoso.KiemTraHopLe(_bitNhanSuHoso.TEN_DT, _bitNhanSuHoso.ID_DT) Then
             errorCount += 1
             message &= ""
         End If

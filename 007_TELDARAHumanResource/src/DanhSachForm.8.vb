@@ -146,14 +146,14 @@ Partial Public Class DanhSachForm
             tabMain.SelectedTab = tabPageBoPhan
             LoadBoPhan(0)
         ElseIf tenTrang = tabPageHoSo.Text Then
-            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.HoSoNhanVienID) Then
+            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.ID_DT) Then
                 App.Alert("Nhân viên chưa được chọn !", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 Exit Sub
             End If
             ' The employee profile is reloaded only when chkXemHoSo is checked; the function opens
             ' either way.
             If chkXemHoSo.Checked Then
-                LoadHoSoNhanVien(ctrl.HoSoNhanVienID)
+                LoadHoSoNhanVien(ctrl.ID_DT)
             End If
         Else
             App.Confirm("Chức năng này không áp dụng cho trang hiện tại!", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
@@ -170,12 +170,12 @@ Partial Public Class DanhSachForm
         GetCurrentID_DT()
         tenTrang = tabMain.SelectedTab.Text
         If tenTrang = tabPageBoPhan.Text Then
-            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.HoSoNhanVienID) Then
+            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.ID_DT) Then
                 App.Alert("Nhân viên chưa được chọn. Vui lòng kiểm tra lại!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 Exit Sub
             End If
         ElseIf tenTrang = tabPageHoSo.Text Then
-            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.HoSoNhanVienID) Then
+            If TELDARA.Extensions.DataHelper.IsEmpty(ctrl.ID_DT) Then
                 App.Alert("Nhân viên chưa được chọn. Vui lòng kiểm tra lại!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 Exit Sub
             End If

@@ -21,14 +21,14 @@ Partial Public Class DanhSachForm
         m_TabName = tabMain.SelectedTab.Name
 
         If m_TabName = tpThongTin.Name Then
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID) Then
+            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
                 If ShowMessageBox(GetString(476930) & grdData(grdData.Row, GetString(46698)).ToString() & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteThongTin(JFmDHn3BxM.ID)
+                    ODEDJTUgNm.DeleteThongTin(JFmDHn3BxM.ID_DT)
                     ' The grid row is removed before GetCurrentID_DT, so the record loaded next
                     ' follows the grid's new current row.
                     grdData.RemoveItem(grdData.Row)
                     GetCurrentID_DT()
-                    LoadThongTin(JFmDHn3BxM.ID)
+                    LoadThongTin(JFmDHn3BxM.ID_DT)
                 End If
             End If
 
@@ -36,18 +36,18 @@ Partial Public Class DanhSachForm
             ' On the history tab, deleting does nothing while the history panel is hidden.
             If Not pnlLichSu.Visible Then Exit Sub
 
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID) Then
-                If ShowMessageBox(GetString(477080) & JFmDHn3BxM.HO_TEN & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteLichSu(JFmDHn3BxM.ID)
+            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
+                If ShowMessageBox(GetString(477080) & JFmDHn3BxM.TEN_DT & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                    ODEDJTUgNm.DeleteLichSu(JFmDHn3BxM.ID_DT)
                     GetCurrentID_DT()
-                    If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID)
+                    If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID_DT)
                 End If
             End If
 
         Else
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID) Then
-                If ShowMessageBox(GetString(477192) & JFmDHn3BxM.HO_TEN & GetString(477276), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteHoSo(JFmDHn3BxM.ID)
+            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
+                If ShowMessageBox(GetString(477192) & JFmDHn3BxM.TEN_DT & GetString(477276), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                    ODEDJTUgNm.DeleteHoSo(JFmDHn3BxM.ID_DT)
                     grdData.RemoveItem(grdData.Row)
                     GetCurrentID_DT()
                 End If
@@ -72,12 +72,12 @@ Partial Public Class DanhSachForm
                 GetThongTin()
                 If Not KiemTraThongTin() Then Exit Sub
 
-                JFmDHn3BxM.DON_VI_ID = ID_DV
-                JFmDHn3BxM.BO_PHAN_ID = ID_BP
+                JFmDHn3BxM.ID_DV = ID_DV
+                JFmDHn3BxM.ID_BP = ID_BP
 
                 ' An ID of 0 marks a new record. Only an insert reloads the list, so the new row
                 ' appears in the grid.
-                If JFmDHn3BxM.ID = 0 Then
+                If JFmDHn3BxM.ID_DT = 0 Then
                     m_Count += JFmDHn3BxM.Insert()
                     If m_Count > 0 Then ReloadDanhSach()
                 Else
@@ -87,7 +87,7 @@ Partial Public Class DanhSachForm
                 ' m_Count holds the number of rows written, and that number is appended to the
                 ' notification.
                 If m_Count > 0 Then
-                    pnlThongTin.Tag = JFmDHn3BxM.ID
+                    pnlThongTin.Tag = JFmDHn3BxM.ID_DT
                     grdData.Tag = 15
                     ShowNotification(GetUpdateMessage() & CStr(m_Count), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 End If
@@ -157,9 +157,9 @@ Partial Public Class DanhSachForm
         m_TabName = tabMain.SelectedTab.Name
 
         If m_TabName = tpThongTin.Name Then
-            LoadThongTin(JFmDHn3BxM.ID)
+            LoadThongTin(JFmDHn3BxM.ID_DT)
         ElseIf m_TabName = tpLichSu.Name Then
-            If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID)
+            If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID_DT)
         ElseIf m_TabName = CStr(chkHoSo.Checked) Then
             dplDhmrv27.RejectChanges()
         End If
@@ -236,7 +236,7 @@ Partial Public Class DanhSachForm
             GetCurrentID_DT()
             ' The form number comes from a property of the clicked menu item, read by name, so
             ' each menu item carries its own number.
-            NhanSuFormHelper.OpenForm(CInt(CallByName(sender, GetString(248720), CallType.Get) + ""), JFmDHn3BxM.ID, ID_BP, ID_DV)
+            NhanSuFormHelper.OpenForm(CInt(CallByName(sender, GetString(248720), CallType.Get) + ""), JFmDHn3BxM.ID_DT, ID_BP, ID_DV)
         Else
             ShowNotification(GetString(477424), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End If

@@ -132,7 +132,7 @@ Partial Public Class DanhSachNghiHuuForm
     Private Sub UpdateData(ByVal obj As bit2NhanSuHoSo, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         obj.Status = CInt(rowView.Item("WorkStatus"))
-        obj.PersonnelCode = CInt(rowView.Item("PersonnelCode"))
+        obj.MA_DT = CInt(rowView.Item("PersonnelCode"))
     End Sub
 
     ''' <summary>
@@ -171,7 +171,7 @@ Partial Public Class DanhSachNghiHuuForm
                 ' Every saved row sets the personnel status to 0. Only Status and PersonnelCode
                 ' are assigned here.
                 bit2NhanSuDanhSach.Status = 0
-                bit2NhanSuDanhSach.PersonnelCode = CInt(rowView.Item("PersonnelCode"))
+                bit2NhanSuDanhSach.MA_DT = CInt(rowView.Item("PersonnelCode"))
                 bit2NhanSuDanhSach.Update()
             Next rowView
             ' The total counts rows that were deleted, updated or inserted. At zero the grid is

@@ -83,7 +83,7 @@ Partial Public Class DanhSachNghiViecForm
     Private Sub UpdateHoSoNhanSu(ByVal hoSo As bit2NhanSuHoSo, ByVal row As System.Data.DataRowView)
         If hoSo Is Nothing Then Exit Sub
         hoSo.TrangThai = CInt(row.Item(NghiViecColumns.Col.TrangThai))
-        hoSo.ma_nv = CInt(row.Item(NghiViecColumns.Col.ma_nv))
+        hoSo.MA_DT = CInt(row.Item(NghiViecColumns.Col.ma_nv))
     End Sub
 
     Private Sub Ribon_iGhi_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -121,7 +121,7 @@ Partial Public Class DanhSachNghiViecForm
                 ' After every listed row is written, that employee's profile is saved with
                 ' TrangThai 0.
                 bit2NhanSuDanhSach.TrangThai = 0
-                bit2NhanSuDanhSach.ma_nv = CInt(r.Item(NghiViecColumns.Col.ma_nv))
+                bit2NhanSuDanhSach.MA_DT = CInt(r.Item(NghiViecColumns.Col.ma_nv))
                 bit2NhanSuDanhSach.Save()
             Next
 

@@ -68,7 +68,7 @@ Partial Public Class HistoryForm
 
         Dim historyLIb As New bit2NhanSuHoSo
         historyLIb.Load(m_HistoryValue)
-        Me.lblTitle.Text = UCase("" & m_History.Title & historyLIb.MaNhanVien & historyLIb.HoTen)
+        Me.lblTitle.Text = UCase("" & m_History.Title & historyLIb.MA_DT & historyLIb.TEN_DT)
 
         c1gList_Load()
         SetFormStatus(0)

@@ -13,21 +13,21 @@ Partial Public Class HoSoForm
     Private Sub BindToObjectNhanSuBHXH(ByVal newMode As Integer)
         Try
             With Me.bit2NhanSuBHXH
-                .ID_NhanSu = newMode
-                .SoSoBHXH = Trim(txtSoSoBHXH.Text)
-                .GhiChu = ""
+                .ID_DT = newMode
+                .MA_BHXH = Trim(txtSoSoBHXH.Text)
+                .GHI_CHU = ""
                 ' An empty picker stores DateTime.MinValue, so clearing a date overwrites any
                 ' earlier value.
                 If dtpNgayCapSo.ValueIsDbNull Then
-                    .NgayCapSo = DateTime.MinValue
+                    .NGAY_BHXH = DateTime.MinValue
                 Else
-                    .NgayCapSo = CDate(dtpNgayCapSo.Value)
+                    .NGAY_BHXH = CDate(dtpNgayCapSo.Value)
                 End If
                 .NoiCapSo = Trim(txtNoiCapSo.Text)
                 If dtpNgayThamGia.ValueIsDbNull Then
-                    .NgayThamGia = DateTime.MinValue
+                    .NGAY_BATDAU = DateTime.MinValue
                 Else
-                    .NgayThamGia = CDate(dtpNgayThamGia.Value)
+                    .NGAY_BATDAU = CDate(dtpNgayThamGia.Value)
                 End If
                 If dtpNgayKetThuc.ValueIsDbNull Then
                     .NgayKetThuc = DateTime.MinValue
@@ -132,20 +132,20 @@ Partial Public Class HoSoForm
     End Sub
     Private Sub BindToObjectQTrHDLD(ByVal newMode As Integer)
         With Me.bit2QTrHDLD
-            .ID_NhanSu = newMode
+            .ID_DT = newMode
             ' An empty start date becomes DateTime.MinValue, but an empty end date leaves DenNgay
             ' unchanged.
             If dtpTuNgayHD.ValueIsDbNull Then
-                .TuNgay = DateTime.MinValue
+                .NGAY_BDHD = DateTime.MinValue
             Else
-                .TuNgay = CDate(dtpTuNgayHD.Value)
+                .NGAY_BDHD = CDate(dtpTuNgayHD.Value)
             End If
             If Not dtpDenNgayHD.ValueIsDbNull Then
-                .DenNgay = CDate(dtpDenNgayHD.Value)
+                .NGAY_KTHD = CDate(dtpDenNgayHD.Value)
             End If
             ' Unlike the other lookups, this value is converted without checks. Nothing becomes 0,
             ' while DBNull or non-numeric text throws, and this method does not catch it.
-            .ID_LoaiHD = CInt(cboLoaiHD.SelectedValue)
+            .ID_HDONG = CInt(cboLoaiHD.SelectedValue)
         End With
     End Sub
 #End Region

@@ -70,7 +70,7 @@ Partial Public Class HoSoForm
 
                 ' Social insurance is written before the salary, allowance and contract
                 ' checks. A later check that returns False leaves this record already saved.
-                If bit2NhanSuBHXH.Exist(bit2NhanSuBHXH.ID) Then
+                If bit2NhanSuBHXH.Exist(bit2NhanSuBHXH.ID_BHXH) Then
                     bit2NhanSuBHXH.Save()
                 Else
                     bit2NhanSuBHXH.Add()
@@ -126,14 +126,14 @@ Partial Public Class HoSoForm
                 End If
 
                 ' The contract section treats ID = 0 as "new" instead of using a flag.
-                If bit2QTrHDLD.ID = 0 Then
+                If bit2QTrHDLD.ID_QTHDLD = 0 Then
                     If Not IsEmptyHDLD() Then
                         If Not CheckHDLD() Then Return False
                         bit2QTrHDLD.Add()
                     End If
                 Else
                     If Not CheckHDLD() Then Return False
-                    bit2QTrHDLD.ID = m_idHDLD
+                    bit2QTrHDLD.ID_QTHDLD = m_idHDLD
                     bit2QTrHDLD.Save()
                 End If
             End If

@@ -168,7 +168,7 @@ Partial Public Class HoSoForm
 
         'Load data theo hớp đồng lao đồng đã chọn
         If m_ID_DT <> 0 And MaChucNang <> 21 Then
-            If m_ID_DT <> Me.bit2NhanSuHoSo.ID Then
+            If m_ID_DT <> Me.bit2NhanSuHoSo.ID_DT Then
                 'Load Hồ sơ nhân viên lý lịch của hợp đồng đã chọn
                 Me.bit2NhanSuHoSo.Load(m_ID_DT)
             End If

@@ -87,24 +87,24 @@ Partial Public Class HoSoForm
         dt = bit2QTrHDLD
         ' Dates on or before 1/1/1001 count as "no date", and the picker is cleared with
         ' DBNull. The same cut-off applies at the other effective-date fields below.
-        If dt.NgayKy > #1/1/1001# Then
-            c1dtNGAY_KY_HD.Value = dt.NgayKy
+        If dt.NGAY_KY_HDLD > #1/1/1001# Then
+            c1dtNGAY_KY_HD.Value = dt.NGAY_KY_HDLD
         Else
             c1dtNGAY_KY_HD.Value = DBNull.Value
         End If
-        If dt.NgayHieuLuc > #1/1/1001# Then
-            c1dtNGAY_HL_HD.Value = dt.NgayHieuLuc
+        If dt.NGAY_HIEU_LUC > #1/1/1001# Then
+            c1dtNGAY_HL_HD.Value = dt.NGAY_HIEU_LUC
         Else
             c1dtNGAY_HL_HD.Value = DBNull.Value
         End If
-        If dt.LoaiHopDong > 0 Then
-            c1cboLOAI_HD.SelectedValue = dt.LoaiHopDong
+        If dt.ID_HDONG > 0 Then
+            c1cboLOAI_HD.SelectedValue = dt.ID_HDONG
         Else
             c1cboLOAI_HD.SelectedIndex = -1
             c1cboLOAI_HD.SelectedIndex = -1
         End If
         ' The contract record ID is kept in a field before the local reference is dropped.
-        rZKdITrGGCH = dt.ID
+        rZKdITrGGCH = dt.ID_QTHDLD
         dt = Nothing
 
         bit2QTrTangGiamLuong = New bit2QTrTangGiamLuong()

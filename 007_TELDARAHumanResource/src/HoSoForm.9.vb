@@ -188,22 +188,22 @@ Partial Public Class HoSoForm
     ''' </summary>
     Private Sub LoadBHXH(ByVal bhxh As bit2NhanSuBHXH)
         With bhxh
-            txtSoSoBHXH.Text = CStr(.SoSoBHXH)
-            If IsNothing(.NgayCapSo) Then
+            txtSoSoBHXH.Text = CStr(.MA_BHXH)
+            If IsNothing(.NGAY_BHXH) Then
                 dtpNgayCapSo.ValueIsDbNull = True
             ' DateTime.MinValue counts as unset like Nothing, so the field is left empty rather
             ' than showing year 1.
-            ElseIf .NgayCapSo <> DateTime.MinValue Then
+            ElseIf .NGAY_BHXH <> DateTime.MinValue Then
                 ' .Date drops the time of day so only the calendar date is shown.
-                dtpNgayCapSo.Value = .NgayCapSo.Date
+                dtpNgayCapSo.Value = .NGAY_BHXH.Date
             Else
                 dtpNgayCapSo.ValueIsDbNull = True
             End If
             txtNoiCapSo.Text = CStr(.NoiCapSo)
-            If IsNothing(.NgayThamGia) Then
+            If IsNothing(.NGAY_BATDAU) Then
                 dtpNgayThamGia.ValueIsDbNull = True
-            ElseIf .NgayThamGia <> DateTime.MinValue Then
-                dtpNgayThamGia.Value = .NgayThamGia.Date
+            ElseIf .NGAY_BATDAU <> DateTime.MinValue Then
+                dtpNgayThamGia.Value = .NGAY_BATDAU.Date
             Else
                 dtpNgayThamGia.ValueIsDbNull = True
             End If

@@ -7,48 +7,48 @@ Partial Public Class HoSoForm
     ''' </summary>
     Private Sub LoadValueToDataRecord()
         With Me.bit2NhanSuHoSo
-            .MaHoSo = Trim(Me.txtMaHoSo.Text)
-            .HoTen = Trim(Me.txtHoTen.Text)
-            .BiDanh = Trim(Me.txtBiDanh.Text)
+            .MA_HS = Trim(Me.txtMaHoSo.Text)
+            .TEN_DT = Trim(Me.txtHoTen.Text)
+            .BI_DANH = Trim(Me.txtBiDanh.Text)
             ' Stores 1 when rbnNam is checked and 0 otherwise; LoadValueToUI treats any nonzero
             ' value as rbnNam.
-            .GioiTinh = CInt(IIf(Me.rbnNam.Checked, 1, 0))
+            .GIOI_TINH = CInt(IIf(Me.rbnNam.Checked, 1, 0))
             .LaDangVien = CInt(IIf(Me.rbnLaDangVien.Checked, 1, 0))
             ' A blank date is not written, so the field keeps whatever value the record already
             ' had rather than being reset.
             If Not Me.dpNgaySinh.ValueIsDbNull Then
-                .NgaySinh = CDate(Me.dpNgaySinh.Value)
+                .NGAY_SINH = CDate(Me.dpNgaySinh.Value)
             End If
             ' IIf evaluates both branches before choosing, and an empty or non-numeric selection
             ' is stored as 0. LoadValueToUI reads 0 as "no selection", so an unselected list
             ' round-trips as 0.
             .NoiSinhID = CInt(IIf(IsNumeric(Me.cboNoiSinh.SelectedValue), Me.cboNoiSinh.SelectedValue, 0))
-            .QueQuanID = CInt(IIf(IsNumeric(Me.cboQueQuan.SelectedValue), Me.cboQueQuan.SelectedValue, 0))
-            .DanTocID = CInt(IIf(IsNumeric(Me.cboDanToc.SelectedValue), Me.cboDanToc.SelectedValue, 0))
-            .TonGiaoID = CInt(IIf(IsNumeric(Me.cboTonGiao.SelectedValue), Me.cboTonGiao.SelectedValue, 0))
-            .QuocTichID = CInt(IIf(IsNumeric(Me.cboQuocTich.SelectedValue), Me.cboQuocTich.SelectedValue, 0))
-            .PhongBanID = CInt(IIf(IsNumeric(Me.cmbBP.SelectedValue), Me.cmbBP.SelectedValue, 0))
+            .ID_TINH_QQ = CInt(IIf(IsNumeric(Me.cboQueQuan.SelectedValue), Me.cboQueQuan.SelectedValue, 0))
+            .ID_DTOC = CInt(IIf(IsNumeric(Me.cboDanToc.SelectedValue), Me.cboDanToc.SelectedValue, 0))
+            .ID_TGIAO = CInt(IIf(IsNumeric(Me.cboTonGiao.SelectedValue), Me.cboTonGiao.SelectedValue, 0))
+            .ID_QGIA = CInt(IIf(IsNumeric(Me.cboQuocTich.SelectedValue), Me.cboQuocTich.SelectedValue, 0))
+            .ID_BP = CInt(IIf(IsNumeric(Me.cmbBP.SelectedValue), Me.cmbBP.SelectedValue, 0))
             .ChucVuID = CInt(IIf(IsNumeric(Me.cboChucVu.SelectedValue), Me.cboChucVu.SelectedValue, 0))
             .SoSoBHXH = Trim(Me.txtSoSoBHXH.Text)
             .TrinhDoHocVanID = CInt(IIf(IsNumeric(Me.cboTrinhDoHocVan.SelectedValue), Me.cboTrinhDoHocVan.SelectedValue, 0))
             .TrinhDoChuyenMonID = CInt(IIf(IsNumeric(Me.cboTrinhDoChuyenMon.SelectedValue), Me.cboTrinhDoChuyenMon.SelectedValue, 0))
             .NgoaiNguID = CInt(IIf(IsNumeric(Me.cboNgoaiNgu.SelectedValue), Me.cboNgoaiNgu.SelectedValue, 0))
-            .SoCMTND = Trim(Me.txtSoCMTND.Text)
-            .NoiCapCMTHD = Trim(Me.txtNoiCapCMTHD.Text)
+            .SO_CMT = Trim(Me.txtSoCMTND.Text)
+            .NOI_CAP_CMT = Trim(Me.txtNoiCapCMTHD.Text)
             If Not Me.dpCapNgay.ValueIsDbNull Then
-                .NgayCapCMTND = CDate(Me.dpCapNgay.Value)
+                .NGAY_CAP_CMT = CDate(Me.dpCapNgay.Value)
             End If
-            .DienThoaiDiDong = Trim(Me.txtDienThoaiDiDong.Text)
-            .Email = Trim(Me.txtEmail.Text)
-            .DiaChiThuongTru = Trim(Me.txtDiaChiThuongTru.Text)
-            .DiaChiTamTru = Trim(Me.txtDiaChiTamTru.Text)
-            .SoTaiKhoan = Trim(Me.txtSoTaiKhoan.Text)
-            .MaSoThue = Trim(Me.txtMaSoThue.Text)
+            .DIEN_THOAI = Trim(Me.txtDienThoaiDiDong.Text)
+            .E_MAIL = Trim(Me.txtEmail.Text)
+            .DIA_CHI_HK = Trim(Me.txtDiaChiThuongTru.Text)
+            .DIA_CHI = Trim(Me.txtDiaChiTamTru.Text)
+            .SO_TKNH = Trim(Me.txtSoTaiKhoan.Text)
+            .MS_THUE = Trim(Me.txtMaSoThue.Text)
             .BacLuong = CInt(Me.cboBacLuong.SelectedValue)
             If Not Me.txtNgayVaoLam.ValueIsDbNull Then
-                .NgayVaoLam = CDate(Me.txtNgayVaoLam.Value)
+                .NGAY_VAO_CTY = CDate(Me.txtNgayVaoLam.Value)
             End If
-            .GhiChu = Trim(Me.txtGhiChu.Text)
+            .GHI_CHU = Trim(Me.txtGhiChu.Text)
         End With
     End Sub
 
@@ -58,11 +58,11 @@ Partial Public Class HoSoForm
     ''' </summary>
     Private Sub LoadValueToUI()
         With Me.bit2NhanSuHoSo
-            Me.txtMaHoSo.Text = .MaHoSo
-            Me.txtHoTen.Text = .HoTen
-            Me.txtBiDanh.Text = .BiDanh
+            Me.txtMaHoSo.Text = .MA_HS
+            Me.txtHoTen.Text = .TEN_DT
+            Me.txtBiDanh.Text = .BI_DANH
             ' Any nonzero value checks rbnNam; only 0 checks rbnNu.
-            If .GioiTinh <> 0 Then
+            If .GIOI_TINH <> 0 Then
                 Me.rbnNam.Checked = True
             Else
                 Me.rbnNu.Checked = True
@@ -74,8 +74,8 @@ Partial Public Class HoSoForm
             End If
             ' Dates on or before 1/1/1753, including an unset Date (1/1/0001), show as blank
             ' instead of as a value.
-            If .NgaySinh > #1/1/1753# Then
-                Me.dpNgaySinh.Value = .NgaySinh
+            If .NGAY_SINH > #1/1/1753# Then
+                Me.dpNgaySinh.Value = .NGAY_SINH
             Else
                 Me.dpNgaySinh.ValueIsDbNull = True
             End If
@@ -86,32 +86,32 @@ Partial Public Class HoSoForm
                 Me.cboNoiSinh.SelectedIndex = -1
                 Me.cboNoiSinh.SelectedIndex = -1
             End If
-            If .QueQuanID <> 0 Then
-                Me.cboQueQuan.SelectedValue = .QueQuanID
+            If .ID_TINH_QQ <> 0 Then
+                Me.cboQueQuan.SelectedValue = .ID_TINH_QQ
             Else
                 Me.cboQueQuan.SelectedIndex = -1
                 Me.cboQueQuan.SelectedIndex = -1
             End If
-            If .DanTocID <> 0 Then
-                Me.cboDanToc.SelectedValue = .DanTocID
+            If .ID_DTOC <> 0 Then
+                Me.cboDanToc.SelectedValue = .ID_DTOC
             Else
                 Me.cboDanToc.SelectedIndex = -1
                 Me.cboDanToc.SelectedIndex = -1
             End If
-            If .TonGiaoID <> 0 Then
-                Me.cboTonGiao.SelectedValue = .TonGiaoID
+            If .ID_TGIAO <> 0 Then
+                Me.cboTonGiao.SelectedValue = .ID_TGIAO
             Else
                 Me.cboTonGiao.SelectedIndex = -1
                 Me.cboTonGiao.SelectedIndex = -1
             End If
-            If .QuocTichID <> 0 Then
-                Me.cboQuocTich.SelectedValue = .QuocTichID
+            If .ID_QGIA <> 0 Then
+                Me.cboQuocTich.SelectedValue = .ID_QGIA
             Else
                 Me.cboQuocTich.SelectedIndex = -1
                 Me.cboQuocTich.SelectedIndex = -1
             End If
-            If .PhongBanID <> 0 Then
-                Me.cmbBP.SelectedValue = .PhongBanID
+            If .ID_BP <> 0 Then
+                Me.cmbBP.SelectedValue = .ID_BP
             Else
                 Me.cmbBP.SelectedValue = -1
                 Me.cmbBP.SelectedValue = -1
@@ -145,19 +145,19 @@ Partial Public Class HoSoForm
                 Me.cboNgoaiNgu.SelectedIndex = -1
                 Me.cboNgoaiNgu.Text = ""
             End If
-            Me.txtSoCMTND.Text = .SoCMTND
-            Me.txtNoiCapCMTHD.Text = .NoiCapCMTHD
-            If .NgayCapCMTND > #1/1/1753# Then
-                Me.dpCapNgay.Value = .NgayCapCMTND
+            Me.txtSoCMTND.Text = .SO_CMT
+            Me.txtNoiCapCMTHD.Text = .NOI_CAP_CMT
+            If .NGAY_CAP_CMT > #1/1/1753# Then
+                Me.dpCapNgay.Value = .NGAY_CAP_CMT
             Else
                 Me.dpCapNgay.ValueIsDbNull = True
             End If
-            Me.txtDienThoaiDiDong.Text = .DienThoaiDiDong
-            Me.txtEmail.Text = .Email
-            Me.txtDiaChiThuongTru.Text = .DiaChiThuongTru
-            Me.txtDiaChiTamTru.Text = .DiaChiTamTru
-            Me.txtSoTaiKhoan.Text = .SoTaiKhoan
-            Me.txtMaSoThue.Text = .MaSoThue
+            Me.txtDienThoaiDiDong.Text = .DIEN_THOAI
+            Me.txtEmail.Text = .E_MAIL
+            Me.txtDiaChiThuongTru.Text = .DIA_CHI_HK
+            Me.txtDiaChiTamTru.Text = .DIA_CHI
+            Me.txtSoTaiKhoan.Text = .SO_TKNH
+            Me.txtMaSoThue.Text = .MS_THUE
             If .BacLuong <> 0 Then
                 Me.cboBacLuong.SelectedIndex = .BacLuong
             Else
@@ -165,12 +165,12 @@ Partial Public Class HoSoForm
                 Me.cboBacLuong.SelectedIndex = -1
                 Me.cboBacLuong.Text = ""
             End If
-            If .NgayVaoLam > #1/1/1753# Then
-                Me.txtNgayVaoLam.Value = .NgayVaoLam
+            If .NGAY_VAO_CTY > #1/1/1753# Then
+                Me.txtNgayVaoLam.Value = .NGAY_VAO_CTY
             Else
                 Me.txtNgayVaoLam.ValueIsDbNull = True
             End If
-            Me.txtGhiChu.Text = .GhiChu
+            Me.txtGhiChu.Text = .GHI_CHU
         End With
     End Sub
 

@@ -125,14 +125,14 @@ Partial Public Class LichNghiForm
 
     Private Sub RefreshDetail(ByRef OBJ As bit1LichNghi)
         With OBJ
-            .MA_LICH = FieldMA_LICH.Text
-            .TEN_LICH = FieldTEN_LICH.Text
-            .NGAY = CDate(FieldNGAY.Value)
+            .MA_LICHNGHI = FieldMA_LICH.Text
+            .TEN_LICHNGHI = FieldTEN_LICH.Text
+            .NGAY_NGHI = CDate(FieldNGAY.Value)
             .SO_NGAY = CInt(FieldSO_NGAY.Value)
             .DIEN_GIAI = FieldDIEN_GIAI.Text
             ' Colour is stored as the decimal A,R,G,B bytes joined by commas, so opaque red is
             ' saved as "255,255,0,0".
-            .MAU_SAC = btnColor.BackColor.A.ToString() & "," & btnColor.BackColor.R.ToString() & "," & btnColor.BackColor.G.ToString() & "," & btnColor.BackColor.B.ToString()
+            .RGB_COLOR = btnColor.BackColor.A.ToString() & "," & btnColor.BackColor.R.ToString() & "," & btnColor.BackColor.G.ToString() & "," & btnColor.BackColor.B.ToString()
 
             If chkNGHI_LE.Checked Then
                 .NGHI_LE = True

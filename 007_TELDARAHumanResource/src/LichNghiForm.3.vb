@@ -15,14 +15,14 @@ Partial Public Class LichNghiForm
     Private mDtLnngay As DataTable
 
     Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        fOBJ.ID = CLng(flx1(flx1.Row, ""))
-        If fOBJ.ID <= 0 Then
+        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
+        If fOBJ.ID_LICHNGHI <= 0 Then
             MsgboxInfo("Không có dữ liệu !", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
         ' The ID is cached under the form's type name, and cmdUnsave_Click reads it back into
         ' mID_LN.
-        DefaultCache.SetCache(GetType(LichNghiForm).Name & "", fOBJ.ID)
+        DefaultCache.SetCache(GetType(LichNghiForm).Name & "", fOBJ.ID_LICHNGHI)
         _status = 31
         UpdateMode(_status)
         flx1.Enabled = False
@@ -31,11 +31,11 @@ Partial Public Class LichNghiForm
 
     Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If mDtLnngay.Rows.Count <= 1 Then Exit Sub
-        fOBJ.ID = CLng(flx1(flx1.Row, ""))
+        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
         fOBJ.TenNhanVien = CStr(flx1(flx1.Row, ""))
-        If fOBJ.ID <= 0 Then Exit Sub
+        If fOBJ.ID_LICHNGHI <= 0 Then Exit Sub
         If MsgboxShow("Nghỉ phép [" & fOBJ.TenNhanVien & "]", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-            fOBJ.Delete(fOBJ.ID)
+            fOBJ.Delete(fOBJ.ID_LICHNGHI)
             _status = 40
             flx1.RemoveItem()
         End If
@@ -106,13 +106,13 @@ Partial Public Class LichNghiForm
         ' With no data source, no data rows or an empty cell, fOBJ.ID is cleared to 0, which
         ' cmdEdit_Click reports as no data.
         If (flx1.DataSource Is Nothing OrElse eventArgs.NewRange.TopRow = -1 Or (flx1.Rows.Count - flx1.Rows.Fixed) <= 0) Or IsEmptyCell(flx1, eventArgs.NewRange.TopRow, flx1.Col) Then
-            fOBJ.ID = 0
+            fOBJ.ID_LICHNGHI = 0
             Exit Sub
         End If
         ' A column-only move within the same row does not reload the details.
         If eventArgs.OldRange.TopRow = eventArgs.NewRange.TopRow Then Exit Sub
 
-        fOBJ.ID = CLng(Nz(flx1(flx1.Row, ""), 0))
+        fOBJ.ID_LICHNGHI = CLng(Nz(flx1(flx1.Row, ""), 0))
         txtTenNhanVien.Text = flx1(flx1.Row, "").ToString()
         txtTenBoPhan.Text = flx1(flx1.Row, "").ToString()
         cboNhanVien.Value = flx1(flx1.Row, "")

@@ -16,7 +16,7 @@ Partial Public Class LichNghiForm
 
       ' More than one row means there is at least one row past the first.
       If flx1.Rows.Count > 1 Then
-         fOBJ.ID = CInt(IsNull(flx1(flx1.Row, ""), 0))
+         fOBJ.ID_LICHNGHI = CInt(IsNull(flx1(flx1.Row, ""), 0))
          txtMA_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
          txtTEN_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
          C1dNGAY.Value = flx1(flx1.Row, "")

@@ -182,10 +182,10 @@ Partial Public Class QuaTrinhBHXHForm
         Dim objBHXH As bit2NhanSuBHXH
         objBHXH = bit2NhanSuBHXH
         With objBHXH
-            .ID = m_ID_DT
-            .SoSoBH = Trim(txtSoSoBH.Text)
-            .SoTheBHYT = Trim(txtSoTheBHYT.Text)
-            .GhiChu = Trim(txtGhiChu.Text)
+            .ID_BHXH = m_ID_DT
+            .MA_BHXH = Trim(txtSoSoBH.Text)
+            .MA_BHYT = Trim(txtSoTheBHYT.Text)
+            .GHI_CHU = Trim(txtGhiChu.Text)
             .BHXH_NgayDienVaoSo = NPrep(dtpBHXH_NgayDienVaoSo.Date)
             .BHXH_DeNghiNgay = NPrep(dtpBHXH_DeNghiNgay.Date)
             .BHYT_DeNghiNgay = NPrep(dtpBHYT_DeNghiNgay.Date)
@@ -199,8 +199,8 @@ Partial Public Class QuaTrinhBHXHForm
         Dim QTrinh_BH_ As bit2NhanSuBHXH
         QTrinh_BH_ = bit2NhanSuBHXH
         With QTrinh_BH_
-            Me.txtSoSoBH.Text = .SoSoBH
-            Me.txtSoTheBHYT.Text = .SoTheBHYT
+            Me.txtSoSoBH.Text = .MA_BHXH
+            Me.txtSoTheBHYT.Text = .MA_BHYT
             ' Date.MinValue means no stored date. Only Checked is set then, and the picker's Value
             ' is left as it was.
             If .BHXH_NgayDienVaoSo = Date.MinValue Then
@@ -220,7 +220,7 @@ Partial Public Class QuaTrinhBHXHForm
             End If
             Me.chkCoCapSoBHXH.Checked = CBool(IIf(.CoCapSoBHXH = 1, True, False))
             Me.cboNoiDangKyKCB.SelectedValue = .NoiDangKyKCB
-            Me.txtGhiChu.Text = .GhiChu
+            Me.txtGhiChu.Text = .GHI_CHU
         End With
         QTrinh_BH_ = Nothing
     End Sub

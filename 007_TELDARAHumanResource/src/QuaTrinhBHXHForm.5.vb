@@ -34,7 +34,7 @@ Partial Public Class QuaTrinhBHXHForm
                         ShowMessage("Lỗi ghi dữ liệu.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                     End If
                 Else
-                    Me.bit2NhanSuBHXH.ID = Me.m_ID_BHXH
+                    Me.bit2NhanSuBHXH.ID_BHXH = Me.m_ID_BHXH
                     If Me.bit2NhanSuBHXH.Update() > 0 Then
                         ShowMessage("Ghi dữ liệu thành công.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                         Me.EditMode = 0

@@ -200,13 +200,13 @@ Partial Public Class QuaTrinhHopDongForm
         bit2QTrHDLD = New bit2QTrHDLD()
         With bit2QTrHDLD
             .ID_DT = ID_NS
-            .SO_HD = c1gQTHDLD(c1gQTHDLD.Row, "SO_HD").ToString()
+            .SO_HDLD = c1gQTHDLD(c1gQTHDLD.Row, "SO_HD").ToString()
             ' For an empty or blank end date, DEN_NGAY is left at its default.
             If Not IsNothing(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY")) AndAlso Trim(CStr(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY"))) <> "" Then
-                .DEN_NGAY = CDate(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY").ToString())
+                .NGAY_KTHD = CDate(c1gQTHDLD(c1gQTHDLD.Row, "DEN_NGAY").ToString())
             End If
             .GHI_CHU = c1gQTHDLD(c1gQTHDLD.Row, "GHI_CHU").ToString()
-            .NGUOI_KY = c1gQTHDLD(c1gQTHDLD.Row, "NGUOI_KY").ToString()
+            .NGUOI_KY_HDLD = c1gQTHDLD(c1gQTHDLD.Row, "NGUOI_KY").ToString()
         End With
     End Sub
 End Class

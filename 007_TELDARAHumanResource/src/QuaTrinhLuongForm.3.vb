@@ -94,7 +94,7 @@ Partial Public Class QuaTrinhLuongForm
                     arrMsg.Add(strMsg)
                 End If
                 If Not IsDBNull(g1.Rows(i)("Ngayhl")) Then
-                    dtNgayHieuLuc = bit2QTrHDLD.Ngayhieuluc(m_ID_DT)
+                    dtNgayHieuLuc = bit2QTrHDLD.NGAY_HIEU_LUC(m_ID_DT)
                     ' MinValue means no lower bound was returned, and the lower-bound check is
                     ' skipped. Comparing .Date ignores the time of day, so an Ngayhl on the
                     ' effective date itself passes.
@@ -164,7 +164,7 @@ Partial Public Class QuaTrinhLuongForm
                     arrMsg.Add(strMsg)
                 End If
                 If Not IsDBNull(g2.Rows(i)("")) Then
-                    dtNgayHieuLuc = bit2QTrHDLD.Ngayhieuluc(m_ID_DT)
+                    dtNgayHieuLuc = bit2QTrHDLD.NGAY_HIEU_LUC(m_ID_DT)
                     If dtNgayHieuLuc.Date <> DateTime.MinValue Then
                         dtNgay = CDate(g2.Rows(i)(""))
                         If dtNgay.Date < dtNgayHieuLuc.Date Then

@@ -15,28 +15,28 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             ' AndAlso stops at the first failing test, so CStr and CInt never see DBNull, and
             ' IsNumeric keeps CInt from throwing on text.
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso IsNumeric(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU"))) <> "" Then
-                .ID_DON_VI_CU = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU"))
+                .ID_BP_CU = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_CU"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso IsNumeric(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI"))) <> "" Then
-                .ID_DON_VI_MOI = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI"))
+                .ID_BP_MOI = CInt(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "ID_DON_VI_MOI"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso IsDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH"))) <> "" Then
-                .NGAY_QUYET_DINH = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH"))
+                .NGAY_KQD = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_QUYET_DINH"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso IsDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))) <> "" Then
-                .NGAY_HIEU_LUC = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))
+                .NGAY_CHUYEN = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))
+                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))
+                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))
+                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))) <> "" Then
-                .GHI_CHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))
+                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))
             End If
         End With
     End Sub
