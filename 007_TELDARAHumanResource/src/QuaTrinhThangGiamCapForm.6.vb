@@ -6,7 +6,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
 
 #Region " Windows Form Designer generated code "
 
-    Private WithEvents lblSeparator As System.Windows.Forms.ToolStripLabel
+    Private WithEvents lblCount As System.Windows.Forms.ToolStripLabel
 
     ''' <summary>
     ''' Khai báo dùng cho Windows Form Designer
@@ -25,7 +25,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Me.btnHelp = New System.Windows.Forms.ToolStripButton()
         Me.btnPrint = New System.Windows.Forms.ToolStripButton()
         Me.btnEdit = New System.Windows.Forms.ToolStripButton()
-        Me.btnAddNew = New System.Windows.Forms.ToolStripButton()
+        Me.btnAdd = New System.Windows.Forms.ToolStripButton()
         Me.btnOption = New System.Windows.Forms.ToolStripButton()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -34,7 +34,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         '
         Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Top
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnOption, Me.btnAddNew, Me.btnEdit, Me.btnCancel, Me.btnSave, Me.btnDelete, Me.btnRefresh, Me.btnPrint, Me.btnHelp, Me.btnClose, Me.lblSeparator})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnOption, Me.btnAdd, Me.btnEdit, Me.btnCancel, Me.btnSave, Me.btnDelete, Me.btnRefresh, Me.btnPrint, Me.btnHelp, Me.btnClose, Me.lblCount})
         Me.ToolStrip1.ShowItemToolTips = False
         Me.ToolStrip1.Visible = False
         '
@@ -106,11 +106,11 @@ Partial Public Class QuaTrinhThangGiamCapForm
         '
         'btnAdd
         '
-        Me.btnAddNew.Image = DirectCast(resources.GetObject("btnAdd.Image"), System.Drawing.Image)
-        Me.btnAddNew.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.btnAddNew.Name = "btnAdd"
-        Me.btnAddNew.Text = "&Add"
-        Me.btnAddNew.ToolTipText = "Thêm dữ liệu (F2)"
+        Me.btnAdd.Image = DirectCast(resources.GetObject("btnAdd.Image"), System.Drawing.Image)
+        Me.btnAdd.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Text = "&Add"
+        Me.btnAdd.ToolTipText = "Thêm dữ liệu (F2)"
         '
         'btnOption
         '

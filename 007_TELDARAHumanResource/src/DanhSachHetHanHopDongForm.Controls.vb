@@ -1,0 +1,42 @@
+' The controls that InitializeComponent creates and no piece of the form declares.
+Partial Class DanhSachHetHanHopDongForm
+    Friend WithEvents gbBottom As System.Windows.Forms.GroupBox
+    Friend WithEvents btnLookup As System.Windows.Forms.Button
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnAction As System.Windows.Forms.Button
+    Friend WithEvents lblNgayHetHan As System.Windows.Forms.Label
+    Friend WithEvents chkSelect As System.Windows.Forms.CheckBox
+    Friend WithEvents lblDanhSach As System.Windows.Forms.Label
+    Friend WithEvents gbLeft As System.Windows.Forms.GroupBox
+    Friend WithEvents btnFilter As System.Windows.Forms.Button
+    Friend WithEvents lblToDate As System.Windows.Forms.Label
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents dtpToDate As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpFromDate As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents MonthCalendar1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents gbLookupDSCM As System.Windows.Forms.GroupBox
+    Friend WithEvents LinkLabel12 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel11 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel10 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel9 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel8 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel7 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel6 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents gbComAppendix As System.Windows.Forms.GroupBox
+    Friend WithEvents c1w1dNgayHetHan As TELDARA.Controls.GridControl
+    Friend WithEvents gbGridGTKH As System.Windows.Forms.GroupBox
+    Friend WithEvents cboNoiDung As TELDARA.Controls.BitsComboBox
+    Friend WithEvents btnGrid3 As System.Windows.Forms.Button
+    Friend WithEvents btnGrid1 As System.Windows.Forms.Button
+    Friend WithEvents btnGrid2 As System.Windows.Forms.Button
+    Friend WithEvents lblThoiHan As System.Windows.Forms.Label
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents MenuCSDT As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuItem2 As System.Windows.Forms.ToolStripMenuItem
+End Class
