@@ -109,7 +109,7 @@ Partial Public Class HistoryForm
         Dim sCheckDup As String
         Dim i As Integer
 
-        If Me.m_HistoryClass.UniqueKeys.Length > 0 Then
+        If Me.m_HistoryClass.KeyArray.Length > 0 Then
             sCheckDup = ""
         Else
             Return String.Empty
@@ -122,13 +122,13 @@ Partial Public Class HistoryForm
             End If
             If i <> iRow Then
                 bCheckDupRow = True
-                For j = 0 To Me.m_HistoryClass.UniqueKeys.Length - 1
+                For j = 0 To Me.m_HistoryClass.KeyArray.Length - 1
                     ' The open editor's text has not been written to the cell yet, so the column
                     ' being edited is compared against that text.
-                    If Me.c1gList.Cols(Me.m_HistoryClass.UniqueKeys(j)).Index = Me.c1gList.Col AndAlso Me.c1gList.Editor IsNot Nothing Then
-                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.c1gList.Editor.Text)
+                    If Me.c1gList.Cols(Me.m_HistoryClass.KeyArray(j)).Index = Me.c1gList.Col AndAlso Me.c1gList.Editor IsNot Nothing Then
+                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.KeyArray(j)).Equals(Me.c1gList.Editor.Text)
                     Else
-                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.UniqueKeys(j)).Equals(Me.c1gList(iRow, Me.m_HistoryClass.UniqueKeys(j)))
+                        bCheckDupRow = Me.c1gList(i, Me.m_HistoryClass.KeyArray(j)).Equals(Me.c1gList(iRow, Me.m_HistoryClass.KeyArray(j)))
                     End If
                     If bCheckDupRow = False Then
                         Exit For
@@ -150,17 +150,17 @@ Partial Public Class HistoryForm
         Dim sRowEmpty As String
         Dim i As Integer, j As Integer, iNoKeys As Integer
 
-        If Me.m_HistoryClass.NotNullKeys.Length > 0 Then
+        If Me.m_HistoryClass.NotNullColumns.Length > 0 Then
             sCheckEmpty = ""
 
             'check empty
             For i = Me.c1gList.Rows.Count - 1 To Me.c1gList.Rows.Fixed Step -1
                 iCheck = 0
                 sRowEmpty = ""
-                iNoKeys = Me.m_HistoryClass.NotNullKeys.Length - 1
+                iNoKeys = Me.m_HistoryClass.NotNullColumns.Length - 1
                 For j = 0 To iNoKeys
-                    If Me.c1gList.GetDataDisplay(i, Me.m_HistoryClass.NotNullKeys(j)) = "" Then
-                        Fx.AddString(sRowEmpty, Me.m_dicMessage.Item(CoreMsg.MsgBlock36) & Me.c1gList.Cols(Me.m_HistoryClass.NotNullKeys(j)).Caption, Me.m_dicMessage.Item(CoreMsg.MsgBlock37))
+                    If Me.c1gList.GetDataDisplay(i, Me.m_HistoryClass.NotNullColumns(j)) = "" Then
+                        Fx.AddString(sRowEmpty, Me.m_dicMessage.Item(CoreMsg.MsgBlock36) & Me.c1gList.Cols(Me.m_HistoryClass.NotNullColumns(j)).Caption, Me.m_dicMessage.Item(CoreMsg.MsgBlock37))
                         iCheck = iCheck + 1
                     End If
                 Next
@@ -168,7 +168,7 @@ Partial Public Class HistoryForm
                 If iCheck > 0 Then
                     ' A row with every required field empty is dropped, not reported. The new-row
                     ' template is kept but is not reported either.
-                    If iCheck = Me.m_HistoryClass.NotNullKeys.Length Then
+                    If iCheck = Me.m_HistoryClass.NotNullColumns.Length Then
                         'remove empty row
                         If Not Me.c1gList.Rows(i).IsNew Then
                             Me.c1gList.RemoveItem(i)

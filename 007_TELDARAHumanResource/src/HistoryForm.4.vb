@@ -45,7 +45,7 @@ Partial Public Class HistoryForm
             m_History.ShowColumnsDescription = m_ShowColumnsDescription
         End If
         If Trim(m_Title) <> "" Then
-            m_History.Title = m_Title
+            m_History.DicTitle = m_Title
         End If
         If Trim(m_UpperColumnsDescription) <> "" Then
             m_History.UpperColumnsDescription = m_UpperColumnsDescription
@@ -64,11 +64,11 @@ Partial Public Class HistoryForm
             Exit Sub
         End If
 
-        Me.Text = m_History.Title
+        Me.Text = m_History.DicTitle
 
         Dim historyLIb As New bit2NhanSuHoSo
         historyLIb.Load(m_HistoryValue)
-        Me.lblTitle.Text = UCase("" & m_History.Title & historyLIb.MA_DT & historyLIb.TEN_DT)
+        Me.lblTitle.Text = UCase("" & m_History.DicTitle & historyLIb.MA_DT & historyLIb.TEN_DT)
 
         c1gList_Load()
         SetFormStatus(0)
@@ -83,7 +83,7 @@ Partial Public Class HistoryForm
             btnF4_Click(Me.btnAdd, i)
         ElseIf i.KeyCode = Keys.F7 And Me.btnF7.Enabled Then
             btnF7_Click(Me.btnF7, i)
-        ElseIf (i.Control AndAlso i.KeyCode = Keys.F8) And Not Me.btnF8.Enabled Then
+        ElseIf (i.Control AndAlso i.KeyCode = Keys.F8) And Not Me.btnDelete.Enabled Then
             btnDelete_Click(Me.btnDelete, i)
         ElseIf i.KeyCode = Keys.F10 And Not Me.btnAdd.Enabled Then
             btnF10_Click(Me.btnSave, i)
@@ -105,7 +105,7 @@ Partial Public Class HistoryForm
                 ' While a cell editor is open, Escape goes to the editor and does not leave the
                 ' mode.
                 If Me.c1gList.Editor Is Nothing Then
-                    btnF8_Click(Me.btnF8, i)
+                    CommandDelete_Click(Me.btnDelete, i)
                 End If
             Else
                 btnEsc_Click(Me.btnEsc, i)
@@ -217,8 +217,8 @@ Partial Public Class HistoryForm
             found = False
             For dataIndex = 0 To m_DataSource.Rows.Count - 1
                 If found Then Exit For
-                For keyIndex = 0 To m_History.KeyColumns.Length - 1
-                    found = m_DataSource.Rows(dataIndex)(m_History.KeyColumns(keyIndex)).Equals(newRow(m_History.KeyColumns(keyIndex)))
+                For keyIndex = 0 To m_History.KeyArray.Length - 1
+                    found = m_DataSource.Rows(dataIndex)(m_History.KeyArray(keyIndex)).Equals(newRow(m_History.KeyArray(keyIndex)))
                     If Not found Then Exit For
                 Next keyIndex
             Next dataIndex

@@ -14,14 +14,14 @@ Partial Public Class HistoryForm : Inherits FormBase16
 
 #Region "Event"
 
-    Private Sub CommandSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnF10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Commit the open cell edit and the current binding edit first, so typed values
             ' are in the rows before empty cells are tested and filled.
             EndEdit(c1gList)
             Me.BindingContext(m_DataSource).EndCurrentEdit()
 
-            For Each strL_Field As String In moGL.DefaultValues.Keys
+            For Each strL_Field As String In moGL.CellEditDefaultValuesHashtable.Keys
                 If IsNothing(c1gList.Cols(strL_Field)) Then Continue For
                 For intL_Row As Integer = c1gList.Rows.Fixed To c1gList.Rows.Count - 1
                     ' Node rows are group headings with no data row, so they are skipped.
@@ -29,7 +29,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
                     ' Defaults go only into DBNull cells and never overwrite a value the user
                     ' entered.
                     If IsDBNull(c1gList.Rows(intL_Row)(strL_Field)) Then
-                        c1gList.Rows(intL_Row)(strL_Field) = moGL.DefaultValues(strL_Field)
+                        c1gList.Rows(intL_Row)(strL_Field) = moGL.CellEditDefaultValuesHashtable(strL_Field)
                     End If
                 Next
             Next
@@ -172,8 +172,8 @@ Partial Public Class HistoryForm : Inherits FormBase16
             CType(c1gList.Editor, TextBox).CharacterCasing = CharacterCasing.Upper
         End If
 
-        If moGL.DefaultValues.ContainsKey(strCol_Name) AndAlso String.IsNullOrEmpty(c1gList.Editor.Text) Then
-            c1gList.Editor.Text = CStr(moGL.DefaultValues(strCol_Name))
+        If moGL.CellEditDefaultValuesHashtable.ContainsKey(strCol_Name) AndAlso String.IsNullOrEmpty(c1gList.Editor.Text) Then
+            c1gList.Editor.Text = CStr(moGL.CellEditDefaultValuesHashtable(strCol_Name))
         End If
     End Sub
 
