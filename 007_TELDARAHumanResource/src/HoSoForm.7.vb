@@ -42,7 +42,7 @@ Partial Public Class HoSoForm
         ' Mode 21 passes 0 to ExistHOSO, and mode 31 passes m_ID_DT to both duplicate checks. Any
         ' other mode skips the duplicate checks entirely.
         If Me.FormMode = 21 Then
-            If bit2NhanSuHoSo.Exist(Trim(txtMaNhanVien.Text)) And Trim(txtMaNhanVien.Text) <> "" Then
+            If bit2NhanSuHoSo.ExistExID(Trim(txtMaNhanVien.Text), 0) And Trim(txtMaNhanVien.Text) <> "" Then
                 i += 1
                 SetErrorProvider(txtMaNhanVien, ErrorProvider1, "" & Trim(txtMaNhanVien.Text) & "", ErrorIconAlignment.MiddleLeft)
                 txtMaNhanVien.Focus()
@@ -55,7 +55,7 @@ Partial Public Class HoSoForm
                 o = o & "" & Trim(txtSoHoSo.Text) & ""
             End If
         ElseIf Me.FormMode = 31 Then
-            If Trim(txtMaNhanVien.Text) <> "" And bit2NhanSuHoSo.Exist(Trim(txtMaNhanVien.Text), m_ID_DT) Then
+            If Trim(txtMaNhanVien.Text) <> "" And bit2NhanSuHoSo.ExistExID(Trim(txtMaNhanVien.Text), m_ID_DT) Then
                 i += 1
                 SetErrorProvider(txtMaNhanVien, ErrorProvider1, "" & Trim(txtMaNhanVien.Text) & "", ErrorIconAlignment.MiddleLeft)
                 txtMaNhanVien.Focus()
