@@ -58,7 +58,7 @@ Partial Public Class DanhSachForm
         End If
         Me.SetButtonsEnabled(Not laSua, Me.btnSua, Me.btnThem, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Me.SetButtonsEnabled(laSua, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        Me.lblGhiChu.Visible = laSua
+        Me.lblGHI_CHU.Visible = laSua
         Me.lblLuuY.Visible = laSua
         Me.lblHuongDan.Visible = laSua
         Me.txtTimKiem.Visible = Not laSua

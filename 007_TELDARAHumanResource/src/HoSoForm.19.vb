@@ -15,14 +15,14 @@ Partial Public Class HoSoForm
     ''' still looks unedited.
     ''' </summary>
     Private Sub txtHo_ten_Leave(sender As Object, e As EventArgs)
-        Dim hoTen As String = txtHo_ten.Text
+        Dim hoTen As String = txtHoTen.Text
         If txtBi_danh.Text = "" OrElse txtBi_danh.Text = "" Then
             ' A separator at index 0 would return the whole name, so it falls through to the plain
             ' copy instead.
             If hoTen.LastIndexOf("") > 0 Then
                 txtBi_danh.Text = hoTen.Substring(hoTen.LastIndexOf("")).Trim()
             Else
-                txtBi_danh.Text = txtHo_ten.Text
+                txtBi_danh.Text = txtHoTen.Text
             End If
         End If
     End Sub

@@ -13,7 +13,7 @@ Partial Class HoSoForm
     Friend WithEvents PicImage2 As System.Windows.Forms.PictureBox
     Friend WithEvents GrpLien_lac As System.Windows.Forms.GroupBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents txtGhi_chu As System.Windows.Forms.TextBox
+    Friend WithEvents txtGhiChu As System.Windows.Forms.TextBox
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox
     Friend WithEvents Label42 As System.Windows.Forms.Label
     Friend WithEvents txtSo_mobile As System.Windows.Forms.TextBox

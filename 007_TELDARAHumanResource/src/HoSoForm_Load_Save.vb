@@ -9,7 +9,7 @@ Partial Public Class HoSoForm
         With Me.bit2NhanSuHoSo
             .MA_HS = Trim(Me.txtMaHoSo.Text)
             .TEN_DT = Trim(Me.txtHoTen.Text)
-            .BI_DANH = Trim(Me.txtBiDanh.Text)
+            .BI_DANH = Trim(Me.txtBi_danh.Text)
             ' Stores 1 when rbnNam is checked and 0 otherwise; LoadValueToUI treats any nonzero
             ' value as rbnNam.
             .GIOI_TINH = CInt(IIf(Me.rbnNam.Checked, 1, 0))
@@ -60,7 +60,7 @@ Partial Public Class HoSoForm
         With Me.bit2NhanSuHoSo
             Me.txtMaHoSo.Text = .MA_HS
             Me.txtHoTen.Text = .TEN_DT
-            Me.txtBiDanh.Text = .BI_DANH
+            Me.txtBi_danh.Text = .BI_DANH
             ' Any nonzero value checks rbnNam; only 0 checks rbnNu.
             If .GIOI_TINH <> 0 Then
                 Me.rbnNam.Checked = True

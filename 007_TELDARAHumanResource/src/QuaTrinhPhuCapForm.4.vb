@@ -32,7 +32,7 @@ Partial Public Class QuaTrinhPhuCapForm
             ' In edit mode, the first Escape only closes an open grid cell editor. A second
             ' Escape, with no editor open, cancels the edit. Outside edit mode, Escape closes the
             ' form.
-            If _editmode = 21 Or _editmode = 31 Then
+            If EditMode = 21 Or EditMode = 31 Then
                 If c1gDanhSach1.Editor Is Nothing Then
                     btnCancel_Click(tbbUndo, i)
                 End If
@@ -65,7 +65,7 @@ Partial Public Class QuaTrinhPhuCapForm
     Private Sub QuaTrinhPhuCapForm_FormClosing(ByVal e As System.Object, ByVal i As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing during an edit needs a Yes. No is the default button, so pressing Enter keeps
         ' the form open.
-        If _editmode = 21 Or _editmode = 31 Then
+        If EditMode = 21 Or EditMode = 31 Then
             If GPMsgBox(GetMsgCloseForm(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.No Then
                 i.Cancel = True
             End If
@@ -107,8 +107,8 @@ Partial Public Class QuaTrinhPhuCapForm
                 Exit Sub
             End If
         End If
-        _editmode = 31
-        SetEditMode(_editmode)
+        EditMode = 31
+        SetEditMode(EditMode)
     End Sub
 
     Private Sub btnCancel_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
@@ -118,8 +118,8 @@ Partial Public Class QuaTrinhPhuCapForm
             dtQuaTrinhPhuCap.RejectChanges()
         End If
         TreeDonVi.Focus()
-        _editmode = 0
-        SetEditMode(_editmode)
+        EditMode = 0
+        SetEditMode(EditMode)
     End Sub
 
     Private Sub btnSave_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhPhuCapForm
             ' With nothing changed, the form stays in its current edit mode.
             If dtQuaTrinhPhuCap.GetChanges() Is Nothing Then
                 GPMsgBoxTimeOut("Không có phụ cấp", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                SetEditMode(_editmode)
+                SetEditMode(EditMode)
                 Exit Sub
             End If
 
@@ -159,8 +159,8 @@ Partial Public Class QuaTrinhPhuCapForm
                 GPMsgBoxTimeOut("Không có phụ cấp", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End If
             ' Edit mode ends whether or not any row was written.
-            _editmode = 0
-            SetEditMode(_editmode)
+            EditMode = 0
+            SetEditMode(EditMode)
         Catch ex As Exception
             ' On an error the form stays in edit mode with the changes kept, so the user can
             ' correct them and save again.

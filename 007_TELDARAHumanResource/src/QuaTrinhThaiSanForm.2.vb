@@ -24,8 +24,8 @@ Partial Public Class QuaTrinhThaiSanForm
             Me.tabQuaTrinhThaiSan.Focus()
             ' Places the cursor in the third non-fixed column of the current row.
             Me.tabQuaTrinhThaiSan.Select(Me.tabQuaTrinhThaiSan.Row, Me.tabQuaTrinhThaiSan.Cols.Fixed + 2)
-            Me.Enable_controls(False, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.Enable_controls(True, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(False, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             Me.btnIn.Enabled = True
             Me.btnThoat.Enabled = True
@@ -34,8 +34,8 @@ Partial Public Class QuaTrinhThaiSanForm
             Me.tabQuaTrinhThaiSan.AllowEditing = False
             Me.tabQuaTrinhThaiSan.AllowAddNew = False
             Me.btnThem.Select()
-            Me.Enable_controls(True, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.Enable_controls(False, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(False, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 

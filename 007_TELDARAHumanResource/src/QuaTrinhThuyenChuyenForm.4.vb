@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         If Me.CheckDonVi() Then
             Me.LoadBoPhan()
         Else
-            Show_Notify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' Restores the previous unit from Tag when CheckDonVi rejects the new choice.
             Me.cboDonVi.Text = CStr(Me.cboDonVi.Tag)
         End If
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Me.FormState = 31
             Me.SetFormState(Me.FormState)
         Else
-            Show_Notify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End If
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Me.BindingContext(Me.dtLSTC).EndCurrentEdit()
 
             If Me.dtLSTC.GetChanges() Is Nothing Then
-                Show_Notify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 Me.SetFormState(Me.FormState)
                 Exit Sub
             End If
@@ -180,10 +180,10 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
             ' A count above zero means rows were written, so the grid is reloaded.
             If UpdateDataTable("", Me.dtLSTC, Nothing) > 0 Then
-                Show_Notify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 Me.cbGrid_Load()
             Else
-                Show_Notify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End If
 
             ' Runs whether or not rows were written. After an exception the form stays in its
@@ -192,7 +192,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Me.SetFormState(Me.FormState)
 
         Catch ex As Exception
-            Show_Notify("" & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            ShowNotify("" & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Main.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         End Try
     End Sub
