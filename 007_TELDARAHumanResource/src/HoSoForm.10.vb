@@ -18,10 +18,10 @@ Partial Public Class HoSoForm
                 .GHI_CHU = ""
                 ' An empty picker stores DateTime.MinValue, so clearing a date overwrites any
                 ' earlier value.
-                If dtpNgayCapSo.ValueIsDbNull Then
+                If C1Date_BD_BHXH.ValueIsDbNull Then
                     .NGAY_BHXH = DateTime.MinValue
                 Else
-                    .NGAY_BHXH = CDate(dtpNgayCapSo.Value)
+                    .NGAY_BHXH = CDate(C1Date_BD_BHXH.Value)
                 End If
                 .NoiCapSo = Trim(txtNoiCapSo.Text)
                 If dtpNgayThamGia.ValueIsDbNull Then
@@ -135,13 +135,13 @@ Partial Public Class HoSoForm
             .ID_DT = newMode
             ' An empty start date becomes DateTime.MinValue, but an empty end date leaves DenNgay
             ' unchanged.
-            If dtpTuNgayHD.ValueIsDbNull Then
+            If C1Date_HD_BD.ValueIsDbNull Then
                 .NGAY_BDHD = DateTime.MinValue
             Else
-                .NGAY_BDHD = CDate(dtpTuNgayHD.Value)
+                .NGAY_BDHD = CDate(C1Date_HD_BD.Value)
             End If
-            If Not dtpDenNgayHD.ValueIsDbNull Then
-                .NGAY_KTHD = CDate(dtpDenNgayHD.Value)
+            If Not C1Date_HD_KT.ValueIsDbNull Then
+                .NGAY_KTHD = CDate(C1Date_HD_KT.Value)
             End If
             ' Unlike the other lookups, this value is converted without checks. Nothing becomes 0,
             ' while DBNull or non-numeric text throws, and this method does not catch it.

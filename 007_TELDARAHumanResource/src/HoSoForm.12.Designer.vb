@@ -11,14 +11,14 @@ Partial Class HoSoForm
     Private WithEvents Label81 As System.Windows.Forms.Label
     Private WithEvents txtSoSoBHXH As System.Windows.Forms.TextBox
     Private WithEvents Label79 As System.Windows.Forms.Label
-    Private WithEvents C1DateNGAY_BATDAU As C1.Win.C1Input.C1DateEdit
+    Private WithEvents dtpNgayThamGia As C1.Win.C1Input.C1DateEdit
     Private WithEvents C1Date_BD_BHXH As C1.Win.C1Input.C1DateEdit
     Private WithEvents Label100 As System.Windows.Forms.Label
     Private WithEvents Label78 As System.Windows.Forms.Label
     Private WithEvents GrpHDLD As System.Windows.Forms.GroupBox
     Private WithEvents C1Date_HD_BD As C1.Win.C1Input.C1DateEdit
     Private WithEvents C1Date_HD_KT As C1.Win.C1Input.C1DateEdit
-    Private WithEvents cmbHop_Dong As TELDARA.Controls.BitsComboBox
+    Private WithEvents c1cboLOAI_HD As TELDARA.Controls.BitsComboBox
 
     Private WithEvents Label64 As System.Windows.Forms.Label
     Private WithEvents Label61 As System.Windows.Forms.Label

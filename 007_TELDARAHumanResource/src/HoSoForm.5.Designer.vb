@@ -32,14 +32,14 @@ Partial Class HoSoForm
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents C1DateNgay_XN As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents C1DateNgay_NN As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpNgayNhapNgu As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label41 As System.Windows.Forms.Label
     Friend WithEvents txtLy_do_XNgu As System.Windows.Forms.TextBox
     Friend WithEvents Label73 As System.Windows.Forms.Label
     Friend WithEvents Label74 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents C1DateDang_CT As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents C1DateDang_DB As C1.Win.C1Input.C1DateEdit
-    Friend WithEvents txtChi_BDang As System.Windows.Forms.TextBox
+    Friend WithEvents dtpNgayChinhThuc As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpNgayVaoDang As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents txtChiBo As System.Windows.Forms.TextBox
     Friend WithEvents Label72 As System.Windows.Forms.Label
 End Class

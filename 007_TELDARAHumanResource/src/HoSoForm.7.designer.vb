@@ -38,7 +38,7 @@ Partial Public Class HoSoForm
     Friend WithEvents GrpTGL As System.Windows.Forms.GroupBox
     Friend WithEvents RptUSD As System.Windows.Forms.RadioButton
     Friend WithEvents RptVND As System.Windows.Forms.RadioButton
-    Friend WithEvents C1Date_Ngay_TGL As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpNgayTangGiamLuong As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label92 As System.Windows.Forms.Label
     Friend WithEvents Label77 As System.Windows.Forms.Label
     Friend WithEvents Label76 As System.Windows.Forms.Label

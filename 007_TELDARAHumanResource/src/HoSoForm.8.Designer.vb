@@ -3,7 +3,7 @@ Partial Class HoSoForm
 
     Friend WithEvents Label93 As Label
     Friend WithEvents Label18 As Label
-    Friend WithEvents C1Date_AD_PC As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dtpNgayHieuLucPC As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label91 As Label
     Friend WithEvents Label90 As Label
     Friend WithEvents Label89 As Label

@@ -190,14 +190,14 @@ Partial Public Class HoSoForm
         With bhxh
             txtSoSoBHXH.Text = CStr(.MA_BHXH)
             If IsNothing(.NGAY_BHXH) Then
-                dtpNgayCapSo.ValueIsDbNull = True
+                C1Date_BD_BHXH.ValueIsDbNull = True
             ' DateTime.MinValue counts as unset like Nothing, so the field is left empty rather
             ' than showing year 1.
             ElseIf .NGAY_BHXH <> DateTime.MinValue Then
                 ' .Date drops the time of day so only the calendar date is shown.
-                dtpNgayCapSo.Value = .NGAY_BHXH.Date
+                C1Date_BD_BHXH.Value = .NGAY_BHXH.Date
             Else
-                dtpNgayCapSo.ValueIsDbNull = True
+                C1Date_BD_BHXH.ValueIsDbNull = True
             End If
             txtNoiCapSo.Text = CStr(.NoiCapSo)
             If IsNothing(.NGAY_BATDAU) Then
