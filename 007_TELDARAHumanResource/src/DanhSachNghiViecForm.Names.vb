@@ -12,4 +12,15 @@ Partial Public Class DanhSachNghiViecForm
         Public Const QTNL As String = "QTNL"
         Public Const CHECKED As String = "CHECKED"
     End Class
+    Private NotInheritable Class NghiViecColumns
+        Public NotInheritable Class Col
+            Public Const ma_nv As String = "ma_nv"
+            Public Const ho_ten As String = "ho_ten"
+            Public Const NgayNghiViec As String = "NgayNghiViec"
+            Public Const TuNgay As String = "TuNgay"
+            Public Const Loaingaynghi As String = "Loaingaynghi"
+            Public Const Noiphanphat As String = "Noiphanphat"
+            Public Const TrangThai As String = "TrangThai"
+        End Class
+    End Class
 End Class
