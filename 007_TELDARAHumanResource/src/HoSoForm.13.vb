@@ -70,7 +70,7 @@ Partial Public Class HoSoForm
 
                 ' Social insurance is written before the salary, allowance and contract
                 ' checks. A later check that returns False leaves this record already saved.
-                If bit2NhanSuBHXH.Exist(bit2NhanSuBHXH.ID) Then
+                If bit2NhanSuBHXH.Exist(bit2NhanSuBHXH.ID_BHXH) Then
                     bit2NhanSuBHXH.Save()
                 Else
                     bit2NhanSuBHXH.Add()
@@ -126,14 +126,14 @@ Partial Public Class HoSoForm
                 End If
 
                 ' The contract section treats ID = 0 as "new" instead of using a flag.
-                If bit2QTrHDLD.ID = 0 Then
+                If bit2QTrHDLD.ID_QTHDLD = 0 Then
                     If Not IsEmptyHDLD() Then
                         If Not CheckHDLD() Then Return False
                         bit2QTrHDLD.Add()
                     End If
                 Else
                     If Not CheckHDLD() Then Return False
-                    bit2QTrHDLD.ID = m_idHDLD
+                    bit2QTrHDLD.ID_QTHDLD = m_idHDLD
                     bit2QTrHDLD.Save()
                 End If
             End If
@@ -199,7 +199,7 @@ Partial Public Class HoSoForm
         _msTemp = New MemoryStream
         ' Saving in RawFormat keeps the image's own encoding. pic_Image.Image must be set
         ' here.
-        pic_Image.Image.Save(_msTemp, pic_Image.Image.RawFormat)
+        PicImage2.Image.Save(_msTemp, PicImage2.Image.RawFormat)
         _imgBuff = _msTemp.ToArray()
         _msTemp.Close()
         ' A new instance each time, so values from an earlier photo save cannot carry over.
@@ -229,7 +229,7 @@ Partial Public Class HoSoForm
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Picking the same file again does not reload the image.
             If Trim(OpenFileDialog1.FileName) <> "" And txtPath.Text.Trim <> OpenFileDialog1.FileName.Trim Then
-                With pic_Image
+                With PicImage2
                     ' Image.FromFile keeps the file open until the image is disposed.
                     .Image = Image.FromFile(OpenFileDialog1.FileName)
                     .SizeMode = PictureBoxSizeMode.StretchImage

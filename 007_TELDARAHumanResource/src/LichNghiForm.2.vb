@@ -24,8 +24,8 @@ Partial Public Class LichNghiForm
             FieldDIEN_GIAI.ReadOnly = False
 
             ' The grid is never editable; entries change only through the fields above it.
-            dgrList.AllowEditing = False
-            dgrList.AllowDelete = False
+            flx1.AllowEditing = False
+            flx1.AllowDelete = False
         Else
             ' Disable Edit at First
             SetButtonsEnabled(True, btnAdd, btnEdit, btnDelete, btnCopy, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -38,9 +38,9 @@ Partial Public Class LichNghiForm
             FieldDIEN_GIAI.ReadOnly = True
             FieldDIEN_GIAI.ReadOnly = True
 
-            dgrList.AllowEditing = False
-            dgrList.AllowDelete = False
-            dgrList.Enabled = True
+            flx1.AllowEditing = False
+            flx1.AllowDelete = False
+            flx1.Enabled = True
         End If
     End Sub
 
@@ -72,14 +72,14 @@ Partial Public Class LichNghiForm
     End Sub
 
     Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs)
-        dgrList.Clear()
+        flx1.Clear()
         m_Mode = MenuSelection.VIEW
         dt = CType(fOBJ.GetDataTable(), DataTable)
-        dgrList.DataSource = dt
-        dgrList.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        dgrList.AutoSizeRows()
-        dgrList.SetupGrid(False, -1, -1, True)
-        dgrList.Cols(0).Visible = True
+        flx1.DataSource = dt
+        flx1.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        flx1.AutoSizeRows()
+        flx1.SetupGrid(False, -1, -1, True)
+        flx1.Cols(0).Visible = True
         CopyMode = True
     End Sub
 
@@ -125,14 +125,14 @@ Partial Public Class LichNghiForm
 
     Private Sub RefreshDetail(ByRef OBJ As bit1LichNghi)
         With OBJ
-            .MA_LICH = FieldMA_LICH.Text
-            .TEN_LICH = FieldTEN_LICH.Text
-            .NGAY = CDate(FieldNGAY.Value)
+            .MA_LICHNGHI = FieldMA_LICH.Text
+            .TEN_LICHNGHI = FieldTEN_LICH.Text
+            .NGAY_NGHI = CDate(FieldNGAY.Value)
             .SO_NGAY = CInt(FieldSO_NGAY.Value)
             .DIEN_GIAI = FieldDIEN_GIAI.Text
             ' Colour is stored as the decimal A,R,G,B bytes joined by commas, so opaque red is
             ' saved as "255,255,0,0".
-            .MAU_SAC = btnColor.BackColor.A.ToString() & "," & btnColor.BackColor.R.ToString() & "," & btnColor.BackColor.G.ToString() & "," & btnColor.BackColor.B.ToString()
+            .RGB_COLOR = btnColor.BackColor.A.ToString() & "," & btnColor.BackColor.R.ToString() & "," & btnColor.BackColor.G.ToString() & "," & btnColor.BackColor.B.ToString()
 
             If chkNGHI_LE.Checked Then
                 .NGHI_LE = True
@@ -166,13 +166,13 @@ Partial Public Class LichNghiForm
         End With
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
         Reset()
         m_Mode = MenuSelection.ADD_NEW
         MakeButtons(m_Mode)
         ' The grid stays disabled while adding so the selection cannot change under the new entry;
         ' the view branch of MakeButtons enables it again.
-        dgrList.Enabled = False
+        flx1.Enabled = False
     End Sub
 
 End Class

@@ -17,18 +17,18 @@ Partial Public Class QuaTrinhHopDongForm
        ' be reloaded over unsaved edits.
        If iAction = 21 Or iAction = 31 Then
            grpDonVi.Enabled = False
-           trvBoPhan.Enabled = False
+           trvBP.Enabled = False
            EnableControls(False, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(True, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(True, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
            c1gDanhSach.AllowEditing = True
            c1gDanhSach.AllowAddNew = True
        Else
            ' Commits any pending edit in the binding source before the grid becomes read-only.
            bsHopDong.EndEdit()
            EnableControls(True, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(False, cmdLuu, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(False, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
            grpDonVi.Enabled = True
-           trvBoPhan.Enabled = True
+           trvBP.Enabled = True
            c1gDanhSach.AllowEditing = False
            c1gDanhSach.AllowAddNew = False
        End If
@@ -133,23 +133,23 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Function
 
-   Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
-       PhanQuyen(Me, cmdThem, cmdXoa, cmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+   Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+       PhanQuyen(Me, cmdThem, cmdXoa, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
        ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
        ' fill.
        SFFdUsDCAZd = False
-       trvBoPhan.Select()
+       trvBP.Select()
        Me.LoadDonVi()
        SFFdUsDCAZd = True
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+   Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
        ' Each shortcut fires only when its button is enabled, so it follows the same permissions
        ' and state as the button.
-       If e.KeyCode = Keys.F12 And cmdLuu.Enabled Then
-           cmdLuu_Click(cmdLuu, e)
-       ElseIf e.KeyCode = Keys.F10 And cmdDong.Enabled Then
-           cmdDong_Click(cmdDong, e)
+       If e.KeyCode = Keys.F12 And btnSave.Enabled Then
+           cmdLuu_Click(btnSave, e)
+       ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
+           cmdDong_Click(btnClose, e)
        ElseIf e.Control And e.KeyCode = Keys.F8 And cmdXoa.Enabled Then
            cmdXoa_Click(cmdXoa, e)
        ElseIf e.KeyCode = Keys.F3 And cmdThem.Enabled Then
@@ -163,7 +163,7 @@ Partial Public Class QuaTrinhHopDongForm
                    cmdHuy_Click(cmdHuy, e)
                End If
            Else
-               cmdDong_Click(cmdDong, e)
+               cmdDong_Click(btnClose, e)
            End If
        End If
    End Sub
@@ -183,11 +183,11 @@ Partial Public Class QuaTrinhHopDongForm
        c1gDanhSach_Load()
    End Sub
 
-   Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
+   Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs) Handles c1gDanhSach.AfterRowColChange
        HienThiChiTiet()
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+   Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
        If faction = 21 Or faction = 31 Then
            ' Answering No keeps the form open with its edits intact.
            If MessageBoxEx.Show(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
@@ -196,7 +196,7 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Sub
 
-   Private Sub QuaTrinhHopDongForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub QuaTrinhHopDongForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
        If m_frmChiTiet IsNot Nothing Then
            m_frmChiTiet.Dispose()
        End If
