@@ -2,6 +2,23 @@
 ' control whose page change can be refused in SelectedIndexChanging.
 Namespace C1.Win.C1Command
 
+    Public Enum TabStyleEnum
+        [Default] = 0
+        Classic = 1
+        Rounded = 2
+        ShadedTabs = 3
+        Bitmap = 4
+    End Enum
+
+    Public Enum VisualStyle
+        Custom = 0
+        System = 1
+        Office2007Blue = 2
+        Office2010Blue = 3
+        Office2013White = 4
+        Office2016Colorful = 5
+    End Enum
+
     Public Class SelectedIndexChangingEventArgs
         Inherits System.ComponentModel.CancelEventArgs
         Friend Sub New(newIndex As Integer)
@@ -17,6 +34,19 @@ Namespace C1.Win.C1Command
 
         ''' <summary>Space between tabs, in pixels.</summary>
         Public Property TabsSpacing As Integer
+        ''' <summary>Look settings kept for the designer; the tabs draw as standard ones.</summary>
+        Public Property TabStyle As TabStyleEnum = TabStyleEnum.Default
+        Public Property VisualStyle As VisualStyle = VisualStyle.System
+        Public Property VisualStyleBase As VisualStyle = VisualStyle.System
+        Public Property BoldTextOnChecked As Boolean
+        Public Property BorderStyle As BorderStyle = BorderStyle.None
+
+        ''' <summary>The pages (C1DockingTabPage) in tab order.</summary>
+        Public ReadOnly Property Pages As TabPageCollection
+            Get
+                Return TabPages
+            End Get
+        End Property
 
         Public Event SelectedIndexChanging As SelectedIndexChangingEventHandler
 
@@ -33,6 +63,9 @@ Namespace C1.Win.C1Command
 
         Private _hiddenFrom As TabControl
         Private _hiddenAt As Integer
+
+        ''' <summary>Colour of the page's tab, kept for the designer.</summary>
+        Public Property TabBackColor As Color = Color.Empty
 
         ''' <summary>False takes the page's tab out of the tab control; True puts it back in its place.</summary>
         Public Property TabVisible As Boolean

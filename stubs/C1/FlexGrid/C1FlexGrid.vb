@@ -8,7 +8,7 @@ Imports System.Globalization
 Namespace C1.Win.C1FlexGrid
 
     Public Class C1FlexGridBase
-        Inherits Control
+        Inherits Util.BaseControls.ScrollableControl
         Implements ISupportInitialize
 
         Private ReadOnly _rows As RowCollection
@@ -76,7 +76,7 @@ Namespace C1.Win.C1FlexGrid
         Public Property VisualStyle As VisualStyle = VisualStyle.Custom
         Public Property SubtotalPosition As SubtotalPositionEnum = SubtotalPositionEnum.BelowData
 
-        Public Property ScrollBars As ScrollBars
+        Public Overrides Property ScrollBars As ScrollBars
             Get
                 Return _scrollBars
             End Get
@@ -155,6 +155,7 @@ Namespace C1.Win.C1FlexGrid
         Friend ReadOnly Property RowHeight(r As Integer) As Integer
             Get
                 If Not _rows(r).Shown Then Return 0
+                If _rows(r).Height >= 0 Then Return _rows(r).Height
                 Return If(_rows.DefaultSize > 0, _rows.DefaultSize, Font.Height + 4)
             End Get
         End Property
@@ -550,6 +551,11 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
+        Friend Function DataItem(index As Integer) As Object
+            If _list Is Nothing OrElse index < 0 OrElse index >= _list.Count Then Return Nothing
+            Return _list(index)
+        End Function
+
         Friend ReadOnly Property IsBound As Boolean
             Get
                 Return _list IsNot Nothing
@@ -626,6 +632,29 @@ Namespace C1.Win.C1FlexGrid
                 If _editor IsNot Nothing Then FinishEditing(True)
                 LoadRows()
             End If
+            OnAfterDataRefresh(e)
+            Dim dv As DataView = TryCast(_list, DataView)
+            If dv IsNot Nothing AndAlso dv.RowFilter <> _lastFilter Then
+                _lastFilter = dv.RowFilter
+                OnAfterFilter(EventArgs.Empty)
+            End If
+        End Sub
+        Private _lastFilter As String = ""
+
+        ''' <summary>Raised after the grid has reloaded its rows from a change in the data source.</summary>
+        Public Event AfterDataRefresh As ListChangedEventHandler
+        ''' <summary>Raised after the bound view's row filter has changed and the rows were reloaded.</summary>
+        Public Event AfterFilter As EventHandler
+        ''' <summary>Raised after the rows were sorted on a header click.</summary>
+        Public Event AfterSort As SortColEventHandler
+        Protected Overridable Sub OnAfterDataRefresh(e As ListChangedEventArgs)
+            RaiseEvent AfterDataRefresh(Me, e)
+        End Sub
+        Protected Overridable Sub OnAfterFilter(e As EventArgs)
+            RaiseEvent AfterFilter(Me, e)
+        End Sub
+        Protected Overridable Sub OnAfterSort(e As SortColEventArgs)
+            RaiseEvent AfterSort(Me, e)
         End Sub
 
         Private Sub HookCurrencyManager()
@@ -670,7 +699,7 @@ Namespace C1.Win.C1FlexGrid
 
         Public ReadOnly Property Selection As CellRange
             Get
-                Return New CellRange(_row, _col, _rowSel, _colSel)
+                Return New CellRange(_row, _col, _rowSel, _colSel) With {.Grid = Me}
             End Get
         End Property
         Public Property RowSel As Integer
@@ -730,6 +759,7 @@ Namespace C1.Win.C1FlexGrid
         Private Function InSelection(r As Integer, c As Integer) As Boolean
             If _row < 0 Then Return False
             Dim s As CellRange = Selection
+            If SelectionMode = SelectionModeEnum.ListBox AndAlso _rows(r)._selected Then Return True
             If r < s.TopRow OrElse r > s.BottomRow Then Return False
             If SelectionMode = SelectionModeEnum.Row OrElse SelectionMode = SelectionModeEnum.RowRange OrElse
                SelectionMode = SelectionModeEnum.ListBox Then Return True
@@ -771,6 +801,8 @@ Namespace C1.Win.C1FlexGrid
 #Region "Events"
         Public Event BeforeEdit As RowColEventHandler
         Public Event StartEdit As RowColEventHandler
+        ''' <summary>Raised when the editor of a cell is set up with the cell's value, before it shows.</summary>
+        Public Event SetupEditor As RowColEventHandler
         Public Event ValidateEdit As ValidateEditEventHandler
         Public Event AfterEdit As RowColEventHandler
         Public Event BeforeSelChange As RangeEventHandler
@@ -783,6 +815,9 @@ Namespace C1.Win.C1FlexGrid
 
         Protected Overridable Sub OnBeforeEdit(e As RowColEventArgs)
             RaiseEvent BeforeEdit(Me, e)
+        End Sub
+        Protected Overridable Sub OnSetupEditor(e As RowColEventArgs)
+            RaiseEvent SetupEditor(Me, e)
         End Sub
         Protected Overridable Sub OnStartEdit(e As RowColEventArgs)
             RaiseEvent StartEdit(Me, e)
@@ -884,6 +919,7 @@ Namespace C1.Win.C1FlexGrid
             Else
                 ed.Text = GetDataDisplay(row, col)
             End If
+            OnSetupEditor(New RowColEventArgs(row, col))
             ed.Visible = True
             ed.BringToFront()
             ed.Focus()
@@ -1082,6 +1118,8 @@ Namespace C1.Win.C1FlexGrid
                     If ColType(_col) Is GetType(Boolean) Then StartEditing(_row, _col)
                 Case Keys.C
                     If e.Control AndAlso AutoClipboard Then CopySelection()
+                Case Keys.Delete
+                    If AllowDelete AndAlso _row >= _rows.Fixed Then RemoveItem(_row) : e.Handled = True
             End Select
         End Sub
 
@@ -1141,7 +1179,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
         ''' <summary>The column whose right edge in a fixed row is under the point, or -1.</summary>
         Private Function ResizeColAt(x As Integer, y As Integer) As Integer
-            If y >= FixedHeight() Then Return -1
+            If y >= FixedHeight() OrElse (AllowResizing And AllowResizingEnum.Columns) = 0 Then Return -1
             For c As Integer = 0 To _cols.Count - 1
                 If ColWidth(c) = 0 OrElse Not _cols(c).AllowResizing Then Continue For
                 Dim right As Integer = ColLeft(c) + ColWidth(c)
@@ -1221,6 +1259,7 @@ Namespace C1.Win.C1FlexGrid
                 _rows.List.AddRange(sorted)
                 _rows.Renumber()
             End If
+            OnAfterSort(New SortColEventArgs(col, _sortDesc))
         End Sub
         Private Class ValueComparer
             Implements IComparer(Of Object)

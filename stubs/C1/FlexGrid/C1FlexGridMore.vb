@@ -12,6 +12,13 @@ Namespace C1.Win.C1FlexGrid.Util.BaseControls
         Light3D = 3
         XpThemes = 4
     End Enum
+
+    ''' <summary>Base of the grid: its border and scroll bars.</summary>
+    Public MustInherit Class ScrollableControl
+        Inherits Control
+        Public MustOverride Property BorderStyle As BorderStyleEnum
+        Public MustOverride Property ScrollBars As ScrollBars
+    End Class
 End Namespace
 
 Namespace C1.Win.C1FlexGrid
@@ -41,6 +48,36 @@ Namespace C1.Win.C1FlexGrid
     Partial Public Class C1FlexGridBase
 
         Public Property AllowAddNew As Boolean
+        ''' <summary>The Delete key removes the current row (and its data item in a bound grid).</summary>
+        Public Property AllowDelete As Boolean
+        ''' <summary>Kept for the designer; cells are drawn one by one.</summary>
+        Public Property AllowMerging As AllowMergingEnum = AllowMergingEnum.None
+        Public Property AllowFreezing As AllowFreezingEnum = AllowFreezingEnum.None
+        Public Property AllowResizing As AllowResizingEnum = AllowResizingEnum.Columns
+        Public Property AllowDragging As AllowDraggingEnum = AllowDraggingEnum.Columns
+        Public Property FocusRect As FocusRectEnum = FocusRectEnum.Light
+        Public Property ShowButtons As ShowButtonsEnum = ShowButtonsEnum.WithFocus
+
+        ''' <summary>Empties the grid's own cell contents (not the bound data), cell styles and user data.</summary>
+        Public Sub Clear()
+            Clear(ClearFlags.All)
+        End Sub
+        Public Sub Clear(flags As ClearFlags)
+            For Each r As Row In Rows
+                r.Clear(flags)
+            Next
+        End Sub
+
+        Public Function IsCellFixed(row As Integer, col As Integer) As Boolean
+            Return row < Rows.Fixed OrElse col < Cols.Fixed
+        End Function
+
+        Public Function GetCellRange(row As Integer, col As Integer) As CellRange
+            Return GetCellRange(row, col, row, col)
+        End Function
+        Public Function GetCellRange(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer) As CellRange
+            Return New CellRange(row1, col1, row2, col2) With {.Grid = Me}
+        End Function
         Public Property ExtendLastCol As Boolean
         ''' <summary>Draws a marker in the fixed column of the current row.</summary>
         Public Property ShowCursor As Boolean
@@ -53,7 +90,7 @@ Namespace C1.Win.C1FlexGrid
         Public Property StyleInfo As String = ""
 
         Private _borderStyle As Util.BaseControls.BorderStyleEnum = Util.BaseControls.BorderStyleEnum.Fixed3D
-        Public Property BorderStyle As Util.BaseControls.BorderStyleEnum
+        Public Overrides Property BorderStyle As Util.BaseControls.BorderStyleEnum
             Get
                 Return _borderStyle
             End Get
@@ -154,6 +191,10 @@ Namespace C1.Win.C1FlexGrid
             Return False
         End Function
 
+        ''' <summary>Removes the last row.</summary>
+        Public Sub RemoveItem()
+            RemoveItem(Rows.Count - 1)
+        End Sub
         ''' <summary>Removes a row; in a bound grid its item is deleted from the data source.</summary>
         Public Sub RemoveItem(index As Integer)
             FinishEditing(True)

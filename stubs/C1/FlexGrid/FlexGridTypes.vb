@@ -17,6 +17,63 @@ Namespace C1.Win.C1FlexGrid
         BelowData = 1
     End Enum
 
+    ''' <summary>Which neighbouring cells with equal contents are drawn as one.</summary>
+    Public Enum AllowMergingEnum
+        None = 0
+        Free = 1
+        RestrictRows = 2
+        RestrictCols = 3
+        RestrictAll = 4
+        FixedOnly = 5
+        Spill = 6
+        Nodes = 7
+    End Enum
+
+    Public Enum AllowFreezingEnum
+        None = 0
+        Columns = 1
+        Rows = 2
+        Both = 3
+    End Enum
+
+    Public Enum AllowResizingEnum
+        None = 0
+        Columns = 1
+        Rows = 2
+        Both = 3
+    End Enum
+
+    Public Enum AllowDraggingEnum
+        None = 0
+        Columns = 1
+        Rows = 2
+        Both = 3
+    End Enum
+
+    Public Enum FocusRectEnum
+        None = 0
+        Light = 1
+        Heavy = 2
+        Solid = 3
+        Raised = 4
+        Inset = 5
+    End Enum
+
+    Public Enum ShowButtonsEnum
+        WithFocus = 0
+        Always = 1
+        WhenEditing = 2
+    End Enum
+
+    ''' <summary>What Row.Clear takes away.</summary>
+    <Flags>
+    Public Enum ClearFlags
+        Content = 1
+        Style = 2
+        UserData = 4
+        All = 7
+    End Enum
+
     Public Enum AllowSortingEnum
         None = 0
         SingleColumn = 1
@@ -115,9 +172,25 @@ Namespace C1.Win.C1FlexGrid
     ''' <summary>A block of cells from (r1, c1) to (r2, c2), kept in the order given.</summary>
     Public Structure CellRange
         Public r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer
+        Friend Grid As C1FlexGridBase
         Friend Sub New(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer)
             r1 = row1 : c1 = col1 : r2 = row2 : c2 = col2
         End Sub
+        ''' <summary>Style of the top-left cell; setting it gives every cell of the range that style.</summary>
+        Public Property Style As CellStyle
+            Get
+                Dim cs As CellStyle = Nothing
+                If Grid IsNot Nothing Then Grid.Rows(TopRow).CellStyles.TryGetValue(Grid.Cols(LeftCol), cs)
+                Return cs
+            End Get
+            Set(value As CellStyle)
+                For r As Integer = TopRow To BottomRow
+                    For c As Integer = LeftCol To RightCol
+                        Grid.SetCellStyle(r, c, value)
+                    Next
+                Next
+            End Set
+        End Property
         Public ReadOnly Property TopRow As Integer
             Get
                 Return Math.Min(r1, r2)
@@ -166,6 +239,15 @@ Namespace C1.Win.C1FlexGrid
         End Sub
     End Class
 
+    Public Class SortColEventArgs
+        Inherits EventArgs
+        Friend Sub New(col As Integer, descending As Boolean)
+            Me.Col = col : Me.Descending = descending
+        End Sub
+        Public ReadOnly Property Col As Integer
+        Public ReadOnly Property Descending As Boolean
+    End Class
+
     Public Class RangeEventArgs
         Inherits EventArgs
         Friend Sub New(oldRange As CellRange, newRange As CellRange)
@@ -190,6 +272,7 @@ Namespace C1.Win.C1FlexGrid
 
     Public Delegate Sub RowColEventHandler(sender As Object, e As RowColEventArgs)
     Public Delegate Sub ValidateEditEventHandler(sender As Object, e As ValidateEditEventArgs)
+    Public Delegate Sub SortColEventHandler(sender As Object, e As SortColEventArgs)
     Public Delegate Sub RangeEventHandler(sender As Object, e As RangeEventArgs)
     Public Delegate Sub BeforeMouseDownEventHandler(sender As Object, e As BeforeMouseDownEventArgs)
 

@@ -17,6 +17,13 @@ Namespace C1.Win.C1FlexGrid
                 Return _index
             End Get
         End Property
+        ''' <summary>Index in the collection, -1 once the row or column has been removed.</summary>
+        Public ReadOnly Property SafeIndex As Integer
+            Get
+                If Grid Is Nothing Then Return -1
+                Return If(TypeOf Me Is Row, Grid.Rows.List.IndexOf(DirectCast(Me, Row)), Grid.Cols.List.IndexOf(DirectCast(Me, Column)))
+            End Get
+        End Property
         Public Property Visible As Boolean
             Get
                 Return _visible
@@ -44,6 +51,13 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
         Public Property UserData As Object
+        ''' <summary>The row's (column's) own style, made and given to it first if it has none.</summary>
+        Public ReadOnly Property StyleNew As CellStyle
+            Get
+                If _style Is Nothing Then Style = Grid.Styles.Add(If(TypeOf Me Is Row, "Row", "Col") & Guid.NewGuid().ToString("N"))
+                Return _style
+            End Get
+        End Property
     End Class
 
     Public Class Row
@@ -95,6 +109,79 @@ Namespace C1.Win.C1FlexGrid
                 Return Visible AndAlso Not CollapsedHidden
             End Get
         End Property
+
+        Private _height As Integer = -1
+        Friend _selected As Boolean
+        Public Property Name As String = ""
+        ''' <summary>Height set on the row, or -1 for the collection's default.</summary>
+        Public Property Height As Integer
+            Get
+                Return _height
+            End Get
+            Set(value As Integer)
+                _height = value
+                Grid?.LayoutChanged()
+            End Set
+        End Property
+        ''' <summary>The height the row is drawn with (0 while hidden).</summary>
+        Public ReadOnly Property HeightDisplay As Integer
+            Get
+                Return Grid.RowHeight(_index)
+            End Get
+        End Property
+        ''' <summary>Text of the row's cell in the first fixed column.</summary>
+        Public Property Caption As String
+            Get
+                If Grid Is Nothing OrElse Grid.Cols.Fixed = 0 Then Return ""
+                Return Convert.ToString(Grid.GetData(_index, 0))
+            End Get
+            Set(value As String)
+                If Grid IsNot Nothing AndAlso Grid.Cols.Fixed > 0 Then Grid.SetData(_index, 0, value)
+            End Set
+        End Property
+        ''' <summary>The item of the data source this row shows (a DataRowView for tables), Nothing for unbound rows.</summary>
+        Public ReadOnly Property DataSource As Object
+            Get
+                Return Grid?.DataItem(_dataIndex)
+            End Get
+        End Property
+        ''' <summary>True for a row added to the data source and not yet ended (DataRowView.IsNew).</summary>
+        Public ReadOnly Property IsNew As Boolean
+            Get
+                Dim drv As DataRowView = TryCast(DataSource, DataRowView)
+                Return drv IsNot Nothing AndAlso drv.IsNew
+            End Get
+        End Property
+        ''' <summary>In ListBox selection mode each row is selected on its own; otherwise True selects the row.</summary>
+        Public Property Selected As Boolean
+            Get
+                If Grid.SelectionMode = SelectionModeEnum.ListBox Then Return _selected
+                Dim s As CellRange = Grid.Selection
+                Return Grid.Row >= 0 AndAlso _index >= s.TopRow AndAlso _index <= s.BottomRow
+            End Get
+            Set(value As Boolean)
+                If Grid.SelectionMode = SelectionModeEnum.ListBox Then
+                    _selected = value
+                    Grid.Invalidate()
+                ElseIf value Then
+                    Grid.Select(_index, Math.Max(Grid.Col, Grid.Cols.Fixed))
+                End If
+            End Set
+        End Property
+
+        ''' <summary>Empties the row's own cells and checks (Content; the bound data stays), drops its cell styles (Style) and its UserData.</summary>
+        Public Sub Clear(flags As ClearFlags)
+            If (flags And ClearFlags.Content) <> 0 Then
+                Checks.Clear()
+                Cells.Clear()
+            End If
+            If (flags And ClearFlags.Style) <> 0 Then
+                CellStyles.Clear()
+                Style = Nothing
+            End If
+            If (flags And ClearFlags.UserData) <> 0 Then UserData = Nothing
+            Grid?.Invalidate()
+        End Sub
     End Class
 
     Public Class Column
@@ -161,15 +248,32 @@ Namespace C1.Win.C1FlexGrid
         End Sub
     End Class
 
-    Public MustInherit Class RowColCollection(Of T As RowCol)
-        Implements IEnumerable
+    ''' <summary>What the row and the column collections share: the owner grid and the default size.</summary>
+    Public MustInherit Class RowColCollection
         Friend ReadOnly Grid As C1FlexGridBase
-        Friend ReadOnly List As New List(Of T)
-        Private _fixed As Integer = 1
         Private _defaultSize As Integer
-
         Friend Sub New(grid As C1FlexGridBase, defaultSize As Integer)
             Me.Grid = grid : _defaultSize = defaultSize
+        End Sub
+        Public Property DefaultSize As Integer
+            Get
+                Return _defaultSize
+            End Get
+            Set(value As Integer)
+                _defaultSize = value
+                Grid.LayoutChanged()
+            End Set
+        End Property
+    End Class
+
+    Public MustInherit Class RowColCollection(Of T As RowCol)
+        Inherits RowColCollection
+        Implements IEnumerable
+        Friend ReadOnly List As New List(Of T)
+        Private _fixed As Integer = 1
+
+        Friend Sub New(grid As C1FlexGridBase, defaultSize As Integer)
+            MyBase.New(grid, defaultSize)
         End Sub
         Friend MustOverride Function Create() As T
 
@@ -223,15 +327,24 @@ Namespace C1.Win.C1FlexGrid
                 Grid.LayoutChanged()
             End Set
         End Property
-        Public Property DefaultSize As Integer
-            Get
-                Return _defaultSize
-            End Get
-            Set(value As Integer)
-                _defaultSize = value
-                Grid.LayoutChanged()
-            End Set
-        End Property
+        ''' <summary>Rows (columns) after the fixed ones that stay in view when scrolling; kept for the designer.</summary>
+        Public Property Frozen As Integer
+        ''' <summary>Largest and smallest size a row (column) may be given (-1, 0: no limit); kept for the designer.</summary>
+        Public Property MaxSize As Integer = -1
+        Public Property MinSize As Integer
+        ''' <summary>Takes count rows (columns) away from index on; in a bound grid the rows' items are deleted too.</summary>
+        Public Sub RemoveRange(index As Integer, count As Integer)
+            count = Math.Min(count, List.Count - index)
+            For k As Integer = count - 1 To 0 Step -1
+                If TypeOf CObj(Me) Is RowCollection Then
+                    Grid.RemoveItem(index + k)
+                Else
+                    Removed(List(index + k))
+                    List.RemoveAt(index + k)
+                End If
+            Next
+            Renumber()
+        End Sub
         Public Function Contains(index As Integer) As Boolean
             Return index >= 0 AndAlso index < List.Count
         End Function
@@ -308,6 +421,14 @@ Namespace C1.Win.C1FlexGrid
         Public Function Add() As Column
             Dim c As New Column()
             Insert(List.Count, c)
+            Return c
+        End Function
+        ''' <summary>Adds count columns at the end and returns the last of them.</summary>
+        Public Function Add(count As Integer) As Column
+            Dim c As Column = Nothing
+            For i As Integer = 1 To count
+                c = Add()
+            Next
             Return c
         End Function
         Friend Sub MoveColumn(c As Column, index As Integer)

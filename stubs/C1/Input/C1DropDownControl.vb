@@ -12,6 +12,16 @@ Namespace C1.Win.C1Input
         DropDown = 1
         UpDown = 2
         Modal = 4
+        ''' <summary>Only the up button (one step up per click).</summary>
+        Up = 8
+        ''' <summary>The calendar drop-down of a date box (as DropDown).</summary>
+        DropDownCalendar = 16
+    End Enum
+
+    Public Enum DropDownStyle
+        [Default] = 0
+        ''' <summary>The text can only be picked from the list, not typed.</summary>
+        DropDownList = 1
     End Enum
 
     Public Class C1DropDownControl
@@ -39,7 +49,8 @@ Namespace C1.Win.C1Input
             Next
             _edgeButtons.Clear()
             If (_buttons And DropDownControlButtonFlags.Modal) <> 0 Then AddButton(Global.C1.EditButtonKind.Modal, Sub() RaiseEvent ModalButtonClick(Me, EventArgs.Empty))
-            If (_buttons And DropDownControlButtonFlags.DropDown) <> 0 Then AddButton(Global.C1.EditButtonKind.DropDown, Sub() OpenDropDown())
+            If (_buttons And (DropDownControlButtonFlags.DropDown Or DropDownControlButtonFlags.DropDownCalendar)) <> 0 Then AddButton(Global.C1.EditButtonKind.DropDown, Sub() OpenDropDown())
+            If (_buttons And DropDownControlButtonFlags.Up) <> 0 Then AddButton(Global.C1.EditButtonKind.Up, Sub() OnUpDownButtonClick(1))
             If (_buttons And DropDownControlButtonFlags.UpDown) <> 0 Then
                 Dim holder As New Panel() With {.Dock = DockStyle.Right, .Width = 15}
                 Dim up As New Global.C1.EditButton(Global.C1.EditButtonKind.Up) With {.Dock = DockStyle.Top}
@@ -100,7 +111,7 @@ Namespace C1.Win.C1Input
             MyBase.OnKeyDown(e)
             If e.Handled Then Return
             If e.Alt AndAlso e.KeyCode = Keys.Down OrElse e.KeyCode = Keys.F4 Then
-                If (_buttons And DropDownControlButtonFlags.DropDown) <> 0 Then OpenDropDown() : e.Handled = True
+                If (_buttons And (DropDownControlButtonFlags.DropDown Or DropDownControlButtonFlags.DropDownCalendar)) <> 0 Then OpenDropDown() : e.Handled = True
             End If
         End Sub
     End Class
@@ -110,6 +121,8 @@ Namespace C1.Win.C1Input
         Public Property Font As Font
         Public Property VisualStyle As VisualStyle = VisualStyle.System
         Public Property VisualStyleBaseStyle As VisualStyle = VisualStyle.System
+        ''' <summary>Letters of the day names shown over the days (0 for the culture's short names).</summary>
+        Public Property DayNameLength As Integer
     End Class
 
     ''' <summary>Look of the calculator of C1NumericEdit.</summary>
@@ -123,6 +136,8 @@ Namespace C1.Win.C1Input
         Inherits C1DropDownControl
 
         Public ReadOnly Property Calendar As New CalendarSettings()
+        ''' <summary>Kept for the designer: the up/down buttons step by a day without wrapping.</summary>
+        Public Property AllowSpinLoop As Boolean = True
 
         Public Sub New()
             VisibleButtons = DropDownControlButtonFlags.DropDown
@@ -157,7 +172,7 @@ Namespace C1.Win.C1Input
 
         Friend Overrides Function CreateDropDownContent() As Control
             UpdateValueWithCurrentText()
-            Dim cal As New CalendarPanel(If(ValueIsDbNull, DateTime.Today, CDate(Value))) With {.Font = If(Calendar.Font, Font)}
+            Dim cal As New CalendarPanel(If(ValueIsDbNull, DateTime.Today, CDate(Value))) With {.Font = If(Calendar.Font, Font), .DayNameLength = Calendar.DayNameLength}
             AddHandler cal.DatePicked, Sub(d)
                                            Value = d
                                            CloseDropDown()
@@ -175,6 +190,8 @@ Namespace C1.Win.C1Input
         Inherits C1DropDownControl
 
         Public ReadOnly Property Calculator As New CalculatorSettings()
+        ''' <summary>Type of Value (Decimal unless set).</summary>
+        Public Property DataType As Type
 
         Public Sub New()
             VisibleButtons = DropDownControlButtonFlags.UpDown
@@ -182,7 +199,7 @@ Namespace C1.Win.C1Input
 
         Protected Overrides ReadOnly Property ValueType As Type
             Get
-                Return GetType(Decimal)
+                Return If(DataType, GetType(Decimal))
             End Get
         End Property
 
@@ -193,7 +210,7 @@ Namespace C1.Win.C1Input
             If isPercent Then t = t.TrimEnd("%"c).Trim()
             Dim n As Decimal
             If Not Decimal.TryParse(t, NumberStyles.Any, CultureInfo, n) Then Return False
-            result = If(isPercent, n / 100D, n)
+            result = Convert.ChangeType(If(isPercent, n / 100D, n), ValueType, CultureInfo)
             Return True
         End Function
 
@@ -223,6 +240,17 @@ Namespace C1.Win.C1Input
         End Sub
 
         Public ReadOnly Property Items As New List(Of Object)
+        Private _dropDownStyle As DropDownStyle = DropDownStyle.Default
+        Public Property DropDownStyle As DropDownStyle
+            Get
+                Return _dropDownStyle
+            End Get
+            Set(value As DropDownStyle)
+                _dropDownStyle = value
+                [ReadOnly] = (value = DropDownStyle.DropDownList)
+                If [ReadOnly] Then BackColor = SystemColors.Window
+            End Set
+        End Property
         Public Property ItemsDisplayMember As String = ""
         Public Property ItemsDataSource As Object
             Get

@@ -10,6 +10,8 @@ Namespace C1.Win.C1Input
         DefaultFormat = 0
         CustomFormat = 2
         GeneralNumber = 3
+        Currency = 4
+        FixedPoint = 5
         StandardNumber = 6
         Percent = 7
         LongDate = 16
@@ -87,6 +89,44 @@ Namespace C1.Win.C1Input
     ''' <summary>How a value that does not parse is reported.</summary>
     Public Class ErrorInfo
         Public Property ShowErrorMessage As Boolean = True
+        Public Property BeepOnError As Boolean
+        Public Property HilightFields As Boolean
+    End Class
+
+    ''' <summary>Which parts of a ParseInfo follow the control's own settings.</summary>
+    <Flags>
+    Public Enum ParseInfoInheritFlags
+        None = 0
+        CaseSensitive = 1
+        FormatType = 2
+        CustomFormat = 4
+        NullText = 8
+        EmptyAsNull = 16
+        ErrorMessage = 32
+        TrimStart = 64
+        TrimEnd = 128
+        NumberStyle = 256
+        DateTimeStyle = 512
+        All = 1023
+    End Enum
+
+    ''' <summary>How typed text is read into the value; EmptyAsNull follows the control unless set here.</summary>
+    Public Class ParseInfo
+        Private ReadOnly _owner As C1TextBox
+        Private _emptyAsNull As Boolean
+        Friend Sub New(owner As C1TextBox)
+            _owner = owner
+        End Sub
+        Public Property Inherit As ParseInfoInheritFlags = ParseInfoInheritFlags.All
+        Public Property EmptyAsNull As Boolean
+            Get
+                Return If((Inherit And ParseInfoInheritFlags.EmptyAsNull) <> 0, _owner.EmptyAsNull, _emptyAsNull)
+            End Get
+            Set(value As Boolean)
+                _emptyAsNull = value
+                Inherit = Inherit And Not ParseInfoInheritFlags.EmptyAsNull
+            End Set
+        End Property
     End Class
 
     Public Class C1TextBox
@@ -100,6 +140,7 @@ Namespace C1.Win.C1Input
         Public Sub New()
             DisplayFormat = New FormatInfo(Me)
             EditFormat = New FormatInfo(Me)
+            ParseInfo = New ParseInfo(Me)
         End Sub
 
         ''' <summary>Type of Value: String here, Date in C1DateEdit, Decimal in C1NumericEdit.</summary>
@@ -114,6 +155,21 @@ Namespace C1.Win.C1Input
         <Browsable(False)>
         Public ReadOnly Property EditFormat As FormatInfo
         Public ReadOnly Property ErrorInfo As New ErrorInfo()
+        <Browsable(False)>
+        Public ReadOnly Property ParseInfo As ParseInfo
+        ''' <summary>An empty text is the value DBNull (text boxes; date and number boxes always read it so).</summary>
+        Public Property EmptyAsNull As Boolean
+        ''' <summary>Culture by its number (1033 en-US, 1066 vi-VN): sets CultureInfo.</summary>
+        <Browsable(False)>
+        Public Property Culture As Integer
+            Get
+                Return CultureInfo.LCID
+            End Get
+            Set(value As Integer)
+                CultureInfo = CultureInfo.GetCultureInfo(value)
+                ShowValue()
+            End Set
+        End Property
         Public Property VisualStyle As VisualStyle = VisualStyle.System
         Public Property VisualStyleBaseStyle As VisualStyle = VisualStyle.System
         Public Property BorderColor As Color = SystemColors.WindowFrame
@@ -145,7 +201,7 @@ Namespace C1.Win.C1Input
         <Browsable(False)>
         Public Property Value As Object
             Get
-                If ValueType Is GetType(String) Then Return Text
+                If ValueType Is GetType(String) Then Return If(Text = "" AndAlso ParseInfo.EmptyAsNull, DBNull.Value, CObj(Text))
                 Return _value
             End Get
             Set(value As Object)
@@ -168,10 +224,13 @@ Namespace C1.Win.C1Input
             End Set
         End Property
         <Browsable(False)>
-        Public ReadOnly Property ValueIsDbNull As Boolean
+        Public Property ValueIsDbNull As Boolean
             Get
-                Return IsDBNull(_value)
+                Return IsDBNull(Value)
             End Get
+            Set(value As Boolean)
+                If value Then Me.Value = DBNull.Value
+            End Set
         End Property
 
         Public Event ValueChanged As EventHandler
@@ -190,6 +249,8 @@ Namespace C1.Win.C1Input
             Select Case fi.FormatType
                 Case FormatTypeEnum.CustomFormat : Return If(fi.CustomFormat = "", CellFormat, fi.CustomFormat)
                 Case FormatTypeEnum.GeneralNumber : Return "G"
+                Case FormatTypeEnum.Currency : Return "C"
+                Case FormatTypeEnum.FixedPoint : Return "F"
                 Case FormatTypeEnum.StandardNumber : Return "N"
                 Case FormatTypeEnum.Percent : Return "P"
                 Case FormatTypeEnum.ShortDate : Return "d"

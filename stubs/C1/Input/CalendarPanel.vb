@@ -11,6 +11,7 @@ Namespace C1.Win.C1Input
         Private _selected As DateTime
         Private Const CellW As Integer = 26, CellH As Integer = 18, HeadH As Integer = 40
 
+        Friend Property DayNameLength As Integer
         Friend Event DatePicked(d As DateTime)
         Friend Event Cancelled()
 
@@ -37,6 +38,7 @@ Namespace C1.Win.C1Input
                 g.DrawString(_month.ToString("MMMM yyyy", CultureInfo.CurrentCulture), Font, SystemBrushes.ActiveCaptionText, New RectangleF(20, 0, Width - 40, 20), sf)
                 For i As Integer = 0 To 6
                     Dim dn As String = dtf.AbbreviatedDayNames((i + dtf.FirstDayOfWeek) Mod 7)
+                    If DayNameLength > 0 AndAlso dn.Length > DayNameLength Then dn = dn.Substring(0, DayNameLength)
                     g.DrawString(dn, Font, SystemBrushes.GrayText, New RectangleF(1 + i * CellW, 20, CellW, 20), sf)
                 Next
                 Dim d As DateTime = FirstShown()

@@ -94,6 +94,8 @@ Namespace C1.Win.C1List
         Public Property DisplayMember As String = ""
         Public Property ValueMember As String = ""
         Public Property DropDownWidth As Integer
+        ''' <summary>Space between the text and the drop-down button.</summary>
+        Public Property GapHeight As Integer
         Public Property CaptionHeight As Integer
         Public Property ColumnHeaders As Boolean = True
         Public Property VisualStyle As VisualStyle = VisualStyle.System

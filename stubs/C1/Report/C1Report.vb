@@ -168,7 +168,7 @@ Namespace C1.Win.C1Preview
         Private m_Document As PrintDocument
 
         Public ReadOnly Property PreviewPane As New PreviewPane With {.Dock = DockStyle.Fill}
-        Public ReadOnly Property PreviewOutlineView As New TreeView
+        Public ReadOnly Property PreviewOutlineView As New System.Windows.Forms.TreeView
         Public ReadOnly Property PreviewThumbnailView As New PreviewThumbnailView
         Public ReadOnly Property PreviewTextSearchPanel As New Panel With {.Visible = False}
         Public ReadOnly Property ToolBars As New PreviewToolBars
