@@ -348,7 +348,7 @@ Imports System.Numerics
 
         Public Function Scaled(d As Decimal, scale As Integer) As BigInteger
             Dim bits = Decimal.GetBits(d)
-            Dim mag = (New BigInteger(CUInt(bits(2))) << 64) + (New BigInteger(CUInt(bits(1))) << 32) + New BigInteger(CUInt(bits(0)))
+            Dim mag = (New BigInteger(CUInt(bits(2) And &HFFFFFFFFL)) << 64) + (New BigInteger(CUInt(bits(1) And &HFFFFFFFFL)) << 32) + New BigInteger(CUInt(bits(0) And &HFFFFFFFFL))
             Dim s = (bits(3) >> 16) And &HFF
             If s < scale Then
                 mag *= BigInteger.Pow(10, scale - s)

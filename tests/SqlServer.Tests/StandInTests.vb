@@ -23,7 +23,7 @@ Public Class StandInTests
                 Using cmd As New SqlCommand("INSERT INTO tst_NhanVien (TEN, NGAY, LUONG, NU) VALUES (@TEN, @NGAY, @LUONG, @NU);SELECT SCOPE_IDENTITY()", c)
                     cmd.Parameters.AddWithValue("@TEN", "Nguyễn Thị Ánh Tuyết")
                     cmd.Parameters.AddWithValue("@NGAY", ngay)
-                    cmd.Parameters.AddWithValue("@LUONG", 12345678.9D)
+                    cmd.Parameters.AddWithValue("@LUONG", 22345678.9D)
                     cmd.Parameters.AddWithValue("@NU", True)
                     Assert.Equal(1, CInt(cmd.ExecuteScalar()))
                 End Using
@@ -37,7 +37,7 @@ Public Class StandInTests
                 Assert.Equal({GetType(Integer), GetType(String), GetType(DateTime), GetType(Decimal), GetType(Boolean)}, dt.Columns.Cast(Of DataColumn).Select(Function(x) x.DataType).ToArray())
                 Assert.Equal("Nguyễn Thị Ánh Tuyết", dt.Rows(0)("TEN"))
                 Assert.Equal(ngay, dt.Rows(0)("NGAY"))
-                Assert.Equal(12345678.9D, CDec(dt.Rows(0)("LUONG")))
+                Assert.Equal(22345678.9D, CDec(dt.Rows(0)("LUONG")))
                 Assert.True(CBool(dt.Rows(0)("NU")))
             Finally
                 Exec(c, "DROP TABLE tst_NhanVien")
