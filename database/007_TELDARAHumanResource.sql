@@ -228,9 +228,14 @@ CREATE TABLE IF NOT EXISTS LST_HRM_LOAINGHIPHEP (
 );
 
 CREATE TABLE IF NOT EXISTS LST_HRM_QHGD (
-  ID_DT_QH INT NULL,
+  ID_DT_QH INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   ID_DT INT NULL,
-  ID_QHE INT NULL
+  ID_QHE INT NULL,
+  HO_TEN VARCHAR(255) NULL,
+  NAM_SINH VARCHAR(50) NULL,
+  NGHE_NGHIEP VARCHAR(255) NULL,
+  NAM_MAT VARCHAR(50) NULL,
+  GHI_CHU_DC VARCHAR(1000) NULL
 );
 
 CREATE TABLE IF NOT EXISTS LST_HRM_TyGiaTT (
@@ -380,12 +385,6 @@ CREATE TABLE IF NOT EXISTS QD_TANGLUONG (
   GHI_CHU VARCHAR(1000) NULL
 );
 
-CREATE TABLE IF NOT EXISTS Sys_LST_QHE (
-  ID_QHE INT NULL,
-  MA VARCHAR(255) NULL,
-  TEN VARCHAR(255) NULL,
-  THU_TU INT NULL
-);
 
 CREATE TABLE IF NOT EXISTS Sys_Thamso_TinhLuong (
   ID_CT INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -1338,6 +1337,8 @@ CREATE TABLE IF NOT EXISTS clsHRM_CongThuc_TinhLuong_Main (
 
 -- leave types as QuaTrinhNghiPhepForm reads them (ID, CODE)
 CREATE OR REPLACE VIEW NS_LOAINGHIPHEP AS SELECT l.ID_LOAI_NP AS ID, l.MA_LOAI_NP AS CODE, l.TEN_LOAI_NP AS NAME FROM LST_HRM_LOAINGHIPHEP l;
+-- family relation kinds of the staff's relatives: the relation dictionary (dcQHGD, frmQHE)
+CREATE OR REPLACE VIEW Sys_LST_QHE AS SELECT q.ID_QHE, q.MA_QHE AS MA, q.TEN_QHE AS TEN, q.ID_QHE AS THU_TU FROM dcQHGD q;
 CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_v1 v;
 
 -- ---------------------------------------------------------------- names 007's SQL gives to 002's tables
@@ -1546,7 +1547,10 @@ DROP PROCEDURE IF EXISTS usp_HR_bit1_DinhMucThueThuNhap_Get;
 DELIMITER //
 CREATE PROCEDURE usp_HR_bit1_DinhMucThueThuNhap_Get(IN ID_DM INT)
 BEGIN
-  SELECT t.* FROM bit1DinhMucThueThuNhap t WHERE ID_DM IS NULL OR t.ID_DM = ID_DM;
+  -- TT, so_Thue, Khau_Tru and Tong_Tong are the names bit2NhanSuBangTinhThueThuNhap.TinhThueThuNhap
+  -- works with (order, rate %, the bracket's lower bound, a working column)
+  SELECT t.*, t.STT_DM AS TT, t.PTR_TTN AS so_Thue, t.TIEN_MIN AS Khau_Tru, t.TIEN_MAX AS Tong_Tong
+    FROM bit1DinhMucThueThuNhap t WHERE ID_DM IS NULL OR t.ID_DM = ID_DM ORDER BY t.STT_DM, t.TIEN_MIN;
 END //
 DELIMITER ;
 
@@ -5001,3 +5005,91 @@ BEGIN
     FROM bit1BoPhan b ORDER BY IF(IFNULL(b.ID_BP_ME, 0) = 0, b.ID_BP, b.ID_BP_ME), IFNULL(b.ID_BP_ME, 0) <> 0, b.MA_BP;
 END //
 DELIMITER ;
+
+-- ================================================================ seed rows a fresh install needs
+-- (each list is written once: reloading the file adds nothing twice)
+
+-- Personal income tax, employment income, monthly progressive brackets (public law): the part of
+-- the taxable income between TIEN_MIN and TIEN_MAX is taxed at PTR_TTN %; TIEN_DA_KHAU_TRU is the
+-- quick-method deduction (income x rate - deduction gives the same tax), TIEN_TTN the tax of a full
+-- bracket.
+INSERT INTO bit1DinhMucThueThuNhap (MA_DM, TEN_DM, STT_DM, TIEN_MIN, TIEN_MAX, PTR_TTN, TIEN_TTN, TIEN_DA_KHAU_TRU, DIEN_GIAI)
+SELECT x.* FROM (
+  SELECT 'B1' AS MA_DM, 'Bậc 1: đến 5 triệu' AS TEN_DM, 1 AS STT_DM, 0 AS TIEN_MIN, 5000000 AS TIEN_MAX, 5 AS PTR_TTN, 250000 AS TIEN_TTN, 0 AS TIEN_DA_KHAU_TRU, 'Thu nhập tính thuế/tháng đến 5 triệu đồng' AS DIEN_GIAI
+  UNION ALL SELECT 'B2', 'Bậc 2: trên 5 đến 10 triệu', 2, 5000000, 10000000, 10, 500000, 250000, 'Trên 5 triệu đến 10 triệu đồng'
+  UNION ALL SELECT 'B3', 'Bậc 3: trên 10 đến 18 triệu', 3, 10000000, 18000000, 15, 1200000, 750000, 'Trên 10 triệu đến 18 triệu đồng'
+  UNION ALL SELECT 'B4', 'Bậc 4: trên 18 đến 32 triệu', 4, 18000000, 32000000, 20, 2800000, 1650000, 'Trên 18 triệu đến 32 triệu đồng'
+  UNION ALL SELECT 'B5', 'Bậc 5: trên 32 đến 52 triệu', 5, 32000000, 52000000, 25, 5000000, 3250000, 'Trên 32 triệu đến 52 triệu đồng'
+  UNION ALL SELECT 'B6', 'Bậc 6: trên 52 đến 80 triệu', 6, 52000000, 80000000, 30, 8400000, 5850000, 'Trên 52 triệu đến 80 triệu đồng'
+  UNION ALL SELECT 'B7', 'Bậc 7: trên 80 triệu', 7, 80000000, 0, 35, 0, 9850000, 'Trên 80 triệu đồng') x
+WHERE NOT EXISTS (SELECT 1 FROM bit1DinhMucThueThuNhap d);
+
+-- Pay parameters (ThamSoTinhLuongForm; read by the payroll procedures through fnHRM_ThamSo):
+-- compulsory insurance rates on the insured salary (employee / employer), union fee, PIT family
+-- deductions, standard working days and overtime rates (Labour Code).
+INSERT INTO LST_THAMSOHT_TINHLUONG (MA_TS, GIA_TRI, DIEN_GIAI)
+SELECT x.MA_TS, x.GIA_TRI, x.DIEN_GIAI FROM (
+  SELECT 'PTR_BHXH' AS MA_TS, 8 AS GIA_TRI, 'BHXH người lao động đóng (%)' AS DIEN_GIAI
+  UNION ALL SELECT 'PTR_BHYT', 1.5, 'BHYT người lao động đóng (%)'
+  UNION ALL SELECT 'PTR_BHTN', 1, 'BHTN người lao động đóng (%)'
+  UNION ALL SELECT 'PTR_BHXH_DN', 17.5, 'BHXH doanh nghiệp đóng (%), gồm tai nạn lao động - bệnh nghề nghiệp'
+  UNION ALL SELECT 'PTR_BHYT_DN', 3, 'BHYT doanh nghiệp đóng (%)'
+  UNION ALL SELECT 'PTR_BHTN_DN', 1, 'BHTN doanh nghiệp đóng (%)'
+  UNION ALL SELECT 'PTR_KPCD', 2, 'Kinh phí công đoàn doanh nghiệp đóng (%)'
+  UNION ALL SELECT 'GIAM_TRU_BAN_THAN', 11000000, 'Giảm trừ gia cảnh cho bản thân (đồng/tháng)'
+  UNION ALL SELECT 'GIAM_TRU_PHU_THUOC', 4400000, 'Giảm trừ cho mỗi người phụ thuộc (đồng/tháng)'
+  UNION ALL SELECT 'CONG_CHUAN', 26, 'Số ngày công chuẩn trong tháng'
+  UNION ALL SELECT 'HS_LAM_THEM1', 150, 'Làm thêm ngày thường (% lương)'
+  UNION ALL SELECT 'HS_LAM_THEM2', 200, 'Làm thêm ngày nghỉ hằng tuần (% lương)'
+  UNION ALL SELECT 'HS_LAM_THEM3', 300, 'Làm thêm ngày lễ, tết (% lương)'
+  UNION ALL SELECT 'PL_NAMNHAT', 12, 'Số ngày phép năm của năm làm việc đầu') x
+WHERE NOT EXISTS (SELECT 1 FROM LST_THAMSOHT_TINHLUONG t WHERE t.MA_TS = x.MA_TS);
+
+-- Kinds of family relation (frmQHE; the staff's relatives through Sys_LST_QHE)
+INSERT INTO dcQHGD (MA_QHE, TEN_QHE)
+SELECT x.MA_QHE, x.TEN_QHE FROM (
+  SELECT 'BO' AS MA_QHE, 'Bố' AS TEN_QHE UNION ALL SELECT 'ME', 'Mẹ' UNION ALL SELECT 'VO', 'Vợ' UNION ALL SELECT 'CHONG', 'Chồng'
+  UNION ALL SELECT 'CON', 'Con' UNION ALL SELECT 'ANH', 'Anh' UNION ALL SELECT 'CHI', 'Chị' UNION ALL SELECT 'EM', 'Em'
+  UNION ALL SELECT 'ONG', 'Ông' UNION ALL SELECT 'BA', 'Bà') x
+WHERE NOT EXISTS (SELECT 1 FROM dcQHGD q);
+
+-- Leave types (frmHRM_LoaiNP; QuaTrinhNghiPhepForm matches the typed code against CODE)
+INSERT INTO LST_HRM_LOAINGHIPHEP (MA_LOAI_NP, TEN_LOAI_NP, GHI_CHU)
+SELECT x.* FROM (
+  SELECT 'P' AS MA_LOAI_NP, 'Nghỉ phép năm' AS TEN_LOAI_NP, 'Hưởng lương' AS GHI_CHU
+  UNION ALL SELECT 'L', 'Nghỉ lễ, tết', 'Hưởng lương'
+  UNION ALL SELECT 'R', 'Nghỉ việc riêng có lương', 'Kết hôn, tang'
+  UNION ALL SELECT 'RO', 'Nghỉ không lương', 'Không hưởng lương'
+  UNION ALL SELECT 'O', 'Nghỉ ốm', 'Hưởng BHXH'
+  UNION ALL SELECT 'CO', 'Nghỉ con ốm', 'Hưởng BHXH'
+  UNION ALL SELECT 'TS', 'Nghỉ thai sản', 'Hưởng BHXH'
+  UNION ALL SELECT 'T', 'Nghỉ tai nạn lao động', 'Hưởng BHXH') x
+WHERE NOT EXISTS (SELECT 1 FROM LST_HRM_LOAINGHIPHEP l);
+
+-- Contract types (frmHDONG) and kinds (frmTCHAT_HD)
+INSERT INTO bit1LoaiHopDongNhanSu (MA_HDONG, TEN_HDONG)
+SELECT x.* FROM (
+  SELECT 'TV' AS MA_HDONG, 'Hợp đồng thử việc' AS TEN_HDONG
+  UNION ALL SELECT 'XDTH', 'Hợp đồng lao động xác định thời hạn'
+  UNION ALL SELECT 'KXDTH', 'Hợp đồng lao động không xác định thời hạn'
+  UNION ALL SELECT 'TVU', 'Hợp đồng thời vụ') x
+WHERE NOT EXISTS (SELECT 1 FROM bit1LoaiHopDongNhanSu l);
+
+INSERT INTO bit1TinhChatHopDong (MA_TCHAT_HD, TEN_TCHAT_HD)
+SELECT x.* FROM (
+  SELECT 'KM' AS MA_TCHAT_HD, 'Ký mới' AS TEN_TCHAT_HD UNION ALL SELECT 'GH', 'Gia hạn' UNION ALL SELECT 'PL', 'Phụ lục điều chỉnh') x
+WHERE NOT EXISTS (SELECT 1 FROM bit1TinhChatHopDong t);
+
+-- Condition operators (bit9Operators)
+INSERT INTO sys_Operators (OprID, OprName, Description, NumericOpr, StringOpr, BooleanOpr, DateTimeOpr, RelationOpr)
+SELECT x.* FROM (
+  SELECT 1 AS OprID, '=' AS OprName, 'Bằng' AS Description, 1 AS NumericOpr, 1 AS StringOpr, 1 AS BooleanOpr, 1 AS DateTimeOpr, 0 AS RelationOpr
+  UNION ALL SELECT 2, '<>', 'Khác', 1, 1, 1, 1, 0
+  UNION ALL SELECT 3, '>', 'Lớn hơn', 1, 0, 0, 1, 0
+  UNION ALL SELECT 4, '>=', 'Lớn hơn hoặc bằng', 1, 0, 0, 1, 0
+  UNION ALL SELECT 5, '<', 'Nhỏ hơn', 1, 0, 0, 1, 0
+  UNION ALL SELECT 6, '<=', 'Nhỏ hơn hoặc bằng', 1, 0, 0, 1, 0
+  UNION ALL SELECT 7, 'LIKE', 'Chứa', 0, 1, 0, 0, 0
+  UNION ALL SELECT 8, 'AND', 'Và', 0, 0, 0, 0, 1
+  UNION ALL SELECT 9, 'OR', 'Hoặc', 0, 0, 0, 0, 1) x
+WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
