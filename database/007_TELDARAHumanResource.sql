@@ -3455,7 +3455,8 @@ DELIMITER ;
 --   LUONG_LAM_THEM = MUC_LUONG / standard days x sum(overtime days x rate%);
 --   TIEN_PHU_CAP = sum of allowances; TONG_LUONG = TIEN_LUONG + LUONG_LAM_THEM + TIEN_PHU_CAP
 --     + TIEN_HO_TRO; TONG_THU_NHAP = TONG_LUONG + TIEN_THUONG;
---   insurance on the insured salary (MUC_LUONG): employee BHXH/BHYT/BHTN and employer BHXH/BHYT
+--   insurance on the insured salary (MUC_LUONG up to the caps MUC_DONG_BHXH_TOI_DA for BHXH/BHYT and
+--     MUC_DONG_BHTN_TOI_DA for BHTN): employee BHXH/BHYT/BHTN and employer BHXH/BHYT
 --     (…_DN) at the record's rates or the parameters PTR_BHXH, PTR_BHYT, PTR_BHTN, PTR_BHXH_DN,
 --     PTR_BHYT_DN; union fee KPCD (employer's, not deducted) at PTR_KPCD;
 --   PIT (when CO_THUE_TN): taxable = TONG_THU_NHAP - employee insurance - own deduction
@@ -3468,6 +3469,10 @@ BEGIN
   DECLARE vDV, vBP, vBC INT DEFAULT 0;
   DECLARE vDen DATETIME;
   DECLARE vCong DECIMAL(18,4) DEFAULT 0;
+  -- the insured salary is capped (parameters; 0 = no cap): BHXH/BHYT at 20 x the base salary,
+  -- BHTN at 20 x the regional minimum wage
+  DECLARE vTranXH DECIMAL(18,4) DEFAULT fnHRM_ThamSo('MUC_DONG_BHXH_TOI_DA', 0);
+  DECLARE vTranTN DECIMAL(18,4) DEFAULT fnHRM_ThamSo('MUC_DONG_BHTN_TOI_DA', 0);
   SELECT s.ID_DV, s.ID_BP, s.ID_BANG_CONG, IFNULL(s.DEN_NGAY, LAST_DAY(IFNULL(s.TU_NGAY, NOW()))), s.CONG_CHUAN
     INTO vDV, vBP, vBC, vDen, vCong
     FROM bit2NhanSuBangLuong s WHERE s.ID_BANG_LUONG = p_ID_BANG_LUONG;
@@ -3539,11 +3544,11 @@ BEGIN
    WHERE c.ID_BANG_LUONG = p_ID_BANG_LUONG;
   UPDATE bit2NhanSuBangLuongChiTiet c
      SET c.TONG_LUONG = c.TIEN_LUONG + c.LUONG_LAM_THEM + c.TIEN_PHU_CAP + c.TIEN_HO_TRO,
-         c.TIEN_BHXH = IF(c.CO_BHXH, ROUND(c.MUC_LUONG * c.PTR_BHXH / 100, 0), 0),
-         c.TIEN_BHYT = IF(c.CO_BHYT, ROUND(c.MUC_LUONG * c.PTR_BHYT / 100, 0), 0),
-         c.TIEN_BHTN = IF(c.CO_BHTN, ROUND(c.MUC_LUONG * c.PTR_BHTN / 100, 0), 0),
-         c.TIEN_BHXH_DN = IF(c.CO_BHXH, ROUND(c.MUC_LUONG * c.PTR_BHXH_DN / 100, 0), 0),
-         c.TIEN_BHYT_DN = IF(c.CO_BHYT, ROUND(c.MUC_LUONG * c.PTR_BHYT_DN / 100, 0), 0),
+         c.TIEN_BHXH = IF(c.CO_BHXH, ROUND(IF(vTranXH > 0, LEAST(c.MUC_LUONG, vTranXH), c.MUC_LUONG) * c.PTR_BHXH / 100, 0), 0),
+         c.TIEN_BHYT = IF(c.CO_BHYT, ROUND(IF(vTranXH > 0, LEAST(c.MUC_LUONG, vTranXH), c.MUC_LUONG) * c.PTR_BHYT / 100, 0), 0),
+         c.TIEN_BHTN = IF(c.CO_BHTN, ROUND(IF(vTranTN > 0, LEAST(c.MUC_LUONG, vTranTN), c.MUC_LUONG) * c.PTR_BHTN / 100, 0), 0),
+         c.TIEN_BHXH_DN = IF(c.CO_BHXH, ROUND(IF(vTranXH > 0, LEAST(c.MUC_LUONG, vTranXH), c.MUC_LUONG) * c.PTR_BHXH_DN / 100, 0), 0),
+         c.TIEN_BHYT_DN = IF(c.CO_BHYT, ROUND(IF(vTranXH > 0, LEAST(c.MUC_LUONG, vTranXH), c.MUC_LUONG) * c.PTR_BHYT_DN / 100, 0), 0),
          c.TIEN_KPCD = IF(c.CO_KPCD, ROUND(c.MUC_LUONG * c.PTR_KPCD / 100, 0), 0)
    WHERE c.ID_BANG_LUONG = p_ID_BANG_LUONG;
   UPDATE bit2NhanSuBangLuongChiTiet c
@@ -5038,6 +5043,8 @@ SELECT x.MA_TS, x.GIA_TRI, x.DIEN_GIAI FROM (
   UNION ALL SELECT 'PTR_KPCD', 2, 'Kinh phí công đoàn doanh nghiệp đóng (%)'
   UNION ALL SELECT 'GIAM_TRU_BAN_THAN', 11000000, 'Giảm trừ gia cảnh cho bản thân (đồng/tháng)'
   UNION ALL SELECT 'GIAM_TRU_PHU_THUOC', 4400000, 'Giảm trừ cho mỗi người phụ thuộc (đồng/tháng)'
+  UNION ALL SELECT 'MUC_DONG_BHXH_TOI_DA', 46800000, 'Tiền lương tối đa đóng BHXH, BHYT: 20 lần lương cơ sở 2.340.000 đồng'
+  UNION ALL SELECT 'MUC_DONG_BHTN_TOI_DA', 0, 'Tiền lương tối đa đóng BHTN: 20 lần lương tối thiểu vùng (0 = không giới hạn)'
   UNION ALL SELECT 'CONG_CHUAN', 26, 'Số ngày công chuẩn trong tháng'
   UNION ALL SELECT 'HS_LAM_THEM1', 150, 'Làm thêm ngày thường (% lương)'
   UNION ALL SELECT 'HS_LAM_THEM2', 200, 'Làm thêm ngày nghỉ hằng tuần (% lương)'
