@@ -5011,6 +5011,144 @@ BEGIN
 END //
 DELIMITER ;
 
+-- ---------------------------------------------------------------- reports
+-- TongHopThuNhapNamReportForm: the department list (Cap 1 = top level)
+DROP PROCEDURE IF EXISTS hrmBo_Phan_DanhSach;
+DELIMITER //
+CREATE PROCEDURE hrmBo_Phan_DanhSach()
+BEGIN
+  SELECT ROW_NUMBER() OVER (ORDER BY IFNULL(m.MA_BP, b.MA_BP), IFNULL(b.ID_BP_ME, 0) <> 0, b.MA_BP) AS STT,
+         IFNULL(m.MA_BP, '') AS Bo_Phan_Cha, b.MA_BP AS Ma_Bo_Phan, b.TEN_BP AS Ten_Bo_Phan, IF(IFNULL(b.ID_BP_ME, 0) = 0, 1, 2) AS Cap, b.ID_BP
+    FROM bit1BoPhan b LEFT JOIN bit1BoPhan m ON m.ID_BP = b.ID_BP_ME
+   ORDER BY STT;
+END //
+DELIMITER ;
+
+-- Yearly income per staff member (hrmTongHopThuNhapNam) or per department (…BoPhan): the income
+-- (TONG_THU_NHAP of the payroll lines) of each month from-month..to-month of the year, Thang1..Thang12,
+-- and the total; p_MA_BP '' = every department.
+DROP PROCEDURE IF EXISTS hrmTongHopThuNhapNam;
+DELIMITER //
+CREATE PROCEDURE hrmTongHopThuNhapNam(IN p_TU_THANG INT, IN p_DEN_THANG INT, IN p_NAM INT, IN p_MA_BP VARCHAR(50))
+BEGIN
+  DECLARE vNam INT DEFAULT IF(p_NAM < 100, 2000 + p_NAM, p_NAM);
+  SELECT ROW_NUMBER() OVER (ORDER BY b.MA_BP, h.MA_DT) AS STT, b.MA_BP AS Ma_Bo_Phan, b.TEN_BP AS Ten_Bo_Phan,
+         h.MA_DT AS Ma_NV, h.TEN_DT AS Ho_Ten, '' AS Chuc_Vu,
+         SUM(IF(l.THANG = 1, c.TONG_THU_NHAP, 0)) AS Thang1, SUM(IF(l.THANG = 2, c.TONG_THU_NHAP, 0)) AS Thang2,
+         SUM(IF(l.THANG = 3, c.TONG_THU_NHAP, 0)) AS Thang3, SUM(IF(l.THANG = 4, c.TONG_THU_NHAP, 0)) AS Thang4,
+         SUM(IF(l.THANG = 5, c.TONG_THU_NHAP, 0)) AS Thang5, SUM(IF(l.THANG = 6, c.TONG_THU_NHAP, 0)) AS Thang6,
+         SUM(IF(l.THANG = 7, c.TONG_THU_NHAP, 0)) AS Thang7, SUM(IF(l.THANG = 8, c.TONG_THU_NHAP, 0)) AS Thang8,
+         SUM(IF(l.THANG = 9, c.TONG_THU_NHAP, 0)) AS Thang9, SUM(IF(l.THANG = 10, c.TONG_THU_NHAP, 0)) AS Thang10,
+         SUM(IF(l.THANG = 11, c.TONG_THU_NHAP, 0)) AS Thang11, SUM(IF(l.THANG = 12, c.TONG_THU_NHAP, 0)) AS Thang12,
+         SUM(c.TONG_THU_NHAP) AS Tong_Cong, SUM(c.THUETN_TIEN_THUE) AS Thue_TNCN
+    FROM bit2NhanSuBangLuongChiTiet c
+    JOIN bit2NhanSuBangLuong l ON l.ID_BANG_LUONG = c.ID_BANG_LUONG
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE l.NAM = vNam AND l.THANG BETWEEN p_TU_THANG AND p_DEN_THANG
+     AND (IFNULL(p_MA_BP, '') = '' OR b.MA_BP = p_MA_BP)
+   GROUP BY b.MA_BP, b.TEN_BP, h.MA_DT, h.TEN_DT
+   ORDER BY STT;
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS hrmTongHopThuNhapNamBoPhan;
+DELIMITER //
+CREATE PROCEDURE hrmTongHopThuNhapNamBoPhan(IN p_TU_THANG INT, IN p_DEN_THANG INT, IN p_NAM INT, IN p_MA_BP VARCHAR(50))
+BEGIN
+  DECLARE vNam INT DEFAULT IF(p_NAM < 100, 2000 + p_NAM, p_NAM);
+  SELECT ROW_NUMBER() OVER (ORDER BY b.MA_BP) AS STT, b.MA_BP AS Ma_Bo_Phan, b.TEN_BP AS Ten_Bo_Phan,
+         '' AS Ma_NV, '' AS Ho_Ten, '' AS Chuc_Vu, COUNT(DISTINCT c.ID_DT) AS So_Nguoi,
+         SUM(IF(l.THANG = 1, c.TONG_THU_NHAP, 0)) AS Thang1, SUM(IF(l.THANG = 2, c.TONG_THU_NHAP, 0)) AS Thang2,
+         SUM(IF(l.THANG = 3, c.TONG_THU_NHAP, 0)) AS Thang3, SUM(IF(l.THANG = 4, c.TONG_THU_NHAP, 0)) AS Thang4,
+         SUM(IF(l.THANG = 5, c.TONG_THU_NHAP, 0)) AS Thang5, SUM(IF(l.THANG = 6, c.TONG_THU_NHAP, 0)) AS Thang6,
+         SUM(IF(l.THANG = 7, c.TONG_THU_NHAP, 0)) AS Thang7, SUM(IF(l.THANG = 8, c.TONG_THU_NHAP, 0)) AS Thang8,
+         SUM(IF(l.THANG = 9, c.TONG_THU_NHAP, 0)) AS Thang9, SUM(IF(l.THANG = 10, c.TONG_THU_NHAP, 0)) AS Thang10,
+         SUM(IF(l.THANG = 11, c.TONG_THU_NHAP, 0)) AS Thang11, SUM(IF(l.THANG = 12, c.TONG_THU_NHAP, 0)) AS Thang12,
+         SUM(c.TONG_THU_NHAP) AS Tong_Cong, SUM(c.THUETN_TIEN_THUE) AS Thue_TNCN
+    FROM bit2NhanSuBangLuongChiTiet c
+    JOIN bit2NhanSuBangLuong l ON l.ID_BANG_LUONG = c.ID_BANG_LUONG
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE l.NAM = vNam AND l.THANG BETWEEN p_TU_THANG AND p_DEN_THANG
+     AND (IFNULL(p_MA_BP, '') = '' OR b.MA_BP = p_MA_BP)
+   GROUP BY b.MA_BP, b.TEN_BP
+   ORDER BY STT;
+END //
+DELIMITER ;
+
+-- bit9ReportMain.GetSQLString_LuongTrichNopBHXH: the month's insured salaries and contributions
+-- (employee and employer) per staff member of the department (0 = all)
+DROP PROCEDURE IF EXISTS spHRM_rptLuongTrichNopBHXH;
+DELIMITER //
+CREATE PROCEDURE spHRM_rptLuongTrichNopBHXH(IN p_THANG INT, IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, c.MUC_LUONG,
+         SUM(c.TIEN_BHXH) AS TIEN_BHXH, SUM(c.TIEN_BHYT) AS TIEN_BHYT, SUM(c.TIEN_BHTN) AS TIEN_BHTN,
+         SUM(c.TIEN_BHXH_DN) AS TIEN_BHXH_DN, SUM(c.TIEN_BHYT_DN) AS TIEN_BHYT_DN, SUM(c.TIEN_KPCD) AS TIEN_KPCD,
+         SUM(c.TIEN_BHXH + c.TIEN_BHYT + c.TIEN_BHTN + c.TIEN_BHXH_DN + c.TIEN_BHYT_DN) AS TONG_TRICH_NOP
+    FROM bit2NhanSuBangLuongChiTiet c
+    JOIN bit2NhanSuBangLuong l ON l.ID_BANG_LUONG = c.ID_BANG_LUONG
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE l.THANG = p_THANG AND l.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+     AND (c.CO_BHXH = 1 OR c.CO_BHYT = 1 OR c.CO_BHTN = 1)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, c.MUC_LUONG
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- bit9ReportMain.GetSQLString: the month's payroll lines of the department (0 = all), optionally one staff member
+DROP PROCEDURE IF EXISTS spHRM_rptDanhSach;
+DELIMITER //
+CREATE PROCEDURE spHRM_rptDanhSach(IN p_THANG INT, IN p_NAM INT, IN p_ID_BP INT, IN p_ID_DT INT)
+BEGIN
+  SELECT c.*, h.MA_DT, h.TEN_DT, b.TEN_BP, l.MA_BANG_LUONG, l.TEN_BANG_LUONG
+    FROM bit2NhanSuBangLuongChiTiet c
+    JOIN bit2NhanSuBangLuong l ON l.ID_BANG_LUONG = c.ID_BANG_LUONG
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE l.THANG = p_THANG AND l.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+     AND (IFNULL(p_ID_DT, 0) = 0 OR c.ID_DT = p_ID_DT)
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- bit9ReportMain.LoadTable_LuongThucLinhThang: net pay per staff member and month of a year
+-- (departments: comma list of ids, '' = all)
+DROP PROCEDURE IF EXISTS spHRM_LuongThucLinhThang_ByThang;
+DELIMITER //
+CREATE PROCEDURE spHRM_LuongThucLinhThang_ByThang(IN p_NAM INT, IN p_ID_BP VARCHAR(4000), IN p_X VARCHAR(255))
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP,
+         SUM(IF(l.THANG = 1, c.TIEN_THUC_LINH, 0)) AS T1, SUM(IF(l.THANG = 2, c.TIEN_THUC_LINH, 0)) AS T2,
+         SUM(IF(l.THANG = 3, c.TIEN_THUC_LINH, 0)) AS T3, SUM(IF(l.THANG = 4, c.TIEN_THUC_LINH, 0)) AS T4,
+         SUM(IF(l.THANG = 5, c.TIEN_THUC_LINH, 0)) AS T5, SUM(IF(l.THANG = 6, c.TIEN_THUC_LINH, 0)) AS T6,
+         SUM(IF(l.THANG = 7, c.TIEN_THUC_LINH, 0)) AS T7, SUM(IF(l.THANG = 8, c.TIEN_THUC_LINH, 0)) AS T8,
+         SUM(IF(l.THANG = 9, c.TIEN_THUC_LINH, 0)) AS T9, SUM(IF(l.THANG = 10, c.TIEN_THUC_LINH, 0)) AS T10,
+         SUM(IF(l.THANG = 11, c.TIEN_THUC_LINH, 0)) AS T11, SUM(IF(l.THANG = 12, c.TIEN_THUC_LINH, 0)) AS T12,
+         SUM(c.TIEN_THUC_LINH) AS TONG
+    FROM bit2NhanSuBangLuongChiTiet c
+    JOIN bit2NhanSuBangLuong l ON l.ID_BANG_LUONG = c.ID_BANG_LUONG
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE l.NAM = p_NAM AND (IFNULL(p_ID_BP, '') IN ('', '0') OR FIND_IN_SET(h.ID_BP, REPLACE(p_ID_BP, ' ', '')) > 0)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- bit2QtrKhamSucKhoe: health checks, of one staff member when the first argument is his id, else all
+DROP PROCEDURE IF EXISTS truycapdulieu_syn8;
+DELIMITER //
+CREATE PROCEDURE truycapdulieu_syn8(IN p_A VARCHAR(255), IN p_B VARCHAR(255))
+BEGIN
+  SELECT k.*, h.MA_DT, h.TEN_DT FROM DT_QTTTSK k LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = k.ID_DT
+   WHERE NOT (p_A REGEXP '^[0-9]+$') OR k.ID_DT = CAST(p_A AS SIGNED)
+   ORDER BY h.MA_DT, k.NGAY_KHAM DESC;
+END //
+DELIMITER ;
+
 -- ================================================================ seed rows a fresh install needs
 -- (each list is written once: reloading the file adds nothing twice)
 
