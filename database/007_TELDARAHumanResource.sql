@@ -5149,6 +5149,347 @@ BEGIN
 END //
 DELIMITER ;
 
+-- ---------------------------------------------------------------- leavers (bit2NhanSuNghiViec, DanhSachNghiViecForm)
+CREATE TABLE IF NOT EXISTS HRM_DanhSach_NghiViec (
+  ID_DT INT NOT NULL PRIMARY KEY,
+  ID_BP INT NOT NULL DEFAULT 0,
+  SO_QD VARCHAR(255) NULL,
+  NGAY_QD DATETIME NULL,
+  NGAY_ThoiViec DATETIME NULL,
+  ID_LyDoThoiViec INT NOT NULL DEFAULT 0,
+  GHI_CHU VARCHAR(1000) NULL
+);
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_GetItem;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_GetItem(IN p_ID_BP INT, IN p_ID_DT INT)
+BEGIN
+  SELECT n.*, h.MA_DT, h.TEN_DT FROM HRM_DanhSach_NghiViec n LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = n.ID_DT
+   WHERE n.ID_DT = p_ID_DT AND (IFNULL(p_ID_BP, 0) = 0 OR n.ID_BP = p_ID_BP);
+END //
+DELIMITER ;
+
+-- every leaver, with the columns the leavers grid reads (ma_nv, ho_ten, NgayNghiViec ...)
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems()
+BEGIN
+  CALL pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec(0);
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Insert;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Insert(IN p_ID_BP INT, IN p_ID_DT INT, IN p_SO_QD VARCHAR(255), IN p_NGAY_QD DATETIME,
+  IN p_NGAY_ThoiViec DATETIME, IN p_ID_LyDoThoiViec INT, IN p_GHI_CHU VARCHAR(1000))
+BEGIN
+  INSERT INTO HRM_DanhSach_NghiViec (ID_DT, ID_BP, SO_QD, NGAY_QD, NGAY_ThoiViec, ID_LyDoThoiViec, GHI_CHU)
+  VALUES (p_ID_DT, IFNULL(p_ID_BP, 0), p_SO_QD, p_NGAY_QD, p_NGAY_ThoiViec, IFNULL(p_ID_LyDoThoiViec, 0), p_GHI_CHU);
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Update;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Update(IN p_ID_BP INT, IN p_ID_DT INT, IN p_SO_QD VARCHAR(255), IN p_NGAY_QD DATETIME,
+  IN p_NGAY_ThoiViec DATETIME, IN p_ID_LyDoThoiViec INT, IN p_GHI_CHU VARCHAR(1000))
+BEGIN
+  UPDATE HRM_DanhSach_NghiViec n SET n.ID_BP = IFNULL(p_ID_BP, n.ID_BP), n.SO_QD = p_SO_QD, n.NGAY_QD = p_NGAY_QD, n.NGAY_ThoiViec = p_NGAY_ThoiViec,
+      n.ID_LyDoThoiViec = IFNULL(p_ID_LyDoThoiViec, 0), n.GHI_CHU = p_GHI_CHU
+   WHERE n.ID_DT = p_ID_DT;
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Delete;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Delete(IN p_ID_BP INT, IN p_ID_DT INT)
+BEGIN
+  DELETE FROM HRM_DanhSach_NghiViec WHERE HRM_DanhSach_NghiViec.ID_DT = p_ID_DT AND (IFNULL(p_ID_BP, 0) = 0 OR HRM_DanhSach_NghiViec.ID_BP = p_ID_BP);
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Exist;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Exist(IN p_ID_BP INT, IN p_ID_DT INT)
+BEGIN
+  SELECT COUNT(*) FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = p_ID_DT AND (IFNULL(p_ID_BP, 0) = 0 OR n.ID_BP = p_ID_BP);
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Exist_DT;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Exist_DT(IN p_ID_DT INT)
+BEGIN
+  SELECT COUNT(*) FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = p_ID_DT;
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Delete_All;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Delete_All(IN p_ID_BP INT)
+BEGIN
+  DELETE FROM HRM_DanhSach_NghiViec WHERE HRM_DanhSach_NghiViec.ID_BP = p_ID_BP;
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_Delete_DT;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_Delete_DT(IN p_ID_DT INT)
+BEGIN
+  DELETE FROM HRM_DanhSach_NghiViec WHERE HRM_DanhSach_NghiViec.ID_DT = p_ID_DT;
+END //
+DELIMITER ;
+
+-- the leavers of a department (0 = all)
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec(IN p_ID_BP INT)
+BEGIN
+  SELECT n.*, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, b.TEN_BP, n.NGAY_ThoiViec AS NgayNghiViec, n.NGAY_QD AS TuNgay,
+         n.SO_QD AS Noiphanphat, n.ID_LyDoThoiViec AS Loaingaynghi, IF(n.NGAY_ThoiViec <= NOW(), 1, 0) AS TrangThai, 0 AS CHECKED
+    FROM HRM_DanhSach_NghiViec n JOIN bit2NhanSuHoSo h ON h.ID_DT = n.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE IFNULL(p_ID_BP, 0) = 0 OR n.ID_BP = p_ID_BP
+   ORDER BY n.NGAY_ThoiViec, h.MA_DT;
+END //
+DELIMITER ;
+
+-- staff of the department (0 = all) who are not on the leavers list and not among ID_DTs
+DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec;
+DELIMITER //
+CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec(IN p_ID_BP INT, IN p_ID_DTs VARCHAR(4000))
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, h.ID_BP, b.TEN_BP, 0 AS CHECKED
+    FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+     AND NOT EXISTS (SELECT 1 FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = h.ID_DT)
+     AND FIND_IN_SET(h.ID_DT, fnHRM_DanhSachID(p_ID_DTs)) = 0
+   ORDER BY h.MA_DT;
+END //
+DELIMITER ;
+
+-- leavers report: leaving date between the dates, departments as a comma list ('' = all)
+DROP PROCEDURE IF EXISTS pr_bit9ReportHR_DanhSachNghiViec;
+DELIMITER //
+CREATE PROCEDURE pr_bit9ReportHR_DanhSachNghiViec(IN p_ID_BPs VARCHAR(4000), IN p_TU_NGAY DATETIME, IN p_DEN_NGAY DATETIME)
+BEGIN
+  SELECT n.*, h.MA_DT, h.TEN_DT, h.NGAY_SINH, h.GIOI_TINH, h.NGAY_VAO_CTY, b.MA_BP, b.TEN_BP
+    FROM HRM_DanhSach_NghiViec n JOIN bit2NhanSuHoSo h ON h.ID_DT = n.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE (IFNULL(p_ID_BPs, '') IN ('', '0') OR FIND_IN_SET(h.ID_BP, REPLACE(p_ID_BPs, ' ', '')) > 0)
+     AND (p_TU_NGAY IS NULL OR n.NGAY_ThoiViec >= DATE(p_TU_NGAY))
+     AND (p_DEN_NGAY IS NULL OR n.NGAY_ThoiViec < DATE(p_DEN_NGAY) + INTERVAL 1 DAY)
+   ORDER BY n.NGAY_ThoiViec, b.MA_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- ---------------------------------------------------------------- social insurance history (bit2QTrBHXH)
+DROP PROCEDURE IF EXISTS spHRM_1QTrBHXH_SEL1;
+DELIMITER //
+CREATE PROCEDURE spHRM_1QTrBHXH_SEL1(IN p_ID_QTBHXH INT)
+BEGIN
+  SELECT t.* FROM bit2QTrBHXH t WHERE t.ID_QTBHXH = p_ID_QTBHXH;
+END //
+DELIMITER ;
+
+DROP PROCEDURE IF EXISTS spHRM_1QTrBHXH_SELBYDT;
+DELIMITER //
+CREATE PROCEDURE spHRM_1QTrBHXH_SELBYDT(IN p_ID_DT INT)
+BEGIN
+  SELECT t.*, h.MA_DT, h.TEN_DT FROM bit2QTrBHXH t LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = t.ID_DT
+   WHERE t.ID_DT = p_ID_DT ORDER BY t.TU_NGAY;
+END //
+DELIMITER ;
+
+-- LoadTable_QTrBHXH(ID_DT): the staff member's periods with the number of months of each
+DROP PROCEDURE IF EXISTS spHRM_1QTrBHXH_SELBYBHXH;
+DELIMITER //
+CREATE PROCEDURE spHRM_1QTrBHXH_SELBYBHXH(IN p_ID_DT INT)
+BEGIN
+  SELECT t.*, TIMESTAMPDIFF(MONTH, t.TU_NGAY, IFNULL(t.DEN_NGAY, CURDATE()) + INTERVAL 1 DAY) AS SO_THANG
+    FROM bit2QTrBHXH t WHERE t.ID_DT = p_ID_DT ORDER BY t.TU_NGAY;
+END //
+DELIMITER ;
+
+-- ---------------------------------------------------------------- other staff-record lookups
+-- the salary decisions on record (QuaTrinhLuongForm's decision combo: Ma_QDDC, Ky_Ma, Decription)
+DROP PROCEDURE IF EXISTS spd_ReadQD_BoPhanCoBan;
+DELIMITER //
+CREATE PROCEDURE spd_ReadQD_BoPhanCoBan()
+BEGIN
+  SELECT q.SO_QD AS Ma_QDDC, q.SO_QD AS Ky_Ma, MAX(CONCAT(IFNULL(q.NGUOI_KQD, ''), ' ', IFNULL(DATE_FORMAT(q.NGAY_KQD, '%d/%m/%Y'), ''))) AS Decription
+    FROM QD_TANGLUONG q WHERE IFNULL(q.SO_QD, '') <> '' GROUP BY q.SO_QD ORDER BY q.SO_QD;
+END //
+DELIMITER ;
+
+-- ThongTinNhanSuClass.LoadLyLich(ID_BPs): CVs of the listed departments' staff ("0" = all)
+DROP PROCEDURE IF EXISTS spLoadLyLich;
+DELIMITER //
+CREATE PROCEDURE spLoadLyLich(IN p_ID_BPs VARCHAR(4000))
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.TEN_BP, l.*
+    FROM bit2NhanSuHoSo h LEFT JOIN bit2NhanSuLyLich l ON l.ID_DT = h.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE IFNULL(p_ID_BPs, '') IN ('', '0') OR FIND_IN_SET(h.ID_BP, REPLACE(p_ID_BPs, ' ', '')) > 0
+   ORDER BY b.MA_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- ThongTinNhanSuClass.LoadDanhSach4GioiTinh(GIOI_TINH, ID_BPs, ExcludeThis): like spLoadDanhSach2ID_BP, one sex
+DROP PROCEDURE IF EXISTS spLoadDanhSach4GioiTinh;
+DELIMITER //
+CREATE PROCEDURE spLoadDanhSach4GioiTinh(IN p_ID_BPs VARCHAR(4000), IN p_ExcludeThis INT, IN p_GIOI_TINH INT)
+BEGIN
+  DECLARE vList VARCHAR(4000) DEFAULT REPLACE(REPLACE(IFNULL(p_ID_BPs, '0'), ' ', ''), ';', ',');
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.MA_BP, b.TEN_BP, h.ID_DV, h.NGAY_SINH, h.GIOI_TINH, h.NGAY_VAO_CTY
+    FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE h.GIOI_TINH = IFNULL(p_GIOI_TINH, h.GIOI_TINH)
+     AND IF(vList IN ('', '0'), IFNULL(p_ExcludeThis, 0) = 0, (FIND_IN_SET(h.ID_BP, vList) > 0) = (IFNULL(p_ExcludeThis, 0) = 0))
+   ORDER BY b.MA_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- ThongTinNhanSuClass.LoadThongTinKhacFullInfo: the staff member's health record and photo name
+DROP PROCEDURE IF EXISTS spLoadThongTinKhacFullInfo;
+DELIMITER //
+CREATE PROCEDURE spLoadThongTinKhacFullInfo(IN p_ID_DT INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, s.CHIEUCAO, s.CANNANG, s.NHOMMAU, s.GHICHU, a.FILENAME,
+         (SELECT COUNT(*) FROM LST_HRM_QHGD q WHERE q.ID_DT = h.ID_DT) AS SO_NGUOI_THAN
+    FROM bit2NhanSuHoSo h LEFT JOIN bit2NhanSuSucKhoe s ON s.ID_DT = h.ID_DT LEFT JOIN bit2NhanSuAnhThe a ON a.ID_DT = h.ID_DT
+   WHERE h.ID_DT = p_ID_DT;
+END //
+DELIMITER ;
+
+-- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department names
+DROP PROCEDURE IF EXISTS spd_Load_QTTHUYENCHUYEN;
+DELIMITER //
+CREATE PROCEDURE spd_Load_QTTHUYENCHUYEN(IN p_ID_DT INT)
+BEGIN
+  SELECT t.*, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI FROM DT_QTTCHUYEN t
+    LEFT JOIN bit1BoPhan c ON c.ID_BP = t.ID_BP_CU LEFT JOIN bit1BoPhan m ON m.ID_BP = t.ID_BP_MOI
+   WHERE IFNULL(p_ID_DT, 0) = 0 OR t.ID_DT = p_ID_DT
+   ORDER BY t.NGAY_CHUYEN;
+END //
+DELIMITER ;
+
+-- bit2QTrTangGiamLuong.LoadPHUCAP_*: the staff member's allowance in force: the position allowance
+-- (kind 'Chuc Vu') or, without a kind, the sum of his latest allowance record
+DROP PROCEDURE IF EXISTS PM_Load_DuLieu_PHUCAP;
+DELIMITER //
+CREATE PROCEDURE PM_Load_DuLieu_PHUCAP(IN p_ID_DT INT, IN p_LOAI VARCHAR(50))
+BEGIN
+  SELECT IFNULL((SELECT IF(IFNULL(p_LOAI, '') <> '', IFNULL(p.PC_CVU, 0),
+                           IFNULL(p.PC_CVU, 0) + IFNULL(p.PC_UDAI, 0) + IFNULL(p.PC_TRACH_NHIEM, 0) + IFNULL(p.PC_THU_HUT, 0) + IFNULL(p.PC_DOC_HAI, 0)
+                           + IFNULL(p.PC_KHU_VUC, 0) + IFNULL(p.PC_DAC_THU, 0) + IFNULL(p.PC_DC, 0) + IFNULL(p.PC_CC, 0) + IFNULL(p.PC_CTP, 0)
+                           + IFNULL(p.PC_TX, 0) + IFNULL(p.PC_TC, 0) + IFNULL(p.PC_C3, 0) + IFNULL(p.PC_TG, 0) + IFNULL(p.PC_NG, 0)
+                           + IFNULL(p.PC_TN, 0) + IFNULL(p.PC_KHAC, 0))
+                   FROM HRM_QTrPhuCap p WHERE p.ID_DT = p_ID_DT AND (p.NGAY_AD IS NULL OR p.NGAY_AD <= NOW())
+                  ORDER BY p.NGAY_AD DESC, p._ID_PC DESC LIMIT 1), 0) AS PHU_CAP;
+END //
+DELIMITER ;
+
+-- clsHRM_DonGiaLuongMem.ExistExID: another price than ID_DGLM on the same date and department
+DROP PROCEDURE IF EXISTS HRM_DonGiaLuongMem_ExistByDATE;
+DELIMITER //
+CREATE PROCEDURE HRM_DonGiaLuongMem_ExistByDATE(IN p_ID_DGLM INT)
+BEGIN
+  SELECT COUNT(*) FROM HRM_DonGiaLuongMem t JOIN HRM_DonGiaLuongMem x ON x.ID_DGLM = p_ID_DGLM
+   WHERE t.ID_DGLM <> x.ID_DGLM AND t.ID_BP = x.ID_BP AND DATE(t.NGAY_AP_DUNG) = DATE(x.NGAY_AP_DUNG);
+END //
+DELIMITER ;
+
+-- bit1CongDoan.Exist_MACD: a stage with the code (other than ID_CD when given)
+DROP PROCEDURE IF EXISTS spd_bit1CongDoan_Exist_Code;
+DELIMITER //
+CREATE PROCEDURE spd_bit1CongDoan_Exist_Code(IN p_MA_CD VARCHAR(255), IN p_ID_CD INT)
+BEGIN
+  SELECT COUNT(*) FROM bit1CongDoan t WHERE t.MA_CD = p_MA_CD AND t.ID_CD <> IFNULL(p_ID_CD, 0);
+END //
+DELIMITER ;
+
+-- DanhSachSapTangLuongForm print: staff whose company anniversary (years of service) falls between the dates
+DROP PROCEDURE IF EXISTS CHR_DanhSachNhanVienKyNiem;
+DELIMITER //
+CREATE PROCEDURE CHR_DanhSachNhanVienKyNiem(IN p_TU_NGAY DATETIME, IN p_DEN_NGAY DATETIME)
+BEGIN
+  SELECT x.* FROM (
+    SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, h.NGAY_VAO_CTY,
+           h.NGAY_VAO_CTY + INTERVAL (TIMESTAMPDIFF(YEAR, h.NGAY_VAO_CTY, DATE(p_TU_NGAY) - INTERVAL 1 DAY) + 1) YEAR AS NGAY_KY_NIEM,
+           TIMESTAMPDIFF(YEAR, h.NGAY_VAO_CTY, DATE(p_TU_NGAY) - INTERVAL 1 DAY) + 1 AS SO_NAM
+      FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+     WHERE h.NGAY_VAO_CTY IS NOT NULL AND h.NGAY_VAO_CTY < DATE(p_TU_NGAY)) x
+   WHERE x.NGAY_KY_NIEM < DATE(p_DEN_NGAY) + INTERVAL 1 DAY
+   ORDER BY x.NGAY_KY_NIEM, x.MA_DT;
+END //
+DELIMITER ;
+
+-- ---------------------------------------------------------------- piece-rate pay
+-- production slips (bit2PSSanXuat_Class: header; its lines are bit2PSSanXuat2DT (workers),
+-- bit2PSSanXuat2SP (stages/products) and bit2PSSanXuatSP_DT_Chitiet (a worker's quantities))
+CREATE TABLE IF NOT EXISTS bit2PSSanXuat (
+  ID_PS INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  SO_CT VARCHAR(50) NULL,
+  NGAY_CT DATETIME NULL,
+  ID_BP INT NOT NULL DEFAULT 0,
+  GHI_CHU VARCHAR(1000) NULL,
+  PT_TINHLUONG INT NOT NULL DEFAULT 0
+);
+
+-- stage unit prices (Bit1DongiaCongdoan_Class, frmDonGiaLuong_BP)
+CREATE TABLE IF NOT EXISTS bit1DongiaCongdoan (
+  ID_GIACD INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ID_CD INT NOT NULL DEFAULT 0,
+  ID_NL INT NOT NULL DEFAULT 0,
+  ID_BP INT NOT NULL DEFAULT 0,
+  GIA1 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  GIA2 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  PHU_CAP DECIMAL(18,4) NOT NULL DEFAULT 0,
+  GHI_CHU VARCHAR(1000) NULL
+);
+
+-- frmDonGiaLuong_BP: the stage prices of a department (0 = all) with the stage and product names
+DROP PROCEDURE IF EXISTS spBit1DongiaCongdoan_sel;
+DELIMITER //
+CREATE PROCEDURE spBit1DongiaCongdoan_sel(IN p_ID_BP INT)
+BEGIN
+  SELECT g.*, c.MA_CD, c.TEN_CD, n.MA_NL, n.TEN_NL
+    FROM bit1DongiaCongdoan g LEFT JOIN bit1CongDoan c ON c.ID_CD = g.ID_CD LEFT JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL
+   WHERE IFNULL(p_ID_BP, 0) = 0 OR g.ID_BP = p_ID_BP OR g.ID_BP = 0
+   ORDER BY c.MA_CD, n.MA_NL;
+END //
+DELIMITER ;
+
+-- bit2PSSanXuat2DT_Class.LoadTable(ID_PS): the slip's workers (STT numbers them) with their amounts
+DROP PROCEDURE IF EXISTS sp_bit2PSSanXuat2DT_Search;
+DELIMITER //
+CREATE PROCEDURE sp_bit2PSSanXuat2DT_Search(IN p_ID_PS INT)
+BEGIN
+  SELECT ROW_NUMBER() OVER (ORDER BY h.MA_DT, d.ID_PS_SUB1) AS STT, d.*, h.MA_DT, h.TEN_DT,
+         IFNULL((SELECT SUM(k.THANH_TIEN + IFNULL(k.TIEN_PC, 0)) FROM bit2PSSanXuatSP_DT_Chitiet k WHERE k.ID_PS_SUB1 = d.ID_PS_SUB1), 0) AS TIEN_SP
+    FROM bit2PSSanXuat2DT d LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = d.ID_DT
+   WHERE d.ID_PS = p_ID_PS
+   ORDER BY STT;
+END //
+DELIMITER ;
+
+-- bit2PSSanXuat2DT_Class.LoadLuongSP(month, year, department): each worker's piece-rate pay of the
+-- month: quantities x prices (+ allowances) of his slip lines, days worked and slips counted
+DROP PROCEDURE IF EXISTS sp_bit2PSSanXuat2DT_LoadLuongSP;
+DELIMITER //
+CREATE PROCEDURE sp_bit2PSSanXuat2DT_LoadLuongSP(IN p_THANG INT, IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.TEN_BP,
+         COUNT(DISTINCT s.ID_PS) AS SO_PHIEU, COUNT(DISTINCT DATE(d.NGAY_CONG)) AS SO_NGAY_CONG,
+         IFNULL(SUM(k.SO_LUONG), 0) AS SO_LUONG, IFNULL(SUM(k.THANH_TIEN), 0) AS THANH_TIEN, IFNULL(SUM(k.TIEN_PC), 0) AS TIEN_PC,
+         IFNULL(SUM(k.THANH_TIEN), 0) + IFNULL(SUM(k.TIEN_PC), 0) AS LUONG_SP
+    FROM bit2PSSanXuat s
+    JOIN bit2PSSanXuat2DT d ON d.ID_PS = s.ID_PS
+    JOIN bit2NhanSuHoSo h ON h.ID_DT = d.ID_DT
+    LEFT JOIN bit2PSSanXuatSP_DT_Chitiet k ON k.ID_PS_SUB1 = d.ID_PS_SUB1
+    LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE MONTH(s.NGAY_CT) = p_THANG AND YEAR(s.NGAY_CT) = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR s.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.TEN_BP
+   ORDER BY h.MA_DT;
+END //
+DELIMITER ;
+
 -- ================================================================ seed rows a fresh install needs
 -- (each list is written once: reloading the file adds nothing twice)
 
