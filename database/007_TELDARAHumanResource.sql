@@ -5527,6 +5527,90 @@ BEGIN
 END //
 DELIMITER ;
 
+-- ---------------------------------------------------------------- yearly timesheet statistics (bit9ReportMain)
+-- Each of these lists, per staff member of the department (omitted / 0 = all), one day count of
+-- frmbangtinhluong's monthly rows (bit2NhanSuBangLuong_v1) for each month of the year, T1..T12, and the total.
+
+-- days worked in the month
+DROP PROCEDURE IF EXISTS spHRM_Rpt_ThongKeCongTrong_Thang;
+DELIMITER //
+CREATE PROCEDURE spHRM_Rpt_ThongKeCongTrong_Thang(IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, SUM(IF(v.THANG = 1, v.CCV, 0)) AS T1, SUM(IF(v.THANG = 2, v.CCV, 0)) AS T2, SUM(IF(v.THANG = 3, v.CCV, 0)) AS T3, SUM(IF(v.THANG = 4, v.CCV, 0)) AS T4, SUM(IF(v.THANG = 5, v.CCV, 0)) AS T5, SUM(IF(v.THANG = 6, v.CCV, 0)) AS T6, SUM(IF(v.THANG = 7, v.CCV, 0)) AS T7, SUM(IF(v.THANG = 8, v.CCV, 0)) AS T8, SUM(IF(v.THANG = 9, v.CCV, 0)) AS T9, SUM(IF(v.THANG = 10, v.CCV, 0)) AS T10, SUM(IF(v.THANG = 11, v.CCV, 0)) AS T11, SUM(IF(v.THANG = 12, v.CCV, 0)) AS T12, SUM(v.CCV) AS TONG
+    FROM bit2NhanSuBangLuong_v1 v JOIN bit2NhanSuHoSo h ON h.ID_DT = v.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- days worked on ordinary days
+DROP PROCEDURE IF EXISTS spHRM_Rpt_ThongKeCongNgayThuong;
+DELIMITER //
+CREATE PROCEDURE spHRM_Rpt_ThongKeCongNgayThuong(IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, SUM(IF(v.THANG = 1, v.CTG_N, 0)) AS T1, SUM(IF(v.THANG = 2, v.CTG_N, 0)) AS T2, SUM(IF(v.THANG = 3, v.CTG_N, 0)) AS T3, SUM(IF(v.THANG = 4, v.CTG_N, 0)) AS T4, SUM(IF(v.THANG = 5, v.CTG_N, 0)) AS T5, SUM(IF(v.THANG = 6, v.CTG_N, 0)) AS T6, SUM(IF(v.THANG = 7, v.CTG_N, 0)) AS T7, SUM(IF(v.THANG = 8, v.CTG_N, 0)) AS T8, SUM(IF(v.THANG = 9, v.CTG_N, 0)) AS T9, SUM(IF(v.THANG = 10, v.CTG_N, 0)) AS T10, SUM(IF(v.THANG = 11, v.CTG_N, 0)) AS T11, SUM(IF(v.THANG = 12, v.CTG_N, 0)) AS T12, SUM(v.CTG_N) AS TONG
+    FROM bit2NhanSuBangLuong_v1 v JOIN bit2NhanSuHoSo h ON h.ID_DT = v.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- days worked on holidays
+DROP PROCEDURE IF EXISTS spHRM_Rpt_ThongKeCongNgayLe;
+DELIMITER //
+CREATE PROCEDURE spHRM_Rpt_ThongKeCongNgayLe(IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, SUM(IF(v.THANG = 1, v.CLE, 0)) AS T1, SUM(IF(v.THANG = 2, v.CLE, 0)) AS T2, SUM(IF(v.THANG = 3, v.CLE, 0)) AS T3, SUM(IF(v.THANG = 4, v.CLE, 0)) AS T4, SUM(IF(v.THANG = 5, v.CLE, 0)) AS T5, SUM(IF(v.THANG = 6, v.CLE, 0)) AS T6, SUM(IF(v.THANG = 7, v.CLE, 0)) AS T7, SUM(IF(v.THANG = 8, v.CLE, 0)) AS T8, SUM(IF(v.THANG = 9, v.CLE, 0)) AS T9, SUM(IF(v.THANG = 10, v.CLE, 0)) AS T10, SUM(IF(v.THANG = 11, v.CLE, 0)) AS T11, SUM(IF(v.THANG = 12, v.CLE, 0)) AS T12, SUM(v.CLE) AS TONG
+    FROM bit2NhanSuBangLuong_v1 v JOIN bit2NhanSuHoSo h ON h.ID_DT = v.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- task-completion coefficient
+DROP PROCEDURE IF EXISTS spHRM_Rpt_ThongKeHSHTCV;
+DELIMITER //
+CREATE PROCEDURE spHRM_Rpt_ThongKeHSHTCV(IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, SUM(IF(v.THANG = 1, v.HSHTCV_T, 0)) AS T1, SUM(IF(v.THANG = 2, v.HSHTCV_T, 0)) AS T2, SUM(IF(v.THANG = 3, v.HSHTCV_T, 0)) AS T3, SUM(IF(v.THANG = 4, v.HSHTCV_T, 0)) AS T4, SUM(IF(v.THANG = 5, v.HSHTCV_T, 0)) AS T5, SUM(IF(v.THANG = 6, v.HSHTCV_T, 0)) AS T6, SUM(IF(v.THANG = 7, v.HSHTCV_T, 0)) AS T7, SUM(IF(v.THANG = 8, v.HSHTCV_T, 0)) AS T8, SUM(IF(v.THANG = 9, v.HSHTCV_T, 0)) AS T9, SUM(IF(v.THANG = 10, v.HSHTCV_T, 0)) AS T10, SUM(IF(v.THANG = 11, v.HSHTCV_T, 0)) AS T11, SUM(IF(v.THANG = 12, v.HSHTCV_T, 0)) AS T12, SUM(v.HSHTCV_T) AS TONG
+    FROM bit2NhanSuBangLuong_v1 v JOIN bit2NhanSuHoSo h ON h.ID_DT = v.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- overtime days on days off
+DROP PROCEDURE IF EXISTS spHRM_Rpt_ThongKeCTHEM_NN;
+DELIMITER //
+CREATE PROCEDURE spHRM_Rpt_ThongKeCTHEM_NN(IN p_NAM INT, IN p_ID_BP INT)
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP, SUM(IF(v.THANG = 1, v.CTHEM_NN, 0)) AS T1, SUM(IF(v.THANG = 2, v.CTHEM_NN, 0)) AS T2, SUM(IF(v.THANG = 3, v.CTHEM_NN, 0)) AS T3, SUM(IF(v.THANG = 4, v.CTHEM_NN, 0)) AS T4, SUM(IF(v.THANG = 5, v.CTHEM_NN, 0)) AS T5, SUM(IF(v.THANG = 6, v.CTHEM_NN, 0)) AS T6, SUM(IF(v.THANG = 7, v.CTHEM_NN, 0)) AS T7, SUM(IF(v.THANG = 8, v.CTHEM_NN, 0)) AS T8, SUM(IF(v.THANG = 9, v.CTHEM_NN, 0)) AS T9, SUM(IF(v.THANG = 10, v.CTHEM_NN, 0)) AS T10, SUM(IF(v.THANG = 11, v.CTHEM_NN, 0)) AS T11, SUM(IF(v.THANG = 12, v.CTHEM_NN, 0)) AS T12, SUM(v.CTHEM_NN) AS TONG
+    FROM bit2NhanSuBangLuong_v1 v JOIN bit2NhanSuHoSo h ON h.ID_DT = v.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
+   GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
+   ORDER BY b.TEN_BP, h.MA_DT;
+END //
+DELIMITER ;
+
+-- GetSQLString_DT5Nam: headcount at the end of each of the five years up to the given one (staff who
+-- had joined by then and had not left), with men and women
+DROP PROCEDURE IF EXISTS spHRM_rptTongSoLuongNhanVien;
+DELIMITER //
+CREATE PROCEDURE spHRM_rptTongSoLuongNhanVien(IN p_NAM INT)
+BEGIN
+  SELECT y.NAM, COUNT(h.ID_DT) AS TONG_SO, SUM(IF(h.GIOI_TINH = 1, 1, 0)) AS NAM_GIOI, SUM(IF(h.GIOI_TINH = 1, 0, 1)) AS NU_GIOI
+    FROM (SELECT p_NAM - 4 AS NAM UNION ALL SELECT p_NAM - 3 UNION ALL SELECT p_NAM - 2 UNION ALL SELECT p_NAM - 1 UNION ALL SELECT p_NAM) y
+    LEFT JOIN bit2NhanSuHoSo h ON IFNULL(h.NGAY_VAO_CTY, '1900-01-01') < MAKEDATE(y.NAM + 1, 1)
+         AND NOT EXISTS (SELECT 1 FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = h.ID_DT AND n.NGAY_ThoiViec < MAKEDATE(y.NAM + 1, 1))
+   GROUP BY y.NAM
+   ORDER BY y.NAM;
+END //
+DELIMITER ;
+
 -- ================================================================ seed rows a fresh install needs
 -- (each list is written once: reloading the file adds nothing twice)
 
