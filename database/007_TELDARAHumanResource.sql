@@ -11,8 +11,9 @@
 -- its ImportFromDR reads and the parameters its procedures send.
 -- Procedures: the plain record procedures of the bit classes (Load / LoadTable / Insert / Update /
 -- Delete / Exist / ExistExID), each doing what its caller's method says (Insert returns the new key
--- as its scalar). The procedures listed at the end of this file (payroll, tax, timesheet, lists
--- by unit, reports) carry computation and are not written yet.
+-- as its scalar). After them: the procedures that carry computation (payroll from salary records,
+-- timesheet and pay parameters; PIT by the brackets; insurance by its rates; tax sheets; lists by
+-- unit/department; reports), then the seed rows a fresh install needs, then what is not served here.
 
 SET NAMES utf8mb4;
 
@@ -5700,3 +5701,28 @@ SELECT x.* FROM (
   UNION ALL SELECT 8, 'AND', 'Và', 0, 0, 0, 0, 1
   UNION ALL SELECT 9, 'OR', 'Hoặc', 0, 0, 0, 0, 1) x
 WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
+
+-- ---------------------------------------------------------------- not served here (callers named)
+-- Statements a caller builds so that no procedure can answer them as written (the VB text needs a
+-- mend first): bit2QTrHDLD.LoadID_DT / MinNGAY_BDHD / MaxNGAY_KTHD glue the id to the name
+-- ("spt_bit2_DTHDLD_s1" & ID_DT, no space; the procedures exist with (ID_DT, text));
+-- bit1PhuongXa.LoadPXA appends " WHERE ..." to "ListPXA_GetData" (the procedure takes @ID_HUYEN);
+-- clsHRM_DonGiaLuongMem.LoadID_DonGiaLuongMem and LoadTable_BP glue ids into the name;
+-- bit2QuyLuong.Load_QuyLuong_Thang / Exist_THANG / Update ("`TELDARA.HRM_QuyLuong.Update") and
+-- bit2NhanSuNghiViec.LoadDS_NghiViec / AddDS_NghiViec build "name ID_BP = n" texts (the procedures
+-- take their parameters); bit9ReportMain.Get_strSQL_rptQTTTGL / rptQTTTSK / rptQTTChuyen
+-- ("EXEC iNQTT…_TuNgayDenNgayUNION …"), Get_strSQL_rptDS_NghiViec, rptQTCT, rptQTDT, rptLDThoiVu_HocSinhHocNghe
+-- ("exec pr_…, N'…'", a comma before the first argument); GetSQLString_LuongCNVC (dates unquoted);
+-- bit1CongThucTinhLuong_Class.LoadData_tinhluong ("…, nam)"); bit1LoaiNghiPhep
+-- ("PKG_LST_HRM_LOAINGHIPHEP.LoadByPK" and ":MA_LOAI_NP" parameters, an Oracle package).
+-- bit2QTrHDLD.ExistHD1: dbo.val_bit2_QT_revert_list(1, 2, …) takes one argument per id.
+-- bit2NhanSuBangLuong_v1.Exist_ThangTruoc reads Db.Return_Value (a RETURN status): the stand-in sends
+-- none; bit2NhanSuBangLuong_v1_exist_thangtruoc returns the count as its result.
+-- Report data whose columns only the report definitions know (not shipped): spBaoCao_Load,
+-- spNhanSu_ThongTinCaNhan (frmBaoCao1), pr_Report_HSHN, pr_Report_S01_Personal_Detail (frmTinh_Luong),
+-- spHRM2_rptDanhSach_ThuKho, spHRM2_rptLuongCNVC, spHRM_rptBangTraLuong_SanXuat_NgayThuong (bit9ReportMain).
+-- Names that are not procedures in this database: UNREADABLE_2 (frmReportMain, hidden string),
+-- DM_PR_GQCONGTHUVIEC (frmBangLuong.HienThi, a raw SqlCommand to another system's procedure),
+-- FNC_UNICODE_TO_TCVN3 (bit1BienChe, a font-encoding converter), HRM_QTTangGiamLuong_Update /
+-- _TN_Update (DataAccess.UpdateTable targets in QuaTrinhLuongForm, DataAccess undefined),
+-- bit1BacLuong's "ReportDA.HR_sp1BacLuong…" (another database's procedures).
