@@ -1097,3 +1097,23 @@ INSERT INTO bit1NhomVAT (MA_NHOM_VAT, TEN_NHOM_VAT, TY_LE, IsBANRA)
     SELECT 'V05', 'Thuế GTGT 5%', 5, 1 UNION ALL
     SELECT 'V10', 'Thuế GTGT 10%', 10, 1) x
    WHERE NOT EXISTS (SELECT 1 FROM bit1NhomVAT);
+
+-- a first-level chart of accounts, so vouchers and the account lists have accounts to pick
+INSERT INTO bit1TaiKhoan (ID_TK_ME, MA_TK, TEN_TK, BAC_TK, CT)
+  SELECT 0, x.MA, x.TEN, 1, 1 FROM (
+    SELECT '111' AS MA, 'Tiền mặt' AS TEN UNION ALL SELECT '112', 'Tiền gửi ngân hàng' UNION ALL
+    SELECT '131', 'Phải thu của khách hàng' UNION ALL SELECT '133', 'Thuế GTGT được khấu trừ' UNION ALL
+    SELECT '141', 'Tạm ứng' UNION ALL SELECT '152', 'Nguyên liệu, vật liệu' UNION ALL
+    SELECT '153', 'Công cụ, dụng cụ' UNION ALL SELECT '154', 'Chi phí sản xuất, kinh doanh dở dang' UNION ALL
+    SELECT '155', 'Thành phẩm' UNION ALL SELECT '156', 'Hàng hóa' UNION ALL
+    SELECT '211', 'Tài sản cố định hữu hình' UNION ALL SELECT '214', 'Hao mòn tài sản cố định' UNION ALL
+    SELECT '331', 'Phải trả cho người bán' UNION ALL SELECT '333', 'Thuế và các khoản phải nộp Nhà nước' UNION ALL
+    SELECT '334', 'Phải trả người lao động' UNION ALL SELECT '338', 'Phải trả, phải nộp khác' UNION ALL
+    SELECT '411', 'Vốn đầu tư của chủ sở hữu' UNION ALL SELECT '421', 'Lợi nhuận sau thuế chưa phân phối' UNION ALL
+    SELECT '511', 'Doanh thu bán hàng và cung cấp dịch vụ' UNION ALL SELECT '515', 'Doanh thu hoạt động tài chính' UNION ALL
+    SELECT '621', 'Chi phí nguyên liệu, vật liệu trực tiếp' UNION ALL SELECT '622', 'Chi phí nhân công trực tiếp' UNION ALL
+    SELECT '627', 'Chi phí sản xuất chung' UNION ALL SELECT '632', 'Giá vốn hàng bán' UNION ALL
+    SELECT '635', 'Chi phí tài chính' UNION ALL SELECT '641', 'Chi phí bán hàng' UNION ALL
+    SELECT '642', 'Chi phí quản lý doanh nghiệp' UNION ALL SELECT '711', 'Thu nhập khác' UNION ALL
+    SELECT '811', 'Chi phí khác' UNION ALL SELECT '911', 'Xác định kết quả kinh doanh') x
+   WHERE NOT EXISTS (SELECT 1 FROM bit1TaiKhoan);

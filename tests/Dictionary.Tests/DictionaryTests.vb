@@ -1,0 +1,99 @@
+Imports System.IO
+Imports NPOI.XSSF.UserModel
+
+' The dictionaries' own classes against the seeded stand-in database (database/000 and 002).
+' One class, so the shared connection is never used by two tests at once.
+Public Class DictionaryTests
+
+    Public Sub New()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+    End Sub
+
+    Private Shared Function Code() As String
+        Return "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    <Fact>
+    Public Sub CountryCodeIsUniqueExceptForItsOwnRow()
+        Dim qg As New QuocGiaClass With {.MA_QGIA = Code(), .TEN_QGIA = "Nước thử"}
+        qg.Insert()
+        Try
+            Assert.True(qg.ID_QGIA > 0)
+            Assert.True(New QuocGiaClass().Exist(qg.MA_QGIA))
+            Assert.False(New QuocGiaClass().Exist(qg.MA_QGIA, qg.ID_QGIA))
+            Assert.True(New QuocGiaClass().Exist(qg.MA_QGIA, 0))
+        Finally
+            qg.Delete(qg.ID_QGIA)
+        End Try
+        Assert.False(New QuocGiaClass().Exist(qg.MA_QGIA))
+    End Sub
+
+    <Fact>
+    Public Sub VatGroupRoundTripsRateAndDirection()
+        Dim g As New NhomVATClass With {.MA_NHOM_VAT = Code(), .TEN_NHOM_VAT = "VAT 8%", .TY_LE = 8D, .IsBANRA = True}
+        Assert.Equal(1, g.Insert())
+        Try
+            Dim r As New NhomVATClass
+            r.Load(g.ID_NHOM_VAT)
+            Assert.Equal(8D, r.TY_LE)
+            Assert.True(r.IsBANRA)
+            Assert.True(r.Exist(g.MA_NHOM_VAT, 0))
+            Assert.False(r.Exist(g.MA_NHOM_VAT, g.ID_NHOM_VAT))
+        Finally
+            g.Delete()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KindBitsAgreeBetweenCheckboxesAndCodes()
+        Assert.Equal(17, DictionaryModule.CalculateBIT_LOAI_NL(True, False, False, False, True, False, False, False, False, False))
+        Assert.Equal(17, New NguonLucClass().ConvertBIT_LOAI_NL("LA_VT;LA_SP"))
+        Assert.Equal(New NguonLucClass().ConvertBIT_LOAI_NL("LA_HMCT"), DictionaryModule.CalculateBIT_LOAI_NL(False, False, False, False, False, False, False, False, False, True))
+    End Sub
+
+    <Fact>
+    Public Sub PickListTakesAnExactCodeWithoutAsking()
+        Dim t As New DataTable
+        t.Columns.Add("ID_YTP", GetType(Integer))
+        t.Columns.Add("MA_YTP", GetType(String))
+        t.Rows.Add(1, "CP01")
+        t.Rows.Add(2, "CP011")
+        Dim key As Object = "cp011"
+        Dim row = New YeuToPhiClass().SelectList(Nothing, Nothing, t, "ID_YTP;MA_YTP", "MA_YTP", key)
+        Assert.Equal(2, row("ID_YTP"))
+        Assert.Equal("CP011", key)
+    End Sub
+
+    <Fact>
+    Public Sub ExcelImportAddsNewCodesAndUpdatesKnownOnes()
+        Dim a = Code(), b = Code()
+        Dim xlsx = Path.Combine(Path.GetTempPath(), a & ".xlsx")
+        Dim wb As New XSSFWorkbook()
+        Dim sh = wb.CreateSheet("DM")
+        Dim rows = {New String() {"MA_YTP", "TEN_YTP", "KHONG_CO"}, New String() {a, "Yếu tố A", "x"}, New String() {b, "Yếu tố B", "y"}}
+        For i = 0 To rows.Length - 1
+            Dim r = sh.CreateRow(i)
+            For j = 0 To 2
+                r.CreateCell(j).SetCellValue(rows(i)(j))
+            Next
+        Next
+        Using fs As New FileStream(xlsx, FileMode.Create)
+            wb.Write(fs)
+        End Using
+        Try
+            Using frm As New TELDARA.Importer.ImportDataForm With {.m_TableName = "bit1YeuToPhi", .m_IdColumnName = "ID_YTP", .m_UniqueColumnName = "MA_YTP", .m_AddNewOption = True}
+                frm.Show()
+                Dim data = TELDARA.Importer.ImportDataForm.ReadSheet(New XSSFWorkbook(xlsx).GetSheetAt(0))
+                Assert.Equal({2, 0, 0}, frm.ImportRows(data))
+                data.Rows(0)("TEN_YTP") = "Yếu tố A2"
+                Assert.Equal({0, 2, 0}, frm.ImportRows(data))
+            End Using
+            Assert.Equal("Yếu tố A2", Db.ExecuteScalar("SELECT TEN_YTP FROM bit1YeuToPhi WHERE MA_YTP = @M", New DbParameter("@M", a)))
+        Finally
+            Db.Execute("DELETE FROM bit1YeuToPhi WHERE MA_YTP IN (@A, @B)", New DbParameter() {New DbParameter("@A", a), New DbParameter("@B", b)})
+            File.Delete(xlsx)
+        End Try
+    End Sub
+
+End Class
