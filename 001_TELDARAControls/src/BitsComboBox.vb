@@ -2465,6 +2465,21 @@ Public Class BitsComboBox
     Public Enum enmBorderStyle
         Fixed3D = 0
         FlatXP = 1
+        ' Names the parts' designers set: single-line borders are drawn flat, the others 3D.
+        Flat = FlatXP
+        FlatStyle = FlatXP
+        FixedFlat = FlatXP
+        FixedSingle = FlatXP
+        [Single] = FlatXP
+        Simple = FlatXP
+        Underline = FlatXP
+        None = Fixed3D
+        [Default] = Fixed3D
+        Normal = Fixed3D
+        System = Fixed3D
+        Etched = Fixed3D
+        Manual = Fixed3D
+        _3D = Fixed3D
     End Enum
     ''' <summary>
     ''' Chooses how items are read in drawing and search; see LoadingType.
@@ -2473,6 +2488,42 @@ Public Class BitsComboBox
         BitsComboItem = 0
         TableMapItem = 1
         NormalItem = 2
+        ' Names the parts' designers set: a table source maps rows, the others hold items.
+        DataTable = TableMapItem
+        DataView = TableMapItem
+        Table = TableMapItem
+        DataSet = TableMapItem
+        Data = TableMapItem
+        DataSource = TableMapItem
+        BindingSource = TableMapItem
+        Query = TableMapItem
+        SQL = TableMapItem
+        SqlQuery = TableMapItem
+        Clause = TableMapItem
+        Grid = TableMapItem
+        GridControl = TableMapItem
+        GridData = TableMapItem
+        DonVi = TableMapItem
+        UseGlobal_pbs_Base_DonVi = TableMapItem
+        t_DIC_TAB_LIST = TableMapItem
+        DataCollection = TableMapItem
+        PopulateMember = TableMapItem
+        Application = TableMapItem
+        AutoDetect = TableMapItem
+        DefaultBITS = TableMapItem
+        NotLoadOnce = TableMapItem
+        StaticSource = TableMapItem
+        UserDefine = TableMapItem
+        ComboBoxItem = NormalItem
+        ListItem = NormalItem
+        ListItemCollection = NormalItem
+        List = NormalItem
+        ArrayList = NormalItem
+        ComboBox = NormalItem
+        Manual = NormalItem
+        FromProgrammer = NormalItem
+        Program = NormalItem
+        None = NormalItem
     End Enum
     ''' <summary>
     ''' Matters only when the style is not DropDownList. FreeText accepts any typed text; ItemText
@@ -2481,6 +2532,30 @@ Public Class BitsComboBox
     Public Enum enmAutoFillStyle
         FreeText = 0
         ItemText = 1
+        ' Names the parts' designers set: completing ones accept item text only, the others any text.
+        Suggest = ItemText
+        Append = ItemText
+        AutoAlwaysSuggest = ItemText
+        Auto = ItemText
+        AutoComplete = ItemText
+        AutoCompleteMode = ItemText
+        AutoFill = ItemText
+        AutoFillCode = ItemText
+        CheckEntry = ItemText
+        Combobox = ItemText
+        Contains = ItemText
+        [Default] = ItemText
+        DefaultAutoComplete = ItemText
+        Filter = ItemText
+        LeftMatch = ItemText
+        Prefix = ItemText
+        Start = ItemText
+        StartWith = ItemText
+        None = FreeText
+        Manual = FreeText
+        Normal = FreeText
+        Disable = FreeText
+        Disabled = FreeText
     End Enum
 #End Region
 

@@ -18,6 +18,37 @@ Partial Public Class GridControl
     Enum enmCultureType As Integer
         SystemLoad = 1
         UserDefine = 2
+        ' Names the parts' designers set: a fixed culture loads from the system, a custom one is the user's.
+        Normal = SystemLoad
+        VietNamCulture = SystemLoad
+        Vietnamese = SystemLoad
+        en_US = SystemLoad
+        Administrative = SystemLoad
+        EnglishUS = SystemLoad
+        Format_type_it_IT = SystemLoad
+        ENGLISH = SystemLoad
+        Chinese = SystemLoad
+        Culture = SystemLoad
+        CurrentCulture = SystemLoad
+        [Default] = SystemLoad
+        EN = SystemLoad
+        EnglishVN = SystemLoad
+        FromGlobal = SystemLoad
+        Invariant = SystemLoad
+        Japanese = SystemLoad
+        Local = SystemLoad
+        US = SystemLoad
+        Unicode = SystemLoad
+        V = SystemLoad
+        ViVN = SystemLoad
+        VietNam = SystemLoad
+        Western = SystemLoad
+        vi = SystemLoad
+        vi_VN = SystemLoad
+        vi_VN_Culture = SystemLoad
+        CustomFormat = UserDefine
+        Custom = UserDefine
+        User = UserDefine
     End Enum
     ''' <summary>
     ''' Binding runs with IsBusy set, so SetupSubtotals and SetupGroupOn return at once while it is

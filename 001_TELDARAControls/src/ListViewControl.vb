@@ -47,6 +47,15 @@ Partial Public Class ListViewControl
         NoChange = 0
         OnceFromDataColumns = 1
         AlwaysFromDataColumns = 2
+        ' Names the parts' designers set; each leaves the captions as designed.
+        None = NoChange
+        [False] = NoChange
+        [Default] = NoChange
+        Auto = NoChange
+        Detail = NoChange
+        ListView = NoChange
+        GrossSubtotals = NoChange
+        ReloadSelectedRow = NoChange
     End Enum
 
     <CategoryAttribute("Bits Propeties"), DescriptionAttribute("True/Fale: Đánh dấu trạng thái bận khi đang xử lý 1 tiến trình")>

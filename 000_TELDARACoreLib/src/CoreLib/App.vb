@@ -30,7 +30,7 @@ Namespace CoreLib
         Public Shared Property FontHeading2 As Font = New Font("Tahoma", 12.0F, FontStyle.Bold)
         Public Shared Property FontHeading3 As Font = New Font("Tahoma", 10.0F, FontStyle.Bold)
         Public Shared Property FontHeading4 As Font = New Font("Tahoma", 9.0F, FontStyle.Bold)
-        Public Shared Property ScaleFactor As SizeF = New SizeF(1.0F, 1.0F)
+        Public Shared Property ScaleFactor As Single = 1.0F
 
         Public Shared Property InputVisualStyle As Integer = 0
         Public Shared Property InputBackColor As Color = Color.White

@@ -17,7 +17,8 @@ Namespace CoreLib
         Public Property DataIndex As Integer = -1
         Public Property VisibleIndex As Integer = -1
         Public Property Visible As Boolean = True
-        Public Property DataType As Type
+        ''' <summary>The column's type by full name ("System.Decimal").</summary>
+        Public Property DataType As String = ""
         Public Property DefaultValue As Object
         Public Property Value As Object
         Public Property Description As String = ""
@@ -32,11 +33,15 @@ Namespace CoreLib
         Public Property BindingName As String = ""
         Public Property BindingProperty As String = ""
         Public Property Tag As Object
+        ''' <summary>For report input panels: the parameter the field fills, its input control, and whether it is taken.</summary>
+        Public Property Key As String = ""
+        Public Property Control As Object
+        Public Property IsSelected As Boolean
         Public Property ExtData As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         ''' <summary>
         ''' Sets the fields named in the JSON object (any case); with onlyEmpty, only fields that
-        ''' are still empty. DataType may be given as a type name ("System.Decimal").
+        ''' are still empty.
         ''' </summary>
         Public Sub ImportJsonObject(ByVal json As Newtonsoft.Json.Linq.JObject, Optional ByVal onlyEmpty As Boolean = False)
             If json Is Nothing Then Return
@@ -44,9 +49,7 @@ Namespace CoreLib
                 Dim p As Reflection.PropertyInfo = GetType(DataField).GetProperty(prop.Name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
                 If p Is Nothing OrElse Not p.CanWrite Then Continue For
                 If onlyEmpty AndAlso Not Extensions.DataHelper.IsEmpty(p.GetValue(Me, Nothing)) Then Continue For
-                If p.PropertyType Is GetType(Type) Then
-                    p.SetValue(Me, Type.GetType(prop.Value.ToString(), False, True), Nothing)
-                ElseIf p.PropertyType Is GetType(Object) Then
+                If p.PropertyType Is GetType(Object) Then
                     p.SetValue(Me, DirectCast(prop.Value, Newtonsoft.Json.Linq.JValue).Value, Nothing)
                 Else
                     p.SetValue(Me, prop.Value.ToObject(p.PropertyType), Nothing)

@@ -128,6 +128,63 @@ Namespace CoreLib
             Next
         End Sub
 
+        ''' <summary>Enables or disables the given controls or tool strip items (Nothing is skipped).</summary>
+        Public Sub EnableControls(ByVal enabled As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                                  Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                                  Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                                  Optional ByVal c9 As Object = Nothing)
+            For Each item As Object In {c1, c2, c3, c4, c5, c6, c7, c8, c9}
+                If TypeOf item Is Control Then
+                    DirectCast(item, Control).Enabled = enabled
+                ElseIf TypeOf item Is ToolStripItem Then
+                    DirectCast(item, ToolStripItem).Enabled = enabled
+                End If
+            Next
+        End Sub
+
+        ''' <summary>EnableControls under the other names the forms use.</summary>
+        Public Sub SetEnabled(ByVal enabled As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                              Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                              Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                              Optional ByVal c9 As Object = Nothing)
+            EnableControls(enabled, c1, c2, c3, c4, c5, c6, c7, c8, c9)
+        End Sub
+
+        Public Sub SetControlsEnabled(ByVal enabled As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                                      Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                                      Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                                      Optional ByVal c9 As Object = Nothing)
+            EnableControls(enabled, c1, c2, c3, c4, c5, c6, c7, c8, c9)
+        End Sub
+
+        Public Sub SetButtonsEnabled(ByVal enabled As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                                     Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                                     Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                                     Optional ByVal c9 As Object = Nothing)
+            EnableControls(enabled, c1, c2, c3, c4, c5, c6, c7, c8, c9)
+        End Sub
+
+        ''' <summary>SetControlsVisible under the name SetVisible.</summary>
+        Public Sub SetVisible(ByVal visible As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                              Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                              Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                              Optional ByVal c9 As Object = Nothing)
+            SetControlsVisible(visible, c1, c2, c3, c4, c5, c6, c7, c8, c9)
+        End Sub
+
+        ''' <summary>Loads the form's data again (ActionLoadData).</summary>
+        Public Sub LoadData()
+            ActionLoadData()
+        End Sub
+
+        ''' <summary>SetControlsVisible with the form named first (SetButtonsVisible(Me, visible, buttons…)).</summary>
+        Public Sub SetButtonsVisible(ByVal frm As Form, ByVal visible As Boolean, Optional ByVal c1 As Object = Nothing, Optional ByVal c2 As Object = Nothing,
+                                     Optional ByVal c3 As Object = Nothing, Optional ByVal c4 As Object = Nothing, Optional ByVal c5 As Object = Nothing,
+                                     Optional ByVal c6 As Object = Nothing, Optional ByVal c7 As Object = Nothing, Optional ByVal c8 As Object = Nothing,
+                                     Optional ByVal c9 As Object = Nothing)
+            SetControlsVisible(visible, c1, c2, c3, c4, c5, c6, c7, c8, c9)
+        End Sub
+
         ''' <summary>F1: the program's help file at this form's topic, when the help file is installed.</summary>
         Public Sub ActionHelp()
             If IO.File.Exists(App.HelpFile) Then

@@ -21,6 +21,22 @@ Namespace CoreLib
         End Function
     End Class
 
+    Public NotInheritable Class MessageBoxEx
+        Public Shared Function Show(ByVal message As String, Optional ByVal buttons As MessageBoxButtons = MessageBoxButtons.OK,
+                                    Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                    Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft,
+                                    Optional ByVal caption As String = "",
+                                    Optional ByVal defaultButton As eDefaultButton = eDefaultButton.Button1) As DialogResult
+            Return Fx.ThongBao(message, buttons, icon, alignment, caption, defaultButton)
+        End Function
+
+        ''' <summary>With a number of seconds instead of buttons: a notice that closes itself (Fx.Alert).</summary>
+        Public Shared Function Show(ByVal message As String, ByVal seconds As Integer, ByVal icon As MessageBoxIcon, ByVal alignment As ContentAlignment) As DialogResult
+            Fx.Alert(message, seconds, icon, alignment)
+            Return DialogResult.OK
+        End Function
+    End Class
+
     ''' <summary>Texts of errors shown to the user.</summary>
     Public NotInheritable Class Language
         ''' <summary>The text shown for an error message (App.Message_Error before it).</summary>

@@ -30,6 +30,31 @@ Namespace CoreLib
         Public Shared Sub [Error](ByVal ex As Exception)
             LogHelper.SaveException(ex)
         End Sub
+
+        ''' <summary>The words put before an error's message in the log.</summary>
+        Public Const ErrorTitle As String = "Lỗi: "
+
+        Public Shared Sub WriteLog(ByVal message As String, Optional ByVal source As String = "", Optional ByVal detail As String = "")
+            LogHelper.SaveToFile(message, source, detail)
+        End Sub
+
+        ''' <summary>A database error's message under its source, marked SQL.</summary>
+        Public Shared Sub LogSqlExceptionInFile(ByVal message As String, Optional ByVal source As String = "", Optional ByVal detail As String = "")
+            LogHelper.SaveToFile(message, source, If(String.IsNullOrEmpty(detail), "SQL", detail))
+        End Sub
+
+        Public Shared Sub LogMessage(ByVal ex As Exception)
+            LogHelper.SaveException(ex)
+        End Sub
+
+        Public Shared Sub LogEvent(ByVal source As String, ByVal ex As Exception)
+            LogHelper.SaveException(ex, source)
+        End Sub
+
+        ''' <summary>A writer whose entries name the method.</summary>
+        Public Shared Function GetLogger(ByVal method As Reflection.MethodBase) As LogWriter
+            Return TELDARA.LogManager.LogModule.GetLogger(method)
+        End Function
     End Class
 
     ''' <summary>

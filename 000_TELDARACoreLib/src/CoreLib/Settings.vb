@@ -97,6 +97,13 @@ Namespace CoreLib
             Return file
         End Function
 
+        ''' <summary>The setting file of the form: its SettingName (a FormBase), else its class name.</summary>
+        Public Function Load(ByVal form As Form, Optional ByVal create As Boolean = False) As String
+            If form Is Nothing Then Return PathOf("")
+            Dim name As String = If(TypeOf form Is FormBase, DirectCast(form, FormBase).SettingName, form.GetType().Name)
+            Return Load(form.GetType().Assembly, name, create)
+        End Function
+
         Private Shared Function PathOf(ByVal nameOrPath As String) As String
             If String.IsNullOrEmpty(nameOrPath) Then Return Path.Combine(Folder, "_.json")
             If IO.File.Exists(nameOrPath) OrElse nameOrPath.EndsWith(".json", StringComparison.OrdinalIgnoreCase) Then Return nameOrPath

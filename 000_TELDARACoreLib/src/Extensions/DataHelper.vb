@@ -23,6 +23,13 @@ Namespace Extensions
             Return value Is Nothing OrElse value.Trim() = ""
         End Function
 
+        ''' <summary>True for Nothing and ""; with ignoreWhiteSpace, also for text of blanks only.</summary>
+        <Extension()>
+        Public Function IsEmpty(ByVal value As String, ByVal ignoreWhiteSpace As Boolean) As Boolean
+            If ignoreWhiteSpace Then Return String.IsNullOrWhiteSpace(value)
+            Return String.IsNullOrEmpty(value)
+        End Function
+
         <Extension()>
         Public Function IsEmpty(ByVal value As Decimal?) As Boolean
             Return Not value.HasValue OrElse value.Value = 0D
@@ -80,6 +87,32 @@ Namespace Extensions
             If t Is Nothing Then Return False
             t = If(Nullable.GetUnderlyingType(t), t)
             Return t Is GetType(DateTime)
+        End Function
+
+        ''' <summary>The type of a type name as DataField.DataType holds it ("System.Decimal", or "Decimal").</summary>
+        Private Function TypeOfName(ByVal typeName As String) As Type
+            If String.IsNullOrEmpty(typeName) Then Return Nothing
+            Return If(Type.GetType(typeName, False, True), Type.GetType("System." & typeName, False, True))
+        End Function
+
+        <Extension()>
+        Public Function IsNumericType(ByVal typeName As String) As Boolean
+            Return IsNumericType(TypeOfName(typeName))
+        End Function
+
+        <Extension()>
+        Public Function IsDatetimeType(ByVal typeName As String) As Boolean
+            Return IsDatetimeType(TypeOfName(typeName))
+        End Function
+
+        ''' <summary>The value, or defaultValue when it is Nothing or DBNull.</summary>
+        Public Function IfNull(ByVal value As Object, ByVal defaultValue As Object) As Object
+            Return If(value Is Nothing OrElse IsDBNull(value), defaultValue, value)
+        End Function
+
+        ''' <summary>The index of the first row of the table whose column equals the value; -1 when none.</summary>
+        Public Function FindIndex(ByVal value As Object, ByVal column As String, ByVal table As DataTable) As Integer
+            Return CoreLib.Db.RowIndex(table, column, value)
         End Function
 
         ''' <summary>The value as T; Nothing, DBNull or text that does not convert give T's default.</summary>

@@ -65,6 +65,23 @@ Namespace Extensions
         End Sub
 
         ''' <summary>Gives each field its place among the visible fields (VisibleIndex, -1 for hidden ones).</summary>
+        ''' <summary>
+        ''' Sets the object's writable properties named in the JSON object (any case) to its values;
+        ''' with onlyEmpty, only properties that are still empty. Report input panels set their
+        ''' controls (Caption, Visible, DefaultValue …) this way.
+        ''' </summary>
+        <Extension()>
+        Public Sub ImportJsonObject(ByVal target As Object, ByVal json As Newtonsoft.Json.Linq.JObject, Optional ByVal onlyEmpty As Boolean = False)
+            If target Is Nothing OrElse json Is Nothing Then Return
+            For Each prop As Newtonsoft.Json.Linq.JProperty In json.Properties()
+                Dim p As PropertyInfo = target.GetType().GetProperty(prop.Name, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
+                If p Is Nothing OrElse Not p.CanWrite OrElse p.GetIndexParameters().Length > 0 Then Continue For
+                If onlyEmpty AndAlso Not DataHelper.IsEmpty(p.GetValue(target, Nothing)) Then Continue For
+                Dim v As Object = If(TypeOf prop.Value Is Newtonsoft.Json.Linq.JValue, DirectCast(prop.Value, Newtonsoft.Json.Linq.JValue).Value, prop.Value.ToString())
+                PropertyHelper.SetValue(target, p.Name, v)
+            Next
+        End Sub
+
         <Extension()>
         Public Sub UpdateVisibleState(ByVal fields As List(Of CoreLib.DataField))
             Dim i As Integer = 0

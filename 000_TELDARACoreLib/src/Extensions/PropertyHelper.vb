@@ -50,6 +50,27 @@ Namespace Extensions
             Return DataHelper.GetValue(GetValue(Of Object)(obj, name), defaultValue)
         End Function
 
+        ''' <summary>The row's value of the column; Nothing when the row has no such column.</summary>
+        <Extension()>
+        Public Function GetValue(ByVal row As DataRow, ByVal name As String) As Object
+            If row Is Nothing OrElse Not row.Table.Columns.Contains(name) Then Return Nothing
+            Return row(name)
+        End Function
+
+        <Extension()>
+        Public Function GetValue(ByVal row As DataRowView, ByVal name As String) As Object
+            If row Is Nothing Then Return Nothing
+            Return GetValue(row.Row, name)
+        End Function
+
+        ''' <summary>Sets the row's column (Nothing as DBNull); False when the row has no such column.</summary>
+        <Extension()>
+        Public Function SetValue(ByVal row As DataRow, ByVal name As String, ByVal value As Object) As Boolean
+            If row Is Nothing OrElse Not row.Table.Columns.Contains(name) Then Return False
+            row(name) = If(value Is Nothing, DBNull.Value, value)
+            Return True
+        End Function
+
         ''' <summary>Sets the member (converting the value to its type); False when there is none.</summary>
         <Extension()>
         Public Function SetValue(ByVal obj As Object, ByVal name As String, ByVal value As Object) As Boolean

@@ -8,9 +8,22 @@ Namespace LogManager
     ''' </summary>
     Public NotInheritable Class LogService
 
+        ''' <summary>The service's writer (LogService.GetInstance().Logger.WriteException(ex)).</summary>
+        Public ReadOnly Property Logger As New CoreLib.LogWriter()
+
+        Public Shared Function GetInstance() As LogService
+            Return New LogService()
+        End Function
+
         Public Shared Sub [Error](ByVal source As String, ByVal ex As Exception)
             If ex Is Nothing Then Return
             CoreLib.LogHelper.SaveToFile(ex.ToString(), source, "ERROR")
+        End Sub
+
+        ''' <summary>The entry under the name of the method the exception came from.</summary>
+        Public Shared Sub [Error](ByVal ex As Exception)
+            If ex Is Nothing Then Return
+            [Error](If(ex.TargetSite Is Nothing, "", ex.TargetSite.DeclaringType?.FullName & "." & ex.TargetSite.Name), ex)
         End Sub
 
     End Class

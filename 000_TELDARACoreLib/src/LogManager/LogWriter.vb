@@ -31,6 +31,14 @@ Namespace CoreLib
             LogHelper.SaveToFile(message, If(source = "", Me.Source, source), detail)
         End Sub
 
+        Public Sub WriteException(ByVal ex As Exception)
+            [Error](ex)
+        End Sub
+
+        Public Sub WriteLog(ByVal where As String, ByVal ex As Exception)
+            [Error](where, ex)
+        End Sub
+
     End Class
 
     ''' <summary>Error logging helpers reached as CoreLib.LogManager, Ex, SystemManager.</summary>
@@ -68,7 +76,40 @@ Namespace LogManager
             Return New CoreLib.LogWriter With {.Source = If(method Is Nothing, "", If(method.DeclaringType Is Nothing, "", method.DeclaringType.FullName & ".") & method.Name)}
         End Function
 
+        ''' <summary>The error's message with those of the exceptions inside it, one per line.</summary>
+        Public Function GetExceptionMessage(ByVal ex As Exception) As String
+            Dim parts As New List(Of String)
+            While ex IsNot Nothing
+                parts.Add(ex.Message)
+                ex = ex.InnerException
+            End While
+            Return String.Join(Environment.NewLine, parts)
+        End Function
+
+        Public Sub LogError(ByVal source As String, ByVal ex As Exception)
+            If ex IsNot Nothing Then CoreLib.LogHelper.SaveToFile(ex.ToString(), source, "ERROR")
+        End Sub
+
+        Public Sub AddLogError(ByVal source As String, ByVal ex As Exception)
+            LogError(source, ex)
+        End Sub
+
+        Public Sub LogException(ByVal source As String, ByVal ex As Exception)
+            LogError(source, ex)
+        End Sub
+
+        Public Sub WriteLog(ByVal source As String, ByVal ex As Exception)
+            LogError(source, ex)
+        End Sub
+
     End Module
+
+    ''' <summary>The error log under the name SysLog.</summary>
+    Public NotInheritable Class SysLog
+        Public Shared Sub WriteToErrorLog(ByVal ex As Exception)
+            If ex IsNot Nothing Then CoreLib.LogHelper.SaveToFile(ex.ToString(), If(ex.TargetSite Is Nothing, "", ex.TargetSite.Name), "ERROR")
+        End Sub
+    End Class
 
     Public Enum LogType As Integer
         Insert = 21

@@ -1,0 +1,8 @@
+''' <summary>The program's tool bar (added with the base libraries; 007 uses it): a ToolStrip.</summary>
+Public Class ToolStripEx
+    Inherits System.Windows.Forms.ToolStrip
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+End Class
