@@ -11,13 +11,25 @@ Public Class MainForm
 
     Public Sub New()
         Text = "TELDARA"
-        IsMdiContainer = True
         Size = New Size(1024, 720)
         WindowState = FormWindowState.Maximized
         MainMenuStrip = mMenu
         Controls.Add(mMenu)
         Controls.Add(mStatus)
         mStatus.Items.Add(String.Format("{0} ({1}) - {2}", SessionHelper.UserFullName, SessionHelper.UserName, SessionHelper.TEN_DV))
+
+        Const danhMuc As String = "Danh mục"
+        AddForm(danhMuc, "Quốc gia", Function() New Dictionary.QuocGiaForm())
+        AddForm(danhMuc, "Tỉnh/thành phố", Function() New Dictionary.TinhThanhPhoForm())
+        AddForm(danhMuc, "Tiền tệ", Function() New Dictionary.TienTeForm())
+        AddForm(danhMuc, "Tỷ giá", Function() New Dictionary.TyGiaForm())
+        AddForm(danhMuc, "Đơn vị tính", Function() New Dictionary.DonViTinhForm())
+        AddForm(danhMuc, "Kho", Function() New Dictionary.KhoForm())
+        AddForm(danhMuc, "Nhóm thuế GTGT", Function() New Dictionary.NhomVATForm())
+        AddForm(danhMuc, "Yếu tố chi phí", Function() New Dictionary.YeuToPhiForm())
+        AddForm(danhMuc, "Kỳ kế toán", Function() New Dictionary.KyKeToanForm())
+        AddForm(danhMuc, "Hệ thống tài khoản", Function() New Dictionary.TaiKhoanForm())
+        AddForm(danhMuc, "Hàng hóa, vật tư, nguồn lực", Function() New Dictionary.NguonLucForm())
     End Sub
 
     ''' <summary>Adds an item to the part's menu that creates the form and shows it.</summary>
