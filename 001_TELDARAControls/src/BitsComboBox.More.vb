@@ -1,5 +1,12 @@
-''' <summary>LoadingType under the name the parts' designers set (added with the base libraries).</summary>
+''' <summary>LoadingType under the name the parts' designers set, and the designers' BeginInit/EndInit (added with the base libraries).</summary>
 Partial Public Class BitsComboBox
+    Implements ComponentModel.ISupportInitialize
+
+    Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
+    End Sub
+
+    Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
+    End Sub
 
     <ComponentModel.Browsable(False)>
     Public Property DataSourceType As enmDataSourceType

@@ -5,6 +5,14 @@
 ''' </summary>
 Public Class CheckBoxControl
     Inherits System.Windows.Forms.CheckBox
+    Implements System.ComponentModel.ISupportInitialize
+
+    ''' <summary>The designers' BeginInit/EndInit: nothing to defer.</summary>
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+    End Sub
+
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+    End Sub
 
     Public Property BorderStyle As System.Windows.Forms.BorderStyle = System.Windows.Forms.BorderStyle.None
 
