@@ -78,6 +78,29 @@ Public Class ThamSoTinhLuongForm
         Me.DisplayBoValueToForm(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Dim i As Integer = 0
+        GetBoValueFromReceiving(Me.m_BO)
+        Select Case Me.ActionState
+            Case FormBase.enmFormState.fsAdd
+                If Me.m_BO.Exist(Me.m_BO.MA_TS, 0) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_TS.Select() : Exit Sub
+                i = Me.m_BO.Insert()
+            Case FormBase.enmFormState.fsEdit
+                If Me.m_BO.Exist(Me.m_BO.MA_TS, Me.m_BO.ID_TS) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_TS.Select() : Exit Sub
+                i = Me.m_BO.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = FormBase.enmFormState.fsView
+        Me.mdtData = Me.m_BO.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.mdtData)
+        Me.lsvList.Enabled = True
+        DisplayBoValueToForm(Me.ActionState)
+    End Sub
+
     Private Sub btnAdd_Click(sender As Object, e As EventArgs)
         Me.ActionState = FormBase.enmFormState.fsAdd
         Me.DisplayBoValueToForm(Me.ActionState)

@@ -319,7 +319,7 @@ Public Class bit1ThamSoTinhLuong
             Dim pv(1) As CoreLib.DbParameter
             pv(0) = New CoreLib.DbParameter("@MA_TS", If(MA_TS, ""), False)
             pv(1) = New CoreLib.DbParameter("@ID_TS", ID_TS, False)
-            If Db.LoadTable(sql, pv, False).Rows.Count > 0 Then
+            If CInt(Db.LoadTable(sql, pv, False).Rows(0)(0)) > 0 Then
                 Return True
             Else
                 Return False

@@ -170,6 +170,29 @@ Public Class frmBCHE
         End If
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        Me.SetData(Me.m_Baocaohocvantu)
+        Select Case Me.ActionState
+            Case 21
+                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.m_Baocaohocvantu.Insert()
+            Case 31
+                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE, Me.m_Baocaohocvantu.ID_BCHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.m_Baocaohocvantu.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        Me.m_Table = Me.m_Baocaohocvantu.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.m_Table)
+        Me.lsvList.Enabled = True
+        Me.LoadReviewState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -153,6 +153,29 @@ Public Class frmCBAC
         ApplyActionState(Me.ActionState)
     End Sub
 
+    Private Sub SaveRecord(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        AcceptData(m_dc)
+        Select Case Me.ActionState
+            Case 21
+                If m_dc.Exist(m_dc.MA_CBAC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = m_dc.Insert()
+            Case 31
+                If m_dc.Exist(m_dc.MA_CBAC, m_dc.ID_CBAC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = m_dc.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        dtList = m_dc.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(dtList)
+        lsvList.Enabled = True
+        ApplyActionState(Me.ActionState)
+    End Sub
+
     Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -210,6 +210,29 @@ Partial Public Class frmCMON
         Call Me.SETREFRESH(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        _NewObject(Me.objectMOI)
+        Select Case Me.ActionState
+            Case 21
+                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.objectMOI.Insert()
+            Case 31
+                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON, Me.objectMOI.ID_CMON) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.objectMOI.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        Me.m_Table = Me.objectMOI.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.m_Table)
+        Me.lsvList.Enabled = True
+        SETREFRESH(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -157,6 +157,29 @@ Public Class frmCTRI
         Me.UpdateControlState(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        SetClassProperties(m_objCTRI)
+        Select Case Me.ActionState
+            Case 21
+                If m_objCTRI.Exist(m_objCTRI.MA_CTRI) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_objCTRI.Insert()
+            Case 31
+                If m_objCTRI.Exist(m_objCTRI.MA_CTRI, m_objCTRI.ID_CTRI) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_objCTRI.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        m_dt = m_objCTRI.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(m_dt)
+        Me.lsvList.Enabled = True
+        UpdateControlState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -158,6 +158,29 @@ Public Class frmCVU
         ClickIcon(ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetInfo(Instance)
+        Select Case Me.ActionState
+            Case 21
+                If Instance.Exist(Instance.MA_CVU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = Instance.Insert()
+            Case 31
+                If Instance.Exist(Instance.MA_CVU, Instance.ID_CVU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = Instance.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        _dtbSource = Instance.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(_dtbSource)
+        lsvList.Enabled = True
+        ClickIcon(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Close()
     End Sub

@@ -168,6 +168,29 @@ Public Class frmDTOC
         End If
     End Sub
 
+    Private Sub Save(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GETinfo(m_bit1DanToc)
+        Select Case Me.ActionState
+            Case 21
+                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DTOC.Select() : Exit Sub
+                i = m_bit1DanToc.Insert()
+            Case 31
+                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC, m_bit1DanToc.ID_DTOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DTOC.Select() : Exit Sub
+                i = m_bit1DanToc.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        m_tblGioiTinh = m_bit1DanToc.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(m_tblGioiTinh)
+        lsvList.Enabled = True
+        ActionControls(Me.ActionState)
+    End Sub
+
     Private Sub Cancel(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         Me.ActionState = 0
         Call ActionControls(Me.ActionState)

@@ -174,6 +174,29 @@ Public Class frmHDONG
         ProcessAction(ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        MapControlsToData(BLL)
+        Select Case Me.ActionState
+            Case 21
+                If BLL.ExistExID(BLL.MA_HDONG, 0) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = BLL.Insert()
+            Case 31
+                If BLL.ExistExID(BLL.MA_HDONG, BLL.ID_HDONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = BLL.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        tbData = BLL.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(tbData)
+        lsvList.Enabled = True
+        ProcessAction(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

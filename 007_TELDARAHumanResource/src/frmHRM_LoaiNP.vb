@@ -167,6 +167,29 @@ Public Class frmHRM_LoaiNP
         ControlStateChange(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetInputs(objLC)
+        Select Case Me.ActionState
+            Case 21
+                If objLC.Exist(objLC.MA_LOAI_NP) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = objLC.Insert()
+            Case 31
+                If objLC.ExistExID(objLC.MA_LOAI_NP, objLC.ID_LOAI_NP) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = objLC.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        dt = objLC.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(dt)
+        lsvList.Enabled = True
+        ControlStateChange(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -182,6 +182,28 @@ Public Class frmHRM_Ngach
 #End Region
 
 #Region "Dong"
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GanDuLieu(mObjectNguyenTac)
+        Select Case Me.ActionState
+            Case 21
+                If mObjectNguyenTac.Exist(mObjectNguyenTac.MA_NGACH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_KLUAT.Select() : Exit Sub
+                i = mObjectNguyenTac.Insert()
+            Case 31
+                i = mObjectNguyenTac.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        DsList = mObjectNguyenTac.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(DsList)
+        lsvList.Enabled = True
+        HienThi(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -207,6 +207,29 @@ Partial Public Class frmLHDT
 #End Region
 
 #Region "Controls"
+    Private Sub HS8XDnlu4v(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetData(m_Dictionary)
+        Select Case Me.ActionState
+            Case 21
+                If m_Dictionary.Exist(m_Dictionary.MA_LHDT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = m_Dictionary.Insert()
+            Case 31
+                If m_Dictionary.Exist(m_Dictionary.MA_LHDT, m_Dictionary.ID_LHDT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = m_Dictionary.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        dt_DanhMuc = m_Dictionary.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(dt_DanhMuc)
+        lsvList.Enabled = True
+        SetState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

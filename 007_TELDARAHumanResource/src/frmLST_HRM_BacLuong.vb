@@ -167,6 +167,29 @@ Public Class frmLST_HRM_BacLuong
         Call InvalidFormState(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetDataFromControls(_Bac_Luong)
+        Select Case Me.ActionState
+            Case 21
+                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DD.Select() : Exit Sub
+                i = _Bac_Luong.Insert()
+            Case 31
+                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG, _Bac_Luong.ID_BAC_LUONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DD.Select() : Exit Sub
+                i = _Bac_Luong.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        _Table = _Bac_Luong.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(_Table)
+        lsvList.Enabled = True
+        InvalidFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
         Me.ActionState = 0
         Call InvalidFormState(Me.ActionState)

@@ -182,6 +182,29 @@ Public Class frmNNGU
 #End Region
 
 #Region "btnClose_Click"
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        SET_ObjectDataBinding(p_dt_NNGU)
+        Select Case Me.ActionState
+            Case 21
+                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = p_dt_NNGU.Insert()
+            Case 31
+                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU, p_dt_NNGU.ID_NNGU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = p_dt_NNGU.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        dt_Temp = p_dt_NNGU.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(dt_Temp)
+        lsvList.Enabled = True
+        SetActionState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -107,6 +107,29 @@ Public Class frmQHE
         Me.MoveNext(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        FillInfoToBusinessObject(m_bQHE)
+        Select Case Me.ActionState
+            Case 21
+                If m_bQHE.Exist(m_bQHE.MA_QHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_bQHE.Insert()
+            Case 31
+                If m_bQHE.Exist(m_bQHE.MA_QHE, m_bQHE.ID_QHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_bQHE.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        m_tblQHE = m_bQHE.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(m_tblQHE)
+        Me.lsvList.Enabled = True
+        MoveNext(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -8,7 +8,7 @@ Public Class frmTCHAT_HD
     Private _Data As bit1TinhChatHopDong = New bit1TinhChatHopDong
     Private const_Alert_MA_KHONG_DUOC_TRONG As String = "Mã tính chất trống: Vui lòng nhập dữ liệu"
     Private const_Yes_No_TEN_TRUNG As String = "Tên tính chất "
-    Private const_TABLE_INPUT As String = tableName
+    Private const_TABLE_INPUT As String = "Hru_TinhChatHopDong"
     Private const_Col_MA As String = "MA_TCHAT_HD"
     Private const_Col_TEN As String = "TEN_TCHAT_HD"
     Private const_Key_Name_KHTC As String = "Tính chất hợp đồng"
@@ -154,6 +154,29 @@ Public Class frmTCHAT_HD
 #End Region
 
 #Region "***- Events for the control only -***"
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetIDNews(_Data)
+        Select Case Me.ActionState
+            Case 21
+                If _Data.MA_TCHAT_HD.Trim() = "" Then Fx.Alert(const_Alert_MA_KHONG_DUOC_TRONG, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft) : Me.txtMA_DM.Select() : Exit Sub
+                i = _Data.Insert()
+            Case 31
+                If _Data.MA_TCHAT_HD.Trim() = "" Then Fx.Alert(const_Alert_MA_KHONG_DUOC_TRONG, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft) : Me.txtMA_DM.Select() : Exit Sub
+                i = _Data.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        _tblData = _Data.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(_tblData)
+        Me.lsvList.Enabled = True
+        SetFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

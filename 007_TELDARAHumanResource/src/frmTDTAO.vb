@@ -129,6 +129,29 @@ Public Class frmTDTAO
 
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetDataFromForm(clsTDTAO)
+        Select Case Me.ActionState
+            Case 21
+                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = clsTDTAO.Insert()
+            Case 31
+                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO, clsTDTAO.ID_TDTAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = clsTDTAO.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        lvsImage = clsTDTAO.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(lvsImage)
+        lsvList.Enabled = True
+        UpdateFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

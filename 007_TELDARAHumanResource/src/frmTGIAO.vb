@@ -201,6 +201,29 @@ Public Class frmTGIAO
 #End Region
 
 #Region "Close form"
+    Private Sub Bu0HtgZJys(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetData(Me.mItem)
+        Select Case Me.ActionState
+            Case 21
+                If Me.mItem.Exist(Me.mItem.MA_TGIAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.mItem.Insert()
+            Case 31
+                If Me.mItem.Exist(Me.mItem.MA_TGIAO, Me.mItem.ID_TGIAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.mItem.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        Me.mTable = Me.mItem.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.mTable)
+        Me.lsvList.Enabled = True
+        ViewControls(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -223,6 +223,29 @@ Partial Public Class frmTHOC : Inherits FormBase16
         UpdateFormState(Me.ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        INPUTPROCESS(_OBJ)
+        Select Case Me.ActionState
+            Case 21
+                If _OBJ.Exist(_OBJ.MA_THOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = _OBJ.Insert()
+            Case 31
+                If _OBJ.Exist(_OBJ.MA_THOC, _OBJ.ID_THOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                i = _OBJ.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        bm_Table = _OBJ.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(bm_Table)
+        lsvList.Enabled = True
+        UpdateFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

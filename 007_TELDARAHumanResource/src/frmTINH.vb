@@ -192,6 +192,29 @@ Public Class frmTINH
         RefreshControls(ActionState)
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetData(m_Tinh)
+        Select Case Me.ActionState
+            Case 21
+                If m_Tinh.Exist(m_Tinh.MA_TINH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_Tinh.Insert()
+            Case 31
+                If m_Tinh.ExistExID(m_Tinh.MA_TINH, m_Tinh.ID_TINH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = m_Tinh.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        m_Table = m_Tinh.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(m_Table)
+        Me.lsvList.Enabled = True
+        RefreshControls(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

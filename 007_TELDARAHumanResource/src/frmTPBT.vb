@@ -174,6 +174,29 @@ Public Class frmTPBT
         End If
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        GetInputData(Me.TPBT)
+        Select Case Me.ActionState
+            Case 21
+                If Me.TPBT.Exist(Me.TPBT.MA_TPBT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.TPBT.Insert()
+            Case 31
+                If Me.TPBT.Exist(Me.TPBT.MA_TPBT, Me.TPBT.ID_TPBT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.TPBT.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        Me.tblList = Me.TPBT.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.tblList)
+        Me.lsvList.Enabled = True
+        SetFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -143,6 +143,29 @@ Public Class frmTPGD
         End If
     End Sub
 
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        BindingInfoFrom_TPGD(Me.ThanhPhanGiaDinh)
+        Select Case Me.ActionState
+            Case 21
+                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.ThanhPhanGiaDinh.Insert()
+            Case 31
+                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD, Me.ThanhPhanGiaDinh.ID_TPGD) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                i = Me.ThanhPhanGiaDinh.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        Me.M_DataTable = Me.ThanhPhanGiaDinh.LoadTable
+        Me.lsvList.Items.Clear()
+        Me.lsvList.Fill(Me.M_DataTable)
+        Me.lsvList.Enabled = True
+        SetFormState(Me.ActionState)
+    End Sub
+
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Namespace My.Resources
+Namespace My.Resources.Images
 
     '''<summary>
     '''  Strongly typed access to Images.resx. Images are not shipped: their properties return Nothing.
@@ -9,7 +9,7 @@ Namespace My.Resources
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
-    Friend Module Images
+    Friend Module ImagesModule
 
         Private resourceMan As Global.System.Resources.ResourceManager
 
@@ -19,7 +19,7 @@ Namespace My.Resources
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("TELDARA.HumanResource.Images", GetType(Images).Assembly)
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("TELDARA.HumanResource.Images", GetType(ImagesModule).Assembly)
                     resourceMan = temp
                 End If
                 Return resourceMan
