@@ -460,4 +460,29 @@ Partial Public Class BangChamCongForm
 
     End Sub
 
+    Friend WithEvents grpLeftSidebar As System.Windows.Forms.GroupBox
+    Friend WithEvents tvMain As TELDARA.Controls.TreeViewControl
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents sbTypeName As TELDARA.Controls.BitsComboBox
+    Friend WithEvents grpMain As System.Windows.Forms.GroupBox
+    Friend WithEvents gridView As TELDARA.Controls.GridControl
+    Friend WithEvents gridView2 As TELDARA.Controls.GridControl
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblCongThucTinh As System.Windows.Forms.Label
+    Friend WithEvents grpHeader As System.Windows.Forms.GroupBox
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents rdoToan_Bo_Nhan_Vien As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoTheo_Bo_Phan As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoTat_Ca_Bo_Phan As System.Windows.Forms.RadioButton
+    Friend WithEvents dtNgayChamCong As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents btnMoi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnComplete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnLoad As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnReport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsThietLapTuDong As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnThemThanhVien As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picPhoto As System.Windows.Forms.PictureBox
 End Class

@@ -882,4 +882,36 @@ Partial Class BangLuongConfigForm
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents txtHeSoBaoHiem As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lblSoQuyetDinh As System.Windows.Forms.Label
+    Friend WithEvents cbbBoPhan As TELDARA.Dictionary.BoPhanComboList
+    Friend WithEvents txtSoQuyetDinh As System.Windows.Forms.TextBox
+    Friend WithEvents cbbDonVi As TELDARA.Dictionary.DonViComboList
+    Friend WithEvents lblTrangThai As System.Windows.Forms.Label
+    Friend WithEvents lblTienTe As System.Windows.Forms.Label
+    Friend WithEvents txtTrangThai As System.Windows.Forms.TextBox
+    Friend WithEvents lblDonGia As System.Windows.Forms.Label
+    Friend WithEvents lblThangNam As System.Windows.Forms.Label
+    Friend WithEvents cbbNguoiPheDuyet As TELDARA.Dictionary.NguonLucDropDown
+    Friend WithEvents cbbKhoanMuc As TELDARA.Dictionary.KhoanMucDropDown
+    Friend WithEvents cbbVuViec As TELDARA.Dictionary.VuViecDropDown
+    Friend WithEvents dtThangNam As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents dtNgayApDung As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents lblBoPhan As System.Windows.Forms.Label
+    Friend WithEvents dtNgayKetThuc As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents cbbTienTe As TELDARA.Dictionary.TienTeComboList
+    Friend WithEvents lblNgayKhoaSo As System.Windows.Forms.Label
+    Friend WithEvents txtDonGia As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents txtThamSoTang05 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents lblNguoiPheDuyet As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents chkPheDuyet As System.Windows.Forms.CheckBox
+    Friend WithEvents cbbYeuToXet As TELDARA.Dictionary.YeuToPhiDropDown
+    Friend WithEvents txtGhiChu As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents C1TreeView1 As C1.Win.TreeView.C1TreeView
+    Friend WithEvents g1 As TELDARA.Controls.GridControl
+    Friend WithEvents ButtonControl1 As TELDARA.Controls.ButtonControl
+    Friend WithEvents g2 As TELDARA.Controls.GridControl
 End Class

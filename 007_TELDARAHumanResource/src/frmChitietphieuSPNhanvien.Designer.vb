@@ -423,4 +423,32 @@ Partial Class frmChitietphieuSPNhanvien
     End Sub
 
 
+    Friend WithEvents GbTimKiem As System.Windows.Forms.GroupBox
+    Friend WithEvents cboNhanVien As TELDARA.Controls.BitsComboBox
+    Friend WithEvents cbSoPhieu As C1.Win.C1Input.C1DropDownControl
+    Friend WithEvents dtpNgay As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtDienGiai As C1.Win.C1Input.C1TextBox
+    Friend WithEvents tbToolbarChitiet As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripButton9 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton11 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ErrProviders As System.Windows.Forms.ErrorProvider
+    Friend WithEvents Gphieu As TELDARA.Controls.GridControl
+    Friend WithEvents mnuXoa As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents XoaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GbThongTinChung As System.Windows.Forms.GroupBox
+    Friend WithEvents Gchitiet As TELDARA.Controls.GridControl
+    Friend WithEvents GbThongTin As System.Windows.Forms.GroupBox
 End Class

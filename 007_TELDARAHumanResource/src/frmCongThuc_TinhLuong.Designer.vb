@@ -449,4 +449,23 @@ Partial Class frmCongThuc_TinhLuong
     Me.ResumeLayout(False)
 
 End Sub
+    Friend WithEvents imgSource As System.Windows.Forms.ImageList
+    Friend WithEvents Errorprovider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents grvCongThuc As TELDARA.Controls.GridControl
+    Friend WithEvents cmnuRight As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuInsert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRename As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents grpTitle As System.Windows.Forms.GroupBox
+    Friend WithEvents dtpLast As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents lblCommand6 As System.Windows.Forms.Label
+    Friend WithEvents lblCommand10 As System.Windows.Forms.Label
+    Friend WithEvents grvTuChan As TELDARA.Controls.GridControl
+    Friend WithEvents sp1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents grpSource As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCheck As System.Windows.Forms.Button
+    Friend WithEvents btnNote As System.Windows.Forms.Button
+    Friend WithEvents grpCommand As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdSend As System.Windows.Forms.Button
 End Class

@@ -75,7 +75,7 @@ Public Class frmHDONG
             lsvList.Items(SelectIndex).Selected = True
             lsvList.Items(SelectIndex).Focused = True
             ' BLL now holds the selected row. Delete reads its ID from here.
-            BLL.ImportDataRow(CType(lsvList.SelectedInfo, DataRow))
+            BLL.ImportFromDR(CType(lsvList.SelectedInfo, DataRow))
             txtMA_DM.Text = BLL.MA_HDONG
             txtTEN_DM.Text = BLL.TEN_HDONG
         End If

@@ -494,4 +494,32 @@ Partial Class frmHRM_ReportDetail_Salary
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents imgButtons As System.Windows.Forms.ImageList
+    Friend WithEvents errProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents grpCondition As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRemark As System.Windows.Forms.Label
+    Friend WithEvents txtRemark As System.Windows.Forms.TextBox
+    Friend WithEvents txtTo As System.Windows.Forms.TextBox
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents lblFile As System.Windows.Forms.Label
+    Friend WithEvents txtFilter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFrom As System.Windows.Forms.TextBox
+    Friend WithEvents txtFile As System.Windows.Forms.TextBox
+    Friend WithEvents btnBrowse As System.Windows.Forms.Button
+    Friend WithEvents chkOption2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkOption1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cboReport As TELDARA.Controls.BitsComboBox
+    Friend WithEvents lblReport As System.Windows.Forms.Label
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents lblFilter As System.Windows.Forms.Label
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents grdDetail As TELDARA.Controls.GridControl
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents c1Report As C1.C1Report.C1Report
+    Friend WithEvents ofdFile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents grpDetail As System.Windows.Forms.GroupBox
+    Friend WithEvents grpDepartment As System.Windows.Forms.GroupBox
+    Friend WithEvents tvDepartment As TELDARA.Controls.TreeViewControl
 End Class

@@ -389,4 +389,32 @@ Partial Public Class frmPXA
 
     End Sub
 
-    End Class
+        Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents groupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboSearchField As TELDARA.Controls.BitsComboBox
+    Friend WithEvents lblSearchField As System.Windows.Forms.Label
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents txtCode As System.Windows.Forms.TextBox
+    Friend WithEvents lblCode As System.Windows.Forms.Label
+    Friend WithEvents imgListSmall As System.Windows.Forms.ImageList
+    Friend WithEvents imgListButton As System.Windows.Forms.ImageList
+    Friend WithEvents imgListToolbarNormal As System.Windows.Forms.ImageList
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents dgdMain As TELDARA.Controls.ListViewControl
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents tlsMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents tstClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstExport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstImport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tstRefresh As System.Windows.Forms.ToolStripButton
+End Class

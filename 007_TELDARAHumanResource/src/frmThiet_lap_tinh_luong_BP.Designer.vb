@@ -636,4 +636,55 @@ Partial Public Class frmThiet_lap_tinh_luong_BP
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents lblDepartment As System.Windows.Forms.Label
+    Friend WithEvents tvDepartments As TELDARA.Controls.TreeViewControl
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGroup1Row8 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup1Row1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblGroup1Row8 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row7 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row6 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row5 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row4 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row3 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row2 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup1Row1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGroup2Row8 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup2Row1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblGroup2Row8 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row7 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row6 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row5 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row4 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row3 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row2 As System.Windows.Forms.Label
+    Friend WithEvents lblGroup2Row1 As System.Windows.Forms.Label
+    Friend WithEvents lblTop1 As System.Windows.Forms.Label
+    Friend WithEvents lblTop2 As System.Windows.Forms.Label
+    Friend WithEvents lblTop3 As System.Windows.Forms.Label
+    Friend WithEvents lblTop4 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGroup3Right As System.Windows.Forms.TextBox
+    Friend WithEvents txtGroup3Left As System.Windows.Forms.TextBox
+    Friend WithEvents lblGroup3Right As System.Windows.Forms.Label
+    Friend WithEvents lblGroup3Left As System.Windows.Forms.Label
+    Friend WithEvents lblNote As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
 End Class

@@ -403,4 +403,28 @@ Partial Class frmTuyChonIn
 
     End Sub
 
+    Friend WithEvents m_img16 As System.Windows.Forms.ImageList
+    Friend WithEvents btnInBaoCao As System.Windows.Forms.Button
+    Friend WithEvents tabIn As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tbToChuc As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents TC As TELDARA.Controls.TreeViewControl
+    Friend WithEvents tbDuLieu As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents TCBegin As TELDARA.Controls.TreeViewControl
+    Friend WithEvents tbChonNgay As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents lblFromT14 As System.Windows.Forms.Label
+    Friend WithEvents dateC1To As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dateC1From As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents tabChon As TELDARA.Controls.GridControl
+    Friend WithEvents tbChon As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents BTABRP As TELDARA.Controls.BitsComboBox
+    Friend WithEvents lblGroupName As System.Windows.Forms.Label
+    Friend WithEvents rbBangCong As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHoiLuong As System.Windows.Forms.RadioButton
+    Friend WithEvents rbToanThoiGian As System.Windows.Forms.RadioButton
+    Friend WithEvents rbTamThoiTheoNgay As System.Windows.Forms.RadioButton
+    Friend WithEvents btnDong As System.Windows.Forms.Button
+    Friend WithEvents grThoiGian As System.Windows.Forms.GroupBox
+    Friend WithEvents chkTheoThoiGian As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLayTanCa As System.Windows.Forms.CheckBox
 End Class
