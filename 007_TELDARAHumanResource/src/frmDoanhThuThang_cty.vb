@@ -594,4 +594,57 @@ Partial Public Class frmDoanhThuThang_cty
 
 #End Region
 
+    Friend WithEvents btnDen As System.Windows.Forms.Button
+    Friend WithEvents btnTu As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lstBoxTinh As TELDARA.Controls.ListViewControl
+    Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader12 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents objColumnHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader14 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblWeek As System.Windows.Forms.Label
+    Friend WithEvents dateDen As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents dateTu As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label_Thang As System.Windows.Forms.Label
+    Friend WithEvents lblTitleYear As System.Windows.Forms.Label
+    Friend WithEvents lblMonth As System.Windows.Forms.Label
+    Friend WithEvents nEdtYear As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents nEdtMonth As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents dateFromDay As System.Windows.Forms.MonthCalendar
+    Friend WithEvents gridDoanhThu As TELDARA.Controls.GridControl
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExcel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents rdoByWeek As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoByMonth As System.Windows.Forms.RadioButton
+    Friend WithEvents tabDoanhThuThang As System.Windows.Forms.TabPage
+    Friend WithEvents tabDoanhThuTuan As System.Windows.Forms.TabPage
+    Friend WithEvents goToDay As C1.Win.C1List.FilterDropDown
+    Friend WithEvents gridWeek As TELDARA.Controls.GridControl
+    Friend WithEvents NumericEdit3 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents NumericEdit4 As C1.Win.C1Input.C1NumericEdit
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblTitleDoanhThuTuan As System.Windows.Forms.Label
+    Friend WithEvents btnHienThiTuan As System.Windows.Forms.Button
+    Friend WithEvents cboKyTime As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents dateFromWeek As System.Windows.Forms.MonthCalendar
+    Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
 End Class
