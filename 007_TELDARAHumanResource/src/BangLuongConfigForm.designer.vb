@@ -914,4 +914,5 @@ Partial Class BangLuongConfigForm
     Friend WithEvents g1 As TELDARA.Controls.GridControl
     Friend WithEvents ButtonControl1 As TELDARA.Controls.ButtonControl
     Friend WithEvents g2 As TELDARA.Controls.GridControl
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
 End Class

@@ -647,4 +647,6 @@ Partial Public Class frmDoanhThuThang_cty
     Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
 End Class

@@ -417,4 +417,5 @@ Partial Public Class frmPXA
     Friend WithEvents tstExport As System.Windows.Forms.ToolStripButton
     Friend WithEvents tstImport As System.Windows.Forms.ToolStripButton
     Friend WithEvents tstRefresh As System.Windows.Forms.ToolStripButton
+    Private components As System.ComponentModel.IContainer
 End Class
