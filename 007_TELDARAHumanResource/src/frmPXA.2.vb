@@ -9,35 +9,35 @@ Partial Public Class frmPXA
     Private _bLoad As Boolean
 
     Private Sub btnClose_Click(ByVal sender As Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles tstClose.Click
 
         Me.Close()
     End Sub
 
     Private Sub frmPXA_KeyDown(ByVal sender As Object, _
-        ByVal e As KeyEventArgs)
+        ByVal e As KeyEventArgs) Handles MyBase.KeyDown
 
-        If e.KeyCode = Keys.F12 And Not btnPrint.Enabled Then
-            btnPrint_Click(btnPrint, e)
+        If e.KeyCode = Keys.F12 And Not tstSave.Enabled Then
+            cmdSave_Click(tstSave, e)
 
-        ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
-            btnClose_Click(btnClose, e)
+        ElseIf e.KeyCode = Keys.F10 And tstClose.Enabled Then
+            btnClose_Click(tstClose, e)
 
-        ElseIf e.Control And e.KeyCode = Keys.F8 And btnOption.Enabled Then
-            btnOption_Click(btnOption, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And tstDelete.Enabled Then
+            cmdDelete_Click(tstDelete, e)
 
-        ElseIf e.KeyCode = Keys.F3 And btnRefresh.Enabled Then
-            btnRefresh_Click(btnRefresh, e)
+        ElseIf e.KeyCode = Keys.F3 And tstEdit.Enabled Then
+            cmdEdit_Click(tstEdit, e)
 
-        ElseIf e.KeyCode = Keys.F4 And Not btnAdd.Enabled Then
-            btnAdd_Click(btnAdd, e)
+        ElseIf e.KeyCode = Keys.F4 And Not tstNew.Enabled Then
+            cmdAdd_Click(tstNew, e)
 
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape during an add or edit cancels the edit instead of closing the screen.
-            If objActionID = enmAction.ACT_ADD Or objActionID = enmAction.ACT_EDIT Then
-                btnCancel_Click(btnCancel, e)
+            If FormMode = 21 Or FormMode = 31 Then
+                cmdCancel_Click(tstRefresh, e)
             Else
-                btnClose_Click(btnClose, e)
+                btnClose_Click(tstClose, e)
             End If
 
         Else
@@ -48,13 +48,13 @@ Partial Public Class frmPXA
     End Sub
 
     Private Sub lsvList_SelectedIndexChanged(ByVal sender As Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles dgdMain.SelectedIndexChanged
 
-        If lsvList.Items.Count > 0 Then
+        If dgdMain.Items.Count > 0 Then
             ' FocusedItem can be Nothing even when rows exist.
-            If lsvList.FocusedItem IsNot Nothing Then
-                fIndex = lsvList.FocusedItem.Index
-                ShowData(objActionID)
+            If dgdMain.FocusedItem IsNot Nothing Then
+                fIndex = dgdMain.FocusedItem.Index
+                UpdateData(FormMode)
             End If
         Else
             fIndex = -1
@@ -63,41 +63,41 @@ Partial Public Class frmPXA
     End Sub
 
     Private Sub lsvList_Enter(ByVal sender As Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles dgdMain.Enter
 
-        cmbID_PXA.Tag = 1
+        cboSearchField.Tag = 1
     End Sub
 
     Private Sub cmbID_PXA_Enter(ByVal sender As Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles cboSearchField.Enter
 
-        cmbID_PXA.Tag = 0
+        cboSearchField.Tag = 0
     End Sub
 
     Private Sub cmbID_PXA_SelectedIndexChanged(ByVal sender As Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles cboSearchField.SelectedIndexChanged
 
         If Not _bLoad Then Exit Sub
         ' While the list has focus, Tag is 1, so combo selection changes made then do not reload
         ' the list; entering the combo resets it to 0.
-        If cmbID_PXA.Tag = 1 Then Exit Sub
+        If cboSearchField.Tag = 1 Then Exit Sub
 
-        If cmbID_PXA.SelectedIndex >= 0 Then
-            _dtData = fOBJ_PXA.LoadPXA(CInt(cmbID_PXA.SelectedValue & ""))
+        If cboSearchField.SelectedIndex >= 0 Then
+            _dtData = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedValue & ""))
         Else
             ' With no ward picked, 0 is passed as the ward ID.
             _dtData = fOBJ_PXA.LoadPXA(0)
         End If
 
-        lsvList.Items.Clear()
+        dgdMain.Items.Clear()
         If _dtData.Rows.Count > 0 Then
             ' _bLoad is cleared during binding so this handler returns early if the rebinding
             ' raises it again.
             _bLoad = False
-            lsvList.DataSource = _dtData
+            dgdMain.DataSource = _dtData
             _bLoad = True
-            lsvList.Refresh()
-            lsvList.Items(0).Selected = True
+            dgdMain.Refresh()
+            dgdMain.Items(0).Selected = True
         Else
             ' -1 marks that no list row is current.
             fIndex = -1

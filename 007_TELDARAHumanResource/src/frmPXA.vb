@@ -9,8 +9,8 @@ Partial Public Class frmPXA : Inherits FormBase16
 #Region "Khai bao bien"
     Private M_TABLE As DataTable
     Private M_QH As DataTable
-    Public fOBJ_PXA As bit1PhuongXa
-    Private M_OBJ_QH As bit1QuanHuyen
+    Public fOBJ_PXA As New bit1PhuongXa
+    Private M_OBJ_QH As New bit1QuanHuyen
     Public fIndex As Integer
     Dim fltAdd As Boolean
 #End Region
@@ -26,82 +26,82 @@ Partial Public Class frmPXA : Inherits FormBase16
         If Not fltAdd Then Exit Sub
         FormMode = nMode
         If FormMode = 21 Or FormMode = 31 Then
-            EnableControls(False, cmdAdd, cmdEdit, cmdDelete, cmdClose, Nothing, Nothing, Nothing, Nothing, Nothing)
-            EnableControls(True, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            txtTenPhuongXa.ReadOnly = False
-            txtMaPhuongXa.ReadOnly = False
-            txtMaPhuongXa.Focus()
+            EnableControls(False, tstNew, tstEdit, tstDelete, tstClose, Nothing, Nothing, Nothing, Nothing, Nothing)
+            EnableControls(True, tstSave, tstRefresh, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            txtName.ReadOnly = False
+            txtCode.ReadOnly = False
+            txtCode.Focus()
             If FormMode = 21 Then
-                txtMaPhuongXa.Clear()
-                txtTenPhuongXa.Clear()
+                txtCode.Clear()
+                txtName.Clear()
             End If
-            grdPXA.Enabled = False
+            dgdMain.Enabled = False
         Else
-            EnableControls(True, cmdAdd, cmdEdit, cmdDelete, cmdClose, Nothing, Nothing, Nothing, Nothing, Nothing)
-            EnableControls(False, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            txtMaPhuongXa.ReadOnly = True
-            txtTenPhuongXa.ReadOnly = True
-            grdPXA.Enabled = True
+            EnableControls(True, tstNew, tstEdit, tstDelete, tstClose, Nothing, Nothing, Nothing, Nothing, Nothing)
+            EnableControls(False, tstSave, tstRefresh, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            txtCode.ReadOnly = True
+            txtName.ReadOnly = True
+            dgdMain.Enabled = True
         End If
 
         If FormMode = 21 Then
             ' A new object is created so that Insert does not reuse the ID or values of the
             ' selected ward.
             fOBJ_PXA = New bit1PhuongXa
-            txtMaPhuongXa.Clear()
-            txtTenPhuongXa.Clear()
-            txtMaPhuongXa.Focus()
+            txtCode.Clear()
+            txtName.Clear()
+            txtCode.Focus()
             Exit Sub
         End If
 
         ' Keeps fIndex inside the grid. For example, with 5 rows and fIndex 7 it becomes 4, and
         ' with no rows it becomes -1, so no record is loaded.
-        If fIndex >= grdPXA.Rows.Count Then fIndex = grdPXA.Rows.Count - 1
-        If grdPXA.Rows.Count <= 0 Then fIndex = -1
+        If fIndex >= dgdMain.Rows.Count Then fIndex = dgdMain.Rows.Count - 1
+        If dgdMain.Rows.Count <= 0 Then fIndex = -1
         If fIndex >= 0 Then
-            grdPXA.Rows(fIndex).EnsureVisible()
-            grdPXA.Rows(fIndex).Selected = True
-            grdPXA.Rows(fIndex).Focused = True
+            dgdMain.Rows(fIndex).EnsureVisible()
+            dgdMain.Rows(fIndex).Selected = True
+            dgdMain.Rows(fIndex).Focused = True
             ' fOBJ_PXA is reloaded from the current row. This means Cancel after Add puts the
             ' selected ward back in place of the new, empty object.
-            fOBJ_PXA.LoadFromDataRow(CType(grdPXA.CurrentDataRow, DataRow))
-            If C1QH.Tag = 1 Then C1QH.SelectedValue = fOBJ_PXA.MaQuanHuyen
-            txtMaPhuongXa.Text = fOBJ_PXA.MaPhuongXa
-            txtTenPhuongXa.Text = fOBJ_PXA.TenPhuongXa
+            fOBJ_PXA.GETfromDR(CType(dgdMain.CurrentDataRow, DataRow))
+            If cboSearchField.Tag = 1 Then cboSearchField.SelectedValue = fOBJ_PXA.ID_HUYEN
+            txtCode.Text = fOBJ_PXA.MA_PXA
+            txtName.Text = fOBJ_PXA.TEN_PXA
         End If
 
         If FormMode = 31 Then
-            txtMaPhuongXa.Focus()
+            txtCode.Focus()
         Else
-            grdPXA.Focus()
+            dgdMain.Focus()
         End If
     End Sub
 
     Private Sub UpdateLanguageID(ByRef obj As bit1PhuongXa)
         ' The district is written to fOBJ_PXA. cmdSave passes that same object, so all three
         ' fields end up on one record.
-        fOBJ_PXA.MaQuanHuyen = CInt(C1QH.SelectedRow(""))
-        obj.MaPhuongXa = txtMaPhuongXa.Text
-        obj.TenPhuongXa = txtTenPhuongXa.Text
+        fOBJ_PXA.ID_HUYEN = CInt(cboSearchField.SelectedRow(""))
+        obj.MA_PXA = txtCode.Text
+        obj.TEN_PXA = txtName.Text
     End Sub
 #End Region
 
 #Region "Cac su kien cua chuong trinh"
-    Private Sub frmPXA_Load(sender As Object, e As EventArgs)
-        M_QH = CType(M_OBJ_QH.LoadQuanHuyen(), DataTable)
-        With C1QH
+    Private Sub frmPXA_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        M_QH = CType(M_OBJ_QH.LoadHuyen(), DataTable)
+        With cboSearchField
             .DataSourceType = BitsComboBox.enmDataSourceType.DataView
             .DisplayColumns = New String() {""}
             .DisplayMember = ""
             .ValueMember = ""
             .DataSource = M_QH.DefaultView
         End With
-        grdPXA.SetColumnHeaders(New String() {"", "", ""})
+        dgdMain.SetColumnHeaders(New String() {"", "", ""})
         M_TABLE = fOBJ_PXA.LoadPXA(0)
         If M_TABLE.Rows.Count > 0 Then
-            grdPXA.DataSource = M_TABLE
-            grdPXA.ClearSelection()
-            grdPXA.Rows(0).Selected = True
+            dgdMain.DataSource = M_TABLE
+            dgdMain.ClearSelection()
+            dgdMain.Rows(0).Selected = True
         Else
             fIndex = -1
         End If
@@ -110,48 +110,48 @@ Partial Public Class frmPXA : Inherits FormBase16
         UpdateData(FormMode)
     End Sub
 
-    Private Sub cmdClose_Click(sender As Object, e As EventArgs)
+    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles MyBase.Closed
         If CallerForm IsNot Nothing Then
             CallerForm.Activate()
         End If
     End Sub
 
-    Private Sub cmdAdd_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles tstNew.Click
         FormMode = 21
         UpdateData(FormMode)
     End Sub
 
-    Private Sub cmdEdit_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEdit_Click(sender As Object, e As EventArgs) Handles tstEdit.Click
         If M_TABLE.Rows.Count <= 0 Then Exit Sub
-        If fIndex >= grdPXA.Rows.Count Then fIndex = grdPXA.Rows.Count - 1
-        If grdPXA.Rows.Count <= 0 Or fIndex < 0 Then Exit Sub
+        If fIndex >= dgdMain.Rows.Count Then fIndex = dgdMain.Rows.Count - 1
+        If dgdMain.Rows.Count <= 0 Or fIndex < 0 Then Exit Sub
         FormMode = 31
         UpdateData(FormMode)
     End Sub
 
-    Private Sub cmdDelete_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles tstDelete.Click
         If M_TABLE.Rows.Count <= 0 Then Exit Sub
-        txtMaPhuongXa.Text = fOBJ_PXA.MaPhuongXa
-        txtTenPhuongXa.Text = fOBJ_PXA.TenPhuongXa
+        txtCode.Text = fOBJ_PXA.MA_PXA
+        txtName.Text = fOBJ_PXA.TEN_PXA
         ' Button2 is the default, so pressing Enter does not confirm the delete.
-        If ShowMessage("" & fOBJ_PXA.TenPhuongXa & "", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then Exit Sub
-        fOBJ_PXA.Delete(fOBJ_PXA.ID)
+        If ShowMessage("" & fOBJ_PXA.TEN_PXA & "", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then Exit Sub
+        fOBJ_PXA.Delete(fOBJ_PXA.ID_PXA)
         If CallerForm IsNot Nothing Then CallerForm.HasChanged = True
 
-        If C1QH.SelectedIndex >= 0 Then
-            M_TABLE = fOBJ_PXA.LoadPXA(CInt(C1QH.SelectedRow("")))
+        If cboSearchField.SelectedIndex >= 0 Then
+            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("")))
         Else
             M_TABLE = fOBJ_PXA.LoadPXA(0)
         End If
-        grdPXA.Rows.Clear()
+        dgdMain.Rows.Clear()
         If M_TABLE.Rows.Count > 0 Then
             ' Clearing fltAdd here means UpdateData does nothing if it is reached while the
             ' DataSource is being set. It is switched back on straight after.
             fltAdd = False
-            grdPXA.DataSource = M_TABLE
+            dgdMain.DataSource = M_TABLE
             fltAdd = True
-            grdPXA.ClearSelection()
-            grdPXA.Rows(0).Selected = True
+            dgdMain.ClearSelection()
+            dgdMain.Rows(0).Selected = True
         Else
             fIndex = -1
         End If
@@ -159,20 +159,20 @@ Partial Public Class frmPXA : Inherits FormBase16
         UpdateData(FormMode)
     End Sub
 
-    Private Sub cmdSave_Click(sender As Object, e As EventArgs)
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles tstSave.Click
         ' A ward code and a district are both required before anything is written.
-        If txtMaPhuongXa.Text = "" Then
+        If txtCode.Text = "" Then
             ShowMessage("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
             Exit Sub
         End If
-        If C1QH.SelectedIndex < 0 Then
+        If cboSearchField.SelectedIndex < 0 Then
             ShowMessage("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
             Exit Sub
         End If
 
         UpdateLanguageID(fOBJ_PXA)
         If FormMode = 21 Then
-            If fOBJ_PXA.CheckExists(fOBJ_PXA.MaPhuongXa) Then
+            If fOBJ_PXA.Exist(fOBJ_PXA.MA_PXA) Then
                 ShowMessage("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
                 Exit Sub
             End If
@@ -180,7 +180,7 @@ Partial Public Class frmPXA : Inherits FormBase16
         ElseIf FormMode = 31 Then
             ' The ward's own ID is passed so its unchanged code is not counted as a duplicate. Add
             ' has no ID to pass, so it checks the code against every ward.
-            If fOBJ_PXA.CheckExists(fOBJ_PXA.MaPhuongXa, fOBJ_PXA.ID) Then
+            If fOBJ_PXA.Exist(fOBJ_PXA.MA_PXA, fOBJ_PXA.ID_PXA) Then
                 ShowMessage("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
                 Exit Sub
             End If
@@ -189,20 +189,20 @@ Partial Public Class frmPXA : Inherits FormBase16
 
         ' The list is reloaded for the chosen district, or with 0 when none is selected, which is
         ' also the value Load uses.
-        If C1QH.SelectedIndex >= 0 Then
-            M_TABLE = fOBJ_PXA.LoadPXA(CInt(C1QH.SelectedRow("")))
+        If cboSearchField.SelectedIndex >= 0 Then
+            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("")))
         Else
             M_TABLE = fOBJ_PXA.LoadPXA(0)
         End If
-        grdPXA.Rows.Clear()
+        dgdMain.Rows.Clear()
         If M_TABLE.Rows.Count > 0 Then
             fltAdd = False
-            grdPXA.DataSource = M_TABLE
+            dgdMain.DataSource = M_TABLE
             fltAdd = True
-            grdPXA.ClearSelection()
-            grdPXA.Rows(0).Selected = True
+            dgdMain.ClearSelection()
+            dgdMain.Rows(0).Selected = True
         Else
-            grdPXA.Enabled = False
+            dgdMain.Enabled = False
         End If
         FormMode = 0
         UpdateData(FormMode)
@@ -211,7 +211,7 @@ Partial Public Class frmPXA : Inherits FormBase16
         End If
     End Sub
 
-    Private Sub cmdCancel_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles tstRefresh.Click
         FormMode = 0
         UpdateData(FormMode)
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class frmQHUYEN
     Dim dt_Tinh As DataTable
 
 
-    Dim objTinh As TinhThanhPhoClass
+    Dim objTinh As New TinhThanhPhoClass
 
     Private fLoaded As Boolean
 
@@ -38,54 +38,54 @@ Partial Public Class frmQHUYEN
         If Me.FormStatus = 21 Or Me.FormStatus = 31 Then
             Me.SetButtonsEnabled(False, Me.btnAdd, Me.btnEdit, Me.btnDelete, Me.btnClose, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetButtonsEnabled(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.txtTenHuyen.ReadOnly = False
-            Me.txtMaHuyen.ReadOnly = False
-            Me.txtMaHuyen.Focus()
+            Me.txtTEN_HUYEN.ReadOnly = False
+            Me.cboMA_HUYEN.ReadOnly = False
+            Me.cboMA_HUYEN.Focus()
             If Me.FormStatus = 21 Then
-                Me.txtMaHuyen.Clear()
-                Me.txtTenHuyen.Clear()
+                Me.cboMA_HUYEN.Clear()
+                Me.txtTEN_HUYEN.Clear()
             End If
-            Me.grdHuyen.Enabled = False
+            Me.lsvList.Enabled = False
         Else
             Me.SetButtonsEnabled(True, Me.btnAdd, Me.btnEdit, Me.btnDelete, Me.btnClose, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetButtonsEnabled(False, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.txtMaHuyen.ReadOnly = True
-            Me.txtTenHuyen.ReadOnly = True
-            Me.grdHuyen.Enabled = True
+            Me.cboMA_HUYEN.ReadOnly = True
+            Me.txtTEN_HUYEN.ReadOnly = True
+            Me.lsvList.Enabled = True
         End If
 
         ' Add mode starts from a fresh object and returns before the row-loading step, so the
         ' selected grid row is not copied back into the cleared fields.
         If Me.FormStatus = 21 Then
             Me.fOBJ_HUYEN = New bit1QuanHuyen
-            Me.txtMaHuyen.Clear()
-            Me.txtTenHuyen.Clear()
-            Me.txtMaHuyen.Focus()
+            Me.cboMA_HUYEN.Clear()
+            Me.txtTEN_HUYEN.Clear()
+            Me.cboMA_HUYEN.Focus()
             Exit Sub
         End If
 
         ' Keeps fIndex in range after rows were removed: with 5 rows and fIndex 7 it becomes 4,
         ' and it becomes -1 when the grid is empty.
-        If Me.fIndex >= Me.grdHuyen.Rows.Count Then Me.fIndex = Me.grdHuyen.Rows.Count - 1
-        If Me.grdHuyen.Rows.Count <= 0 Then Me.fIndex = -1
+        If Me.fIndex >= Me.lsvList.Rows.Count Then Me.fIndex = Me.lsvList.Rows.Count - 1
+        If Me.lsvList.Rows.Count <= 0 Then Me.fIndex = -1
 
         If Me.fIndex >= 0 Then
-            Me.grdHuyen.Rows(Me.fIndex).EnsureVisible()
-            Me.grdHuyen.Rows(Me.fIndex).Selected = True
-            Me.grdHuyen.Rows(Me.fIndex).Focused = True
-            Me.fOBJ_HUYEN.OBJ_LOAD_ROW(CType(Me.grdHuyen.SelectedDataRow, DataRow))
+            Me.lsvList.Rows(Me.fIndex).EnsureVisible()
+            Me.lsvList.Rows(Me.fIndex).Selected = True
+            Me.lsvList.Rows(Me.fIndex).Focused = True
+            Me.fOBJ_HUYEN.GETfromDR(CType(Me.lsvList.SelectedDataRow, DataRow))
             ' The province combo is moved to the row's province only when its Tag is 1.
-            If Me.cboTinh.Tag = 1 Then
-                Me.cboTinh.SelectedValue = Me.fOBJ_HUYEN.ID_TINH
+            If Me.cboTEN_TINH.Tag = 1 Then
+                Me.cboTEN_TINH.SelectedValue = Me.fOBJ_HUYEN.ID_TINH
             End If
-            Me.txtMaHuyen.Text = Me.fOBJ_HUYEN.MA_HUYEN
-            Me.txtTenHuyen.Text = Me.fOBJ_HUYEN.TEN_HUYEN
+            Me.cboMA_HUYEN.Text = Me.fOBJ_HUYEN.MA_HUYEN
+            Me.txtTEN_HUYEN.Text = Me.fOBJ_HUYEN.TEN_HUYEN
         End If
 
         If Me.FormStatus = 31 Then
-            Me.txtMaHuyen.Focus()
+            Me.cboMA_HUYEN.Focus()
         Else
-            Me.grdHuyen.Focus()
+            Me.lsvList.Focus()
         End If
     End Sub
 
@@ -94,25 +94,25 @@ Partial Public Class frmQHUYEN
     ''' sure a province is selected, as Save does first.
     ''' </summary>
     Private Sub GetData(ByRef e As bit1QuanHuyen)
-        Me.fOBJ_HUYEN.ID_TINH = CInt(Me.cboTinh.SelectedDataRow(GetResString(208214)))
-        e.MA_HUYEN = Me.txtMaHuyen.Text
-        e.TEN_HUYEN = Me.txtTenHuyen.Text
+        Me.fOBJ_HUYEN.ID_TINH = CInt(Me.cboTEN_TINH.SelectedDataRow(GetResString(208214)))
+        e.MA_HUYEN = Me.cboMA_HUYEN.Text
+        e.TEN_HUYEN = Me.txtTEN_HUYEN.Text
     End Sub
 
 #End Region ' Private Methods
 
 #Region "Events"
 
-    Private Sub frmQHUYEN_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' load Cbo Tinh
-        Me.dt_Tinh = CType(Me.objTinh.LoadTinhThanhPho(), DataTable)
-        Me.cboTinh.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
-        Me.cboTinh.VisibleColumns = New String() {GetResString(230114)}
-        Me.cboTinh.DisplayMember = GetResString(230114)
-        Me.cboTinh.ValueMember = GetResString(208214)
-        Me.cboTinh.DataSource = Me.dt_Tinh.DefaultView
+        Me.dt_Tinh = CType(Me.objTinh.LoadTable(), DataTable)
+        Me.cboTEN_TINH.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
+        Me.cboTEN_TINH.VisibleColumns = New String() {GetResString(230114)}
+        Me.cboTEN_TINH.DisplayMember = GetResString(230114)
+        Me.cboTEN_TINH.ValueMember = GetResString(208214)
+        Me.cboTEN_TINH.DataSource = Me.dt_Tinh.DefaultView
 
-        Me.grdHuyen.VisibleColumns = New String() {GetResString(230134), _
+        Me.lsvList.VisibleColumns = New String() {GetResString(230134), _
                                                    GetResString(230190), _
                                                    GetResString(230250)}
 
@@ -120,9 +120,9 @@ Partial Public Class frmQHUYEN
         Me.dt = Me.fOBJ_HUYEN.LoadHuyen(0)
 
         If Me.dt.Rows.Count > 0 Then
-            Me.grdHuyen.DataSource = Me.dt
-            Me.grdHuyen.AutoSizeCols()
-            Me.grdHuyen.Rows(0).Selected = True
+            Me.lsvList.DataSource = Me.dt
+            Me.lsvList.AutoSizeCols()
+            Me.lsvList.Rows(0).Selected = True
         Else
             Me.fIndex = -1
         End If
@@ -134,35 +134,35 @@ Partial Public Class frmQHUYEN
         ShowFormStatus(Me.FormStatus)
     End Sub
 
-    Private Sub frmQHUYEN_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         If Me.CallerForm IsNot Nothing Then
             Me.CallerForm.Activate()
         End If
     End Sub
 
-    Private Sub frmQHUYEN_AddNew(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_AddNew(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Me.FormStatus = 21
         ShowFormStatus(Me.FormStatus)
     End Sub
 
-    Private Sub frmQHUYEN_Edit(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         ' Edit is refused when there is no row to edit, so edit mode never starts with an empty
         ' fOBJ_HUYEN.
         If Me.dt.Rows.Count <= 0 Then Exit Sub
-        If Me.fIndex >= Me.grdHuyen.Rows.Count Then Me.fIndex = Me.grdHuyen.Rows.Count - 1
-        If Me.grdHuyen.Rows.Count <= 0 Or Me.fIndex < 0 Then Exit Sub
+        If Me.fIndex >= Me.lsvList.Rows.Count Then Me.fIndex = Me.lsvList.Rows.Count - 1
+        If Me.lsvList.Rows.Count <= 0 Or Me.fIndex < 0 Then Exit Sub
 
         Me.FormStatus = 31
         ShowFormStatus(Me.FormStatus)
     End Sub
 
-    Private Sub frmQHUYEN_Delete(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_Delete(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If Me.dt.Rows.Count <= 0 Then Exit Sub
 
         ' Fields are reset to the loaded record so what the user sees matches the name in the
         ' confirmation message.
-        Me.txtMaHuyen.Text = Me.fOBJ_HUYEN.MA_HUYEN
-        Me.txtTenHuyen.Text = Me.fOBJ_HUYEN.TEN_HUYEN
+        Me.cboMA_HUYEN.Text = Me.fOBJ_HUYEN.MA_HUYEN
+        Me.txtTEN_HUYEN.Text = Me.fOBJ_HUYEN.TEN_HUYEN
 
         If ShowMessage( _
             GetResString(229402) & Me.fOBJ_HUYEN.TEN_HUYEN & GetResString(229466), _
@@ -177,13 +177,13 @@ Partial Public Class frmQHUYEN
             Me.CallerForm.ReloadData(True)
         End If
 
-        If Me.cboTinh.SelectedIndex < 0 Then
+        If Me.cboTEN_TINH.SelectedIndex < 0 Then
             Me.dt = Me.fOBJ_HUYEN.LoadHuyen(0)
         Else
-            Me.dt = Me.fOBJ_HUYEN.LoadHuyen(CInt(Me.cboTinh.SelectedDataRow(GetResString(208214))))
+            Me.dt = Me.fOBJ_HUYEN.LoadHuyen(CInt(Me.cboTEN_TINH.SelectedDataRow(GetResString(208214))))
         End If
 
-        Me.grdHuyen.Rows.Clear()
+        Me.lsvList.Rows.Clear()
 
         If Me.dt.Rows.Count <= 0 Then
             Me.fIndex = -1
@@ -191,25 +191,25 @@ Partial Public Class frmQHUYEN
             ' ShowFormStatus returns at once while fLoaded is False, so rebinding the grid cannot
             ' change the form status midway.
             Me.fLoaded = False
-            Me.grdHuyen.DataSource = Me.dt
+            Me.lsvList.DataSource = Me.dt
             Me.fLoaded = True
-            Me.grdHuyen.AutoSizeCols()
-            Me.grdHuyen.Rows(0).Selected = True
+            Me.lsvList.AutoSizeCols()
+            Me.lsvList.Rows(0).Selected = True
         End If
 
         Me.FormStatus = 0
         ShowFormStatus(Me.FormStatus)
     End Sub
 
-    Private Sub frmQHUYEN_Save(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_Save(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         ' ********************************************************************************
-        If Me.txtMaHuyen.Text = "" Then
+        If Me.cboMA_HUYEN.Text = "" Then
             ShowMessage(GetResString(229484), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Exit Sub
         End If
 
-        If Me.cboTinh.SelectedIndex < 0 Then
+        If Me.cboTEN_TINH.SelectedIndex < 0 Then
             ShowMessage(GetResString(229526), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Exit Sub
         End If
@@ -220,42 +220,42 @@ Partial Public Class frmQHUYEN
 
             ' A new code must not exist at all; an edited code may match only the record's own
             ' ID_HUYEN.
-            If Me.fOBJ_HUYEN.CheckExist(Me.fOBJ_HUYEN.MA_HUYEN) Then
+            If Me.fOBJ_HUYEN.Exist(Me.fOBJ_HUYEN.MA_HUYEN) Then
                 ShowMessage(GetResString(229574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
 
-            Me.fOBJ_HUYEN.OBJ_ADD_NEW()
+            Me.fOBJ_HUYEN.Insert()
 
         ElseIf Me.FormStatus = 31 Then
 
-            If Me.fOBJ_HUYEN.OBJ_CHECK_EXIST_Other(Me.fOBJ_HUYEN.MA_HUYEN, Me.fOBJ_HUYEN.ID_HUYEN) Then
+            If Me.fOBJ_HUYEN.Exist(Me.fOBJ_HUYEN.MA_HUYEN, Me.fOBJ_HUYEN.ID_HUYEN) Then
                 ShowMessage(GetResString(229574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
 
-            Me.fOBJ_HUYEN.OBJ_UPDATE()
+            Me.fOBJ_HUYEN.Update()
 
         End If
 
         ' The grid is reloaded for the selected province, or with 0 when none is selected, the
         ' same rule Delete uses.
-        If Me.cboTinh.SelectedIndex < 0 Then
+        If Me.cboTEN_TINH.SelectedIndex < 0 Then
             Me.dt = Me.fOBJ_HUYEN.LoadHuyen(0)
         Else
-            Me.dt = Me.fOBJ_HUYEN.LoadHuyen(CInt(Me.cboTinh.SelectedDataRow(GetResString(208214))))
+            Me.dt = Me.fOBJ_HUYEN.LoadHuyen(CInt(Me.cboTEN_TINH.SelectedDataRow(GetResString(208214))))
         End If
 
-        Me.grdHuyen.Rows.Clear()
+        Me.lsvList.Rows.Clear()
 
         If Me.dt.Rows.Count > 0 Then
             Me.fLoaded = False
-            Me.grdHuyen.DataSource = Me.dt
+            Me.lsvList.DataSource = Me.dt
             Me.fLoaded = True
-            Me.grdHuyen.AutoSizeCols()
-            Me.grdHuyen.Rows(0).Selected = True
+            Me.lsvList.AutoSizeCols()
+            Me.lsvList.Rows(0).Selected = True
         Else
-            Me.grdHuyen.Enabled = False
+            Me.lsvList.Enabled = False
         End If
 
         Me.FormStatus = 0
@@ -266,7 +266,7 @@ Partial Public Class frmQHUYEN
         End If
     End Sub
 
-    Private Sub frmQHUYEN_Cancel(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQHUYEN_Cancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.FormStatus = 0
         ShowFormStatus(Me.FormStatus)
     End Sub

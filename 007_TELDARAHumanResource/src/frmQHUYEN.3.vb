@@ -4,25 +4,25 @@ Partial Public Class frmQHUYEN
     Inherits TELDARA.CoreLib.FormBase16
     Private fCanLoad As Boolean
 
-    Private Sub btnClose_Click(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub btnClose_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub frmQHUYEN_KeyDown(ByVal e As Object, ByVal i As KeyEventArgs)
+    Private Sub frmQHUYEN_KeyDown(ByVal e As Object, ByVal i As KeyEventArgs) Handles MyBase.KeyDown
         If i.KeyCode = Keys.F12 And Not btnSave.Enabled Then
-            btnSave_Click(btnSave, i)
+            frmQHUYEN_Save(btnSave, i)
         ElseIf i.KeyCode = Keys.F10 And btnClose.Enabled Then
             btnClose_Click(btnClose, i)
         ElseIf i.Control And i.KeyCode = Keys.F8 And btnDelete.Enabled Then
-            btnDelete_Click(btnDelete, i)
+            frmQHUYEN_Delete(btnDelete, i)
         ElseIf i.KeyCode = Keys.F3 And btnAdd.Enabled Then
-            btnAdd_Click(btnAdd, i)
+            frmQHUYEN_AddNew(btnAdd, i)
         ElseIf i.KeyCode = Keys.F4 And Not btnEdit.Enabled Then
-            btnEdit_Click(btnEdit, i)
+            frmQHUYEN_Edit(btnEdit, i)
         ElseIf i.KeyCode = Keys.Escape Then
             ' Escape cancels only in status 21 or 31; any other status closes the form.
-            If mNewStatus() = 21 Or mNewStatus() = 31 Then
-                btnCancel_Click(btnCancel, i)
+            If FormStatus = 21 Or FormStatus = 31 Then
+                frmQHUYEN_Cancel(btnCancel, i)
             Else
                 btnClose_Click(btnClose, i)
             End If
@@ -32,32 +32,32 @@ Partial Public Class frmQHUYEN
         End If
     End Sub
 
-    Private Sub lsvList_SelectedIndexChanged(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub lsvList_SelectedIndexChanged(ByVal e As Object, ByVal i As EventArgs) Handles lsvList.SelectedIndexChanged
         If lsvList.Items.Count > 0 Then
             ' With no focused item, fIndex keeps its previous value.
             If lsvList.FocusedItem Is Nothing Then Exit Sub
             fIndex = lsvList.FocusedItem.Index
-            ShowData(mNewStatus())
+            ShowFormStatus(FormStatus)
         Else
             fIndex = -1
         End If
     End Sub
 
-    Private Sub cmbID_TINH_Enter(ByVal e As Object, ByVal i As EventArgs)
-        cmbID_TINH.Tag = 1
+    Private Sub cmbID_TINH_Enter(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.Enter
+        cboTEN_TINH.Tag = 1
     End Sub
 
-    Private Sub cmbID_TINH_Leave(ByVal e As Object, ByVal i As EventArgs)
-        cmbID_TINH.Tag = 0
+    Private Sub cmbID_TINH_Leave(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.Leave
+        cboTEN_TINH.Tag = 0
     End Sub
 
-    Private Sub cmbID_TINH_SelectedIndexChanged(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub cmbID_TINH_SelectedIndexChanged(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.SelectedIndexChanged
         If Not fCanLoad Then Exit Sub
         ' Tag is 1 only while the combo has focus, so picks made while the user is in it do
         ' not reload; the reload waits for a change raised once focus has left.
-        If cmbID_TINH.Tag = 1 Then Exit Sub
-        If cmbID_TINH.SelectedIndex >= 0 Then
-            dtHuyen = fOBJ_HUYEN.LoadHuyen(CInt(cmbID_TINH.SelectedItem("")))
+        If cboTEN_TINH.Tag = 1 Then Exit Sub
+        If cboTEN_TINH.SelectedIndex >= 0 Then
+            dtHuyen = fOBJ_HUYEN.LoadHuyen(CInt(cboTEN_TINH.SelectedItem("")))
         Else
             dtHuyen = fOBJ_HUYEN.LoadHuyen(0)
         End If
@@ -70,7 +70,7 @@ Partial Public Class frmQHUYEN
         ' While fCanLoad is False this handler returns at once, so a selection change raised
         ' during the fill cannot start a second reload.
         fCanLoad = False
-        FillListView(lsvList, dtHuyen)
+        lsvList.Fill(dtHuyen)
         fCanLoad = True
         lsvList.Focus()
         lsvList.Items(0).Selected = True
