@@ -6,90 +6,91 @@ Partial Public Class frmTTHANH
     Private store As DataTable
     Private sodong As Integer
     Private vClick As Color
+    Private aFlag As Integer
 
     Private Sub PrepareForm(ByVal e As Integer)
         aFlag = e
-        ' Mode 21 is set by btnThem and mode 31 by btnSua. Both unlock the fields and Save/Cancel
+        ' Mode 21 is set by btnNew and mode 31 by btnEdit. Both unlock the fields and Save/Cancel
         ' and disable the grid, so the selection cannot move mid-entry. Any other value restores
         ' browsing.
         If aFlag = 21 Or aFlag = 31 Then
-            EnableControl(Me, False, btnThem, btnSua, btnXoa, btnThoat, Nothing, Nothing, Nothing, Nothing, Nothing)
-            EnableControl(Me, True, btnGhi, btnKhongLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            txtTen.[ReadOnly] = False
-            txtMa.[ReadOnly] = False
-            txtMa.Focus()
+            EnableControl(Me, False, btnNew, btnEdit, btnDelete, btnClose, Nothing, Nothing, Nothing, Nothing, Nothing)
+            EnableControl(Me, True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            txtName.[ReadOnly] = False
+            txtCode.[ReadOnly] = False
+            txtCode.Focus()
             If aFlag = 21 Then
-                txtMa.Clear()
-                txtTen.Clear()
+                txtCode.Clear()
+                txtName.Clear()
             End If
-            fg.Enabled = False
+            lvwList.Enabled = False
         Else
-            EnableControl(Me, True, btnThem, btnSua, btnXoa, btnThoat, Nothing, Nothing, Nothing, Nothing, Nothing)
-            EnableControl(Me, False, btnGhi, btnKhongLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            txtMa.[ReadOnly] = True
-            txtTen.[ReadOnly] = True
-            fg.Enabled = True
+            EnableControl(Me, True, btnNew, btnEdit, btnDelete, btnClose, Nothing, Nothing, Nothing, Nothing, Nothing)
+            EnableControl(Me, False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            txtCode.[ReadOnly] = True
+            txtName.[ReadOnly] = True
+            lvwList.Enabled = True
         End If
     End Sub
 
     Private Sub PutData2Field(ByRef pTTIN As TinhThanhPhoClass)
-        pTTIN.Ma_TTPho = txtMa.Text
-        pTTIN.Ten_TTPho = txtTen.Text
+        pTTIN.MA_TINH = txtCode.Text
+        pTTIN.TEN_TINH = txtName.Text
     End Sub
 
     Private Sub ChangeColor(ByVal e As Integer)
-        ThayMauO(fg.Rows(e), vClick)
-        ThayFontO(fg.Rows(e), Color.FromArgb(&H0, &H0, &H0))
+        ThayMauO(lvwList.Rows(e), vClick)
+        ThayFontO(lvwList.Rows(e), Color.FromArgb(&H0, &H0, &H0))
     End Sub
 
 #Region "========== Sự kiện của form =========="
 
-    Private Sub frmTTINHTHANH_Load(sender As Object, e As EventArgs)
-        DatTieuDeCot(fg, New String() {"", ""})
-        store = CType(fOBJ.GetListDB(), DataTable)
+    Private Sub frmTTINHTHANH_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        DatTieuDeCot(lvwList, New String() {"", ""})
+        store = CType(fOBJ.LoadTable(), DataTable)
         aFlag = 0
         PrepareForm(aFlag)
         ' Row 0 is selected only when the list has rows; otherwise the grid stays disabled.
         If store.Rows.Count > 0 Then
-            CallFillGridv2(fg, store, LayKieuLuoi(11), False, "")
-            DinhDangLuoi(fg)
-            fg.Rows(0).Selected = True
+            CallFillGridv2(lvwList, store, LayKieuLuoi(11), False, "")
+            DinhDangLuoi(lvwList)
+            lvwList.Rows(0).Selected = True
         Else
-            fg.Enabled = False
+            lvwList.Enabled = False
         End If
     End Sub
 
-    Private Sub btnThem_Click(sender As Object, e As EventArgs)
+    Private Sub btnThem_Click(sender As Object, e As EventArgs) Handles btnNew.Click
         aFlag = 21
         PrepareForm(aFlag)
-        For i As Integer = 0 To fg.Rows.Count - 1
-            ' Column 2 of the bound row is compared with fOBJ.ID_TTPho. sodong keeps the matching
+        For i As Integer = 0 To lvwList.Rows.Count - 1
+            ' Column 2 of the bound row is compared with fOBJ.ID_TINH. sodong keeps the matching
             ' index so Cancel can reselect that row. CInt throws if the column is not numeric.
-            If CInt(CType(fg.Rows(i).DataSource, DataRowView).Item(2).ToString()) = fOBJ.ID_TTPho Then
-                ThayMauO(fg.Rows(i), Color.FromArgb(0, 33, 99))
-                ThayFontO(fg.Rows(i), Color.FromArgb(255, 255, 255))
+            If CInt(CType(lvwList.Rows(i).DataSource, DataRowView).Item(2).ToString()) = fOBJ.ID_TINH Then
+                ThayMauO(lvwList.Rows(i), Color.FromArgb(0, 33, 99))
+                ThayFontO(lvwList.Rows(i), Color.FromArgb(255, 255, 255))
                 sodong = i
             End If
         Next
     End Sub
 
-    Private Sub btnThoat_Click(sender As Object, e As EventArgs)
+    Private Sub btnThoat_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub btnLamMoi_Click(sender As Object, e As EventArgs)
+    Private Sub btnLamMoi_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         If tvw IsNot Nothing Then LamMoiDanhMuc(tvw)
     End Sub
 
-    Private Sub btnSua_Click(sender As Object, e As EventArgs)
+    Private Sub btnSua_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         If store.Rows.Count > 0 Then
             aFlag = 31
-            txtMa.Text = fOBJ.Ma_TTPho
-            txtTen.Text = fOBJ.Ten_TTPho
-            For i As Integer = 0 To fg.Rows.Count - 1
-                If CInt(CType(fg.Rows(i).DataSource, DataRowView).Item(2).ToString()) = fOBJ.ID_TTPho Then
-                    ThayMauO(fg.Rows(i), Color.FromArgb(0, 33, 99))
-                    ThayFontO(fg.Rows(i), Color.FromArgb(255, 255, 255))
+            txtCode.Text = fOBJ.MA_TINH
+            txtName.Text = fOBJ.TEN_TINH
+            For i As Integer = 0 To lvwList.Rows.Count - 1
+                If CInt(CType(lvwList.Rows(i).DataSource, DataRowView).Item(2).ToString()) = fOBJ.ID_TINH Then
+                    ThayMauO(lvwList.Rows(i), Color.FromArgb(0, 33, 99))
+                    ThayFontO(lvwList.Rows(i), Color.FromArgb(255, 255, 255))
                     sodong = i
                 End If
             Next
@@ -97,11 +98,11 @@ Partial Public Class frmTTHANH
         End If
     End Sub
 
-    Private Sub btnGhi_Click(sender As Object, e As EventArgs)
+    Private Sub btnGhi_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' vitri is the ID of the row to select after the reload: the value from LayGiaTri for a
         ' new entry, or the existing ID for an edit.
         Dim vitri As Integer
-        If txtMa.Text = "" Then
+        If txtCode.Text = "" Then
             ThongBao("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Exit Sub
         End If
@@ -109,57 +110,57 @@ Partial Public Class frmTTHANH
         ' values even when saving is refused.
         PutData2Field(fOBJ)
         If aFlag = 21 Then
-            If fOBJ.KiemTraTonTai(fOBJ.Ma_TTPho) Then
+            If fOBJ.Exist(fOBJ.MA_TINH) Then
                 ThongBao("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
-            fOBJ.Them()
+            fOBJ.Insert()
             vitri = CInt(LayGiaTri("", False))
         ElseIf aFlag = 31 Then
             ' Unlike the add check, the edit check also passes the entry's own ID.
-            If fOBJ.KiemTraTonTai(fOBJ.Ma_TTPho, fOBJ.ID_TTPho) Then
+            If fOBJ.Exist(fOBJ.MA_TINH, fOBJ.ID_TINH) Then
                 ThongBao("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
-            fOBJ.Sua()
-            vitri = fOBJ.ID_TTPho
+            fOBJ.Update()
+            vitri = fOBJ.ID_TINH
         End If
-        XoaLuoi(fg.Rows)
-        store = CType(fOBJ.GetListDB(), DataTable)
-        CallFillGridv2(fg, store, LayKieuLuoi(11), False, "")
+        XoaLuoi(lvwList.Rows)
+        store = CType(fOBJ.LoadTable(), DataTable)
+        CallFillGridv2(lvwList, store, LayKieuLuoi(11), False, "")
         aFlag = 0
         PrepareForm(aFlag)
         DKClick = True
         ' DinhDangLuoi runs only if a row matching vitri is found after the refill.
-        For i As Integer = 0 To fg.Rows.Count - 1
-            If CInt(CType(fg.Rows(i).DataSource, DataRowView).Item(2).ToString()) = vitri Then
-                DinhDangLuoi(fg)
-                fg.Rows(i).Selected = True
-                HienThiDong(fg.Rows(i), True)
+        For i As Integer = 0 To lvwList.Rows.Count - 1
+            If CInt(CType(lvwList.Rows(i).DataSource, DataRowView).Item(2).ToString()) = vitri Then
+                DinhDangLuoi(lvwList)
+                lvwList.Rows(i).Selected = True
+                HienThiDong(lvwList.Rows(i), True)
                 Exit For
             End If
         Next
         If tvw IsNot Nothing Then LamMoiChuyen(tvw, True)
     End Sub
 
-    Private Sub btnKhongLuu_Click(sender As Object, e As EventArgs)
+    Private Sub btnKhongLuu_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         aFlag = 0
         PrepareForm(aFlag)
         DKClick = True
         ' Cancel refills the grid, reselects index sodong, and puts fOBJ's code and name back into
         ' the fields.
         If store.Rows.Count > 0 Then
-            fg.Rows(sodong).Selected = True
-            XoaLuoi(fg.Rows)
-            store = CType(fOBJ.GetListDB(), DataTable)
-            CallFillGridv2(fg, store, LayKieuLuoi(11), False, "")
-            DinhDangLuoi(fg)
-            fg.Rows(sodong).Selected = True
-            HienThiDong(fg.Rows(sodong), True)
-            txtMa.Text = fOBJ.Ma_TTPho
-            txtTen.Text = fOBJ.Ten_TTPho
+            lvwList.Rows(sodong).Selected = True
+            XoaLuoi(lvwList.Rows)
+            store = CType(fOBJ.LoadTable(), DataTable)
+            CallFillGridv2(lvwList, store, LayKieuLuoi(11), False, "")
+            DinhDangLuoi(lvwList)
+            lvwList.Rows(sodong).Selected = True
+            HienThiDong(lvwList.Rows(sodong), True)
+            txtCode.Text = fOBJ.MA_TINH
+            txtName.Text = fOBJ.TEN_TINH
         Else
-            fg.Enabled = False
+            lvwList.Enabled = False
         End If
     End Sub
 #End Region
