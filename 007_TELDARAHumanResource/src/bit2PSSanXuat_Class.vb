@@ -179,7 +179,7 @@ Public Class bit2PSSanXuat_Class
 
             ' Insert, Update and Delete each pass their own code (21, 31, 40) to SaveToDB. The log
             ' row is written only after the database call returned without throwing.
-            LogHelper.SaveToDB(21, TELDARA.HumanResource.App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
+            LogHelper.SaveToDB(21, App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -207,7 +207,7 @@ Public Class bit2PSSanXuat_Class
             ' result is 0.
             Update = Db.Execute(_SQL, _params, False)
 
-            LogHelper.SaveToDB(31, TELDARA.HumanResource.App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
+            LogHelper.SaveToDB(31, App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -226,7 +226,7 @@ Public Class bit2PSSanXuat_Class
             _params(0) = New DbParameter(SQLParamNames.ID_PS, IIf(_ID_PS > 0, _ID_PS, ID_PS), False)
             Delete = DB.Execute(_SQL, _params, False)
 
-            LogHelper.SaveToDB(40, TELDARA.HumanResource.App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
