@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Column names of the payroll row that ExportToDR of bit2NhanSuBangLuong_v1 writes, one constant per
-''' one constant per property.
+''' property.
 ''' </summary>
 Partial Public Class bit2NhanSuBangLuong_v1
     Private Const no_BHXH_T As String = "BHXH_T"
