@@ -169,7 +169,7 @@ Partial Public Class BangChamCongForm
         Me.btnXuatExcel.Enabled = Me.btnSua.Enabled
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitFormBase(Me, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Me.Ngay.Value = Now.Date
         Me.LatticeView1.KhoiTao()

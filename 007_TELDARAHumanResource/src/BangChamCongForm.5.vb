@@ -11,7 +11,7 @@ Partial Public Class BangChamCongForm : Inherits FormBase16
     ''' F12 saves and F3 edits only when the matching button is visible and enabled, so shortcuts
     ''' obey the same state rules as the buttons.
     ''' </summary>
-    Private Sub BangChamCongForm_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub BangChamCongForm_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
 
         If e.KeyCode = Keys.F12 Then
             If btnLuu.Visible AndAlso btnLuu.Enabled Then

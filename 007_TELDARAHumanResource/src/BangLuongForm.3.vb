@@ -141,7 +141,7 @@ Partial Public Class BangLuongForm
         AppSession.Current.Notifier.Show(5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
     End Sub
 
-    Private Sub BangLuongForm_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BangLuongForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ApplyPermission(Me, btnThem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         flexChiTiet.Refresh()
         flexThamSo.Refresh()

@@ -335,7 +335,7 @@ Public Class CongThucTinhLuongForm
         InitControl()
     End Sub
 
-    Private Sub txtCong_Thuc_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtCong_Thuc_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCong_Thuc.Validating
         If _Action = 21 Then
             If txtCong_Thuc.Text = "" Then
                 Fx.Alert("Chưa nhập công thức!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -40,9 +40,9 @@ Partial Public Class frmBangLuong : Inherits FormBase16
     ''' <summary>
     ''' Key presses need no handling of their own, so the body stays empty.
     ''' </summary>
-    Private Sub frmBangLuong_KeyPress(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frmBangLuong_KeyPress(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
     End Sub
 
-    Private Sub frmBangLuong_Paint(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frmBangLuong_Paint(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
     End Sub
 End Class

@@ -122,7 +122,7 @@ Partial Public Class frmBangLuong
         End If
     End Sub
 
-    Private Sub frmBangLuong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmBangLuong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' F12 goes to the edit toolbar, Escape to the data area, and other keys to the shared
         ' form handler.
         If e.KeyCode = Keys.F12 Then

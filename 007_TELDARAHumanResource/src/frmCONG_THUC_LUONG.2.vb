@@ -13,7 +13,7 @@ Partial Public Class frmCONG_THUC_LUONG
     ''' The reference table must be built before Me.dt is reassigned below. From then on Me.dt holds
     ''' the saved formulas, so AddData would add rows to that table instead.
     ''' </summary>
-    Private Sub frmCONG_THUC_LUONG_Load(sender As Object, e As EventArgs)
+    Private Sub frmCONG_THUC_LUONG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Freezes as many columns as are fixed, so they stay in view during horizontal scrolling.
         Me.fgDetail.Cols.Frozen = Me.fgDetail.Cols.Fixed
         Me.CreateGridView()
@@ -38,7 +38,7 @@ Partial Public Class frmCONG_THUC_LUONG
 
 #Region "Func xử lý dữ liệu trên grid và các nút bấm năm phía dưới form"
 
-    Private Sub frmCONG_THUC_LUONG_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmCONG_THUC_LUONG_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         ' CanFocus lets a key act only when its button is enabled and visible, so each key follows
         ' the current mode.
         If e.KeyCode = Keys.F12 And Me.btnSave.CanFocus Then btnSave_Click(Me.btnSave, e) : Exit Sub
@@ -53,7 +53,7 @@ Partial Public Class frmCONG_THUC_LUONG
         FormKeyDown(CType(sender, Form), e)
     End Sub
 
-    Private Sub Form1_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Form1_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
 
     End Sub
 

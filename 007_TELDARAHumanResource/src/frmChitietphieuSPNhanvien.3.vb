@@ -121,11 +121,11 @@ Partial Public Class frmChitietphieuSPNhanvien
 
 
 #Region " IV. EVENT FORM "
-    Private Sub frmChitietphieuSPNhanvien_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+    Private Sub frmChitietphieuSPNhanvien_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
         YNCsjT609gHIrAVonQR9(Me)
     End Sub
 
-    Private Sub frmChitietphieuSPNhanvien_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmChitietphieuSPNhanvien_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ' Setup runs only when this check returns True; otherwise a message is shown and the form
         ' is handed to the call below.
@@ -144,7 +144,7 @@ Partial Public Class frmChitietphieuSPNhanvien
 
     End Sub
 
-    Private Sub frmChitietphieuSPNhanvien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmChitietphieuSPNhanvien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' F1, F5, F7 and F9 have empty branches, so those keys are consumed here and never reach
         ' the fallback call at the end.
         If e.KeyCode = Keys.F1 Then
@@ -219,7 +219,7 @@ Partial Public Class frmChitietphieuSPNhanvien
     End Sub
 
 
-    Private Sub frmChitietphieuSPNhanvien_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub frmChitietphieuSPNhanvien_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing in add or edit state asks first; answering No cancels the close.
         If (Me.FormState = 21 Or Me.FormState = 31) Then
             If WunMSH60umtvgArbrpqO(h0vQKk60loSKqY8tZXj6(), System.Windows.Forms.MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.No Then

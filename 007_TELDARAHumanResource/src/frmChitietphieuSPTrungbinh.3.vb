@@ -61,7 +61,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
 
     End Sub
 
-    Private Sub frmChitietphieuSPTrungbinh_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmChitietphieuSPTrungbinh_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Runs before any loading. Exit Sub stops LoadData from filling a form that is
         ' closing.
         If Not Me.CheckPermission(Me, Me.cmdThem, Me.cmdSua, Me.cmdXoa, Me.cmdIn, Nothing, Nothing, Nothing, Nothing, Nothing) Then
@@ -78,7 +78,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
     End Sub
 
 #Region "Phim tat"
-    Private Sub frmChitietphieuSPTrungbinh_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmChitietphieuSPTrungbinh_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Dispose()
     End Sub
     ''' <summary>
@@ -146,7 +146,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
     End Sub
 #End Region
 #Region "Close Form "
-    Private Sub frmChitietphieuSPTrungbinh_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmChitietphieuSPTrungbinh_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Asks only while adding or editing, and No keeps the form open. In other states the
         ' form closes without asking.
         If (Me.FormState = 21 Or Me.FormState = 31) AndAlso Common.GUI.ShowMessage(Common.Messages.ExitQuestionText(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then e.Cancel = True

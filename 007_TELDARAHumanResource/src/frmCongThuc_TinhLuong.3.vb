@@ -161,7 +161,7 @@ Partial Public Class frmCongThuc_TinhLuong
 
 #Region "Even controls"
 
-    Private Sub frmCongCT_Ngay_HRM_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmCongCT_Ngay_HRM_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitForm(Me, Me, btnThem, btnSua, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing)
         grdCommon.InitGrid()
         grdDetail.InitGrid()

@@ -12,7 +12,7 @@ Partial Public Class frmCongThuc_TinhLuong
     Dim dtItems As DataTable
 #Region "Utility"
 
-    Private Sub frmCongThuc_TinhLuong_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub frmCongThuc_TinhLuong_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         If Me.vAlertForm IsNot Nothing Then Me.vAlertForm.Close()
         Select Case e.KeyCode
             Case Keys.F12

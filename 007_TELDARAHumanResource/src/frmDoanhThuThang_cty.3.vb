@@ -79,7 +79,7 @@ Partial Public Class frmDoanhThuThang_cty
         End Try
     End Sub
 
-    Private Sub frmDoanhThuThang_cty_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDoanhThuThang_cty_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         grdDoanhThu.SetHeaderCaption(New String() {ON_DATE_2 & " / " & THANG_2, ON_DATE_1 & " / " & TY_LE_NBS2, TY_LE_NBS2_THUNHAP & " / " & TY_LE_NBS, NAM_3 & " / " & THANG_1})
         ' With no template rows the grid is disabled instead of bound.
         dtb = clsDoanhthu_Thang.GetTemplateColumn()
@@ -97,10 +97,10 @@ Partial Public Class frmDoanhThuThang_cty
         SetControlState(FormMode)
     End Sub
 
-    Private Sub frmDoanhThuThang_cty_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frmDoanhThuThang_cty_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
     End Sub
 
-    Private Sub frmDoanhThuThang_cty_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDoanhThuThang_cty_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         If frmChiTiet IsNot Nothing Then
             frmChiTiet.Close()
         End If
@@ -161,7 +161,7 @@ Partial Public Class frmDoanhThuThang_cty
         Me.Close()
     End Sub
 
-    Private Sub frmDoanhThuThang_cty_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmDoanhThuThang_cty_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Save (F12) and Close (F10) act only while Edit is disabled. Delete, Update and Edit (F8,
         ' F3, F4) act only while Cancel is disabled.
         If e.KeyCode = Keys.F12 And Not cmdEdit.Enabled Then

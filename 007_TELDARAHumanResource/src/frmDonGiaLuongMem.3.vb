@@ -77,7 +77,7 @@ Partial Public Class frmDonGiaLuongMem
         Return sError
     End Function
 
-    Private Sub frmDonGiaLuongMem_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmDonGiaLuongMem_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.InitToolBar(Me, tsbEditPhatDong, tsbDeletePhatDong, tsbSavePhatDong, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' Keeps cboDonVi_SelectedValueChanged from reloading departments while LoadDonVi fills the
         ' combo.
@@ -87,7 +87,7 @@ Partial Public Class frmDonGiaLuongMem
         OXMdQ3LyThs = True
     End Sub
 
-    Private Sub frmDonGiaLuongMem_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub frmDonGiaLuongMem_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F12 And tsbSavePhatDong.Enabled Then
             tsbSavePhatDong_Click(tsbSavePhatDong, e)
         ElseIf e.KeyCode = Keys.F10 And tsbClosePhatDong.Enabled Then
@@ -125,10 +125,10 @@ Partial Public Class frmDonGiaLuongMem
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub frmDonGiaLuongMem_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Private Sub frmDonGiaLuongMem_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles MyBase.Paint
     End Sub
 
-    Private Sub frmDonGiaLuongMem_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub frmDonGiaLuongMem_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         If FormStatus = Editstatus.Add Or FormStatus = Editstatus.Edit Then
             If ShowMessageBox(msgQuestionCloseForm, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 e.Cancel = True

@@ -60,7 +60,7 @@ Partial Public Class frmHRM_BC_NS
     ''' The option flags are read straight from the buttons here because the CheckedChanged handlers
     ''' skip them during loading.
     ''' </summary>
-    Private Sub frmHRM_BC_NS_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmHRM_BC_NS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         optDV.Checked = True
         tabMain.SelectedTab = tabNhanSu
         m_bDT = optDT.Checked
@@ -95,7 +95,7 @@ Partial Public Class frmHRM_BC_NS
         End If
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 #End Region

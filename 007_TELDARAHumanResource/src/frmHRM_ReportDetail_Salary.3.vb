@@ -18,7 +18,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
     ''' <summary>
     ''' Loads the year list, the filtered record grid and the report group tree, in that order.
     ''' </summary>
-    Private Sub frmHRM_ReportDetail_Salary_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmHRM_ReportDetail_Salary_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim tblYear As DataTable
         Dim dvSalary As DataView
         Dim drAll As DataRow
@@ -59,7 +59,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         Me.tvwReport.AddTreeNode(tblSalary, "Nam", "ID", "ParentID", Nothing)
     End Sub
 
-    Private Sub frmHRM_ReportDetail_Salary_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub frmHRM_ReportDetail_Salary_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         If Me.ActiveControl IsNot Nothing Then
             Me.ActiveControl.Select()
         End If
@@ -102,7 +102,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         End If
     End Sub
 
-    Private Sub frmHRM_ReportDetail_Salary_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub frmHRM_ReportDetail_Salary_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Answering No while adding or editing cancels the close and keeps the unsaved changes.
         If Me.ReportDataState = enmReportState.Add Or Me.ReportDataState = enmReportState.Edit Then
             If TELDARAMessageBox(gc_Message_Close_Form, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
@@ -111,7 +111,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         End If
     End Sub
 
-    Private Sub frmHRM_ReportDetail_Salary_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+    Private Sub frmHRM_ReportDetail_Salary_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
         If Me.ParentReport IsNot Nothing Then
             Me.ParentReport.ReloadData()
         End If
@@ -202,7 +202,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
     Private Sub cmdDeleteDetail_Click(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Sub grdDetail_RowColChange(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub grdDetail_RowColChange(ByVal sender As Object, ByVal e As EventArgs) Handles grdDetail.RowColChange
         ' While adding, picking a row must not overwrite the new entry with that row's values.
         If Me.ReportDataState = enmReportState.Add Then Exit Sub
         If Me.grdDetail.IsLoading Or Me.grdDetail.Row <= Me.grdDetail.Rows.Fixed Then Exit Sub

@@ -85,7 +85,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
 #End Region
 
 #Region "Form events"
-	Private Sub frmHRM_ReportGroups_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub frmHRM_ReportGroups_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.RptMainData.GroupID = 0
         Me.pnlDetail.Refresh()
         Me.rpModelData = CType(Me.RptGrpData.SelectAll(), DataTable)
@@ -100,7 +100,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
     End Sub
 
 
-    Private Sub frmHRM_ReportGroups_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmHRM_ReportGroups_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Every key press clears the error icons from the last validation.
         If Me.ErrProvider IsNot Nothing Then
             Me.ErrProvider.Clear()
@@ -143,7 +143,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
         End If
 	End Sub
 
-	Private Sub frmHRM_ReportHRM_ReportGroups_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub frmHRM_ReportHRM_ReportGroups_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		' Only modes 21 and 31 ask before closing. Answering No keeps the form open.
 		If (Me.ReportID = 21 Or Me.ReportID = 31) Then
 			If ShowMessageBox(GetMessageConfirmClose(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
@@ -152,7 +152,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
 		End If
 	End Sub
 
-    Private Sub frmHRM_ReportGroups_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmHRM_ReportGroups_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         If Me.tvTreeNodeFromSilsilehEmployer IsNot Nothing Then
             Me.tvTreeNodeFromSilsilehEmployer.UnsetGrid()
         End If

@@ -44,11 +44,11 @@ Partial Public Class frmPrint_Luong_BP
         txtThang.Text = ""
     End Sub
 
-    Private Sub frmPrint_Luong_BP_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub frmPrint_Luong_BP_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
 
     End Sub
 
-    Private Sub frmPrint_Luong_BP_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmPrint_Luong_BP_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F12 Then
             ' Exit Sub keeps F12 and Escape from also reaching the shared key handler.
             cmdIN_Click(cmdIN, e)

@@ -40,14 +40,14 @@ Partial Public Class frmPrint_Thue_TN
         End If
     End Sub
 
-    Private Sub frmPrintDSThauXayDung_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub frmPrintDSThauXayDung_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
 
     End Sub
 
     ''' <summary>
     ''' F12 prints and Escape closes. Every other key goes to FormKeyDown.
     ''' </summary>
-    Private Sub frmPrint_Thue_TN_KeyDown(ByVal sender As Object, ByVal i As KeyEventArgs)
+    Private Sub frmPrint_Thue_TN_KeyDown(ByVal sender As Object, ByVal i As KeyEventArgs) Handles MyBase.KeyDown
         If i.KeyCode = Keys.F12 Then
             uToolIn_Click(Me.uToolIn, i)
             Exit Sub

@@ -71,7 +71,7 @@ Partial Public Class frmQuy_Luong
 #End Region
 
 #Region "Event"
-    Private Sub frmQuy_Luong_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmQuy_Luong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetButtonPermission(Me, Me, btnThem, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' This flag stays False while the combo is filled, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
@@ -84,7 +84,7 @@ Partial Public Class frmQuy_Luong
 
 #End Region
 
-    Private Sub frmQuy_Luong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmQuy_Luong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F12 And btnLuu.Enabled Then
             btnLuu_Click(btnLuu, e)
         ElseIf e.KeyCode = Keys.F10 And btnDong.Enabled Then
@@ -122,12 +122,12 @@ Partial Public Class frmQuy_Luong
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub frmQuy_Luong_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frmQuy_Luong_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
     End Sub
 
 #Region "Toolbar"
 
-    Private Sub frmQuy_Luong_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmQuy_Luong_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing asks for confirmation only in edit modes 21 and 31.
         If EditMode = 21 Or EditMode = 31 Then
             If MyMessage(GetTextConfirmMuonDong(), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
@@ -136,7 +136,7 @@ Partial Public Class frmQuy_Luong
         End If
     End Sub
 
-    Private Sub frmQuy_Luong_FormClosed(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmQuy_Luong_FormClosed(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.FormClosed
         If m_frmTimKiem IsNot Nothing Then
             m_frmTimKiem.Dispose()
         End If

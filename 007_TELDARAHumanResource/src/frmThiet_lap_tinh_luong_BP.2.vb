@@ -4,7 +4,7 @@ Imports TELDARA.HumanResource.Lib
 Partial Public Class frmThiet_lap_tinh_luong_BP
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim dt As DataTable
             'Load form
@@ -27,10 +27,10 @@ Partial Public Class frmThiet_lap_tinh_luong_BP
 
         End Try
     End Sub
-    Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
 
     End Sub
-    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Each key acts only while its button is enabled, so disabled actions cannot be triggered
         ' from the keyboard.
         If e.KeyCode = Keys.F3 And btnThiet_lap.Enabled Then

@@ -5,7 +5,7 @@ Partial Class frmTinh_Luong
     ''' F12 runs the salary calculation and Escape cancels by calling the button click handlers
     ''' directly, with the button as sender, so each key acts like a click on its button.
     ''' </summary>
-    Private Sub frmTinh_Luong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmTinh_Luong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F12 Then
             BtnTinh_Luong_Click(BtnTinh_Luong, e)
         ElseIf e.KeyCode = Keys.Escape Then

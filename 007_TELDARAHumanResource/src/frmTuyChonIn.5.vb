@@ -247,7 +247,7 @@ Partial Public Class frmTuyChonIn
         nLoadLuoi()
     End Sub
 
-    Private Sub btnDong_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnDong_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDong.Click
         Me.Close()
     End Sub
 

@@ -230,7 +230,7 @@ Partial Public Class frmbangtinhluong
     '-----------------------------------------------------------------
 
 
-    Private Sub frmbangtinhluong_Resize(sender As Object, e As System.EventArgs)
+    Private Sub frmbangtinhluong_Resize(sender As Object, e As System.EventArgs) Handles MyBase.Resize
         ' Reloading only while the form is visible keeps resizes of a hidden form from triggering
         ' loads.
         If Me.Visible Then
