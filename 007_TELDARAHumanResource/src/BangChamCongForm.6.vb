@@ -97,7 +97,7 @@ Partial Public Class BangChamCongForm
     ''' <summary>
     ''' Keeps the detail filter in step with the picked cell, which CalculateSoCong depends on.
     ''' </summary>
-    Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub c1gDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles c1gDanhSach.AfterRowColChange
         showDetail()
     End Sub
 
@@ -114,7 +114,7 @@ Partial Public Class BangChamCongForm
         End If
     End Sub
 
-    Private Sub c1gDetail_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub c1gDetail_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles c1gDetail.AfterEdit
         c1gDetail.Rows(e.Row)("COL_445484") = True
     End Sub
 

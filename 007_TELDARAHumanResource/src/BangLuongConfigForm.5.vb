@@ -1,7 +1,7 @@
 Partial Class BangLuongConfigForm
     Inherits TELDARA.CoreLib.DetailFormBase
 
-    Private Sub chkFilterBoPhan_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkFilterBoPhan_CheckedChanged(sender As Object, e As EventArgs) Handles chkFilterBoPhan.CheckedChanged
         ' In filter mode staff cannot be added, so the grid and select-all follow the button's
         ' enabled state.
         btnAddBoPhanToBangLuong.Enabled = Not chkFilterBoPhan.Checked
@@ -10,7 +10,7 @@ Partial Class BangLuongConfigForm
         DoFilter()
     End Sub
 
-    Private Sub trvList_SelectionChanged(sender As Object, e As C1.Win.TreeView.C1TreeViewEventArgs)
+    Private Sub trvList_SelectionChanged(sender As Object, e As C1.Win.TreeView.C1TreeViewEventArgs) Handles trvList.SelectionChanged
         If IsLoading Then Return
         ' Filter mode takes precedence, so the staff grid is not reloaded while it is on.
         If chkFilterBoPhan.Checked Then

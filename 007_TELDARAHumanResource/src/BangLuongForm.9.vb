@@ -36,7 +36,7 @@ Partial Public Class BangLuongForm
     ''' <summary>
     ''' Runs on every change of chkFilterBoPhan, both when it is ticked and when it is cleared.
     ''' </summary>
-    Private Sub chkFilterBoPhan_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkFilterBoPhan_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFilterBoPhan.CheckedChanged
         ' The second argument is the opposite of Checked: False when the box is ticked, True when
         ' it is cleared.
         EnabledFilter(cmbBoPhan, Not chkFilterBoPhan.Checked)

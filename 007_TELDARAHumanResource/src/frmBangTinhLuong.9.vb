@@ -10,7 +10,7 @@ Partial Public Class frmbangtinhluong
     ''' Recomputes the chosen month's payroll for the employees left by the department filter. It
     ''' replaces any results already stored for that month.
     ''' </summary>
-    Private Sub btnTinhLuong_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnTinhLuong_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTinhLuong.Click
         Dim o, s, x As Integer
         Dim y As String
         Dim tblThamSoThuong As DataTable

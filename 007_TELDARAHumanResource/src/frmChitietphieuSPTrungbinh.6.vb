@@ -40,7 +40,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
         End If
     End Sub
 
-    Private Sub cmbBoPhan_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbBoPhan_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBoPhan.SelectedValueChanged
         ' View-only mode never reloads the data.
         If Me.formtype = EnumFormType.ViewType Then
             Exit Sub

@@ -27,7 +27,7 @@ Partial Public Class frmHRM_BC_NS
     End Sub
 #End Region
 #Region "Event"
-    Private Sub optBP_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub optBP_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optBP.CheckedChanged
         ' While m_FormAction is NOT_LOADED these handlers do nothing, so setting optDV in the Load
         ' handler does not reload the grid early.
         If m_FormAction <> FormAction.NOT_LOADED Then
@@ -40,7 +40,7 @@ Partial Public Class frmHRM_BC_NS
     ''' <summary>
     ''' Choosing this scope only updates control state. Unlike optBP, it does not reload the grid.
     ''' </summary>
-    Private Sub optDT_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub optDT_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optDT.CheckedChanged
         If m_FormAction <> FormAction.NOT_LOADED Then
             m_bDT = optDT.Checked
             m_FormAction = FormAction.REFRESH
@@ -48,7 +48,7 @@ Partial Public Class frmHRM_BC_NS
         End If
     End Sub
 
-    Private Sub optDV_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub optDV_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optDV.CheckedChanged
         If m_FormAction <> FormAction.NOT_LOADED Then
             m_bDV = optDV.Checked
             m_FormAction = FormAction.REFRESH
@@ -75,7 +75,7 @@ Partial Public Class frmHRM_BC_NS
         InitReport()
     End Sub
 
-    Private Sub cmbID_DV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbID_DV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs) Handles cmbID_DV.SelectionChangeCommitted
         If Not KiemTraDonVi() Then
             ShowMessage("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' When KiemTraDonVi rejects the unit, the selection returns to the value kept in Tag.
@@ -100,7 +100,7 @@ Partial Public Class frmHRM_BC_NS
     End Sub
 #End Region
 #Region "Form Biến động tăng giảm"
-    Private Sub trvBP_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub trvBP_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvBP.AfterSelect
         ' There is no loading guard here. With no node selected, m_ID_BP keeps its previous value.
         m_FormAction = FormAction.REFRESH
         Dim _nNodeIndex As Integer = 0
@@ -115,7 +115,7 @@ Partial Public Class frmHRM_BC_NS
     ''' Errors from either report are shown and logged here, including errors from InBaoCaoLuong. On
     ''' any other tab nothing is printed.
     ''' </summary>
-    Private Sub btnIn_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnIn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnIn.Click
         Try
             Dim sTabName As String = tabMain.SelectedTab.Name
             If sTabName = tabNhanSu.Name Then
@@ -145,7 +145,7 @@ Partial Public Class frmHRM_BC_NS
         End Try
     End Sub
 
-    Private Sub cmbLoaiBCLuong_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbLoaiBCLuong_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbLoaiBCLuong.SelectedIndexChanged
         m_LoaiBCLuong = CStr(cmbLoaiBCLuong.SelectedValue)
     End Sub
 
@@ -154,7 +154,7 @@ Partial Public Class frmHRM_BC_NS
         ShowFormDiaLog(New frmHRM_ReportGroup_Salary(), Me, "", False, FormStartPosition.CenterScreen)
     End Sub
 
-    Private Sub chkCheckAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub chkCheckAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkCheckAll.CheckedChanged
         If m_FormAction = FormAction.NOT_LOADED Then
             Return
         End If

@@ -20,7 +20,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         Return wordCount.ToString()
     End Function
 
-    Private Sub btnPath_Click(sender As Object, e As EventArgs)
+    Private Sub btnPath_Click(sender As Object, e As EventArgs) Handles btnPath.Click
         Dim strPathChiTiet As String
         Dim ketQuaKiemTraET As String
         Dim xmlDoc As XmlDocument
@@ -103,7 +103,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         c1gListBC.AllowEditing = False
     End Sub
 
-    Private Sub trvChi_Tiet_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub trvChi_Tiet_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvChi_Tiet.AfterSelect
         Dim dvData As DataView
 
         If e.Node Is Nothing Then

@@ -71,31 +71,31 @@ Partial Public Class frmPrint_Thue_TN
     ''' Acts only when the button turns checked, so the event raised for the button being unchecked
     ''' cannot overwrite the new choice.
     ''' </summary>
-    Private Sub chkThue_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkThue_CheckedChanged(sender As Object, e As EventArgs) Handles chkThue.CheckedChanged
         If chkThue.Checked Then loaiIn = 1
     End Sub
 
-    Private Sub ChkLuong_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkLuong_CheckedChanged(sender As Object, e As EventArgs) Handles ChkLuong.CheckedChanged
         If ChkLuong.Checked Then loaiIn = 2
     End Sub
 
-    Private Sub ChkPhep_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkPhep_CheckedChanged(sender As Object, e As EventArgs) Handles ChkPhep.CheckedChanged
         If ChkPhep.Checked Then loaiIn = 3
     End Sub
 
-    Private Sub ChkChitiet_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkChitiet_CheckedChanged(sender As Object, e As EventArgs) Handles ChkChitiet.CheckedChanged
         If ChkChitiet.Checked Then loaiIn = 4
     End Sub
 
-    Private Sub ChkTonghop_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkTonghop_CheckedChanged(sender As Object, e As EventArgs) Handles ChkTonghop.CheckedChanged
         If ChkTonghop.Checked Then loaiIn = 5
     End Sub
 
-    Private Sub ChkLCB_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkLCB_CheckedChanged(sender As Object, e As EventArgs) Handles ChkLCB.CheckedChanged
         If ChkLCB.Checked Then loaiIn = 6
     End Sub
 
-    Private Sub ChkTong_hop_chi_phi_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkTong_hop_chi_phi_CheckedChanged(sender As Object, e As EventArgs) Handles ChkTong_hop_chi_phi.CheckedChanged
         If ChkTong_hop_chi_phi.Checked Then loaiIn = 7
     End Sub
 #End Region

@@ -10,7 +10,7 @@ Partial Public Class frmQuy_Luong
     Inherits FormBase16
     Private DICdNCs0yjO As DataTable
 
-    Private Sub c1gDanhSach_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c1gDanhSach_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gDanhSach.KeyDown
 
         Try
             If c1gDanhSach.Focused And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then   'Xóa
@@ -33,7 +33,7 @@ Partial Public Class frmQuy_Luong
         End Try
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim fMy As Integer
         Try
             c1gDanhSach.FinishEditing(False)
@@ -79,7 +79,7 @@ Partial Public Class frmQuy_Luong
         Chuyen_Quy_Du_Phong()
     End Sub
 
-    Private Sub c1gDanhSach_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub c1gDanhSach_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles c1gDanhSach.ValidateEdit
         Dim sColName As String
         sColName = DirectCast(c1gDanhSach.Cols(c1gDanhSach.Col).Name.Clone(), String)
         If c1gDanhSach.DataTable IsNot Nothing Then

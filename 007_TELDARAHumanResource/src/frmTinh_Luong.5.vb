@@ -97,14 +97,14 @@ Partial Public Class frmTinh_Luong
         Me.Close()
     End Sub
 
-    Private Sub cmbCong_thuc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbCong_thuc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCong_thuc.SelectedIndexChanged
         If cmbCong_thuc.SelectedIndex <> -1 Then
             ' A cleared selection (-1) keeps the previous formula ID.
             _intRowID = CInt(cmbCong_thuc.GetValue)
         End If
     End Sub
 
-    Private Sub BtnIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnIn.Click
         Dim sMaPhongBan As String
         Dim i As Integer
 

@@ -16,7 +16,7 @@ Partial Public Class frmTuyChonIn
     Dim chonDV As TUY_CHON
     Dim DTG As TrangThaiChon
 
-    Private Sub btnnhan_Click(sender As Object, e As EventArgs)
+    Private Sub btnnhan_Click(sender As Object, e As EventArgs) Handles btnnhan.Click
 
         Dim reportId As String
         ' The pending selection update is applied before the report type is checked against

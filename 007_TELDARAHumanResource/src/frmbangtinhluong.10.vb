@@ -29,7 +29,7 @@ Partial Public Class frmbangtinhluong
         End If
     End Sub
 
-    Private Sub c1dThang_Nam_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub c1dThang_Nam_Validating(sender As Object, e As CancelEventArgs) Handles c1dThang_Nam.Validating
         ' Only the month is compared, so the grid reloads only when the month differs from the
         ' last one loaded.
         If Month(CDate(c1dThang_Nam.Value)) = mThangTruoc Then
@@ -47,7 +47,7 @@ Partial Public Class frmbangtinhluong
         mThangTruoc = Month(CDate(c1dThang_Nam.Value))
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim dtCongThuc As DataTable
         Dim strFilter As String
         Dim objSelectCheckedListClass As SelectCheckedListClass
@@ -107,14 +107,14 @@ Partial Public Class frmbangtinhluong
     End Sub
 
 #Region "Event Menu"
-    Private Sub btnDoanhThuThang_Click(sender As Object, e As EventArgs)
+    Private Sub btnDoanhThuThang_Click(sender As Object, e As EventArgs) Handles btnDoanhThuThang.Click
         CTCAFormBase.ShowHardCode(New frmDoanhThu_BoPhan_HRM(), Me, "", False, FormStartPosition.CenterScreen)
     End Sub
 #End Region
 
 #End Region
 
-    Private Sub lnkThongTinHeSo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkThongTinHeSo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkThongTinHeSo.LinkClicked
         ' Kieu_Nhap modes are 0 for checking, 1 for coefficients, 2 for hours and 3 for other
         ' data. Clicking the active mode does nothing, so the columns are not rebuilt.
         If Kieu_Nhap = 1 Then
@@ -126,7 +126,7 @@ Partial Public Class frmbangtinhluong
         AnHienCot_NhapHeSo()
     End Sub
 
-    Private Sub lnkCongGioTrongThang_LinkClicked(sender As Object, i As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkCongGioTrongThang_LinkClicked(sender As Object, i As LinkLabelLinkClickedEventArgs) Handles lnkCongGioTrongThang.LinkClicked
         If Kieu_Nhap = 2 Then
             Exit Sub
         End If
@@ -134,7 +134,7 @@ Partial Public Class frmbangtinhluong
         Kieu_Nhap = 2
         AnHienCot_NhapCongGio()
     End Sub
-    Private Sub lnkCacThongTinKhac_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkCacThongTinKhac_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkCacThongTinKhac.LinkClicked
         If Kieu_Nhap = 3 Then
             Exit Sub
         End If
@@ -176,7 +176,7 @@ Partial Public Class frmbangtinhluong
         mHRM_BangLuong_NV_Excute()
     End Sub
 
-    Private Sub btnCOPY_Click(sender As Object, e As EventArgs)
+    Private Sub btnCOPY_Click(sender As Object, e As EventArgs) Handles btnCOPY.Click
         CTCAFormBase.ShowHardCode(New frmCopy_PreviousMonth(), Me, "", False, FormStartPosition.CenterScreen)
     End Sub
 
