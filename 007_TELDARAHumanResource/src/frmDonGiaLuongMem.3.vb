@@ -54,21 +54,21 @@ Partial Public Class frmDonGiaLuongMem
         Dim sError As String = ""
         ' Checking writes 0 into empty price cells, including the row being checked, so the grid
         ' itself changes.
-        If String.IsNullOrEmpty(Convert.ToString(grdQD(iRow, "DonGia"))) Then
-            grdQD(iRow, "DonGia") = 0
+        If String.IsNullOrEmpty(Convert.ToString(grdData(iRow, "DonGia"))) Then
+            grdData(iRow, "DonGia") = 0
         End If
-        Dim iFrom As Integer = grdQD.Rows.Count - 1
-        Dim iTo As Integer = grdQD.Rows.Fixed
+        Dim iFrom As Integer = grdData.Rows.Count - 1
+        Dim iTo As Integer = grdData.Rows.Fixed
         ' Scans from the last row down to the first non-fixed row, skips iRow and returns on the
         ' first matching price.
         For r As Integer = iFrom To iTo Step -1
             If r <> iRow Then
-                If String.IsNullOrEmpty(Convert.ToString(grdQD(r, "DonGia"))) Then
-                    grdQD(r, "DonGia") = 0
+                If String.IsNullOrEmpty(Convert.ToString(grdData(r, "DonGia"))) Then
+                    grdData(r, "DonGia") = 0
                 End If
                 ' While the price cell is being edited, its value is not yet in the grid, so
                 ' EditorValue is compared instead.
-                If grdQD(r, "DonGia") = IIf(EditorCol <> grdQD.Cols("DonGia").Index, Convert.ToString(grdQD(iRow, "DonGia")), Convert.ToString(EditorValue)) Then
+                If grdData(r, "DonGia") = IIf(EditorCol <> grdData.Cols("DonGia").Index, Convert.ToString(grdData(iRow, "DonGia")), Convert.ToString(EditorValue)) Then
                     sError = sError & "Trùng đơn giá. "
                     Return sError
                 End If
@@ -78,50 +78,50 @@ Partial Public Class frmDonGiaLuongMem
     End Function
 
     Private Sub frmDonGiaLuongMem_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Me.InitToolBar(Me, tsbEditPhatDong, tsbDeletePhatDong, tsbSavePhatDong, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Me.InitToolBar(Me, btnEdit, cmdDel, cmdUpdate, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' Keeps cboDonVi_SelectedValueChanged from reloading departments while LoadDonVi fills the
         ' combo.
         OXMdQ3LyThs = False
-        SetGridStyle(grdQD)
+        SetGridStyle(grdData)
         LoadDonVi()
         OXMdQ3LyThs = True
     End Sub
 
     Private Sub frmDonGiaLuongMem_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And tsbSavePhatDong.Enabled Then
-            tsbSavePhatDong_Click(tsbSavePhatDong, e)
-        ElseIf e.KeyCode = Keys.F10 And tsbClosePhatDong.Enabled Then
-            tsbClosePhatDong_Click(tsbClosePhatDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And tsbDeletePhatDong.Enabled Then
-            tsbDeletePhatDong_Click(tsbDeletePhatDong, e)
-        ElseIf e.KeyCode = Keys.F3 And tsbEditPhatDong.Enabled Then
-            tsbEditPhatDong_Click(tsbEditPhatDong, e)
+        If e.KeyCode = Keys.F12 And cmdUpdate.Enabled Then
+            tsbSavePhatDong_Click(cmdUpdate, e)
+        ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
+            tsbClosePhatDong_Click(btnClose, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And cmdDel.Enabled Then
+            tsbDeletePhatDong_Click(cmdDel, e)
+        ElseIf e.KeyCode = Keys.F3 And btnEdit.Enabled Then
+            tsbEditPhatDong_Click(btnEdit, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If FormStatus = Editstatus.Add Or FormStatus = Editstatus.Edit Then
                 ' With a cell editor open, Escape only closes the editor; a second Escape cancels
                 ' the whole edit.
-                If grdQD.Editor Is Nothing Then
-                    tsbCancelPhatDong_Click(tsbCancelPhatDong, e)
+                If grdData.Editor Is Nothing Then
+                    tsbCancelPhatDong_Click(cmdCancel, e)
                 End If
             Else
-                tsbClosePhatDong_Click(tsbClosePhatDong, e)
+                tsbClosePhatDong_Click(btnClose, e)
             End If
         End If
     End Sub
 
-    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtTimKiem.SelectedValueChanged
         If OXMdQ3LyThs Then
             If CanChangeDonVi() Then
                 LoadBoPhan()
             Else
                 ShowNotification("Vui lòng lưu hoặc hủy dữ liệu đang sửa trước khi đổi đơn vị.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' Restores the text held in Tag so the unit shown matches the unsaved data.
-                cboDonVi.Text = Convert.ToString(cboDonVi.Tag)
+                txtTimKiem.Text = Convert.ToString(txtTimKiem.Tag)
             End If
         End If
     End Sub
 
-    Private Sub tvDanhSach_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub tvDanhSach_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles treMenu.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
@@ -136,17 +136,17 @@ Partial Public Class frmDonGiaLuongMem
         End If
     End Sub
 
-    Private Sub grdQD_AfterDataRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub grdQD_AfterDataRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles grdData.AfterDataRefresh
         If SearchPanel IsNot Nothing Then
             SearchPanel.Refresh()
         End If
     End Sub
 
-    Private Sub tsbClosePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbClosePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub tsbDeletePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbDeletePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDel.Click
         If m_ID_BP = 0 Then
             ShowMessageBox("Chọn bộ phận", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         Else
@@ -159,24 +159,24 @@ Partial Public Class frmDonGiaLuongMem
         End If
     End Sub
 
-    Private Sub tsbEditPhatDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbEditPhatDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
         ChangeStatus(Editstatus.Edit)
         SetControlsByStatus(FormStatus)
     End Sub
 
-    Private Sub tsbCancelPhatDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbCancelPhatDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
         ' Restores added, modified and deleted rows to their last accepted state.
         DUxdQBnTx6L.RejectChanges()
-        grdQD.Refresh()
+        grdData.Refresh()
         ChangeStatus(Editstatus.View)
         SetControlsByStatus(FormStatus)
     End Sub
 
-    Private Sub tsbSavePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbSavePhatDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdUpdate.Click
         Try
             ' Commits the open cell editor and the current row edit so GetChanges sees those
             ' values.
-            grdQD.FinishEditing(False)
+            grdData.FinishEditing(False)
             Me.BindingContext(DUxdQBnTx6L).EndCurrentEdit()
             If DUxdQBnTx6L.GetChanges() Is Nothing Then
                 ShowNotification("No needs save!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
