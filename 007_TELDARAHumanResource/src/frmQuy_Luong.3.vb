@@ -72,12 +72,12 @@ Partial Public Class frmQuy_Luong
 
 #Region "Event"
     Private Sub frmQuy_Luong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        SetButtonPermission(Me, Me, btnThem, btnXoa, btnLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        SetButtonPermission(Me, Me, tsb_New, tsb_Del, tsb_Save, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' This flag stays False while the combo is filled, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
         mblnformLoad = False
-        chkQuyDuPhong.Checked = False
-        C1flexHoso.Clear()
+        chkDuPhong.Checked = False
+        _Grid.Clear()
         LoadDonVi()
         mblnformLoad = True
     End Sub
@@ -85,40 +85,40 @@ Partial Public Class frmQuy_Luong
 #End Region
 
     Private Sub frmQuy_Luong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And btnLuu.Enabled Then
-            btnLuu_Click(btnLuu, e)
-        ElseIf e.KeyCode = Keys.F10 And btnDong.Enabled Then
-            btnDong_Click(btnDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And btnXoa.Enabled Then
-            btnXoa_Click(btnXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And btnThem.Enabled Then
-            btnThem_Click(btnThem, e)
+        If e.KeyCode = Keys.F12 And tsb_Save.Enabled Then
+            btnSave_Click(tsb_Save, e)
+        ElseIf e.KeyCode = Keys.F10 And tsb_Exit.Enabled Then
+            btnDong_Click(tsb_Exit, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And tsb_Del.Enabled Then
+            btnXoa_Click(tsb_Del, e)
+        ElseIf e.KeyCode = Keys.F3 And tsb_New.Enabled Then
+            btnThem_Click(tsb_New, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' In edit modes 21 and 31, Escape cancels the edits only when no cell editor is
             ' open. Otherwise it closes the form.
             If EditMode = 21 Or EditMode = 31 Then
-                If C1flexHoso.Editor Is Nothing Then
-                    btnHuy_Click(btnHuy, e)
+                If _Grid.Editor Is Nothing Then
+                    btnHuy_Click(btnCancel, e)
                 End If
             Else
-                btnDong_Click(btnDong, e)
+                btnDong_Click(tsb_Exit, e)
             End If
         End If
     End Sub
 
-    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DataFromComboBox1.SelectedValueChanged
         If mblnformLoad Then
             ' If the change is refused, the previous selection kept in Tag is put back.
             If CheckBeforeChange() Then
                 LoadBoPhan()
             Else
                 MyMessageTimeout("", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-                cboDonVi.SelectedValue = cboDonVi.Tag
+                DataFromComboBox1.SelectedValue = DataFromComboBox1.Tag
             End If
         End If
     End Sub
 
-    Private Sub tvwDanhsach_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvwDanhsach_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
@@ -142,7 +142,7 @@ Partial Public Class frmQuy_Luong
         End If
     End Sub
 
-    Private Sub btnDong_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnDong_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsb_Exit.Click
         Me.Close()
     End Sub
 
@@ -150,7 +150,7 @@ Partial Public Class frmQuy_Luong
 #End Region
 
 #Region " Province Combo "
-    Private Sub btnXoa_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnXoa_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsb_Del.Click
         ' Zero means no department is selected.
         If m_ID_BP = 0 Then
             MyMessage(eNotPositionSelect, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -163,15 +163,15 @@ Partial Public Class frmQuy_Luong
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub btnThem_Click(sender As Object, e As EventArgs)
+    Private Sub btnThem_Click(sender As Object, e As EventArgs) Handles tsb_New.Click
         EditMode = 31
         SetEditMode(EditMode)
     End Sub
 
-    Private Sub btnHuy_Click(sender As Object, e As EventArgs)
+    Private Sub btnHuy_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         ' Pending grid changes are rolled back before leaving edit mode.
         _dtAll.RejectChanges()
-        C1flexHoso.Refresh()
+        _Grid.Refresh()
         EditMode = 0
         SetEditMode(EditMode)
     End Sub
@@ -182,12 +182,12 @@ Partial Public Class frmQuy_Luong
 #Region "Chuyển dòng đến vị trí dự phòng"
 
     Public Sub Chuyen_Quy_Du_Phong()
-        If chkQuyDuPhong.Checked Then
-            C1flexHoso.Cols("").Visible = True
-            C1flexHoso.Cols("").Visible = True
+        If chkDuPhong.Checked Then
+            _Grid.Cols("").Visible = True
+            _Grid.Cols("").Visible = True
         Else
-            C1flexHoso.Cols("").Visible = False
-            C1flexHoso.Cols("").Visible = False
+            _Grid.Cols("").Visible = False
+            _Grid.Cols("").Visible = False
         End If
     End Sub
 #End Region
@@ -198,18 +198,18 @@ Partial Public Class frmQuy_Luong
     ''' </summary>
     Public Function CheckDuplicate(ByVal iRow As Integer, Optional ByVal EditorCol As Integer = -1, Optional ByVal EditorValue As Object = Nothing) As String
         Dim MessageText As String = ""
-        If CBool(C1flexHoso(iRow, "")) Then
-            C1flexHoso(iRow, "") = 0
+        If CBool(_Grid(iRow, "")) Then
+            _Grid(iRow, "") = 0
         End If
-        For j As Integer = C1flexHoso.Rows.Count - 1 To C1flexHoso.Rows.Fixed Step -1
+        For j As Integer = _Grid.Rows.Count - 1 To _Grid.Rows.Fixed Step -1
             If j = iRow Then Continue For
 
-            If CBool(C1flexHoso(j, "")) Then
-                C1flexHoso(j, "") = 0
+            If CBool(_Grid(j, "")) Then
+                _Grid(j, "") = 0
             End If
             ' While that column is being edited, the editor value is compared because it has
             ' not yet reached the cell.
-            If C1flexHoso(j, "") = IIf(EditorCol <> C1flexHoso.Cols("").Index, C1flexHoso(iRow, ""), EditorValue) Then
+            If _Grid(j, "") = IIf(EditorCol <> _Grid.Cols("").Index, _Grid(iRow, ""), EditorValue) Then
                 MessageText &= ""
                 Return MessageText
             End If

@@ -10,21 +10,21 @@ Partial Public Class frmQuy_Luong
     Inherits FormBase16
     Private DICdNCs0yjO As DataTable
 
-    Private Sub c1gDanhSach_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gDanhSach.KeyDown
+    Private Sub c1gDanhSach_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _Grid.KeyDown
 
         Try
-            If c1gDanhSach.Focused And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then   'Xóa
+            If _Grid.Focused And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then   'Xóa
                 ' A blank ID_Quy marks a line not yet saved, so it is dropped without a prompt.
                 ' Convert.ToString of Nothing gives an empty string, so the first test already
                 ' covers Nothing.
-                If String.IsNullOrEmpty(Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "ID_Quy"))) OrElse c1gDanhSach(c1gDanhSach.Row, "ID_Quy") Is Nothing Then
-                    c1gDanhSach.RemoveItem(c1gDanhSach.Row)
-                ElseIf UIMsg.Show("Quỹ [" & c1gDanhSach(c1gDanhSach.Row, "Ma_Quy") & "]" & " - " & Me.Language.Items("msg_Delete") & "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                    c1gDanhSach.RemoveItem(c1gDanhSach.Row)
+                If String.IsNullOrEmpty(Convert.ToString(_Grid(_Grid.Row, "ID_Quy"))) OrElse _Grid(_Grid.Row, "ID_Quy") Is Nothing Then
+                    _Grid.RemoveItem(_Grid.Row)
+                ElseIf UIMsg.Show("Quỹ [" & _Grid(_Grid.Row, "Ma_Quy") & "]" & " - " & Me.Language.Items("msg_Delete") & "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+                    _Grid.RemoveItem(_Grid.Row)
                 Else
                     ' When the user answers No, the line stays and the current cell is selected
                     ' again.
-                    c1gDanhSach.Select(c1gDanhSach.Row, c1gDanhSach.Col)
+                    _Grid.Select(_Grid.Row, _Grid.Col)
                 End If
             End If
 
@@ -33,16 +33,16 @@ Partial Public Class frmQuy_Luong
         End Try
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_Save.Click
         Dim fMy As Integer
         Try
-            c1gDanhSach.FinishEditing(False)
+            _Grid.FinishEditing(False)
             ' Both commits must happen before GetChanges. Otherwise an edit still open in the grid
             ' or the current row is not counted as a change and is not saved.
             Me.BindingContext(DICdNCs0yjO).EndCurrentEdit()
             If DICdNCs0yjO.GetChanges() Is Nothing Then
                 UIMsg.ShowInformation("Không có dữ liệu thay đổi!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-                LoadTreeData(trvBP)
+                LoadTreeData(TreeView1)
             Else
                 If Not CheckData() Then
                     Exit Sub
@@ -67,7 +67,7 @@ Partial Public Class frmQuy_Luong
                     UIMsg.ShowInformation("Không có dữ liệu thay đổi!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 End If
                 SetStatus(0)
-                LoadTreeData(trvBP)
+                LoadTreeData(TreeView1)
             End If
         Catch ex As Exception
             UIMsg.ShowInformation(String.Format("Lỗi: {0}", ex.Message), 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -79,37 +79,37 @@ Partial Public Class frmQuy_Luong
         Chuyen_Quy_Du_Phong()
     End Sub
 
-    Private Sub c1gDanhSach_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles c1gDanhSach.ValidateEdit
+    Private Sub c1gDanhSach_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles _Grid.ValidateEdit
         Dim sColName As String
-        sColName = DirectCast(c1gDanhSach.Cols(c1gDanhSach.Col).Name.Clone(), String)
-        If c1gDanhSach.DataTable IsNot Nothing Then
+        sColName = DirectCast(_Grid.Cols(_Grid.Col).Name.Clone(), String)
+        If _Grid.DataTable IsNot Nothing Then
             If sColName = "He_So" Then
-                If String.IsNullOrEmpty(Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "Ty_Le"))) Then
+                If String.IsNullOrEmpty(Convert.ToString(_Grid(_Grid.Row, "Ty_Le"))) Then
                     ' A blank Ty_Le is set to 0 so the lookup below gets a key.
-                    c1gDanhSach(c1gDanhSach.Row, "Ty_Le") = 0
+                    _Grid(_Grid.Row, "Ty_Le") = 0
                 End If
-                c1gDanhSach(c1gDanhSach.Row, "Muc_Luong") = FieldValue(KeyValue(c1gDanhSach.DataTable.DefaultView, c1gDanhSach(c1gDanhSach.Row, "Ty_Le")), 100)
-                c1gDanhSach(c1gDanhSach.Row, "Thanh_Tien") = Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "Muc_Luong"))
+                _Grid(_Grid.Row, "Muc_Luong") = FieldValue(KeyValue(_Grid.DataTable.DefaultView, _Grid(_Grid.Row, "Ty_Le")), 100)
+                _Grid(_Grid.Row, "Thanh_Tien") = Convert.ToString(_Grid(_Grid.Row, "Muc_Luong"))
             ElseIf sColName = "Ty_Le" Then
-                If String.IsNullOrEmpty(Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "He_So"))) Then
-                    c1gDanhSach(c1gDanhSach.Row, "He_So") = 0
+                If String.IsNullOrEmpty(Convert.ToString(_Grid(_Grid.Row, "He_So"))) Then
+                    _Grid(_Grid.Row, "He_So") = 0
                 End If
-                c1gDanhSach(c1gDanhSach.Row, "Muc_Luong") = FieldValue(KeyValue(c1gDanhSach.DataTable.DefaultView, c1gDanhSach(c1gDanhSach.Row, "He_So")), 100)
-                c1gDanhSach(c1gDanhSach.Row, "Thanh_Tien") = Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "Muc_Luong"))
+                _Grid(_Grid.Row, "Muc_Luong") = FieldValue(KeyValue(_Grid.DataTable.DefaultView, _Grid(_Grid.Row, "He_So")), 100)
+                _Grid(_Grid.Row, "Thanh_Tien") = Convert.ToString(_Grid(_Grid.Row, "Muc_Luong"))
             ElseIf sColName = "So_Nguoi" Then
-                If String.IsNullOrEmpty(Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "Ty_Le"))) Then
-                    c1gDanhSach(c1gDanhSach.Row, "Ty_Le") = 0
+                If String.IsNullOrEmpty(Convert.ToString(_Grid(_Grid.Row, "Ty_Le"))) Then
+                    _Grid(_Grid.Row, "Ty_Le") = 0
                 End If
-                If String.IsNullOrEmpty(Convert.ToString(c1gDanhSach(c1gDanhSach.Row, "So_Nguoi"))) Then
-                    c1gDanhSach(c1gDanhSach.Row, "So_Nguoi") = 0
+                If String.IsNullOrEmpty(Convert.ToString(_Grid(_Grid.Row, "So_Nguoi"))) Then
+                    _Grid(_Grid.Row, "So_Nguoi") = 0
                 End If
-                c1gDanhSach(c1gDanhSach.Row, "Don_Gia") = FieldValue(KeyValue(c1gDanhSach.DataTable.DefaultView, c1gDanhSach(c1gDanhSach.Row, "Ty_Le")), 100)
+                _Grid(_Grid.Row, "Don_Gia") = FieldValue(KeyValue(_Grid.DataTable.DefaultView, _Grid(_Grid.Row, "Ty_Le")), 100)
                 ' Thanh_Tien is Muc_Luong times the looked-up Don_Gia. For example, 2 × 150 gives
                 ' 150 × 2 = 300.
-                c1gDanhSach(c1gDanhSach.Row, "Thanh_Tien") = c1gDanhSach(c1gDanhSach.Row, "Muc_Luong") * c1gDanhSach(c1gDanhSach.Row, "Don_Gia")
+                _Grid(_Grid.Row, "Thanh_Tien") = _Grid(_Grid.Row, "Muc_Luong") * _Grid(_Grid.Row, "Don_Gia")
             ElseIf sColName = "Ma_Quy" Then
                 ' A new Ma_Quy is checked against the other lines in the grid's view.
-                CheckDuplicate(e.Row, e.Col, c1gDanhSach.DataTable.DefaultView)
+                CheckDuplicate(e.Row, e.Col, _Grid.DataTable.DefaultView)
             End If
         End If
     End Sub
