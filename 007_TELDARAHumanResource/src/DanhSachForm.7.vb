@@ -18,19 +18,19 @@ Partial Public Class DanhSachForm
         Dim message As String
         message = ""
         errorCount = 0
-        If Trim(_bitNhanSuHoso.MaNhanSu) = "" Then
+        If Trim(_bitNhanSuHoso.MA_DT) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Trim(_bitNhanSuHoso.HoTen) = "" Then
+        If Trim(_bitNhanSuHoso.TEN_DT) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Trim(_bitNhanSuHoso.MaDonVi) = "" Then
+        If Trim(_bitNhanSuHoso.ID_DV) = "" Then
             errorCount += 1
             message &= ""
         End If
-        If Not _bitNhanSuHoso.KiemTraHopLe(_bitNhanSuHoso.HoTen, _bitNhanSuHoso.NhanSuID) Then
+        If Not _bitNhanSuHoso.KiemTraHopLe(_bitNhanSuHoso.TEN_DT, _bitNhanSuHoso.ID_DT) Then
             errorCount += 1
             message &= ""
         End If
@@ -58,23 +58,23 @@ Partial Public Class DanhSachForm
         End If
         Me.SetButtonsEnabled(Not laSua, Me.btnSua, Me.btnThem, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Me.SetButtonsEnabled(laSua, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        Me.lblGhiChu.Visible = laSua
+        Me.lblGHI_CHU.Visible = laSua
         Me.lblLuuY.Visible = laSua
         Me.lblHuongDan.Visible = laSua
         Me.txtTimKiem.Visible = Not laSua
         If laSua Then
             ' Auto-search is turned off while editing so typing goes into cells instead of moving
             ' the grid to a matching row.
-            Me.grdDanhSach.AutoSearch = AutoSearchEnum.None
+            Me.dgList.AutoSearch = AutoSearchEnum.None
             Me.BatDauSua()
-            Me.grdDanhSach.Focus()
+            Me.dgList.Focus()
         Else
-            Me.grdDanhSach.AutoSearch = AutoSearchEnum.FromCursor
+            Me.dgList.AutoSearch = AutoSearchEnum.FromCursor
             Me.txtTimKiem.Focus()
         End If
-        Me.grdDanhSach.AllowEditing = laSua
+        Me.dgList.AllowEditing = laSua
         Me.pnlNhap.Enabled = laSua
-        Me.grdDanhSach.Cols("").AllowEditing = laSua
+        Me.dgList.Cols("").AllowEditing = laSua
         ' The option box is cleared on every state change, so txtGhiChu always starts disabled.
         Me.chkTuyChon.Checked = False
         Me.txtGhiChu.Enabled = Me.chkTuyChon.Checked
@@ -83,19 +83,19 @@ Partial Public Class DanhSachForm
             If laSua Then
                 Me.grdChiTiet1.Focus()
             Else
-                Me.grdDanhSach.Focus()
+                Me.dgList.Focus()
             End If
             Me.grdChiTiet1.AllowEditing = laSua
         ElseIf loai = CStr(Me.LoaiB) Then
             If laSua Then
                 Me.grdChiTiet2.AllowEditing = laSua
             Else
-                Me.grdDanhSach.Focus()
+                Me.dgList.Focus()
             End If
             Me.grdChiTiet2.AllowEditing = laSua
         End If
     End Sub
-    Private Sub DanhSachForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DanhSachForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ds As DataSet
         Me.KhoiTaoForm(Me, Me.btnThem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Me.ucThongTin.Initialize()
@@ -114,12 +114,12 @@ Partial Public Class DanhSachForm
         ' The grid's own data is used when the layout file is missing, has no tables, or its first
         ' table has no rows.
         If _data Is Nothing OrElse _data.Rows.Count <= 0 Then
-            _data = CType(Me.grdDanhSach.LayDuLieu(), DataTable)
+            _data = CType(Me.dgList.LayDuLieu(), DataTable)
         End If
         Me.grdCauHinh.LayDuLieu()
         Me.grdCauHinh.DataSource = _data
         Me.grdCauHinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        Me.pnlTimKiem.GanLuoi(Me.grdDanhSach, Me.pnlTimKiem)
+        Me.pnlTimKiem.GanLuoi(Me.dgList, Me.pnlTimKiem)
         LoadComboData()
         Me.pnlTrai.MinWidth = 305
         Me.pnlTrai.Width = 305
@@ -127,7 +127,7 @@ Partial Public Class DanhSachForm
         ' State 0 is not an edit state, so the form opens in browse mode.
         SetTrangThai(0)
     End Sub
-    Private Sub DanhSachForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DanhSachForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Shortcuts fire only when their button is enabled, so they follow the button states set
         ' by SetTrangThai.
         If e.KeyCode = Keys.F12 And Me.btnLuu.Enabled And Me.btnLuu.Visible Then
@@ -150,7 +150,7 @@ Partial Public Class DanhSachForm
             ProcessFormKey(CType(sender, Form), e)
         End If
     End Sub
-    Private Sub DanhSachForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub DanhSachForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
             ' Answering No keeps the form open. Outside the edit states the form closes without
             ' asking.
@@ -160,7 +160,7 @@ Partial Public Class DanhSachForm
         End If
     End Sub
 
-    Private Sub DanhSachForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub DanhSachForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Me.frmChiTiet IsNot Nothing Then
             Me.frmChiTiet.Dispose()
         End If

@@ -11,7 +11,7 @@ Partial Public Class DanhSachNghiHuuForm
     ''' Only the Insert and Update states prompt. Answering No cancels the close, and Yes closes
     ''' without saving the pending edits.
     ''' </summary>
-    Private Sub DanhSachNghiHuuForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub DanhSachNghiHuuForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If CurrentState = eFormState.Insert Or CurrentState = eFormState.Update Then
             If ShowMessage(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
@@ -48,7 +48,7 @@ Partial Public Class DanhSachNghiHuuForm
         SetState(CurrentState)
     End Sub
 
-    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         CurrentState = eFormState.Insert
         SetState(CurrentState)
         AddNewRow()
@@ -132,7 +132,7 @@ Partial Public Class DanhSachNghiHuuForm
     Private Sub UpdateData(ByVal obj As bit2NhanSuHoSo, ByVal rowView As DataRowView)
         If obj Is Nothing Then Exit Sub
         obj.Status = CInt(rowView.Item("WorkStatus"))
-        obj.PersonnelCode = CInt(rowView.Item("PersonnelCode"))
+        obj.MA_DT = CInt(rowView.Item("PersonnelCode"))
     End Sub
 
     ''' <summary>
@@ -171,7 +171,7 @@ Partial Public Class DanhSachNghiHuuForm
                 ' Every saved row sets the personnel status to 0. Only Status and PersonnelCode
                 ' are assigned here.
                 bit2NhanSuDanhSach.Status = 0
-                bit2NhanSuDanhSach.PersonnelCode = CInt(rowView.Item("PersonnelCode"))
+                bit2NhanSuDanhSach.MA_DT = CInt(rowView.Item("PersonnelCode"))
                 bit2NhanSuDanhSach.Update()
             Next rowView
             ' The total counts rows that were deleted, updated or inserted. At zero the grid is

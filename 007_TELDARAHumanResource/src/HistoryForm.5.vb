@@ -14,14 +14,14 @@ Partial Public Class HistoryForm : Inherits FormBase16
 
 #Region "Event"
 
-    Private Sub CommandSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnF10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Commit the open cell edit and the current binding edit first, so typed values
             ' are in the rows before empty cells are tested and filled.
             EndEdit(c1gList)
             Me.BindingContext(m_DataSource).EndCurrentEdit()
 
-            For Each strL_Field As String In moGL.DefaultValues.Keys
+            For Each strL_Field As String In moGL.CellEditDefaultValuesHashtable.Keys
                 If IsNothing(c1gList.Cols(strL_Field)) Then Continue For
                 For intL_Row As Integer = c1gList.Rows.Fixed To c1gList.Rows.Count - 1
                     ' Node rows are group headings with no data row, so they are skipped.
@@ -29,7 +29,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
                     ' Defaults go only into DBNull cells and never overwrite a value the user
                     ' entered.
                     If IsDBNull(c1gList.Rows(intL_Row)(strL_Field)) Then
-                        c1gList.Rows(intL_Row)(strL_Field) = moGL.DefaultValues(strL_Field)
+                        c1gList.Rows(intL_Row)(strL_Field) = moGL.CellEditDefaultValuesHashtable(strL_Field)
                     End If
                 Next
             Next
@@ -122,7 +122,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
         lblTotal.Text = String.Format(DICTIONARY.TOTAL_RECORD, m_DataSource.Rows.Count)
     End Sub
 
-    Private Sub c1gList_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub c1gList_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles c1gList.AfterEdit
         If sender.Cols(e.Col).Name = m_SearchColumn Then
             m_SearchValue = sender.Rows(e.Row)(e.Col)
         End If
@@ -146,7 +146,7 @@ Partial Public Class HistoryForm : Inherits FormBase16
         Next
     End Sub
 
-    Private Sub c1gList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c1gList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gList.KeyDown
         If c1gList.Row = -1 Then Return
         If c1gList.Rows(c1gList.Row).IsNode Then Exit Sub
         ' Ctrl+F8 removes the row only from the grid and only in action states 21 and 31.
@@ -172,16 +172,16 @@ Partial Public Class HistoryForm : Inherits FormBase16
             CType(c1gList.Editor, TextBox).CharacterCasing = CharacterCasing.Upper
         End If
 
-        If moGL.DefaultValues.ContainsKey(strCol_Name) AndAlso String.IsNullOrEmpty(c1gList.Editor.Text) Then
-            c1gList.Editor.Text = CStr(moGL.DefaultValues(strCol_Name))
+        If moGL.CellEditDefaultValuesHashtable.ContainsKey(strCol_Name) AndAlso String.IsNullOrEmpty(c1gList.Editor.Text) Then
+            c1gList.Editor.Text = CStr(moGL.CellEditDefaultValuesHashtable(strCol_Name))
         End If
     End Sub
 
-    Private Sub c1gList_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub c1gList_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles c1gList.SetupEditor
 
     End Sub
 
-    Private Sub c1gList_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub c1gList_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles c1gList.ValidateEdit
         ' An empty result means no duplicate. Otherwise the edit is cancelled and the cell
         ' stays in edit mode.
         Dim strL_ValidData As String = CheckDuplicate(e.Row)

@@ -15,26 +15,26 @@ Partial Public Class QuaTrinhPhuCapForm
 #End Region
 
 #Region "Form Events"
-    Private Sub QuaTrinhPhuCapForm_Load(ByVal e As System.Object, ByVal i As System.EventArgs)
-        InitToolBar(Me, btnEdit, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+    Private Sub QuaTrinhPhuCapForm_Load(ByVal e As System.Object, ByVal i As System.EventArgs) Handles Me.Load
+        InitToolBar(Me, btnEdit, tbbDrop, tbbSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' DatachangeControl stays False while the lists load, so cboDonVi_SelectedValueChanged
         ' ignores the value changes that loading causes.
         DatachangeControl = False
         FormatControl(TreeDonVi)
-        FormatControl(FlexNhanVien)
+        FormatControl(c1gDanhSach1)
         LoadDonVi()
         DatachangeControl = True
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs)
+    Private Sub QuaTrinhPhuCapForm_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If i.KeyCode = Keys.Escape Then
             ' In edit mode, the first Escape only closes an open grid cell editor. A second
             ' Escape, with no editor open, cancels the edit. Outside edit mode, Escape closes the
             ' form.
-            If _editmode = 21 Or _editmode = 31 Then
-                If FlexNhanVien.Editor Is Nothing Then
-                    btnCancel_Click(btnCancel, i)
+            If EditMode = 21 Or EditMode = 31 Then
+                If c1gDanhSach1.Editor Is Nothing Then
+                    btnCancel_Click(tbbUndo, i)
                 End If
             Else
                 btnClose_Click(btnClose, i)
@@ -48,31 +48,31 @@ Partial Public Class QuaTrinhPhuCapForm
         End If
         ' Shift+F8 deletes the whole history. FlexNhanVien_KeyDown ignores Shift, so plain F8
         ' there removes a single row.
-        If i.Shift And i.KeyCode = Keys.F8 And btnDelete.Enabled Then
-            btnDelete_Click(btnDelete, i)
+        If i.Shift And i.KeyCode = Keys.F8 And tbbDrop.Enabled Then
+            btnDelete_Click(tbbDrop, i)
             Exit Sub
         End If
         If i.KeyCode = Keys.F10 And btnClose.Enabled Then
             btnClose_Click(btnClose, i)
             Exit Sub
         End If
-        If i.KeyCode = Keys.F12 And btnSave.Enabled Then
-            Call btnSave_Click(btnSave, i)
+        If i.KeyCode = Keys.F12 And tbbSave.Enabled Then
+            Call btnSave_Click(tbbSave, i)
             Exit Sub
         End If
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_FormClosing(ByVal e As System.Object, ByVal i As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub QuaTrinhPhuCapForm_FormClosing(ByVal e As System.Object, ByVal i As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing during an edit needs a Yes. No is the default button, so pressing Enter keeps
         ' the form open.
-        If _editmode = 21 Or _editmode = 31 Then
+        If EditMode = 21 Or EditMode = 31 Then
             If GPMsgBox(GetMsgCloseForm(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.No Then
                 i.Cancel = True
             End If
         End If
     End Sub
 
-    Private Sub QuaTrinhPhuCapForm_FormClosed(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub QuaTrinhPhuCapForm_FormClosed(ByVal e As System.Object, ByVal i As System.EventArgs) Handles Me.FormClosed
         If Me.Owner IsNot Nothing Then
             Me.Owner.Activate()
         End If
@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhPhuCapForm
 #End Region
 
 #Region "Form Method"
-    Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnClose.Click
         Close()
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class QuaTrinhPhuCapForm
         LoadQuaTrinhPhuCap()
     End Sub
 
-    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub btnEdit_Click(ByVal e As Object, ByVal i As System.EventArgs) Handles btnEdit.Click
         ' The DaKyHopDong check runs only when m_ID_DT is positive. When it is 0, edit mode is
         ' entered without it.
         If m_ID_DT > 0 Then
@@ -107,8 +107,8 @@ Partial Public Class QuaTrinhPhuCapForm
                 Exit Sub
             End If
         End If
-        _editmode = 31
-        SetEditMode(_editmode)
+        EditMode = 31
+        SetEditMode(EditMode)
     End Sub
 
     Private Sub btnCancel_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
@@ -118,8 +118,8 @@ Partial Public Class QuaTrinhPhuCapForm
             dtQuaTrinhPhuCap.RejectChanges()
         End If
         TreeDonVi.Focus()
-        _editmode = 0
-        SetEditMode(_editmode)
+        EditMode = 0
+        SetEditMode(EditMode)
     End Sub
 
     Private Sub btnSave_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
@@ -128,13 +128,13 @@ Partial Public Class QuaTrinhPhuCapForm
         Try
             ' The open cell edit and the binding's current edit must be committed first. Otherwise
             ' GetChanges and the save would miss the value still being typed.
-            FlexNhanVien.FinishEditing(False)
+            c1gDanhSach1.FinishEditing(False)
             Me.BindingContext(dtQuaTrinhPhuCap).EndCurrentEdit()
 
             ' With nothing changed, the form stays in its current edit mode.
             If dtQuaTrinhPhuCap.GetChanges() Is Nothing Then
                 GPMsgBoxTimeOut("Không có phụ cấp", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                SetEditMode(_editmode)
+                SetEditMode(EditMode)
                 Exit Sub
             End If
 
@@ -159,8 +159,8 @@ Partial Public Class QuaTrinhPhuCapForm
                 GPMsgBoxTimeOut("Không có phụ cấp", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End If
             ' Edit mode ends whether or not any row was written.
-            _editmode = 0
-            SetEditMode(_editmode)
+            EditMode = 0
+            SetEditMode(EditMode)
         Catch ex As Exception
             ' On an error the form stays in edit mode with the changes kept, so the user can
             ' correct them and save again.
@@ -172,8 +172,8 @@ Partial Public Class QuaTrinhPhuCapForm
 
     Private Sub FlexNhanVien_KeyDown(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs)
         Try
-            If FlexNhanVien.AllowEditing Then
-                If Not FlexNhanVien.AllowDelete Then
+            If c1gDanhSach1.AllowEditing Then
+                If Not c1gDanhSach1.AllowDelete Then
                     Exit Sub
                 End If
                 ' Shift and Control combinations are left untouched here.
@@ -187,19 +187,19 @@ Partial Public Class QuaTrinhPhuCapForm
                 If i.KeyCode = Keys.F8 Or i.KeyCode = Keys.Delete Then
                     ' Only a row with a nonzero ID asks for confirmation. A row without an ID is
                     ' removed straight away.
-                    If Not String.IsNullOrEmpty(CStr(FlexNhanVien(FlexNhanVien.Row, "ID"))) AndAlso FlexNhanVien(FlexNhanVien.Row, "ID") <> 0 Then
-                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & FlexNhanVien(FlexNhanVien.Row, "TenPhuCap") & " của " & cboNhanVien.Text & " " & "trong " & cboLoaiPhuCap.SelectedItem("Ten") & " hay không?" _
+                    If Not String.IsNullOrEmpty(CStr(c1gDanhSach1(c1gDanhSach1.Row, "ID"))) AndAlso c1gDanhSach1(c1gDanhSach1.Row, "ID") <> 0 Then
+                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & c1gDanhSach1(c1gDanhSach1.Row, "TenPhuCap") & " của " & cboNhanVien.Text & " " & "trong " & cboLoaiPhuCap.SelectedItem("Ten") & " hay không?" _
                             , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
                             Exit Sub
                         End If
-                        FlexNhanVien.RemoveItem(FlexNhanVien.Row)
+                        c1gDanhSach1.RemoveItem(c1gDanhSach1.Row)
                         ' After removal, the selection moves to the TenPhuCap cell of the row that
                         ' now takes its place.
-                        FlexNhanVien.Select(FlexNhanVien.Row, FlexNhanVien.Cols("TenPhuCap").Index)
+                        c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols("TenPhuCap").Index)
                     Else
-                        FlexNhanVien.Rows(FlexNhanVien.Row).Clear(ClearFlags.All)
-                        FlexNhanVien.RemoveItem(FlexNhanVien.Row)
-                        FlexNhanVien.Select(FlexNhanVien.Row, FlexNhanVien.Cols("TenPhuCap").Index)
+                        c1gDanhSach1.Rows(c1gDanhSach1.Row).Clear(ClearFlags.All)
+                        c1gDanhSach1.RemoveItem(c1gDanhSach1.Row)
+                        c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols("TenPhuCap").Index)
                     End If
                 End If
             End If

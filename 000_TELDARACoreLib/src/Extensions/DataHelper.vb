@@ -23,6 +23,13 @@ Namespace Extensions
             Return value Is Nothing OrElse value.Trim() = ""
         End Function
 
+        ''' <summary>True for Nothing and ""; with ignoreWhiteSpace, also for text of blanks only.</summary>
+        <Extension()>
+        Public Function IsEmpty(ByVal value As String, ByVal ignoreWhiteSpace As Boolean) As Boolean
+            If ignoreWhiteSpace Then Return String.IsNullOrWhiteSpace(value)
+            Return String.IsNullOrEmpty(value)
+        End Function
+
         <Extension()>
         Public Function IsEmpty(ByVal value As Decimal?) As Boolean
             Return Not value.HasValue OrElse value.Value = 0D
@@ -82,6 +89,32 @@ Namespace Extensions
             Return t Is GetType(DateTime)
         End Function
 
+        ''' <summary>The type of a type name as DataField.DataType holds it ("System.Decimal", or "Decimal").</summary>
+        Private Function TypeOfName(ByVal typeName As String) As Type
+            If String.IsNullOrEmpty(typeName) Then Return Nothing
+            Return If(Type.GetType(typeName, False, True), Type.GetType("System." & typeName, False, True))
+        End Function
+
+        <Extension()>
+        Public Function IsNumericType(ByVal typeName As String) As Boolean
+            Return IsNumericType(TypeOfName(typeName))
+        End Function
+
+        <Extension()>
+        Public Function IsDatetimeType(ByVal typeName As String) As Boolean
+            Return IsDatetimeType(TypeOfName(typeName))
+        End Function
+
+        ''' <summary>The value, or defaultValue when it is Nothing or DBNull.</summary>
+        Public Function IfNull(ByVal value As Object, ByVal defaultValue As Object) As Object
+            Return If(value Is Nothing OrElse IsDBNull(value), defaultValue, value)
+        End Function
+
+        ''' <summary>The index of the first row of the table whose column equals the value; -1 when none.</summary>
+        Public Function FindIndex(ByVal value As Object, ByVal column As String, ByVal table As DataTable) As Integer
+            Return CoreLib.Db.RowIndex(table, column, value)
+        End Function
+
         ''' <summary>The value as T; Nothing, DBNull or text that does not convert give T's default.</summary>
         Public Function Parse(Of T)(ByVal value As Object) As T
             Return GetValue(Of T)(value, Nothing)
@@ -122,6 +155,37 @@ Namespace Extensions
         <Extension()>
         Public Function AsInt(ByVal value As IConvertible, Optional ByVal defaultValue As Integer = 0) As Integer
             Return GetValue(Of Integer)(value, defaultValue)
+        End Function
+
+        ''' <summary>True for Nothing and DBNull.</summary>
+        Public Function IsNULL(ByVal value As Object) As Boolean
+            Return value Is Nothing OrElse IsDBNull(value)
+        End Function
+
+        ''' <summary>The parts of the text between separators, trimmed, without empty ones.</summary>
+        Public Function Split(ByVal value As String, ByVal separator As Char) As String()
+            If String.IsNullOrEmpty(value) Then Return New String() {}
+            Return value.Split(separator).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToArray()
+        End Function
+
+        Public Enum PascalCasingStyle As Integer
+            KeepAccents = 0
+            RemoveAccents = 1
+        End Enum
+
+        ''' <summary>
+        ''' The words of the text joined with capital initials, without spaces or signs (for file
+        ''' names): "Sổ chi tiết tài khoản" gives "SoChiTietTaiKhoan" with RemoveAccents.
+        ''' </summary>
+        <Extension()>
+        Public Function GetPascalCaseName(ByVal value As String, Optional ByVal style As PascalCasingStyle = PascalCasingStyle.RemoveAccents) As String
+            Dim text As String = If(style = PascalCasingStyle.RemoveAccents, TELDARA.StringExtensions.ToUnSignString(value), If(value, ""))
+            Dim sb As New System.Text.StringBuilder()
+            For Each word As String In System.Text.RegularExpressions.Regex.Split(text, "[^\p{L}\p{Nd}]+")
+                If word = "" Then Continue For
+                sb.Append(Char.ToUpper(word(0))).Append(word.Substring(1))
+            Next
+            Return sb.ToString()
         End Function
 
         ''' <summary>Width and height of the text in the program's font, wrapped at maxWidth when it is above 0.</summary>
