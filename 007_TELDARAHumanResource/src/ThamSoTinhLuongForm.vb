@@ -83,10 +83,10 @@ Public Class ThamSoTinhLuongForm
         GetBoValueFromReceiving(Me.m_BO)
         Select Case Me.ActionState
             Case FormBase.enmFormState.fsAdd
-                If Me.m_BO.Exist(Me.m_BO.MA_TS, 0) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_TS.Select() : Exit Sub
+                If Me.m_BO.Exist(Me.m_BO.MA_TS, 0) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_TS.Select() : Exit Sub
                 i = Me.m_BO.Insert()
             Case FormBase.enmFormState.fsEdit
-                If Me.m_BO.Exist(Me.m_BO.MA_TS, Me.m_BO.ID_TS) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_TS.Select() : Exit Sub
+                If Me.m_BO.Exist(Me.m_BO.MA_TS, Me.m_BO.ID_TS) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_TS.Select() : Exit Sub
                 i = Me.m_BO.Update()
             Case Else
                 Exit Sub

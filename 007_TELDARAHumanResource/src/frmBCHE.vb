@@ -175,10 +175,10 @@ Public Class frmBCHE
         Me.SetData(Me.m_Baocaohocvantu)
         Select Case Me.ActionState
             Case 21
-                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.m_Baocaohocvantu.Insert()
             Case 31
-                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE, Me.m_Baocaohocvantu.ID_BCHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE, Me.m_Baocaohocvantu.ID_BCHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.m_Baocaohocvantu.Update()
             Case Else
                 Exit Sub

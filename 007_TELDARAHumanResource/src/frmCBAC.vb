@@ -158,10 +158,10 @@ Public Class frmCBAC
         AcceptData(m_dc)
         Select Case Me.ActionState
             Case 21
-                If m_dc.Exist(m_dc.MA_CBAC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If m_dc.Exist(m_dc.MA_CBAC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_dc.Insert()
             Case 31
-                If m_dc.Exist(m_dc.MA_CBAC, m_dc.ID_CBAC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If m_dc.Exist(m_dc.MA_CBAC, m_dc.ID_CBAC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_dc.Update()
             Case Else
                 Exit Sub

@@ -215,10 +215,10 @@ Partial Public Class frmCMON
         _NewObject(Me.objectMOI)
         Select Case Me.ActionState
             Case 21
-                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.objectMOI.Insert()
             Case 31
-                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON, Me.objectMOI.ID_CMON) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.objectMOI.Exist(Me.objectMOI.MA_CMON, Me.objectMOI.ID_CMON) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.objectMOI.Update()
             Case Else
                 Exit Sub

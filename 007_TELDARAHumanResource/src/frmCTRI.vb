@@ -162,10 +162,10 @@ Public Class frmCTRI
         SetClassProperties(m_objCTRI)
         Select Case Me.ActionState
             Case 21
-                If m_objCTRI.Exist(m_objCTRI.MA_CTRI) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_objCTRI.Exist(m_objCTRI.MA_CTRI) Then TELDARA.CoreLib.Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_objCTRI.Insert()
             Case 31
-                If m_objCTRI.Exist(m_objCTRI.MA_CTRI, m_objCTRI.ID_CTRI) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_objCTRI.Exist(m_objCTRI.MA_CTRI, m_objCTRI.ID_CTRI) Then TELDARA.CoreLib.Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_objCTRI.Update()
             Case Else
                 Exit Sub

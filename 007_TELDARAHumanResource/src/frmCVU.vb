@@ -163,10 +163,10 @@ Public Class frmCVU
         GetInfo(Instance)
         Select Case Me.ActionState
             Case 21
-                If Instance.Exist(Instance.MA_CVU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If Instance.Exist(Instance.MA_CVU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = Instance.Insert()
             Case 31
-                If Instance.Exist(Instance.MA_CVU, Instance.ID_CVU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If Instance.Exist(Instance.MA_CVU, Instance.ID_CVU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = Instance.Update()
             Case Else
                 Exit Sub

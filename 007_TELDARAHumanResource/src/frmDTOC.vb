@@ -173,10 +173,10 @@ Public Class frmDTOC
         GETinfo(m_bit1DanToc)
         Select Case Me.ActionState
             Case 21
-                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DTOC.Select() : Exit Sub
+                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DTOC.Select() : Exit Sub
                 i = m_bit1DanToc.Insert()
             Case 31
-                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC, m_bit1DanToc.ID_DTOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DTOC.Select() : Exit Sub
+                If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC, m_bit1DanToc.ID_DTOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DTOC.Select() : Exit Sub
                 i = m_bit1DanToc.Update()
             Case Else
                 Exit Sub

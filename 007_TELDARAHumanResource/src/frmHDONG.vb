@@ -179,10 +179,10 @@ Public Class frmHDONG
         MapControlsToData(BLL)
         Select Case Me.ActionState
             Case 21
-                If BLL.ExistExID(BLL.MA_HDONG, 0) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If BLL.ExistExID(BLL.MA_HDONG, 0) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = BLL.Insert()
             Case 31
-                If BLL.ExistExID(BLL.MA_HDONG, BLL.ID_HDONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If BLL.ExistExID(BLL.MA_HDONG, BLL.ID_HDONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = BLL.Update()
             Case Else
                 Exit Sub

@@ -172,10 +172,10 @@ Public Class frmHRM_LoaiNP
         GetInputs(objLC)
         Select Case Me.ActionState
             Case 21
-                If objLC.Exist(objLC.MA_LOAI_NP) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If objLC.Exist(objLC.MA_LOAI_NP) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = objLC.Insert()
             Case 31
-                If objLC.ExistExID(objLC.MA_LOAI_NP, objLC.ID_LOAI_NP) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If objLC.ExistExID(objLC.MA_LOAI_NP, objLC.ID_LOAI_NP) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = objLC.Update()
             Case Else
                 Exit Sub

@@ -187,7 +187,7 @@ Public Class frmHRM_Ngach
         GanDuLieu(mObjectNguyenTac)
         Select Case Me.ActionState
             Case 21
-                If mObjectNguyenTac.Exist(mObjectNguyenTac.MA_NGACH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_KLUAT.Select() : Exit Sub
+                If mObjectNguyenTac.Exist(mObjectNguyenTac.MA_NGACH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_KLUAT.Select() : Exit Sub
                 i = mObjectNguyenTac.Insert()
             Case 31
                 i = mObjectNguyenTac.Update()

@@ -212,10 +212,10 @@ Partial Public Class frmLHDT
         GetData(m_Dictionary)
         Select Case Me.ActionState
             Case 21
-                If m_Dictionary.Exist(m_Dictionary.MA_LHDT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If m_Dictionary.Exist(m_Dictionary.MA_LHDT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_Dictionary.Insert()
             Case 31
-                If m_Dictionary.Exist(m_Dictionary.MA_LHDT, m_Dictionary.ID_LHDT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If m_Dictionary.Exist(m_Dictionary.MA_LHDT, m_Dictionary.ID_LHDT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_Dictionary.Update()
             Case Else
                 Exit Sub

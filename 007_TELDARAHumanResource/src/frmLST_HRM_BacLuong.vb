@@ -172,10 +172,10 @@ Public Class frmLST_HRM_BacLuong
         GetDataFromControls(_Bac_Luong)
         Select Case Me.ActionState
             Case 21
-                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DD.Select() : Exit Sub
+                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DD.Select() : Exit Sub
                 i = _Bac_Luong.Insert()
             Case 31
-                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG, _Bac_Luong.ID_BAC_LUONG) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DD.Select() : Exit Sub
+                If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG, _Bac_Luong.ID_BAC_LUONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DD.Select() : Exit Sub
                 i = _Bac_Luong.Update()
             Case Else
                 Exit Sub

@@ -187,10 +187,10 @@ Public Class frmNNGU
         SET_ObjectDataBinding(p_dt_NNGU)
         Select Case Me.ActionState
             Case 21
-                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = p_dt_NNGU.Insert()
             Case 31
-                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU, p_dt_NNGU.ID_NNGU) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU, p_dt_NNGU.ID_NNGU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = p_dt_NNGU.Update()
             Case Else
                 Exit Sub

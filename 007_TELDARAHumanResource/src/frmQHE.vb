@@ -112,10 +112,10 @@ Public Class frmQHE
         FillInfoToBusinessObject(m_bQHE)
         Select Case Me.ActionState
             Case 21
-                If m_bQHE.Exist(m_bQHE.MA_QHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_bQHE.Exist(m_bQHE.MA_QHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_bQHE.Insert()
             Case 31
-                If m_bQHE.Exist(m_bQHE.MA_QHE, m_bQHE.ID_QHE) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_bQHE.Exist(m_bQHE.MA_QHE, m_bQHE.ID_QHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_bQHE.Update()
             Case Else
                 Exit Sub

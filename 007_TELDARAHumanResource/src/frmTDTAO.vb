@@ -134,10 +134,10 @@ Public Class frmTDTAO
         GetDataFromForm(clsTDTAO)
         Select Case Me.ActionState
             Case 21
-                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = clsTDTAO.Insert()
             Case 31
-                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO, clsTDTAO.ID_TDTAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If clsTDTAO.Exist(clsTDTAO.MA_TDTAO, clsTDTAO.ID_TDTAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = clsTDTAO.Update()
             Case Else
                 Exit Sub

@@ -206,10 +206,10 @@ Public Class frmTGIAO
         GetData(Me.mItem)
         Select Case Me.ActionState
             Case 21
-                If Me.mItem.Exist(Me.mItem.MA_TGIAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.mItem.Exist(Me.mItem.MA_TGIAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.mItem.Insert()
             Case 31
-                If Me.mItem.Exist(Me.mItem.MA_TGIAO, Me.mItem.ID_TGIAO) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.mItem.Exist(Me.mItem.MA_TGIAO, Me.mItem.ID_TGIAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.mItem.Update()
             Case Else
                 Exit Sub

@@ -228,10 +228,10 @@ Partial Public Class frmTHOC : Inherits FormBase16
         INPUTPROCESS(_OBJ)
         Select Case Me.ActionState
             Case 21
-                If _OBJ.Exist(_OBJ.MA_THOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If _OBJ.Exist(_OBJ.MA_THOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = _OBJ.Insert()
             Case 31
-                If _OBJ.Exist(_OBJ.MA_THOC, _OBJ.ID_THOC) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
+                If _OBJ.Exist(_OBJ.MA_THOC, _OBJ.ID_THOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = _OBJ.Update()
             Case Else
                 Exit Sub

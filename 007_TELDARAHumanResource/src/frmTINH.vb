@@ -197,10 +197,10 @@ Public Class frmTINH
         GetData(m_Tinh)
         Select Case Me.ActionState
             Case 21
-                If m_Tinh.Exist(m_Tinh.MA_TINH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_Tinh.Exist(m_Tinh.MA_TINH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_Tinh.Insert()
             Case 31
-                If m_Tinh.ExistExID(m_Tinh.MA_TINH, m_Tinh.ID_TINH) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If m_Tinh.ExistExID(m_Tinh.MA_TINH, m_Tinh.ID_TINH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_Tinh.Update()
             Case Else
                 Exit Sub

@@ -179,10 +179,10 @@ Public Class frmTPBT
         GetInputData(Me.TPBT)
         Select Case Me.ActionState
             Case 21
-                If Me.TPBT.Exist(Me.TPBT.MA_TPBT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.TPBT.Exist(Me.TPBT.MA_TPBT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.TPBT.Insert()
             Case 31
-                If Me.TPBT.Exist(Me.TPBT.MA_TPBT, Me.TPBT.ID_TPBT) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.TPBT.Exist(Me.TPBT.MA_TPBT, Me.TPBT.ID_TPBT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.TPBT.Update()
             Case Else
                 Exit Sub

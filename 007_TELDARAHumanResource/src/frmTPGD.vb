@@ -148,10 +148,10 @@ Public Class frmTPGD
         BindingInfoFrom_TPGD(Me.ThanhPhanGiaDinh)
         Select Case Me.ActionState
             Case 21
-                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.ThanhPhanGiaDinh.Insert()
             Case 31
-                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD, Me.ThanhPhanGiaDinh.ID_TPGD) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : Me.txtMA_DM.Select() : Exit Sub
+                If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD, Me.ThanhPhanGiaDinh.ID_TPGD) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.ThanhPhanGiaDinh.Update()
             Case Else
                 Exit Sub
