@@ -288,23 +288,23 @@ Partial Public Class frmHRM_BC_NS
                 If datasoure.str Is Nothing Then Exit Sub
 
                 If m_ReportCode = "str_515530" Then
-                    frm.SqlSource = datasoure.str
+                    frm.RPT_SQL_COMMAND = datasoure.str
                     frm.IsLandscape = True
-                    frm.ReportPath = m_ReportPath
-                    frm.ReportFile = m_ReportFile
-                    frm.ReportName = m_ReportCode
+                    frm.RPT_FOLDER = m_ReportPath
+                    frm.FILE_NAME = m_ReportFile
+                    frm.RPT_NAME = m_ReportCode
                     frm.Owner = Me
                     frm.Show()
                 Else
-                    frm.DataSource = GetDataset(datasoure.str, False)
+                    frm.RPT_TABLE = GetDataset(datasoure.str, False)
                     If m_ReportCode = "str_510508" Or m_ReportCode = "str_517702" Or m_ReportCode = "str_514990" Then
                         frm.IsLandscape = False
                     Else
                         frm.IsLandscape = True
                     End If
-                    frm.ReportPath = m_ReportPath
-                    frm.ReportFile = m_ReportPath & m_ReportCode & "str_517748"
-                    frm.ReportName = m_ReportCode
+                    frm.RPT_FOLDER = m_ReportPath
+                    frm.FILE_NAME = m_ReportPath & m_ReportCode & "str_517748"
+                    frm.RPT_NAME = m_ReportCode
                     frm.Owner = Me
                     frm.Show()
                 End If

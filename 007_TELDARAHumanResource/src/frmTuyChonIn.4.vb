@@ -33,8 +33,8 @@ Partial Public Class frmTuyChonIn
             End If
             ' The Select Case below matches this value exactly as stored in REPORT_NAME. A
             ' name not listed falls to Case Else and stops with a message.
-            frm.ReportName = dr("REPORT_NAME").ToString()
-            Select Case frm.ReportName
+            frm.RPT_NAME = dr("REPORT_NAME").ToString()
+            Select Case frm.RPT_NAME
                 Case "rptTongHop"
                     ds.str = bit9.Get_strSQL_rptTongHop()
                 Case "rptLDThoiVu_HocSinhHocNghe"
@@ -62,20 +62,20 @@ Partial Public Class frmTuyChonIn
                     ' it further down, so ID_DV opens rptDanhSach_TuoiTB_DV.xml. Both variants
                     ' run the same query. Any other option keeps the base name.
                     If LoaiTuyChon = TUY_CHON.ID_DV Then
-                        frm.ReportName = "rptDanhSach_TuoiTB_DV"
+                        frm.RPT_NAME = "rptDanhSach_TuoiTB_DV"
                     End If
                     If LoaiTuyChon = TUY_CHON.ID_BP Then
-                        frm.ReportName = "rptDanhSach_TuoiTB_BP"
+                        frm.RPT_NAME = "rptDanhSach_TuoiTB_BP"
                     End If
                     ds.str = bit9.Get_strSQL_rptDanhSach_TuoiTB_DV(NoiChuoiID(arrDonVi), NoiChuoiID(arrBoPhan))
                 Case "rptSoLuongNhanVien"
                     ' As above, only the layout file changes with the option. The query is the
                     ' same for units and departments.
                     If LoaiTuyChon = TUY_CHON.ID_DV Then
-                        frm.ReportName = "rptSoLuongNhanVien_DV"
+                        frm.RPT_NAME = "rptSoLuongNhanVien_DV"
                     End If
                     If LoaiTuyChon = TUY_CHON.ID_BP Then
-                        frm.ReportName = "rptSoLuongNhanVien_BP"
+                        frm.RPT_NAME = "rptSoLuongNhanVien_BP"
                     End If
                     ds.str = bit9.Get_strSQL_rptSoLuongNV(NoiChuoiID(arrDonVi), NoiChuoiID(arrBoPhan))
                 Case "rptThongBao"
@@ -196,14 +196,14 @@ Partial Public Class frmTuyChonIn
                 With frm
                     ' rptHO_SO is handed the SQL text instead of a loaded table, so no row
                     ' count is checked for it.
-                    If frm.ReportName = "rptHO_SO" Then
-                        .StrSQL = ds.str
+                    If frm.RPT_NAME = "rptHO_SO" Then
+                        .RPT_SQL_COMMAND = ds.str
                     Else
-                        .DataSource = GetDataTable(ds.str, False)
+                        .RPT_TABLE = GetDataTable(ds.str, False)
                     End If
                     ' Only a table that was returned and has zero rows stops with "no data". A
                     ' Nothing DataSource goes on to the viewer.
-                    If frm.ReportName <> "rptHO_SO" AndAlso .DataSource IsNot Nothing AndAlso .DataSource.Rows.Count = 0 Then
+                    If frm.RPT_NAME <> "rptHO_SO" AndAlso .RPT_TABLE IsNot Nothing AndAlso .RPT_TABLE.Rows.Count = 0 Then
                         TELDARA.LibFunc.showMessage("Không có dữ liệu.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                         frm = Nothing
                         bit9 = Nothing
@@ -212,16 +212,16 @@ Partial Public Class frmTuyChonIn
                     End If
                     ' Compared after any rewrite above, so the _DV and _BP names never get
                     ' document mode. Only the notice, decision and contract reports do.
-                    If frm.ReportName = "rptThongBao" Or frm.ReportName = "rptQD" Or frm.ReportName = "rptHD_1" Or frm.ReportName = "rptHD_2" Or frm.ReportName = "rptHD_3" Or frm.ReportName = "rptHD_4" Or frm.ReportName = "rptHD_5" Then
-                        .IsDocument = True
+                    If frm.RPT_NAME = "rptThongBao" Or frm.RPT_NAME = "rptQD" Or frm.RPT_NAME = "rptHD_1" Or frm.RPT_NAME = "rptHD_2" Or frm.RPT_NAME = "rptHD_3" Or frm.RPT_NAME = "rptHD_4" Or frm.RPT_NAME = "rptHD_5" Then
+                        .CONVERT_RTF = True
                     Else
-                        .IsDocument = False
+                        .CONVERT_RTF = False
                     End If
-                    .ReportPath = AppDomain.CurrentDomain.BaseDirectory & "Reports\"
+                    .RPT_FOLDER = AppDomain.CurrentDomain.BaseDirectory & "Reports\"
                     ' The path is the application folder plus "Reports\" plus the name. For
                     ' rptHD_1 that is <BaseDirectory>Reports\rptHD_1.xml, so each name in the
                     ' Select Case needs a file with that exact name.
-                    .ReportFile = .ReportPath & .ReportName & ".xml"
+                    .FILE_NAME = .RPT_FOLDER & .RPT_NAME & ".xml"
                     ' The viewer is shown modeless with this dialog as its owner.
                     .Owner = Me
                     .Show()
