@@ -75,7 +75,7 @@ Public Class frmHDONG
             lsvList.Items(SelectIndex).Selected = True
             lsvList.Items(SelectIndex).Focused = True
             ' BLL now holds the selected row. Delete reads its ID from here.
-            BLL.ImportDataRow(CType(lsvList.SelectedInfo, DataRow))
+            BLL.ImportFromDR(CType(lsvList.SelectedInfo, DataRow))
             txtMA_DM.Text = BLL.MA_HDONG
             txtTEN_DM.Text = BLL.TEN_HDONG
         End If
@@ -172,6 +172,29 @@ Public Class frmHDONG
         End If
         ' Runs even when the user answers No, putting the form back into view mode.
         ProcessAction(ActionState)
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer = 0
+        MapControlsToData(BLL)
+        Select Case Me.ActionState
+            Case 21
+                If BLL.ExistExID(BLL.MA_HDONG, 0) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
+                i = BLL.Insert()
+            Case 31
+                If BLL.ExistExID(BLL.MA_HDONG, BLL.ID_HDONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
+                i = BLL.Update()
+            Case Else
+                Exit Sub
+        End Select
+        ' On failure the form stays in add or edit mode, so the entry can be retried.
+        If i <= 0 Then Exit Sub
+        Me.ActionState = 0
+        tbData = BLL.LoadTable
+        lsvList.Items.Clear()
+        lsvList.Fill(tbData)
+        lsvList.Enabled = True
+        ProcessAction(Me.ActionState)
     End Sub
 
     Private Sub btnClose_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnClose.Click
