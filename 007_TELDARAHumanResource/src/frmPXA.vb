@@ -12,6 +12,8 @@ Partial Public Class frmPXA : Inherits FormBase16
     Public fOBJ_PXA As New bit1PhuongXa
     Private M_OBJ_QH As New bit1QuanHuyen
     Public fIndex As Integer
+    Private FormMode As Integer
+    Public CallerForm As Object
     Dim fltAdd As Boolean
 #End Region
 
