@@ -22,7 +22,7 @@ Partial Public Class DanhSachHetHanHopDongForm
         ' With no data rows there is nothing to read, so the method stops before touching
         ' grdHSNS.Row.
         If grdHSNS.Rows.Count - grdHSNS.Rows.Fixed = 0 Then
-            MessageBox.Show("Nhân viên chưa tồn tại trong bảng Quá trình thăng giảm cấp. Vui lòng thêm quá trình thăng giảm cấp trước khi sử dụng thông tin trên các hợp đồng sắp hết hạn", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            Fx.Alert("Nhân viên chưa tồn tại trong bảng Quá trình thăng giảm cấp. Vui lòng thêm quá trình thăng giảm cấp trước khi sử dụng thông tin trên các hợp đồng sắp hết hạn", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
@@ -35,7 +35,7 @@ Partial Public Class DanhSachHetHanHopDongForm
         End If
 
         If nId = 0 Then
-            MessageBox.Show("Nhân viên chưa tồn tại trong bảng Quá trình thăng giảm cấp. Vui lòng điều chỉnh thêm quá trình thăng cấp và cập nhật thông tin vào bảng Vị trí ngạch bậc!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            Fx.Alert("Nhân viên chưa tồn tại trong bảng Quá trình thăng giảm cấp. Vui lòng điều chỉnh thêm quá trình thăng cấp và cập nhật thông tin vào bảng Vị trí ngạch bậc!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
@@ -49,27 +49,27 @@ Partial Public Class DanhSachHetHanHopDongForm
         Dim arg As String = sender.Tag.ToString()
         If arg = Me.lnkQuaTrinhCongTac.Name Then
             vFrmType = New QuaTrinhCongTacForm()
-        ElseIf arg = Me.lnkQuaTrinhLuong.Name Then
+        ElseIf arg = Me.lnkQuatrinhTanggiamLuong.Name Then
             vFrmType = New QuaTrinhLuongForm()
-        ElseIf arg = Me.lnkQuaTrinhHopDong.Name Then
+        ElseIf arg = Me.lnkQTHDLD.Name Then
             vFrmType = New QuaTrinhHopDongForm()
-        ElseIf arg = Me.lnkQuaTrinhThuyenChuyen.Name Then
+        ElseIf arg = Me.lnkQTTC.Name Then
             vFrmType = New QuaTrinhThuyenChuyenForm()
-        ElseIf arg = Me.lnkQTThangGiamCap.Name Then
+        ElseIf arg = Me.lnkQTTCap.Name Then
             vFrmType = New QuaTrinhThangGiamCapForm()
-        ElseIf arg = Me.lnkQuaTrinhNghiPhep.Name Then
+        ElseIf arg = Me.lnkQTNP.Name Then
             vFrmType = New QuaTrinhNghiPhepForm()
-        ElseIf arg = Me.lnkQuaTrinhKyLuat.Name Then
+        ElseIf arg = Me.lnkQTKL.Name Then
             vFrmType = New QuaTrinhKyLuatForm()
-        ElseIf arg = Me.lnkQuaTrinhDaoTao.Name Then
+        ElseIf arg = Me.lnkQTDT.Name Then
             vFrmType = New QuaTrinhDaoTaoForm()
-        ElseIf arg = Me.lnkQuaTrinhPhuCap.Name Then
+        ElseIf arg = Me.lnkQTPC.Name Then
             vFrmType = New QuaTrinhPhuCapForm()
-        ElseIf arg = Me.lnkQuaTrinhKhamSucKhoe.Name Then
+        ElseIf arg = Me.lnkQTKSK.Name Then
             vFrmType = New QuaTrinhKhamSucKhoeForm()
         ElseIf arg = Me.lnkQHMR.Name Then
             vFrmType = New QuanHeMoRongForm()
-        ElseIf arg = Me.lnkQuaTrinhBHXH.Name Then
+        ElseIf arg = Me.lnkQTBHXH.Name Then
             vFrmType = New QuaTrinhBHXHForm()
         End If
 
@@ -89,35 +89,35 @@ Partial Public Class DanhSachHetHanHopDongForm
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhHopDong_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhHopDong_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTHDLD.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhPhuCap_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhPhuCap_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTPC.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhLuong_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhLuong_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQuatrinhTanggiamLuong.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhDaoTao_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhDaoTao_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTDT.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhBHXH_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhBHXH_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTBHXH.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhKyLuat_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhKyLuat_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTKL.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhNghiPhep_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhNghiPhep_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTNP.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhKhamSucKhoe_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhKhamSucKhoe_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTKSK.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
@@ -125,11 +125,11 @@ Partial Public Class DanhSachHetHanHopDongForm
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQuaTrinhThuyenChuyen_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQuaTrinhThuyenChuyen_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTTC.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQTThangGiamCap_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTThangGiamCap_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTTCap.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 #End Region

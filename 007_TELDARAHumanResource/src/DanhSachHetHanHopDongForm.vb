@@ -10,9 +10,9 @@ Partial Public Class DanhSachHetHanHopDongForm
 
     Private Sub BindingToGrid()
         ' The date bounds are passed as the controls' displayed text, not as date values.
-        _dt = (New ThongKeNhanSu).Load_DanhSachNV_HetHanHD(TdateTungay.Text, TdateDenngay.Text)
+        _dt = (New ThongKeNhanSu).Load_DanhSachNV_HetHanHD(c1d_BD.Text, c1d_KT.Text)
 
-        With flexNhanVien
+        With grdHSNS
             ' Redraw stays off while binding and sizing columns, so the grid repaints once; it
             ' must be switched back on.
             .Redraw = False
@@ -21,25 +21,25 @@ Partial Public Class DanhSachHetHanHopDongForm
             .Redraw = True
         End With
 
-        flexNhanVien.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+        grdHSNS.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
 
         lblCount.Text = _dt.Rows.Count.ToString
     End Sub
 
-    Private Sub InitForm(sender As Object, e As EventArgs)
+    Private Sub InitForm(sender As Object, e As EventArgs) Handles MyBase.Load
         DanhSachNhanVienHetHanHDBC(Me, Me.ProgramID, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-        flexNhanVien.Clear()
+        grdHSNS.Clear()
 
         ' From the 5th on, the start date is three days back, which stays within the month (12th
         ' gives 9/month/year); before the 5th, it is today.
         If Today.Day >= 5 Then
-            TdateTungay.Value = Today.Day - 3 & "/" & Today.Month.ToString & "/" & Today.Year.ToString
+            c1d_BD.Value = Today.Day - 3 & "/" & Today.Month.ToString & "/" & Today.Year.ToString
         Else
-            TdateTungay.Value = Today.Day.ToString + "/" + Today.Month.ToString + "/" + Today.Year.ToString
+            c1d_BD.Value = Today.Day.ToString + "/" + Today.Month.ToString + "/" + Today.Year.ToString
         End If
 
-        TdateDenngay.Value = Today
+        c1d_KT.Value = Today
 
         BindingToGrid()
     End Sub

@@ -16,11 +16,11 @@ Partial Public Class DanhSachSapTangLuongForm
         dt = New ThongKeNhanSu().Load_DanhSachNV_SapTangLuong(txtDateFrom.GetValue.ToDate, txtDateTo.GetValue.ToDate)
         ' Drawing is suspended while the grid is rebound and its columns are auto-sized, then
         ' switched back on.
-        flex.Redraw = False
-        flex.DataSource = dt
-        flex.AutoSizeCols(Nothing, AutoSizeModeEnum.AllCells)
-        flex.Redraw = True
-        flex.SelectionMode = SelectionModeEnum.Default
+        GrList.Redraw = False
+        GrList.DataSource = dt
+        GrList.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        GrList.Redraw = True
+        GrList.SelectionMode = SelectionModeEnum.Default
         ' The count is the number of rows returned for the chosen range.
         lblCount.Text = dt.Rows.Count.ToString
     End Sub
@@ -28,7 +28,7 @@ Partial Public Class DanhSachSapTangLuongForm
     Private Sub DanhSachSapTangLuongForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim o As Date
         Me.SetupForm(Me, Me.pnlHeader, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        flex.SetupGrid()
+        GrList.SetupGrid()
         o = Date.Now
         ' From the 5th onward the start date is three days back, so the day stays at 2 or more; on
         ' the 12th it becomes "9/month/year", in day/month/year order.

@@ -40,20 +40,20 @@ Partial Public Class DanhSachSapTangLuongForm
     Private Sub lnkQHMR_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQHMR.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQuatrinhTanggiamLuong.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTTHL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTTHL_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTTC.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTBD_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTBD_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTTCap.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
-    Private Sub lnkQTKT_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTKT_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQTHDLD.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
-    Private Sub lnkQTTKTV_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkQTTKTV_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQuaTrinhCongTac.LinkClicked
         GotoQuaTrinh(sender)
     End Sub
 
@@ -68,7 +68,7 @@ Partial Public Class DanhSachSapTangLuongForm
 
         ' Only fixed header rows left means the list is empty, so nothing can be opened.
         If GrList.Rows.Count - GrList.Rows.Fixed = 0 Then
-            AutoCloseMessageBox.Show("Danh sách không có dữ liệu!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Fx.Alert("Danh sách không có dữ liệu!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
@@ -78,7 +78,7 @@ Partial Public Class DanhSachSapTangLuongForm
             IDHoso = CInt(GrList(GrList.Row, "ID_HOSO"))
         End If
         If IDHoso = 0 Then
-            AutoCloseMessageBox.Show("Chưa chọn hồ sơ nhân viên!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Fx.Alert("Chưa chọn hồ sơ nhân viên!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
 
@@ -92,15 +92,15 @@ Partial Public Class DanhSachSapTangLuongForm
         ' Each link's Tag is compared in turn and the first match wins. Two links with the same
         ' Tag would both open the earlier form. A Tag that matches none opens nothing.
         Select Case strTag
-            Case CStr(lnkQTTKTV.Tag)
+            Case CStr(lnkQuaTrinhCongTac.Tag)
                 frm = New QuaTrinhCongTacForm
-            Case CStr(lnkQTL.Tag)
+            Case CStr(lnkQuatrinhTanggiamLuong.Tag)
                 frm = New QuaTrinhLuongForm
-            Case CStr(lnkQTKT.Tag)
+            Case CStr(lnkQTHDLD.Tag)
                 frm = New QuaTrinhHopDongForm
-            Case CStr(lnkQTTHL.Tag)
+            Case CStr(lnkQTTC.Tag)
                 frm = New QuaTrinhThuyenChuyenForm
-            Case CStr(lnkQTBD.Tag)
+            Case CStr(lnkQTTCap.Tag)
                 frm = New QuaTrinhThangGiamCapForm
             Case CStr(lnkQTNP.Tag)
                 frm = New QuaTrinhNghiPhepForm
