@@ -6,7 +6,7 @@ Partial Public Class HeSoLuongForm
 
     Private dtHeSoLuong As DataTable
     Private HeSoLuong As bit1HeSoLuong
-    Private TKNS As ThongKeNhanSu
+    Private TKNS As New ThongKeNhanSu
     Private IsNotFunction As Boolean
 
     Private Sub SetFormStatus(ByVal act As Integer)
@@ -37,8 +37,8 @@ Partial Public Class HeSoLuongForm
     End Sub
 
     Public Sub Load_Combo()
-        TKNS.LoadCbo(cboNhomHSL, "THNS_HSL_NHOMHSL_GET_UNITED", "MaNhomHSL", "TenNhomHSL", "", -1)
-        TKNS.LoadCbo(cboLoaiHSL, "THNS_LOAIHESOLUONG_GET_UNITED", "MaLoaiHSL", "TenLoaiHSL", "", -1)
+        TKNS.LoadCbo(cmbNgach, "THNS_HSL_NHOMHSL_GET_UNITED", "MaNhomHSL", "TenNhomHSL", "", -1)
+        TKNS.LoadCbo(cmbID_BAC_LUONG, "THNS_LOAIHESOLUONG_GET_UNITED", "MaLoaiHSL", "TenLoaiHSL", "", -1)
     End Sub
 
     Private Sub LoadGrid()
@@ -53,7 +53,7 @@ Partial Public Class HeSoLuongForm
         IsNotFunction = True
     End Sub
 
-    Private Sub KeyBoardControl(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub KeyBoardControl(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If Not ErrProvider Is Nothing Then ErrProvider.Clear()
 
         ' Each shortcut runs only when its button is visible and enabled, so shortcuts follow
@@ -85,8 +85,8 @@ Partial Public Class HeSoLuongForm
                     Call Cancel_Click(btnCancel, e)
                 End If
             Else
-                If btnExit.Visible AndAlso btnExit.Enabled Then
-                    Call Exit_Click(btnExit, e)
+                If btnClose.Visible AndAlso btnClose.Enabled Then
+                    Call Exit_Click(btnClose, e)
                 End If
             End If
         Else
@@ -115,22 +115,22 @@ Partial Public Class HeSoLuongForm
     End Sub
 
     '----Command chuc nang---'
-    Private Sub Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Action = 21
         HeSoLuong.Clear()
-        cboNhomHSL.SelectedIndex = -1
-        cboNhomHSL.SelectedIndex = -1
-        cboLoaiHSL.SelectedIndex = -1
-        cboLoaiHSL.SelectedIndex = -1
+        cmbNgach.SelectedIndex = -1
+        cmbNgach.SelectedIndex = -1
+        cmbID_BAC_LUONG.SelectedIndex = -1
+        cmbID_BAC_LUONG.SelectedIndex = -1
         SetFormStatus(Action)
     End Sub
 
-    Private Sub Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         Action = 31
         SetFormStatus(Action)
     End Sub
 
-    Private Sub Delete_click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Delete_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' Deleting needs at least one data row below the fixed rows, and a record whose group
         ' and type codes are both above zero.
         If grdDetail.Rows.Count > grdDetail.Rows.Fixed Then
@@ -154,7 +154,7 @@ Partial Public Class HeSoLuongForm
         SetFormStatus(Action)
     End Sub
 
-    Private Sub Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim dem As Integer = 0
         SyncData()
         If ValidateData() Then
@@ -188,7 +188,7 @@ Partial Public Class HeSoLuongForm
         End If
     End Sub
 
-    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnCancel.Click
         If Action = 21 Or Action = 31 Then
             If ShowMessageBox(MsgUnsavedData(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
                 Action = 0
@@ -203,7 +203,7 @@ Partial Public Class HeSoLuongForm
         End If
     End Sub
 
-    Private Sub Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         ' Close raises FormClosing, so unsaved edits still get the confirmation prompt.
         Me.Close()
     End Sub
