@@ -41,7 +41,7 @@ Partial Public Class frmPXA
             End If
 
         Else
-            ProcessFormKeyDown(CType(sender, Form), e)
+            Fx.HandleNextTAB(CType(sender, Form), e)
 
         End If
 
