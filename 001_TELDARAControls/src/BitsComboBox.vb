@@ -67,7 +67,7 @@ Public Class BitsComboBox
     Private arrowColor As Color = Color.Black
     Private arrowDisableColor As Color = Color.LightGray
     Private customBorderColor As Color = Color.Empty
-    Private borderColor As Color = System.Drawing.SystemColors.Highlight
+    Private borderColorDefault As Color = System.Drawing.SystemColors.Highlight
     Private dropDownArrowAreaNormalColor As Color = SystemColors.Control
     Private dropDownArrowAreaHotColor As Color = Color.Black
     Private dropDownArrowAreaPressedColor As Color = Color.Black

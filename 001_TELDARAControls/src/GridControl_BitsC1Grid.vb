@@ -28,6 +28,7 @@ Partial Public Class GridControl
         Format_type_it_IT = SystemLoad
         ENGLISH = SystemLoad
         Chinese = SystemLoad
+        V5 = SystemLoad
         Culture = SystemLoad
         CurrentCulture = SystemLoad
         [Default] = SystemLoad

@@ -18,7 +18,7 @@ Public Class TaiKhoanTreeForm
     ''' during binding.
     ''' </summary>
     Private Sub frmDMTai_khoan_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        m_dtTK = m_clsTK.LoadTable()
+        m_dtTK = m_clsTK.LoadTable("")
 
 
         '--- Nap cay danh muc

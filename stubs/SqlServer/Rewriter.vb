@@ -15,6 +15,7 @@
 '   SELECT TOP n ... -> SELECT ... LIMIT n; SELECT alias = expr -> expr AS alias; SELECT @v = expr -> INTO @v
 '   SELECT x, * FROM t a -> SELECT x, a.* ...; SELECT ... INTO #t FROM -> CREATE TEMPORARY TABLE `#t` AS SELECT
 '   FROM/JOIN dbo.fnX(args) -> the rows of CALL fnX(args) in a temporary table fnX (see below)
+'   DELETE t WHERE ... -> DELETE FROM t WHERE ...; a column named SEPARATOR (reserved in MariaDB) -> `SEPARATOR`
 '   SET NOCOUNT/ANSI_.../DATEFORMAT ... dropped; DECLARE @v type [= x] -> SET @v = x; PRINT dropped
 '   EXEC proc @a = 1, 2 -> CALL proc(...) with the arguments in the procedure's own parameter order
 '   IF cond stmt [ELSE stmt] and BEGIN ... END, WHILE -> a MariaDB compound statement (BEGIN NOT ATOMIC ...)
@@ -197,6 +198,7 @@
                     While e < raw.Count AndAlso raw(e).Text <> ")" : e += 1 : End While
                     k = e + 1 : Continue While
                 End If
+                If t.Is_("SEPARATOR") AndAlso (nx Is Nothing OrElse nx.Kind <> "S"c) Then Tk.Add(New Tok("Q"c, "`SEPARATOR`")) : k += 1 : Continue While  ' a column name, reserved in MariaDB
                 If t.Is_("@@IDENTITY") Then Tk.AddRange({New Tok("W"c, "LAST_INSERT_ID"), New Tok("O"c, "("), New Tok("O"c, ")")}) : k += 1 : Continue While
                 If t.Is_("@@ROWCOUNT") Then Tk.AddRange({New Tok("W"c, "ROW_COUNT"), New Tok("O"c, "("), New Tok("O"c, ")")}) : k += 1 : Continue While
                 Tk.Add(t) : k += 1
@@ -359,6 +361,7 @@
             If t.Is_("SELECT") Then Return EmitSelect(a, b)
             If t.Is_("CREATE", "ALTER") AndAlso nx IsNot Nothing AndAlso nx.Is_("TABLE") Then Return EmitDdl(a, b)
             If t.Is_("DROP") AndAlso nx IsNot Nothing AndAlso nx.Is_("TABLE") AndAlso a + 2 < b AndAlso Tk(a + 2).Text.StartsWith("`#") Then Return "DROP TEMPORARY TABLE IF EXISTS " & Emit(a + 2, b)
+            If t.Is_("DELETE") AndAlso nx IsNot Nothing AndAlso Not nx.Is_("FROM", "TOP") AndAlso FindWord(a + 1, b, "FROM") < 0 Then Return "DELETE FROM " & Emit(a + 1, b)  ' DELETE t WHERE ...
             If t.Is_("UPDATE", "DELETE") Then Return EmitTopLimit(a, b)
             Return Emit(a, b)
         End Function

@@ -47,7 +47,8 @@ Namespace CoreLib
         Public Shared Property IsDebugMode As Boolean = Environment.GetCommandLineArgs().Any(Function(a) String.Equals(a, "/debug", StringComparison.OrdinalIgnoreCase))
         ''' <summary>The user's own settings on this machine.</summary>
         Public Shared ReadOnly Property Settings As New AppSettings()
-        Public Shared Property ReportFolder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports")
+        ''' <summary>Folder of the report definitions, ending with a separator (callers append file names directly).</summary>
+        Public Shared Property ReportFolder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports") & IO.Path.DirectorySeparatorChar
         Public Shared Property TempFolder As String = IO.Path.GetTempPath()
         Public Shared Property WebSite As String = ""
         Public Shared Property HelpFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TELDARA.chm")
@@ -63,6 +64,11 @@ Namespace CoreLib
         Public Const Message_InvalidData As String = "Dữ liệu không hợp lệ!"
         Public Const Message_Insert As String = "Thêm mới "
         Public Const Message_Update As String = "Cập nhật "
+        ' Log texts of the HR part's piece-rate and production-data classes (the id follows).
+        Public Const MESSAGE_HR_BIT1_DONGIA_CONGDOAN_INSERT As String = "Thêm mới đơn giá công đoạn "
+        Public Const MESSAGE_HR_BIT1_DONGIA_CONGDOAN_UPDATE As String = "Cập nhật đơn giá công đoạn "
+        Public Const MESSAGE_HR_BIT1_DONGIA_CONGDOAN_DELETE As String = "Xóa đơn giá công đoạn "
+        Public Const MaChucnang_PhanSinhDuLieu_LogName As String = "Phát sinh dữ liệu sản xuất "
         Public Const Message_ChangeStatus As String = "Đổi trạng thái "
         Public Const Message_Info_Insert As String = "Đã thêm mới dữ liệu "
         Public Const Message_Info_Update As String = "Đã cập nhật dữ liệu "

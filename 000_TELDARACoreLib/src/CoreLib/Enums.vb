@@ -271,9 +271,15 @@ Namespace CoreLib
         EDIT = 31
     End Enum
 
+    ''' <summary>Marks of a row's RowState column: 0 and up are kept (added/edited), below 0 deleted (filtered out with "RowState >= 0").</summary>
     Public Enum RowStateEnum As Integer
-        NewRow = 1
-        DeletedRow = 2
+        NewRow = 0
+        DeletedRow = -1
+    End Enum
+
+    ''' <summary>Standard messages of Fx.ReturnMsgString.</summary>
+    Public Enum enumMessage As Integer
+        ExistCode = 1
     End Enum
 
     Public Enum eLogType As Integer

@@ -129,7 +129,7 @@ Namespace CoreLib
         End Function
 
         ''' <summary>
-        ''' The grid's scrollable columns as column infos (name, caption, format, width, visible,
+        ''' The grid's scrollable columns as column infos (name, caption, format, width (also in twips, 15 a pixel), visible,
         ''' type name, position), the ones named in groupOn/totalOn (',' or ';' between names)
         ''' marked GroupOn/TotalOn.
         ''' </summary>
@@ -142,7 +142,7 @@ Namespace CoreLib
             For i As Integer = grid.Cols.Fixed To grid.Cols.Count - 1
                 Dim c As C1.Win.C1FlexGrid.Column = grid.Cols(i)
                 If String.IsNullOrEmpty(c.Name) Then Continue For
-                Dim f As New DataField With {.Name = c.Name, .Caption = If(c.Caption, c.Name), .Format = If(c.Format, ""), .Width = c.Width,
+                Dim f As New DataField With {.Name = c.Name, .Caption = If(c.Caption, c.Name), .Format = If(c.Format, ""), .Width = c.Width, .WidthInTwips = c.WidthDisplay * 15,
                                              .Visible = c.Visible, .Index = i, .VisibleIndex = If(c.Visible, visibleIndex, -1),
                                              .DataType = If(c.DataType Is Nothing, "", c.DataType.FullName),
                                              .GroupOn = groups.Contains(c.Name), .TotalOn = totals.Contains(c.Name)}
@@ -193,6 +193,18 @@ Namespace CoreLib
                 If names.Count > 0 AndAlso Not names.Contains(grid.Cols(i).Name) Then Continue For
                 grid.AutoSizeCol(i)
             Next
+        End Sub
+
+        ''' <summary>The report period's dates into this from-date editor and the to-date editor (Fx.SetDateDefault).</summary>
+        <Extension()>
+        Public Sub SetDateDefault(ByVal fromEditor As C1.Win.C1Input.C1DateEdit, ByVal toEditor As Object)
+            Fx.SetDateDefault(fromEditor, toEditor)
+        End Sub
+
+        ''' <summary>AutoSizeColumns under the name the HR part calls.</summary>
+        <Extension()>
+        Public Sub AutoSizeGrid(ByVal grid As C1.Win.C1FlexGrid.C1FlexGridBase, ByVal columns As String, ByVal autoSizeMode As AutoSizeModeEnum)
+            AutoSizeColumns(grid, columns, autoSizeMode)
         End Sub
 
     End Module

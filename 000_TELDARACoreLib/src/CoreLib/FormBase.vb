@@ -15,6 +15,11 @@ Namespace CoreLib
     Public Class FormBase
         Inherits Form
 
+        ''' <summary>The forms handle their F-keys and Esc in their own KeyDown: the form sees keys first.</summary>
+        Public Sub New()
+            KeyPreview = True
+        End Sub
+
         ''' <summary>Form states: view, add (21), edit (31).</summary>
         Public Enum enmFormState As Integer
             fsView = 0

@@ -21,6 +21,27 @@ Namespace CoreLib
             Return Nz(value, defaultValue)
         End Function
 
+        ''' <summary>A message box with the message only (ThongBao).</summary>
+        Public Sub ShowMsg(ByVal message As String)
+            ThongBao(message)
+        End Sub
+
+        ''' <summary>A date as SQL date text (ToSqlDate).</summary>
+        Public Function TIL(ByVal value As Object) As String
+            Return ToSqlDate(value)
+        End Function
+
+        ''' <summary>The text of a standard message about a field: ExistCode gives "&lt;field&gt; &lt;value&gt; đã tồn tại!".</summary>
+        Public Function ReturnMsgString(ByVal code As enumMessage, Optional ByVal arg As Object = Nothing, Optional ByVal fieldName As String = "") As String
+            Dim subject As String = (fieldName & " " & Convert.ToString(arg)).Trim()
+            Select Case code
+                Case enumMessage.ExistCode
+                    Return subject & " đã tồn tại!"
+                Case Else
+                    Return subject
+            End Select
+        End Function
+
         ''' <summary>A notice that closes itself after the seconds (Alert).</summary>
         Public Sub ShowMsg(ByVal message As String, ByVal seconds As Integer, ByVal icon As MessageBoxIcon, ByVal alignment As ContentAlignment)
             Alert(message, seconds, icon, alignment)

@@ -97,12 +97,13 @@ Namespace CoreLib
             For Each entry As String In columnList.Split(entrySeparator)
                 If entry.Trim() = "" Then Continue For
                 Dim parts As String() = entry.Split(partSeparator)
-                Dim f As New DataField With {.Name = parts(0).Trim()}
+                ' Every listed column is shown, in list order.
+                Dim f As New DataField With {.Name = parts(0).Trim(), .Index = list.Count, .VisibleIndex = list.Count}
                 If parts.Length > 1 Then f.Caption = parts(1).Trim()
                 If parts.Length > 2 Then f.Format = parts(2).Trim()
                 If parts.Length > 3 Then
                     Dim w As Integer
-                    If Integer.TryParse(parts(3).Trim(), w) Then f.Width = w
+                    If Integer.TryParse(parts(3).Trim(), w) Then f.Width = w : f.WidthInTwips = w * 15
                 End If
                 list.Add(f)
             Next

@@ -35,6 +35,10 @@ Namespace CoreLib
             Fx.Alert(message, seconds, icon, alignment)
             Return DialogResult.OK
         End Function
+
+        Public Shared Function ShowAutoClose(ByVal message As String, ByVal seconds As Integer, ByVal icon As MessageBoxIcon, ByVal alignment As ContentAlignment) As DialogResult
+            Return Show(message, seconds, icon, alignment)
+        End Function
     End Class
 
     ''' <summary>Texts of errors shown to the user.</summary>

@@ -5,6 +5,13 @@ Namespace CoreLib
     ''' <summary>Writes errors and messages to the log file (LogHelper.SaveToFile), under the names the parts use.</summary>
     Public Class LogWriter
 
+        ''' <summary>The program's log service: LogWriter.Instance.Logger.Error(ex).</summary>
+        Public Shared ReadOnly Property Instance As TELDARA.LogManager.LogService
+            Get
+                Return TELDARA.LogManager.LogService.GetInstance()
+            End Get
+        End Property
+
         Public Property Source As String = ""
 
         Public Sub [Error](ByVal ex As Exception)

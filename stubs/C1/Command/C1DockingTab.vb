@@ -31,6 +31,13 @@ Namespace C1.Win.C1Command
 
     Public Class C1DockingTab
         Inherits TabControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designers' BeginInit/EndInit: nothing to defer.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         ''' <summary>Space between tabs, in pixels.</summary>
         Public Property TabsSpacing As Integer

@@ -617,8 +617,11 @@ Namespace C1.Win.C1FlexGrid
             If r < _rows.Fixed Then r = _rows.Fixed
             If r >= _rows.Count Then r = _rows.Count - 1
             If r < _rows.Fixed Then r = -1
+            ' A source without fields leaves no scrollable column: no current column either.
+            Dim c As Integer = Math.Min(Math.Max(_col, _cols.Fixed), _cols.Count - 1)
+            If c < _cols.Fixed Then c = -1
             _row = -2
-            DoSelect(r, Math.Max(_col, _cols.Fixed), r, Math.Max(_col, _cols.Fixed), False)
+            DoSelect(r, c, r, c, False)
         End Sub
 
         Private Sub List_ListChanged(sender As Object, e As ListChangedEventArgs)
@@ -1305,7 +1308,13 @@ Namespace C1.Win.C1FlexGrid
         ''' A second call for the same level reuses the rows that the first one added.
         ''' </summary>
         Public Sub Subtotal(aggType As AggregateEnum, level As Integer, groupOn As Integer, totalOn As Integer, caption As String)
+            Subtotal(aggType, level, groupOn, groupOn, totalOn, caption)
+        End Sub
+
+        ''' <summary>As Subtotal(aggType, level, groupOn, totalOn, caption), a group ending where any value in columns groupFrom to groupTo changes; {0} stands for the value in groupTo.</summary>
+        Public Sub Subtotal(aggType As AggregateEnum, level As Integer, groupFrom As Integer, groupTo As Integer, totalOn As Integer, caption As String)
             If aggType = AggregateEnum.Clear Then Subtotal(aggType) : Return
+            Dim groupOn As Integer = groupTo
             Dim groups As New List(Of Integer())
             Dim first As Integer = -1, last As Integer = -1
             Dim groupValue As Object = Nothing
@@ -1315,7 +1324,8 @@ Namespace C1.Win.C1FlexGrid
                     If r.SubtotalLevel < level AndAlso first >= 0 Then groups.Add({first, last}) : first = -1
                     Continue For
                 End If
-                Dim v As Object = If(groupOn >= 0, GetData(i, groupOn), Nothing)
+                Dim v As Object = If(groupOn < 0, Nothing, If(groupFrom >= 0 AndAlso groupFrom < groupTo,
+                                     String.Join(ChrW(31), Enumerable.Range(groupFrom, groupTo - groupFrom + 1).Select(Function(c) Convert.ToString(GetData(i, c)))), GetData(i, groupOn)))
                 If first >= 0 AndAlso groupOn >= 0 AndAlso Not ValuesEqual(v, groupValue) Then groups.Add({first, last}) : first = -1
                 If first < 0 Then first = i : groupValue = v
                 last = i
@@ -1398,6 +1408,26 @@ Namespace C1.Win.C1FlexGrid
                     If n > 500 Then Exit For
                 Next
                 _cols(col).Width = w + 8
+            End Using
+        End Sub
+        ''' <summary>Fits the column as AutoSizeCol(col) does, plus extraSpace pixels.</summary>
+        Public Sub AutoSizeCol(col As Integer, extraSpace As Integer)
+            AutoSizeCol(col)
+            If col >= 0 AndAlso col < _cols.Count Then _cols(col).Width += extraSpace
+        End Sub
+        ''' <summary>Sets each row's height to its tallest cell text, wrapped at the column width (at least the default height).</summary>
+        Public Sub AutoSizeRows()
+            Using g As Graphics = CreateGraphics()
+                For r As Integer = 0 To _rows.Count - 1
+                    Dim h As Integer = _rows.DefaultSize
+                    For c As Integer = 0 To _cols.Count - 1
+                        If Not _cols(c).Visible Then Continue For
+                        Dim t As String = GetDataDisplay(r, c)
+                        If t = "" Then Continue For
+                        h = Math.Max(h, CInt(Math.Ceiling(g.MeasureString(t, Font, Math.Max(1, _cols(c).WidthDisplay - 4)).Height)) + 4)
+                    Next
+                    _rows(r).Height = h
+                Next
             End Using
         End Sub
         Public Sub AutoSizeCols()

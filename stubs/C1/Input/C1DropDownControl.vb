@@ -31,6 +31,13 @@ Namespace C1.Win.C1Input
         Private ReadOnly _edgeButtons As New List(Of Control)
         Private _dropDown As Form
 
+        ''' <summary>The text shown in the box (read late-bound by the HR report forms' Validated handlers).</summary>
+        Public ReadOnly Property IsToString As String
+            Get
+                Return Text
+            End Get
+        End Property
+
         Public Property VisibleButtons As DropDownControlButtonFlags
             Get
                 Return _buttons
@@ -136,6 +143,17 @@ Namespace C1.Win.C1Input
         Inherits C1DropDownControl
 
         Public ReadOnly Property Calendar As New CalendarSettings()
+        ''' <summary>The label shown for the editor (a plain reference, as the designers set it).</summary>
+        Public Property Label As Control
+        ''' <summary>True when no date is set; setting True clears the date.</summary>
+        Public Property IsEmpty As Boolean
+            Get
+                Return ValueIsDbNull
+            End Get
+            Set(value As Boolean)
+                If value Then Me.Value = DBNull.Value
+            End Set
+        End Property
         ''' <summary>Kept for the designer: the up/down buttons step by a day without wrapping.</summary>
         Public Property AllowSpinLoop As Boolean = True
 

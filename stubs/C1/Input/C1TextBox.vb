@@ -131,6 +131,13 @@ Namespace C1.Win.C1Input
 
     Public Class C1TextBox
         Inherits TextBox
+        Implements ISupportInitialize
+
+        ''' <summary>The designers' BeginInit/EndInit: nothing to defer.</summary>
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private _value As Object = DBNull.Value
         Private _formatType As FormatTypeEnum = FormatTypeEnum.DefaultFormat
@@ -166,7 +173,7 @@ Namespace C1.Win.C1Input
                 Return CultureInfo.LCID
             End Get
             Set(value As Integer)
-                CultureInfo = CultureInfo.GetCultureInfo(value)
+                CultureInfo = New CultureInfo(value)
                 ShowValue()
             End Set
         End Property
@@ -176,7 +183,7 @@ Namespace C1.Win.C1Input
         Public Property ImagePadding As Padding
         Public Property ImageTransparentColor As Color
         ''' <summary>Culture used to show and read the value.</summary>
-        Public Property CultureInfo As CultureInfo = CultureInfo.CurrentCulture
+        Public Property CultureInfo As CultureInfo = CType(CultureInfo.CurrentCulture.Clone(), CultureInfo)
 
         Public Property FormatType As FormatTypeEnum
             Get
@@ -202,6 +209,8 @@ Namespace C1.Win.C1Input
         Public Property Value As Object
             Get
                 If ValueType Is GetType(String) Then Return If(Text = "" AndAlso ParseInfo.EmptyAsNull, DBNull.Value, CObj(Text))
+                Dim typed As Object = Nothing
+                If _textTyped AndAlso TryParse(Text, typed) Then _value = typed  ' read while the user is still editing
                 Return _value
             End Get
             Set(value As Object)
@@ -262,6 +271,7 @@ Namespace C1.Win.C1Input
 
         Friend Sub ShowValue()
             _settingText = True
+            _textTyped = False
             Try
                 If IsDBNull(_value) Then
                     Text = ""
@@ -295,6 +305,12 @@ Namespace C1.Win.C1Input
             MyBase.OnEnter(e)
             If FormatString(EditFormat) <> FormatString(DisplayFormat) AndAlso UpdateValueWithCurrentText() Then ShowValue()
         End Sub
+        Private _textTyped As Boolean
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            If Not _settingText Then _textTyped = True
+            MyBase.OnTextChanged(e)
+        End Sub
+
         Protected Overrides Sub OnValidated(e As EventArgs)
             MyBase.OnValidated(e)
             ShowValue()

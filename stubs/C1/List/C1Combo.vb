@@ -70,12 +70,20 @@ Namespace C1.Win.C1List
         End Sub
     End Class
 
-    Public Class Split
-        Public ReadOnly Property DisplayColumns As New List(Of C1DisplayColumn)
-    End Class
-
     Public Class C1Combo
         Inherits TextBox
+        Implements ISupportInitialize
+
+        ''' <summary>A view of the list's columns (not named Split, which would hide VB's Split function).</summary>
+        Public Class C1ListSplit
+            Public ReadOnly Property DisplayColumns As New List(Of C1DisplayColumn)
+        End Class
+
+        ''' <summary>The designers' BeginInit/EndInit: nothing to defer.</summary>
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Private _dataSource As Object
         Private _list As IList
@@ -86,11 +94,11 @@ Namespace C1.Win.C1List
         Public Sub New()
             AddHandler _button.Click, Sub() OpenDropDown()
             Controls.Add(_button)
-            Splits.Add(New Split())
+            Splits.Add(New C1ListSplit())
         End Sub
 
         Public ReadOnly Property Columns As New C1DataColumnCollection()
-        Public ReadOnly Property Splits As New List(Of Split)
+        Public ReadOnly Property Splits As New List(Of C1ListSplit)
         Public Property DisplayMember As String = ""
         Public Property ValueMember As String = ""
         Public Property DropDownWidth As Integer

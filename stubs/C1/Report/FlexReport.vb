@@ -573,6 +573,7 @@ Namespace C1.Win.FlexReport
         Private m_Definition As String
         Private m_Pages As New List(Of RenderedPage)
         Private m_Thread As Threading.Thread
+        Private m_Context As Threading.SynchronizationContext
         Private m_Busy As Boolean
 
         Public Event StartReport As EventHandler
@@ -751,6 +752,7 @@ Namespace C1.Win.FlexReport
         Public Sub RenderAsync()
             If m_Busy Then Return
             m_Busy = True
+            m_Context = Threading.SynchronizationContext.Current
             m_Thread = New Threading.Thread(Sub() RunRender()) With {.IsBackground = True}
             m_Thread.Start()
         End Sub
@@ -760,31 +762,43 @@ Namespace C1.Win.FlexReport
             Cancel = False
             Dim err As Exception = Nothing
             Try
-                RaiseEvent StartReport(Me, EventArgs.Empty)
+                OnUiThread(Sub() RaiseEvent StartReport(Me, EventArgs.Empty))
                 Dim r As New ReportRenderer(Me)
                 r.Run()
                 m_Pages = r.Pages
                 Bands = r.Bands
                 Page = m_Pages.Count
-                RaiseEvent EndReport(Me, EventArgs.Empty)
+                OnUiThread(Sub() RaiseEvent EndReport(Me, EventArgs.Empty))
             Catch ex As Exception
                 err = ex
             Finally
                 m_Busy = False
             End Try
-            RaiseEvent RenderCompleted(Me, New AsyncCompletedEventArgs(err, Cancel, Nothing))
+            OnUiThread(Sub() RaiseEvent RenderCompleted(Me, New AsyncCompletedEventArgs(err, Cancel, Nothing)))
             If err IsNot Nothing AndAlso m_Thread Is Nothing Then Throw err
             m_Thread = Nothing
         End Sub
 
         Friend Sub OnStartPage(pageNo As Integer)
             Page = pageNo
-            RaiseEvent StartPage(Me, New ReportEventArgs())
+            OnUiThread(Sub() RaiseEvent StartPage(Me, New ReportEventArgs()))
+        End Sub
+
+        ''' <summary>
+        ''' Raises an event of a RenderAsync render on the thread that started it (the form's), so that
+        ''' its handlers may touch the form's controls; other renders raise their events where they run.
+        ''' </summary>
+        Private Sub OnUiThread(raise As Action)
+            If m_Context IsNot Nothing AndAlso m_Thread IsNot Nothing AndAlso Threading.Thread.CurrentThread Is m_Thread Then
+                m_Context.Send(Sub(state) raise(), Nothing)
+            Else
+                raise()
+            End If
         End Sub
 
         Friend Function OnGetScriptObject(name As String) As Object
             Dim e As New ReportGetScriptObjectEventArgs(name)
-            RaiseEvent GetScriptObject(Me, e)
+            OnUiThread(Sub() RaiseEvent GetScriptObject(Me, e))
             Return e.Object
         End Function
 
