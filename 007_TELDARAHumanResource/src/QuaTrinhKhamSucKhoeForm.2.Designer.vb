@@ -301,6 +301,18 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
         Me.ClientSize = New System.Drawing.Size(799, 642)
+        Me.txtHoTen = New System.Windows.Forms.TextBox()
+        Me.txtHoTen.Location = New System.Drawing.Point(236, 28)
+        Me.txtHoTen.Name = "txtHoTen"
+        Me.txtHoTen.ReadOnly = True
+        Me.txtHoTen.Size = New System.Drawing.Size(248, 20)
+        Me.txtKetQua = New System.Windows.Forms.TextBox()
+        Me.txtKetQua.Location = New System.Drawing.Point(490, 28)
+        Me.txtKetQua.Name = "txtKetQua"
+        Me.txtKetQua.ReadOnly = True
+        Me.txtKetQua.Size = New System.Drawing.Size(298, 20)
+        Me.Controls.Add(Me.txtHoTen)
+        Me.Controls.Add(Me.txtKetQua)
         Me.Controls.Add(Me.ToolStrip)
         Me.Controls.Add(Me.cboCorporationID)
         Me.Controls.Add(Me.lblCalcResult)

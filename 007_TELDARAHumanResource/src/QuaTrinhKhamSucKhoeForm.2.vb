@@ -6,9 +6,9 @@ Imports TELDARA.Dictionary
 Partial Public Class QuaTrinhKhamSucKhoeForm
     Inherits FormBase16
 
-    Private thongTin As ThongTinNhanSuClass
+    Private thongTin As New ThongTinNhanSuClass
 
-    Private boPhanBUS As BoPhanClass
+    Private boPhanBUS As New BoPhanClass
     Private m_ready As Boolean
     Private dtQuaTrinh As DataTable
 
@@ -64,7 +64,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         End If
         dtbBoPhan = boPhanBUS.GetBoPhanByDonVi(m_ID_DV)
         Me.TreeViewMaDonVi.Nodes.Clear()
-        Me.TreeViewMaDonVi.AddTreeNode(dtbBoPhan, LanguageKey.TenDonVi, LanguageKey.ID_BP, LanguageKey.MaDonVi, Nothing)
+        Me.TreeViewMaDonVi.AddTreeNode(dtbBoPhan, LanguageKey.TenDonVi, LanguageKey.ID_BP, LanguageKey.MaDonVi)
         ' Selects the previously chosen department again after the tree is rebuilt, if it
         ' still exists.
         If m_ID_BP <> 0 Then
@@ -118,7 +118,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         If m_ID_DT <> 0 Then
             GridControl.Select(GridControl.FindRow(m_ID_DT, GridControl.Rows.Fixed, GridControl.Cols("IDQtrKhamSucKhoe").Index, False), GridControl.Cols.Fixed + 1)
         End If
-        lblTongSo.Text = dtb.Rows.Count.ToString()
+        lblCalcResult.Text = dtb.Rows.Count.ToString()
         LoadQuaTrinh()
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             m_ID_DT = CInt(GridControl.GetData(GridControl.Row, "IDQtrKhamSucKhoe"))
             Me.txtKetQua.Text = CStr(GridControl.GetData(GridControl.RowSel, "ketqua"))
         End If
-        dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT)
+        dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT) : c71dVALsSdO = dtQuaTrinh
         GridChiTiet.DataSource = dtQuaTrinh
         FormatGrid(GridChiTiet, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
         If m_ID_DT = 0 Or IsDBNull(m_ID_DT) Then

@@ -69,7 +69,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         ' The flag stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
         mDQdVBhTLFM = False
-        grdDanhSach.Refresh()
+        GridControl.Refresh()
         GridChiTiet.Refresh()
         LoadDonVi()
         mDQdVBhTLFM = True
@@ -77,13 +77,13 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
     Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' Each shortcut fires only while its own button has focus.
-        If e.KeyCode = Keys.F12 And ToolStripButton3.Focused Then
+        If e.KeyCode = Keys.F12 And ToolStripButton3.Selected Then
             btnLuu_Click(ToolStripButton3, e)
-        ElseIf e.KeyCode = Keys.F10 And ToolStripButton1.Focused Then
+        ElseIf e.KeyCode = Keys.F10 And ToolStripButton1.Selected Then
             btnThoat_Click(ToolStripButton1, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And ToolStripButton4.Focused Then
+        ElseIf e.Control And e.KeyCode = Keys.F8 And ToolStripButton4.Selected Then
             btnXoa_Click(ToolStripButton4, e)
-        ElseIf e.KeyCode = Keys.F3 And ToolStripButton5.Focused Then
+        ElseIf e.KeyCode = Keys.F3 And ToolStripButton5.Selected Then
             btnSua_Click(ToolStripButton5, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Mode = 21 Or Mode = 31 Then
@@ -98,23 +98,23 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         End If
     End Sub
 
-    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboCorporationID.SelectedValueChanged
         If mDQdVBhTLFM Then
             If CheckDonVi() Then
                 LoadBoPhan()
             Else
                 ShowMessage("Vui lòng nhấn xem dữ liệu trước khi in mẫu báo cáo", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 ' A failed check restores the previous value kept in Tag.
-                cboDonVi.SelectedValue = cboDonVi.Tag
+                cboCorporationID.SelectedValue = cboCorporationID.Tag
             End If
         End If
     End Sub
 
-    Private Sub tvDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub tvDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeViewMaDonVi.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub grdDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
+    Private Sub grdDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs) Handles GridControl.AfterRowColChange
         LoadQuaTrinh()
     End Sub
 
@@ -136,11 +136,11 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         End If
     End Sub
 
-    Private Sub btnThoat_Click(sender As Object, e As EventArgs)
+    Private Sub btnThoat_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Me.Close()
     End Sub
 
-    Private Sub btnXoa_Click(sender As Object, e As EventArgs)
+    Private Sub btnXoa_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
 
         ' An id of 0 means no person is selected.
         If m_ID_DT = 0 Then
@@ -156,7 +156,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
     End Sub
 
-    Private Sub btnSua_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnSua_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton5.Click
 
         ' An existing id must pass CheckQuaTrinhKhamSkBD before editing. An id of 0 enters mode 31
         ' directly.
@@ -178,17 +178,17 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         SetControlState(Me.Mode)
     End Sub
 
-    Private Sub btnHuy_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnHuy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton2.Click
         ' RejectChanges restores edited and deleted rows and drops added ones.
         If c71dVALsSdO IsNot Nothing Then
             c71dVALsSdO.RejectChanges()
         End If
-        grdDanhSach.Focus()
+        GridControl.Focus()
         Mode = 0
         SetControlState(Me.Mode)
     End Sub
 
-    Private Sub btnLuu_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnLuu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton3.Click
 
         Try
 

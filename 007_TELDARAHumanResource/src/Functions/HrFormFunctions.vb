@@ -1,0 +1,12 @@
+''' <summary>
+''' Helpers that several of the part's forms call unqualified and that no library holds under
+''' these names. Kept in the part's own namespace, so they are found before the libraries'
+''' helpers of the same name.
+''' </summary>
+Friend Module HrFormFunctions
+    ''' <summary>The value, or defaultValue when it is Nothing or DBNull.</summary>
+    Friend Function IsNull(ByVal value As Object, ByVal defaultValue As Object) As Object
+        If value Is Nothing OrElse IsDBNull(value) Then Return defaultValue
+        Return value
+    End Function
+End Module

@@ -1,0 +1,9 @@
+''' <summary>
+''' LoadGrid: the staff list of a unit and department under the name the history forms call it
+''' (LoadDanhSach).
+''' </summary>
+Partial Public Class ThongTinNhanSuClass
+    Public Function LoadGrid(ByVal ID_DV As Integer, ByVal ID_BP As Integer) As DataTable
+        Return LoadDanhSach(ID_DV, ID_BP)
+    End Function
+End Class

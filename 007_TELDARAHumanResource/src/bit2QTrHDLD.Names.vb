@@ -1,0 +1,9 @@
+''' <summary>
+''' CheckQuaTrinhKhamSkBD: whether the employee's health-check history may be edited, which the
+''' health-check form allows only for an employee with a labour contract (Exist_HDLD).
+''' </summary>
+Partial Public Class bit2QTrHDLD
+    Public Function CheckQuaTrinhKhamSkBD(ByVal ID_DT As Integer) As Boolean
+        Return Exist_HDLD(ID_DT)
+    End Function
+End Class
