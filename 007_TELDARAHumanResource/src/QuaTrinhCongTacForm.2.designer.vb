@@ -303,6 +303,20 @@ Partial Public Class QuaTrinhCongTacForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
         Me.ClientSize = New System.Drawing.Size(795, 647)
+        Me.txtHoTen = New System.Windows.Forms.TextBox()
+        Me.txtHoTen.Location = New System.Drawing.Point(560, 30)
+        Me.txtHoTen.Name = "txtHoTen"
+        Me.txtHoTen.ReadOnly = True
+        Me.txtHoTen.Size = New System.Drawing.Size(210, 20)
+        Me.cboBoPhan = New TELDARA.Controls.BitsComboBox()
+        Me.cboBoPhan.Enabled = False
+        Me.cboBoPhan.Location = New System.Drawing.Point(6, 30)
+        Me.cboBoPhan.Name = "cboBoPhan"
+        Me.cboBoPhan.Size = New System.Drawing.Size(204, 22)
+        Me.cboBoPhan.ValueMember = "ID_BP"
+        Me.cboBoPhan.DisplayMember = "TEN_BP"
+        Me.Controls.Add(Me.txtHoTen)
+        Me.Controls.Add(Me.cboBoPhan)
         Me.Controls.Add(Me.SGrid_Grid)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Grid_Grid_TreeView)

@@ -8,9 +8,9 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhCongTacForm
     Inherits FormBase16
 
-    Private lkQd6XWD5vd As ThongTinNhanSuClass
+    Private lkQd6XWD5vd As New ThongTinNhanSuClass
 
-    Private RU8d6JVKse9 As BoPhanClass
+    Private RU8d6JVKse9 As New BoPhanClass
 
     ''' <summary>
     ''' Each loader below exits while this flag is False and clears it while it rebinds, so it
@@ -71,10 +71,10 @@ Partial Public Class QuaTrinhCongTacForm
             m_ID_DV = CInt(Me.ComboBox_HinhThucQuyetDinh_Id.SelectedValue)
         End If
 
-        Dim dt As DataTable = Me.RU8d6JVKse9.LoadData(m_ID_DV)
+        Dim dt As DataTable = Me.RU8d6JVKse9.LoadData(m_ID_DV) : Me.cboBoPhan.DataSource = dt
 
         Me.TreeView_Grid.Nodes.Clear()
-        Me.TreeView_Grid.AddTreeNode(dt, "ID_DT", "Type", "DanToc", Nothing)
+        Me.TreeView_Grid.AddTreeNode(dt, "ID_DT", "Type", "DanToc")
 
         If m_ID_BP <> 0 Then
             Dim node As Object = Me.TreeView_Grid.SearchNode(m_ID_BP, Me.TreeView_Grid.Nodes, Nothing)
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhCongTacForm
         End If
 
         Try
-            Me.lblTongSo.Text = dtDonVi.Rows.Count.ToString()
+            Me.Label1.Text = dtDonVi.Rows.Count.ToString()
         Catch ex As Exception
             LogService.GetInstance().Logger.WriteException(ex)
         End Try
@@ -157,7 +157,7 @@ Partial Public Class QuaTrinhCongTacForm
             Me.cboBoPhan.SelID = ""
         End If
 
-        sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT)
+        sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT) : m_Table = sLrd6NHBKCY : bsQuaTrinh.DataSource = sLrd6NHBKCY
         Me.SGrid_Grid.DataSource = sLrd6NHBKCY
 
         ' A grid with a Tag is only resized. Otherwise InitGrid sets it up.
@@ -177,9 +177,9 @@ Partial Public Class QuaTrinhCongTacForm
         End If
 
         If sLrd6NHBKCY.Rows.Count > 0 Then
-            Me.EnableControls(True, Me.btnXoaChiTiet)
+            Me.EnableControls(True, Me.ToolStripButton_Delete)
         Else
-            Me.EnableControls(False, Me.btnXoaChiTiet)
+            Me.EnableControls(False, Me.ToolStripButton_Delete)
         End If
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class QuaTrinhCongTacForm
     Private m_IsLoaded As Boolean
     Private m_Table As DataTable
 
-    Private Sub cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs) Handles ComboBox_HinhThucQuyetDinh_Id.SelectedValueChanged
         If m_IsLoaded Then
             If CheckBeforeChange() Then
                 LoadBoPhan()
@@ -18,11 +18,11 @@ Partial Public Class QuaTrinhCongTacForm
         End If
     End Sub
 
-    Private Sub tvDonVi_AfterSelect(sender As Object, e As TreeViewEventArgs)
+    Private Sub tvDonVi_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles TreeView_Grid.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub c1gDanhSach_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub c1gDanhSach_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles Grid_Grid_TreeView.AfterRowColChange
         LoadQuaTrinhCongTac()
     End Sub
 
@@ -34,17 +34,17 @@ Partial Public Class QuaTrinhCongTacForm
         End If
     End Sub
 
-    Private Sub btnTimKiem_Click(sender As Object, e As EventArgs)
+    Private Sub btnTimKiem_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Search.Click
         If Me.SearchPanel IsNot Nothing Then
             Me.SearchPanel.Focus()
         End If
     End Sub
 
-    Private Sub btnDong_Click(sender As Object, e As EventArgs)
+    Private Sub btnDong_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Close.Click
         Me.Close()
     End Sub
 
-    Private Sub btnXoaTatCa_Click(sender As Object, e As EventArgs)
+    Private Sub btnXoaTatCa_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Delete.Click
         If m_ID_DT = 0 Then
             MessageBoxHelper.Show("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2)
         Else
@@ -66,7 +66,7 @@ Partial Public Class QuaTrinhCongTacForm
         SetStatus(Me.Mode)
     End Sub
 
-    Private Sub btnHuy_Click(sender As Object, e As EventArgs)
+    Private Sub btnHuy_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Undo.Click
         If m_Table IsNot Nothing Then
             m_Table.RejectChanges()
         End If
@@ -75,7 +75,7 @@ Partial Public Class QuaTrinhCongTacForm
         SetStatus(Me.Mode)
     End Sub
 
-    Private Sub btnLuu_Click(sender As Object, e As EventArgs)
+    Private Sub btnLuu_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Save.Click
         Dim lastIndex As Integer
         Dim i As Integer
         Try
@@ -111,7 +111,7 @@ Partial Public Class QuaTrinhCongTacForm
         End Try
     End Sub
 
-    Private Sub c1gQuaTrinh_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub c1gQuaTrinh_KeyDown(sender As Object, e As KeyEventArgs) Handles SGrid_Grid.KeyDown
         Try
             If SGrid_Grid.AllowEditing Then
                 If SGrid_Grid.AllowDelete AndAlso Not e.Control AndAlso Not e.Shift AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then

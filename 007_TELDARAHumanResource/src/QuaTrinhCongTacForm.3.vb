@@ -39,7 +39,7 @@ Partial Public Class QuaTrinhCongTacForm
         ' IDs 21 and 31 are edit mode. Only then are the grid editable and Save/Cancel enabled,
         ' with the employee and unit pickers locked so the selection cannot change mid-edit.
         If Me.ID = 21 Or Me.ID = 31 Then
-            Me.cboNhanVien.Enabled = False
+            Me.Grid_Grid_TreeView.Enabled = False
             Me.ComboBox_HinhThucQuyetDinh_Id.Enabled = False
             Me.SGrid_Grid.AllowEditing = True
             Me.SGrid_Grid.AllowAddNew = True
@@ -47,15 +47,15 @@ Partial Public Class QuaTrinhCongTacForm
             ' The column is an offset from the fixed columns, not an absolute index.
             Me.SGrid_Grid.Select(Me.SGrid_Grid.Row, Me.SGrid_Grid.Cols.Fixed + 2)
             Me.EnableControls(False, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(True, Me.ToolStripButton_Save, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.ToolStripButton_Save, Me.ToolStripButton_Undo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            Me.cboNhanVien.Enabled = True
+            Me.Grid_Grid_TreeView.Enabled = True
             Me.ComboBox_HinhThucQuyetDinh_Id.Enabled = True
             Me.SGrid_Grid.AllowEditing = False
             Me.SGrid_Grid.AllowAddNew = False
-            Me.grdNhanVien.Refresh()
+            Me.Grid_Grid_TreeView.Refresh()
             Me.EnableControls(True, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.btnSua, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(False, Me.ToolStripButton_Save, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(False, Me.ToolStripButton_Save, Me.ToolStripButton_Undo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 
@@ -133,10 +133,10 @@ Partial Public Class QuaTrinhCongTacForm
         ' These conditions use And, not AndAlso, so every operand is evaluated.
         If e.KeyCode = Keys.F12 And Me.ToolStripButton_Save.Enabled Then
             btnLuu_Click(Me.ToolStripButton_Save, e)
-        ElseIf e.KeyCode = Keys.F10 And Me.btnDong.Enabled Then
-            btnDong_Click(Me.btnDong, e)
+        ElseIf e.KeyCode = Keys.F10 And Me.ToolStripButton_Close.Enabled Then
+            btnDong_Click(Me.ToolStripButton_Close, e)
         ElseIf e.Control And e.KeyCode = Keys.F8 And Me.ToolStripButton_Delete.Enabled Then
-            btnXoa_Click(Me.ToolStripButton_Delete, e)
+            btnXoaTatCa_Click(Me.ToolStripButton_Delete, e)
         ElseIf e.KeyCode = Keys.F3 And Me.ToolStripButton_New.Enabled Then
             btnThem_Click(Me.ToolStripButton_New, e)
         ElseIf e.KeyCode = Keys.Escape Then
@@ -144,11 +144,11 @@ Partial Public Class QuaTrinhCongTacForm
                 ' While a cell editor is open, Escape is left to the grid instead of cancelling
                 ' the edit.
                 If Me.SGrid_Grid.Editor Is Nothing Then
-                    btnHuy_Click(Me.btnHuy, e)
+                    btnHuy_Click(Me.ToolStripButton_Undo, e)
                 End If
             Else
                 ' Outside edit mode, Escape closes the form without checking btnDong.Enabled.
-                btnDong_Click(Me.btnDong, e)
+                btnDong_Click(Me.ToolStripButton_Close, e)
             End If
         End If
     End Sub

@@ -7,3 +7,10 @@ Partial Public Class bit2QTrHDLD
         Return Exist_HDLD(ID_DT)
     End Function
 End Class
+
+''' <summary>CheckExist: whether the employee has a labour contract (Exist_HDLD), as the work-history form calls it.</summary>
+Partial Public Class bit2QTrHDLD
+    Public Function CheckExist(ByVal ID_DT As Integer) As Boolean
+        Return Exist_HDLD(ID_DT)
+    End Function
+End Class

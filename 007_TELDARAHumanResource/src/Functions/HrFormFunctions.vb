@@ -9,4 +9,9 @@ Friend Module HrFormFunctions
         If value Is Nothing OrElse IsDBNull(value) Then Return defaultValue
         Return value
     End Function
+
+    ''' <summary>The signed-in user's department, the one the history forms open on.</summary>
+    Friend Function GetDefaultID_BP() As Integer
+        Return SessionHelper.ID_BP
+    End Function
 End Module
