@@ -4,8 +4,8 @@ Imports TELDARA.Controls
 Partial Public Class QuaTrinhPhuCapForm
     Inherits FormBase16
 
-    Private m_thongtinnhansu As ThongTinNhanSuClass
-    Private m_BoPhan As Dictionary.BoPhanClass
+    Private m_thongtinnhansu As New ThongTinNhanSuClass
+    Private m_BoPhan As New Dictionary.BoPhanClass
     Private m_bIsChuaChon As Boolean
     Private dtSet As DataTable
 
@@ -51,18 +51,18 @@ Partial Public Class QuaTrinhPhuCapForm
             m_ID_DV = CInt(cmbDonVi.SelectedValue)
         End If
         Dim dt As DataTable = m_BoPhan.LoadID_DV(m_ID_DV)
-        treeBoPhan.Nodes.Clear()
-        treeBoPhan.AddTreeNode(dt, "TEN", "ID", "ID_CHA", Nothing)
+        trvBP.Nodes.Clear()
+        trvBP.AddTreeNode(dt, "TEN", "ID", "ID_CHA")
         ' m_ID_BP holds the department from the last ID_BP read, so that department is reselected
         ' after the tree is rebuilt.
         If m_ID_BP <> 0 Then
-            Dim selectNode As Object = treeBoPhan.SearchNode(m_ID_BP, Me.treeBoPhan.Nodes, Nothing)
+            Dim selectNode As Object = trvBP.SearchNode(m_ID_BP, Me.trvBP.Nodes, Nothing)
             If Not selectNode Is Nothing Then
-                treeBoPhan.SelectedNode = CType(selectNode, TreeNode)
+                trvBP.SelectedNode = CType(selectNode, TreeNode)
             End If
         End If
         m_bIsChuaChon = True
-        treeBoPhan.ExpandAll()
+        trvBP.ExpandAll()
         c1gDanhSach_Load()
     End Sub
     Public Property ID_DV As Integer
@@ -78,8 +78,8 @@ Partial Public Class QuaTrinhPhuCapForm
             ' Reading this property overwrites m_ID_BP with the selected node's ID, or 0 when no
             ' node is selected.
             m_ID_BP = 0
-            If Not Me.treeBoPhan.SelectedNode Is Nothing Then
-                m_ID_BP = CIntDef(Me.treeBoPhan.SelectedNode("ID"), 0)
+            If Not Me.trvBP.SelectedNode Is Nothing Then
+                m_ID_BP = CIntDef(Me.trvBP.SelectedNode("ID"), 0)
             End If
 
             Return m_ID_BP
@@ -111,11 +111,11 @@ Partial Public Class QuaTrinhPhuCapForm
         ' history for ID 0 is loaded.
         If c1gDanhSach1.Row <> -1 AndAlso c1gDanhSach1.Rows.Count - c1gDanhSach1.Rows.Fixed > 0 Then
             m_ID_DT = CInt(c1gDanhSach1(c1gDanhSach1.Row, "ID_DT"))
-            lblHoTen.Text = CStr(c1gDanhSach1(c1gDanhSach1.RowSel, "HO_TEN"))
+            lblNV.Text = CStr(c1gDanhSach1(c1gDanhSach1.RowSel, "HO_TEN"))
         Else
-            lblHoTen.Text = ""
+            lblNV.Text = ""
         End If
-        dtSet = Me.bit2QTrPhuCap.LoadID_DT(m_ID_DT)
+        dtSet = Me.bit2QTrPhuCap.LoadID_DT(m_ID_DT) : dtQuaTrinhPhuCap = dtSet : m_dtDetail = dtSet
         c1gDanhSach1.DataSource = dtSet
         G_SET_SIZE_COLUMN(c1gDanhSach1, Nothing, AutoSizeModeEnum.AllCells)
         ' Add and edit need a selected employee; delete needs at least one history row.
@@ -155,22 +155,22 @@ Partial Public Class QuaTrinhPhuCapForm
         ' States 21 and 31 lock the tree and the employee list, open the history grid for editing
         ' and show only save and cancel.
         If FormState = 21 Or FormState = 31 Then
-            treeBoPhan.Enabled = False
+            trvBP.Enabled = False
             c1gDanhSach1.Enabled = False
             c1gDanhSach1.AllowEditing = True
             c1gDanhSach1.AllowAddNew = True
             c1gDanhSach1.Focus()
             c1gDanhSach1.Select(c1gDanhSach1.Row, c1gDanhSach1.Cols.Fixed + 2)
             SetVisible(False, tbbNew, tbbDrop, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetVisible(True, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(True, tbbSave, tbbUndo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            treeBoPhan.Enabled = True
+            trvBP.Enabled = True
             c1gDanhSach1.Enabled = True
             c1gDanhSach1.AllowEditing = False
             c1gDanhSach1.AllowAddNew = False
-            pnlDanhSach.Select()
+            c1gDanhSach1.Select()
             SetVisible(True, tbbNew, tbbDrop, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetVisible(False, btnLuu, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(False, tbbSave, tbbUndo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 

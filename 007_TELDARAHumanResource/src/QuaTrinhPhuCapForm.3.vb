@@ -19,10 +19,10 @@ Partial Public Class QuaTrinhPhuCapForm
         'Description: Count grid rows that have an employee code
         '***********
         Dim iCount As Integer = 0
-        For i As Integer = 1 To grdData.Rows.Count - 1
+        For i As Integer = 1 To ogData.Rows.Count - 1
             ' Both DBNull and an empty string are treated as no employee code.
-            If IsDBNull(grdData(i, "MaNhanVien")) = False Then
-                If CStrSafe(grdData(i, "MaNhanVien")) <> "" Then
+            If IsDBNull(ogData(i, "MaNhanVien")) = False Then
+                If CStrSafe(ogData(i, "MaNhanVien")) <> "" Then
                     iCount += 1
                 End If
             End If

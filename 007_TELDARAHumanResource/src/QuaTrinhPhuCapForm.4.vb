@@ -20,7 +20,7 @@ Partial Public Class QuaTrinhPhuCapForm
         ' DatachangeControl stays False while the lists load, so cboDonVi_SelectedValueChanged
         ' ignores the value changes that loading causes.
         DatachangeControl = False
-        FormatControl(TreeDonVi)
+        FormatControl(trvBP)
         FormatControl(c1gDanhSach1)
         LoadDonVi()
         DatachangeControl = True
@@ -84,13 +84,13 @@ Partial Public Class QuaTrinhPhuCapForm
         Close()
     End Sub
 
-    Private Sub btnDelete_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles tbbDrop.Click
         ' When m_ID_DT is 0 there is no target for Delete_AllQTCT, so deleting is refused.
         If m_ID_DT = 0 Then
             GPMsgBox("Hiện tại không thể xóa hết số liệu. Vui lòng thử lại!", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
             Exit Sub
         End If
-        If GPMsgBox("Bạn có chắc là sẽ xóa hết quá trình phụ cấp của " & cboNhanVien.Text & " không?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
+        If GPMsgBox("Bạn có chắc là sẽ xóa hết quá trình phụ cấp của " & lblNV.Text & " không?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
             Exit Sub
         End If
 
@@ -111,18 +111,18 @@ Partial Public Class QuaTrinhPhuCapForm
         SetEditMode(EditMode)
     End Sub
 
-    Private Sub btnCancel_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles tbbUndo.Click
         If dtQuaTrinhPhuCap IsNot Nothing Then
             ' RejectChanges undoes every unsaved edit, addition and removal in the table since the
             ' last load or save.
             dtQuaTrinhPhuCap.RejectChanges()
         End If
-        TreeDonVi.Focus()
+        trvBP.Focus()
         EditMode = 0
         SetEditMode(EditMode)
     End Sub
 
-    Private Sub btnSave_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnSave_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles tbbSave.Click
         Dim index As Integer
         Dim maxIndex As Integer
         Try
@@ -170,7 +170,7 @@ Partial Public Class QuaTrinhPhuCapForm
 
     End Sub
 
-    Private Sub FlexNhanVien_KeyDown(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs)
+    Private Sub FlexNhanVien_KeyDown(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles c1gDanhSach1.KeyDown
         Try
             If c1gDanhSach1.AllowEditing Then
                 If Not c1gDanhSach1.AllowDelete Then
@@ -188,7 +188,7 @@ Partial Public Class QuaTrinhPhuCapForm
                     ' Only a row with a nonzero ID asks for confirmation. A row without an ID is
                     ' removed straight away.
                     If Not String.IsNullOrEmpty(CStr(c1gDanhSach1(c1gDanhSach1.Row, "ID"))) AndAlso c1gDanhSach1(c1gDanhSach1.Row, "ID") <> 0 Then
-                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & c1gDanhSach1(c1gDanhSach1.Row, "TenPhuCap") & " của " & cboNhanVien.Text & " " & "trong " & cboLoaiPhuCap.SelectedItem("Ten") & " hay không?" _
+                        If GPMsgBox("Bạn có muốn Xoá phụ cấp " & c1gDanhSach1(c1gDanhSach1.Row, "TenPhuCap") & " của " & lblNV.Text & " " & "trong " & cmbDonVi.SelectedItem("Ten") & " hay không?" _
                             , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
                             Exit Sub
                         End If
@@ -211,7 +211,7 @@ Partial Public Class QuaTrinhPhuCapForm
 #End Region
 
 #Region "Sub Process"
-    Private Sub cboDonVi_SelectedValueChanged(ByVal e As Object, ByVal i As System.EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(ByVal e As Object, ByVal i As System.EventArgs) Handles cmbDonVi.SelectedValueChanged
         If Not DatachangeControl Then
             Exit Sub
         End If
@@ -220,11 +220,11 @@ Partial Public Class QuaTrinhPhuCapForm
         Else
             GPMsgBoxTimeOut("Hiện tại không thể nhận phụ cấp. Vui lòng thử lại!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' When CheckDonVi fails, the unit text goes back to the value kept in Tag.
-            cboDonVi.Text = CStr(cboDonVi.Tag)
+            cmbDonVi.Text = CStr(cmbDonVi.Tag)
         End If
     End Sub
 
-    Private Sub TreeDonVi_AfterSelect(ByVal e As Object, ByVal i As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub TreeDonVi_AfterSelect(ByVal e As Object, ByVal i As System.Windows.Forms.TreeViewEventArgs) Handles trvBP.AfterSelect
         c1gDanhSach_Load()
     End Sub
 

@@ -14,3 +14,10 @@ Partial Public Class bit2QTrHDLD
         Return Exist_HDLD(ID_DT)
     End Function
 End Class
+
+''' <summary>DaKyHopDong: whether the employee has signed a labour contract (Exist_HDLD), as the allowance form calls it.</summary>
+Partial Public Class bit2QTrHDLD
+    Public Function DaKyHopDong(ByVal ID_DT As Integer) As Boolean
+        Return Exist_HDLD(ID_DT)
+    End Function
+End Class

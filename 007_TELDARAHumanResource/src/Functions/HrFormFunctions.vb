@@ -14,4 +14,16 @@ Friend Module HrFormFunctions
     Friend Function GetDefaultID_BP() As Integer
         Return SessionHelper.ID_BP
     End Function
+
+    ''' <summary>The value as text; "" for Nothing or DBNull.</summary>
+    Friend Function CStrSafe(ByVal value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return ""
+        Return CStr(value)
+    End Function
+
+    ''' <summary>The value as a whole number, or defaultValue when it is empty or not a number.</summary>
+    Friend Function CIntDef(ByVal value As Object, ByVal defaultValue As Integer) As Integer
+        If value Is Nothing OrElse IsDBNull(value) OrElse Not IsNumeric(value) Then Return defaultValue
+        Return CInt(value)
+    End Function
 End Module
