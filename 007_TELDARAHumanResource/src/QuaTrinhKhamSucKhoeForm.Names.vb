@@ -27,11 +27,6 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Return SessionHelper.ID_DV
     End Function
 
-    ''' <summary>The user's kind: 64 for an administrator (the value validateSave tests), else 0.</summary>
-    Private Function GetLoaiNguoiDung() As Integer
-        Return If(SessionHelper.IsAdmin, 64, 0)
-    End Function
-
     Private Sub UpdateSubFormControl(ByVal enabled As Boolean, ByVal c1 As Object, ByVal c2 As Object, ByVal c3 As Object, ByVal c4 As Object, ByVal c5 As Object, ByVal c6 As Object, ByVal c7 As Object, ByVal c8 As Object, ByVal c9 As Object)
         EnableControls(enabled, c1, c2, c3, c4, c5, c6, c7, c8, c9)
     End Sub

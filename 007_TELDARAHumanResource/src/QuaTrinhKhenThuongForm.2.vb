@@ -148,7 +148,7 @@ Partial Public Class QuaTrinhKhenThuongForm
             Me.c1gDanhSach.Select(Me.c1gDanhSach.FindRow(m_ID_DT, Me.c1gDanhSach.Rows.Fixed, Me.c1gDanhSach.Cols("NS_ID").Index, False), Me.c1gDanhSach.Cols.Fixed + 1)
         End If
         ' The tab caption shows the number of employees listed.
-        Me.tabDanhSachNhanSu.Text = dtDanhSach.Rows.Count.ToString()
+        Me.lblCount.Text = dtDanhSach.Rows.Count.ToString()
         LoadQuaTrinhKhenThuong()
     End Sub
 
@@ -159,23 +159,23 @@ Partial Public Class QuaTrinhKhenThuongForm
         m_ID_DT = 0
         If Me.c1gDanhSach.Row <> -1 AndAlso Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed > 0 Then
             m_ID_DT = CInt(Me.c1gDanhSach(Me.c1gDanhSach.Row, "NS_ID"))
-            Me.lkPathQuaTrinhKhenThuong.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.RowSel, "HO_TEN"))
+            Me.lblNV.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.RowSel, "HO_TEN"))
         Else
-            Me.lkPathQuaTrinhKhenThuong.Text = ""
+            Me.lblNV.Text = ""
         End If
-        dt_data = Me.bit2QTrKhenThuong.LoadID_DT(m_ID_DT)
+        dt_data = Me.bit2QTrKhenThuong.LoadID_DT(m_ID_DT) : dtKhenThuong = dt_data
         Me.c1gList.DataSource = dt_data
         Me.c1gList.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         ' Add and Save need an employee. Delete needs at least one award row.
         If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
-            EnableControls(False, Me.btnThem, Me.btnLuu)
+            EnableControls(False, Me.btnAdd, Me.btnSave)
         Else
-            EnableControls(True, Me.btnThem, Me.btnLuu)
+            EnableControls(True, Me.btnAdd, Me.btnSave)
         End If
         If dt_data.Rows.Count > 0 Then
-            EnableControls(True, Me.btnXoa)
+            EnableControls(True, Me.btnDelete)
         Else
-            EnableControls(False, Me.btnXoa)
+            EnableControls(False, Me.btnDelete)
         End If
         m_Allow_Load_PhongTo_Event = True
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class QuaTrinhKhenThuongForm
     Private Sub GoFormState(ByVal e As Integer)
         FormState = e
         If FormState = 21 Or FormState = 31 Then
-            pnlLoc.Enabled = False
+            tvBoPhan.Enabled = False
             c1gDanhSach.Enabled = False
             c1gList.AllowEditing = True
             c1gList.AllowAddNew = True
@@ -26,11 +26,11 @@ Partial Public Class QuaTrinhKhenThuongForm
             SetButtonsVisible(Me, False, btnEdit, btnDelete, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsVisible(Me, True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            pnlLoc.Enabled = True
+            tvBoPhan.Enabled = True
             c1gDanhSach.Enabled = True
             c1gList.AllowEditing = False
             c1gList.AllowAddNew = False
-            txtTimKiem.Focus()
+            c1gDanhSach.Focus()
             SetButtonsVisible(Me, True, btnEdit, btnDelete, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsVisible(Me, False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
@@ -132,7 +132,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         End If
     End Sub
 
-    Private Sub cboPhongBan_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboPhongBan_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles luDonVi.TextChanged
         If bCheckInputs_Change Then
             If CanReload() Then
                 LoadBoPhan()
@@ -140,12 +140,12 @@ Partial Public Class QuaTrinhKhenThuongForm
                 ShowMsgAutoClose("Vui lòng lưu hoặc hủy thay đổi trước khi chọn phòng ban khác.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' Puts back the value held in Tag, so the unsaved award rows stay with the current
                 ' department.
-                cboPhongBan.SelectedValue = cboPhongBan.Tag
+                luDonVi.SelectedValue = luDonVi.Tag
             End If
         End If
     End Sub
 
-    Private Sub cboBoPhan_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub cboBoPhan_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvBoPhan.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
@@ -162,31 +162,31 @@ Partial Public Class QuaTrinhKhenThuongForm
         End If
     End Sub
 
-    Private Sub ActionPanel1_ClickSearch(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ActionPanel1_ClickSearch(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         If frmSearch IsNot Nothing Then
             frmSearch.Search()
         End If
 
     End Sub
-    Private Sub ActionPanel1_ClickClose(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ActionPanel1_ClickClose(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
-    Private Sub ActionPanel1_ClickDelete(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ActionPanel1_ClickDelete(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' With m_ID_DT at 0, no delete is attempted.
         If m_ID_DT = 0 Then
             ShowMsg("sa ngày sang chỗ ? sao xóa được ngày trong một quá trình", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Exit Sub
         End If
-        If ShowMsg("Bạn có muốn xóa tất cả quá trình khen thưởng của " & txtHoTen.Text & " không?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.Yes Then
+        If ShowMsg("Bạn có muốn xóa tất cả quá trình khen thưởng của " & lblNV.Text & " không?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.Yes Then
             ' Removes every award record for this employee, then reloads the grid.
             bit2QTrKhenThuong.Delete_AllQTCT(m_ID_DT)
             LoadQuaTrinh()
         End If
     End Sub
-    Private Sub ActionPanel1_ClickEdit(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ActionPanel1_ClickEdit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         FormState = 31
         GoFormState(FormState)
     End Sub
-    Private Sub ActionPanel1_ClickCancel(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ActionPanel1_ClickCancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If dtKhenThuong IsNot Nothing Then
             ' Undoes added, edited and deleted rows back to the last accepted state before
             ' returning to view mode.

@@ -14,3 +14,10 @@ Partial Public Class ThongTinNhanSuClass
         Return LoadDanhSach(ID_DV, ID_BP)
     End Function
 End Class
+
+''' <summary>GetDanhSachQuaTrinhKhenThuong: the staff list of a unit and department (LoadDanhSach), as the rewards form calls it.</summary>
+Partial Public Class ThongTinNhanSuClass
+    Public Function GetDanhSachQuaTrinhKhenThuong(ByVal ID_DV As Integer, ByVal ID_BP As Integer) As DataTable
+        Return LoadDanhSach(ID_DV, ID_BP)
+    End Function
+End Class

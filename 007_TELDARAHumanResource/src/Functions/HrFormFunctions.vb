@@ -26,4 +26,14 @@ Friend Module HrFormFunctions
         If value Is Nothing OrElse IsDBNull(value) OrElse Not IsNumeric(value) Then Return defaultValue
         Return CInt(value)
     End Function
+
+    ''' <summary>The signed-in user's unit.</summary>
+    Friend Function GetID_DonViMacDinh() As Integer
+        Return SessionHelper.ID_DV
+    End Function
+
+    ''' <summary>The user's kind as the history forms test it: 64 for an administrator, else 0.</summary>
+    Friend Function GetLoaiNguoiDung() As Integer
+        Return If(SessionHelper.IsAdmin, 64, 0)
+    End Function
 End Module
