@@ -88,8 +88,7 @@ Partial Public Class QuaTrinhCongTacForm
     End Sub
 
     Private Sub InitGrid(ByVal grid As TELDARA.Controls.GridControl, ByVal columns As String)
-        grid.AutoSizeColumns(If(columns = "", Nothing, columns), AutoSizeModeEnum.AllCells)
-        grid.Tag = columns
+        HrFormFunctions.InitGrid(grid, columns)
     End Sub
 
     ''' <summary>An employee who has left (in the leavers list) is locked: no edit or delete.</summary>

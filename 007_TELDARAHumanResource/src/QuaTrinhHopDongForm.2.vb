@@ -7,7 +7,7 @@ Imports C1.Win.Ribbon
 Partial Public Class QuaTrinhHopDongForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private bTS As ThongTinNhanSuClass
+    Private bTS As New ThongTinNhanSuClass
     Private tBP As TELDARA.Dictionary.BoPhanClass
     Private isDVSelected As Boolean
     Private dtQuaTrinh As DataTable
@@ -23,12 +23,12 @@ Partial Public Class QuaTrinhHopDongForm
 
         ' The result is True when the selected unit is not the user's own unit, or when the user's
         ' rights value is 64. Otherwise it is False, and the user's unit is selected again.
-        If ID_DV_User = cbDonVi.SelectedValue Then
+        If ID_DV_User = cmbID_DV.SelectedValue Then
             If isReadOnly Then
                 bCheckValid = True
             Else
                 bCheckValid = False
-                cbDonVi.SelectedValue = ID_DV_User
+                cmbID_DV.SelectedValue = ID_DV_User
             End If
             If iQuyen = 64 Then
                 bCheckValid = True
@@ -60,18 +60,18 @@ Partial Public Class QuaTrinhHopDongForm
     End Sub
     Public Sub LoadDonVi()
         isDVSelected = False
-        Me.cbDonVi.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
-        cbDonVi.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
-        cbDonVi.ValueMember = "MA_DV"
-        cbDonVi.DisplayMember = "TEN_DV"
-        cbDonVi.Text = New TELDARA.Dictionary.DonViClass().strDonVi1
-        If cbDonVi.Items.Count > 0 Then
+        Me.cmbID_DV.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
+        cmbID_DV.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
+        cmbID_DV.ValueMember = "MA_DV"
+        cmbID_DV.DisplayMember = "TEN_DV"
+        cmbID_DV.Text = New TELDARA.Dictionary.DonViClass().strDonVi1
+        If cmbID_DV.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                cbDonVi.SelectedValue = m_ID_DV
+                cmbID_DV.SelectedValue = m_ID_DV
             End If
             ' If m_ID_DV is 0 or not in the list, the first unit is used.
-            If cbDonVi.SelectedIndex = -1 Then
-                cbDonVi.SelectedIndex = 0
+            If cmbID_DV.SelectedIndex = -1 Then
+                cmbID_DV.SelectedIndex = 0
             End If
         End If
         isDVSelected = True
@@ -87,22 +87,22 @@ Partial Public Class QuaTrinhHopDongForm
         If Not isDVSelected Then Exit Sub
         isDVSelected = False
         m_ID_DV = 0
-        If cbDonVi.SelectedIndex <> -1 Then
-            m_ID_DV = CInt(cbDonVi.SelectedValue)
+        If cmbID_DV.SelectedIndex <> -1 Then
+            m_ID_DV = CInt(cmbID_DV.SelectedValue)
         End If
         tbl = tBP.GetListByDonVi(m_ID_DV)
-        cbBoPhan.Nodes.Clear()
-        cbBoPhan.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_CHA", Nothing)
+        trvBP.Nodes.Clear()
+        trvBP.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_CHA")
         If m_ID_BP <> 0 Then
-            node = cbBoPhan.SearchNode(m_ID_BP, cbBoPhan.Nodes, Nothing)
+            node = trvBP.SearchNode(m_ID_BP, trvBP.Nodes, Nothing)
             If node IsNot Nothing Then
-                cbBoPhan.SelectedNode = CType(node, TreeNode)
+                trvBP.SelectedNode = CType(node, TreeNode)
             End If
         End If
         ' The flag must be True again before this call, or c1gDanhSach_Load would exit without
         ' loading.
         isDVSelected = True
-        cbBoPhan.ExpandAll()
+        trvBP.ExpandAll()
         c1gDanhSach_Load()
     End Sub
     Public Property ID_DV() As Integer
@@ -120,8 +120,8 @@ Partial Public Class QuaTrinhHopDongForm
     Public ReadOnly Property ID_BP() As Integer
         Get
             m_ID_BP = 0
-            If cbBoPhan.SelectedData IsNot Nothing Then
-                m_ID_BP = CInt(NVL(cbBoPhan.SelectedData("ID_BP"), 0))
+            If trvBP.SelectedData IsNot Nothing Then
+                m_ID_BP = CInt(NVL(trvBP.SelectedData("ID_BP"), 0))
             End If
             ID_BP = m_ID_BP
         End Get
@@ -149,7 +149,7 @@ Partial Public Class QuaTrinhHopDongForm
             ' column.
             c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
         End If
-        txtSoLuong.Text = tb.Rows.Count.ToString()
+        lblCount.Text = tb.Rows.Count.ToString()
 
         LoadQuaTrinhHopDong()
     End Sub
@@ -162,12 +162,12 @@ Partial Public Class QuaTrinhHopDongForm
         m_ID_DT = 0
         If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
             m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
-            lblHoTen.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
+            lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
         Else
-            lblHoTen.Text = ""
+            lblNV.Text = ""
         End If
 
-        dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT)
+        dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT) : CP7dU8kLmc6 = dtQuaTrinh : bsHopDong.DataSource = dtQuaTrinh
         c1gQTHDLD.DataSource = dtQuaTrinh
         If c1gQTHDLD.DataSource IsNot Nothing Then
             c1gQTHDLD.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
@@ -180,16 +180,16 @@ Partial Public Class QuaTrinhHopDongForm
 
         ' Employee editing is enabled only when an employee is selected.
         If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
-            SetEnableControl(False, tbThongTinNhanSu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnableControl(False, btnAdd, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            SetEnableControl(True, tbThongTinNhanSu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnableControl(True, btnAdd, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
 
         ' Contract editing is enabled only when the employee has at least one contract row.
         If dtQuaTrinh.Rows.Count > 0 Then
-            SetEnableControl(True, tbQuaTrinhCongTac, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnableControl(True, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            SetEnableControl(False, tbQuaTrinhCongTac, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnableControl(False, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
 
         isDVSelected = True

@@ -16,18 +16,18 @@ Partial Public Class QuaTrinhHopDongForm
        ' During actions 21 and 31 the unit and department pickers are locked, so the list cannot
        ' be reloaded over unsaved edits.
        If iAction = 21 Or iAction = 31 Then
-           grpDonVi.Enabled = False
            trvBP.Enabled = False
-           EnableControls(False, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(True, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           trvBP.Enabled = False
+           EnableControls(False, btnAdd, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
            c1gDanhSach.AllowEditing = True
            c1gDanhSach.AllowAddNew = True
        Else
            ' Commits any pending edit in the binding source before the grid becomes read-only.
            bsHopDong.EndEdit()
-           EnableControls(True, cmdThem, cmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           EnableControls(False, btnSave, cmdHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-           grpDonVi.Enabled = True
+           EnableControls(True, btnAdd, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           EnableControls(False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+           trvBP.Enabled = True
            trvBP.Enabled = True
            c1gDanhSach.AllowEditing = False
            c1gDanhSach.AllowAddNew = False
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhHopDongForm
    End Function
 
    Private Sub QuaTrinhHopDongForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-       PhanQuyen(Me, cmdThem, cmdXoa, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+       PhanQuyen(Me, btnAdd, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
        ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
        ' fill.
        SFFdUsDCAZd = False
@@ -150,17 +150,17 @@ Partial Public Class QuaTrinhHopDongForm
            cmdLuu_Click(btnSave, e)
        ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
            cmdDong_Click(btnClose, e)
-       ElseIf e.Control And e.KeyCode = Keys.F8 And cmdXoa.Enabled Then
-           cmdXoa_Click(cmdXoa, e)
-       ElseIf e.KeyCode = Keys.F3 And cmdThem.Enabled Then
+       ElseIf e.Control And e.KeyCode = Keys.F8 And btnDelete.Enabled Then
+           cmdXoa_Click(btnDelete, e)
+       ElseIf e.KeyCode = Keys.F3 And btnAdd.Enabled Then
            'Them
-           cmdThem_Click(cmdThem, e)
+           cmdThem_Click(btnAdd, e)
        ElseIf e.KeyCode = Keys.Escape Then
            If faction = 21 Or faction = 31 Then
                ' While a cell editor is open, Escape only closes that editor instead of
                ' cancelling every pending change.
                If c1gDanhSach.Editor Is Nothing Then
-                   cmdHuy_Click(cmdHuy, e)
+                   cmdHuy_Click(btnCancel, e)
                End If
            Else
                cmdDong_Click(btnClose, e)
@@ -168,18 +168,18 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Sub
 
-   Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbID_DV.SelectedValueChanged
        If Not SFFdUsDCAZd Then Exit Sub
        If KiemTraThayDoi() Then
            LoadBoPhan()
        Else
            MessageBoxEx.ShowAutoClose("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
            ' Puts back the unit kept in Tag when KiemTraThayDoi returns False.
-           cboDonVi.SelectedValue = cboDonVi.Tag
+           cmbID_DV.SelectedValue = cmbID_DV.Tag
        End If
    End Sub
 
-   Private Sub trvBoPhan_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+   Private Sub trvBoPhan_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvBP.AfterSelect
        c1gDanhSach_Load()
    End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class QuaTrinhHopDongForm
        End If
    End Sub
 
-   Private Sub cmdDong_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub cmdDong_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
        Me.Close()
    End Sub
 End Class

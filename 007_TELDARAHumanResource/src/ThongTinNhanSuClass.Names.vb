@@ -21,3 +21,10 @@ Partial Public Class ThongTinNhanSuClass
         Return LoadDanhSach(ID_DV, ID_BP)
     End Function
 End Class
+
+''' <summary>GetListSearch: the staff list of a unit and department (LoadDanhSach), as the contracts form calls it.</summary>
+Partial Public Class ThongTinNhanSuClass
+    Public Function GetListSearch(ByVal ID_DV As Integer, ByVal ID_BP As Integer) As DataTable
+        Return LoadDanhSach(ID_DV, ID_BP)
+    End Function
+End Class

@@ -36,4 +36,15 @@ Friend Module HrFormFunctions
     Friend Function GetLoaiNguoiDung() As Integer
         Return If(SessionHelper.IsAdmin, 64, 0)
     End Function
+
+    ''' <summary>The user's rights as the history forms test them: 64 for an administrator, else 0.</summary>
+    Friend Function GetQuyenNguoiDung() As Integer
+        Return If(SessionHelper.IsAdmin, 64, 0)
+    End Function
+
+    ''' <summary>Sizes a list's columns to their contents the first time it is shown (marked in its Tag).</summary>
+    Friend Sub InitGrid(ByVal grid As TELDARA.Controls.GridControl, ByVal columns As String)
+        grid.AutoSizeColumns(If(columns = "", Nothing, columns), AutoSizeModeEnum.AllCells)
+        grid.Tag = columns
+    End Sub
 End Module
