@@ -86,7 +86,16 @@ Partial Public Class QuanHeMoRongForm
         '
         Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.btnSave = New System.Windows.Forms.ToolStripButton()
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Text = "Ghi"
+        Me.btnPrint = New System.Windows.Forms.ToolStripButton()
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Text = "In"
+        Me.lblTongNhanSu = New System.Windows.Forms.ToolStripLabel()
+        Me.lblTongNhanSu.Name = "lblTongNhanSu"
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnCancel, Me.btnShowAll, Me.btnView, Me.btnNew, Me.btnQuit, Me.btnZoomIn, Me.btnDelete, Me.btnFirst, Me.btnPrevious, Me.btnNext, Me.ToolStripLabel1})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnSave, Me.btnPrint, Me.lblTongNhanSu})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 636)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.ShowItemToolTips = False

@@ -3,7 +3,7 @@ Imports TELDARA.Controls
 Partial Public Class QuanHeMoRongForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Dim m_boDonVi As TELDARA.Dictionary.BoPhanClass
+    Dim m_boDonVi As New TELDARA.Dictionary.BoPhanClass
     Dim m_boolLoadBoPhan As Boolean
     Dim m_data As DataTable
 
@@ -97,7 +97,7 @@ Partial Public Class QuanHeMoRongForm
             End If
             l_dat = m_boDonVi.LoadByDonVi(m_ID_DV)
             tvBoPhan.Nodes.Clear()
-            tvBoPhan.AddTreeNode(l_dat, "ID_BO_PHAN_CHA", "ID_BO_PHAN", "TEN_BO_PHAN", Nothing)
+            tvBoPhan.AddTreeNode(l_dat, "ID_BO_PHAN_CHA", "ID_BO_PHAN", "TEN_BO_PHAN")
 
             ' The earlier department is reselected only if it still exists in the new tree.
             If m_ID_BP <> 0 Then
@@ -123,10 +123,10 @@ Partial Public Class QuanHeMoRongForm
             If tvBoPhan.SelectedRow IsNot Nothing Then
                 m_ID_BP = CInt(tvBoPhan.SelectedRow("ID_BO_PHAN"))
             End If
-            m_data = l_bit.LoadQHMR(m_ID_BP)
+            m_data = l_bit.LoadQHMR(m_ID_BP) : m_dtQHMR = m_data : bsDanhSach.DataSource = m_data
             GridControl1.DataSource = m_data
 
-            GridControl1.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.Column)
+            GridControl1.AutoSizeColumns(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.Column)
 
             If m_ID_DT <> 0 Then
                 ' Tìm nhân sự đang xem khi sửa
@@ -153,8 +153,8 @@ Partial Public Class QuanHeMoRongForm
             GridControl1.AllowEditing = True
             GridControl1.AllowAddNew = True
             GridControl1.Focus()
-            _SetStateControl(False, CVcmdThem, CVcmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            _SetStateControl(True, CVcmdLuu, CVcmdKhongLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            _SetStateControl(False, btnNew, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            _SetStateControl(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             tvBoPhan.Enabled = True
             m_ctrlDonVi.Enabled = True
@@ -162,8 +162,8 @@ Partial Public Class QuanHeMoRongForm
             GridControl1.AllowAddNew = False
             ' Leaving an edit mode clears any validation marks left on the grid.
             ErrorProvider1.Clear()
-            _SetStateControl(True, CVcmdThem, CVcmdXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            _SetStateControl(False, CVcmdLuu, CVcmdKhongLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            _SetStateControl(True, btnNew, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            _SetStateControl(False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class QuanHeMoRongForm
     End Function
 
     Private Sub QuanHeMoRongForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Me._SetEventControl(Me, CVcmdThem, CVcmdLuu, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Me._SetEventControl(Me, btnNew, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         m_boolLoadBoPhan = False
         GridControl1.FormatGrid()
         LoadDonVi()

@@ -5,20 +5,20 @@ Partial Public Class QuanHeMoRongForm
 
     Private m_loading As Boolean, m_dtQHMR As DataTable
 
-    Private Sub KeyUpHandler(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs)
-        If i.KeyCode = Keys.F12 And btGhi.Enabled Then
-            btGhi_Click(btGhi, i)
-        ElseIf i.KeyCode = Keys.F10 And btDong.Enabled Then
-            btDong_Click(btDong, i)
-        ElseIf i.KeyCode = Keys.F3 And btChinhSua.Enabled Then
-            btChinhSua_Click(btChinhSua, i)
+    Private Sub KeyUpHandler(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        If i.KeyCode = Keys.F12 And btnSave.Enabled Then
+            btGhi_Click(btnSave, i)
+        ElseIf i.KeyCode = Keys.F10 And btnQuit.Enabled Then
+            btDong_Click(btnQuit, i)
+        ElseIf i.KeyCode = Keys.F3 And btnView.Enabled Then
+            btChinhSua_Click(btnView, i)
         ElseIf i.KeyCode = Keys.Escape Then
             If Me.FormStatus = 21 Or Me.FormStatus = 31 Then
                 ' Escape cancels the edit only when no cell editor is open, so the first Escape
                 ' just leaves the cell and keeps the other pending row changes.
-                If Me.GridControl1.Editor Is Nothing Then btHuy_Click(btHuy, i)
+                If Me.GridControl1.Editor Is Nothing Then btHuy_Click(btnCancel, i)
             Else
-                btDong_Click(btDong, i)
+                btDong_Click(btnQuit, i)
             End If
         End If
     End Sub
@@ -26,9 +26,9 @@ Partial Public Class QuanHeMoRongForm
         ' Character 27 is Escape. This path also handles Escape and, in status 0, closes the form.
         If Asc(i.KeyChar) = 27 Then
             If Me.FormStatus = 31 Or Me.FormStatus = 21 Then
-                btHuy_Click(btHuy, i)
+                btHuy_Click(btnCancel, i)
             ElseIf Me.FormStatus = 0 Then
-                btDong_Click(btDong, i)
+                btDong_Click(btnQuit, i)
             End If
         End If
     End Sub
@@ -43,7 +43,7 @@ Partial Public Class QuanHeMoRongForm
             RefreshStatusGrid(Me.GridControl1, Me.GridControl1.Tag.ToString)
         End If
     End Sub
-    Private Sub Tvloaibophan_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub Tvloaibophan_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvBoPhan.AfterSelect
         c1gDanhSach_Load()
     End Sub
     Private Sub c1gDanhSachNodeChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
@@ -58,7 +58,7 @@ Partial Public Class QuanHeMoRongForm
             End If
         End If
     End Sub
-    Private Sub FormCloseClickEventHandler(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FormCloseClickEventHandler(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.FormStatus = 21 Or Me.FormStatus = 31 Then
             ' Answering No keeps the form open. Answering Yes closes it and discards the unsaved
             ' grid edits.
@@ -68,11 +68,11 @@ Partial Public Class QuanHeMoRongForm
         End If
     End Sub
 
-    Private Sub btDong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btDong_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQuit.Click
         Me.Close()
     End Sub
 
-    Private Sub btXoaFormGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btXoaFormGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' A value of 0 means no row has been selected, so nothing is deleted.
         If Not m_ID_DT = 0 Then
             If MsgBoxConfirm("Bạn có chắc muốn xóa dòng dữ liệu có mã (" & Me.GridControl1(Me.GridControl1.Row, "NhanVienID").Trim() & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then Exit Sub
@@ -83,12 +83,12 @@ Partial Public Class QuanHeMoRongForm
         End If
     End Sub
 
-    Private Sub btChinhSua_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btChinhSua_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnView.Click
         Me.FormStatus = 31
         XacNhanEnableControl(Me.FormStatus)
     End Sub
 
-    Private Sub btHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' m_dtQHMR is Nothing until the grid has loaded. RejectChanges returns its rows to the
         ' last accepted state.
         If Me.m_dtQHMR IsNot Nothing Then
@@ -99,7 +99,7 @@ Partial Public Class QuanHeMoRongForm
         XacNhanEnableControl(Me.FormStatus)
     End Sub
 
-    Private Sub btGhi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btGhi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Dim arrRow As New ArrayList
             ' Close the cell editor and commit the pending edit first, or the last typed value is

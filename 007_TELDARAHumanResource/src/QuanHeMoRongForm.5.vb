@@ -9,7 +9,7 @@ Partial Public Class QuanHeMoRongForm
 
     Private quan_nhan_thuoc_DT As Boolean
 
-    Private Sub CauHinhPhanQuyenForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CauHinhPhanQuyenForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridControl1.KeyDown
         Try
             If GridControl1.Focused Then
                 If Not GridControl1.AllowDelete Then Exit Sub
@@ -35,7 +35,7 @@ Partial Public Class QuanHeMoRongForm
         End Try
     End Sub
 
-    Private Sub QuanHeMoRongForm_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub QuanHeMoRongForm_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridControl1.RowColChange
         If Not quan_nhan_thuoc_DT Then Exit Sub
         If Not (MaChucNang = 21) And Not (MaChucNang = 31) Then Exit Sub
         If GridControl1.Row = -1 Then Exit Sub
@@ -46,12 +46,12 @@ Partial Public Class QuanHeMoRongForm
         m_ID_DT = CInt(GridControl1.Rows(GridControl1.Row)("ID_Dt"))
     End Sub
 
-    Private Sub QuanHeMoRongForm_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub QuanHeMoRongForm_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GridControl1.ValidateEdit
         If Not quan_nhan_thuoc_DT Then Exit Sub
         If Not (MaChucNang = 21) And Not (MaChucNang = 31) Then Exit Sub
     End Sub
 
-    Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Try
             ' Exports the rows tied to the selected tree node, using the grid table's columns.
             PrintExcel(GetDataRowsOnTable(CType(bsDanhSach.DataSource, DataTable), CType(NodeDangChon.Tag, DataRow)), GetListColumnsOnTable(CType(GridControl1.DataSource, DataTable)), "", "", CStr(GetTenDonVi()), "", "", "")
