@@ -313,6 +313,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         CType(Me.GridData, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.tbtxtNhom, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.tip1, System.ComponentModel.ISupportInitialize).EndInit()
+        InitLayoutNames()
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
         Me.ResumeLayout(False)

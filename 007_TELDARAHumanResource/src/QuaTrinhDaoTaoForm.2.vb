@@ -5,8 +5,8 @@ Imports C1.Win.C1FlexGrid
 
 Partial Public Class QuaTrinhDaoTaoForm
     Inherits FormBase16
-    Private m_ThongTinNhanSu As ThongTinNhanSuClass
-    Private m_BoPhan As TELDARA.Dictionary.BoPhanClass
+    Private m_ThongTinNhanSu As New ThongTinNhanSuClass
+    Private m_BoPhan As New TELDARA.Dictionary.BoPhanClass
     Private _isReturnData As Boolean
     Private dtQuaTrinhDaoTao As DataTable
     Private Function KiemTraDonVi() As Boolean
@@ -70,7 +70,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         End If
         dtSource = m_BoPhan.GetDSBoPhanByID_DV(m_ID_DV)
         ctrBoPhan.Nodes.Clear()
-        ctrBoPhan.AddTreeNode(dtSource, "MaBP", "ID_BP", "MaBP", Nothing)
+        ctrBoPhan.AddTreeNode(dtSource, "MaBP", "ID_BP", "MaBP")
         If m_ID_BP <> 0 Then
             treeNode = ctrBoPhan.SearchNode(m_ID_BP, ctrBoPhan.Nodes, Nothing)
             If treeNode IsNot Nothing Then
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         Else
             txtNoiDung.Text = ""
         End If
-        dtQuaTrinhDaoTao = Me.bit2QTrDaoTao.LoadID_DT(m_ID_DT)
+        dtQuaTrinhDaoTao = Me.bit2QTrDaoTao.LoadID_DT(m_ID_DT) : moTraCuuTable = dtQuaTrinhDaoTao
         c1gChiTiet.DataSource = dtQuaTrinhDaoTao
         SetFormInfo(c1gChiTiet, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllHeaders)
         ' Add and Edit are enabled only when a record is chosen. Delete depends only on

@@ -7,7 +7,7 @@ Partial Public Class QuaTrinhDaoTaoForm
     Inherits FormBase16
     Private moTraCuuTable As DataTable
 
-    Private Sub btnLuu_Click(ByVal e As System.Object, ByVal i As System.EventArgs)
+    Private Sub btnLuu_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnSave.Click
         Try
             c1gChiTiet.FinishEditing(False)
             ' Commits the pending grid edit and the binding edit first. Otherwise the last
@@ -48,7 +48,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         End Try
     End Sub
     '============
-    Private Sub QuaTrinhDaoTaoGrid_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs)
+    Private Sub QuaTrinhDaoTaoGrid_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles c1gChiTiet.KeyDown
         Try
             If Not mControlGotFocus(c1gChiTiet) Then Exit Sub
             If Not c1gChiTiet.AllowDelete Then Exit Sub

@@ -1,0 +1,6 @@
+''' <summary>GetDSQuaTrinhDaoTao: the staff list of a unit and department (LoadDanhSach), as the training form calls it.</summary>
+Partial Public Class ThongTinNhanSuClass
+    Public Function GetDSQuaTrinhDaoTao(ByVal ID_DV As Integer, ByVal ID_BP As Integer) As DataTable
+        Return LoadDanhSach(ID_DV, ID_BP)
+    End Function
+End Class
