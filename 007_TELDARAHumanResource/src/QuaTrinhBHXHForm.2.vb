@@ -13,8 +13,8 @@ Imports System.Linq.Dynamic
 
 Partial Public Class QuaTrinhBHXHForm
     Inherits FormBase16
-    Private m_XuLyCNHD As ThongTinNhanSuClass
-    Private qtr_BHXH_DVClass As BoPhanClass
+    Private m_XuLyCNHD As New ThongTinNhanSuClass
+    Private qtr_BHXH_DVClass As New BoPhanClass
     Private m_OnLoad As Boolean
     Private m_BHXHInfoTable As DataTable, m_QuaTrinhBHXHTable As DataTable, m_DanhSachTable As DataTable
 
@@ -78,7 +78,7 @@ Partial Public Class QuaTrinhBHXHForm
         End If
         BoPhanTable = qtr_BHXH_DVClass.BoPhanInDonVi(m_ID_DV)
         BoPhanMainControl.Nodes.Clear()
-        BoPhanMainControl.AddTreeNode(BoPhanTable, "MaDV", "KeyVal", "TenBP", Nothing)
+        BoPhanMainControl.AddTreeNode(BoPhanTable, "MaDV", "KeyVal", "TenBP")
         If Not (m_ID_BP = 0) Then
             _SelectedNode = BoPhanMainControl.SearchNode(m_ID_BP, BoPhanMainControl.Nodes, Nothing)
             If _SelectedNode IsNot Nothing Then
@@ -104,7 +104,7 @@ Partial Public Class QuaTrinhBHXHForm
             ' Reading this property also refreshes m_ID_BP, to 0 when no department node is
             ' selected.
             If BoPhanMainControl.SelectedNode IsNot Nothing Then
-                m_ID_BP = LNum(BoPhanMainControl.SelectedNode("KeyVal"), 0)
+                m_ID_BP = LNum(BoPhanMainControl.SelectedRow("KeyVal"), 0)
             Else
                 m_ID_BP = 0
             End If

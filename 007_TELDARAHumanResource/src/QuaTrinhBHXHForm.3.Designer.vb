@@ -830,6 +830,7 @@ Partial Public Class QuaTrinhBHXHForm
         Me.tabDuLieuChungPage1.ResumeLayout(False)
         CType(Me.txQuocTich, System.ComponentModel.ISupportInitialize).EndInit()
         Me.mnuLookup16.ResumeLayout(False)
+        InitLayoutNames()
         Me.ResumeLayout(False)
 
     End Sub

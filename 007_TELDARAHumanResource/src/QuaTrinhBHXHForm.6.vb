@@ -14,7 +14,7 @@ Partial Public Class QuaTrinhBHXHForm
     ''' </summary>
     Private m_ChoPhepSuaSoTien As Boolean
 
-    Private Sub grvQuaTrinhBHXH_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub grvQuaTrinhBHXH_KeyDown(sender As Object, e As KeyEventArgs) Handles grvQuaTrinhBHXH.KeyDown
         ' Recreated on every key press, so it holds at most the one ID removed by this press.
         m_ListID_QT_BH = New ArrayList
         Try
@@ -48,7 +48,7 @@ Partial Public Class QuaTrinhBHXHForm
 
     End Sub
 
-    Private Sub grvQuaTrinhBHXH_BeforeEdit(sender As Object, e As RowColEventArgs)
+    Private Sub grvQuaTrinhBHXH_BeforeEdit(sender As Object, e As RowColEventArgs) Handles grvQuaTrinhBHXH.BeforeEdit
         Try
             ' AllowEditing applies to the whole column, so it is set again for each row before
             ' every edit.
@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhBHXHForm
         m_ChoPhepSuaSoTien = False
     End Sub
 
-    Private Sub grvQuaTrinhBHXH_AfterEdit(sender As Object, e As RowColEventArgs)
+    Private Sub grvQuaTrinhBHXH_AfterEdit(sender As Object, e As RowColEventArgs) Handles grvQuaTrinhBHXH.AfterEdit
         Try
             ' Only edits to the two date columns trigger recalculation.
             If grvQuaTrinhBHXH.Cols(e.Col).Name.ToString().Trim() = TU_NGAY Or grvQuaTrinhBHXH.Cols(e.Col).Name.ToString().Trim() = DEN_NGAY Then
