@@ -75,7 +75,7 @@ Partial Public Class QuaTrinhNghiPhepForm
 
         Dim dtBoPhan As DataTable = CType(m_BoPhan.LoadTable(Me.m_ID_DV), DataTable)
         Me.tvBoPhan.Nodes.Clear()
-        Me.tvBoPhan.AddTreeNode(dtBoPhan, "Ten", "ID_BP", "ID_Parent", Nothing)
+        Me.tvBoPhan.AddTreeNode(dtBoPhan, "Ten", "ID_BP", "ID_Parent")
 
         ' Reselects the remembered unit. This must happen before c1gDanhSach_Load, because reading
         ' ID_BP overwrites m_ID_BP with the tree selection.
@@ -105,13 +105,13 @@ Partial Public Class QuaTrinhNghiPhepForm
             ' Reading this property has a side effect: m_ID_BP is reset and then refreshed from
             ' the selected node, or set to 0 when there is none.
             Me.m_ID_BP = 0
-            If Me.tvBoPhan.SelectedNodeEx Is Nothing Then
+            If Me.tvBoPhan.SelectedRow Is Nothing Then
                 Return 0
             End If
 
             Me.m_ID_BP =
                 CInt(
-                    NZ(Me.tvBoPhan.SelectedNodeEx("ID_BP"), 0))
+                    NZ(Me.tvBoPhan.SelectedRow("ID_BP"), 0))
 
             Return Me.m_ID_BP
         End Get
@@ -169,7 +169,7 @@ Partial Public Class QuaTrinhNghiPhepForm
 
         Dim selectedTab As Integer = Me.tabChiTiet.SelectedIndex
         If selectedTab = Me.tabNgayPhep.TabIndex Then
-            dtNgayPhep = m_NhanSuNgayPhep.LoadID_DT(m_ID_DT)
+            dtNgayPhep = m_NhanSuNgayPhep.LoadID_DT(m_ID_DT) : tblQuaTrinhNghiPhep1 = dtNgayPhep : dtSoNghiPhepNam = dtNgayPhep
             Me.grdNgayPhep.DataSource = dtNgayPhep
             Me.grdNgayPhep.AutoSizeColumns(Nothing, AutoSizeModeEnum.All)
             ' Export is enabled only when there are rows to export.
@@ -180,7 +180,7 @@ Partial Public Class QuaTrinhNghiPhepForm
             End If
             m_bLoaded = True
         ElseIf selectedTab = Me.tabQuaTrinh.TabIndex Then
-            dtQuaTrinh = m_QTrNghiPhep.LoadID_DT(m_ID_DT)
+            dtQuaTrinh = m_QTrNghiPhep.LoadID_DT(m_ID_DT) : tblQuaTrinhNghiPhep = dtQuaTrinh : dtPhieuDuyetNghiPhep = dtQuaTrinh
             Dim colSoNgay As New DataColumn("SoNgayNghi", GetType(Integer))
             colSoNgay.DefaultValue = 0
             colSoNgay.Caption = "Số ngày nghỉ"

@@ -43,21 +43,21 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
     End Sub
 
-    Private Sub btnDong_Click(sender As Object, e As EventArgs)
+    Private Sub btnDong_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub tvDonVi_AfterSelect(sender As Object, e As TreeViewEventArgs)
+    Private Sub tvDonVi_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles tvBoPhan.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub c1gDanhSach_AfterRowColChange(sender As Object, e As RangeEventArgs)
+    Private Sub c1gDanhSach_AfterRowColChange(sender As Object, e As RangeEventArgs) Handles grdDanhSach.AfterRowColChange
         If IsChanging Then
             LoadQuaTrinh()
         End If
     End Sub
 
-    Private Sub btnxoa_Click(sender As Object, e As EventArgs)
+    Private Sub btnxoa_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         ' With no employee id, nothing is deleted.
         If Me.m_ID_DT = 0 Then
             MessageBoxEx.Show("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         LoadQuaTrinh()
     End Sub
 
-    Private Sub mnunghiphep_Click(sender As Object, e As EventArgs)
+    Private Sub mnunghiphep_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         ' A non-positive id enters mode 31 without the contract check.
         If Me.m_ID_DT <= 0 OrElse Me.bit2QTrHDLD.KiemTraHopDong(Me.m_ID_DT) Then
             Me.Mode = 31
@@ -90,7 +90,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
     End Sub
 
-    Private Sub btnHuy_Click(sender As Object, e As EventArgs)
+    Private Sub btnHuy_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         If Me.dt1 IsNot Nothing Then
             ' Unsaved edits are discarded before the reload, so the grids show stored data again.
             Me.dt1.RejectChanges()
@@ -126,7 +126,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         End Try
     End Sub
 
-    Private Sub c1gNghiPhep_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub c1gNghiPhep_KeyDown(sender As Object, e As KeyEventArgs) Handles C1NSNghiPhep.KeyDown
         Try
             If Me.C1NSNghiPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 If String.IsNullOrEmpty(CStr(Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, ""))) OrElse Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") Is Nothing Then

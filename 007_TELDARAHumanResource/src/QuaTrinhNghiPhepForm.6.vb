@@ -12,7 +12,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     Dim bIsNhapNghi As Boolean
 
 
-    Private Sub cmdAddthem_Click(sender As Object, e As EventArgs)
+    Private Sub cmdAddthem_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Dim i, j As Integer
         If tabMain.SelectedIndex = 0 Then
             ' Commits the open grid cell and the current binding edit first, so a value still
@@ -74,7 +74,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
     End Sub
 
-    Private Sub gdhuman_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub gdhuman_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' Each shortcut works only while its button is enabled, so the keyboard follows the same
         ' button state as the mouse.
         If e.KeyCode = Keys.F12 And cmdAddthem.Enabled Then
@@ -98,7 +98,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
     End Sub
 
-    Private Sub cmdIn_Click(sender As Object, e As EventArgs)
+    Private Sub cmdIn_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
         ' The second tab prints its own report and prints nothing when no employee is selected.
         ' The first tab falls back to an all-staff report.
         If tabMain.SelectedTab.Name <> tpQuaTrinhNghiPhep.Name Then
@@ -126,11 +126,11 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
     End Sub
 
-    Private Sub cmdBack_Click(sender As Object, e As EventArgs)
+    Private Sub cmdBack_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         Call LoadData()
     End Sub
 
-    Private Sub tabMain_SelectedIndexChanging(sender As Object, e As C1.Win.C1Command.SelectedIndexChangingEventArgs)
+    Private Sub tabMain_SelectedIndexChanging(sender As Object, e As C1.Win.C1Command.SelectedIndexChangingEventArgs) Handles tabMain.SelectedIndexChanging
         ' While in entry mode 21 or 31, switching tabs is blocked so that unsaved rows on the
         ' current tab are saved first.
         If bIsNhapNghi Then

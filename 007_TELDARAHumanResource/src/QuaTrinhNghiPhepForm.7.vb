@@ -14,7 +14,7 @@ Partial Public Class QuaTrinhNghiPhepForm
 #Region "Control Events"
 
     ' Validate nghi phep
-    Private Sub Control_OnfrmValidating(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub Control_OnfrmValidating(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles C1NSNghiPhep.ValidateEdit
         ' The column name is upper-cased so the Case labels below match however the grid
         ' column was named.
         Dim colName As String = UCase(C1NSNghiPhep.Cols(C1NSNghiPhep.Col).Name)
