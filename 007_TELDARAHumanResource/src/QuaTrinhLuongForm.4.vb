@@ -44,7 +44,7 @@ Partial Public Class QuaTrinhLuongForm
 
     End Sub
 
-    Private Sub c1twFunc_AfterSelect(ByVal sender As Object, ByVal e As C1.Win.TreeView.C1TreeViewEventArgs)
+    Private Sub c1twFunc_AfterSelect(ByVal sender As Object, ByVal e As C1.Win.TreeView.C1TreeViewEventArgs) Handles C1TreeView1.SelectionChanged
         ' Skipped while the form is loading, so the list is not reloaded during setup.
         If mFlagLoadingForm Then Exit Sub
 
@@ -75,7 +75,7 @@ Partial Public Class QuaTrinhLuongForm
     ''' Deletes every record of the current employee, but only on the selected tab's table, after a
     ''' confirmation.
     ''' </summary>
-    Private Sub btnXoa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnXoa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Dim strTabName As String
 
@@ -120,7 +120,7 @@ Partial Public Class QuaTrinhLuongForm
     ''' <summary>
     ''' Discards pending edits on both tabs, not only the visible one.
     ''' </summary>
-    Private Sub btnHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If dtQuaTrinhLuong IsNot Nothing Then
             dtQuaTrinhLuong.RejectChanges()
         End If
@@ -134,7 +134,7 @@ Partial Public Class QuaTrinhLuongForm
         SetControlStatus(FormStatus)
     End Sub
 
-    Private Sub btnLuu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLuu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsSave.Click
 
         Dim dtChanges As DataTable
         Dim intLast As Integer, i As Integer

@@ -38,7 +38,7 @@ Partial Public Class QuaTrinhLuongForm
 		End Try
 	End Sub
 
-	Private Sub grdPhuCap_KeyDown(ByVal sender As System.Object, ByVal e As KeyEventArgs)
+	Private Sub grdPhuCap_KeyDown(ByVal sender As System.Object, ByVal e As KeyEventArgs) Handles grdDetails2.KeyDown
 		Try
 			If isFormEnable(grdPhuCap) Then
 				If Not grdPhuCap.AllowDelete Then Exit Sub
@@ -145,7 +145,7 @@ Partial Public Class QuaTrinhLuongForm
 		End Try
 	End Sub
 
-	Private Sub ExThongTin_SelectedIndexChanging(ByVal sender As Object, ByVal e As SelectedIndexChangingEventArgs)
+	Private Sub ExThongTin_SelectedIndexChanging(ByVal sender As Object, ByVal e As SelectedIndexChangingEventArgs) Handles c1tpMain.SelectedIndexChanging
 		Dim zTabText, zTargetText, zTabName As String
 
 		If Not (getAppMode() = AppMode.HRM Or getAppMode() = AppMode.Payroll) Then Exit Sub

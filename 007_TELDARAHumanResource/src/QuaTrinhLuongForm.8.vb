@@ -78,7 +78,7 @@ Partial Public Class QuaTrinhLuongForm
     Private Sub btnSave_Click(sender As Object, e As System.EventArgs)
 
     End Sub
-    Private Sub c1Flex_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub c1Flex_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles _GridMain.ValidateEdit
         ' And binds tighter than Or, so this exits when the grid is read-only or the status is
         ' neither 21 nor 31.
         If Me._GridMain.ReadOnly Or Not (Me.FormStatus = 21) And Not (Me.FormStatus = 31) Then
