@@ -426,8 +426,8 @@ Partial Public Class QuaTrinhBHXHForm
             If m_QuaTrinhBHXHTable IsNot Nothing Then
                 For Each dr As DataRow In m_QuaTrinhBHXHTable.Rows
                     If dr.RowState = DataRowState.Added Then
-                        dr("ID_DT") = m_ID_DT
-                        dr("ID_BHXH") = m_ID_BHXH
+                        If m_QuaTrinhBHXHTable.Columns.Contains("ID_DT") Then dr("ID_DT") = m_ID_DT
+                        If m_QuaTrinhBHXHTable.Columns.Contains("ID_BHXH") Then dr("ID_BHXH") = m_ID_BHXH
                     End If
                 Next
                 Db.SaveTable(m_QuaTrinhBHXHTable, "bit2QTrBHXH", "ID_QTBHXH")
