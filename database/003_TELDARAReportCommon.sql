@@ -269,9 +269,10 @@ CREATE PROCEDURE spSearchTransactionFullDetails(TU_NGAY DATETIME, DEN_NGAY DATET
     TIEN_MIN DECIMAL(28,4), TIEN_MAX DECIMAL(28,4), ID_DV INT, ID_DT INT, ID_SP INT, ID_KM INT, ID_VV INT,
     ID_YTP INT, ID_TT INT, ID_NHOM_DT INT, ID_NHOM_SP INT, ID_KHO INT, ID_LO INT, ID_NL INT)
 BEGIN
+  DECLARE chon TINYINT(1) DEFAULT 0;   -- a one-digit tinyint reaches the program as a bit (a tick box)
   CALL spSearchTransactionRows(TU_NGAY, DEN_NGAY, MA_TK, BIT_TCTK, MA_TKDUs, ID_LOAI_CT, SO_CT, ONG_BA, DIEN_GIAI,
        TIEN_MIN, TIEN_MAX, ID_DV, ID_DT, ID_SP, ID_KM, ID_VV, ID_YTP, ID_TT, ID_NHOM_DT, ID_NHOM_SP, ID_KHO, ID_LO, ID_NL);
-  SELECT CAST(0 AS UNSIGNED) AS CHON, t.ID_PS, t.ID_PSCT, t.ID_VAT, t.ID_LOAI_CT, t.ID_DV, t.NGAY_CT, t.SO_CT, t.ONG_BA,
+  SELECT chon AS CHON, t.ID_PS, t.ID_PSCT, t.ID_VAT, t.ID_LOAI_CT, t.ID_DV, t.NGAY_CT, t.SO_CT, t.ONG_BA,
          t.DIEN_GIAI, t.MA_TK_NO, t.MA_TK_CO, t.SO_LUONG, t.GIA, t.TIEN, t.TIEN_NT, t.ID_DT, t.ID_SP, t.ID_KM, t.ID_VV,
          t.ID_YTP, t.ID_KHO, t.ID_LO
   FROM tmpTimKiem t;
@@ -280,7 +281,7 @@ END //
 
 -- ---------------------------------------------------------------- error check
 -- BIT_LOAI_TK sums the kinds to check (BIT_TKA): 1 no contra account, 2 posting on an account
--- that has sub-accounts, 4 object (CN), 8 goods (CS), 16 item (CP), 32 case (VV) and
+-- that has sub-accounts, 4 object (CN), 8 goods (CS), 16 item (CP), 32 case (DA) and
 -- 64 cost factor (YTP) missing where the account asks for it.
 DROP PROCEDURE IF EXISTS spCheckAccountingTransactions //
 CREATE PROCEDURE spCheckAccountingTransactions(TU_NGAY DATETIME, DEN_NGAY DATETIME, ID_DV INT, BIT_LOAI_TK INT)
@@ -292,7 +293,7 @@ BEGIN
            IF((BIT_LOAI_TK & 4) <> 0 AND t.CN = 1 AND IFNULL(c.ID_DT,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu đối tượng'), NULL),
            IF((BIT_LOAI_TK & 8) <> 0 AND t.CS = 1 AND IFNULL(c.ID_SP,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu sản phẩm'), NULL),
            IF((BIT_LOAI_TK & 16) <> 0 AND t.CP = 1 AND IFNULL(c.ID_KM,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu khoản mục'), NULL),
-           IF((BIT_LOAI_TK & 32) <> 0 AND t.VV = 1 AND IFNULL(c.ID_VV,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu vụ việc'), NULL),
+           IF((BIT_LOAI_TK & 32) <> 0 AND t.DA = 1 AND IFNULL(c.ID_VV,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu vụ việc'), NULL),
            IF((BIT_LOAI_TK & 64) <> 0 AND t.YTP = 1 AND IFNULL(c.ID_YTP,0) = 0, CONCAT('Tài khoản ', c.MA_TK, ' thiếu yếu tố phí'), NULL)
          )) AS DIEN_GIAI_LOI
   FROM BITvSoCaiChiTiet c
@@ -487,3 +488,77 @@ INSERT INTO bit9ReportMain (ReportID, GroupID, ReportCode, ReportName)
 SELECT 1, 2, 'SCTTK', 'SoChiTietTaiKhoan' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportMain WHERE ReportID = 1);
 INSERT INTO bit9ReportMain (ReportID, GroupID, ReportCode, ReportName)
 SELECT 2, 2, 'SCTK', 'SoChiTietKho' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9ReportMain WHERE ReportID = 2);
+
+-- ---------------------------------------------------------------- sample books (unit 1)
+-- A few partners, one item and warehouse, the voucher kinds and a month of postings in the
+-- current year, so that the ledgers, the voucher search and the error check have rows to show.
+-- Added only where the codes are missing; accounts come from 002's chart. Receivable/payable
+-- accounts follow partners, stock accounts follow goods, expense account 642 follows items.
+UPDATE bit1TaiKhoan SET CN = 1 WHERE MA_TK IN ('131', '331') AND IFNULL(CN, 0) = 0;
+UPDATE bit1TaiKhoan SET CS = 1 WHERE MA_TK IN ('152', '155', '156') AND IFNULL(CS, 0) = 0;
+UPDATE bit1TaiKhoan SET CP = 1 WHERE MA_TK = '642' AND IFNULL(CP, 0) = 0;
+
+INSERT INTO bit1NhomDoiTuong (ID_NHOM_ME, ID_LOAI_DT, MA_NHOM_DT, TEN_NHOM_DT, CHI_TIET)
+  SELECT 0, 0, x.MA, x.TEN, 1 FROM (SELECT 'KH' AS MA, 'Khách hàng' AS TEN UNION ALL SELECT 'NCC', 'Nhà cung cấp') x
+   WHERE NOT EXISTS (SELECT 1 FROM bit1NhomDoiTuong n WHERE n.MA_NHOM_DT = x.MA);
+INSERT INTO bit1DoiTuong (ID_DT_ME, MA_DT, TEN_DT, DIA_CHI, MS_THUE, E_MAIL, ISKH, ISNCC, CHI_TIET, ID_DV, ID_NHOM_DT, BIT_LOAI_DT)
+  SELECT 0, x.MA, x.TEN, x.DC, x.MST, x.EM, x.KH, x.NCC, 1, 1, (SELECT n.ID_NHOM_DT FROM bit1NhomDoiTuong n WHERE n.MA_NHOM_DT = x.NHOM), x.BIT
+    FROM (SELECT 'KH01' AS MA, 'Công ty TNHH Hoa Sen' AS TEN, '12 Lê Lợi, Huế' AS DC, '3300100001' AS MST,
+                 'ketoan@hoasen.local' AS EM, 1 AS KH, 0 AS NCC, 'KH' AS NHOM, 1 AS BIT
+          UNION ALL SELECT 'NCC01', 'Công ty CP Thép Miền Trung', '5 Hùng Vương, Đà Nẵng', '0400200002',
+                 'banhang@thepmt.local', 0, 1, 'NCC', 2) x
+   WHERE NOT EXISTS (SELECT 1 FROM bit1DoiTuong d WHERE d.MA_DT = x.MA);
+
+INSERT INTO bit1NguonLucGroup (BIT_LOAI_NL, ID_NHOM_ME, MA_NHOM_NL, TEN_NHOM_NL, CAP_NHOM_NL, NHOM_NL_CUOI)
+  SELECT 32, 0, 'HH', 'Hàng hóa', 1, 1 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit1NguonLucGroup WHERE MA_NHOM_NL = 'HH');
+INSERT INTO bit1NguonLuc (MA_NL, TEN_NL, BIT_LOAI_NL, ID_NHOM_NL)
+  SELECT 'THEP01', 'Thép tấm 5mm', 32, (SELECT ID_NHOM_NL FROM bit1NguonLucGroup WHERE MA_NHOM_NL = 'HH')
+    FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit1NguonLuc WHERE MA_NL = 'THEP01');
+INSERT INTO bit1Kho (MA_KHO, TEN_KHO, ID_DV)
+  SELECT 'K01', 'Kho hàng chính', 1 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit1Kho WHERE MA_KHO = 'K01');
+INSERT INTO bit1KhoanMuc (MA_KM, TEN_KM, BAC_KM, ID_KM_ME, CHI_TIET, ID_DV)
+  SELECT 'VPP', 'Văn phòng phẩm', 1, 0, 1, 1 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit1KhoanMuc WHERE MA_KM = 'VPP');
+
+INSERT INTO bit1ChungTu (MA_LOAI_CT, TEN_LOAI_CT)
+  SELECT x.MA, x.TEN FROM (SELECT 'PT' AS MA, 'Phiếu thu' AS TEN UNION ALL SELECT 'PC', 'Phiếu chi'
+        UNION ALL SELECT 'PN', 'Phiếu nhập kho' UNION ALL SELECT 'PX', 'Phiếu xuất kho'
+        UNION ALL SELECT 'HD', 'Hóa đơn bán hàng' UNION ALL SELECT 'PK', 'Phiếu kế toán') x
+   WHERE NOT EXISTS (SELECT 1 FROM bit1ChungTu c WHERE c.MA_LOAI_CT = x.MA);
+
+-- Postings: ID_PS 900001.. (one voucher each); the year's capital, then a purchase, sales,
+-- receipts and payments in the current month. PC002 (642 without item) and HD002 (131 without
+-- partner) are left with the gaps that the error check reports.
+INSERT INTO BITvSoCai (ID_PS, ID_LOAI_CT, ID_DV, NGAY_CT, SO_CT, ONG_BA, DIEN_GIAI, MA_TK_NO, MA_TK_CO, TIEN, ID_TT,
+                       ID_DT, ID_SP, ID_KM, ID_KHO, SO_LUONG, GIA)
+  SELECT x.ID_PS, (SELECT c.ID_LOAI_CT FROM bit1ChungTu c WHERE c.MA_LOAI_CT = x.LCT), 1, x.NGAY, x.SO_CT, x.ONG_BA, x.DG,
+         x.NO, x.CO, x.TIEN, 1,
+         IFNULL((SELECT d.ID_DT FROM bit1DoiTuong d WHERE d.MA_DT = x.DT), 0),
+         IFNULL((SELECT n.ID_NL FROM bit1NguonLuc n WHERE n.MA_NL = x.SP), 0),
+         IFNULL((SELECT k.ID_KM FROM bit1KhoanMuc k WHERE k.MA_KM = x.KM), 0),
+         IFNULL((SELECT w.ID_KHO FROM bit1Kho w WHERE w.MA_KHO = x.KHO), 0), x.SL, x.GIA
+    FROM (SELECT 900001 AS ID_PS, 'PK' AS LCT, MAKEDATE(YEAR(CURDATE()), 1) AS NGAY, 'PK001' AS SO_CT, '' AS ONG_BA,
+                 'Vốn góp của chủ sở hữu' AS DG, '111' AS NO, '411' AS CO, 100000000 AS TIEN, '' AS DT, '' AS SP, '' AS KM, '' AS KHO, 0 AS SL, 0 AS GIA
+          UNION ALL SELECT 900002, 'PN', DATE_FORMAT(CURDATE(), '%Y-%m-01'), 'PN001', 'Trần Văn Bình', 'Nhập thép tấm',
+                 '156', '331', 20000000, 'NCC01', 'THEP01', '', 'K01', 10, 2000000
+          UNION ALL SELECT 900003, 'HD', DATE_FORMAT(CURDATE(), '%Y-%m-03'), 'HD001', 'Nguyễn Thị Lan', 'Bán thép tấm',
+                 '131', '511', 12000000, 'KH01', 'THEP01', '', '', 4, 3000000
+          UNION ALL SELECT 900004, 'PX', DATE_FORMAT(CURDATE(), '%Y-%m-03'), 'PX001', 'Nguyễn Thị Lan', 'Xuất thép tấm bán',
+                 '632', '156', 8000000, '', 'THEP01', '', 'K01', 4, 2000000
+          UNION ALL SELECT 900005, 'PT', DATE_FORMAT(CURDATE(), '%Y-%m-05'), 'PT001', 'Nguyễn Thị Lan', 'Thu tiền hàng',
+                 '111', '131', 10000000, 'KH01', '', '', '', 0, 0
+          UNION ALL SELECT 900006, 'PC', DATE_FORMAT(CURDATE(), '%Y-%m-08'), 'PC001', 'Trần Văn Bình', 'Trả tiền thép',
+                 '331', '111', 20000000, 'NCC01', '', '', '', 0, 0
+          UNION ALL SELECT 900007, 'PC', DATE_FORMAT(CURDATE(), '%Y-%m-10'), 'PC002', 'Lê Minh', 'Mua văn phòng phẩm',
+                 '642', '111', 1500000, '', '', '', '', 0, 0
+          UNION ALL SELECT 900008, 'HD', DATE_FORMAT(CURDATE(), '%Y-%m-11'), 'HD002', 'Khách lẻ', 'Bán thép lẻ',
+                 '131', '511', 5000000, '', '', '', '', 0, 0) x
+   WHERE NOT EXISTS (SELECT 1 FROM BITvSoCai s WHERE s.ID_PS = x.ID_PS);
+
+-- A voucher print template kept in the template list (MauInChungTuForm) of the general vouchers
+-- (tag ID_LOAI_CT=0): the postings of the voucher @ID_PS.
+INSERT INTO bit9Reports (ReportID, ReportGID, ReportIndex, ReportCode, ReportTitle, ReportList, ReportName, ReportSource,
+  ReportSourceSub, ReportFile, ReportGroupID, ReportReadOnly, ReportUI, ReportDescription, ReportTag, DateCreate, DateModified, UserID, BranchID)
+SELECT 3, '6f1c0a40-3b7e-4c55-9a0e-1d2f3a4b5c03', 1, 'PKT', 'Phiếu kế toán', 'PhieuKeToan', 'PhieuKeToan',
+  'SELECT NGAY_CT, SO_CT, ONG_BA, DIEN_GIAI, MA_TK_NO, MA_TK_CO, TIEN FROM BITvSoCai WHERE ID_PS = @ID_PS ORDER BY ID', '',
+  '%ReportDir%/PhieuKeToan.xml', 0, 0, 'btnInPhieuKeToan', 'In phiếu kế toán', 'ID_LOAI_CT=0',
+  NOW(), NOW(), 0, 0 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM bit9Reports WHERE ReportID = 3);

@@ -21,7 +21,9 @@ SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.BI_DANH, h.GIOI_TINH, h.TT_HN, h.NGAY_SINH,
        h.SO_CMT, h.NGAY_CAP_CMT, h.NOI_CAP_CMT, h.DIEN_THOAI, h.MOBILE, h.E_MAIL AS EMAIL,
        h.DIA_CHI AS DIA_CHI_HT, h.MA_HS AS MA_HO_SO, h.MA_HS AS MaHS, h.GHI_CHU,
        h.NGAY_VAO_CTY AS NGAY_VAOCTY, h.ID_CDCS AS ID_CHEDO, h.GHICHU_CHEDO,
-       h.ID_BP AS ID_PB, h.ID_DV
+       h.ID_BP AS ID_PB, h.ID_DV,
+       -- the report forms' staff boxes read the name as HO_TEN or TEN_NS
+       h.TEN_DT AS HO_TEN, h.TEN_DT AS TEN_NS
   FROM bit2NhanSuHoSo h;
 
 -- Retirement ages (years) for men (GIOI_TINH <> 0) and women, read by NS_NHANSU.NGAY_NGHI_HUU.

@@ -459,6 +459,19 @@ Partial Public Class BitsComboBox
     Public Property DictionaryForm As String()
     Public Property ManualInput As Boolean
     Public Property MatchAnywhere As Boolean
+    ''' <summary>Selects the item with this value (SelectedValue).</summary>
     Public Property SearchID As Object
+        Get
+            Return SelectedValue
+        End Get
+        Set(value As Object)
+            SelectedValue = value
+        End Set
+    End Property
+    ''' <summary>Names of the controls shown with the combo, as the caller gives them (no control of the part reads them).</summary>
+    Public Sub SignVisible(ByVal controlNames As String())
+        mSignVisible = controlNames
+    End Sub
+    Private mSignVisible As String()
 
 End Class

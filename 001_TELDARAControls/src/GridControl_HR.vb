@@ -730,4 +730,14 @@ Partial Public Class GridControl
     Public Property SingleClickEnter As Boolean
     Public Property UseInCustomizingGrid As Boolean
 
+    ''' <summary>Double buffering, settable by the forms.</summary>
+    Public Shadows Property DoubleBuffered As Boolean
+        Get
+            Return MyBase.DoubleBuffered
+        End Get
+        Set(value As Boolean)
+            MyBase.DoubleBuffered = value
+        End Set
+    End Property
+
 End Class

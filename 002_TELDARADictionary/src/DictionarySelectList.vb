@@ -167,4 +167,16 @@ Partial Public Class BoPhanClass
         If DataSource Is Nothing Then DataSource = SelectListSource()
         Return SelectListForm.SelectRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, FilterString)
     End Function
+
+    ''' <summary>
+    ''' The department box of the HR report forms: whatever columns they name, the box takes the
+    ''' department code (MA_BP) as its value and the department's ID as its Tag. ID_DV other than 0
+    ''' lists that unit's departments only.
+    ''' </summary>
+    Public Function SelectList(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByRef DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, ByRef KeyValue As Object, ByVal ShowAll As Boolean, ByVal ID_DV As Integer) As DataRow
+        If DataSource Is Nothing Then DataSource = SelectListSource(ShowAll)
+        Dim r As DataRow = SelectListForm.SelectRow(OwnerForm, ControlObject, DataSource, "MA_BP;TEN_BP", "MA_BP", KeyValue, If(ID_DV <> 0, "ID_DV = " & ID_DV, ""))
+        If r IsNot Nothing AndAlso TypeOf ControlObject Is Control Then DirectCast(ControlObject, Control).Tag = r("ID_BP")
+        Return r
+    End Function
 End Class

@@ -739,6 +739,12 @@ Public Class DonViClass
         UserRight = 1
         GiaoDich = 2
         UserRightGiaoDich = 3
+        ' the names the report forms use: every unit, or the units the user manages
+        TatCa = 0
+        Flat = 0
+        Tree = 0
+        Load_BanDau = 0
+        QuanLy = 1
     End Enum
     ''' <summary>
     ''' Same caching and localization as LoadTable(), with the source and filter chosen by

@@ -236,7 +236,7 @@ Partial Public Class NguonLucForm
         If Me.Owner IsNot Nothing Then Me.Owner.Activate()
 
     End Sub
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
@@ -248,7 +248,7 @@ Partial Public Class NguonLucForm
         setFormState(EActionState.actionStateNew)
     End Sub
 
-    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         ' An ID of 0 means no item is selected.
         If m_clsNguonLuc.ID_NL = 0 Then
             ThongBao("Quý vị chưa chọn nguồn lực cần sửa!")
@@ -257,7 +257,7 @@ Partial Public Class NguonLucForm
         setFormState(EActionState.actionStateUpdate)
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ' Same order as Copy: select the detail tab first, then enter New, or the tab change would
         ' be refused.
         c1tMain.SelectedTab = tpgDetail
@@ -266,7 +266,7 @@ Partial Public Class NguonLucForm
         setFormState(EActionState.actionStateNew)
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' Only fixed rows means there is nothing to delete.
         If (grdNguonLucList.Rows.Count - grdNguonLucList.Rows.Fixed = 0) Then Exit Sub
 
@@ -301,7 +301,7 @@ Partial Public Class NguonLucForm
         Return
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             If (ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
                 loadChiTietNguonLuc(-1, 0)
@@ -310,7 +310,7 @@ Partial Public Class NguonLucForm
         End If
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim _SAVED As Boolean = False
         ' Only the detail and default values tabs can save; on any other tab _SAVED stays False
         ' and nothing happens.
@@ -359,6 +359,7 @@ Partial Public Class NguonLucForm
             Else
                 'Insert
                 m_clsNguonLuc.Insert()
+                txtMA_NL.Tag = m_clsNguonLuc.ID_NL ' the new ID, so that an edit right after this save updates the row
 
                 ' The database insert is already done; AcceptChanges marks the appended row as
                 ' unchanged rather than added.

@@ -388,12 +388,12 @@ Partial Public Class NguonLucForm
 
 #End Region
 
-    Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         SearchPanel1.Controls(0).Focus()
 
     End Sub
 
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
         grdNguonLucList.SaveExcelByTELDARA("NguonLuc")
         Me.Cursor = Windows.Forms.Cursors.Default
@@ -414,12 +414,12 @@ Partial Public Class NguonLucForm
     End Sub
 
 
-    Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs) Handles btnRefresh.Click
         loadDanhSachNguonLuc()
 
     End Sub
 
-    Private Sub btnSelect_Click(sender As Object, e As EventArgs)
+    Private Sub btnSelect_Click(sender As Object, e As EventArgs) Handles btnSelect.Click
         SetSelectMode()
     End Sub
 

@@ -233,6 +233,7 @@ Partial Public Class NguonLucForm
         ' AcceptChanges makes the saved state the new baseline, so the next GetChanges returns
         ' only edits made after this save.
         m_dtNguonLucDVTQD.AcceptChanges()
+        LoadNguonLucDonViTinhQuyDoi() ' inserted rows come back with their new ID, so a later edit updates them
         Fx.Alert("Đã cập nhật")
 
     End Sub

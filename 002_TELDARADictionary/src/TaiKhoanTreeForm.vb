@@ -438,7 +438,7 @@ Public Class TaiKhoanTreeForm
         If Not fLoaded Then Return
         Dim Result As Long = GET_ID_TK_ME(txtMa_tk.Text)
         If Result > 0 Then
-            cmbID_tk_me.SelectedValue = Result
+            cmbID_tk_me.SelectedValue = CInt(Result) ' Mono's ComboBox matches the Int32 ID_TK values only with an Int32
         Else
             cmbID_tk_me.SelectedIndex = -1
             cmbID_tk_me.SelectedIndex = -1

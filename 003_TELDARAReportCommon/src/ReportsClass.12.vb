@@ -499,7 +499,7 @@ Partial Public Class ReportsClass
                             ' Bold precedence: BoldStateColumn when it is set, else a non-zero
                             ' UserDataColumn value when m_HasUserDataColumn, else the normal
                             ' style.
-                            If TELDARA.Extensions.Extensions.IsEmpty(Me.BoldStateColumn, False) = False Then
+                            If TELDARA.Extensions.DataHelper.IsEmpty(Me.BoldStateColumn, False) = False Then
                                 If CBool(TELDARA.Extensions.DataHelper.GetValue(_DataViewSource.Item(i)(Me.BoldStateColumn), False)) Then
                                     varSheet(rowHeader, colHeader + ic.VisibleIndex).Style = dicCellStyles.Item(ic.Name & "Bold")
                                 Else

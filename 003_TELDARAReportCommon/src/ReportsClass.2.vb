@@ -429,8 +429,8 @@ Partial Public Class ReportsClass
                     If ht IsNot Nothing Then
                         ' The balance keys are built from the enum name, with "_NT" added for
                         ' the foreign-currency amount. A missing key falls back to 0.
-                        MyBase.OpeningValue = Db.GetValue(Of Decimal)(ht(eLaySoDu.DauKy.ToString()), 0)
-                        MyBase.OpeningValue2 = Db.GetValue(Of Decimal)(ht(eLaySoDu.DauKy.ToString & "_NT"), 0)
+                        MyBase.OpeningValue = Db.GetValue(Of Decimal)(ht(eLaySoDu.DK.ToString()), 0)
+                        MyBase.OpeningValue2 = Db.GetValue(Of Decimal)(ht(eLaySoDu.DK.ToString & "_NT"), 0)
                     Else
                         MyBase.OpeningValue = 0
                         MyBase.OpeningValue2 = 0

@@ -36,11 +36,19 @@ Partial Public Class bit1LoaiHopDong_Class
 
     ''' <summary>
     ''' SelectList of the contract types, as the staff files' one: a list not loaded yet is loaded
-    ''' from the contract types.
+    ''' from the contract types; the box holds the type's code (MA_HDONG), its Tag the ID_HDONG.
     ''' </summary>
     Public Function SelectList(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByRef DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, Optional ByRef KeyValue As Object = Nothing, Optional ByVal ShowAll As Boolean = False) As DataRow
-        If DataSource Is Nothing Then DataSource = LoadTable()
-        Return bit2NhanSuHoSo_Class.SelectUnitRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, ShowAll)
+        If DataSource Is Nothing Then
+            DataSource = LoadTable()
+            ' The insurance form reads the type's name as TEN_LOAI_HD and its term as THOI_GIAN_HD;
+            ' the HR contract types hold a name (TEN_HDONG) and no term.
+            If DataSource IsNot Nothing Then
+                DataSource.Columns.Add("TEN_LOAI_HD", GetType(String), "TEN_HDONG")
+                DataSource.Columns.Add("THOI_GIAN_HD", GetType(String), "''")
+            End If
+        End If
+        Return bit2NhanSuHoSo_Class.SelectUnitRow(OwnerForm, ControlObject, DataSource, "MA_HDONG;TEN_HDONG", "MA_HDONG", "ID_HDONG", KeyValue, ShowAll)
     End Function
 
 End Class

@@ -116,7 +116,7 @@ Public Class frmNhanSuDanhSach_Report
       End If
       If DataHelper.GetValue(c1ddMA_DT2.Tag, 0) <> 0 Then
         ' This filter uses the Tag, not the typed code, and appends it unquoted.
-        sql = sql & (" AND MA_DT = " & c1ddMA_DT2.Tag)
+        sql = sql & (" AND ID_DT = " & c1ddMA_DT2.Tag)
       End If
       sql = sql & " ORDER BY MA_BP"
 

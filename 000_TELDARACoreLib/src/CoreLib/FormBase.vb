@@ -71,6 +71,25 @@ Namespace CoreLib
         <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property ReLoad As Boolean
 
+        ''' <summary>The form's tool bar, as its designer names it.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property ToolBar As ToolStrip
+
+        ''' <summary>The smallest size the form may take (MinimumSize).</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property MinSkinSize As Size
+            Get
+                Return MinimumSize
+            End Get
+            Set(ByVal value As Size)
+                MinimumSize = value
+            End Set
+        End Property
+
+        ''' <summary>Kept as the designers set it.</summary>
+        <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public Property SkinSizeConfig As Boolean
+
         ''' <summary>The form's caption on a tab (its Text).</summary>
         <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
         Public Property TabText As String

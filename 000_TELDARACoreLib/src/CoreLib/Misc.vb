@@ -38,6 +38,14 @@ Namespace CoreLib
             LogHelper.SaveToFile(message, source, detail)
         End Sub
 
+        ''' <summary>An error under its source (the method that caught it).</summary>
+        Public Shared Sub WriteLog(ByVal source As String, ByVal ex As Exception)
+            If ex IsNot Nothing Then LogHelper.SaveToFile(ex.ToString(), source, "ERROR")
+        End Sub
+        Public Shared Sub WriteLog(ByVal source As Type, ByVal ex As Exception)
+            WriteLog(If(source Is Nothing, "", source.FullName), ex)
+        End Sub
+
         ''' <summary>A database error's message under its source, marked SQL.</summary>
         Public Shared Sub LogSqlExceptionInFile(ByVal message As String, Optional ByVal source As String = "", Optional ByVal detail As String = "")
             LogHelper.SaveToFile(message, source, If(String.IsNullOrEmpty(detail), "SQL", detail))

@@ -23,6 +23,12 @@ Namespace Extensions
             Return d
         End Function
 
+        ''' <summary>The date without its time (an editor's GetValue.ToDate).</summary>
+        <Extension()>
+        Public Function ToDate(ByVal value As Date) As Date
+            Return value.Date
+        End Function
+
         ''' <summary>
         ''' Copies source's values into target by name: into a DataRow's columns, a grid row's
         ''' columns, or an object's writable properties (only those declared on onlyType, when

@@ -62,6 +62,11 @@ Namespace CoreLib
         Public Shared Sub LogError(ByVal source As String, ByVal exception As Exception)
             If exception IsNot Nothing Then LogHelper.SaveToFile(exception.ToString(), source, "ERROR")
         End Sub
+
+        ''' <summary>The error's text for a message box (LogModule.GetExceptionMessage).</summary>
+        Public Shared Shadows Function ToString(ByVal ex As Exception) As String
+            Return TELDARA.LogManager.LogModule.GetExceptionMessage(ex)
+        End Function
     End Class
 
     Public NotInheritable Class SystemManager
@@ -108,6 +113,12 @@ Namespace LogManager
         Public Sub WriteLog(ByVal source As String, ByVal ex As Exception)
             LogError(source, ex)
         End Sub
+
+        ''' <summary>An action of the user into the database log (LogHelper.SaveToDB: action code 21 add, 31 edit, 40 delete).</summary>
+        Public Function WriteLog(ByVal actionId As Integer, ByVal content As String, Optional ByVal tableName As String = "", Optional ByVal recordKey As String = "",
+                                 Optional ByVal oldValue As String = "", Optional ByVal newValue As String = "") As Integer
+            Return CoreLib.LogHelper.SaveToDB(actionId, content, tableName, recordKey, oldValue, newValue)
+        End Function
 
     End Module
 

@@ -145,6 +145,29 @@ Namespace C1.Win.C1Input
         Public ReadOnly Property Calendar As New CalendarSettings()
         ''' <summary>The label shown for the editor (a plain reference, as the designers set it).</summary>
         Public Property Label As Control
+        ''' <summary>The date shown (Date's default when none is set).</summary>
+        Public Function GetValue() As Date
+            Return If(ValueIsDbNull, Nothing, CDate(Value))
+        End Function
+        ''' <summary>The date shown, Nothing when none is set.</summary>
+        Public ReadOnly Property [Date] As Object
+            Get
+                Return If(ValueIsDbNull, Nothing, CObj(CDate(Value)))
+            End Get
+        End Property
+        ''' <summary>True when a date is set; True on an empty editor sets today, False clears the date.</summary>
+        Public Property Checked As Boolean
+            Get
+                Return Not ValueIsDbNull
+            End Get
+            Set(value As Boolean)
+                If Not value Then
+                    Me.Value = DBNull.Value
+                ElseIf ValueIsDbNull Then
+                    Me.Value = DateTime.Today
+                End If
+            End Set
+        End Property
         ''' <summary>True when no date is set; setting True clears the date.</summary>
         Public Property IsEmpty As Boolean
             Get

@@ -1,0 +1,88 @@
+' 008's report forms as a user runs them: staff entered through the part's own classes, a department
+' chosen in the form's box, OK clicked; the rows the report previews are read back from its preview.
+
+''' <summary>One department with a man reaching 60 and a woman reaching 55 in 2026, and a young man.</summary>
+Public Class StaffFixture
+    Implements IDisposable
+
+    Public ReadOnly Key As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
+    Private ReadOnly m_Dept As New TELDARA.Dictionary.BoPhanClass
+    Private ReadOnly m_Staff As New List(Of Integer)
+
+    Public Sub New()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        SessionHelper.Load("admin", 1)
+        With m_Dept
+            .ID_DV = SessionHelper.ID_DV : .MA_BP = Key : .TEN_BP = "Phòng thử" : .CHI_TIET = True
+            .Insert()
+            .ID_BP = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = '" & Key & "'", False))
+        End With
+        For Each s In {"A|1|1966-05-10", "B|0|1971-03-15", "C|1|1990-12-20"}
+            Dim p = s.Split("|"c)
+            Dim h As New bit2NhanSuHoSo_Class With {.EmployeeCode = Key & p(0), .FullName = "Người " & p(0), .pGIOI_TINH = (p(1) = "1"),
+                .pNGAY_SINH = CDate(p(2)), .pNGAY_VAOCTY = #1/1/2015#, .pNGAY_CAP_CMT = #1/1/2010#}
+            h.Insert()
+            ' No 008 class sets a person's department: it is the staff record's ID_BP.
+            Db.Execute("UPDATE bit2NhanSuHoSo SET ID_BP = @ID_BP, ID_DV = @ID_DV WHERE ID_DT = @ID_DT",
+                {New DbParameter("@ID_BP", m_Dept.ID_BP, False), New DbParameter("@ID_DV", SessionHelper.ID_DV, False), New DbParameter("@ID_DT", h.EmployeeId, False)}, False)
+            m_Staff.Add(h.EmployeeId)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Staff.ForEach(Sub(id) Call New bit2NhanSuHoSo_Class().Delete(id))
+        m_Dept.Delete(m_Dept.ID_BP)
+    End Sub
+End Class
+
+Public Class ReportFormTests
+    Implements IClassFixture(Of StaffFixture)
+
+    Private ReadOnly Key As String
+
+    Public Sub New(staff As StaffFixture)
+        Key = staff.Key
+    End Sub
+
+    Private Shared Function Box(f As Form, name As String) As Object
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' <summary>Chooses the department (and person) as the boxes' Validating does, clicks OK, returns the previewed staff.</summary>
+    Private Function Run(f As Form, deptBox As String, Optional staffBox As String = "", Optional person As String = "") As String()
+        f.Show()
+        Call New TELDARA.Dictionary.BoPhanClass().SelectList(f, Box(f, deptBox), Nothing, "MA_BP", "TEN_BP", CObj(Key), False, 0)
+        If staffBox <> "" Then Call New bit2NhanSuHoSo_Class().SelectList(f, Box(f, staffBox), Nothing, "MA_DT", "TEN_DT", CObj(Key & person), False)
+        Try
+            CType(f.GetType().GetProperty("btnOK", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripItem).PerformClick()
+            Dim previews = Application.OpenForms.OfType(Of TELDARA.Report.Common.ReportPreviewForm)().ToList()
+            Dim dt As DataTable = previews.Last().ReportObject.ReportSourceSet
+            previews.ForEach(Sub(pv) pv.Dispose())
+            Return dt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("MA_DT")).Substring(Key.Length)).OrderBy(Function(c) c).ToArray()
+        Finally
+            f.Dispose()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub StaffListShowsTheChosenDepartmentsStaff()
+        Assert.Equal({"A", "B", "C"}, Run(New frmNhanSuDanhSach_Report(), "c1ddMA_BP2"))
+    End Sub
+
+    <Fact>
+    Public Sub StaffListFiltersOnTheChosenPerson()
+        Assert.Equal({"B"}, Run(New frmNhanSuDanhSach_Report(), "c1ddMA_BP2", "c1ddMA_DT2", "B"))
+    End Sub
+
+    <Fact>
+    Public Sub RetirementAgeIsSixtyForMenAndFiftyFiveForWomen()
+        Dim f As New frmNhanSuDenTuoiNghiHuu_Report()
+        Box(f, "c1dDenNgay").Value = #4/1/2026#
+        Assert.Equal({"B"}, Run(f, "c1ddBoPhan"))
+        f = New frmNhanSuDenTuoiNghiHuu_Report()
+        Box(f, "c1dDenNgay").Value = #5/10/2026#
+        Assert.Equal({"A", "B"}, Run(f, "c1ddBoPhan"))
+    End Sub
+
+End Class

@@ -1,0 +1,143 @@
+Imports System.IO
+Imports NPOI.XSSF.UserModel
+
+' 003's jobs through its own classes, on postings of a test account dated 2099 (the stand-in database
+' with database/*.sql loaded): January's posting makes February's opening balance.
+Public Class PostingsFixture
+    Implements IDisposable
+
+    Public ReadOnly Account As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
+    Public ReadOnly FirstId As Integer = 700000000 + New Random().Next(1000000) * 10
+
+    Public Sub New()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        SessionHelper.Load("admin", 1)
+        ' ID_PS, date, voucher no, debit, credit, amount; the last leaves receivable 131 without its partner
+        For Each p In {"0|2099-01-10|" & Account & "A|" & Account & "|411|500", "1|2099-02-05|" & Account & "B|" & Account & "|411|200",
+                       "2|2099-02-20|" & Account & "C|642|" & Account & "|50", "3|2099-02-21|" & Account & "D|131|511|70"}
+            Dim v = p.Split("|"c)
+            Db.Execute("INSERT INTO BITvSoCai (ID_PS, ID_DV, NGAY_CT, SO_CT, DIEN_GIAI, MA_TK_NO, MA_TK_CO, TIEN) VALUES (@ID_PS, 1, @NGAY, @SO_CT, 'Thử', @NO, @CO, @TIEN)",
+                {New DbParameter("@ID_PS", FirstId + CInt(v(0))), New DbParameter("@NGAY", CDate(v(1))), New DbParameter("@SO_CT", v(2)),
+                 New DbParameter("@NO", v(3)), New DbParameter("@CO", v(4)), New DbParameter("@TIEN", CDec(v(5)))})
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Db.Execute("DELETE FROM BITvSoCai WHERE ID_PS BETWEEN @A AND @B", {New DbParameter("@A", FirstId), New DbParameter("@B", FirstId + 9)})
+    End Sub
+End Class
+
+Public Class ReportCommonTests
+    Implements IClassFixture(Of PostingsFixture)
+
+    Private ReadOnly P As PostingsFixture
+
+    Public Sub New(fixture As PostingsFixture)
+        P = fixture
+    End Sub
+
+    ''' <summary>Closes the message boxes the code asks while a test runs (answers No/Cancel).</summary>
+    Private Shared Function CloseDialogs() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+        t.Start()
+        Return t
+    End Function
+
+    Private Function Ledger(fromDate As Date, toDate As Date) As ReportsClass
+        Dim rpt As New ReportsClass With {.ReportSource = "dbo.spSoChiTietTaiKhoan", .HasOpeningValue = True, .Accumulated = True,
+            .LeftColumn = "PS_NO", .RightColumn = "PS_CO", .AccumulatedColumn = "DU_CUOI", .Name = "SoChiTietTaiKhoan"}
+        rpt.ReportSourceParameterList = New List(Of DbParameter) From {New DbParameter("@TU_NGAY", fromDate), New DbParameter("@DEN_NGAY", toDate),
+            New DbParameter("@MA_TK", P.Account), New DbParameter("@MA_TKDUs", ""), New DbParameter("@ID_DV", 1), New DbParameter("@ID_DT", 0),
+            New DbParameter("@ID_SP", 0), New DbParameter("@ID_KM", 0), New DbParameter("@ID_VV", 0), New DbParameter("@ID_YTP", 0),
+            New DbParameter("@ID_TT", 0), New DbParameter("@ID_NHOM_DT", 0), New DbParameter("@ID_NHOM_SP", 0)}
+        rpt.ShowTableViewWithAction("NGAY_CT:Ngày;SO_CT:Số CT;PS_NO:Nợ;PS_CO:Có;DU_CUOI:Dư")
+        Application.OpenForms.OfType(Of TablePreviewForm)().ToList().ForEach(Sub(f) f.Dispose())
+        Return rpt
+    End Function
+
+    <Fact>
+    Public Sub AccountLedgerOpensWithEarlierPostingsAndExportsToExcel()
+        Dim rpt = Ledger(#2/1/2099#, #2/28/2099#)
+        Assert.Equal(500D, rpt.OpeningValue)
+        Dim rows = CType(rpt.ReportSourceSet, DataTable).Select("SO_CT LIKE '" & P.Account & "*'", "NGAY_CT")
+        Assert.Equal({700D, 650D}, rows.Select(Function(r) CDec(r("DU_CUOI"))).ToArray())
+        Dim file = Path.Combine(Path.GetTempPath(), P.Account & ".xlsx")
+        Using CloseDialogs()
+            rpt.SaveExcel(file, CType(rpt.ReportSourceSet, DataTable).DefaultView)
+        End Using
+        Using s = IO.File.OpenRead(file)
+            Dim sheet = New XSSFWorkbook(s).GetSheetAt(0)
+            Dim values = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(i) sheet.GetRow(i)).Where(Function(r) r IsNot Nothing) _
+                .SelectMany(Function(r) r.Cells).Where(Function(c) c.CellType = NPOI.SS.UserModel.CellType.Numeric).Select(Function(c) CDec(c.NumericCellValue)).ToList()
+            Assert.Contains(650D, values)
+        End Using
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningBalanceIsTheDayBeforeThePeriod()
+        ' From 6 February the 5 February posting is already in the opening balance.
+        Assert.Equal(700D, Ledger(#2/6/2099#, #2/28/2099#).OpeningValue)
+    End Sub
+
+    <Fact>
+    Public Sub ErrorCheckReportsOnlyTheTickedKinds()
+        Using f As New KiemTraLoiForm
+            f.ActionLoadSettings()
+            f.TU_NGAY = #2/1/2099#
+            f.DEN_NGAY = #2/28/2099#
+            f.SearchError()
+            Assert.Contains(f.DataSource.Rows.Cast(Of DataRow), Function(r) CStr(r("SO_CT")) = P.Account & "D" AndAlso CStr(r("DIEN_GIAI_LOI")).Contains("thiếu đối tượng"))
+            CType(f.Controls.Find("chkBIT_DT", True)(0), CheckBox).Checked = False
+            f.SearchError()
+            Assert.DoesNotContain(f.DataSource.Rows.Cast(Of DataRow), Function(r) CStr(r("SO_CT")) = P.Account & "D")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VoucherSearchSumsOneRowPerVoucher()
+        Using f As New TimKiemChungTuForm
+            f.TU_NGAY = #1/1/2099#
+            f.DEN_NGAY = #12/31/2099#
+            f.SO_CT = P.Account & "B"
+            CType(f.Controls.Find("optSummaryView", True)(0), RadioButton).Checked = True
+            f.SearchBiLL()
+            Assert.Equal(200D, CDec(f.DataSource.Rows.Cast(Of DataRow).Single()("TIEN")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditedPrintTemplateIsSavedNotDeleted()
+        Dim tag As New DbParameter("@T", "ID_LOAI_CT=" & (P.FirstId Mod 100000 + 1))
+        Db.Execute("INSERT INTO bit9Reports (ReportUI, ReportName, ReportTitle, ReportDescription, ReportFile, ReportSource, ReportSourceSub, ReportTag, ReportIndex, BranchID) " &
+                   "VALUES ('btnThu', 'PhieuKeToan', 'Thử', 'Cũ', '', '', '', @T, 1, 0)", tag)
+        Try
+            Using f As New MauInChungTuForm With {.ID_LOAI_CT = P.FirstId Mod 100000 + 1}
+                f.Show()
+                Dim run = Sub(name As String, args As Object()) f.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
+                run("SetFormState", {CInt(ActionStateEnum.Editing)})
+                Dim grid As Object = f.Controls.Find("c1gList", True)(0)
+                grid(grid.Rows.Fixed, "ReportDescription") = "Mới"
+                run("btnSave_Click", {Nothing, EventArgs.Empty})
+            End Using
+            Assert.Equal("Mới", Db.ExecuteScalar("SELECT ReportDescription FROM bit9Reports WHERE ReportTag = @T", tag))
+        Finally
+            Db.Execute("DELETE FROM bit9Reports WHERE ReportTag = @T", tag)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NumbersAreSpelledInVietnamese()
+        App.CultureInfo = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        Dim s As New NumberSpellingClass
+        Assert.Equal("Một nghìn hai trăm ba mươi bốn đồng", s.SpellMoney(1234))
+        Assert.Equal("Hai triệu không trăm mười lăm đồng", s.SpellMoney(2000015))
+        Assert.Equal("Âm mười lăm đồng", s.SpellMoney(-15))
+        Assert.Equal("Không đồng", s.SpellMoney(0))
+        Assert.Equal("Một trăm đồng và năm sáu xu", s.SpellMoney("100.56"))
+        Assert.Equal("Ba phẩy không năm", s.SpellNumber("3.05"))
+        Assert.Equal("", s.SpellMoney("abc"))
+    End Sub
+End Class
