@@ -30,6 +30,14 @@ Public Class MainForm
         AddForm(danhMuc, "Kỳ kế toán", Function() New Dictionary.KyKeToanForm())
         AddForm(danhMuc, "Hệ thống tài khoản", Function() New Dictionary.TaiKhoanForm())
         AddForm(danhMuc, "Hàng hóa, vật tư, nguồn lực", Function() New Dictionary.NguonLucForm())
+
+        Const baoCao As String = "Báo cáo"
+        AddForm(baoCao, "Báo cáo", Function() New Report.Common.JReportForm())
+        AddForm(baoCao, "Báo cáo (mẫu chung)", Function() New Report.Common.ReportFormBase())
+        AddForm(baoCao, "Mẫu in chứng từ", Function() New Report.Common.MauInChungTuForm())
+        AddForm(baoCao, "Tìm kiếm chứng từ", Function() New Report.Common.TimKiemChungTuForm())
+        AddForm(baoCao, "Tổng hợp số liệu, khóa sổ", Function() New Report.Common.TongHopSoLieuForm())
+        AddForm(baoCao, "Kiểm tra lỗi", Function() New Report.Common.KiemTraLoiForm())
     End Sub
 
     ''' <summary>Adds an item to the part's menu that creates the form and shows it.</summary>
