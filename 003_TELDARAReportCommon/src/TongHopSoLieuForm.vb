@@ -58,7 +58,26 @@ Public Class TongHopSoLieuForm
 
 #Region "BUTTON"
 
+    ''' <summary>
+    ''' Closes the ticked units' account balances (Số dư tài khoản) and stock (Hàng tồn kho) at the
+    ''' period's end, as the accounting-period form's closing does, then marks the periods whose end
+    ''' now holds closing data.
+    ''' </summary>
     Private Sub btnCalculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalculate.Click
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            Dim kyKeToan As New TELDARA.Dictionary.KyKeToanClass
+            For Each row As DataRow In m_dtDV.Select("CHON = 1")
+                If chkCheckAll.Checked Then kyKeToan.ChotCuoiKyTaiKhoan(c1dDEN_NGAY.Value, row("ID_DV"), "")
+                If CheckBox1.Checked Then kyKeToan.ChotCuoiKyKho(c1dDEN_NGAY.Value, row("ID_DV"), 0, 0)
+            Next
+            Db.ExecuteSP("spKyKeToan___Update_DA_CHOT", False)
+            Fx.Alert("Đã thực hiện lệnh.", , , System.Drawing.ContentAlignment.MiddleLeft)
+        Catch ex As Exception
+            Fx.ThongBao(ex.Message, , , System.Drawing.ContentAlignment.MiddleLeft, , eDefaultButton.Button1)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
