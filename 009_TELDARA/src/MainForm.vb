@@ -38,6 +38,15 @@ Public Class MainForm
         AddForm(baoCao, "Tìm kiếm chứng từ", Function() New Report.Common.TimKiemChungTuForm())
         AddForm(baoCao, "Tổng hợp số liệu, khóa sổ", Function() New Report.Common.TongHopSoLieuForm())
         AddForm(baoCao, "Kiểm tra lỗi", Function() New Report.Common.KiemTraLoiForm())
+
+        Const baoCaoNhanSu As String = "Báo cáo nhân sự"
+        AddForm(baoCaoNhanSu, "Danh sách nhân sự", Function() New HumanRource.Report.frmNhanSuDanhSach_Report())
+        AddForm(baoCaoNhanSu, "Danh bạ nhân sự", Function() New HumanRource.Report.frmReportNhanSuTongHop() With {.m_FormType = "00020"})
+        AddForm(baoCaoNhanSu, "Nhân sự đến hạn bảo hiểm", Function() New HumanRource.Report.frmNhanSuDenHanBaoHiem_Report())
+        AddForm(baoCaoNhanSu, "Nhân sự đến tuổi nghỉ hưu", Function() New HumanRource.Report.frmNhanSuDenTuoiNghiHuu_Report())
+        AddForm(baoCaoNhanSu, "Thống kê theo độ tuổi", Function() New HumanRource.Report.frmNhanSuThongKeTheoDoTuoi_Report())
+        AddForm(baoCaoNhanSu, "Thống kê theo sinh nhật", Function() New HumanRource.Report.frmNhanSuThongKeTheoSinhNhat_Report())
+        AddForm(baoCaoNhanSu, "Chọn cột hiển thị", Function() New HumanRource.Report.frmHienThiBaoCaoDong())
     End Sub
 
     ''' <summary>Adds an item to the part's menu that creates the form and shows it.</summary>
