@@ -6,9 +6,9 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhKyLuatForm
     Inherits FormBase16
 
-    Private m_ThongTinNhanSuClass As ThongTinNhanSuClass
+    Private m_ThongTinNhanSuClass As New ThongTinNhanSuClass
 
-    Private m_BoPhanClass As BoPhanClass
+    Private m_BoPhanClass As New BoPhanClass
     Private m_AllowAutoLoad As Boolean
 
     Private qtkl As DataTable
@@ -43,8 +43,8 @@ Partial Public Class QuaTrinhKyLuatForm
             ' Reset on every read, so with no tree selection this returns 0 and the stored value
             ' is overwritten.
             m_ID_BP = 0
-            If treeBoPhan.SelectedRow IsNot Nothing Then
-                m_ID_BP = CInt(IsNull(treeBoPhan.SelectedRow("ID_BP"), 0))
+            If trvBP.SelectedRow IsNot Nothing Then
+                m_ID_BP = CInt(IsNull(trvBP.SelectedRow("ID_BP"), 0))
             End If
             Return m_ID_BP
         End Get
@@ -92,21 +92,21 @@ Partial Public Class QuaTrinhKyLuatForm
         Dim dtBP As DataTable = m_BoPhanClass.BoPhan_ID_DV(m_ID_DV)
         Dim BoPhanNode As Object = Nothing
 
-        treeBoPhan.Nodes.Clear()
-        treeBoPhan.AddTreeNode(dtBP, "TenBP", "ID_BP", "ID_BP_Cha")
+        trvBP.Nodes.Clear()
+        trvBP.AddTreeNode(dtBP, "TenBP", "ID_BP", "ID_BP_Cha")
 
         ' After the tree is rebuilt, this reselects the department from the last ID_BP read, if it
         ' still exists.
         If m_ID_BP <> 0 Then
-            BoPhanNode = treeBoPhan.SearchNode(m_ID_BP, treeBoPhan.Nodes)
+            BoPhanNode = trvBP.SearchNode(m_ID_BP, trvBP.Nodes)
             If BoPhanNode IsNot Nothing Then
-                treeBoPhan.SelectedNode = CType(BoPhanNode, TreeNode)
+                trvBP.SelectedNode = CType(BoPhanNode, TreeNode)
             End If
         End If
 
         m_AllowAutoLoad = True
 
-        treeBoPhan.ExpandAll()
+        trvBP.ExpandAll()
         c1gDanhSach_Load()
     End Sub
 
@@ -132,7 +132,7 @@ Partial Public Class QuaTrinhKyLuatForm
             c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
         End If
 
-        lblTongSo.Text = dtTTNS.Rows.Count.ToString()
+        lblCount.Text = dtTTNS.Rows.Count.ToString()
 
         LoadQuaTrinhKyLuat()
     End Sub
@@ -145,13 +145,13 @@ Partial Public Class QuaTrinhKyLuatForm
         ' With no selected row, the history is loaded for ID 0 and the employee name is blanked.
         m_ID_DT = 0
         If c1gDanhSach.Row = -1 OrElse c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed <= 0 Then
-            lblHoTen.Text = ""
+            lblNV.Text = ""
         Else
             m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
-            lblHoTen.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HoTen"))
+            lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HoTen"))
         End If
 
-        qtkl = Me.bit2QTrKyLuat.LoadID_DT(m_ID_DT)
+        qtkl = Me.bit2QTrKyLuat.LoadID_DT(m_ID_DT) : dtTo = qtkl
         c1QuaTrinhKyLuat.DataSource = qtkl
         c1QuaTrinhKyLuat.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
 
@@ -215,7 +215,7 @@ Partial Public Class QuaTrinhKyLuatForm
         ' States 21 and 31 enter edit mode. The tree and employee grid are locked so the selected
         ' employee cannot change while records are entered.
         If TrangThaiForm = 21 Or TrangThaiForm = 31 Then
-            treeBoPhan.Enabled = False
+            trvBP.Enabled = False
             c1gDanhSach.Enabled = False
 
             c1QuaTrinhKyLuat.AllowEditing = True
@@ -224,9 +224,9 @@ Partial Public Class QuaTrinhKyLuatForm
             c1QuaTrinhKyLuat.Select(c1QuaTrinhKyLuat.Row, c1QuaTrinhKyLuat.Cols.Fixed + 2)
 
             SetVisible(False, bThem, bSua, bXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetVisible(True, bLuu, bHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(True, btnGhi, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            treeBoPhan.Enabled = True
+            trvBP.Enabled = True
             c1gDanhSach.Enabled = True
 
             c1QuaTrinhKyLuat.AllowEditing = False
@@ -234,7 +234,7 @@ Partial Public Class QuaTrinhKyLuatForm
             ErrorProvider1.Clear()
 
             SetVisible(True, bThem, bSua, bXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetVisible(False, bLuu, bHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetVisible(False, btnGhi, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 #End Region

@@ -59,33 +59,33 @@ Partial Public Class QuaTrinhKyLuatForm
     End Function
 
     Private Sub QuaTrinhKyLuatForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        KhoiTaoNutLenh(Me, Me, btnSoQTCT, btnXoaTatCa, btnGhi, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        KhoiTaoNutLenh(Me, Me, bSua, bXoa, btnGhi, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' Loaded stays False while the grids and unit list are filled, so the combo's change
         ' handler ignores values set during startup.
         Loaded = False
-        KhoiTaoLuoi(C1DanhSach)
+        KhoiTaoLuoi(c1gDanhSach)
         KhoiTaoLuoi(c1QuaTrinhKyLuat)
         LoadDonVi()
         Loaded = True
     End Sub
 
 #Region "Danh sách"
-    Private Sub gvLuoi_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub gvLuoi_KeyDown(sender As Object, e As KeyEventArgs) Handles c1QuaTrinhKyLuat.KeyDown
         ' Each shortcut fires only while its own button has focus.
         If e.KeyCode = Keys.F12 And btnGhi.Focused Then
             btnGhi_Click(btnGhi, e)
         ElseIf e.KeyCode = Keys.F10 And btnDong.Focused Then
             btnDong_Click(btnDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And btnXoaTatCa.Focused Then
-            tslXoaTatCa_Click(btnXoaTatCa, e)
-        ElseIf e.KeyCode = Keys.F3 And btnSoQTCT.Focused Then
-            tslSoQTCT_Click(btnSoQTCT, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And bXoa.Focused Then
+            tslXoaTatCa_Click(bXoa, e)
+        ElseIf e.KeyCode = Keys.F3 And bSua.Focused Then
+            tslSoQTCT_Click(bSua, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' In modes 21 and 31, Escape returns to the list only when no cell editor is open. In
             ' any other mode it closes the form.
             If CurrentType = 21 Or CurrentType = 31 Then
                 If c1QuaTrinhKyLuat.Editor Is Nothing Then
-                    btnQuayLai_Click(btnQuayLai, e)
+                    btnQuayLai_Click(btnCancel, e)
                 End If
             Else
                 btnDong_Click(btnDong, e)
@@ -95,25 +95,25 @@ Partial Public Class QuaTrinhKyLuatForm
 #End Region
 
 #Region "User"
-    Private Sub c1cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs)
+    Private Sub c1cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs) Handles cboDonVi.SelectedValueChanged
         If Loaded Then
             If KiemTraDonVi() Then
                 LoadBoPhan()
             Else
                 ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' The combo is put back to the value kept in its Tag.
-                SetComboValue(c1cboDonVi, c1cboDonVi.Tag)
+                SetComboValue(cboDonVi, cboDonVi.Tag)
             End If
         End If
     End Sub
 
-    Private Sub tvwDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub tvwDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvBP.AfterSelect
         c1gDanhSach_Load()
     End Sub
 #End Region
 
 #Region "Lưới"
-    Private Sub c1Lưới_Cellchange(ByVal sender As Object, ByVal e As RangeEventArgs)
+    Private Sub c1Lưới_Cellchange(ByVal sender As Object, ByVal e As RangeEventArgs) Handles c1gDanhSach.AfterRowColChange
         LoadDuLieu()
     End Sub
 
@@ -134,43 +134,43 @@ Partial Public Class QuaTrinhKyLuatForm
 #End Region
 
 #Region "Command"
-    Private Sub btnDong_Click(sender As Object, e As EventArgs)
+    Private Sub btnDong_Click(sender As Object, e As EventArgs) Handles btnDong.Click
         Me.Close()
     End Sub
 
-    Private Sub tslXoaTatCa_Click(sender As Object, e As EventArgs)
+    Private Sub tslXoaTatCa_Click(sender As Object, e As EventArgs) Handles bXoa.Click
         ' Zero means no person is selected, so there is nothing to delete.
         If m_ID_DT = 0 Then
             MessageBox.Show("Chưa chọn đối tượng", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Return
         End If
-        If MessageBox.Show("" & lblTenDoiTuong.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then Return
+        If MessageBox.Show("" & lblNV.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then Return
         Me.bit2QTrKyLuat.Delete_AllQTCT(m_ID_DT)
         LoadDuLieu()
     End Sub
 #End Region
 
 #Region "Sổ"
-    Private Sub tslSoQTCT_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tslSoQTCT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bSua.Click
         Me.CurrentType = 31
         ChangeCurrentType(Me.CurrentType)
     End Sub
 #End Region
 
 #Region "Command sys"
-    Private Sub btnQuayLai_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnQuayLai_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If dtTo IsNot Nothing Then
             ' Unsaved grid edits are discarded before leaving the mode.
             dtTo.RejectChanges()
         End If
-        ResetLuoi(C1DanhSach)
+        ResetLuoi(c1gDanhSach)
         Me.CurrentType = 0
         ChangeCurrentType(Me.CurrentType)
     End Sub
 #End Region
 
 #Region "C1 Excel: Loading process"
-    Private Sub btnGhi_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnGhi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGhi.Click
         Try
             ' Pending cell and binding edits are committed first; otherwise the last typed value
             ' is missing from GetChanges.

@@ -19,7 +19,7 @@ Partial Public Class QuaTrinhKyLuatForm
 #End Region
 
 
-    Private Sub gridNhanVien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub gridNhanVien_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gDanhSach.KeyDown
         Try
             If c1gDanhSach.AllowEditing Then
                 If c1gDanhSach.AllowDelete Then
@@ -39,7 +39,7 @@ Partial Public Class QuaTrinhKyLuatForm
                                 Else
                                     ' Button2 (No) is the default, so pressing Enter keeps the
                                     ' row.
-                                    If MessageBoxEx.Show(CStr("Bạn có muốn xóa " & c1gDanhSach(c1gDanhSach.Row, "HoTen") & " khỏi " & lblTieuDe.Text & " ?" & " " & LANG.Items("Message.DoYouWantToDeleteRecord") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
+                                    If MessageBoxEx.Show(CStr("Bạn có muốn xóa " & c1gDanhSach(c1gDanhSach.Row, "HoTen") & " khỏi " & LblQT_Daotao.Text & " ?" & " " & LANG.Items("Message.DoYouWantToDeleteRecord") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                                         c1gDanhSach.RemoveItem(c1gDanhSach.Row)
                                         c1gDanhSach.Select(c1gDanhSach.Row, c1gDanhSach.Cols("HoTen").Index)
                                     End If

@@ -104,7 +104,7 @@ Partial Public Class QuaTrinhKyLuatForm
     End Function
 
     Private Sub ShowQuaTrinh(ByVal sender As Object, ByVal e As EventArgs)
-        FormLoader.ShowForm(GetType(QuaTrinhChiTietForm).FullName, m_ID_DT, 0, 0)
+        FormLoader.ShowForm(GetType(QuaTrinhKyLuatForm).FullName, m_ID_DT, 0, 0)
     End Sub
 
 #End Region

@@ -17,7 +17,7 @@ Partial Public Class QuaTrinhKyLuatForm
   ''' These defaults stay in effect only when the parameterless constructor is used.
   ''' </summary>
   Public m_ID_DV As Int32 = 0
-  Public m_ID_BP As Int32 = KhoiTao_ID_BP()
+  Public m_ID_BP As Int32 = GetDefaultID_BP()
   Public m_ID_DT As Int32 = 0
   Public m_ID_DTs As String = ""
   Private objBoPhan As BoPhanClass = New BoPhanClass()

@@ -8,8 +8,8 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     Inherits FormBase16
 
 #Region " Khai bao bien toan cuc "
-    Dim _ThongTinNhanSu As ThongTinNhanSuClass
-    Dim _BoPhan As BoPhanClass
+    Dim _ThongTinNhanSu As New ThongTinNhanSuClass
+    Dim _BoPhan As New BoPhanClass
     ''' <summary>
     ''' Guard flag for the load chain. Each loader returns at once while it is False, and sets
     ''' it False while it repopulates controls, so loads set off during repopulation do nothing.
@@ -69,22 +69,22 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                 m_ID_DV = cmbIDThuyenChuyen.SelectedValue
             End If
             dtBoPhan = _BoPhan.IDChung(m_ID_DV)
-            CBCtrlBoPhan.Nodes.Clear()
-            CBCtrlBoPhan.AddTreeNode(dtBoPhan, "", "ID", "Bộ phận")
+            TreeView.Nodes.Clear()
+            TreeView.AddTreeNode(dtBoPhan, "", "ID", "Bộ phận")
             ' The previous department is reselected only if its node exists in the new unit's
             ' tree.
             If m_ID_BP <> 0 Then
-                tnNode = CBCtrlBoPhan.SearchNode(m_ID_BP, CBCtrlBoPhan.Nodes)
+                tnNode = TreeView.SearchNode(m_ID_BP, TreeView.Nodes)
                 If tnNode IsNot Nothing Then
-                    CBCtrlBoPhan.SelectedNode = tnNode
+                    TreeView.SelectedNode = tnNode
                 End If
             End If
             ' Must be True before c1gDanhSach_Load, which does nothing otherwise.
             blnByAction = True
-            CBCtrlBoPhan.ExpandAll()
+            TreeView.ExpandAll()
             c1gDanhSach_Load()
         Catch ex As Exception
-            _Log.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
+            LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
         End Try
     End Sub
 
@@ -96,8 +96,8 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             blnByAction = False
             m_ID_BP = 0
             Dim hrm_thu As New bit2NhanSuHoSo
-            If CBCtrlBoPhan.SelectedItem IsNot Nothing Then
-                m_ID_BP = CBCtrlBoPhan.SelectedItem("ID")
+            If TreeView.SelectedItem IsNot Nothing Then
+                m_ID_BP = TreeView.SelectedItem("ID")
             End If
             dt_QuaTrinh = _ThongTinNhanSu.LoadData(m_ID_DV, m_ID_BP)
             ' Redraw stays off while binding and auto-sizing, so the grid repaints once.
@@ -113,7 +113,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                 ' column named "". The cell selected is the first scrollable column.
                 c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("").Index, False), c1gDanhSach.Cols.Fixed + 1)
             End If
-            lblTongSo.Text = dt_QuaTrinh.Rows.Count.ToString()
+            lblCount.Text = dt_QuaTrinh.Rows.Count.ToString()
             LoadQuaTrinh()
         End If
     End Sub
@@ -129,30 +129,30 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         Try
             If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
                 m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, ""))
-                MemMaHoSo.Caption = CStr(c1gDanhSach(c1gDanhSach.RowSel, "MAHS"))
+                lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "MAHS"))
             Else
-                MemMaHoSo.Caption = ""
+                lblNV.Text = ""
             End If
 
-            dt_QuaTrinh = HRM_QTrThuyenChuyen.LoadID_DT(m_ID_DT)
+            dt_QuaTrinh = HRM_QTrThuyenChuyen.LoadID_DT(m_ID_DT) : dtLSTC = dt_QuaTrinh : _vw = dt_QuaTrinh
             grdQuaTrinhThuyenChuyen.DataSource = dt_QuaTrinh
             grdQuaTrinhThuyenChuyen.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
             blnByAction = True
 
             If m_ID_DT = 0 Or KTRA_XET_HS_THUOC_HDR(m_ID_DT) Then
-                SetControlsEnabled(False, btnThem, btnNhapExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                SetControlsEnabled(False, btAdd, btExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Else
-                SetControlsEnabled(True, btnThem, btnNhapExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                SetControlsEnabled(True, btAdd, btExcel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
 
             ' Delete is enabled only when the employee has at least one transfer record.
             If dt_QuaTrinh.Rows.Count > 0 Then
-                SetControlsEnabled(True, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                SetControlsEnabled(True, btDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Else
-                SetControlsEnabled(False, btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                SetControlsEnabled(False, btDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             End If
         Catch ex As Exception
-            _Log.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
+            LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
         End Try
     End Sub
 

@@ -46,27 +46,27 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         ' Kinds 21 and 31 open the grid for editing and adding rows. Every other kind leaves it
         ' read-only.
         If Me.KieuTuyenDung = 21 Or Me.KieuTuyenDung = 31 Then
-            Me.btnPrint.Enabled = False
-            Me.btnExport.Enabled = False
+            Me.btPrint.Enabled = False
+            Me.btExcel.Enabled = False
             ' In editing mode Print, Export, Close, New, Edit and Delete are all off, so only Save
             ' and Cancel stay available.
-            Me.btnClose.Enabled = False
+            Me.btClose.Enabled = False
             Me.grdQuaTrinhThuyenChuyen.AllowEditing = True
             Me.grdQuaTrinhThuyenChuyen.AllowAddNew = True
             Me.grdQuaTrinhThuyenChuyen.Focus()
             ' Puts the cursor on the third column after the fixed columns.
             Me.grdQuaTrinhThuyenChuyen.Select(Me.grdQuaTrinhThuyenChuyen.Row, Me.grdQuaTrinhThuyenChuyen.Cols.Fixed + 2)
-            Me.UpdateControls(False, Me.btnNew, Me.btnEdit, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.UpdateControls(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.SetVisible(False, Me.btAdd, Me.btEdit, Me.btDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.SetVisible(True, Me.btSave, Me.btCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            Me.btnPrint.Enabled = True
-            Me.btnExport.Enabled = True
-            Me.btnClose.Enabled = True
+            Me.btPrint.Enabled = True
+            Me.btExcel.Enabled = True
+            Me.btClose.Enabled = True
             Me.grdQuaTrinhThuyenChuyen.AllowEditing = False
             Me.grdQuaTrinhThuyenChuyen.AllowAddNew = False
-            Me.TabBase1.Select()
-            Me.UpdateControls(True, Me.btnNew, Me.btnEdit, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.UpdateControls(False, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.c1gDanhSach.Select()
+            Me.SetVisible(True, Me.btAdd, Me.btEdit, Me.btDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.SetVisible(False, Me.btSave, Me.btCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 

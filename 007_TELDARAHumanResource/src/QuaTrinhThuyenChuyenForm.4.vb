@@ -7,12 +7,12 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
     Dim dtLSTC As DataTable
 
-    Private Sub _Load(ByVal sender As Object, ByVal e As System.EventArgs)
-        InitControl(Me, Me.btnSua, Me.btnXoa, Me.btnGhi, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+    Private Sub _Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        InitControl(Me, Me.btEdit, Me.btDelete, Me.btSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' Keeps LoadBoPhan from reacting to selection changes raised while LoadDonVi fills the
         ' unit list; it is set back to True once loading ends.
         Me.add = False
-        Me.pnlChiTiet.BringToFront()
+        Me.grdDinhKem.BringToFront()
         Me.grdQuaTrinhThuyenChuyen.BringToFront()
 
         Me.LoadDonVi()
@@ -20,32 +20,32 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     End Sub
 
 
-    Private Sub FormBase16_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FormBase16_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
-        If e.KeyCode = Keys.F12 And Me.btnGhi.Enabled Then
-            LSTC_Ghi(Me.btnGhi, e)
-        ElseIf e.KeyCode = Keys.F10 And Me.btnDong.Enabled Then
-            LSTC_Dong(Me.btnDong, e)
-        ElseIf e.Shift And e.KeyCode = Keys.F8 And Me.btnXoa.Enabled Then
-            LSTC_Xoa(Me.btnXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And Me.btnSua.Enabled Then
-            LSTC_Sua(Me.btnSua, e)
+        If e.KeyCode = Keys.F12 And Me.btSave.Enabled Then
+            LSTC_Ghi(Me.btSave, e)
+        ElseIf e.KeyCode = Keys.F10 And Me.btClose.Enabled Then
+            LSTC_Dong(Me.btClose, e)
+        ElseIf e.Shift And e.KeyCode = Keys.F8 And Me.btDelete.Enabled Then
+            LSTC_Xoa(Me.btDelete, e)
+        ElseIf e.KeyCode = Keys.F3 And Me.btEdit.Enabled Then
+            LSTC_Sua(Me.btEdit, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' States 21 and 31 are editing states. Escape cancels them only when no grid cell
             ' editor is open, so a first Escape can end the cell edit without dropping the form's
             ' changes.
             If Me.FormState = 21 Or Me.FormState = 31 Then
                 If Me.grdQuaTrinhThuyenChuyen.Editor Is Nothing Then
-                    LSTC_Huy(Me.btnHuy, e)
+                    LSTC_Huy(Me.btCancel, e)
                 End If
             Else
-                LSTC_Dong(Me.btnDong, e)
+                LSTC_Dong(Me.btClose, e)
             End If
         End If
 
     End Sub
 
-    Private Sub _KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub _KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdQuaTrinhThuyenChuyen.KeyDown
 
         Try
             If Me.grdQuaTrinhThuyenChuyen.AllowEditing Then
@@ -55,7 +55,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                     ' A row with an empty key cell is removed without asking.
                     If String.IsNullOrEmpty(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, ""))) OrElse Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") Is Nothing Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
-                    ElseIf Show_MsgBox("" & Me.HRM_CanBo.ho_ten & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                    ElseIf Show_MsgBox("" & Me.lblNV.Text & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
                     Else
                         Me.grdQuaTrinhThuyenChuyen.Select(Me.grdQuaTrinhThuyenChuyen.Row, Me.grdQuaTrinhThuyenChuyen.Col)
@@ -64,7 +64,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             End If
 
         Catch ex As Exception
-            Main.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+            LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         End Try
     End Sub
 
@@ -72,7 +72,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
     End Sub
 
-    Private Sub LoadBoPhan(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadBoPhan(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbIDThuyenChuyen.SelectedValueChanged
 
         ' Ignores events until _Load has finished.
         If Not Me.add Then Exit Sub
@@ -82,7 +82,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         Else
             ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' Restores the previous unit from Tag when CheckDonVi rejects the new choice.
-            Me.cboDonVi.Text = CStr(Me.cboDonVi.Tag)
+            Me.cmbIDThuyenChuyen.Text = CStr(Me.cmbIDThuyenChuyen.Tag)
         End If
     End Sub
 
@@ -96,26 +96,26 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
 #Region "LSTC"
 
-    Private Sub _FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub _FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Leaving while in an editing state needs confirmation, and No keeps the form open.
         If Me.FormState = 21 Or Me.FormState = 31 Then
-            If Show_MsgBox(GetExitConfirmMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+            If Show_MsgBox(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
             End If
         End If
     End Sub
 
-    Private Sub LSTC_Refresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Me.Selected_Node IsNot Nothing Then
-            Me.Selected_Node.EnsureVisible()
+    Private Sub LSTC_Refresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btRefresh.Click
+        If Me.TreeView.SelectedNode IsNot Nothing Then
+            Me.TreeView.SelectedNode.EnsureVisible()
         End If
     End Sub
 
-    Private Sub LSTC_Dong(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LSTC_Dong(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btClose.Click
         Me.Close()
     End Sub
 
-    Private Sub LSTC_Xoa(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LSTC_Xoa(ByVal sender As Object, ByVal e As System.EventArgs) Handles btDelete.Click
 
         ' An m_ID_DT of 0 means no employee is selected.
         If Me.m_ID_DT = 0 Then
@@ -123,13 +123,13 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Exit Sub
         End If
 
-        If Show_MsgBox("" & Me.HRM_CanBo.ho_ten & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+        If Show_MsgBox("" & Me.lblNV.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
             Me.HRM_QTrThuyenChuyen.Delete_All(Me.m_ID_DT)
             Me.cbGrid_Load()
         End If
     End Sub
 
-    Private Sub LSTC_Sua(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LSTC_Sua(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btEdit.Click
         If Me.m_ID_DT <= 0 OrElse Me.bit2QTrHDLD.Exists(Me.m_ID_DT) Then
             Me.FormState = 31
             Me.SetFormState(Me.FormState)
@@ -138,19 +138,19 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         End If
     End Sub
 
-    Private Sub LSTC_Huy(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LSTC_Huy(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancel.Click
         If Me.dtLSTC IsNot Nothing Then
             ' Puts every row back to its last accepted values, including rows deleted or added
             ' since then.
             Me.dtLSTC.RejectChanges()
         End If
 
-        Me.pnlChiTiet.Refresh()
+        Me.grdDinhKem.Refresh()
         Me.FormState = 0
         Me.SetFormState(Me.FormState)
     End Sub
 
-    Private Sub LSTC_Ghi(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LSTC_Ghi(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSave.Click
         Try
             ' Commits the open cell editor and then the pending binding edit. Without both, the
             ' last typed value is missing from GetChanges.
@@ -163,7 +163,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                 Exit Sub
             End If
 
-            If Not Me.CheckData() Then
+            If Not Me.IsValid() Then
                 Exit Sub
             End If
 
@@ -193,7 +193,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
         Catch ex As Exception
             ShowNotify("" & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-            Main.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+            LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         End Try
     End Sub
 
