@@ -95,12 +95,12 @@ Partial Class DanhSachNghiHuuForm
             Else
                 m_ID_BP = CInt(Me.tvwDepartment.SelectedItem("ID_BP"))
             End If
-            dt = HRM_DSNghiHuu.GetListNhanVien(m_ID_BP).DefaultView
+            dt = HRM_DSNghiHuu.LoadDS_Huu(m_ID_BP).DefaultView
             _col = New DataColumn("DaChon", GetType(Boolean))
             _col.DefaultValue = False
             dt.Table.Columns.Add(_col)
             dtNV = dt.Table.Copy().DefaultView
-            dtNV.Table.Clear()
+            dtNV.Table.Clear() : m_DSActived = dt : m_DSNghiHuu = dtNV : dvData = dt : dvNhanVien = dtNV : m_EndLoadUI = True
             Me.m_Grid.Redraw = False
             Me.m_Grid.DataSource = dt
             Me.m_Grid.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.ActiveCell)
@@ -111,7 +111,7 @@ Partial Class DanhSachNghiHuuForm
                 Me.m_Grid.Select(Me.m_Grid.FindRow(m_ID_DT, Me.m_Grid.Rows.Fixed, Me.m_Grid.Cols("").Index, False), Me.m_Grid.Cols.Fixed + 1)
             End If
             Try
-                Me.lblTongSo.Text = dt.ToTable().Rows.Count.ToString()
+                Me.lblRecordCount.Text = dt.ToTable().Rows.Count.ToString()
             Catch ex As Exception
                 ErrorLog.WriteError(MethodBase.GetCurrentMethod().Name, ex)
             End Try
@@ -129,7 +129,7 @@ Partial Class DanhSachNghiHuuForm
                 Me.m_Grid.AllowFiltering = True
                 Me.m_Grid.AllowAddNew = False
                 Me.m_Grid.Focus()
-                Me.SetEnabled(False, Me.btnNew, Me.btIn)
+                Me.SetEnabled(False, Me.btnNew, Me.btnPrint)
                 Me.SetEnabled(True, Me.btnSave, Me.btnUndo)
                 Me.SetVisible(True, Me.btChonNV, Me.btRutChonNV)
             Else
@@ -140,7 +140,7 @@ Partial Class DanhSachNghiHuuForm
                 Me.m_Grid.AllowFiltering = False
                 Me.m_Grid.AllowAddNew = False
                 Me.txtGhiChu.Clear()
-                Me.SetEnabled(True, Me.btnNew, Me.btIn)
+                Me.SetEnabled(True, Me.btnNew, Me.btnPrint)
                 Me.SetEnabled(False, Me.btnSave, Me.btnUndo)
                 Me.SetVisible(False, Me.btChonNV, Me.btRutChonNV)
             End If
@@ -158,24 +158,24 @@ Partial Class DanhSachNghiHuuForm
     Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         Try
             ' F8 and Delete work only while the delete button is enabled.
-            If btnXoa.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+            If btnDelete.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 btnXoa_Click(sender, e)
             End If
         Catch ex As Exception
             My.Application.Log.WriteException(ex)
         End Try
         If e.KeyCode = Keys.F12 And Me.btnSave.Enabled Then
-            btLuu_Click(Me.btnSave, e)
+            btnDongYTinhTrang_Click(Me.btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnClose.Enabled Then
             btThoat_Click(Me.btnClose, e)
         ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btRutChonNV.Enabled Then
-            btRutChonNV_Click(Me.btRutChonNV, e)
+            btnXoa_Click(Me.btRutChonNV, e)
         ElseIf e.KeyCode = Keys.F3 And Me.btnNew.Enabled Then
-            btThem_Click(Me.btnNew, e)
+            btnThem_Click(Me.btnNew, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
                 If Me.m_Grid.Editor Is Nothing Then
-                    btHuy_Click(Me.btnUndo, e)
+                    btnRefresh_Click(Me.btnUndo, e)
                 End If
             Else
                 btThoat_Click(Me.btnClose, e)
@@ -183,7 +183,7 @@ Partial Class DanhSachNghiHuuForm
         End If
     End Sub
 
-    Private Sub c1cbo_DonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub c1cbo_DonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbxOrganization.SelectedValueChanged
         If isLoad Then
             If KiemTraDonVi() Then
                 LoadBoPhan()
@@ -194,7 +194,7 @@ Partial Class DanhSachNghiHuuForm
         End If
     End Sub
 
-    Private Sub c1trBoPhan_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub c1trBoPhan_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles tvwDepartment.AfterSelect
         c1gDanhSach_Load()
     End Sub
 End Class

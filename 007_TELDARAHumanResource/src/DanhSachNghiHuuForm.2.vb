@@ -139,7 +139,7 @@ Partial Public Class DanhSachNghiHuuForm
     ''' Both views end their edits first, so values still pending in the grids are checked and
     ''' saved. One invalid row stops the whole save.
     ''' </summary>
-    Private Sub btnDongYTinhTrang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDongYTinhTrang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Dim intTotal As Integer = 0
             BindingContext(dvData).EndCurrentEdit()

@@ -63,8 +63,8 @@ Partial Public Class DanhSachNghiHuuForm
                         ' The copy is a separate table, so the grid shows the new rows only after
                         ' it is rebound below.
                         m_DSActived = m_DSActived.Table.Copy.DefaultView
-                        If BtnXacNhan IsNot Nothing AndAlso BtnXacNhan IsNot Nothing Then
-                            BtnXacNhan.Enabled = True
+                        If btnVisa IsNot Nothing AndAlso btnVisa IsNot Nothing Then
+                            btnVisa.Enabled = True
                         End If
                     End If
                     m_DSActived.AllowNew = False
@@ -103,7 +103,7 @@ Partial Public Class DanhSachNghiHuuForm
                 m_Grid.DataSource = m_DSActived
                 m_Grid.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
                 m_EndLoadUI = True
-                UpdateStatistic(Status1)
+                UpdateStatistic(lblRecordCount)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 Debug.WriteLine(ex.StackTrace)
@@ -217,7 +217,7 @@ Partial Public Class DanhSachNghiHuuForm
             m_Grid.DataSource = m_DSActived
             m_Grid.AutoSizeColWithArrCol(Nothing, AutoSizeModeEnum.All)
             m_EndLoadUI = True
-            UpdateStatistic(Status1)
+            UpdateStatistic(lblRecordCount)
         Catch ex As Exception
             ShowNotify(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Logger.WriteLog(MethodBase.GetCurrentMethod().Name, ex)

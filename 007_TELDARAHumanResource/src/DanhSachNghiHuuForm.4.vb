@@ -9,7 +9,7 @@ Partial Public Class DanhSachNghiHuuForm
 
     Dim bHasRowCol As Boolean
 
-    Private Sub btnIn_Click(sender As Object, e As EventArgs)
+    Private Sub btnIn_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
         Try
             If System_CheckKyHieuTSB() Then Exit Sub
             Dim Frm_option As New frmPrint_Options_QD_TB(m_ID_DV, m_ID_BP, m_ID_DT)
@@ -44,7 +44,7 @@ Partial Public Class DanhSachNghiHuuForm
         Return nd
     End Function
 
-    Private Sub Pheduyet_Changed(sender As Object, e As EventArgs)
+    Private Sub Pheduyet_Changed(sender As Object, e As EventArgs) Handles m_Grid.RowColChange
         If Not bHasRowCol Then Exit Sub
         If Me.m_Grid.Row = -1 Then Exit Sub
 
