@@ -15,27 +15,27 @@ Partial Public Class QuaTrinhThaiSanForm
     Private Sub Change_state_childform(ByVal e As Integer)
         Me.Change_state_form(e)
         If Me.FunctionMode = 21 Or Me.FunctionMode = 31 Then
-            Me.btnIn.Enabled = False
-            Me.btnThoat.Enabled = False
-            Me.tabQuaTrinhThaiSan.AllowEditing = True
-            Me.tabQuaTrinhThaiSan.AllowAddNew = True
-            Me.tabQuaTrinhThaiSan.AllowEditing = True
-            Me.tabQuaTrinhThaiSan.AllowAddNew = True
-            Me.tabQuaTrinhThaiSan.Focus()
+            Me.btnPrint.Enabled = False
+            Me.btnClose.Enabled = False
+            Me.grdLuoi.AllowEditing = True
+            Me.grdLuoi.AllowAddNew = True
+            Me.grdLuoi.AllowEditing = True
+            Me.grdLuoi.AllowAddNew = True
+            Me.grdLuoi.Focus()
             ' Places the cursor in the third non-fixed column of the current row.
-            Me.tabQuaTrinhThaiSan.Select(Me.tabQuaTrinhThaiSan.Row, Me.tabQuaTrinhThaiSan.Cols.Fixed + 2)
-            Me.EnableControls(False, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(True, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.grdLuoi.Select(Me.grdLuoi.Row, Me.grdLuoi.Cols.Fixed + 2)
+            Me.EnableControls(False, Me.btnAdd, Me.tbtSua, Me.tbtXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            Me.btnIn.Enabled = True
-            Me.btnThoat.Enabled = True
-            Me.tabQuaTrinhThaiSan.AllowEditing = False
-            Me.tabQuaTrinhThaiSan.AllowAddNew = False
-            Me.tabQuaTrinhThaiSan.AllowEditing = False
-            Me.tabQuaTrinhThaiSan.AllowAddNew = False
-            Me.btnThem.Select()
-            Me.EnableControls(True, Me.btnThem, Me.btnSua, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            Me.EnableControls(False, Me.btnLuu, Me.btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.btnPrint.Enabled = True
+            Me.btnClose.Enabled = True
+            Me.grdLuoi.AllowEditing = False
+            Me.grdLuoi.AllowAddNew = False
+            Me.grdLuoi.AllowEditing = False
+            Me.grdLuoi.AllowAddNew = False
+            Me.btnAdd.Select()
+            Me.EnableControls(True, Me.btnAdd, Me.tbtSua, Me.tbtXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Me.EnableControls(False, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
 

@@ -8,7 +8,7 @@ Imports TELDARA.HumanResource.BusinessFacade
 Partial Public Class QuaTrinhThaiSanForm
     Inherits CoreLib.FormBase16
 
-    Private m_QtrThaiSan As bit2QtrThaiSan
+    Private m_QtrThaiSan As New bit2QtrThaiSan
     Private m_dtThaiSan As DataTable
     Private m_dtChiTiet As DataTable
     Private m_bDaLoad As Boolean
@@ -111,13 +111,13 @@ Partial Public Class QuaTrinhThaiSanForm
         LoadDonVi()
     End Sub
 
-    Private Sub cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs)
+    Private Sub cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs) Handles obbDonVi.SelectedValueChanged
         If m_bDaLoad Then
             If Not CoTheDoiDonVi() Then
                 MessageBoxEx.Show("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' When the unit may not be changed, the previous text kept in Tag is put back
                 ' before returning.
-                cboDonVi.Text = CostConverter.ToString(cboDonVi.Tag)
+                obbDonVi.Text = CostConverter.ToString(obbDonVi.Tag)
                 Return
             End If
             ' Departments are reloaded only outside Insert and Edit states.
@@ -133,34 +133,34 @@ Partial Public Class QuaTrinhThaiSanForm
         End If
     End Sub
 
-    Private Sub btnDong_Click(sender As Object, e As EventArgs)
+    Private Sub btnDong_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub tvDSHDLD_AfterSelect(sender As Object, e As TreeViewEventArgs)
+    Private Sub tvDSHDLD_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles TreeDataEntry.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub c1gDanhSach_AfterSelChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub c1gDanhSach_AfterSelChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles c1gDanhSach.AfterSelChange
         If m_bDaLoad Then
             LoadQuaTrinhThaiSan()
         End If
     End Sub
 
-    Private Sub btnXoa_Click(sender As Object, e As EventArgs)
+    Private Sub btnXoa_Click(sender As Object, e As EventArgs) Handles tbtXoa.Click
         ' An ID of 0 means no employee is selected.
         If m_ID_DT = 0 Then
             MessageBoxEx.Show("Bạn chưa chọn người lao động", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Exit Sub
         End If
-        If MessageBoxEx.Show("" & txtHoTen.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.Yes Then
+        If MessageBoxEx.Show("" & lblNV.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.Yes Then
             m_QtrThaiSan.Delete_AllQTNP(m_ID_DT)
         End If
         ' The periods are reloaded whether or not the deletion was confirmed.
         LoadQuaTrinhThaiSan()
     End Sub
 
-    Private Sub btnSua_Click(sender As Object, e As EventArgs)
+    Private Sub btnSua_Click(sender As Object, e As EventArgs) Handles tbtSua.Click
         ' The check is skipped when no employee is selected, and Edit state is entered anyway.
         If m_ID_DT > 0 Then
             If Not bit2QTrHDLD.Thai_San(m_ID_DT) Then
@@ -172,7 +172,7 @@ Partial Public Class QuaTrinhThaiSanForm
         SetButtonsState(_state)
     End Sub
 
-    Private Sub btnBoQua_Click(sender As Object, e As EventArgs)
+    Private Sub btnBoQua_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         If m_dtThaiSan IsNot Nothing Then
             ' Pending changes in both tables are discarded before reloading, so the grids show the
             ' stored data again.
@@ -193,7 +193,7 @@ Partial Public Class QuaTrinhThaiSanForm
                 ' and on No the current cell is reselected.
                 If String.IsNullOrEmpty(CostConverter.ToString(grdLuoi.GetData(grdLuoi.Row, ""))) OrElse grdLuoi.GetData(grdLuoi.Row, "") Is Nothing Then
                     grdLuoi.RemoveItem(grdLuoi.Row)
-                ElseIf MessageBoxEx.Show("" & txtHoTen.Text & "" & cboBoPhan.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
+                ElseIf MessageBoxEx.Show("" & lblNV.Text & "" & obbDonVi.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
                     grdLuoi.Select(grdLuoi.Row, grdLuoi.Col)
                 Else
                     grdLuoi.RemoveItem(grdLuoi.Row)
@@ -206,12 +206,12 @@ Partial Public Class QuaTrinhThaiSanForm
         End Try
     End Sub
 
-    Private Sub Grid3_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub Grid3_KeyDown(sender As Object, e As KeyEventArgs) Handles grdLuoi.KeyDown
         Try
             If grdLuoi.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 If String.IsNullOrEmpty(CostConverter.ToString(grdLuoi.GetData(grdLuoi.Row, ""))) OrElse grdLuoi.GetData(grdLuoi.Row, "") Is Nothing Then
                     grdLuoi.RemoveItem(grdLuoi.Row)
-                ElseIf MessageBoxEx.Show("" & grdLuoi.GetData(grdLuoi.Row, "") & "" & grdLuoi.GetData(grdLuoi.Row, "") & "" & txtHoTen.Text & "" & "" & cboBoPhan.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
+                ElseIf MessageBoxEx.Show("" & grdLuoi.GetData(grdLuoi.Row, "") & "" & grdLuoi.GetData(grdLuoi.Row, "") & "" & lblNV.Text & "" & "" & obbDonVi.SelectedItem("") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then
                     grdLuoi.Select(grdLuoi.Row, grdLuoi.Col)
                 Else
                     grdLuoi.RemoveItem(grdLuoi.Row)

@@ -8,7 +8,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private m_dtQuaTrinhThaiSan As DataTable
 
-    Private Sub grdLuoi_ValidateEdit(ByVal sender As Object, ByVal e As ValidateEditEventArgs)
+    Private Sub grdLuoi_ValidateEdit(ByVal sender As Object, ByVal e As ValidateEditEventArgs) Handles grdLuoi.ValidateEdit
         Dim columnName As String = grdLuoi.Cols(grdLuoi.Col).Name
 
         'Kiem tra dieu kien dau vao
@@ -143,7 +143,7 @@ Partial Public Class QuaTrinhThaiSanForm
         Return "'" & Replace(Convert.ToString(value), "'", "''") & "'"
     End Function
 
-    Private Sub grdLuoi_SelChange(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdLuoi_SelChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdLuoi.AfterSelChange
         Dim total As Double = 0
         Dim leftCol As Integer = grdLuoi.Selection.LeftCol
         Dim rightCol As Integer = grdLuoi.Selection.RightCol

@@ -7,11 +7,11 @@ Imports System.Windows.Forms
 Partial Public Class QuaTrinhThaiSanForm
     Inherits FormBase16
 
-    Dim m_ManNhanSu As ThongTinNhanSuClass
-    Dim m_bitManaged As bit2QtrThaiSan
+    Dim m_ManNhanSu As New ThongTinNhanSuClass
+    Dim m_bitManaged As New bit2QtrThaiSan
     Dim m_dtSourceData As DataTable
     Dim m_BlockEvents As Boolean
-    Dim m_bpManaged As TELDARA.Dictionary.BoPhanClass
+    Dim m_bpManaged As New TELDARA.Dictionary.BoPhanClass
 
     Private Function KiemTraDonVi() As Boolean
         Dim idDonVi As Integer
@@ -73,15 +73,15 @@ Partial Public Class QuaTrinhThaiSanForm
             Me.m_ID_DV = CInt(Me.obbDonVi.SelectedValue)
         End If
         dt = m_bpManaged.Load1Nhanh(m_ID_DV)
-        Me.flafBoPhan.Nodes.Clear()
-        Me.flafBoPhan.AddTreeNode(dt, "ID_BoPhanCha", "ID_BoPhan", "TenBoPhan")
+        Me.TreeDataEntry.Nodes.Clear()
+        Me.TreeDataEntry.AddTreeNode(dt, "ID_BoPhanCha", "ID_BoPhan", "TenBoPhan")
         If Me.m_ID_BP <> 0 Then
-            selectNode = Me.flafBoPhan.SearchNode(m_ID_BP, Me.flafBoPhan.Nodes)
+            selectNode = Me.TreeDataEntry.SearchNode(m_ID_BP, Me.TreeDataEntry.Nodes)
             If selectNode IsNot Nothing Then
-                Me.flafBoPhan.SelectedNode = selectNode
+                Me.TreeDataEntry.SelectedNode = selectNode
             End If
         End If
-        Me.flafBoPhan.CollapseAll()
+        Me.TreeDataEntry.CollapseAll()
         m_BlockEvents = True
 
         c1gDanhSach_Load()
@@ -98,8 +98,8 @@ Partial Public Class QuaTrinhThaiSanForm
         Me.m_ID_BP = 0
 
         Dim objHoSo As New bit2NhanSuHoSo
-        If Me.flafBoPhan.SelectedNodeData IsNot Nothing Then
-            Me.m_ID_BP = CInt(Me.flafBoPhan.SelectedNodeData("ID_BoPhan"))
+        If Me.TreeDataEntry.SelectedNodeData IsNot Nothing Then
+            Me.m_ID_BP = CInt(Me.TreeDataEntry.SelectedNodeData("ID_BoPhan"))
         End If
         dtADS = Me.m_ManNhanSu.LoadDanhSach4GioiTinh(False, CStr(m_ID_BP), False)
 
@@ -116,7 +116,7 @@ Partial Public Class QuaTrinhThaiSanForm
             Me.c1gDanhSach.Select(Me.c1gDanhSach.FindRow(m_ID_DT, Me.c1gDanhSach.Rows.Fixed, Me.c1gDanhSach.Cols("ID_NhanSu").Index, False), Me.c1gDanhSach.Cols.Fixed + 1)
         End If
 
-        Me.lblTongSo.Text = dtADS.Rows.Count.ToString()
+        Me.lblCount.Text = dtADS.Rows.Count.ToString()
         LoadChiTiet()
     End Sub
 
@@ -130,12 +130,12 @@ Partial Public Class QuaTrinhThaiSanForm
         ' Requires both a current row and at least one data row beyond the fixed rows.
         If Me.c1gDanhSach.Row <> -1 AndAlso Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed > 0 Then
             Me.m_ID_DT = CInt(Me.c1gDanhSach(Me.c1gDanhSach.Row, "ID_NhanSu"))
-            Me.txtHoTen.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.RowSel, "HoTen"))
+            Me.lblNV.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.RowSel, "HoTen"))
         Else
-            Me.txtHoTen.Text = ""
+            Me.lblNV.Text = ""
         End If
 
-        m_dtSourceData = m_bitManaged.LoadID_DT(m_ID_DT)
+        m_dtSourceData = m_bitManaged.LoadID_DT(m_ID_DT) : m_dtThaiSan = m_dtSourceData
         ' The column is added after loading, and DefaultValue also fills the rows already in the
         ' table, so every period starts at 0.
         dcTongSo = New DataColumn("TongSoNgay", GetType(Integer))
@@ -143,24 +143,24 @@ Partial Public Class QuaTrinhThaiSanForm
         dcTongSo.Caption = "Tổng số ngày"
         m_dtSourceData.Columns.Add(dcTongSo)
 
-        Me.c1gChiTiet.DataSource = m_dtSourceData
-        Me.c1gChiTiet.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.grdLuoi.DataSource = m_dtSourceData
+        Me.grdLuoi.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         setDataMapDefault()
 
         ' Delete is enabled only when the employee has at least one period.
         If m_dtSourceData.Rows.Count > 0 Then
-            EnableControls(True, btnXoa)
+            EnableControls(True, tbtXoa)
         Else
-            EnableControls(False, btnXoa)
+            EnableControls(False, tbtXoa)
         End If
 
         m_BlockEvents = True
 
         ' Add and save need a selected employee.
         If m_ID_DT = 0 Or IsNothing(m_ID_DT) Then
-            EnableControls(False, btnThem, btnLuu)
+            EnableControls(False, btnAdd, btnSave)
         Else
-            EnableControls(True, btnThem, btnLuu)
+            EnableControls(True, btnAdd, btnSave)
         End If
 
         LoadSoBHXH()
@@ -175,9 +175,9 @@ Partial Public Class QuaTrinhThaiSanForm
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).LoadTable(m_ID_DT)
         If dt.Rows.Count > 0 Then
-            Me.txtSoBHXH.Text = dt.Rows(0).Item("SoSoBHXH").ToString()
+            Me.lblSoBHXH.Text = dt.Rows(0).Item("SoSoBHXH").ToString()
         Else
-            Me.txtSoBHXH.Text = ""
+            Me.lblSoBHXH.Text = ""
         End If
     End Sub
 
@@ -190,9 +190,9 @@ Partial Public Class QuaTrinhThaiSanForm
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).Load_HSLuong(m_ID_DT)
         If dt.Rows.Count > 0 Then
-            Me.txtHeSoLuong.Text = dt.Rows(0).Item("HeSoLuong").ToString()
+            Me.lblHeSoLuong.Text = dt.Rows(0).Item("HeSoLuong").ToString()
         Else
-            Me.txtHeSoLuong.Text = ""
+            Me.lblHeSoLuong.Text = ""
         End If
     End Sub
 
@@ -201,20 +201,20 @@ Partial Public Class QuaTrinhThaiSanForm
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).Load_NgayVaoLam(m_ID_DT)
         If dt.Rows.Count > 0 Then
-            Me.dtpNgayVaoLam.Value = CDate(dt.Rows(0).Item("NgayVaoLam"))
+            Me.c1dVaoCty.Value = CDate(dt.Rows(0).Item("NgayVaoLam"))
         Else
-            Me.dtpNgayVaoLam.Value = ""
+            Me.c1dVaoCty.Value = ""
         End If
     End Sub
 
     Public Sub Clear()
         ' Starts at row 1, so row 0 is left untouched; rows are unhidden and emptied but not
         ' removed.
-        For i As Integer = 1 To Me.c1gChiTiet.Rows.Count - 1
-            If Not Me.c1gChiTiet.Rows(i).Visible Then
-                Me.c1gChiTiet.Rows(i).Visible = True
+        For i As Integer = 1 To Me.grdLuoi.Rows.Count - 1
+            If Not Me.grdLuoi.Rows(i).Visible Then
+                Me.grdLuoi.Rows(i).Visible = True
             End If
-            Me.c1gChiTiet.Rows(i).Clear(ClearFlags.Content)
+            Me.grdLuoi.Rows(i).Clear(ClearFlags.Content)
         Next
     End Sub
 

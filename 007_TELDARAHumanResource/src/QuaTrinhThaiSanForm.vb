@@ -75,7 +75,7 @@ Partial Public Class QuaTrinhThaiSanForm
     ''' body, so the three-argument constructor then replaces it with mID_BP, while the
     ''' parameterless one keeps this value.
     ''' </summary>
-    Public m_ID_BP As Integer = mGetID_BP()
+    Public m_ID_BP As Integer = GetDefaultID_BP()
     Public m_ID_DT As Integer = 0
     Public flag As Boolean = False
 
