@@ -16,12 +16,12 @@ Partial Public Class LichNghiForm
             SetButtonsEnabled(False, btnAdd, btnEdit, btnDelete, btnCopy, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsEnabled(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-            FieldMA_LICH.ReadOnly = False
-            FieldTEN_LICH.ReadOnly = False
-            FieldNGAY.ReadOnly = False
-            FieldSO_NGAY.ReadOnly = False
-            FieldDIEN_GIAI.ReadOnly = False
-            FieldDIEN_GIAI.ReadOnly = False
+            txtMA_LICH_NGHI.ReadOnly = False
+            txtTEN_LICH_NGHI.ReadOnly = False
+            C1dNGAY.ReadOnly = False
+            c1nHS_LUONG.ReadOnly = False
+            txtDIEN_GIAI.ReadOnly = False
+            txtDIEN_GIAI.ReadOnly = False
 
             ' The grid is never editable; entries change only through the fields above it.
             flx1.AllowEditing = False
@@ -31,12 +31,12 @@ Partial Public Class LichNghiForm
             SetButtonsEnabled(True, btnAdd, btnEdit, btnDelete, btnCopy, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonsEnabled(False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-            FieldMA_LICH.ReadOnly = True
-            FieldTEN_LICH.ReadOnly = True
-            FieldNGAY.ReadOnly = True
-            FieldSO_NGAY.ReadOnly = True
-            FieldDIEN_GIAI.ReadOnly = True
-            FieldDIEN_GIAI.ReadOnly = True
+            txtMA_LICH_NGHI.ReadOnly = True
+            txtTEN_LICH_NGHI.ReadOnly = True
+            C1dNGAY.ReadOnly = True
+            c1nHS_LUONG.ReadOnly = True
+            txtDIEN_GIAI.ReadOnly = True
+            txtDIEN_GIAI.ReadOnly = True
 
             flx1.AllowEditing = False
             flx1.AllowDelete = False
@@ -44,26 +44,26 @@ Partial Public Class LichNghiForm
         End If
     End Sub
 
-    Private Sub ctlKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ctlKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case True
             ' The first true case wins, and each shortcut fires only while its button is enabled,
             ' so F12 does nothing outside add or edit mode. Delete needs Ctrl+F8.
             Case e.KeyCode = Keys.F12 And btnSave.Enabled
-                btnSave_Click(btnSave, e)
+                cmdSave_Click(btnSave, e)
             Case e.KeyCode = Keys.F10 And btnClose.Enabled
-                btnClose_Click(btnClose, e)
+                cmdDismiss_Click(btnClose, e)
             Case e.Control And e.KeyCode = Keys.F8 And btnDelete.Enabled
-                btnDelete_Click(btnDelete, e)
+                cmdDel_Click(btnDelete, e)
             Case e.KeyCode = Keys.F3 And btnEdit.Enabled
-                btnEdit_Click(btnEdit, e)
+                cmdEdit_Click(btnEdit, e)
             Case e.KeyCode = Keys.F4 And btnAdd.Enabled
                 btnAdd_Click(btnAdd, e)
             ' Escape abandons the entry while adding or editing, and closes the form otherwise.
             Case e.KeyCode = Keys.Escape
                 If m_Mode = MenuSelection.ADD_NEW Or m_Mode = MenuSelection.EDIT Then
-                    btnCancel_Click(btnCancel, e)
+                    cmdUnsave_Click(btnCancel, e)
                 Else
-                    btnClose_Click(btnClose, e)
+                    cmdDismiss_Click(btnClose, e)
                 End If
             ' Keys not handled here go to the shared handler.
             Case Else
@@ -71,7 +71,7 @@ Partial Public Class LichNghiForm
         End Select
     End Sub
 
-    Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         flx1.Clear()
         m_Mode = MenuSelection.VIEW
         dt = CType(fOBJ.GetDataTable(), DataTable)
@@ -84,9 +84,9 @@ Partial Public Class LichNghiForm
     End Sub
 
     Public Sub Reset()
-        FieldMA_LICH.Text = ""
-        FieldTEN_LICH.Text = ""
-        FieldSO_NGAY.Value = 0
+        txtMA_LICH_NGHI.Text = ""
+        txtTEN_LICH_NGHI.Text = ""
+        c1nHS_LUONG.Value = 0
 
         chkNUA_NGAY.Checked = False
         chkNGHI_LE.Checked = False
@@ -95,24 +95,24 @@ Partial Public Class LichNghiForm
         chkAP_DUNG.Checked = False
 
         ' A new entry defaults to the current date and time.
-        FieldNGAY.Value = Now
-        FieldDIEN_GIAI.Text = ""
+        C1dNGAY.Value = Now
+        txtDIEN_GIAI.Text = ""
     End Sub
 
     Public Function validateForm() As Boolean
         ' Checks stop at the first empty field and all show the same message.
-        If FieldMA_LICH.Text = "" Then
+        If txtMA_LICH_NGHI.Text = "" Then
             MsgBoxEx("Please enter a value.", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Return False
         End If
 
-        If FieldTEN_LICH.Text = "" Then
+        If txtTEN_LICH_NGHI.Text = "" Then
             MsgBoxEx("Please enter a value.", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Return False
         End If
 
         ' Zero days is rejected; the Text check also catches an empty input box.
-        If FieldSO_NGAY.Value = 0 Or FieldSO_NGAY.Text = "" Then
+        If c1nHS_LUONG.Value = 0 Or c1nHS_LUONG.Text = "" Then
             MsgBoxEx("Please enter a value.", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Return False
         End If
@@ -125,11 +125,11 @@ Partial Public Class LichNghiForm
 
     Private Sub RefreshDetail(ByRef OBJ As bit1LichNghi)
         With OBJ
-            .MA_LICHNGHI = FieldMA_LICH.Text
-            .TEN_LICHNGHI = FieldTEN_LICH.Text
-            .NGAY_NGHI = CDate(FieldNGAY.Value)
-            .SO_NGAY = CInt(FieldSO_NGAY.Value)
-            .DIEN_GIAI = FieldDIEN_GIAI.Text
+            .MA_LICHNGHI = txtMA_LICH_NGHI.Text
+            .TEN_LICHNGHI = txtTEN_LICH_NGHI.Text
+            .NGAY_NGHI = CDate(C1dNGAY.Value)
+            .SO_NGAY = CInt(c1nHS_LUONG.Value)
+            .DIEN_GIAI = txtDIEN_GIAI.Text
             ' Colour is stored as the decimal A,R,G,B bytes joined by commas, so opaque red is
             ' saved as "255,255,0,0".
             .RGB_COLOR = btnColor.BackColor.A.ToString() & "," & btnColor.BackColor.R.ToString() & "," & btnColor.BackColor.G.ToString() & "," & btnColor.BackColor.B.ToString()

@@ -14,7 +14,7 @@ Partial Public Class LichNghiForm
     Private loaded As Boolean
     Private mDtLnngay As DataTable
 
-    Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEdit.Click
         fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
         If fOBJ.ID_LICHNGHI <= 0 Then
             MsgboxInfo("Không có dữ liệu !", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -29,7 +29,7 @@ Partial Public Class LichNghiForm
         loaded = True
     End Sub
 
-    Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDelete.Click
         If mDtLnngay.Rows.Count <= 1 Then Exit Sub
         fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
         fOBJ.TenNhanVien = CStr(flx1(flx1.Row, ""))
@@ -41,10 +41,10 @@ Partial Public Class LichNghiForm
         End If
         ' This runs whether or not the delete was confirmed.
         flx1.Enabled = True
-        If cmdNew IsNot Nothing Then cmdNew.Visible = True
+        If btnAdd IsNot Nothing Then btnAdd.Visible = True
     End Sub
 
-    Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSave.Click
         ' Pending edits from the bound controls and the grid cell are committed before
         ' validateForm checks them.
         Me.BindingContext(flx1).EndCurrentEdit()
@@ -86,7 +86,7 @@ Partial Public Class LichNghiForm
 
     End Sub
 
-    Private Sub cmdUnsave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdUnsave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
         If MsgboxShow("", MessageBoxButtons.YesNo, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then Exit Sub
         _status = 0
         UpdateMode(_status)
@@ -95,11 +95,11 @@ Partial Public Class LichNghiForm
         Call cmdSearch_Click(eventSender, eventArgs)
     End Sub
 
-    Private Sub cmdDismiss_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdDismiss_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click, btnExit.Click
         Me.Close()
     End Sub
 
-    Private Sub flx1_AfterRowColChange(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub flx1_AfterRowColChange(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs) Handles flx1.AfterRowColChange
         ' The detail controls are left as they are while _status is 21, 31, 70 or 40, so a row
         ' move cannot overwrite them.
         If _status = 21 Or _status = 31 Or _status = 70 Or _status = 40 Then Exit Sub
