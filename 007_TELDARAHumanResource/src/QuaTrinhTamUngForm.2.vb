@@ -11,8 +11,8 @@ Partial Public Class QuaTrinhTamUngForm
     Private Sub LoadBoPhan(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Both grids are emptied first so rows from the previously selected department do not
         ' linger once the tree is rebuilt.
-        grdMaster.Clear()
-        grdDetail.Clear()
+        grNhanVien.Clear()
+        GridTamUng.Clear()
         Dim data As DataTable = New BoPhanClass().GetBoPhan()
         TreeViewControl1.Nodes.Clear()
         ' The table from GetBoPhan must carry the Key, PartName and ParentID columns named here,
