@@ -21,9 +21,9 @@ Partial Public Class DanhSachNghiViecForm
         Dim idDonVi As Integer = g_ID_DonVi
         Dim loaiNguoiDung As Integer = g_LoaiNguoiDung
         Dim ketQua As Boolean = False
-        If idDonVi <> Me.cbDonVi.SelectedValue Then
+        If idDonVi <> Me.cboDonVi.SelectedValue Then
             ketQua = False
-            Me.cbDonVi.SelectedValue = idDonVi
+            Me.cboDonVi.SelectedValue = idDonVi
             If loaiNguoiDung = 64 Then
                 ketQua = True
             End If
@@ -41,7 +41,7 @@ Partial Public Class DanhSachNghiViecForm
     ''' </summary>
     Public Sub LoadDonVi()
         m_XemDonVi = False
-        With Me.cbDonVi
+        With Me.cboDonVi
             .ReferDisplayMember = False
             .SQLStatement = New DonViClass
             .m_DoNotSetNullValue = True
@@ -54,16 +54,16 @@ Partial Public Class DanhSachNghiViecForm
 
             .AddTextColumn(DonViClass.codeDonVi.fld_Ten, 150)
         End With
-        Me.cbDonVi.PopulateColumns()
+        Me.cboDonVi.PopulateColumns()
 
         ' Prefer the unit held in m_ID_DV. If that value is not in the list, SelectedIndex
         ' stays -1 and the first unit is used instead.
-        If Me.cbDonVi.Items.Count > 0 Then
+        If Me.cboDonVi.Items.Count > 0 Then
             If Me.m_ID_DV <> 0 Then
-                Me.cbDonVi.SelectedValue = Me.m_ID_DV
+                Me.cboDonVi.SelectedValue = Me.m_ID_DV
             End If
-            If Me.cbDonVi.SelectedIndex = -1 Then
-                Me.cbDonVi.SelectedIndex = 0
+            If Me.cboDonVi.SelectedIndex = -1 Then
+                Me.cboDonVi.SelectedIndex = 0
             End If
         End If
 
@@ -82,10 +82,10 @@ Partial Public Class DanhSachNghiViecForm
         End If
         m_XemDonVi = False
         ' With no unit selected, departments are queried for ID 0.
-        If Me.cbDonVi.SelectedIndex = -1 Then
+        If Me.cboDonVi.SelectedIndex = -1 Then
             Me.m_ID_DV = 0
         Else
-            Me.m_ID_DV = CInt(Me.cbDonVi.SelectedValue)
+            Me.m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
         End If
         Dim t As DataTable = DirectCast(New BoPhanClass, BoPhanClass).SelectAllBoPhan_CoNhanVien(Me.m_ID_DV)
         tvwDonVi.Nodes.Clear()
@@ -130,12 +130,12 @@ Partial Public Class DanhSachNghiViecForm
         Me.dataview_Monitor = New DataView(Me.dataview_dsNhanVienNghiViec.Table.Copy())
         Me.dataview_Monitor.Table.Clear()
         Me.grdDanhSach.DataSource = Me.dataview_dsNhanVienNghiViec.Table
-        Me.grdDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        Me.grdDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells) : dvDanhSachNV = Me.dataview_dsNhanVienNghiViec : dvLyDoNghi = Me.dataview_Monitor : blnFillGrid = True
         m_XemDonVi = True
 
         ' A failure while counting rows is only logged. The grid stays loaded.
         Try
-            Me.lblTongSo.Text = Me.dataview_dsNhanVienNghiViec.ToTable().Rows.Count.ToString()
+            Me.lblCount.Text = Me.dataview_dsNhanVienNghiViec.ToTable().Rows.Count.ToString()
         Catch ex As Exception
             LogWriter.Instance.Logger.Error(ex)
         End Try
@@ -145,8 +145,8 @@ Partial Public Class DanhSachNghiViecForm
 
 #Region "----------------sự kiện form ------------------"
 
-    Private Sub frmDanhSachHopDongSatHach_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.InitFormButtons(Me, Me.btnThem, Me.btnXoaDong, Me.btnSave)
+    Private Sub frmDanhSachHopDongSatHach_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.InitFormButtons(Me, Me.btnThem, Me.btnDelete, Me.btnSave)
         m_XemDonVi = False
         Me.grdDanhSach.SetDefaultStyle()
         Me.LoadDonVi()
@@ -158,8 +158,8 @@ Partial Public Class DanhSachNghiViecForm
             btnLuu_Click(Me.btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnCloseForm.Enabled Then
             btnThoat_Click(Me.btnCloseForm, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btnXoaDong.Enabled Then
-            btnXoaDong_Click(Me.btnXoaDong, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And Me.btnDelete.Enabled Then
+            btnXoaDong_Click(Me.btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And Me.btnThem.Enabled Then
             btnThem_Click(Me.btnThem, e)
         ElseIf e.KeyCode = Keys.F4 AndAlso Me.btnThemDong.Enabled AndAlso Me.m_RunMode = 31 Then
@@ -192,27 +192,27 @@ Partial Public Class DanhSachNghiViecForm
         ' Modes 21 and 31 lock the unit and department pickers, so the grid cannot be reloaded
         ' in the middle of an edit.
         If Me.m_RunMode = 21 Or Me.m_RunMode = 31 Then
-            Me.cbDonVi.Enabled = False
+            Me.cboDonVi.Enabled = False
             Me.tvwDonVi.Enabled = False
             Me.grdDanhSach.Cols("IsMakePhieu").Visible = True
             Me.grdDanhSach.AllowEditing = True
             Me.grdDanhSach.AllowAddNew = True
             Me.grdDanhSach.AllowDelete = False
             Me.grdDanhSach.Focus()
-            Me.SetControlVisible(False, Me.btnThem)
-            Me.SetControlVisible(True, Me.btnSave)
-            Me.SetControlEnabled(True, Me.btnThemDong, Me.btnXoaDong, Me.btnHuy)
+            Me.SetVisible(False, Me.btnThem)
+            Me.SetVisible(True, Me.btnSave)
+            Me.SetEnabled(True, Me.btnThemDong, Me.btnDelete, Me.btnHuy)
         Else
             Me.grdDanhSach.Cols("IsMakePhieu").Visible = False
             Me.tvwDonVi.Enabled = True
-            Me.cbDonVi.Enabled = True
+            Me.cboDonVi.Enabled = True
             Me.grdDanhSach.AllowEditing = False
             Me.grdDanhSach.AllowAddNew = False
             Me.grdDanhSach.AllowDelete = False
             Me.btnRefresh.Focus()
-            Me.SetControlVisible(True, Me.btnThem)
-            Me.SetControlVisible(False, Me.btnSave)
-            Me.SetControlEnabled(False, Me.btnThemDong, Me.btnXoaDong, Me.btnHuy)
+            Me.SetVisible(True, Me.btnThem)
+            Me.SetVisible(False, Me.btnSave)
+            Me.SetEnabled(False, Me.btnThemDong, Me.btnDelete, Me.btnHuy)
         End If
     End Sub
 
@@ -220,13 +220,13 @@ Partial Public Class DanhSachNghiViecForm
 
 #Region "--------- tree view bo phan ------------"
 
-    Private Sub LboTreeView_AfterSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub LboTreeView_AfterSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvwDonVi.AfterSelect
         Me.c1gDanhSach_Load()
     End Sub
 
 #End Region
 
-    Private Sub cbDonVi_AfterSelected(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbDonVi_AfterSelected(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDonVi.SelectedValueChanged
         If Not m_XemDonVi Then
             Exit Sub
         End If
@@ -235,11 +235,11 @@ Partial Public Class DanhSachNghiViecForm
         Else
             MessageBoxEx.Show("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' When the rights check fails, the combo is put back to the value kept in its Tag.
-            Me.cbDonVi.SelectedValue = Me.cbDonVi.Tag
+            Me.cboDonVi.SelectedValue = Me.cboDonVi.Tag
         End If
     End Sub
 
-    Private Sub ClosingForm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ClosingForm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.m_RunMode = 21 Or Me.m_RunMode = 31 Then
             ' The default button is No. Answering No keeps the form open, so unsaved edits are
             ' not lost.
@@ -255,7 +255,7 @@ Partial Public Class DanhSachNghiViecForm
         End If
     End Sub
 
-    Private Sub btnThoat_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnThoat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseForm.Click
         Me.Close()
     End Sub
 
