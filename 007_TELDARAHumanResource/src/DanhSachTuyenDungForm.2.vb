@@ -161,7 +161,7 @@ Partial Public Class DanhSachTuyenDungForm
         Try
             ' ToTable applies the view's filter, so the count is the rows shown, not all rows.
             ' On failure the error is logged and the label keeps its old text.
-            Me.lblTongSo.Text = dvDanhSach.ToTable().Rows.Count.ToString()
+            Me.lblCount.Text = dvDanhSach.ToTable().Rows.Count.ToString()
         Catch ex As Exception
             My.Application.Log.WriteException(ex)
         End Try
@@ -191,7 +191,7 @@ Partial Public Class DanhSachTuyenDungForm
             c1gDanhSach.AllowDelete = False
             c1gDanhSach.Refresh()
 
-            SetControlsVisible(False, btnXem, mnuXem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetControlsVisible(False, btnXemChiTiet, mnuXem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnChon, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsEnabled(True, mnuChonTatCa, btnChonTatCa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
@@ -212,7 +212,7 @@ Partial Public Class DanhSachTuyenDungForm
 
         pnlChon.Hide()
 
-        SetControlsVisible(True, btnXem, mnuXem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        SetControlsVisible(True, btnXemChiTiet, mnuXem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         SetControlsVisible(False, btnChon, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         SetControlsEnabled(False, mnuChonTatCa, btnChonTatCa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
@@ -220,7 +220,7 @@ Partial Public Class DanhSachTuyenDungForm
 
     Private Sub DanhSachTuyenDungForm_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
 
-        RegisterShortcuts(Me, btnXem, btnChonTatCa, btnChon, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        RegisterShortcuts(Me, btnXemChiTiet, btnChonTatCa, btnChon, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
         isChuyenPB = False
 
@@ -255,8 +255,8 @@ Partial Public Class DanhSachTuyenDungForm
             Return
         End If
 
-        If e.KeyCode = Keys.F3 And btnXem.Enabled Then
-            Xem_PhimTat(btnXem, e)
+        If e.KeyCode = Keys.F3 And btnXemChiTiet.Enabled Then
+            Xem_PhimTat(btnXemChiTiet, e)
             Return
         End If
 
