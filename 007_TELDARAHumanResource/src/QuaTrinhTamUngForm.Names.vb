@@ -11,7 +11,10 @@ Partial Public Class QuaTrinhTamUngForm
 
     ''' <summary>The staff of the picked department.</summary>
     Private Sub TreeViewControl1_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeViewControl1.AfterSelect
-        m_ID_BP = CIntDef(TreeViewControl1.SelectedValue, 0)
+        ' Each department node carries its row in Tag; its key is the column the tree was built on.
+        Dim bp As DataRow = If(e.Node Is Nothing, Nothing, TryCast(e.Node.Tag, DataRow))
+        m_ID_BP = 0
+        If bp IsNot Nothing Then m_ID_BP = CIntDef(bp(If(bp.Table.Columns.Contains("Key"), "Key", "ID_BP")), 0)
         lblPBan.Text = If(e.Node Is Nothing, "", e.Node.Text)
         grNhanVien.DataSource = m_ThongTinNhanSu.LoadDanhSach(SessionHelper.ID_DV, m_ID_BP)
         grNhanVien.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)

@@ -46,25 +46,25 @@ Partial Public Class QuaTrinhThangGiamCapForm
         ' In modes 21 and 31 the grid is editable and add, edit and delete are off, so only
         ' Save or Cancel ends the edit.
         If Mode = 21 Or Mode = 31 Then
-            cmdAdd.Enabled = False
-            cmdEdit.Enabled = False
-            cmdDelete.Enabled = False
+            btnAddNew.Enabled = False
+            btnEdit.Enabled = False
+            btnDelete.Enabled = False
             grdQuaTrinh.AllowEditing = True
             grdQuaTrinh.AllowAddNew = True
             grdQuaTrinh.Focus()
             ' The cursor goes to the third non-fixed column of the current row.
             grdQuaTrinh.Select(grdQuaTrinh.Row, grdQuaTrinh.Cols.Fixed + 2)
-            SetOn(False, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetOn(True, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(False, btnPrint, cmdExport, btnSearch, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
-            cmdAdd.Enabled = True
-            cmdEdit.Enabled = True
-            cmdDelete.Enabled = True
+            btnAddNew.Enabled = True
+            btnEdit.Enabled = True
+            btnDelete.Enabled = True
             grdQuaTrinh.AllowEditing = False
             grdQuaTrinh.AllowAddNew = False
-            cmdClose.Select()
-            SetOn(True, cmdPrint, cmdExport, cmdFind, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            SetOn(False, cmdSave, cmdCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            btnClose.Select()
+            SetEnabled(True, btnPrint, cmdExport, btnSearch, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            SetEnabled(False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If
     End Sub
     Private Function CountRows() As Integer
@@ -130,10 +130,10 @@ Partial Public Class QuaTrinhThangGiamCapForm
 
 #Region "Form Event"
     Private Sub QuaTrinhThangGiamCapForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        InitButtons(Me, cmdPrint, cmdExport, cmdSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+        InitButtons(Me, btnPrint, cmdExport, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' m_Loaded stays False while LoadDonVi runs and becomes True only after it returns.
         m_Loaded = False
-        cmdDelete.Refresh()
+        btnDelete.Invalidate()
         grdQuaTrinh.Refresh()
         LoadDonVi()
         m_Loaded = True

@@ -14,26 +14,26 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Dim m_bLoading As Boolean
     Dim cnPass As System.Data.DataTable
 
-    Private Sub frm_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Each shortcut fires only while its toolbar button is enabled, so keys follow the
         ' current control state.
-        If e.KeyCode = Keys.F12 And bar_Save.Enabled Then
-            btnSave_Click(bar_Save, e)
-        ElseIf e.KeyCode = Keys.F10 And bar_Close.Enabled Then
-            CloseDialog(bar_Close, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And bar_Delete.Enabled Then
-            btnDelete_Click(bar_Delete, e)
-        ElseIf e.KeyCode = Keys.F3 And bar_Add.Enabled Then
-            btnThang_Click(bar_Add, e)
+        If e.KeyCode = Keys.F12 And btnSave.Enabled Then
+            btnSave_Click(btnSave, e)
+        ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
+            CloseDialog(btnClose, e)
+        ElseIf e.Control And e.KeyCode = Keys.F8 And btnDelete.Enabled Then
+            btnDelete_Click(btnDelete, e)
+        ElseIf e.KeyCode = Keys.F3 And btnAddNew.Enabled Then
+            btnThang_Click(btnAddNew, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If Me.FunctionMode = eFunction.eThangChuc_UpdateNew Or Me.FunctionMode = eFunction.eThangChuc_InsertNew Then
                 ' While a grid cell editor is open, Escape only ends that edit and does not
                 ' discard all unsaved changes.
                 If grdQuaTrinh.Editor Is Nothing Then
-                    btnCancel_Click(bar_Cancel, e)
+                    btnCancel_Click(btnCancel, e)
                 End If
             Else
-                CloseDialog(bar_Close, e)
+                CloseDialog(btnClose, e)
             End If
         End If
 
@@ -42,18 +42,18 @@ Partial Public Class QuaTrinhThangGiamCapForm
         ' Character code 27 is Escape.
         If AscW(e.KeyChar) = 27 Then
             If Me.FunctionMode = eFunction.eThangChuc_InsertNew Or Me.FunctionMode = eFunction.eThangChuc_UpdateNew Then
-                btnCancel_Click(bar_Cancel, e)
+                btnCancel_Click(btnCancel, e)
             ElseIf Me.FunctionMode = eFunction.eNone Then
-                CloseDialog(bar_Close, e)
+                CloseDialog(btnClose, e)
             End If
         End If
 
     End Sub
-    Private Sub CloseDialog(sender As Object, e As System.EventArgs)
+    Private Sub CloseDialog(sender As Object, e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub cboNam_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub cboNam_ValueChanged(sender As Object, e As System.EventArgs) Handles cboDonVi.SelectedValueChanged
         ' Filter changes are handled only while m_bLoading is True. A refused change restores
         ' the previous text from Tag.
         If m_bLoading Then
@@ -61,18 +61,18 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 LoadBoPhan()
             Else
                 MessageBox2.Warning(SMSG.SMSG_00026, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                cboNam.Text = CStr(cboNam.Tag)
+                cboDonVi.Text = CStr(cboDonVi.Tag)
             End If
         End If
     End Sub
-    Private Sub UcBoPhan1_BoPhanChanged(sender As Object, e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub UcBoPhan1_BoPhanChanged(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) Handles tvwDonVi.AfterSelect
         c1gDanhSach_Load()
     End Sub
     Private Sub grd_AfterAutoSizeColumn(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs)
         LoadQuaTrinh()
     End Sub
 
-    Private Sub frm_Closing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_Closing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.FunctionMode = eFunction.eThangChuc_UpdateNew Or Me.FunctionMode = eFunction.eThangChuc_InsertNew Then
             ' When the form closes in insert or update mode, answering No keeps it open.
             If MessageBox2.Show(SMSG.SMSG_00026, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second) = Windows.Forms.DialogResult.No Then
@@ -95,14 +95,14 @@ Partial Public Class QuaTrinhThangGiamCapForm
             Exit Sub
         End If
 
-        If MessageBox2.Show("Quá trình tàu : " & Me.c1cbTau.Text & SMSG.SMSG_00067, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
+        If MessageBox2.Show("Quá trình tàu : " & Me.lblNhanVien.Text & SMSG.SMSG_00067, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
             'Delete des Qua trinh don tau
             HRM_QTrThangCap.Delete_All(m_ID_DT)
             LoadQuaTrinh()
         End If
     End Sub
 
-    Private Sub btnThang_Click(sender As Object, e As EventArgs)
+    Private Sub btnThang_Click(sender As Object, e As EventArgs) Handles btnAddNew.Click
         ' The existence check runs only for a nonzero m_ID_DT.
         If m_ID_DT > 0 Then
             If Not bit2QTrHDLD.CheckExist(m_ID_DT) Then
@@ -125,7 +125,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Me.SetControlState(Me.FunctionMode)
     End Sub
 
-    Private Sub btnSave_Click(sender As Object, e As EventArgs)
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
         Try
             ' Commit the open cell edit and the pending binding edit first. Otherwise the last
@@ -137,7 +137,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 Me.SetControlState(Me.FunctionMode)
                 Exit Sub
             End If
-            If Not ValidateData() Then
+            If Not AfterCheck() Then
                 Exit Sub
             End If
             For nR As Integer = 0 To cnPass.Rows.Count - 1
@@ -169,7 +169,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         End Try
 
     End Sub
-    Private Sub grdQuaTrinh_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub grdQuaTrinh_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles grdQuaTrinh.KeyDown
         Try
             If grdQuaTrinh.Focused Then
                 ' Rows with no ID are removed without asking. Rows with an ID need
@@ -179,7 +179,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
                         grdQuaTrinh.RemoveItem(grdQuaTrinh.Row)
                     ElseIf grdQuaTrinh(grdQuaTrinh.Row, "ID") Is Nothing Then
                         grdQuaTrinh.RemoveItem(grdQuaTrinh.Row)
-                    ElseIf MessageBox2.Show(CStr("Bạn có muốn xóa dòng " & grdQuaTrinh(grdQuaTrinh.Row, "Ten") & " - " & Me.c1cbTau.Text & "?" & vbCrLf & Me.Language.Dictionary.GetText(New Object() {"Nam Dong"}, Nothing) & "."), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
+                    ElseIf MessageBox2.Show(CStr("Bạn có muốn xóa dòng " & grdQuaTrinh(grdQuaTrinh.Row, "Ten") & " - " & Me.lblNhanVien.Text & "?" & vbCrLf & Me.Language.Dictionary.GetText(New Object() {"Nam Dong"}, Nothing) & "."), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Second) = Windows.Forms.DialogResult.Yes Then
                         grdQuaTrinh.RemoveItem(grdQuaTrinh.Row)
                     Else
                         ' Answering No keeps the current cell selected.
