@@ -158,7 +158,7 @@ Partial Class DanhSachNghiHuuForm
     Private Sub DanhSachNghiHuuForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         Try
             ' F8 and Delete work only while the delete button is enabled.
-            If btnDelete.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
+            If btRutChonNV.Enabled And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 btnXoa_Click(sender, e)
             End If
         Catch ex As Exception

@@ -261,6 +261,12 @@ Partial Class DanhSachNghiHuuForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(787, 543)
+        Me.btChonNV.Location = New System.Drawing.Point(228, 508)
+        Me.btChonNV.Size = New System.Drawing.Size(76, 25)
+        Me.btRutChonNV.Location = New System.Drawing.Point(304, 508)
+        Me.btRutChonNV.Size = New System.Drawing.Size(76, 25)
+        Me.Controls.Add(Me.btChonNV)
+        Me.Controls.Add(Me.btRutChonNV)
         Me.Controls.Add(Me.btnExport)
         Me.Controls.Add(Me.btnUndo)
         Me.Controls.Add(Me.lblRecordCount)

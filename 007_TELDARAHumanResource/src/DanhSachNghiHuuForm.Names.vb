@@ -123,6 +123,14 @@ Partial Public Class DanhSachNghiHuuForm
         label.Text = If(m_DSActived Is Nothing, 0, m_DSActived.Count).ToString()
     End Sub
 
+    Private Sub btChonNV_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btChonNV.Click
+        LoadDSNghiHuu()
+    End Sub
+
+    Private Sub btRutChonNV_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btRutChonNV.Click
+        btnXoa_Click(sender, e)
+    End Sub
+
     Private Sub btThoat_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub

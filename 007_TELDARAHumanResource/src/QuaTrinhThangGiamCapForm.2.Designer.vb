@@ -186,6 +186,11 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnClose, Me.btnPrint, Me.btnDelete, Me.btnSave, Me.btnEdit, Me.btnAddNew, Me.btnSearch, Me.btnExpand, Me.btnCollapse, Me.btnRefresh, Me.lblSeparator})
+        Me.btnCancel = New System.Windows.Forms.ToolStripButton()
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Text = "&Cancel"
+        Me.btnCancel.ToolTipText = "Hủy thao tác dữ liệu (Esc)"
+        Me.ToolStrip1.Items.Insert(4, Me.btnCancel)
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 518)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.ShowItemToolTips = False

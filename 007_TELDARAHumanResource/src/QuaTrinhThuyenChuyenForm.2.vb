@@ -101,17 +101,17 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             End If
             dt_QuaTrinh = _ThongTinNhanSu.LoadData(m_ID_DV, m_ID_BP)
             ' Redraw stays off while binding and auto-sizing, so the grid repaints once.
-            c1gDanhSach.Redraw = False
-            c1gDanhSach.DataSource = dt_QuaTrinh
-            c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-            c1gDanhSach.Redraw = True
-            c1gDanhSach.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+            grdDinhKem.Redraw = False
+            grdDinhKem.DataSource = dt_QuaTrinh
+            grdDinhKem.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+            grdDinhKem.Redraw = True
+            grdDinhKem.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
             ' Restored before Select so the following LoadQuaTrinh is not skipped.
             blnByAction = True
             If m_ID_DT <> 0 Then
                 ' The search for the remembered employee ID starts below the fixed rows in the
                 ' column named "". The cell selected is the first scrollable column.
-                c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("").Index, False), c1gDanhSach.Cols.Fixed + 1)
+                grdDinhKem.Select(grdDinhKem.FindRow(m_ID_DT, grdDinhKem.Rows.Fixed, grdDinhKem.Cols("").Index, False), grdDinhKem.Cols.Fixed + 1)
             End If
             lblCount.Text = dt_QuaTrinh.Rows.Count.ToString()
             LoadQuaTrinh()
@@ -127,11 +127,11 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         ' are then disabled below.
         m_ID_DT = 0
         Try
-            If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
-                m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, ""))
-                lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "MAHS"))
+            If grdDinhKem.Row <> -1 AndAlso grdDinhKem.Rows.Count - grdDinhKem.Rows.Fixed > 0 Then
+                m_ID_DT = CInt(grdDinhKem(grdDinhKem.Row, ""))
+                Label14.Text = CStr(grdDinhKem(grdDinhKem.RowSel, "MAHS"))
             Else
-                lblNV.Text = ""
+                Label14.Text = ""
             End If
 
             dt_QuaTrinh = HRM_QTrThuyenChuyen.LoadID_DT(m_ID_DT) : dtLSTC = dt_QuaTrinh : _vw = dt_QuaTrinh

@@ -64,7 +64,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Me.btClose.Enabled = True
             Me.grdQuaTrinhThuyenChuyen.AllowEditing = False
             Me.grdQuaTrinhThuyenChuyen.AllowAddNew = False
-            Me.c1gDanhSach.Select()
+            Me.grdDinhKem.Select()
             Me.SetVisible(True, Me.btAdd, Me.btEdit, Me.btDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetVisible(False, Me.btSave, Me.btCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If

@@ -55,7 +55,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                     ' A row with an empty key cell is removed without asking.
                     If String.IsNullOrEmpty(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, ""))) OrElse Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") Is Nothing Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
-                    ElseIf Show_MsgBox("" & Me.lblNV.Text & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                    ElseIf Show_MsgBox("" & Me.Label14.Text & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
                     Else
                         Me.grdQuaTrinhThuyenChuyen.Select(Me.grdQuaTrinhThuyenChuyen.Row, Me.grdQuaTrinhThuyenChuyen.Col)
@@ -123,7 +123,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             Exit Sub
         End If
 
-        If Show_MsgBox("" & Me.lblNV.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+        If Show_MsgBox("" & Me.Label14.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
             Me.HRM_QTrThuyenChuyen.Delete_All(Me.m_ID_DT)
             Me.cbGrid_Load()
         End If

@@ -98,6 +98,11 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         frm.MdiParent = owner.MdiParent
     End Sub
 
+    ''' <summary>Picking another person in the staff list shows that person's transfers.</summary>
+    Private Sub grdDinhKem_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdDinhKem.AfterRowColChange
+        If e.OldRange.TopRow <> e.NewRange.TopRow Then LoadQuaTrinh()
+    End Sub
+
     ''' <summary>Adds a transfer row for the picked employee.</summary>
     Private Sub btAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btAdd.Click
         Me.FormState = 21
