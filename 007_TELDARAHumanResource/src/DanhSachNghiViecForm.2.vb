@@ -261,6 +261,27 @@ Partial Public Class DanhSachNghiViecForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(787, 543)
+        Me.btnThem = New System.Windows.Forms.Button()
+        Me.btnThem.Location = New System.Drawing.Point(228, 513)
+        Me.btnThem.Name = "btnThem"
+        Me.btnThem.Size = New System.Drawing.Size(76, 25)
+        Me.btnThem.Text = "Thêm"
+        Me.btnHuy = New System.Windows.Forms.Button()
+        Me.btnHuy.Location = New System.Drawing.Point(306, 513)
+        Me.btnHuy.Name = "btnHuy"
+        Me.btnHuy.Size = New System.Drawing.Size(76, 25)
+        Me.btnHuy.Text = "Hủy"
+        Me.btnDelete = New System.Windows.Forms.Button()
+        Me.btnDelete.Location = New System.Drawing.Point(146, 513)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(76, 25)
+        Me.btnDelete.Text = "Xóa dòng"
+        Me.btnThemDong.Location = New System.Drawing.Point(228, 513)
+        Me.btnThemDong.Size = New System.Drawing.Size(76, 25)
+        Me.Controls.Add(Me.btnThem)
+        Me.Controls.Add(Me.btnThemDong)
+        Me.Controls.Add(Me.btnHuy)
+        Me.Controls.Add(Me.btnDelete)
         Me.Controls.Add(Me.btnCloseForm)
         Me.Controls.Add(Me.btnExportToExcel)
         Me.Controls.Add(Me.btnRefresh)
