@@ -22,12 +22,12 @@ Partial Public Class DanhSachTuyenDungForm
         Dim daChon As Boolean = False
         Dim ketQua As Boolean = False
 
-        If idDonVi <> cboDonVi.SelectedValue Then
+        If idDonVi <> cboTimKiem.SelectedValue Then
             If daChon Then
                 ketQua = True
             Else
                 ketQua = False
-                cboDonVi.SelectedValue = idDonVi
+                cboTimKiem.SelectedValue = idDonVi
             End If
 
             If capQuyen = 64 Then
@@ -52,21 +52,21 @@ Partial Public Class DanhSachTuyenDungForm
 
         isChuyenPB = False
 
-        cboDonVi.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
-        cboDonVi.ColumnNames = New String() {"", ""}
-        cboDonVi.DisplayMember = ""
-        cboDonVi.ValueMember = ""
-        cboDonVi.DataSource = getDataSource(New TELDARA.Dictionary.DonViClass())
+        cboTimKiem.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
+        cboTimKiem.ColumnNames = New String() {"", ""}
+        cboTimKiem.DisplayMember = ""
+        cboTimKiem.ValueMember = ""
+        cboTimKiem.DataSource = getDataSource(New TELDARA.Dictionary.DonViClass())
 
-        If cboDonVi.Items.Count > 0 Then
+        If cboTimKiem.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
-                cboDonVi.SelectedValue = m_ID_DV
+                cboTimKiem.SelectedValue = m_ID_DV
             End If
 
             ' If m_ID_DV is zero or not in the list, nothing is selected, so the first unit is
             ' used.
-            If cboDonVi.SelectedIndex = -1 Then
-                cboDonVi.SelectedIndex = 0
+            If cboTimKiem.SelectedIndex = -1 Then
+                cboTimKiem.SelectedIndex = 0
             End If
         End If
 
@@ -85,27 +85,27 @@ Partial Public Class DanhSachTuyenDungForm
 
         isChuyenPB = False
 
-        If cboDonVi.SelectedIndex = -1 Then
+        If cboTimKiem.SelectedIndex = -1 Then
             m_ID_DV = 0
         Else
-            m_ID_DV = CInt(cboDonVi.SelectedValue)
+            m_ID_DV = CInt(cboTimKiem.SelectedValue)
         End If
 
         Dim DTBoPhan As DataTable = getDataSource(New TELDARA.Dictionary.BoPhanClass(), m_ID_DV)
 
-        tvBoPhan.Nodes.Clear()
-        tvBoPhan.AddTreeNode(DTBoPhan, "", "", "", Nothing)
+        trvDanhMuc.Nodes.Clear()
+        trvDanhMuc.AddTreeNode(DTBoPhan, "", "", "", Nothing)
 
         ' Keeps the earlier department selected only if it exists in the new unit's tree.
         If m_ID_BP <> 0 Then
-            Dim NodeCurrent As Object = tvBoPhan.SearchNode(m_ID_BP, tvBoPhan.Nodes, Nothing)
+            Dim NodeCurrent As Object = trvDanhMuc.SearchNode(m_ID_BP, trvDanhMuc.Nodes, Nothing)
             If NodeCurrent IsNot Nothing Then
-                tvBoPhan.SelectedNode = NodeCurrent
+                trvDanhMuc.SelectedNode = NodeCurrent
             End If
         End If
 
         isChuyenPB = True
-        tvBoPhan.ExpandAll()
+        trvDanhMuc.ExpandAll()
 
         c1gDanhSach_Load()
 
@@ -117,19 +117,19 @@ Partial Public Class DanhSachTuyenDungForm
 
         isChuyenPB = False
 
-        If rdoTheoBoPhan.Checked Then
-            If tvBoPhan.SelectedItem Is Nothing Then
+        If radNhom.Checked Then
+            If trvDanhMuc.SelectedItem Is Nothing Then
                 m_ID_BP = 0
             Else
-                m_ID_BP = CInt(tvBoPhan.SelectedItem(""))
+                m_ID_BP = CInt(trvDanhMuc.SelectedItem(""))
             End If
 
             dvDanhSach = HRM_DSTrangThai.GetData(m_ID_BP).DefaultView
-        ElseIf rdoTatCa.Checked Then
+        ElseIf radTatCa.Checked Then
             dvDanhSach = HRM_DSTrangThai.GetData().DefaultView
         End If
 
-        c1gDanhSach.DataSource = dvDanhSach
+        grdDanhSach.DataSource = dvDanhSach
 
         ' The tick column is added before the copy, so the empty template below also has it.
         Dim colChon As New DataColumn("", GetType(Boolean))
@@ -141,12 +141,12 @@ Partial Public Class DanhSachTuyenDungForm
         dvDanhSachMau.Table.Clear()
 
         ' Redraw is turned off so the grid paints once, after autosizing.
-        c1gDanhSach.Redraw = False
-        c1gDanhSach.DataSource = dvDanhSach
-        c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
-        c1gDanhSach.Redraw = True
+        grdDanhSach.Redraw = False
+        grdDanhSach.DataSource = dvDanhSach
+        grdDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        grdDanhSach.Redraw = True
 
-        c1gDanhSach.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
+        grdDanhSach.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Default
 
         setDataMapDefault()
 
@@ -155,13 +155,13 @@ Partial Public Class DanhSachTuyenDungForm
         isChuyenPB = True
 
         If m_ID_DT <> 0 Then
-            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("").Index, False), c1gDanhSach.Cols.Frozen + 1)
+            grdDanhSach.Select(grdDanhSach.FindRow(m_ID_DT, grdDanhSach.Rows.Fixed, grdDanhSach.Cols("").Index, False), grdDanhSach.Cols.Frozen + 1)
         End If
 
         Try
             ' ToTable applies the view's filter, so the count is the rows shown, not all rows.
             ' On failure the error is logged and the label keeps its old text.
-            Me.lblCount.Text = dvDanhSach.ToTable().Rows.Count.ToString()
+            Me.lblSoLuong.Text = dvDanhSach.ToTable().Rows.Count.ToString()
         Catch ex As Exception
             My.Application.Log.WriteException(ex)
         End Try
@@ -180,16 +180,16 @@ Partial Public Class DanhSachTuyenDungForm
         ' shown and editable.
         If Me.CheDo = 21 Or Me.CheDo = 31 Then
 
-            Me.rdoTatCa.Enabled = False
-            Me.rdoTheoBoPhan.Enabled = False
-            Me.cboDonVi.Enabled = False
-            Me.tvBoPhan.Enabled = False
+            Me.radTatCa.Enabled = False
+            Me.radNhom.Enabled = False
+            Me.cboTimKiem.Enabled = False
+            Me.trvDanhMuc.Enabled = False
 
-            c1gDanhSach.Cols("").Visible = True
-            c1gDanhSach.AllowEditing = True
-            c1gDanhSach.AllowFiltering = True
-            c1gDanhSach.AllowDelete = False
-            c1gDanhSach.Refresh()
+            grdDanhSach.Cols("").Visible = True
+            grdDanhSach.AllowEditing = True
+            grdDanhSach.AllowFiltering = True
+            grdDanhSach.AllowDelete = False
+            grdDanhSach.Refresh()
 
             SetControlsVisible(False, btnXemChiTiet, mnuXem, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnChon, btnHuy, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -198,17 +198,17 @@ Partial Public Class DanhSachTuyenDungForm
             Return
         End If
 
-        Me.rdoTatCa.Enabled = True
-        Me.rdoTheoBoPhan.Enabled = True
+        Me.radTatCa.Enabled = True
+        Me.radNhom.Enabled = True
 
-        c1gDanhSach.Cols("").Visible = False
+        grdDanhSach.Cols("").Visible = False
 
-        Me.tvBoPhan.Enabled = True
-        Me.cboDonVi.Enabled = True
+        Me.trvDanhMuc.Enabled = True
+        Me.cboTimKiem.Enabled = True
 
-        c1gDanhSach.AllowEditing = False
-        c1gDanhSach.AllowFiltering = False
-        c1gDanhSach.AllowDelete = False
+        grdDanhSach.AllowEditing = False
+        grdDanhSach.AllowFiltering = False
+        grdDanhSach.AllowDelete = False
 
         pnlChon.Hide()
 
@@ -224,9 +224,9 @@ Partial Public Class DanhSachTuyenDungForm
 
         isChuyenPB = False
 
-        c1gDanhSach.Clear()
+        grdDanhSach.Clear()
 
-        rdoTheoBoPhan.Checked = True
+        radNhom.Checked = True
 
         LoadDonVi()
 
@@ -264,7 +264,7 @@ Partial Public Class DanhSachTuyenDungForm
             If Me.CheDo = 21 Or Me.CheDo = 31 Then
                 ' While a cell is being edited, Escape only leaves the editor and does not
                 ' cancel the form.
-                If c1gDanhSach.Editor Is Nothing Then
+                If grdDanhSach.Editor Is Nothing Then
                     Huy_PhimTat(btnHuy, e)
                 End If
             Else

@@ -24,7 +24,7 @@ Partial Public Class DanhSachTuyenDungForm
 			Dim mod_refreshListDoiTuong As Boolean = False
 			fyAdxAbcOOJ = False
 
-			If Me.c1gDanhSach.DataSource IsNot Nothing Then
+			If Me.grdDanhSach.DataSource IsNot Nothing Then
 				' Collects the IDs already in the grid and in the removed pool into one filter for
 				' the choices query.
 				FilterString = Lf1dxmDNait.ToTable.GetListValue("DanhSachID", "")
@@ -49,7 +49,7 @@ Partial Public Class DanhSachTuyenDungForm
 			SelectCheckedListClass1.SelectCheckedList(DS.DefaultView, "TenDSo", "DanhSachID")
 
 			If SelectCheckedListClass1.DialogResult = Windows.Forms.DialogResult.OK Then
-				Me.c1gDanhSach.FinishEditing()
+				Me.grdDanhSach.FinishEditing()
 				If SelectCheckedListClass1.SelectedValueMember IsNot Nothing Then
 					Lf1dxmDNait.AllowNew = True
 					For Each dr As DataRowView In SelectCheckedListClass1.SelectedValueMember
@@ -102,9 +102,9 @@ Partial Public Class DanhSachTuyenDungForm
 					existInDoiTuong = False
 				Next
 			End If
-			Me.c1gDanhSach.DataSource = Lf1dxmDNait
+			Me.grdDanhSach.DataSource = Lf1dxmDNait
 
-			Me.c1gDanhSach.SetData(Nothing, AutoSizeModeEnum.AllCells)
+			Me.grdDanhSach.SetData(Nothing, AutoSizeModeEnum.AllCells)
 			Me.setDataMapDefault()
 			fyAdxAbcOOJ = True
 		Catch ex As Exception
@@ -216,9 +216,9 @@ Partial Public Class DanhSachTuyenDungForm
 				existInDanhSach = False
 			Next
 
-			Me.c1gDanhSach.DataSource = Lf1dxmDNait
+			Me.grdDanhSach.DataSource = Lf1dxmDNait
 
-			Me.c1gDanhSach.SetData(Nothing, AutoSizeModeEnum.AllCells)
+			Me.grdDanhSach.SetData(Nothing, AutoSizeModeEnum.AllCells)
 			Me.setDataMapDefault()
 			fyAdxAbcOOJ = True
 		Catch ex As Exception

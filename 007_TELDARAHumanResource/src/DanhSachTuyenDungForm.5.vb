@@ -38,13 +38,13 @@ Partial Public Class DanhSachTuyenDungForm
         End Try
         Return strDieuKien
     End Function
-    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs) Handles tvBoPhan.DoubleClick
+    Private Sub trvBP_DoubleClick(sender As Object, e As EventArgs) Handles trvDanhMuc.DoubleClick
         If m_Loaded Then
             ' Row -1 means no current row; the next check ensures at least one data row beyond the
             ' fixed header rows.
-            If c1gDanhSach.Row <> -1 Then
-                If c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
-                    m_ID_DT = CInt(c1gDanhSach.Rows(c1gDanhSach.Row)("ID_Tuyen"))
+            If grdDanhSach.Row <> -1 Then
+                If grdDanhSach.Rows.Count - grdDanhSach.Rows.Fixed > 0 Then
+                    m_ID_DT = CInt(grdDanhSach.Rows(grdDanhSach.Row)("ID_Tuyen"))
                 End If
             End If
         End If
@@ -52,20 +52,20 @@ Partial Public Class DanhSachTuyenDungForm
 
     Private Sub btnThem_Click(sender As System.Object, e As System.EventArgs) Handles btnThem.Click
         If m_Loaded Then
-            If rdoTheoBoPhan.Checked Then
-                ThemTuyen(cboDonVi, True)
-                ThemTuyen(tvBoPhan, True)
+            If radNhom.Checked Then
+                ThemTuyen(cboTimKiem, True)
+                ThemTuyen(trvDanhMuc, True)
             End If
             ' The grid reloads even when the unit option is unchecked.
             c1gDanhSach_Load()
         End If
     End Sub
 
-    Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
+    Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnSua.Click
         If m_Loaded Then
-            If Not rdoTheoBoPhan.Checked Then
-                ThemTuyen(cboDonVi, False)
-                ThemTuyen(tvBoPhan, False)
+            If Not radNhom.Checked Then
+                ThemTuyen(cboTimKiem, False)
+                ThemTuyen(trvDanhMuc, False)
             End If
             c1gDanhSach_Load()
         End If

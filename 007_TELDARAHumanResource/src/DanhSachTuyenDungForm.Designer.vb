@@ -298,6 +298,12 @@ Partial Class DanhSachTuyenDungForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(787, 543)
+        Me.btnHuy = New System.Windows.Forms.Button()
+        Me.btnHuy.Location = New System.Drawing.Point(294, 508)
+        Me.btnHuy.Name = "btnHuy"
+        Me.btnHuy.Size = New System.Drawing.Size(80, 25)
+        Me.btnHuy.Text = "Hủy"
+        Me.Controls.Add(Me.btnHuy)
         Me.Controls.Add(Me.grpLoc)
         Me.Controls.Add(Me.btnXuatExcel)
         Me.Controls.Add(Me.btnIn)

@@ -18,7 +18,7 @@ Partial Public Class DanhSachTuyenDungForm
     ''' <summary>Staff are picked per department (not from the whole list).</summary>
     Private ReadOnly Property isIndividualGroup As Boolean
         Get
-            Return rdoTheoBoPhan.Checked
+            Return radNhom.Checked
         End Get
     End Property
 
@@ -81,16 +81,16 @@ Partial Public Class DanhSachTuyenDungForm
         End If
     End Sub
 
-    Private Sub tvBoPhan_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles tvBoPhan.AfterSelect
+    Private Sub tvBoPhan_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles trvDanhMuc.AfterSelect
         c1gDanhSach_Load()
     End Sub
 
-    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboDonVi.SelectedValueChanged
+    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboTimKiem.SelectedValueChanged
         If Not isChuyenPB Then Exit Sub
         If KiemTraDonVi() Then LoadBoPhan()
     End Sub
 
-    Private Sub rdo_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoTatCa.CheckedChanged
+    Private Sub rdo_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles radTatCa.CheckedChanged
         c1gDanhSach_Load()
     End Sub
 
