@@ -95,7 +95,7 @@ Partial Public Class LichNghiForm
         Call cmdSearch_Click(eventSender, eventArgs)
     End Sub
 
-    Private Sub cmdDismiss_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click, btnExit.Click
+    Private Sub cmdDismiss_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 

@@ -356,6 +356,27 @@ Partial Class LichNghiForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(624, 442)
+        ' The edit and list pieces name the layout's list, fields, colour picker and Exit button
+        ' under their own names; the repeat flags and Edit button are created here.
+        Me.flx1 = Me.grdLeft
+        Me.txtMA_LICH_NGHI = Me.txtMaLyDo
+        Me.txtTEN_LICH_NGHI = Me.txtghichu
+        Me.C1dNGAY = Me.dteNgayct
+        Me.c1nHS_LUONG = Me.nudSoNgay
+        Me.txtDIEN_GIAI = Me.txtDienGiai
+        Me.lblColor = Me.lblMauSac
+        Me.btnColor = Me.btnChonMau
+        Me.ColorDialog1 = Me.dlgMauSac
+        Me.btnClose = Me.btnExit
+        Me.rdLAP_NGAY = New System.Windows.Forms.CheckBox()
+        Me.rdLAP_THU = New System.Windows.Forms.CheckBox()
+        Me.rdLAP_THANG = New System.Windows.Forms.CheckBox()
+        Me.rdLAP_NAM = New System.Windows.Forms.CheckBox()
+        Me.chkAP_DUNG = New System.Windows.Forms.CheckBox()
+        Me.btnEdit = New System.Windows.Forms.ToolStripButton()
+        Me.btnEdit.Name = "btnEdit"
+        Me.btnEdit.Text = "&Sửa"
+        Me.tsTool.Items.Add(Me.btnEdit)
         Me.Controls.Add(Me.grdLeft)
         Me.Controls.Add(Me.pnlGroundMid)
         Me.Controls.Add(Me.tsTool)
