@@ -375,6 +375,34 @@ Partial Public Class QuaTrinhThaiSanForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 14)
         Me.ClientSize = New System.Drawing.Size(787, 543)
+        ' The code names the layout's unit combo, staff and history lists, name label, start date
+        ' and toolbar buttons under its own names; the count, insurance-number and coefficient
+        ' labels and the Save button are created here.
+        Me.obbDonVi = Me.cboThaiSan
+        Me.c1gDanhSach = Me.Panel
+        Me.grdLuoi = Me.GridControl1
+        Me.lblNV = Me.tlbThaiSan
+        Me.c1dVaoCty = Me.C1DateEdit1
+        Me.btnAdd = Me.tbtThem
+        Me.btnPrint = Me.tbtInPhieu
+        Me.btnCancel = Me.tbtTruot
+        Me.btnClose = Me.tbtDong
+        Me.btnSave = New System.Windows.Forms.ToolStripButton()
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Text = "Lưu"
+        Me.ToolStrip1.Items.Insert(3, Me.btnSave)
+        Me.lblCount = New System.Windows.Forms.Label()
+        Me.lblCount.Location = New System.Drawing.Point(228, 252)
+        Me.lblCount.Size = New System.Drawing.Size(187, 15)
+        Me.lblSoBHXH = New System.Windows.Forms.Label()
+        Me.lblSoBHXH.Location = New System.Drawing.Point(421, 252)
+        Me.lblSoBHXH.Size = New System.Drawing.Size(135, 15)
+        Me.lblHeSoLuong = New System.Windows.Forms.Label()
+        Me.lblHeSoLuong.Location = New System.Drawing.Point(560, 252)
+        Me.lblHeSoLuong.Size = New System.Drawing.Size(135, 15)
+        Me.Controls.Add(Me.lblCount)
+        Me.Controls.Add(Me.lblSoBHXH)
+        Me.Controls.Add(Me.lblHeSoLuong)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.GridControl1)
         Me.Controls.Add(Me.C1DateEdit1)
