@@ -11,18 +11,18 @@ Partial Public Class QuaTrinhTamUngForm
     Private Sub LoadBoPhan(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Both grids are emptied first so rows from the previously selected department do not
         ' linger once the tree is rebuilt.
-        grNhanVien.Clear()
         GridTamUng.Clear()
+        GridQuaTrinh.Clear()
         Dim data As DataTable = New BoPhanClass().GetBoPhan()
-        TreeViewControl1.Nodes.Clear()
+        TreeDonVi.Nodes.Clear()
         ' The table from GetBoPhan must carry the Key, PartName and ParentID columns named here,
         ' so renaming one breaks the tree build.
-        TreeViewControl1.AddTreeNode(data, "Key", "PartName", "ParentID", CType(TreeViewControl1.SelectedNode, TreeNodeEx))
-        TreeViewControl1.SelectedNode = Nothing
+        TreeDonVi.AddTreeNode(data, "Key", "PartName", "ParentID", CType(TreeDonVi.SelectedNode, TreeNodeEx))
+        TreeDonVi.SelectedNode = Nothing
         Call EnableControls(True)
-        TreeViewControl1.Enabled = True
+        TreeDonVi.Enabled = True
     End Sub
-    Private Sub TreeViewControl1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles TreeViewControl1.Paint
+    Private Sub TreeViewControl1_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles TreeDonVi.Paint
     End Sub
 #End Region
 End Class

@@ -1,8 +1,9 @@
 ''' <summary>
 ''' QuaTrinhTamUngForm's loading, showing and saving of advances, written from the other history
-''' forms for the pieces that stay out (.3/.4, written with obfuscated names): the staff of the picked
-''' department, the picked person's advances (DT_QTTAMUNG through bit2QTrTamUng), and add, save,
-''' delete, cancel and close on the toolbar.
+''' forms for the pieces that stay out (.3/.4, written with obfuscated names), on the layout's
+''' controls: the staff of the picked department (GridTamUng), the picked person's advances
+''' (GridQuaTrinh, DT_QTTAMUNG through bit2QTrTamUng), the advance's date, amount and reason on the
+''' "Hồ sơ" tab, and new, save, delete, reload and close on the toolbar.
 ''' </summary>
 Partial Public Class QuaTrinhTamUngForm
     Private Sub QuaTrinhTamUngForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
@@ -10,18 +11,17 @@ Partial Public Class QuaTrinhTamUngForm
     End Sub
 
     ''' <summary>The staff of the picked department.</summary>
-    Private Sub TreeViewControl1_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeViewControl1.AfterSelect
+    Private Sub TreeDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeDonVi.AfterSelect
         ' Each department node carries its row in Tag; its key is the column the tree was built on.
         Dim bp As DataRow = If(e.Node Is Nothing, Nothing, TryCast(e.Node.Tag, DataRow))
         m_ID_BP = 0
         If bp IsNot Nothing Then m_ID_BP = CIntDef(bp(If(bp.Table.Columns.Contains("Key"), "Key", "ID_BP")), 0)
-        lblPBan.Text = If(e.Node Is Nothing, "", e.Node.Text)
-        grNhanVien.DataSource = m_ThongTinNhanSu.LoadDanhSach(SessionHelper.ID_DV, m_ID_BP)
-        grNhanVien.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        GridTamUng.DataSource = m_ThongTinNhanSu.LoadDanhSach(SessionHelper.ID_DV, m_ID_BP)
+        GridTamUng.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         LoadTamUng()
     End Sub
 
-    Private Sub grNhanVien_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grNhanVien.AfterRowColChange
+    Private Sub GridTamUng_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles GridTamUng.AfterRowColChange
         If e.OldRange.TopRow = e.NewRange.TopRow Then Exit Sub
         LoadTamUng()
     End Sub
@@ -29,20 +29,20 @@ Partial Public Class QuaTrinhTamUngForm
     ''' <summary>The advances of the person under the staff list's cursor (none when no one is picked).</summary>
     Private Sub LoadTamUng()
         m_ID_DT = 0
-        lblNV.Text = ""
-        If grNhanVien.Row >= grNhanVien.Rows.Fixed AndAlso grNhanVien.Cols.Contains("ID_DT") Then
-            m_ID_DT = CIntDef(grNhanVien(grNhanVien.Row, "ID_DT"), 0)
-            If grNhanVien.Cols.Contains("HO_TEN") Then lblNV.Text = CStrSafe(grNhanVien(grNhanVien.Row, "HO_TEN"))
+        lblThongTin.Text = ""
+        If GridTamUng.Row >= GridTamUng.Rows.Fixed AndAlso GridTamUng.Cols.Contains("ID_DT") Then
+            m_ID_DT = CIntDef(GridTamUng(GridTamUng.Row, "ID_DT"), 0)
+            If GridTamUng.Cols.Contains("HO_TEN") Then lblThongTin.Text = CStrSafe(GridTamUng(GridTamUng.Row, "HO_TEN"))
         End If
         m_dtTable = New bit2QTrTamUng().LoadID_QTTU(m_ID_DT)
-        GridTamUng.DataSource = m_dtTable
-        GridTamUng.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
+        GridQuaTrinh.DataSource = m_dtTable
+        GridQuaTrinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         fEDIT_MODE = 0
         ShowTamUng()
         SetButtons()
     End Sub
 
-    Private Sub GridTamUng_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles GridTamUng.AfterRowColChange
+    Private Sub GridQuaTrinh_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles GridQuaTrinh.AfterRowColChange
         If fEDIT_MODE = 0 Then ShowTamUng()
     End Sub
 
@@ -50,46 +50,37 @@ Partial Public Class QuaTrinhTamUngForm
     Private Sub ShowTamUng()
         lstTU = New bit2QTrTamUng
         fLAN = 0
-        If GridTamUng.Row >= GridTamUng.Rows.Fixed AndAlso GridTamUng.Cols.Contains("LAN") Then
-            fLAN = CIntDef(GridTamUng(GridTamUng.Row, "LAN"), 0)
+        If GridQuaTrinh.Row >= GridQuaTrinh.Rows.Fixed AndAlso GridQuaTrinh.Cols.Contains("LAN") Then
+            fLAN = CIntDef(GridQuaTrinh(GridQuaTrinh.Row, "LAN"), 0)
         End If
         If fLAN > 0 Then lstTU.Load(fLAN)
-        C1DateNGAY_TU.Value = If(fLAN > 0, CObj(lstTU.NGAY_TU), DBNull.Value)
-        RptUSD.Checked = fLAN > 0 AndAlso lstTU.LOAI_TIEN
-        RptVND.Checked = Not RptUSD.Checked
-        txtNT.Text = If(fLAN > 0, lstTU.TIEN_NT.ToString(), "")
-        txtTY_GIA.Text = If(fLAN > 0, lstTU.TY_GIA.ToString(), "")
-        txtVN.Text = If(fLAN > 0, lstTU.TIEN_VN.ToString(), "")
-        txtQDoi.Text = If(fLAN > 0, lstTU.MUC_LUONG.ToString(), "")
+        dtNgay.Value = If(fLAN > 0, CObj(lstTU.NGAY_TU), DBNull.Value)
+        txtTamUng.Text = If(fLAN > 0, lstTU.TIEN_VN.ToString(), "")
+        txtLyDo.Text = If(fLAN > 0, lstTU.GHI_CHU, "")
     End Sub
 
-    ''' <summary>Add needs a picked person; edit and delete an advance; save and cancel an edit.</summary>
+    ''' <summary>New needs a picked person; delete an advance; save an edit in progress.</summary>
     Private Sub SetButtons()
         Dim editing As Boolean = fEDIT_MODE = 21 OrElse fEDIT_MODE = 31
         SetEnabled(Not editing AndAlso m_ID_DT > 0, ToolItemNew)
-        SetEnabled(Not editing AndAlso fLAN > 0, btnEdit, ToolItemDelete)
-        SetEnabled(editing, ToolItemSave, btnCancel)
-        SetEnabled(Not editing, TreeViewControl1, grNhanVien, GridTamUng)
+        SetEnabled(Not editing AndAlso fLAN > 0, ToolItemDelete)
+        SetEnabled(m_ID_DT > 0, ToolItemSave)
+        SetEnabled(Not editing, TreeDonVi, GridTamUng, GridQuaTrinh)
     End Sub
 
+    ''' <summary>A new advance: blank boxes on the detail tab, dated today.</summary>
     Private Sub ToolItemNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolItemNew.Click
         fEDIT_MODE = 21
         fLAN = 0
-        C1DateNGAY_TU.Value = Now.Date
-        RptVND.Checked = True
-        txtNT.Text = ""
-        txtTY_GIA.Text = ""
-        txtVN.Text = ""
-        txtQDoi.Text = ""
+        dtNgay.Value = Now.Date
+        txtTamUng.Text = ""
+        txtLyDo.Text = ""
+        tbQuaTrinh.SelectedTab = tpHoSo
         SetButtons()
     End Sub
 
-    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
-        fEDIT_MODE = 31
-        SetButtons()
-    End Sub
-
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
+    ''' <summary>Shows the list again and leaves an edit in progress.</summary>
+    Private Sub ToolItemRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolItemRefresh.Click
         LoadTamUng()
     End Sub
 
@@ -97,26 +88,24 @@ Partial Public Class QuaTrinhTamUngForm
         Me.Close()
     End Sub
 
-    ''' <summary>Checks the date and the amount, then adds or updates the advance and lists them again.</summary>
+    ''' <summary>Checks the date and the amount, then adds (new) or updates (picked) the advance and lists them again.</summary>
     Private Sub ToolItemSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolItemSave.Click
-        If IsDBNull(C1DateNGAY_TU.Value) OrElse C1DateNGAY_TU.Value Is Nothing Then
+        If m_ID_DT <= 0 Then Exit Sub
+        If IsDBNull(dtNgay.Value) OrElse dtNgay.Value Is Nothing Then
             Fx.Alert("Chưa nhập ngày tạm ứng.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
-        If Not IsNumeric(txtVN.Text) Then
+        If Not IsNumeric(txtTamUng.Text) Then
             Fx.Alert("Số tiền tạm ứng không hợp lệ.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Exit Sub
         End If
         lstTU = New bit2QTrTamUng
+        If fEDIT_MODE <> 21 AndAlso fLAN > 0 Then lstTU.Load(fLAN)
         lstTU.ID_DT = m_ID_DT
-        lstTU.LAN = fLAN
-        lstTU.LOAI_TIEN = RptUSD.Checked
-        lstTU.NGAY_TU = CDate(C1DateNGAY_TU.Value)
-        lstTU.TIEN_NT = If(IsNumeric(txtNT.Text), CDbl(txtNT.Text), 0)
-        lstTU.TY_GIA = If(IsNumeric(txtTY_GIA.Text), CDbl(txtTY_GIA.Text), 0)
-        lstTU.TIEN_VN = CDbl(txtVN.Text)
-        lstTU.MUC_LUONG = If(IsNumeric(txtQDoi.Text), CDbl(txtQDoi.Text), 0)
-        If fEDIT_MODE = 31 AndAlso fLAN > 0 Then
+        lstTU.NGAY_TU = CDate(dtNgay.Value)
+        lstTU.TIEN_VN = CDbl(txtTamUng.Text)
+        lstTU.GHI_CHU = txtLyDo.Text
+        If fEDIT_MODE <> 21 AndAlso fLAN > 0 Then
             lstTU.Update()
         Else
             lstTU.Insert()
