@@ -474,4 +474,29 @@ Partial Public Class BitsComboBox
     End Sub
     Private mSignVisible As String()
 
+    ' The unit combo filled from a dictionary class (SQLStatement) with text columns added one by one.
+    Public Property ReferDisplayMember As Boolean
+    ''' <summary>The dictionary class (e.g. New DonViClass) whose LoadTable() gives the rows.</summary>
+    Public Property SQLStatement As Object
+    Public Property m_DoNotSetNullValue As Boolean
+    Public Property DoNotLoadCboDataSource As Boolean
+    Private ReadOnly mTextColumns As New List(Of String)
+    ''' <summary>Adds a column shown when the combo drops down ("name;width").</summary>
+    Public Sub AddTextColumn(ByVal columnName As String, ByVal width As Integer)
+        mTextColumns.Add(columnName & ";" & width.ToString())
+    End Sub
+    ''' <summary>
+    ''' Shows DisplayMember and the added text columns when the combo drops down, and binds the rows
+    ''' of SQLStatement's LoadTable() when the combo has no source yet.
+    ''' </summary>
+    Public Sub PopulateColumns()
+        Dim cols As New List(Of String)
+        If Not String.IsNullOrEmpty(DisplayMember) Then cols.Add(DisplayMember)
+        cols.AddRange(mTextColumns)
+        If cols.Count > 0 Then DataColumns = cols.Take(4).ToArray()
+        If DataSource Is Nothing AndAlso SQLStatement IsNot Nothing Then
+            Datasource = CallByName(SQLStatement, "LoadTable", CallType.Method)
+        End If
+    End Sub
+
 End Class

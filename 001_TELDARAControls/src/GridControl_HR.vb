@@ -740,4 +740,24 @@ Partial Public Class GridControl
         End Set
     End Property
 
+    ''' <summary>Sizes the shown columns (only those named in columns when given) to their contents.</summary>
+    Public Overloads Sub AutoSizeCols(ByVal columns As String, ByVal autoSizeMode As CoreLib.AutoSizeModeEnum)
+        CoreLib.AutoSizeColumns(Me, columns, autoSizeMode)
+    End Sub
+    ''' <summary>Sizes the shown columns after binding (AutoSizeColumns).</summary>
+    Public Overloads Sub SetData(ByVal columns As String, ByVal autoSizeMode As CoreLib.AutoSizeModeEnum)
+        CoreLib.AutoSizeColumns(Me, columns, autoSizeMode)
+    End Sub
+    ''' <summary>Editing on or off, frozen rows and columns (below 0: left as they are) and the row header.</summary>
+    Public Sub SetupGrid(ByVal allowEdit As Boolean, ByVal frozenRows As Integer, ByVal frozenCols As Integer, ByVal showRowHeader As Boolean)
+        AllowEditing = allowEdit
+        If frozenRows >= 0 Then Rows.Frozen = frozenRows
+        If frozenCols >= 0 Then Cols.Frozen = frozenCols
+        RowHeaderVisible = showRowHeader
+    End Sub
+    ''' <summary>The program's default look (SetDefaultStyle).</summary>
+    Public Sub SetupGrid()
+        SetDefaultStyle()
+    End Sub
+
 End Class

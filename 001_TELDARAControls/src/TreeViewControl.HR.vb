@@ -339,4 +339,10 @@ Partial Public Class TreeViewControl
         SelectedNode = node
     End Sub
 
+    Public ReadOnly Property SelectedNodeData As DataRow
+        Get
+            Return SelectedRow
+        End Get
+    End Property
+
 End Class
