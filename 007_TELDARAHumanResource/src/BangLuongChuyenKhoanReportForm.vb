@@ -31,7 +31,7 @@ Public Class BangLuongChuyenKhoanReportForm
 
     Private Sub c1ddMA_BP_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddMA_BP.ModalButtonClick
         Dim bop As New TELDARA.Dictionary.BoPhanClass
-        bop.SelectList(Me, sender, Me.bopBP)
+        bop.SelectList(Me, sender, Me.bopBP, "ID_BP;MA_BP", "MA_BP")
     End Sub
 
     Private Sub c1ddMA_BP_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddMA_BP.Validated
@@ -46,7 +46,7 @@ Public Class BangLuongChuyenKhoanReportForm
         ' An empty code skips the lookup; Validated then clears the Tag and the name.
         If sender.Text = "" Then Exit Sub
         Dim bop As New TELDARA.Dictionary.BoPhanClass
-        dr = bop.SelectList(Me, sender, Me.bopBP, , , sender.Value)
+        dr = bop.SelectList(Me, sender, Me.bopBP, "ID_BP;MA_BP", "MA_BP", sender.Value)
         If (dr IsNot Nothing) Then
             Me.txtTEN_BP.Text = dr("TEN_BP")
         Else

@@ -16,5 +16,7 @@ Partial Public Class Bit1DongiaCongdoan_Class
     End Class
     Private NotInheritable Class SP_SELECT
         Public Const CHECK_EXIST_HR_BIT1_DONGIA_CONGDOAN As String = "SELECT COUNT(*) FROM Bit1DongiaCongdoan WHERE ID_GIACD = @ID_GIACD"
+        Public Const SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN As String = "SELECT * FROM Bit1DongiaCongdoan"
+        Public Const SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN_ID As String = "SELECT * FROM Bit1DongiaCongdoan WHERE ID_GIACD = @ID_GIACD"
     End Class
 End Class

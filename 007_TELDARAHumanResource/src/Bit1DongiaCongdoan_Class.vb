@@ -125,7 +125,7 @@ Public Class Bit1DongiaCongdoan_Class
     Public Sub Load(Optional ByVal _ID_GIACD As Integer = 0)
         Dim dtBit1DongiaCongdoan As DataTable
         Dim sSelect As String
-        sSelect = App.SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN
+        sSelect = SP_SELECT.SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN_ID
         Try
             Dim _parameters(0) As DbParameter
             'thiet lap gia tri tham so truyen vao _Parameter
@@ -160,7 +160,7 @@ Public Class Bit1DongiaCongdoan_Class
     Public Function LoadTable() As DataTable
         '-----------------------------------------
         Dim sSelect As String
-        If (True) Then sSelect = App.SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN
+        If (True) Then sSelect = SP_SELECT.SELECT_STATEMENT_HR_BIT1_DONGIA_CONGDOAN
 
         '-----------------------------------------
         Dim dtReturn As DataTable

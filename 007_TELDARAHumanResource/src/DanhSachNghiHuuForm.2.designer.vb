@@ -48,7 +48,7 @@ Partial Class DanhSachNghiHuuForm
         Me.cbxOrganization.ShowColumns(New String() {"", ""})
         Me.cbxOrganization.DisplayMember = "Ten"
         Me.cbxOrganization.ValueMember = "ID_DV"
-        Me.cbxOrganization.DataSource = New DonViClass().GetList()
+        Me.cbxOrganization.DataSource = New DonViClass().LoadTable()
         If Me.cbxOrganization.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 Me.cbxOrganization.SelectedValue = m_ID_DV
@@ -71,7 +71,7 @@ Partial Class DanhSachNghiHuuForm
             Else
                 m_ID_DV = CInt(Me.cbxOrganization.SelectedValue)
             End If
-            dt = New BoPhanClass().GetList(m_ID_DV)
+            dt = New BoPhanClass().LoadTableByDonVi(m_ID_DV)
             Me.tvwDepartment.Nodes.Clear()
             Me.tvwDepartment.AddTreeNode(dt, "ten_root", "ID_BP", "ten")
             If m_ID_BP <> 0 Then

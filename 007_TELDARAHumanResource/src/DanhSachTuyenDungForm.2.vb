@@ -94,7 +94,7 @@ Partial Public Class DanhSachTuyenDungForm
         Dim DTBoPhan As DataTable = getDataSource(New TELDARA.Dictionary.BoPhanClass(), m_ID_DV)
 
         trvDanhMuc.Nodes.Clear()
-        trvDanhMuc.AddTreeNode(DTBoPhan, "", "", "", Nothing)
+        trvDanhMuc.AddTreeNode(DTBoPhan, "", "", "")
 
         ' Keeps the earlier department selected only if it exists in the new unit's tree.
         If m_ID_BP <> 0 Then

@@ -41,7 +41,7 @@ Partial Public Class QuaTrinhBHXHForm
         Me.cboDonVi.ListItems = New String() {"MaBP", "TenBP"}
         Me.cboDonVi.ValueMember = ("Value")
         Me.cboDonVi.DisplayMember = ("displaymem")
-        Me.cboDonVi.DataSource = New DonViClass().DanhSachDonVi()
+        Me.cboDonVi.DataSource = New DonViClass().LoadTable()
         If Me.cboDonVi.Items.Count > 0 Then
             If Not (Me.m_ID_DV = 0) Then
                 Me.cboDonVi.SelectedValue = Me.m_ID_DV
@@ -76,7 +76,7 @@ Partial Public Class QuaTrinhBHXHForm
         Else
             m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
         End If
-        BoPhanTable = qtr_BHXH_DVClass.BoPhanInDonVi(m_ID_DV)
+        BoPhanTable = qtr_BHXH_DVClass.LoadTableByDonVi(m_ID_DV)
         BoPhanMainControl.Nodes.Clear()
         BoPhanMainControl.AddTreeNode(BoPhanTable, "MaDV", "KeyVal", "TenBP")
         If Not (m_ID_BP = 0) Then

@@ -36,7 +36,7 @@ Partial Public Class QuaTrinhCongTacForm
         Me.ComboBox_HinhThucQuyetDinh_Id.DictionaryForm = New String() {"TELDARA.Dictionary", "TELDARA.Dictionary.NhiemKyForm"}
         Me.ComboBox_HinhThucQuyetDinh_Id.ValueMember = "ID_DV"
         Me.ComboBox_HinhThucQuyetDinh_Id.DisplayMember = "Name"
-        Me.ComboBox_HinhThucQuyetDinh_Id.DataSource = New DonViClass().LoadData()
+        Me.ComboBox_HinhThucQuyetDinh_Id.DataSource = New DonViClass().LoadTable()
 
         If Me.ComboBox_HinhThucQuyetDinh_Id.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -71,7 +71,7 @@ Partial Public Class QuaTrinhCongTacForm
             m_ID_DV = CInt(Me.ComboBox_HinhThucQuyetDinh_Id.SelectedValue)
         End If
 
-        Dim dt As DataTable = Me.RU8d6JVKse9.LoadData(m_ID_DV) : Me.cboBoPhan.DataSource = dt
+        Dim dt As DataTable = Me.RU8d6JVKse9.LoadTableByDonVi(m_ID_DV) : Me.cboBoPhan.DataSource = dt
 
         Me.TreeView_Grid.Nodes.Clear()
         Me.TreeView_Grid.AddTreeNode(dt, "ID_DT", "Type", "DanToc")
@@ -103,7 +103,7 @@ Partial Public Class QuaTrinhCongTacForm
             ' when no node is selected.
             m_ID_BP = 0
             If Me.TreeView_Grid.SelectedNode IsNot Nothing Then
-                m_ID_BP = CInt(Nz(Me.TreeView_Grid.SelectedNode("Type"), 0))
+                m_ID_BP = CInt(Nz(Me.TreeView_Grid.SelectedRow("Type"), 0))
             End If
             Return m_ID_BP
         End Get
@@ -152,9 +152,9 @@ Partial Public Class QuaTrinhCongTacForm
         If Me.Grid_Grid_TreeView.Row <> -1 AndAlso Me.Grid_Grid_TreeView.Rows.Count - Me.Grid_Grid_TreeView.Rows.Fixed > 0 Then
             'Neu chon dong thi Sua
             m_ID_DT = CInt(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_DT"))
-            Me.cboBoPhan.SelID = CStr(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_BP"))
+            Me.cboBoPhan.SetID(CStr(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_BP")))
         Else
-            Me.cboBoPhan.SelID = ""
+            Me.cboBoPhan.SetID("")
         End If
 
         sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT) : m_Table = sLrd6NHBKCY : bsQuaTrinh.DataSource = sLrd6NHBKCY

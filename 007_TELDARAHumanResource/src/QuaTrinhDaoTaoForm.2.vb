@@ -41,7 +41,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         ctrDonVi.SignVisible(New String() {"drpBoPhan", "drpTextPhongBan"})
         ctrDonVi.DisplayMember = "TenDV"
         ctrDonVi.ValueMember = "ID_DV"
-        ctrDonVi.DataSource = New DonViClass().GetDSDonVi()
+        ctrDonVi.DataSource = New DonViClass().LoadTable()
         If ctrDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 ctrDonVi.SearchID = m_ID_DV
@@ -68,7 +68,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         If ctrDonVi.SelectedIndex <> -1 Then
             m_ID_DV = CInt(ctrDonVi.Value)
         End If
-        dtSource = m_BoPhan.GetDSBoPhanByID_DV(m_ID_DV)
+        dtSource = m_BoPhan.LoadTableByDonVi(m_ID_DV)
         ctrBoPhan.Nodes.Clear()
         ctrBoPhan.AddTreeNode(dtSource, "MaBP", "ID_BP", "MaBP")
         If m_ID_BP <> 0 Then

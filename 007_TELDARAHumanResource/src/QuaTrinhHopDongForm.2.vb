@@ -51,7 +51,7 @@ Partial Public Class QuaTrinhHopDongForm
         fgrid.DataMap = New MultiColumnDictionary(tbl, "MA_LOAIHD", s, 0)
         c1gQTHDLD.Cols("MA_LOAIHD").Style = fgrid
 
-        dgrdFlc = TELDARA.Dictionary.DataDictionary.GetTableDictionary("NS_NHOMNGHANH", False)
+        dgrdFlc = Db.LoadTable("SELECT * FROM NS_NHOMNGHANH", False)
         s1 = New String() {"MA_QUOC_GIA", "TEN_QUOC_GIA"}
         dgrd = c1gQTHDLD.Styles.Add("NhomNganh")
         dgrd.DataMap = New MultiColumnDictionary(dgrdFlc, "MA_NHOM_NGANH", s1, 0)
@@ -60,11 +60,11 @@ Partial Public Class QuaTrinhHopDongForm
     End Sub
     Public Sub LoadDonVi()
         isDVSelected = False
-        Me.cmbID_DV.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
-        cmbID_DV.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
+        Me.cmbID_DV.DataSource = New TELDARA.Dictionary.DonViClass().LoadTable()
+        cmbID_DV.ShowColumns(New String() {"MA_DONVI", "TEN_DONVI"})
         cmbID_DV.ValueMember = "MA_DV"
         cmbID_DV.DisplayMember = "TEN_DV"
-        cmbID_DV.Text = New TELDARA.Dictionary.DonViClass().strDonVi1
+        cmbID_DV.Text = New TELDARA.Dictionary.DonViClass().TEN_DV
         If cmbID_DV.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 cmbID_DV.SelectedValue = m_ID_DV
@@ -90,7 +90,7 @@ Partial Public Class QuaTrinhHopDongForm
         If cmbID_DV.SelectedIndex <> -1 Then
             m_ID_DV = CInt(cmbID_DV.SelectedValue)
         End If
-        tbl = tBP.GetListByDonVi(m_ID_DV)
+        tbl = tBP.LoadTableByDonVi(m_ID_DV)
         trvBP.Nodes.Clear()
         trvBP.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_CHA")
         If m_ID_BP <> 0 Then

@@ -34,7 +34,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         cboCorporationID.VisibleColumns = New String() {"", ""}
         cboCorporationID.DisplayMember = ""
         cboCorporationID.ValueMember = ""
-        cboCorporationID.DataSource = New DonViClass().GetDonVi()
+        cboCorporationID.DataSource = New DonViClass().LoadTable()
         If cboCorporationID.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 cboCorporationID.SelectedValue = m_ID_DV
@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         If cboCorporationID.SelectedIndex <> -1 Then
             m_ID_DV = CInt(cboCorporationID.SelectedValue)
         End If
-        dtbBoPhan = boPhanBUS.GetBoPhanByDonVi(m_ID_DV)
+        dtbBoPhan = boPhanBUS.LoadTableByDonVi(m_ID_DV)
         Me.TreeViewMaDonVi.Nodes.Clear()
         Me.TreeViewMaDonVi.AddTreeNode(dtbBoPhan, LanguageKey.TenDonVi, LanguageKey.ID_BP, LanguageKey.MaDonVi)
         ' Selects the previously chosen department again after the tree is rebuilt, if it
@@ -94,7 +94,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             ' ID_BP is null.
             m_ID_BP = 0
             If Not Me.TreeViewMaDonVi.SelectedNode Is Nothing Then
-                m_ID_BP = CInt(IsNull(Me.TreeViewMaDonVi.SelectedNode("ID_BP"), 0))
+                m_ID_BP = CInt(IsNull(Me.TreeViewMaDonVi.SelectedRow("ID_BP"), 0))
             End If
             Return m_ID_BP
         End Get

@@ -66,7 +66,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         Me.luDonVi.DisplayColumns = New String() {"DV_MA", "DV_TEN"}
         Me.luDonVi.DisplayMember = "DV_TEN"
         Me.luDonVi.ValueMember = "DV_ID"
-        Me.luDonVi.DataSource = New DonViClass().GetDonVi()
+        Me.luDonVi.DataSource = New DonViClass().LoadTable()
         If Me.luDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 Me.luDonVi.SelectedValue = m_ID_DV
@@ -90,7 +90,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         If Me.luDonVi.SelectedIndex <> -1 Then
             m_ID_DV = CInt(Me.luDonVi.SelectedValue)
         End If
-        dtBoPhan = m_BoPhanClass.GetBoPhan(m_ID_DV)
+        dtBoPhan = m_BoPhanClass.LoadTableByDonVi(m_ID_DV)
         Me.tvBoPhan.Nodes.Clear()
         Me.tvBoPhan.AddTreeNode(dtBoPhan, "BP_TEN", "BP_ID", "BP_ID_CHA")
         ' Reselects the previous department only if it still exists under the newly loaded unit.

@@ -60,7 +60,7 @@ Partial Public Class QuaTrinhKyLuatForm
         cboDonVi.ColumnsVisible = New String() {"STT", "TenDV"}
         cboDonVi.DisplayMember = "TenDV"
         cboDonVi.ValueMember = "ID_DV"
-        cboDonVi.DataSource = (New DonViClass).SelectAll()
+        cboDonVi.DataSource = (New DonViClass).LoadTable()
 
         If cboDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -89,7 +89,7 @@ Partial Public Class QuaTrinhKyLuatForm
             m_ID_DV = CInt(cboDonVi.SelectedValue)
         End If
 
-        Dim dtBP As DataTable = m_BoPhanClass.BoPhan_ID_DV(m_ID_DV)
+        Dim dtBP As DataTable = m_BoPhanClass.LoadTableByDonVi(m_ID_DV)
         Dim BoPhanNode As Object = Nothing
 
         trvBP.Nodes.Clear()

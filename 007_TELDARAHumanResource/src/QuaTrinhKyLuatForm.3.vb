@@ -72,13 +72,13 @@ Partial Public Class QuaTrinhKyLuatForm
 #Region "Danh sách"
     Private Sub gvLuoi_KeyDown(sender As Object, e As KeyEventArgs) Handles c1QuaTrinhKyLuat.KeyDown
         ' Each shortcut fires only while its own button has focus.
-        If e.KeyCode = Keys.F12 And btnGhi.Focused Then
+        If e.KeyCode = Keys.F12 And btnGhi.Selected Then
             btnGhi_Click(btnGhi, e)
-        ElseIf e.KeyCode = Keys.F10 And btnDong.Focused Then
+        ElseIf e.KeyCode = Keys.F10 And btnDong.Selected Then
             btnDong_Click(btnDong, e)
-        ElseIf e.Control And e.KeyCode = Keys.F8 And bXoa.Focused Then
+        ElseIf e.Control And e.KeyCode = Keys.F8 And bXoa.Selected Then
             tslXoaTatCa_Click(bXoa, e)
-        ElseIf e.KeyCode = Keys.F3 And bSua.Focused Then
+        ElseIf e.KeyCode = Keys.F3 And bSua.Selected Then
             tslSoQTCT_Click(bSua, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' In modes 21 and 31, Escape returns to the list only when no cell editor is open. In

@@ -29,7 +29,7 @@ Partial Public Class QuaTrinhPhuCapForm
         cmbDonVi.ColumnHeaders = New String() {"Mã", "Tên đơn vị"}
         cmbDonVi.ColumnwidthDefault = "75;150"
         cmbDonVi.ValueMember = "ID"
-        cmbDonVi.DataSource = New Dictionary.DonViClass().LoadAll()
+        cmbDonVi.DataSource = New Dictionary.DonViClass().LoadTable()
         ' Keeps the unit in m_ID_DV if the list has it; otherwise the first unit is selected.
         If cmbDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -50,7 +50,7 @@ Partial Public Class QuaTrinhPhuCapForm
         If cmbDonVi.SelectedIndex <> -1 Then
             m_ID_DV = CInt(cmbDonVi.SelectedValue)
         End If
-        Dim dt As DataTable = m_BoPhan.LoadID_DV(m_ID_DV)
+        Dim dt As DataTable = m_BoPhan.LoadTableByDonVi(m_ID_DV)
         trvBP.Nodes.Clear()
         trvBP.AddTreeNode(dt, "TEN", "ID", "ID_CHA")
         ' m_ID_BP holds the department from the last ID_BP read, so that department is reselected
@@ -79,7 +79,7 @@ Partial Public Class QuaTrinhPhuCapForm
             ' node is selected.
             m_ID_BP = 0
             If Not Me.trvBP.SelectedNode Is Nothing Then
-                m_ID_BP = CIntDef(Me.trvBP.SelectedNode("ID"), 0)
+                m_ID_BP = CIntDef(Me.trvBP.SelectedRow("ID"), 0)
             End If
 
             Return m_ID_BP

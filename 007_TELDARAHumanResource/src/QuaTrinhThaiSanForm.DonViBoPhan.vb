@@ -41,7 +41,7 @@ Partial Public Class QuaTrinhThaiSanForm
         Me.obbDonVi.VisibleColumns = New String() {"MaDonVi", "TenDonVi"}
         Me.obbDonVi.ValueMember = "ID_DonVi"
         Me.obbDonVi.DisplayMember = "TenDonVi"
-        Me.obbDonVi.DataSource = (New TELDARA.Dictionary.DonViClass).LoadDanhSach()
+        Me.obbDonVi.DataSource = (New TELDARA.Dictionary.DonViClass).LoadTable()
 
         If Me.obbDonVi.Items.Count > 0 Then
             If Me.m_ID_DV <> 0 Then
@@ -72,7 +72,7 @@ Partial Public Class QuaTrinhThaiSanForm
         If Me.obbDonVi.SelectedIndex <> -1 Then
             Me.m_ID_DV = CInt(Me.obbDonVi.SelectedValue)
         End If
-        dt = m_bpManaged.Load1Nhanh(m_ID_DV)
+        dt = m_bpManaged.LoadTableByDonVi(m_ID_DV)
         Me.TreeDataEntry.Nodes.Clear()
         Me.TreeDataEntry.AddTreeNode(dt, "ID_BoPhanCha", "ID_BoPhan", "TenBoPhan")
         If Me.m_ID_BP <> 0 Then

@@ -41,7 +41,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         cmbIDThuyenChuyen.DMField = New String() {"ID", "TEN"}
         cmbIDThuyenChuyen.DMFieldHint = "Tên"
         cmbIDThuyenChuyen.DisplayMember = ""
-        cmbIDThuyenChuyen.DataSource = New DonViClass().LoadData()
+        cmbIDThuyenChuyen.DataSource = New DonViClass().LoadTable()
         If cmbIDThuyenChuyen.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
                 cmbIDThuyenChuyen.Value = m_ID_DV
@@ -68,7 +68,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             If cmbIDThuyenChuyen.SelectedIndex <> -1 Then
                 m_ID_DV = cmbIDThuyenChuyen.SelectedValue
             End If
-            dtBoPhan = _BoPhan.IDChung(m_ID_DV)
+            dtBoPhan = _BoPhan.LoadTableByDonVi(m_ID_DV)
             TreeView.Nodes.Clear()
             TreeView.AddTreeNode(dtBoPhan, "", "ID", "Bộ phận")
             ' The previous department is reselected only if its node exists in the new unit's

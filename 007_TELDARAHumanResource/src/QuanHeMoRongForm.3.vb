@@ -65,7 +65,7 @@ Partial Public Class QuanHeMoRongForm
         m_ctrlDonVi.ColumnNames = New String() {"MA_DV", "TEN_DV"}
         m_ctrlDonVi.ValueMember = "ID_DV"
         m_ctrlDonVi.DisplayMember = "TEN_DON_VI"
-        m_ctrlDonVi.DataSource = New TELDARA.Dictionary.DonViClass().LoadAll()
+        m_ctrlDonVi.DataSource = New TELDARA.Dictionary.DonViClass().LoadTable()
 
         If m_ctrlDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -95,7 +95,7 @@ Partial Public Class QuanHeMoRongForm
             If m_ctrlDonVi.SelectedIndex <> -1 Then
                 m_ID_DV = CInt(m_ctrlDonVi.SelectedValue)
             End If
-            l_dat = m_boDonVi.LoadByDonVi(m_ID_DV)
+            l_dat = m_boDonVi.LoadTableByDonVi(m_ID_DV)
             tvBoPhan.Nodes.Clear()
             tvBoPhan.AddTreeNode(l_dat, "ID_BO_PHAN_CHA", "ID_BO_PHAN", "TEN_BO_PHAN")
 

@@ -87,8 +87,8 @@ Public Class ThongTinNhanSuClass
         Try
             ' An empty department list is sent as "0" rather than as an empty value.
             If ID_BPs = "" Then ID_BPs = "0"
-            SQL = "spLoadLyLich" & Fx.Param(ID_BPs)
-            Return Db.LoadTable(SQL)
+            SQL = "spLoadLyLich"
+            Return Db.SelectTableSP(SQL, New DbParameter() {New DbParameter("@ID_BPs", ID_BPs)})
         Catch ex As Exception
             Call LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Call Fx.Alert(ex.Message)
@@ -101,8 +101,8 @@ Public Class ThongTinNhanSuClass
         Dim SQL As String
         Try
             If ID_BPs = "" Then ID_BPs = "0"
-            SQL = "spLoadDanhSach2ID_BP" & Fx.Param(ID_BPs) & " , ExcludeThis" & Fx.Param(IIf(ExcludeThis, 1, 0))
-            Return Db.LoadTable(SQL)
+            SQL = "spLoadDanhSach2ID_BP"
+            Return Db.SelectTableSP(SQL, New DbParameter() {New DbParameter("@ID_BPs", ID_BPs), New DbParameter("@ExcludeThis", IIf(ExcludeThis, 1, 0))})
         Catch ex As Exception
             Call LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Call Fx.Alert(ex.Message)
@@ -117,8 +117,8 @@ Public Class ThongTinNhanSuClass
             If ID_BPs = "" Then ID_BPs = "0"
             ' Both flags are sent as 1 or 0; for example GIOI_TINH = True with ExcludeThis = False
             ' gives GIOI_TINH 1 and ExcludeThis 0.
-            SQL = "spLoadDanhSach4GioiTinh" & Fx.Param(IIf(ID_BPs = "", "0", ID_BPs)) & " , ExcludeThis" & Fx.Param(IIf(ExcludeThis, 1, 0)) & " , GIOI_TINH" & Fx.Param(IIf(GIOI_TINH = True, 1, 0))
-            Return Db.LoadTable(SQL)
+            SQL = "spLoadDanhSach4GioiTinh"
+            Return Db.SelectTableSP(SQL, New DbParameter() {New DbParameter("@ID_BPs", IIf(ID_BPs = "", "0", ID_BPs)), New DbParameter("@ExcludeThis", IIf(ExcludeThis, 1, 0)), New DbParameter("@GIOI_TINH", IIf(GIOI_TINH = True, 1, 0))})
         Catch ex As Exception
             Call LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Call Fx.Alert(ex.Message)
@@ -131,8 +131,8 @@ Public Class ThongTinNhanSuClass
         Dim SQL As String
         Try
             If ID_BPs = "" Then ID_BPs = "0"
-            SQL = "spLoadDanhSach2ID_DV" & IIf(ID_BPs = "", "", "  @ID_DVs" & Fx.Param(ID_BPs))
-            Return Db.LoadTable(SQL)
+            SQL = "spLoadDanhSach2ID_DV"
+            Return Db.SelectTableSP(SQL, New DbParameter() {New DbParameter("@ID_DVs", ID_BPs)})
         Catch ex As Exception
             Call LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Call Fx.Alert(ex.Message)
@@ -176,7 +176,7 @@ Public Class ThongTinNhanSuClass
     ''' </summary>
     Public Function LoadThongTinKhacFullInfo(ID_DT As Int32) As DataTable
         Dim SQL As String
-        SQL = "spLoadThongTinKhacFullInfo" & Fx.Param(ID_DT)
-        Return Db.LoadTable(SQL)
+        SQL = "spLoadThongTinKhacFullInfo"
+        Return Db.SelectTableSP(SQL, New DbParameter() {New DbParameter("@ID_DT", ID_DT)})
     End Function
 End Class
