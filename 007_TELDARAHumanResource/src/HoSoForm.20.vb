@@ -529,7 +529,7 @@ Partial Public Class HoSoForm
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function IsRadioChecked(radioButton As Object) As Boolean
-        Return DirectCast(radioButton, RadioButton).Checked
+        Return DirectCast(radioButton, System.Windows.Forms.RadioButton).Checked
     End Function
 
     ''' <summary>
