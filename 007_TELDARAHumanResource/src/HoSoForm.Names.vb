@@ -559,6 +559,11 @@ Partial Public Class HoSoForm
         End Get
     End Property
 
+    ''' <summary>Opens the record to add (21) or edit (31), as the staff list asks.</summary>
+    Friend Sub OpenMode(ByVal mode As Integer)
+        m_FormMode = mode
+    End Sub
+
     ''' <summary>Which kind of record page the combo filler loads for (set by the caller).</summary>
     Public Property FuncCode As String = ""
 
