@@ -11,8 +11,8 @@ Imports TELDARA.Extensions
 Partial Public Class DanhSachForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Dim bNhanSu As ThongTinNhanSuClass
-    Dim bNhanSuHoSo As bit2NhanSuHoSo
+    Dim bNhanSu As New ThongTinNhanSuClass
+    Dim bNhanSuHoSo As New bit2NhanSuHoSo
 
     Private Sub Grid2_Header(ByVal ID_DM As Integer)
         Dim r As C1.Win.C1FlexGrid.Row

@@ -14,12 +14,12 @@ Partial Public Class DanhSachForm
 
 #Region "Declare"
 
-    Private mThongTin As ThongTinNhanSuClass
+    Private mThongTin As New ThongTinNhanSuClass
 
     Dim dtGrid As DataTable
     Dim dtBoPhan As DataTable
     Dim dtSource As DataTable
-    Dim bit2 As bit2NhanSuHoSo
+    Dim bit2 As New bit2NhanSuHoSo
 
 #End Region
 

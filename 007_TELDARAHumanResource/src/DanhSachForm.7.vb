@@ -6,7 +6,7 @@ Partial Public Class DanhSachForm
     Inherits FormBase16
 #Region "Form Members"
     Private _data As DataTable
-    Private _bitNhanSuHoso As bit2NhanSuHoSo
+    Private _bitNhanSuHoso As New bit2NhanSuHoSo
     Private _layoutFile As String
 #End Region
 #Region "Private Function"

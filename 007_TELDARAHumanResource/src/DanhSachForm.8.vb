@@ -9,7 +9,7 @@ Partial Public Class DanhSachForm
 
 #Region "Khai bao bien"
 
-    Private Info As ThongTinNhanSuClass
+    Private Info As New ThongTinNhanSuClass
     Private dtChucVu As DataTable
     Private ctrl As bit2NhanSuHoSo
 

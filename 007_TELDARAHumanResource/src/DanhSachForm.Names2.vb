@@ -273,8 +273,9 @@ Partial Public Class DanhSachForm
         LoadTreeBoPhan()
     End Sub
 
-    ''' <summary>Shows the picked employee's code and name under the photo.</summary>
+    ''' <summary>Shows the employee's code and name under the photo (the one picked in the list when none is given).</summary>
     Private Sub LoadHoSo(ByVal hoSo As bit2NhanSuHoSo)
+        If hoSo.ID_DT = 0 Then hoSo = nhanSuHoSo
         lblMA_DT.Text = hoSo.MA_DT & " - " & hoSo.TEN_DT
     End Sub
 
