@@ -579,6 +579,7 @@ Partial Class HoSoForm
         CType(Me.optFNu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.optFNam, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.InitializeRecordTabs()
 
     End Sub
 
