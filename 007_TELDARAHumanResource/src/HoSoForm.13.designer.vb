@@ -57,6 +57,7 @@ Partial Class HoSoForm
         '
         Me.imgList.ImageStream = CType(resources.GetObject("imgList.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imgList.TransparentColor = System.Drawing.Color.Transparent
+        If Me.imgList.Images.Count = 0 Then Me.imgList.Images.AddStrip(New System.Drawing.Bitmap(80, 16)) ' its five icons, blank
         Me.imgList.Images.SetKeyName(0, "ONemployee_ico.GIF")
         Me.imgList.Images.SetKeyName(1, "Allemployee_ico.GIF")
         Me.imgList.Images.SetKeyName(2, "ReadPrimary_but_16x16.GIF")
