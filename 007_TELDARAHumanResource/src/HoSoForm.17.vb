@@ -3,7 +3,7 @@ Partial Public Class HoSoForm
 
 
     Private bIsInitForm As Boolean
-    Private oThongKeNhanSu As ThongKeNhanSu
+    Private oThongKeNhanSu As New ThongKeNhanSu
     Private dtLog As DataTable
     Private bIsFromProject As Boolean
 

@@ -9,7 +9,7 @@ Partial Public Class HoSoForm
 
 
     Dim bNewInsert As Boolean
-    Dim vHoSoVlbUtils As ThongKeNhanSu
+    Dim vHoSoVlbUtils As New ThongKeNhanSu
 
 
     Private nFirstTabSelected As Short, nFirstDtTabSelected As Short
