@@ -3,6 +3,7 @@ Partial Class HoSoForm
 
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(HoSoForm))
+        Me.components = New System.ComponentModel.Container()
         Me.imgList = New System.Windows.Forms.ImageList(Me.components)
         Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.DockingTab1 = New C1.Win.C1Command.C1DockingTab()

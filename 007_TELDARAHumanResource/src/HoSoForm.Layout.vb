@@ -623,7 +623,7 @@ Partial Public Class HoSoForm
         Me.AddFields(Me.grpF4, "Văn hóa", Me.cmbFVan_hoa, "Chuyên môn", Me.cmbFChuyen_mon, "Ngoại ngữ", Me.cmbFNgoai_ngu)
         Me.grpFilter.Text = "Lọc"
         Me.grpFilter.Dock = System.Windows.Forms.DockStyle.Top
-        Me.grpFilter.Height = 190
+        Me.grpFilter.Height = 260
         Me.grpFilter.Controls.Add(Me.NewPageFlow(Me.GroupBox1, Me.grpF1, Me.grpF2, Me.grpF3, Me.grpF4, Me.DockingTab1))
         Me.DockingTab1.Size = New System.Drawing.Size(300, 80)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -756,6 +756,11 @@ Partial Public Class HoSoForm
             End If
         Next
         group.Controls.Add(table)
-        group.Size = New System.Drawing.Size(table.PreferredSize.Width + 14, table.PreferredSize.Height + 26)
+        group.Padding = New System.Windows.Forms.Padding(3, 3, 6, 6)
+        Dim frame As System.Windows.Forms.GroupBox = TryCast(group, System.Windows.Forms.GroupBox)
+        If frame IsNot Nothing Then
+            frame.AutoSize = True
+            frame.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        End If
     End Sub
 End Class
