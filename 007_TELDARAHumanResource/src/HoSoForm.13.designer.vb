@@ -3,6 +3,7 @@ Partial Class HoSoForm
 
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(HoSoForm))
+        Me.components = New System.ComponentModel.Container()
         Me.imgList = New System.Windows.Forms.ImageList(Me.components)
         Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.DockingTab1 = New C1.Win.C1Command.C1DockingTab()
@@ -57,6 +58,7 @@ Partial Class HoSoForm
         '
         Me.imgList.ImageStream = CType(resources.GetObject("imgList.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imgList.TransparentColor = System.Drawing.Color.Transparent
+        If Me.imgList.Images.Count = 0 Then Me.imgList.Images.AddStrip(New System.Drawing.Bitmap(80, 16)) ' its five icons, blank
         Me.imgList.Images.SetKeyName(0, "ONemployee_ico.GIF")
         Me.imgList.Images.SetKeyName(1, "Allemployee_ico.GIF")
         Me.imgList.Images.SetKeyName(2, "ReadPrimary_but_16x16.GIF")
@@ -579,6 +581,7 @@ Partial Class HoSoForm
         CType(Me.optFNu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.optFNam, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.InitializeRecordTabs()
 
     End Sub
 
