@@ -760,4 +760,12 @@ Partial Public Class GridControl
         SetDefaultStyle()
     End Sub
 
+    ''' <summary>Reads the rows of the bound source again (binds it anew; named columns keep their settings).</summary>
+    Public Sub ReloadData()
+        Dim source As Object = MyBase.DataSource
+        If source Is Nothing Then Return
+        DataSource = Nothing
+        DataSource = source
+    End Sub
+
 End Class

@@ -279,18 +279,18 @@ Public Class TaiKhoanTreeForm
                 Else
                     nodeSelectedParent = Nothing
                 End If
-                If cmbID_tk_me.SelectedValue = trvList.SelectedRow.Item("ID_TK") Then
+                If m_clsTK.ID_TK_ME = trvList.SelectedRow.Item("ID_TK") Then ' the parent read from cmbID_tk_me, whose selection Mono moves to the row just added
                     trvList.SelectedNode.Nodes.Add(nodeNew)
                     trvList.SelectedNode.Expand()
                     ' Xac dinh ID cua phan tu duoc them vao de hien thi thong tin.
                     Id_TK = trvList.SelectedRow.Item("ID_TK")
-                ElseIf nodeSelectedParent IsNot Nothing AndAlso cmbID_tk_me.SelectedValue = nodeSelectedParent.RowInfo.Item("ID_TK") Then
+                ElseIf nodeSelectedParent IsNot Nothing AndAlso m_clsTK.ID_TK_ME = nodeSelectedParent.RowInfo.Item("ID_TK") Then
                     trvList.SelectedNode.Parent.Nodes.Add(nodeNew)
                     trvList.SelectedNode.Parent.Expand()
                     ' Xac dinh ID cua phan tu duoc them vao de hien thi thong tin.
                     Id_TK = nodeSelectedParent.RowInfo.Item("ID_TK")
                 Else
-                    Dim nodeParent As TreeNodeEx = Me.trvList.SearchNode(cmbID_tk_me.SelectedValue, trvList.Nodes, Nothing)
+                    Dim nodeParent As TreeNodeEx = Me.trvList.SearchNode(m_clsTK.ID_TK_ME, trvList.Nodes, Nothing)
                     ' Them vao nhu la nut con, ma nut cha duoc chon.
                     If nodeParent IsNot Nothing Then
                         nodeParent.Nodes.Add(nodeNew)

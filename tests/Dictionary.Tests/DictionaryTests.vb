@@ -96,4 +96,106 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ProvinceCodeIsUniqueExceptForItsOwnRow()
+        Dim t As New TinhThanhPhoClass With {.MA_TINH = Code(), .TEN_TINH = "Tỉnh thử"}
+        t.Insert()
+        Try
+            Assert.True(New TinhThanhPhoClass().Exist(t.MA_TINH))
+            Assert.False(New TinhThanhPhoClass().Exist(t.MA_TINH, t.ID_TINH))
+        Finally
+            t.Delete(t.ID_TINH)
+        End Try
+        Assert.False(New TinhThanhPhoClass().Exist(t.MA_TINH))
+    End Sub
+
+    <Fact>
+    Public Sub UnitOfMeasureCodeIsUniqueExceptForItsOwnRow()
+        Dim u As New DonViTinhClass With {.MA_DVT = Code(), .TEN_DVT = "Thùng"}
+        u.Insert()
+        Try
+            Assert.True(New DonViTinhClass().Exist(u.MA_DVT))
+            Assert.False(New DonViTinhClass().Exist(u.MA_DVT, u.ID_DVT))
+        Finally
+            u.Delete()
+        End Try
+        Assert.False(New DonViTinhClass().Exist(u.MA_DVT))
+    End Sub
+
+    <Fact>
+    Public Sub CurrencyAddedToTheListTableIsSavedAndDeleted()
+        ' the currency form adds a row with code, name and kind only and saves the whole table
+        Dim c = Code()
+        Dim tt As New TienTeClass
+        Dim dt = tt.LoadTable().Copy()
+        Dim r = dt.NewRow()
+        r("MA_TT") = c : r("TEN_TT") = "Tiền thử" : r("NOI_TE") = False
+        dt.Rows.Add(r)
+        tt.EntryUpdate(dt)
+        Assert.True(tt.Exist(c))
+        Assert.True(tt.Delete(CInt(Db.ExecuteScalar("SELECT ID_TT FROM bit1TienTe WHERE MA_TT = @M", New DbParameter("@M", c)))))
+        Assert.False(tt.Exist(c))
+    End Sub
+
+    <Fact>
+    Public Sub ExchangeRateDateIsUniquePerCurrency()
+        Dim d As New Date(2001, 2, 3)
+        Dim g As New TyGiaClass With {.ID_TT = 1, .NGAY_AD = d, .TY_GIA = 1D}
+        g.Insert()
+        Try
+            Assert.True(g.ExistDate(d, 1))
+            Assert.False(g.ExistDate(g.ID_TG, d, 1))
+            Assert.False(g.ExistDate(d.AddDays(1), 1))
+        Finally
+            g.Delete()
+        End Try
+        Assert.False(g.ExistDate(d, 1))
+    End Sub
+
+    <Fact>
+    Public Sub WarehouseIsAddedAndDeleted()
+        Dim k As New KhoClass With {.MA_KHO = Code(), .TEN_KHO = "Kho thử", .ID_DV = 1}
+        Assert.True(k.Insert() > 0)
+        Assert.True(New KhoClass().Exist(k.MA_KHO))
+        Assert.False(New KhoClass().Exist(k.MA_KHO, k.ID_KHO))
+        Assert.True(k.Delete(k.ID_KHO))
+        Assert.False(New KhoClass().Exist(k.MA_KHO))
+    End Sub
+
+    <Fact>
+    Public Sub AccountingPeriodEndDateIsUniquePerUnit()
+        Dim k As New KyKeToanClass With {.TU_NGAY = New Date(2001, 1, 1), .DEN_NGAY = New Date(2001, 12, 31), .ID_DV = 1}
+        k.Insert()
+        Try
+            Assert.True(k.Exist(New Date(2001, 12, 31), 0, 1))
+            Assert.False(k.Exist(New Date(2001, 12, 31), k.ID_KKT, 1))
+        Finally
+            k.Delete(k.ID_KKT)
+        End Try
+        Assert.False(k.Exist(New Date(2001, 12, 31), 0, 1))
+    End Sub
+
+    <Fact>
+    Public Sub AccountTreeNamesNodesByCodeAndName()
+        Dim t = New TaiKhoanClass().LoadTable("")
+        Assert.Equal("111 - Tiền mặt", t.Select("MA_TK = '111'")(0)("MA_TEN_TK"))
+    End Sub
+
+    <Fact>
+    Public Sub GoodsGroupsListByKindAndUnitConversionsByItem()
+        Dim g As New NhomNguonLucClass With {.MA_NHOM_NL = Code(), .TEN_NHOM_NL = "Nhóm thử", .BIT_LOAI_NL = 32}
+        g.Insert()
+        Dim q As New NguonLucDVTQDClass With {.ID_NL = -7, .ID_DVT = 1, .TY_LE = 12D}
+        q.Insert()
+        Try
+            Assert.Single(New NhomNguonLucClass().LoadTable(CType(32, eLoaiNguonLuc)).Select("ID_NHOM_NL = " & g.ID_NHOM_NL))
+            Assert.Empty(New NhomNguonLucClass().LoadTable(CType(1, eLoaiNguonLuc)).Select("ID_NHOM_NL = " & g.ID_NHOM_NL))
+            Dim rows = New NguonLucClass().LoadNguonLucDonViTinhQuyDoi(-7)
+            Assert.Equal(12D, CDec(rows.Rows(0)("TY_LE")))
+        Finally
+            g.Delete(g.ID_NHOM_NL)
+            q.Delete(q.ID)
+        End Try
+    End Sub
+
 End Class

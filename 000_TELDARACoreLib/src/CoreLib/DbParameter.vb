@@ -25,7 +25,8 @@ Namespace CoreLib
             Dim n As String = If(Name, "").Trim()
             If Not n.StartsWith("@") Then n = "@" & n
             Dim v As Object = Value
-            If IsNull OrElse v Is Nothing Then
+            ' An unset date (Nothing, i.e. Date.MinValue) is sent as NULL: SQL Server's datetime cannot hold it.
+            If IsNull OrElse v Is Nothing OrElse (TypeOf v Is Date AndAlso CDate(v) = Date.MinValue) Then
                 v = DBNull.Value
             ElseIf TypeOf v Is [Enum] Then
                 v = Convert.ChangeType(v, [Enum].GetUnderlyingType(v.GetType()))

@@ -434,6 +434,11 @@ Namespace CoreLib
             If Not e.Cancel AndAlso Not DesignMode Then ActionSaveSettings()
         End Sub
 
+        ''' <summary>Validates the visible controls only (Mono's Close validates hidden ones too, which .NET does not).</summary>
+        Public Overrides Function ValidateChildren() As Boolean
+            Return ValidateChildren(ValidationConstraints.Visible)
+        End Function
+
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If e.Handled OrElse e.Modifiers <> Keys.None Then Return

@@ -463,7 +463,7 @@ Namespace C1.Win.C1FlexGrid
             Dim map As IDictionary = DataMapOf(row, col)
             Dim text As String = Nothing
             If map IsNot Nothing AndAlso MapLookup(map, v, text) Then Return text
-            Return FormatValue(v, _cols(col).Format)
+            Return FormatValue(v, FormatOf(row, col))
         End Function
         Friend Shared Function FormatValue(v As Object, fmt As String) As String
             If v Is Nothing OrElse IsDBNull(v) Then Return ""
@@ -486,10 +486,20 @@ Namespace C1.Win.C1FlexGrid
             If t IsNot Nothing Then t = If(Nullable.GetUnderlyingType(t), t)
             Return t
         End Function
+        ''' <summary>The cell's type: a DataType set on its cell or column style, else the column's.</summary>
+        Private Function CellType(row As Integer, col As Integer) As Type
+            Dim t As Type = TryCast(StyleValueOf(row, col, "DataType"), Type)
+            If t Is Nothing Then Return ColType(col)
+            Return If(Nullable.GetUnderlyingType(t), t)
+        End Function
+        ''' <summary>The cell's format: a Format set on its cell or column style, else the column's.</summary>
+        Private Function FormatOf(row As Integer, col As Integer) As String
+            Return If(TryCast(StyleValueOf(row, col, "Format"), String), _cols(col).Format)
+        End Function
 
         ''' <summary>Shows a check box in the cell; in a Boolean column it sets the value.</summary>
         Public Sub SetCellCheck(row As Integer, col As Integer, check As CheckEnum)
-            If ColType(col) Is GetType(Boolean) Then
+            If CellType(row, col) Is GetType(Boolean) Then
                 SetData(row, col, check = CheckEnum.Checked)
             Else
                 _rows(row).Checks(_cols(col)) = check
@@ -876,12 +886,12 @@ Namespace C1.Win.C1FlexGrid
             Dim be As New RowColEventArgs(row, col)
             OnBeforeEdit(be)
             If be.Cancel Then Return False
-            If ColType(col) Is GetType(Boolean) Then
+            If CellType(row, col) Is GetType(Boolean) Then
                 CommitValue(row, col, Not (TypeOf GetData(row, col) Is Boolean AndAlso CBool(GetData(row, col))))
                 Return False
             End If
             Dim c As Column = _cols(col)
-            Dim ed As Control = c.Editor
+            Dim ed As Control = If(TryCast(StyleValueOf(row, col, "Editor"), Control), c.Editor)
             Dim map As IDictionary = DataMapOf(row, col)
             If ed Is Nothing AndAlso map IsNot Nothing Then
                 If _comboEditor Is Nothing Then _comboEditor = New ComboBox() With {.FlatStyle = FlatStyle.Flat}
@@ -892,12 +902,13 @@ Namespace C1.Win.C1FlexGrid
                 Next
                 ed = _comboEditor
             End If
+            Dim comboList As String = If(TryCast(StyleValueOf(row, col, "ComboList"), String), c.ComboList)
             If ed Is Nothing Then
-                If c.ComboList <> "" Then
+                If comboList <> "" Then
                     If _comboEditor Is Nothing Then _comboEditor = New ComboBox() With {.FlatStyle = FlatStyle.Flat}
                     _comboEditor.Items.Clear()
-                    _comboEditor.DropDownStyle = If(c.ComboList.StartsWith("|"), ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
-                    For Each s As String In c.ComboList.Split("|"c)
+                    _comboEditor.DropDownStyle = If(comboList.StartsWith("|"), ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
+                    For Each s As String In comboList.Split("|"c)
                         If s <> "" Then _comboEditor.Items.Add(s)
                     Next
                     ed = _comboEditor
@@ -915,7 +926,7 @@ Namespace C1.Win.C1FlexGrid
             Dim v As Object = GetData(row, col)
             Dim ie As C1.Win.C1Input.C1TextBox = TryCast(ed, C1.Win.C1Input.C1TextBox)
             If ie IsNot Nothing Then
-                ie.CellFormat = c.Format
+                ie.CellFormat = FormatOf(row, col)
                 ie.Value = If(v, DBNull.Value)
             ElseIf TypeOf ed Is ComboBox AndAlso CType(ed, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
                 CType(ed, ComboBox).SelectedItem = If(v Is Nothing OrElse IsDBNull(v), Nothing, If(map IsNot Nothing, GetDataDisplay(row, col), v.ToString()))
@@ -1001,10 +1012,10 @@ Namespace C1.Win.C1FlexGrid
         ''' <summary>Text to a value of the column's type; ok is False when it does not parse.</summary>
         Friend Function ParseText(text As String, row As Integer, col As Integer, ByRef ok As Boolean) As Object
             ok = True
-            Dim t As Type = ColType(col)
+            Dim t As Type = CellType(row, col)
             If text = "" Then Return If(_rows(row)._dataIndex >= 0 AndAlso _cols(col).Prop IsNot Nothing, DBNull.Value, Nothing)
             If t Is Nothing OrElse t Is GetType(String) OrElse t Is GetType(Object) Then Return text
-            Dim fmt As String = _cols(col).Format
+            Dim fmt As String = FormatOf(row, col)
             If t Is GetType(DateTime) Then
                 Dim d As DateTime
                 If fmt <> "" AndAlso DateTime.TryParseExact(text, fmt, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, d) Then Return d
@@ -1118,7 +1129,7 @@ Namespace C1.Win.C1FlexGrid
                 Case Keys.F2
                     StartEditing(_row, _col)
                 Case Keys.Space
-                    If ColType(_col) Is GetType(Boolean) Then StartEditing(_row, _col)
+                    If CellType(_row, _col) Is GetType(Boolean) Then StartEditing(_row, _col)
                 Case Keys.C
                     If e.Control AndAlso AutoClipboard Then CopySelection()
                 Case Keys.Delete
@@ -1128,7 +1139,7 @@ Namespace C1.Win.C1FlexGrid
 
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
-            If e.Handled OrElse _editor IsNot Nothing OrElse Char.IsControl(e.KeyChar) OrElse e.KeyChar = " "c AndAlso ColType(_col) Is GetType(Boolean) Then Return
+            If e.Handled OrElse _editor IsNot Nothing OrElse Char.IsControl(e.KeyChar) OrElse e.KeyChar = " "c AndAlso CellType(_row, _col) Is GetType(Boolean) Then Return
             If Not CanEdit(_row, _col) Then
                 If DoAutoSearch(e.KeyChar) Then e.Handled = True
                 Return
@@ -1224,7 +1235,7 @@ Namespace C1.Win.C1FlexGrid
             Else
                 [Select](r, c)
             End If
-            If _row = r AndAlso _col = c AndAlso ColType(c) Is GetType(Boolean) AndAlso CheckBoxRect(CellRect(r, c)).Contains(e.Location) Then
+            If _row = r AndAlso _col = c AndAlso CellType(r, c) Is GetType(Boolean) AndAlso CheckBoxRect(CellRect(r, c)).Contains(e.Location) Then
                 StartEditing(r, c)
             End If
         End Sub
@@ -1237,7 +1248,7 @@ Namespace C1.Win.C1FlexGrid
             MyBase.OnDoubleClick(e)
             Dim r, c As Integer
             HitTest(p.X, p.Y, r, c)
-            If r >= _rows.Fixed AndAlso r = _row AndAlso c = _col AndAlso ColType(c) IsNot GetType(Boolean) Then StartEditing(r, c)
+            If r >= _rows.Fixed AndAlso r = _row AndAlso c = _col AndAlso CellType(r, c) IsNot GetType(Boolean) Then StartEditing(r, c)
         End Sub
 #End Region
 
@@ -1558,7 +1569,7 @@ Namespace C1.Win.C1FlexGrid
                 g.FillPolygon(Brushes.Black, {New Point(rc.Right - 10, cy - 4), New Point(rc.Right - 10, cy + 4), New Point(rc.Right - 6, cy)})
             End If
             Dim chk As CheckEnum
-            If Not isFixed AndAlso ColType(c) Is GetType(Boolean) AndAlso Not _rows(r).IsSubtotal Then
+            If Not isFixed AndAlso CellType(r, c) Is GetType(Boolean) AndAlso Not _rows(r).IsSubtotal Then
                 Dim v As Object = GetData(r, c)
                 ControlPaint.DrawCheckBox(g, CheckBoxRect(rc), If(TypeOf v Is Boolean AndAlso CBool(v), ButtonState.Checked Or ButtonState.Flat, ButtonState.Flat))
                 Return

@@ -175,6 +175,14 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>The data map that applies to a cell: the cell's style, then the column, then its style.</summary>
+        ''' <summary>A value set on the cell's own style, else on its column's style; Nothing when neither sets it.</summary>
+        Friend Function StyleValueOf(row As Integer, col As Integer, key As String) As Object
+            If col < 0 OrElse col >= Cols.Count Then Return Nothing
+            Dim cs As CellStyle = Nothing
+            If row >= 0 AndAlso row < Rows.Count AndAlso Rows(row).CellStyles.TryGetValue(Cols(col), cs) AndAlso cs.HasValue(key) Then Return cs.Values(key)
+            If Cols(col).Style IsNot Nothing AndAlso Cols(col).Style.HasValue(key) Then Return Cols(col).Style.Values(key)
+            Return Nothing
+        End Function
         Friend Function DataMapOf(row As Integer, col As Integer) As IDictionary
             Dim cs As CellStyle = Nothing
             If row >= 0 AndAlso row < Rows.Count AndAlso Rows(row).CellStyles.TryGetValue(Cols(col), cs) AndAlso cs.DataMap IsNot Nothing Then Return cs.DataMap

@@ -96,6 +96,49 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
         Public Property UserData As Object
+        ''' <summary>Type the cells with this style show and edit (Boolean: a check box).</summary>
+        Public Property DataType As Type
+            Get
+                Return CType(GetValue("DataType", Nothing), Type)
+            End Get
+            Set(value As Type)
+                SetValue("DataType", value)
+            End Set
+        End Property
+        Public Property Format As String
+            Get
+                Return CStr(GetValue("Format", ""))
+            End Get
+            Set(value As String)
+                SetValue("Format", value)
+            End Set
+        End Property
+        Public Property ImageAlign As ImageAlignEnum
+            Get
+                Return CType(GetValue("ImageAlign", ImageAlignEnum.LeftCenter), ImageAlignEnum)
+            End Get
+            Set(value As ImageAlignEnum)
+                SetValue("ImageAlign", value)
+            End Set
+        End Property
+        ''' <summary>Control the cells with this style are edited in.</summary>
+        Public Property Editor As Control
+            Get
+                Return CType(GetValue("Editor", Nothing), Control)
+            End Get
+            Set(value As Control)
+                SetValue("Editor", value)
+            End Set
+        End Property
+        ''' <summary>Items of the drop-down list the cells are edited with ("a|b|c"; a leading "|" allows only the items).</summary>
+        Public Property ComboList As String
+            Get
+                Return CStr(GetValue("ComboList", ""))
+            End Get
+            Set(value As String)
+                SetValue("ComboList", value)
+            End Set
+        End Property
 
         ''' <summary>Removes every element set on this style.</summary>
         Public Sub Clear()
