@@ -5359,13 +5359,14 @@ BEGIN
 END //
 DELIMITER ;
 
--- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department names
+-- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department and position names
 DROP PROCEDURE IF EXISTS spd_Load_QTTHUYENCHUYEN;
 DELIMITER //
 CREATE PROCEDURE spd_Load_QTTHUYENCHUYEN(IN p_ID_DT INT)
 BEGIN
-  SELECT t.*, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI FROM DT_QTTHUYENCHUYEN t
+  SELECT t.*, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI, v.TEN_CVU AS TEN_CV FROM DT_QTTHUYENCHUYEN t
     LEFT JOIN bit1BoPhan c ON c.ID_BP = t.ID_BP_CU LEFT JOIN bit1BoPhan m ON m.ID_BP = t.ID_BP_MOI
+    LEFT JOIN PM_1CHUCVU v ON v.ID_CVU = t.ID_CV
    WHERE IFNULL(p_ID_DT, 0) = 0 OR t.ID_DT = p_ID_DT
    ORDER BY t.NGAY_CHUYEN;
 END //
