@@ -6173,6 +6173,26 @@ BEGIN
 END //
 DELIMITER ;
 
+-- Departments as a tree list for TongHopThuNhapNamReportForm: in tree order (each department after
+-- its parent), STT the order number, Cap the level (1 = top), Bo_Phan_Cha the position (from 0) of the
+-- parent's row in this list, 0 for a top department.
+DROP PROCEDURE IF EXISTS hrmBo_Phan_DanhSach;
+DELIMITER //
+CREATE PROCEDURE hrmBo_Phan_DanhSach()
+BEGIN
+  WITH RECURSIVE tr AS (
+    SELECT b.ID_BP, b.ID_BP_ME, b.MA_BP, b.TEN_BP, 1 AS Cap, CAST(LPAD(b.ID_BP, 10, '0') AS CHAR(1000)) AS Duong
+      FROM bit1BoPhan b WHERE IFNULL(b.ID_BP_ME, 0) = 0 OR NOT EXISTS (SELECT 1 FROM bit1BoPhan m WHERE m.ID_BP = b.ID_BP_ME)
+    UNION ALL
+    SELECT c.ID_BP, c.ID_BP_ME, c.MA_BP, c.TEN_BP, tr.Cap + 1, CONCAT(tr.Duong, '/', LPAD(c.ID_BP, 10, '0'))
+      FROM bit1BoPhan c JOIN tr ON c.ID_BP_ME = tr.ID_BP WHERE tr.Cap < 50),
+  ds AS (SELECT tr.*, ROW_NUMBER() OVER (ORDER BY tr.Duong) AS STT FROM tr)
+  SELECT d.STT, d.ID_BP, d.MA_BP AS Ma_Bo_Phan, d.TEN_BP AS Ten_Bo_Phan, d.Cap,
+         IFNULL((SELECT m.STT - 1 FROM ds m WHERE m.ID_BP = d.ID_BP_ME), 0) AS Bo_Phan_Cha, 0 AS Chon
+    FROM ds d ORDER BY d.STT;
+END //
+DELIMITER ;
+
 -- Staff-record column list (bit2NhanSuHoSoCols; new key in @new_ID)
 DROP PROCEDURE IF EXISTS sp_LST_HRM_HoSoColsInsert;
 DELIMITER //
