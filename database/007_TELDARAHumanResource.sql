@@ -250,50 +250,9 @@ CREATE TABLE IF NOT EXISTS NS_LUONGCOBAN (
   LUONG DECIMAL(18,4) NULL
 );
 
-CREATE TABLE IF NOT EXISTS NS_NhanVien (
-  NhanVienID INT NULL,
-  MaSoNV VARCHAR(255) NULL,
-  HoVaTen VARCHAR(255) NULL,
-  ID INT NULL,
-  HienTai TINYINT(1) NOT NULL DEFAULT 0,
-  B VARCHAR(255) NULL
-);
-
 CREATE TABLE IF NOT EXISTS NS_PHUCAP (
   PHUCAP VARCHAR(255) NULL,
   ID_DT INT NULL
-);
-
-CREATE TABLE IF NOT EXISTS NS_QUATRINHLUONG (
-  HESO VARCHAR(255) NULL,
-  ID_USERS_DT INT NULL,
-  ID_DT INT NULL
-);
-
-CREATE TABLE IF NOT EXISTS NS_QuaTrinhHopDong (
-  ID INT NULL,
-  NgayKetThuc DATETIME NULL,
-  NhanVienID INT NULL,
-  HienTai TINYINT(1) NOT NULL DEFAULT 0,
-  NgayKy DATETIME NULL,
-  NgayBatDauThuViec DATETIME NULL,
-  SoLanGiaHan VARCHAR(255) NULL,
-  CongTyID INT NULL,
-  PhongBanID INT NULL,
-  ViTriID INT NULL,
-  LoaiNVID INT NULL,
-  LoaiHopDongID INT NULL,
-  LoaiLaoDong VARCHAR(255) NULL,
-  NhomThuNhapID INT NULL,
-  NghiViecID INT NULL,
-  DaTra TINYINT(1) NOT NULL DEFAULT 0,
-  Stt INT NULL,
-  Ngay DATETIME NULL,
-  NguoiTao VARCHAR(255) NULL,
-  NgayTao DATETIME NULL,
-  Gio_BD VARCHAR(255) NULL,
-  Gio_KT VARCHAR(255) NULL,
-  NgayHetHan DATETIME NULL
 );
 
 CREATE TABLE IF NOT EXISTS PM_1CHUCVU (
@@ -1331,6 +1290,31 @@ CREATE OR REPLACE VIEW NS_LOAINGHIPHEP AS SELECT l.ID_LOAI_NP AS ID, l.MA_LOAI_N
 -- family relation kinds of the staff's relatives: the relation dictionary (dcQHGD, frmQHE)
 CREATE OR REPLACE VIEW Sys_LST_QHE AS SELECT q.ID_QHE, q.MA_QHE AS MA, q.TEN_QHE AS TEN, q.ID_QHE AS THU_TU FROM dcQHGD q;
 CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_v1 v;
+
+-- The staff, work, contract and salary lists under the names ThongKeNhanSu's lists (expiring contracts,
+-- due pay rises) and QuaTrinhNghiPhepForm read them: views over the staff records, the contracts
+-- (bit2_QT_HDLD) and the salary decisions (QD_TANGLUONG). A person's key is both ID and NhanVienID;
+-- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running.
+CREATE OR REPLACE VIEW NS_NhanVien AS
+  SELECT h.ID_DT AS ID, h.ID_DT AS NhanVienID, h.MA_DT AS MaSoNV, h.TEN_DT AS HoVaTen, 1 AS HienTai FROM bit2NhanSuHoSo h;
+CREATE OR REPLACE VIEW NS_CongTac AS
+  SELECT h.ID_DT AS NhanVienID, h.ID_BP AS PhongBanID, NULL AS ChucVuID, NULL AS LoaiNVID, 1 AS HienTai FROM bit2NhanSuHoSo h;
+CREATE OR REPLACE VIEW NS_QuaTrinhHopDong AS
+  SELECT c.ID_DT AS NhanVienID, c.ID_QTHDLD AS ID,
+         CASE WHEN NOT EXISTS (SELECT 1 FROM bit2_QT_HDLD n WHERE n.ID_DT = c.ID_DT AND n.ID_QTHDLD > c.ID_QTHDLD) THEN 1 ELSE 0 END AS HienTai,
+         c.NGAY_KY_HDLD AS NgayKy, c.NGAY_BDTV AS NgayBatDauThuViec,
+         (SELECT COUNT(*) FROM bit2_QT_HDLD e WHERE e.ID_DT = c.ID_DT AND e.ID_QTHDLD < c.ID_QTHDLD) AS SoLanGiaHan,
+         h.ID_DV AS CongTyID, h.ID_BP AS PhongBanID, NULL AS ViTriID, NULL AS LoaiNVID, c.ID_HDONG AS LoaiHopDongID,
+         NULL AS LoaiLaoDong, NULL AS NhomThuNhapID, NULL AS NghiViecID,
+         CASE WHEN c.NGAY_KTHD IS NOT NULL AND c.NGAY_KTHD <= CURDATE() THEN 2 ELSE 3 END AS HetHan,
+         0 AS DaTra, c.ID_QTHDLD AS Stt, c.NGAY_BDHD AS Ngay, NULL AS NguoiTao, NULL AS NgayTao, NULL AS Gio_BD, NULL AS Gio_KT,
+         c.NGAY_KTHD AS NgayKetThuc, c.NGAY_KTHD AS NgayHetHan, 1 AS TinhTrang
+    FROM bit2_QT_HDLD c LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT;
+CREATE OR REPLACE VIEW NS_QuaTrinhLuong AS
+  SELECT q.ID_QTTGL AS ID, q.ID_DT AS NhanVienID, q.ID_DT, q.ID_DT AS ID_USERS_DT, q.HE_SO_LUONG AS HESO,
+         q.NGAY_TGL AS NgayApDung, MONTH(q.NGAY_TGL) AS Thang, YEAR(q.NGAY_TGL) AS Nam,
+         CASE WHEN IFNULL(q.Huy, 0) = 0 THEN 1 ELSE 0 END AS TinhTrang
+    FROM QD_TANGLUONG q;
 
 -- ---------------------------------------------------------------- names 007's SQL gives to 002's tables
 -- Staff records: 007's inline SQL reads HR_NS_HOSO (with a deleted flag); the records are 002's
