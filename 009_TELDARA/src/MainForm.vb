@@ -29,6 +29,7 @@ Public Class MainForm
         AddForm(danhMuc, "Yếu tố chi phí", Function() New Dictionary.YeuToPhiForm())
         AddForm(danhMuc, "Kỳ kế toán", Function() New Dictionary.KyKeToanForm())
         AddForm(danhMuc, "Hệ thống tài khoản", Function() New Dictionary.TaiKhoanForm())
+        AddForm(danhMuc, "Cây tài khoản", Function() New Dictionary.TaiKhoanTreeForm())
         AddForm(danhMuc, "Hàng hóa, vật tư, nguồn lực", Function() New Dictionary.NguonLucForm())
 
         Const baoCao As String = "Báo cáo"
