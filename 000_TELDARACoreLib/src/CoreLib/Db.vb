@@ -7,7 +7,7 @@ Namespace CoreLib
     ''' The program's database access on System.Data.SqlClient. The start sets ConnectionString
     ''' from its settings; every call runs on one shared connection, inside the transaction opened
     ''' by BeginTransaction until Commit or RollBack. A command text that is a bare name
-    ''' (optionally dbo.-prefixed) runs as a stored procedure, anything else as SQL text.
+    ''' (optionally with a one-part schema prefix such as dbo.) runs as a stored procedure, anything else as SQL text.
     ''' Errors are thrown to the caller as SqlException; showError True shows them in a message
     ''' first.
     ''' </summary>
@@ -16,7 +16,7 @@ Namespace CoreLib
         Private Shared m_ConnectionString As String = ""
         Private Shared m_Connection As SqlConnection
         Private Shared m_Transaction As SqlTransaction
-        Private Shared ReadOnly ProcName As New Regex("^\s*(\[?dbo\]?\.)?\[?[A-Za-z_][A-Za-z0-9_]*\]?\s*$", RegexOptions.IgnoreCase)
+        Private Shared ReadOnly ProcName As New Regex("^\s*(\[?[A-Za-z_][A-Za-z0-9_]*\]?\.)?\[?[A-Za-z_][A-Za-z0-9_]*\]?\s*$", RegexOptions.IgnoreCase)
 
         ''' <summary>Written before parameter and procedure names built by the parts (empty: names are used as given).</summary>
         Public Shared ReadOnly Property Prefix As String

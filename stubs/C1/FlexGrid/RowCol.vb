@@ -417,6 +417,10 @@ Namespace C1.Win.C1FlexGrid
         Public Function IndexOf(name As String) As Integer
             Return List.FindIndex(Function(c) String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase))
         End Function
+        ''' <summary>True when a column of that name (case-insensitive) exists.</summary>
+        Public Overloads Function Contains(name As String) As Boolean
+            Return IndexOf(name) >= 0
+        End Function
         ''' <summary>Appends an unbound column.</summary>
         Public Function Add() As Column
             Dim c As New Column()

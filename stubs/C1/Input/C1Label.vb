@@ -14,6 +14,13 @@ Namespace C1.Win.C1Input
 
     Public Class RadioButton
         Inherits System.Windows.Forms.RadioButton
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designers' BeginInit/EndInit: nothing to defer.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         ''' <summary>Look settings kept for the designer; the button draws as a standard one.</summary>
         Public Property FillColor As Color = Color.Transparent
         Public Property ShowFocusRectangle As Boolean = True
