@@ -140,4 +140,23 @@ Public Class ReportCommonTests
         Assert.Equal("Ba phẩy không năm", s.SpellNumber("3.05"))
         Assert.Equal("", s.SpellMoney("abc"))
     End Sub
+    <Fact>
+    Public Sub ConsolidationClosesTheTickedUnitsAccountBalances()
+        Dim ngay = #2/28/2099#
+        Dim t = CloseDialogs()
+        Try
+            Using f As New TongHopSoLieuForm
+                f.Show()
+                Application.DoEvents()
+                CType(f.Controls.Find("c1dDEN_NGAY", True)(0), C1.Win.C1Input.C1DateEdit).Value = ngay
+                CType(f.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+                CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items("btnCalculate").PerformClick()
+            End Using
+            Dim args = {New DbParameter("@D", ngay), New DbParameter("@TK", P.Account)}
+            Assert.Equal(650D, CDec(Db.ExecuteScalar("SELECT DU_NO FROM bit3CuoiKyTaiKhoan WHERE NGAY_PS = @D AND KIEU = 0 AND ID_DV = 1 AND MA_TK = @TK", args)))
+            Db.Execute("DELETE FROM bit3CuoiKyTaiKhoan WHERE NGAY_PS = @D", args)
+        Finally
+            t.Stop()
+        End Try
+    End Sub
 End Class
