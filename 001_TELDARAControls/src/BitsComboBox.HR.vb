@@ -499,4 +499,31 @@ Partial Public Class BitsComboBox
         End If
     End Sub
 
+    ''' <summary>Sets the columns shown when the combo drops down (DataColumns).</summary>
+    Public Sub SetColumnsVisible(ByVal columns As String())
+        DataColumns = columns
+    End Sub
+    ''' <summary>The selected value.</summary>
+    Public Function GetValue() As Object
+        Return SelectedValue
+    End Function
+    ''' <summary>The selected value as text; setting selects the item whose value reads as that text (none for "").</summary>
+    Public Property SelID As String
+        Get
+            Return Convert.ToString(SelectedValue)
+        End Get
+        Set(value As String)
+            For i As Integer = 0 To Items.Count - 1
+                If Convert.ToString(FilterItemOnProperty(Items(i), ValueMember)) = value Then SelectedIndex = i : Return
+            Next
+            SelectedIndex = -1
+        End Set
+    End Property
+    ''' <summary>Fills the combo with the program's unit list: the units the session user may use (bit1DonVi columns, by MA_DV).</summary>
+    Public Sub FillDataSource(ByVal sourceType As enmDataSourceType)
+        LoadingType = sourceType
+        Datasource = CoreLib.Db.LoadTable("SELECT * FROM dbo.fnUserRightDonViFull(@UserID) ORDER BY MA_DV",
+                                          {New CoreLib.DbParameter("@UserID", CoreLib.SessionHelper.UserID, False)}, False)
+    End Sub
+
 End Class

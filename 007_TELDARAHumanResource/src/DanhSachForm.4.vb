@@ -58,7 +58,7 @@ Partial Public Class DanhSachForm
         Dim col As C1.Win.TreeView.C1TreeColumn
         Dim tmRow As DataRow
 
-        dtBoPhan = CType(New BoPhanClass().LoadAll(ID_DV), DataTable)
+        dtBoPhan = Db.LoadTable("SELECT ID_BP AS id, ID_BP_ME AS id_cha, TEN_BP AS ten_bp, MA_BP AS ma_bp FROM bit1BoPhan WHERE ID_DV = 0 OR ID_DV = @ID_DV ORDER BY MA_BP", New DbParameter() {New DbParameter("@ID_DV", ID_DV)})
 
         ' Adds an "all departments" row with id 0 only when the loaded table lacks one. Its id_cha
         ' of -1 gives it no parent, and it sits at index 0 so it is the first row bound.

@@ -152,9 +152,9 @@ Partial Public Class QuaTrinhCongTacForm
         If Me.Grid_Grid_TreeView.Row <> -1 AndAlso Me.Grid_Grid_TreeView.Rows.Count - Me.Grid_Grid_TreeView.Rows.Fixed > 0 Then
             'Neu chon dong thi Sua
             m_ID_DT = CInt(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_DT"))
-            Me.cboBoPhan.SetID(CStr(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_BP")))
+            Me.cboBoPhan.SelID = CStr(CType(Me.Grid_Grid_TreeView.DataSource, DataTable).Rows(Me.Grid_Grid_TreeView.Row - 1)("ID_BP"))
         Else
-            Me.cboBoPhan.SetID("")
+            Me.cboBoPhan.SelID = ""
         End If
 
         sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT) : m_Table = sLrd6NHBKCY : bsQuaTrinh.DataSource = sLrd6NHBKCY

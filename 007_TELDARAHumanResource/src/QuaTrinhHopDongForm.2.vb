@@ -60,8 +60,8 @@ Partial Public Class QuaTrinhHopDongForm
     End Sub
     Public Sub LoadDonVi()
         isDVSelected = False
-        Me.cmbID_DV.DataSource = New TELDARA.Dictionary.DonViClass().LoadTable()
-        cmbID_DV.ShowColumns(New String() {"MA_DONVI", "TEN_DONVI"})
+        Me.cmbID_DV.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
+        cmbID_DV.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
         cmbID_DV.ValueMember = "MA_DV"
         cmbID_DV.DisplayMember = "TEN_DV"
         cmbID_DV.Text = New TELDARA.Dictionary.DonViClass().TEN_DV

@@ -113,6 +113,12 @@ Namespace CoreLib
             grid.AutoSizeColumns(Nothing, autoSizeMode)
         End Sub
 
+        ''' <summary>The value as short date text, or "" when it is not a date.</summary>
+        Public Function FormatDate(ByVal value As Object) As String
+            If value Is Nothing OrElse IsDBNull(value) OrElse Not IsDate(value) Then Return ""
+            Return CDate(value).ToShortDateString()
+        End Function
+
     End Module
 
 End Namespace
