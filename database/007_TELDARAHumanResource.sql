@@ -5012,7 +5012,7 @@ DELIMITER ;
 
 -- Yearly income per staff member (hrmTongHopThuNhapNam) or per department (…BoPhan): the income
 -- (TONG_THU_NHAP of the payroll lines) of each month from-month..to-month of the year, Thang1..Thang12,
--- and the total; p_MA_BP '' = every department.
+-- and the total, of the department p_MA_BP; '' gives the columns without rows (the form adds each ticked department's rows).
 DROP PROCEDURE IF EXISTS hrmTongHopThuNhapNam;
 DELIMITER //
 CREATE PROCEDURE hrmTongHopThuNhapNam(IN p_TU_THANG INT, IN p_DEN_THANG INT, IN p_NAM INT, IN p_MA_BP VARCHAR(50))
@@ -5032,7 +5032,7 @@ BEGIN
     JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
     LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE l.NAM = vNam AND l.THANG BETWEEN p_TU_THANG AND p_DEN_THANG
-     AND (IFNULL(p_MA_BP, '') = '' OR b.MA_BP = p_MA_BP)
+     AND b.MA_BP = p_MA_BP
    GROUP BY b.MA_BP, b.TEN_BP, h.MA_DT, h.TEN_DT
    ORDER BY STT;
 END //
@@ -5057,7 +5057,7 @@ BEGIN
     JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT
     LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE l.NAM = vNam AND l.THANG BETWEEN p_TU_THANG AND p_DEN_THANG
-     AND (IFNULL(p_MA_BP, '') = '' OR b.MA_BP = p_MA_BP)
+     AND b.MA_BP = p_MA_BP
    GROUP BY b.MA_BP, b.TEN_BP
    ORDER BY STT;
 END //

@@ -1157,6 +1157,8 @@ Public Class BitsComboBox
             If Not mLockItem Then
                 Dim index As Integer
                 Dim KeyChar As String = Me.AccessibilityObject.Value ' Me.Text
+                ' Mono's accessible object of a combo box has no value; the text is what .NET reports there.
+                If KeyChar = "" Then KeyChar = Me.Text
                 ' As in OnKeyPress, the raw Text is compared whenever it equals the accessible
                 ' value with its first "&" dropped.
                 Dim i As Long = InStr(Me.Text, "&")
