@@ -106,7 +106,7 @@ Public Class bit1BienChe
         Dim kq As Integer
         Dim Query As String
         kq = 0
-        Query = "INSERT INTO tblDMBIENCHE (MA_BCHE, TEN_BCHE) VALUES (@MA_BCHE, @TEN_BCHE);UPDATE tblDMBIENCHE SET ID_BCHE = SCOPE_IDENTITY()"
+        Query = "INSERT INTO tblDMBIENCHE (MA_BCHE, TEN_BCHE) VALUES (@MA_BCHE, @TEN_BCHE);UPDATE tblDMBIENCHE SET ID_BCHE = SCOPE_IDENTITY() WHERE ID_BCHE = SCOPE_IDENTITY()"
 
         Try
             Dim Params(1) As TELDARA.CoreLib.DbParameter

@@ -100,7 +100,7 @@ Public Class frmBCHE
 
     Private Sub frmBCHE_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' Replaces the designer's plain column list with "column=caption" pairs.
-        Me.lsvList.DataColumns = New String() {Me.strColKey & "=" & Me.strCaptionMa, Me.strColKeyTen & "=" & Me.strCaptionTen}
+        Me.lsvList.DataColumns = New String() {Me.strColKey & ";" & Me.strCaptionMa, Me.strColKeyTen & ";" & Me.strCaptionTen}
         Me.m_Table = CType(Me.m_Baocaohocvantu.LoadTable(), DataTable)
         Me.ActionState = 0
         ' An empty table leaves the list disabled and never touches Items(0).

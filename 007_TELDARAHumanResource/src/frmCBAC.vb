@@ -9,8 +9,8 @@ Public Class frmCBAC
 
     Private m_dc As bit1CapBac = New bit1CapBac
     Private strID_CV As String = "ID CĂN BẬC"
-    Private strMA_CV As String = "MÃ CĂN BẬC"
-    Private strTEN_CV As String = "TÊN CĂN BẬC"
+    Private strMA_CV As String = "MA_CBAC"
+    Private strTEN_CV As String = "TEN_CBAC"
     Private strTIEU_DE_MA As String = "Mã căn bậc"
     Private strTIEU_DE_TEN As String = "Tên căn bậc"
     Private strTEN_MUC As String = "mục"
@@ -89,7 +89,7 @@ Public Class frmCBAC
 
     Private Sub frmCBAC_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' Each entry pairs a data column name with its header text, separated by "|".
-        lsvList.DataColumns = New String() {strMA_CV & "|" & strTIEU_DE_MA, strTEN_CV & "|" & strTIEU_DE_TEN}
+        lsvList.DataColumns = New String() {strMA_CV & ";" & strTIEU_DE_MA, strTEN_CV & ";" & strTIEU_DE_TEN}
         dtList = m_dc.LoadTable
         Me.ActionState = 0
         If dtList.Rows.Count > 0 Then

@@ -96,7 +96,7 @@ Public Class frmCTRI
     ''' Runs on Shown. Each DataColumns entry has the form "field:caption".
     ''' </summary>
     Private Sub frmCTTocDong_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        Me.lsvList.DataColumns = New String() {v_strFIELD_MA & ":" & v_strMA_CTRI, v_strFIELD_TEN & ":" & v_strTEN_CTRI}
+        Me.lsvList.DataColumns = New String() {v_strFIELD_MA & ";" & v_strMA_CTRI, v_strFIELD_TEN & ";" & v_strTEN_CTRI}
         m_dt = m_objCTRI.LoadTable
         Me.ActionState = 0
         If m_dt.Rows.Count > 0 Then

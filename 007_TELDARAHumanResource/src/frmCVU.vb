@@ -87,7 +87,7 @@ Public Class frmCVU
     End Sub
 
     Private Sub frmCVU_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        lsvList.DataColumns = New String() {strMA_CVU & "|" & strCaptionMA, strTEN_CVU & "|" & strCaptionTEN}
+        lsvList.DataColumns = New String() {strMA_CVU & ";" & strCaptionMA, strTEN_CVU & ";" & strCaptionTEN}
         _dtbSource = Instance.LoadTable()
         ActionState = 0
         If _dtbSource.Rows.Count > 0 Then

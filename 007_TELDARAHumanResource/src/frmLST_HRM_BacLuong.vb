@@ -91,7 +91,7 @@ Public Class frmLST_HRM_BacLuong
 #Region "Form Load/Close"
     Private Sub frmLST_HRM_BacLuong_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Each entry is "column|caption". It is set before Fill, which uses it.
-        lsvList.DataColumns = New String() {_MaColumn & "|" & _MaCaption, _TenColumn & "|" & _TenCaption}
+        lsvList.DataColumns = New String() {_MaColumn & ";" & _MaCaption, _TenColumn & ";" & _TenCaption}
 
         ' Đẩy table chuẩn về
         _Table = _Bac_Luong.LoadTable()

@@ -17,9 +17,8 @@ Public Class frmQHE
     End Sub
 #Region "Menu Handlers"
     Private Sub frmQHE_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        ' Each entry joins the level column and a data column with ";", giving "TT;MA_QHE" and
-        ' "TT;TEN_QHE".
-        Me.lsvList.DataColumns = New String() {m_Level & ";" & m_MA_TT, m_Level & ";" & m_DISPLAYMEMBER}
+        ' The code and name columns, MA_QHE and TEN_QHE.
+        Me.lsvList.DataColumns = New String() {m_MA_TT, m_DISPLAYMEMBER}
         m_tblQHE = m_bQHE.LoadTable
         Me.ActionState = 0
         If m_tblQHE.Rows.Count > 0 Then

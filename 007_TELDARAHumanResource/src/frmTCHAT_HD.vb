@@ -93,8 +93,8 @@ Public Class frmTCHAT_HD
 
 #Region "***- Events for a form design -***"
     Private Sub frmTCHAT_HD_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
-        ' Column names are given as table.column, in the same order as colMA_DM and colTEN_DM.
-        Me.lsvList.DataColumns = New String() {const_TABLE_INPUT & "." & const_Col_MA, const_TABLE_INPUT & "." & const_Col_TEN}
+        ' Column names in the same order as colMA_DM and colTEN_DM.
+        Me.lsvList.DataColumns = New String() {const_Col_MA, const_Col_TEN}
         _tblData = CType(_Data.LoadTable(), System.Data.DataTable)
         Me.ActionState = 0
         If _tblData.Rows.Count > 0 Then

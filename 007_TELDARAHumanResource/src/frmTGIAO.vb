@@ -84,8 +84,8 @@ Public Class frmTGIAO
     End Sub
 
     Private Sub frmTGIAO_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        ' Each entry is the prefix, a semicolon and the caption, for example "%;Code".
-        Me.lsvList.DataColumns = New String() {Me.mColumnPrefix & ";" & Me.mCodeCaption, Me.mColumnPrefix & ";" & Me.mNameCaption}
+        ' Each entry is the column, a semicolon and the caption, for example "MA_TGIAO;Code".
+        Me.lsvList.DataColumns = New String() {Me.mCodeField & ";" & Me.mCodeCaption, Me.mNameField & ";" & Me.mNameCaption}
         Me.mTable = Me.mItem.LoadTable()
         Me.ActionState = 0
         If Me.mTable.Rows.Count > 0 Then

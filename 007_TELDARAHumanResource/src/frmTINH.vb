@@ -109,8 +109,8 @@ Public Class frmTINH
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub frmTINH_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        ' Each entry is "column|caption", for example "MA_TINH|Mã tỉnh".
-        Me.lsvList.DataColumns = New String() {m_MaColumn & "|" & m_MaCaption, m_TenColumn & "|" & m_TenCaption}
+        ' Each entry is "column;caption", for example "MA_TINH;Mã tỉnh".
+        Me.lsvList.DataColumns = New String() {m_MaColumn & ";" & m_MaCaption, m_TenColumn & ";" & m_TenCaption}
         m_Table = m_Tinh.LoadTable()
         ActionState = 0
         ' With no rows the list is disabled, and Items(0) is not touched.
