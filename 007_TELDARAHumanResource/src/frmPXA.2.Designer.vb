@@ -1,4 +1,4 @@
-Partial Public Class frmPXA
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Public Class frmPXA
     Inherits TELDARA.CoreLib.FormBase16
 
     'NOTE: The following procedure is required by the Windows Form Designer
