@@ -50,4 +50,15 @@ Public Class DictionaryFormsTests
             Assert.Contains(list.Items.Cast(Of ListViewItem)(), Function(i) i.Text = Key & "B")
         End Using
     End Sub
+
+    <Theory>
+    <InlineData(GetType(frmTCHAT_HD), "Hru_TinhChatHopDong")>
+    <InlineData(GetType(frmQHE), "dcQHGD")>
+    Public Sub DictionaryFormListsItsTable(form As Type, table As String)
+        Using f = CType(Activator.CreateInstance(form), Form)
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM " & table, False)), CType(f.Controls.Find("lsvList", True)(0), ListView).Items.Count)
+        End Using
+    End Sub
 End Class
