@@ -11,7 +11,6 @@ Partial Public Class DanhSachForm
 
     Private Info As New ThongTinNhanSuClass
     Private dtChucVu As DataTable
-    Private ctrl As bit2NhanSuHoSo
 
 #End Region
 

@@ -1,11 +1,12 @@
 ''' <summary>
-''' Names of the columns and parameters that DanhSachForm reads and sends, one constant per name.
+''' Names of the columns and parameters that DanhSachForm reads and sends, one constant per name:
+''' the list's columns (spLoadDanhSach) and the department tree's key column (id).
 ''' </summary>
 Partial Public Class DanhSachForm
     Private NotInheritable Class MyNames
-        Public Const ID_BP As String = "ID_BP"
-        Public Const ID As String = "ID"
-        Public Const Ma_NV As String = "Ma_NV"
-        Public Const Ho_Ten As String = "Ho_Ten"
+        Public Const ID_BP As String = "id"
+        Public Const ID As String = "ID_DT"
+        Public Const Ma_NV As String = "MA_DT"
+        Public Const Ho_Ten As String = "HO_TEN"
     End Class
 End Class

@@ -54,7 +54,6 @@ Partial Public Class DanhSachForm
     Friend WithEvents lblLuuY As System.Windows.Forms.Label = Named(New System.Windows.Forms.Label(), "lblLuuY")
     Friend WithEvents txt_AnhThe As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txt_AnhThe")
     Friend WithEvents txtTimKiem As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txtTimKiem")
-    Friend WithEvents tabPageBoPhan As C1.Win.C1Command.C1DockingTabPage = Named(New C1.Win.C1Command.C1DockingTabPage(), "tabPageBoPhan")
     Friend WithEvents ucThongTin As InfoPanel = Named(New InfoPanel(), "ucThongTin")
     Friend WithEvents pnlTimKiem As SearchPanel = Named(New SearchPanel(), "pnlTimKiem")
 
@@ -130,9 +129,24 @@ Partial Public Class DanhSachForm
         End Get
     End Property
 
-    Private ReadOnly Property tabPageHoSo As C1.Win.C1Command.C1DockingTabPage
+    ''' <summary>The list tab shows the staff of the department picked in the tree: adding there adds to it.</summary>
+    Private ReadOnly Property tabPageBoPhan As C1.Win.C1Command.C1DockingTabPage
         Get
             Return Me.c1tpNhanSuHoSo
+        End Get
+    End Property
+
+    ''' <summary>The picked employee's record (CV) tab.</summary>
+    Private ReadOnly Property tabPageHoSo As C1.Win.C1Command.C1DockingTabPage
+        Get
+            Return Me.c1tpNhanSuLyLich
+        End Get
+    End Property
+
+    ''' <summary>The employee picked in the list (GetCurrentID_DT fills it).</summary>
+    Private ReadOnly Property ctrl As bit2NhanSuHoSo
+        Get
+            Return nhanSuHoSo
         End Get
     End Property
 

@@ -1,0 +1,64 @@
+' 007's staff records as a user keeps them: two departments, people added through the staff record
+' form (HoSoForm) and the staff list (DanhSachForm) showing each department's people.
+Public Class StaffRecordsTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Function NewDepartment(key As String) As Integer
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (@DV, @MA, @MA)", {P("@DV", SessionHelper.ID_DV), P("@MA", key)}, False)
+        Return CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+    End Function
+
+    ' Fills the record's CV page (file no., staff code, name, birth date) and clicks Save.
+    Private Shared Sub AddThroughHoSoForm(idBp As Integer, code As String, name As String, born As Date)
+        Dim f As New HoSoForm(0, idBp, SessionHelper.ID_DV)
+        f.GetType().GetMethod("OpenMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {21})
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim tab = Ctl(Of TabControl)(f, "tabCtrlMain")
+            tab.SelectedTab = Ctl(Of TabPage)(f, "tpgLyLich")
+            Ctl(Of TextBox)(f, "txtSoHoSo").Text = code
+            Ctl(Of TextBox)(f, "txtMaNhanVien").Text = code
+            Ctl(Of TextBox)(f, "txtHoTen").Text = name
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dpNgaySinh").Value = born
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+            Application.DoEvents()
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StaffAddedThroughHoSoForm_AppearsUnderTheirDepartmentInDanhSachForm()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim bp1 As Integer = NewDepartment(key & "1"), bp2 As Integer = NewDepartment(key & "2")
+        AddThroughHoSoForm(bp1, key & "A", key & " An", #3/15/1990#)
+        AddThroughHoSoForm(bp1, key & "B", key & " Binh", #7/1/1985#)
+        AddThroughHoSoForm(bp2, key & "C", key & " Chi", #12/2/1992#)
+        Dim row = Db.LoadTable("SELECT TEN_DT, NGAY_SINH, ID_BP FROM bit2NhanSuHoSo WHERE TEN_DT = @T", {P("@T", key & " An")}, False)
+        Assert.Equal(1, row.Rows.Count)
+        Assert.Equal(#3/15/1990#, CDate(row.Rows(0)("NGAY_SINH")).Date)
+        Assert.Equal(bp1, CInt(row.Rows(0)("ID_BP")))
+
+        Dim list As New DanhSachForm()
+        Try
+            list.Show()
+            Application.DoEvents()
+            list.DoFilter(bp1)
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(list, "dgList")
+            Dim names = CType(grid.DataSource, DataView).Cast(Of DataRowView)().Select(Function(r) CStr(r("Ho_Ten"))).ToList()
+            Assert.Equal({key & " An", key & " Binh"}, names.Where(Function(n) n.StartsWith(key)).OrderBy(Function(n) n).ToArray())
+        Finally
+            list.Close()
+        End Try
+    End Sub
+End Class
