@@ -40,3 +40,18 @@ Partial Public Class DanhSachHetHanHopDongForm
         End Sub
     End Class
 End Class
+
+''' <summary>
+''' The names the pieces read (Designer.vb) joined to the controls InitializeComponent builds (.2.Designer.vb):
+''' the list grid, the from/to dates, the calendar and the count label.
+''' </summary>
+Partial Public Class DanhSachHetHanHopDongForm
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        grdHSNS = c1w1dNgayHetHan
+        c1d_BD = dtpFromDate
+        c1d_KT = dtpToDate
+        dNgay_HD = MonthCalendar1
+        lblCount = lblDanhSach
+        MyBase.OnLoad(e)
+    End Sub
+End Class

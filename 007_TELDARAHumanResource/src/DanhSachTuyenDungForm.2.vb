@@ -53,9 +53,9 @@ Partial Public Class DanhSachTuyenDungForm
         isChuyenPB = False
 
         cboTimKiem.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
-        cboTimKiem.ColumnNames = New String() {"", ""}
-        cboTimKiem.DisplayMember = ""
-        cboTimKiem.ValueMember = ""
+        cboTimKiem.ColumnNames = New String() {"MA_DV", "TEN_DV"}
+        cboTimKiem.DisplayMember = "TEN_DV"
+        cboTimKiem.ValueMember = "ID_DV"
         cboTimKiem.DataSource = getDataSource(New TELDARA.Dictionary.DonViClass())
 
         If cboTimKiem.Items.Count > 0 Then
@@ -94,7 +94,7 @@ Partial Public Class DanhSachTuyenDungForm
         Dim DTBoPhan As DataTable = getDataSource(New TELDARA.Dictionary.BoPhanClass(), m_ID_DV)
 
         trvDanhMuc.Nodes.Clear()
-        trvDanhMuc.AddTreeNode(DTBoPhan, "", "", "")
+        trvDanhMuc.AddTreeNode(DTBoPhan, "TEN_BP", "ID_BP", "ID_BP_ME")
 
         ' Keeps the earlier department selected only if it exists in the new unit's tree.
         If m_ID_BP <> 0 Then

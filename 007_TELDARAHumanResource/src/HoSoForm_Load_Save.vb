@@ -8,6 +8,7 @@ Partial Public Class HoSoForm
     Private Sub LoadValueToDataRecord()
         With Me.bit2NhanSuHoSo
             .MA_HS = Trim(Me.txtMaHoSo.Text)
+            .MA_DT = Trim(Me.txtMaNhanVien.Text)
             .TEN_DT = Trim(Me.txtHoTen.Text)
             .BI_DANH = Trim(Me.txtBi_danh.Text)
             ' Stores 1 when rbnNam is checked and 0 otherwise; LoadValueToUI treats any nonzero
@@ -59,6 +60,7 @@ Partial Public Class HoSoForm
     Private Sub LoadValueToUI()
         With Me.bit2NhanSuHoSo
             Me.txtMaHoSo.Text = .MA_HS
+            Me.txtMaNhanVien.Text = .MA_DT
             Me.txtHoTen.Text = .TEN_DT
             Me.txtBi_danh.Text = .BI_DANH
             ' Any nonzero value checks rbnNam; only 0 checks rbnNu.

@@ -44,8 +44,9 @@ Public Class StaffRecordsTests
         AddThroughHoSoForm(bp1, key & "A", key & " An", #3/15/1990#)
         AddThroughHoSoForm(bp1, key & "B", key & " Binh", #7/1/1985#)
         AddThroughHoSoForm(bp2, key & "C", key & " Chi", #12/2/1992#)
-        Dim row = Db.LoadTable("SELECT TEN_DT, NGAY_SINH, ID_BP FROM bit2NhanSuHoSo WHERE TEN_DT = @T", {P("@T", key & " An")}, False)
+        Dim row = Db.LoadTable("SELECT MA_DT, NGAY_SINH, ID_BP FROM bit2NhanSuHoSo WHERE TEN_DT = @T", {P("@T", key & " An")}, False)
         Assert.Equal(1, row.Rows.Count)
+        Assert.Equal(key & "A", CStr(row.Rows(0)("MA_DT")))
         Assert.Equal(#3/15/1990#, CDate(row.Rows(0)("NGAY_SINH")).Date)
         Assert.Equal(bp1, CInt(row.Rows(0)("ID_BP")))
 
@@ -60,5 +61,12 @@ Public Class StaffRecordsTests
         Finally
             list.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub HoSoForm_WithoutAName_SavesNothing()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        AddThroughHoSoForm(NewDepartment(key), key & "X", "", #1/1/1990#)
+        Assert.Equal(0, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM bit2NhanSuHoSo WHERE MA_HS = @MA OR MA_DT = @MA", {P("@MA", key & "X")}, False)))
     End Sub
 End Class
