@@ -175,8 +175,9 @@ Partial Public Class HoSoForm
             End If
         Else
             Me.bit2NhanSuHoSo.Clear()
-            ' A new person goes into the department the staff list had picked.
+            ' A new person goes into the unit and department the staff list had picked.
             Me.bit2NhanSuHoSo.ID_BP = m_ID_BP
+            Me.bit2NhanSuHoSo.ID_DV = m_ID_DV
         End If
 
         BindLyLich()

@@ -28,7 +28,7 @@ Partial Public Class QuaTrinhPhuCapForm
         cmbDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
         cmbDonVi.ColumnHeaders = New String() {"Mã", "Tên đơn vị"}
         cmbDonVi.ColumnwidthDefault = "75;150"
-        cmbDonVi.ValueMember = "ID"
+        cmbDonVi.ValueMember = "ID_DV"
         cmbDonVi.DataSource = New Dictionary.DonViClass().LoadTable()
         ' Keeps the unit in m_ID_DV if the list has it; otherwise the first unit is selected.
         If cmbDonVi.Items.Count > 0 Then
@@ -52,7 +52,7 @@ Partial Public Class QuaTrinhPhuCapForm
         End If
         Dim dt As DataTable = m_BoPhan.LoadTableByDonVi(m_ID_DV)
         trvBP.Nodes.Clear()
-        trvBP.AddTreeNode(dt, "TEN", "ID", "ID_CHA")
+        trvBP.AddTreeNode(dt, "TEN_BP", "ID_BP", "ID_BP_ME")
         ' m_ID_BP holds the department from the last ID_BP read, so that department is reselected
         ' after the tree is rebuilt.
         If m_ID_BP <> 0 Then

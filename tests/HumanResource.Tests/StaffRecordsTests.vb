@@ -13,13 +13,13 @@ Public Class StaffRecordsTests
     Private Shared Function NewDepartment(key As String) As Integer
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
-        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (@DV, @MA, @MA)", {P("@DV", SessionHelper.ID_DV), P("@MA", key)}, False)
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (@DV, @MA, @MA)", {P("@DV", 1), P("@MA", key)}, False)
         Return CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
     End Function
 
     ' Fills the record's CV page (file no., staff code, name, birth date) and clicks Save.
     Private Shared Sub AddThroughHoSoForm(idBp As Integer, code As String, name As String, born As Date)
-        Dim f As New HoSoForm(0, idBp, SessionHelper.ID_DV)
+        Dim f As New HoSoForm(0, idBp, 1)
         f.GetType().GetMethod("OpenMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {21})
         Try
             f.Show()
@@ -44,11 +44,11 @@ Public Class StaffRecordsTests
         AddThroughHoSoForm(bp1, key & "A", key & " An", #3/15/1990#)
         AddThroughHoSoForm(bp1, key & "B", key & " Binh", #7/1/1985#)
         AddThroughHoSoForm(bp2, key & "C", key & " Chi", #12/2/1992#)
-        Dim row = Db.LoadTable("SELECT MA_DT, NGAY_SINH, ID_BP FROM bit2NhanSuHoSo WHERE TEN_DT = @T", {P("@T", key & " An")}, False)
+        Dim row = Db.LoadTable("SELECT MA_DT, NGAY_SINH, ID_BP, ID_DV FROM bit2NhanSuHoSo WHERE TEN_DT = @T", {P("@T", key & " An")}, False)
         Assert.Equal(1, row.Rows.Count)
         Assert.Equal(key & "A", CStr(row.Rows(0)("MA_DT")))
         Assert.Equal(#3/15/1990#, CDate(row.Rows(0)("NGAY_SINH")).Date)
-        Assert.Equal(bp1, CInt(row.Rows(0)("ID_BP")))
+        Assert.Equal({bp1, 1}, {CInt(row.Rows(0)("ID_BP")), CInt(row.Rows(0)("ID_DV"))})
 
         Dim list As New DanhSachForm()
         Try
