@@ -6226,7 +6226,7 @@ SELECT x.* FROM (
   UNION ALL SELECT 'B4', 'Bậc 4: trên 18 đến 32 triệu', 4, 18000000, 32000000, 20, 2800000, 1650000, 'Trên 18 triệu đến 32 triệu đồng'
   UNION ALL SELECT 'B5', 'Bậc 5: trên 32 đến 52 triệu', 5, 32000000, 52000000, 25, 5000000, 3250000, 'Trên 32 triệu đến 52 triệu đồng'
   UNION ALL SELECT 'B6', 'Bậc 6: trên 52 đến 80 triệu', 6, 52000000, 80000000, 30, 8400000, 5850000, 'Trên 52 triệu đến 80 triệu đồng'
-  UNION ALL SELECT 'B7', 'Bậc 7: trên 80 triệu', 7, 80000000, 0, 35, 0, 9850000, 'Trên 80 triệu đồng') x
+  UNION ALL SELECT 'B7', 'Bậc 7: trên 80 triệu', 7, 80000000, 1000000000000, 35, 0, 9850000, 'Trên 80 triệu đồng') x
 WHERE NOT EXISTS (SELECT 1 FROM bit1DinhMucThueThuNhap d);
 
 -- Pay parameters (ThamSoTinhLuongForm; read by the payroll procedures through fnHRM_ThamSo):

@@ -215,7 +215,7 @@ Public Class ThamSoTinhLuongForm
 
     Private Sub FormBase_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Each entry is "field|caption" and must be set before the list is filled.
-        Me.lsvList.DataColumns = New String() {Me.msFieldMa & "|" & Me.msCaptionMa, Me.msFieldGiaTri & "|" & Me.msCaptionGiaTri}
+        Me.lsvList.DataColumns = New String() {Me.msFieldMa & ";" & Me.msCaptionMa, Me.msFieldGiaTri & ";" & Me.msCaptionGiaTri}
         Me.mdtData = m_BO.LoadTable()
         Me.ActionState = FormBase.enmFormState.fsView
         If Me.mdtData.Rows.Count > 0 Then
