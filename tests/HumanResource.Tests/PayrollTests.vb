@@ -68,4 +68,17 @@ Public Class PayrollTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub FieldsToCopyFromThePreviousMonthAreKeptInTheProgramFolder()
+        Dim file As String = IO.Path.Combine(Application.StartupPath, "XML", "Copy_PreviousMonth.xml")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim f As New frmCopy_PreviousMonth
+        f.Show() : Application.DoEvents()
+        Click(f, "btnSave_Click")
+        f.Close()
+        Dim ds As New DataSet
+        ds.ReadXml(file)
+        Assert.True(ds.Tables(0).Columns.Contains("CHK"))
+    End Sub
 End Class
