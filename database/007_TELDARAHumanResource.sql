@@ -1324,6 +1324,8 @@ CREATE OR REPLACE VIEW HR_NS_HOSO AS SELECT h.*, 0 AS deleted FROM bit2NhanSuHoS
 CREATE OR REPLACE VIEW DM_BO_PHAN AS SELECT b.ID_BP, b.ID_DV, b.ID_BP_ME, b.MA_BP, b.TEN_BP FROM bit1BoPhan b;
 CREATE OR REPLACE VIEW DM_BoPhan AS SELECT b.ID_BP, b.ID_DV, b.ID_BP_ME, b.MA_BP, b.TEN_BP FROM bit1BoPhan b;
 CREATE OR REPLACE VIEW HRM_DM_BO_PHAN AS SELECT b.ID_BP, b.ID_DV, b.ID_BP_ME AS BP_ME, b.MA_BP, b.TEN_BP FROM bit1BoPhan b;
+-- Companies: QuaTrinhBHXHForm's combo reads DM_DonVi (ID_Company, Ma_DonVi, Ten_DonVi), 000's bit1DonVi.
+CREATE OR REPLACE VIEW DM_DonVi AS SELECT d.ID_DV AS ID_Company, d.MA_DV AS Ma_DonVi, d.TEN_DV AS Ten_DonVi FROM bit1DonVi d;
 
 -- ---------------------------------------------------------------- tables read through My.Resources (Resources.resx, SQL.resx)
 CREATE TABLE IF NOT EXISTS bit1CheDoChinhSach (

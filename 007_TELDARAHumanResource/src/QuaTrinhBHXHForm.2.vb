@@ -39,8 +39,8 @@ Partial Public Class QuaTrinhBHXHForm
         Me.m_OnLoad = False
         Me.cboDonVi.DataSourceType = BitsComboBox.enmDataSourceType.ListItemCollection
         Me.cboDonVi.ListItems = New String() {"MaBP", "TenBP"}
-        Me.cboDonVi.ValueMember = ("Value")
-        Me.cboDonVi.DisplayMember = ("displaymem")
+        Me.cboDonVi.ValueMember = ("ID_DV")
+        Me.cboDonVi.DisplayMember = ("TEN_DV")
         Me.cboDonVi.DataSource = New DonViClass().LoadTable()
         If Me.cboDonVi.Items.Count > 0 Then
             If Not (Me.m_ID_DV = 0) Then
@@ -78,7 +78,7 @@ Partial Public Class QuaTrinhBHXHForm
         End If
         BoPhanTable = qtr_BHXH_DVClass.LoadTableByDonVi(m_ID_DV)
         BoPhanMainControl.Nodes.Clear()
-        BoPhanMainControl.AddTreeNode(BoPhanTable, "MaDV", "KeyVal", "TenBP")
+        BoPhanMainControl.AddTreeNode(BoPhanTable, "TEN_BP", "ID_BP", "ID_BP_ME")
         If Not (m_ID_BP = 0) Then
             _SelectedNode = BoPhanMainControl.SearchNode(m_ID_BP, BoPhanMainControl.Nodes, Nothing)
             If _SelectedNode IsNot Nothing Then

@@ -39,7 +39,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         _isReturnData = False
         ctrDonVi.SourceType = BitsComboBox.enmDataSourceType.GridData
         ctrDonVi.SignVisible(New String() {"drpBoPhan", "drpTextPhongBan"})
-        ctrDonVi.DisplayMember = "TenDV"
+        ctrDonVi.DisplayMember = "TEN_DV"
         ctrDonVi.ValueMember = "ID_DV"
         ctrDonVi.DataSource = New DonViClass().LoadTable()
         If ctrDonVi.Items.Count > 0 Then
@@ -70,7 +70,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         End If
         dtSource = m_BoPhan.LoadTableByDonVi(m_ID_DV)
         ctrBoPhan.Nodes.Clear()
-        ctrBoPhan.AddTreeNode(dtSource, "MaBP", "ID_BP", "MaBP")
+        ctrBoPhan.AddTreeNode(dtSource, "TEN_BP", "ID_BP", "ID_BP_ME")
         If m_ID_BP <> 0 Then
             treeNode = ctrBoPhan.SearchNode(m_ID_BP, ctrBoPhan.Nodes, Nothing)
             If treeNode IsNot Nothing Then
@@ -130,7 +130,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         m_ID_DT = 0
         If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
             m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
-            txtNoiDung.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "NoiDung"))
+            txtNoiDung.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
         Else
             txtNoiDung.Text = ""
         End If

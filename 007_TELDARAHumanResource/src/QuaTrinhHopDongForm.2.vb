@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhHopDongForm
         isDVSelected = False
         Me.cmbID_DV.FillDataSource(TELDARA.Controls.BitsComboBox.enmDataSourceType.DonVi)
         cmbID_DV.SetColumnsVisible(New String() {"MA_DONVI", "TEN_DONVI"})
-        cmbID_DV.ValueMember = "MA_DV"
+        cmbID_DV.ValueMember = "ID_DV"
         cmbID_DV.DisplayMember = "TEN_DV"
         cmbID_DV.Text = New TELDARA.Dictionary.DonViClass().TEN_DV
         If cmbID_DV.Items.Count > 0 Then
@@ -90,9 +90,9 @@ Partial Public Class QuaTrinhHopDongForm
         If cmbID_DV.SelectedIndex <> -1 Then
             m_ID_DV = CInt(cmbID_DV.SelectedValue)
         End If
-        tbl = tBP.LoadTableByDonVi(m_ID_DV)
+        tbl = m_BoPhan.LoadTableByDonVi(m_ID_DV)
         trvBP.Nodes.Clear()
-        trvBP.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_CHA")
+        trvBP.AddTreeNode(tbl, "TEN_BP", "ID_BP", "ID_BP_ME")
         If m_ID_BP <> 0 Then
             node = trvBP.SearchNode(m_ID_BP, trvBP.Nodes, Nothing)
             If node IsNot Nothing Then

@@ -32,8 +32,8 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Me.m_ready = False
         cboCorporationID.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
         cboCorporationID.VisibleColumns = New String() {"", ""}
-        cboCorporationID.DisplayMember = ""
-        cboCorporationID.ValueMember = ""
+        cboCorporationID.DisplayMember = "TEN_DV"
+        cboCorporationID.ValueMember = "ID_DV"
         cboCorporationID.DataSource = New DonViClass().LoadTable()
         If cboCorporationID.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -113,10 +113,10 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         GridControl.Redraw = True
         GridControl.SelectionMode = SelectionModeEnum.Default
         Me.m_ready = True
-        ' Selects the previously chosen record again by its IDQtrKhamSucKhoe; LoadQuaTrinh
+        ' Selects the previously chosen record again by its ID_DT; LoadQuaTrinh
         ' then replaces m_ID_DT with the current row's ID.
         If m_ID_DT <> 0 Then
-            GridControl.Select(GridControl.FindRow(m_ID_DT, GridControl.Rows.Fixed, GridControl.Cols("IDQtrKhamSucKhoe").Index, False), GridControl.Cols.Fixed + 1)
+            GridControl.Select(GridControl.FindRow(m_ID_DT, GridControl.Rows.Fixed, GridControl.Cols(LanguageKey.ID_DT).Index, False), GridControl.Cols.Fixed + 1)
         End If
         lblCalcResult.Text = dtb.Rows.Count.ToString()
         LoadQuaTrinh()
@@ -132,8 +132,8 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         If Me.GridControl.Row = -1 OrElse GridControl.Rows.Count - GridControl.Rows.Fixed <= 0 Then
             Me.txtKetQua.Text = ""
         Else
-            m_ID_DT = CInt(GridControl.GetData(GridControl.Row, "IDQtrKhamSucKhoe"))
-            Me.txtKetQua.Text = CStr(GridControl.GetData(GridControl.RowSel, "ketqua"))
+            m_ID_DT = CInt(GridControl.GetData(GridControl.Row, LanguageKey.ID_DT))
+            Me.txtKetQua.Text = CStr(GridControl.GetData(GridControl.RowSel, LanguageKey.TEN_DT))
         End If
         dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT) : c71dVALsSdO = dtQuaTrinh
         GridChiTiet.DataSource = dtQuaTrinh

@@ -63,9 +63,9 @@ Partial Public Class QuaTrinhKhenThuongForm
         ' change. It is called once, explicitly, at the end.
         m_Allow_Load_PhongTo_Event = False
         Me.luDonVi.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
-        Me.luDonVi.DisplayColumns = New String() {"DV_MA", "DV_TEN"}
-        Me.luDonVi.DisplayMember = "DV_TEN"
-        Me.luDonVi.ValueMember = "DV_ID"
+        Me.luDonVi.DisplayColumns = New String() {"MA_DV", "TEN_DV"}
+        Me.luDonVi.DisplayMember = "TEN_DV"
+        Me.luDonVi.ValueMember = "ID_DV"
         Me.luDonVi.DataSource = New DonViClass().LoadTable()
         If Me.luDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -90,9 +90,9 @@ Partial Public Class QuaTrinhKhenThuongForm
         If Me.luDonVi.SelectedIndex <> -1 Then
             m_ID_DV = CInt(Me.luDonVi.SelectedValue)
         End If
-        dtBoPhan = m_BoPhanClass.LoadTableByDonVi(m_ID_DV)
+        dtBoPhan = objBophan.LoadTableByDonVi(m_ID_DV)
         Me.tvBoPhan.Nodes.Clear()
-        Me.tvBoPhan.AddTreeNode(dtBoPhan, "BP_TEN", "BP_ID", "BP_ID_CHA")
+        Me.tvBoPhan.AddTreeNode(dtBoPhan, "TEN_BP", "ID_BP", "ID_BP_ME")
         ' Reselects the previous department only if it still exists under the newly loaded unit.
         If m_ID_BP <> 0 Then
             tmpNode = Me.tvBoPhan.SearchNode(m_ID_BP, Me.tvBoPhan.Nodes)
@@ -125,7 +125,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         Get
             m_ID_BP = 0
             If Me.tvBoPhan.SelectedItem IsNot Nothing Then
-                m_ID_BP = CInt(Nz(Me.tvBoPhan.SelectedItem("BP_ID"), 0))
+                m_ID_BP = CInt(Nz(Me.tvBoPhan.SelectedItem("ID_BP"), 0))
             End If
             Return m_ID_BP
         End Get
@@ -135,7 +135,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         Dim dtDanhSach As DataTable
         If Not m_Allow_Load_PhongTo_Event Then Exit Sub
         m_Allow_Load_PhongTo_Event = False
-        dtDanhSach = m_ThongTinNhanSu.GetDanhSachQuaTrinhKhenThuong(ID_DV, ID_BP)
+        dtDanhSach = objThongTinNhanSu.GetDanhSachQuaTrinhKhenThuong(ID_DV, ID_BP)
         Me.c1gDanhSach.Redraw = False
         Me.c1gDanhSach.DataSource = dtDanhSach
         Me.c1gDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)

@@ -36,11 +36,13 @@ Partial Public Class QuaTrinhKhenThuongForm
     Public Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        luDonVi = cbCompany : tvBoPhan = tvUnit : c1gDanhSach = grdData : c1gList = grdDetail : lblNV = DateSplitter1 : lblCount = ToolStripLabel1 : btnAdd = btnAddNew
     End Sub
 
     Public Sub New(ByVal m_ID_DT As Integer, ByVal mID_BP As Integer, ByVal mID_DV As Integer)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        luDonVi = cbCompany : tvBoPhan = tvUnit : c1gDanhSach = grdData : c1gList = grdDetail : lblNV = DateSplitter1 : lblCount = ToolStripLabel1 : btnAdd = btnAddNew
         m_ID_BP = mID_BP
         ' The parameter m_ID_DT shadows the field of the same name, so Me is required here.
         ' Without it the parameter would be assigned to itself and the field would stay 0.

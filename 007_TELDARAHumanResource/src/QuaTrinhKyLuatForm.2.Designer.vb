@@ -167,7 +167,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Me.OrgIDText.CurrentValue = Nothing
         Me.OrgIDText.CustomFormat = TELDARA.Controls.BitsComboBox.enmCustomFormat.CodeOnly
         Me.OrgIDText.CutLeadingChar = ""
-        Me.OrgIDText.DataSource = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataView
+        Me.OrgIDText.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataView
         Me.OrgIDText.DataTextField = Nothing
         Me.OrgIDText.DataValueField = Nothing
         Me.OrgIDText.DocumentResult = CType(resources.GetObject("OrgIDText.DocumentResult"), System.Data.DataSet)
@@ -874,7 +874,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Me.Text = "Form_CreatorCurrentDataRow"
         CType(Me.ErrorProvider1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
-
+        TaoLuoiDanhSach()
     End Sub
 
 End Class

@@ -58,7 +58,7 @@ Partial Public Class QuaTrinhKyLuatForm
 
         cboDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
         cboDonVi.ColumnsVisible = New String() {"STT", "TenDV"}
-        cboDonVi.DisplayMember = "TenDV"
+        cboDonVi.DisplayMember = "TEN_DV"
         cboDonVi.ValueMember = "ID_DV"
         cboDonVi.DataSource = (New DonViClass).LoadTable()
 
@@ -93,7 +93,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Dim BoPhanNode As Object = Nothing
 
         trvBP.Nodes.Clear()
-        trvBP.AddTreeNode(dtBP, "TenBP", "ID_BP", "ID_BP_Cha")
+        trvBP.AddTreeNode(dtBP, "TEN_BP", "ID_BP", "ID_BP_ME")
 
         ' After the tree is rebuilt, this reselects the department from the last ID_BP read, if it
         ' still exists.

@@ -111,6 +111,36 @@ Partial Public Class QuaTrinhKyLuatForm
         Me.CurrentType = 21
         ChangeCurrentType(Me.CurrentType)
     End Sub
+
+    ''' <summary>The list layout its .3.Designer piece declares and no piece creates: unit combo, department
+    ''' tree and staff list on the left, the employee's discipline rows on the right, the toolbar below.</summary>
+    Private Sub TaoLuoiDanhSach()
+        ErrorProvider = New ErrorProvider(components) With {.ContainerControl = Me}
+        LblQT_Daotao = New Label() With {.Name = "LblQT_Daotao", .Dock = DockStyle.Top, .Height = 30, .Text = "Quá trình kỷ luật", .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font(Me.Font, FontStyle.Bold)}
+        Label1 = New Label() With {.Text = "Đơn vị", .Dock = DockStyle.Top, .Height = 16}
+        cboDonVi = New TELDARA.Controls.BitsComboBox() With {.Name = "cboDonVi", .Dock = DockStyle.Top}
+        trvBP = New TELDARA.Controls.TreeViewControl() With {.Name = "trvBP", .Dock = DockStyle.Top, .Height = 220, .HideSelection = False}
+        c1gDanhSach = New TELDARA.Controls.GridControl() With {.Name = "c1gDanhSach", .Dock = DockStyle.Fill, .AllowEditing = False}
+        Dim pnlTrai As New Panel() With {.Dock = DockStyle.Left, .Width = 260}
+        pnlTrai.Controls.AddRange(New Control() {c1gDanhSach, trvBP, cboDonVi, Label1})
+        lblNV = New Label() With {.Name = "lblNV", .Dock = DockStyle.Top, .Height = 24, .ForeColor = Color.DarkBlue}
+        c1QuaTrinhKyLuat = New C1.Win.C1FlexGrid.C1FlexGrid() With {.Name = "c1QuaTrinhKyLuat", .Dock = DockStyle.Fill, .AllowEditing = False}
+        Dim pnlPhai As New Panel() With {.Dock = DockStyle.Fill}
+        pnlPhai.Controls.AddRange(New Control() {c1QuaTrinhKyLuat, lblNV})
+        bThem = New ToolStripButton("Thêm") : bSua = New ToolStripButton("Sửa") : bXoa = New ToolStripButton("Xóa")
+        btnGhi = New ToolStripButton("Lưu") : btnCancel = New ToolStripButton("Hủy") : btnPrint = New ToolStripButton("In")
+        btnRefresh = New ToolStripButton("Nạp lại") : btnHelp = New ToolStripButton("Trợ giúp")
+        btnOption = New ToolStripButton("Tùy chọn") With {.Visible = False} : btnDong = New ToolStripButton("Đóng")
+        lblCount = New ToolStripLabel("0")
+        ToolStrip = New ToolStrip() With {.Dock = DockStyle.Bottom, .GripStyle = ToolStripGripStyle.Hidden}
+        ToolStrip.Items.AddRange(New ToolStripItem() {bThem, bSua, bXoa, btnGhi, btnCancel, btnPrint, btnRefresh, btnHelp, btnOption, btnDong, lblCount})
+        Me.ClientSize = New Size(960, 600)
+        Dim pnl As New Panel() With {.Size = Me.ClientSize, .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right}
+        pnl.Controls.AddRange(New Control() {pnlPhai, pnlTrai, LblQT_Daotao, ToolStrip})
+        pnlPhai.BringToFront()
+        Me.Controls.Add(pnl)
+        pnl.BringToFront()
+    End Sub
 End Class
 
 ''' <summary>The decision date and number under the names QuaTrinhKyLuatForm sets them.</summary>

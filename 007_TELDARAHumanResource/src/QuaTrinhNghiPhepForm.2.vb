@@ -44,7 +44,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         m_bLoaded = False
         Me.cboDonVi.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
         Me.cboDonVi.ColumnNames = New String() {"Ma", "Ten"}
-        Me.cboDonVi.DisplayMember = "Ten"
+        Me.cboDonVi.DisplayMember = "TEN_DV"
         Me.cboDonVi.ValueMember = "ID_DV"
         Me.cboDonVi.DataSource = New DonViClass().LoadTable()
 
@@ -73,9 +73,9 @@ Partial Public Class QuaTrinhNghiPhepForm
             Me.m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
         End If
 
-        Dim dtBoPhan As DataTable = CType(m_BoPhan.LoadTable(Me.m_ID_DV), DataTable)
+        Dim dtBoPhan As DataTable = CType(m_BoPhan.LoadTableByDonVi(Me.m_ID_DV), DataTable)
         Me.tvBoPhan.Nodes.Clear()
-        Me.tvBoPhan.AddTreeNode(dtBoPhan, "Ten", "ID_BP", "ID_Parent")
+        Me.tvBoPhan.AddTreeNode(dtBoPhan, "TEN_BP", "ID_BP", "ID_BP_ME")
 
         ' Reselects the remembered unit. This must happen before c1gDanhSach_Load, because reading
         ' ID_BP overwrites m_ID_BP with the tree selection.

@@ -51,6 +51,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         C1TP_QTNghiPhep = New C1DockingTabPage() With {.Name = "C1TP_QTNghiPhep", .Text = "Quá trình nghỉ phép"}
         c1TPQTNgayPhep = New C1DockingTabPage() With {.Name = "c1TPQTNgayPhep", .Text = "Số ngày phép năm"}
         C1NSNghiPhep = New GridControl() With {.Name = "C1NSNghiPhep", .Dock = DockStyle.Fill, .AllowEditing = False}
+        C1NSNghiPhep.Styles.Add("LoaiNghiPhep")
         c1gNgayPhep = New GridControl() With {.Name = "c1gNgayPhep", .Dock = DockStyle.Fill, .AllowEditing = False}
         c1dVaoCty = New GridControl() With {.Name = "c1dVaoCty", .Visible = False}
         C1TP_QTNghiPhep.Controls.Add(C1NSNghiPhep)
