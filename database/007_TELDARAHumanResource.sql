@@ -6339,3 +6339,13 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- QuaTrinhLuongForm's UPDATE_QUATRINH_LUONG(@ID_DOITUONG, @ID_QUATRINH): nothing in the code says what
 -- it changes (no column holds a person's current salary record), so it is not written.
 -- bit2QTrKyLuat.LoadBP(0) reads BANG_CAP_TRINH_DO (a degree table, as a department list; no caller).
+
+-- HR dictionaries (h10)
+-- bit1DanToc.Insert reads the new row's name back through DTOC_SCALAR_QUERY.
+DROP PROCEDURE IF EXISTS DTOC_SCALAR_QUERY;
+DELIMITER //
+CREATE PROCEDURE DTOC_SCALAR_QUERY()
+BEGIN
+  SELECT TEN_DTOC FROM DTOC ORDER BY ID_DTOC DESC LIMIT 1;
+END //
+DELIMITER ;

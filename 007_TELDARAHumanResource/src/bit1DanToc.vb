@@ -189,7 +189,7 @@ Public Class bit1DanToc
         ' as 'O''Neil'.
         Dim SQLString As String = "Select COUNT(*) FROM DTOC WHERE MA_DTOC ='" & Replace(MA_DTOC, "'", "''") & "'"
         Try
-            If Db.LoadTable(SQLString).Rows.Count > 0 Then
+            If CInt(Db.LoadTable(SQLString).Rows(0)(0)) > 0 Then
                 Return True
             End If
         Catch ex As Exception
@@ -205,7 +205,7 @@ Public Class bit1DanToc
     Public Function Exist(ByVal MA_DTOC As String, ByVal ID_DTOC As Integer) As Boolean
         Dim SQLString As String = "SELECT COUNT(*) FROM DTOC WHERE MA_DTOC = '" & Replace(MA_DTOC, "'", "''") & "' AND ID_DTOC <> " & ID_DTOC
         Try
-            If Db.LoadTable(SQLString).Rows.Count > 0 Then
+            If CInt(Db.LoadTable(SQLString).Rows(0)(0)) > 0 Then
                 Return True
             End If
         Catch ex As Exception

@@ -100,13 +100,13 @@ Public Class bit1TrDoChuyenMon
     Public Overloads Function Insert() As Integer
         Dim nRet As Integer = 0
         Dim sSQL As String
-        sSQL = ""
+        sSQL = "INSERT INTO dmcapdoduongpddh (MA_CMON, TEN_CMON) VALUES (@MA_CMON, @TEN_CMON)"
         Try
             Dim arrPara(1) As DbParameter
             arrPara(0) = New DbParameter("MA_CMON", MA_CMON, False)
             arrPara(1) = New DbParameter("TEN_CMON", TEN_CMON, False)
             nRet = Db.Execute(sSQL, arrPara, False)
-            TEN_CMON = CStr(Db.ExecuteScalar("", False))
+            TEN_CMON = CStr(Db.ExecuteScalar("SELECT TOP 1 TEN_CMON FROM dmcapdoduongpddh ORDER BY ID_CMON DESC", False))
             Application.DoEvents()
             LogHelper.SaveToDB(LogHelper.ActionType.Insert, "Thêm mới chuyên môn đào tạo" & ID_CMON, "", "", "", "")
         Catch ex As Exception
@@ -119,7 +119,7 @@ Public Class bit1TrDoChuyenMon
     Public Function Update() As Integer
         Dim nRet As Integer = 0
         Dim sSQL As String
-        sSQL = ""
+        sSQL = "UPDATE dmcapdoduongpddh SET MA_CMON = @MA_CMON, TEN_CMON = @TEN_CMON WHERE ID_CMON = @ID_CMON"
         Try
             Dim arrPara(2) As DbParameter
             arrPara(0) = New DbParameter("ID_CMON", ID_CMON, False)
@@ -137,7 +137,7 @@ Public Class bit1TrDoChuyenMon
     Public Function Delete(ByVal ID_CMON As Integer) As Integer
         Dim nRet As Integer = 0
         Dim sSQL As String
-        sSQL = ""
+        sSQL = "DELETE FROM dmcapdoduongpddh WHERE ID_CMON = @ID_CMON"
         Try
             Dim arrPara(0) As DbParameter
             arrPara(0) = New DbParameter("ID_CMON", ID_CMON, False)

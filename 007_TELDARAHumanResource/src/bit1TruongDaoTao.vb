@@ -217,7 +217,7 @@ Public Class bit1TruongDaoTao
   Public Function Exist(ByVal MA_TDTAO As String, ByVal ID_TDTAO As Integer) As Boolean
     Dim strSQL As String
     ' True only when this code already belongs to this same ID.
-    strSQL = "SELECT * FROM HR_TRUONGDAOTAO WHERE MA_TDTAO = @MA_TDTAO AND ID_TDTAO = " & ID_TDTAO
+    strSQL = "SELECT * FROM HR_TRUONGDAOTAO WHERE MA_TDTAO = @MA_TDTAO AND ID_TDTAO <> " & ID_TDTAO
 
     Try
       Dim plstParams(0) As CoreLib.DbParameter

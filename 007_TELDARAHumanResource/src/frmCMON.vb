@@ -4,8 +4,8 @@ Partial Public Class frmCMON
 #Region "Declaration"
     Private objectMOI As bit1TrDoChuyenMon = New bit1TrDoChuyenMon
     Dim m_MsgDelete As String = ""
-    Dim m_ColumnCode As String = ""
-    Dim m_ColumnName As String = ""
+    Dim m_ColumnCode As String = "MA_CMON"
+    Dim m_ColumnName As String = "TEN_CMON"
     Dim m_CaptionCode As String = "Mã cọc"
     Dim m_CaptionName As String = "Tên cọc"
     Dim m_MsgDeleteConfirm As String = ""
@@ -97,7 +97,7 @@ Partial Public Class frmCMON
 #Region "For toolstrip button"
 
     Private Sub frmCMON_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        Me.lsvList.DataColumns = New String() {Me.m_ColumnCode & "" & Me.m_CaptionCode, Me.m_ColumnName & "" & Me.m_CaptionName}
+        Me.lsvList.DataColumns = New String() {Me.m_ColumnCode & ";" & Me.m_CaptionCode, Me.m_ColumnName & ";" & Me.m_CaptionName}
         Me.m_Table = Me.objectMOI.LoadTable()
         Me.ActionState = 0
         If Me.m_Table.Rows.Count > 0 Then

@@ -31,7 +31,7 @@ Public Class frmDTOC
 #End Region
 
     Private Sub frmDTOC_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        lsvList.DataColumns = New String() {m_sGIOI_TINH_Nu & "" & m_sGIOI_TINH_FieldName, m_sGIOI_TINH_Label & "" & m_sGIOI_TINH_Value}
+        lsvList.DataColumns = New String() {"MA_DTOC;Mã dân tộc", "TEN_DTOC;Tên dân tộc"}
         m_tblGioiTinh = m_bit1DanToc.LoadTable
         Me.ActionState = 0
         With lsvList

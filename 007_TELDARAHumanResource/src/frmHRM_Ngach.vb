@@ -37,7 +37,7 @@ Public Class frmHRM_Ngach
 
     Private Sub frmHRM_Ngach_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Each list column shows two fields joined by a space.
-        lsvList.DataColumns = New String() {M_ID_PARENT & "+' '+" & mCaptionMa, M_ID & "+' '+" & mCaptionTen}
+        lsvList.DataColumns = New String() {M_ID & ";Mã ngạch", "TEN_NGACH;Tên ngạch"}
 
         DsList = mObjectNguyenTac.LoadTable()
 

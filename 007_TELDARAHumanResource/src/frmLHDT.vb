@@ -96,7 +96,7 @@ Partial Public Class frmLHDT
 
 #Region "Dữ liệu"
     Private Sub frmLHDT_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        lsvList.DataColumns = New String() {CAPTION_NAME & "" & EN_CAPTION_NAME, EN_CAPTION_CODE & "" & CONDITION_OPTIONAL}
+        lsvList.DataColumns = New String() {"MA_LHDT;" & EN_CAPTION_NAME, "TEN_LHDT;" & CONDITION_OPTIONAL}
         dt_DanhMuc = m_Dictionary.LoadTable()
         ActionState = 0
         ' Items(0) exists only when rows were loaded; with none, the list is disabled instead.

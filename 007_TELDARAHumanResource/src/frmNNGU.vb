@@ -93,7 +93,7 @@ Public Class frmNNGU
     ''' Runs on Shown, not Load, so the list is filled once the window is visible.
     ''' </summary>
     Private Sub frmNNGU_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        lsvList.DataColumns = New String() {m_tablename & "." & DEFAULT_FILTER, m_tablename & "." & m_NAME_FORM}
+        lsvList.DataColumns = New String() {"MA_NNGU;" & m_MenuDelete, "TEN_NNGU;" & m_NAME_FORM}
         dt_Temp = p_dt_NNGU.LoadTable()
         ActionState = 0
 

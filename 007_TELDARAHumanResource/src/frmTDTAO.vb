@@ -52,7 +52,7 @@ Public Class frmTDTAO
     End Sub
 
     Private Sub frmTDTAO_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        lsvList.DataColumns = New String() {strColPrefix & ";" & Fc_MA_DM, strColPrefix & ";" & Fc_TEN_DM}
+        lsvList.DataColumns = New String() {strSortCol & ";" & Fc_MA_DM, "TEN_TDTAO;" & Fc_TEN_DM}
         lvsImage = clsTDTAO.LoadTable
         ActionState = 0
         If lvsImage.Rows.Count > 0 Then

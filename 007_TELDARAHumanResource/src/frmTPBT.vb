@@ -7,8 +7,8 @@ Public Class frmTPBT
     Dim strMA_TPBT_New As String = ""
     Dim strTEN_TPBT_New As String = ""
     Dim strTableName As String = ""
-    Dim strColMA As String = ""
-    Dim strColTEN As String = ""
+    Dim strColMA As String = "MA_TPBT"
+    Dim strColTEN As String = "TEN_TPBT"
     Dim strTitle As String = ""
 
     Dim tblList As DataTable

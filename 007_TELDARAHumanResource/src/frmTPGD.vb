@@ -24,7 +24,7 @@ Public Class frmTPGD
     End Sub
 
     Private Sub frmTPGD_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
-        Me.lsvList.DataColumns = New String() {Me.M_Msg05 & "|" & Me.M_Msg06, Me.M_Msg05 & "|" & Me.M_Msg02}
+        Me.lsvList.DataColumns = New String() {"MA_TPGD;" & Me.M_Msg06, "TEN_TPGD;" & Me.M_Msg02}
         Me.M_DataTable = Me.ThanhPhanGiaDinh.LoadTable()
         Me.ActionState = 0
         If Me.M_DataTable.Rows.Count > 0 Then

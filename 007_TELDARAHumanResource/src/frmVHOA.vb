@@ -74,7 +74,7 @@ Public Class frmVHOA
     ''' Handles Shown, so the data loads after the form is displayed.
     ''' </summary>
     Private Sub frmDelegate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        lsvList.DataColumns = New String() {strT2 & "" & strCols, strT2 & "" & strFIELD}
+        lsvList.DataColumns = New String() {strFIELD, "TEN_VHOA"}
         dtB = voFUNC.LoadTable
         Me.ActionState = 0
         If dtB.Rows.Count > 0 Then

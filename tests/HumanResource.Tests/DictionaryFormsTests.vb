@@ -12,6 +12,7 @@ Public Class DictionaryFormsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Console.WriteLine("SAID: " & String.Join(" / ", Said))
         Db.Execute("DELETE FROM tblDMBIENCHE WHERE MA_BCHE LIKE @K", {New DbParameter("@K", Key & "%", False)}, False)
     End Sub
 
@@ -59,6 +60,91 @@ Public Class DictionaryFormsTests
             f.Show()
             Application.DoEvents()
             Assert.Equal(CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM " & table, False)), CType(f.Controls.Find("lsvList", True)(0), ListView).Items.Count)
+        End Using
+    End Sub
+    ' The forms that share one layout (lsvList, a code and a name box, Add/Edit/Save/Delete buttons) driven as a user
+    ' does: two rows added, the second renamed and deleted, a duplicate code refused with the code's message.
+    Private Reply As DialogResult = DialogResult.OK
+    Private ReadOnly Said As New List(Of String)
+
+    Private Function Answer() As Timer
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(
+            Sub(x)
+                Said.Add(String.Join("|", x.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                    .Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(x)))))
+                x.DialogResult = Reply
+            End Sub)
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Sub Click(f As Form, button As String)
+        CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items(button).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Texts(list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & If(i.SubItems.Count > 1, i.SubItems(1).Text, "")).ToArray()
+    End Function
+
+    ' As a click does: the row gets the focus and becomes the only one selected.
+    Private Shared Sub Pick(list As ListView, code As String)
+        Dim item = list.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = code)
+        list.SelectedItems.Clear()
+        item.Focused = True
+        item.Selected = True
+        Application.DoEvents()
+    End Sub
+
+    Private Sub Enter(f As Form, code As String, name As String)
+        Dim boxes = f.Controls.Find("GroupBox1", True)(0).Controls.OfType(Of TextBox)().ToList()
+        boxes.First(Function(b) b.Name.StartsWith("txtMA")).Text = code
+        boxes.First(Function(b) b.Name.StartsWith("txtTEN")).Text = name
+        Click(f, "btnSave")
+    End Sub
+
+    <Theory>
+    <InlineData(GetType(frmCMON))>
+    <InlineData(GetType(frmDTOC))>
+    <InlineData(GetType(frmLHDT))>
+    <InlineData(GetType(frmNNGU))>
+    <InlineData(GetType(frmVHOA))>
+    <InlineData(GetType(frmTDTAO))>
+    <InlineData(GetType(frmTPGD))>
+    <InlineData(GetType(frmTPBT))>
+    <InlineData(GetType(frmHRM_Ngach))>
+    <InlineData(GetType(frmTGIAO))>
+    <InlineData(GetType(frmTHOC))>
+    <InlineData(GetType(frmLST_HRM_BacLuong))>
+    <InlineData(GetType(frmHDONG))>
+    <InlineData(GetType(frmHRM_LoaiNP))>
+    Public Sub DictionaryFormAddsEditsAndDeletesRows(form As Type)
+        Using answering = Answer(), f = CType(Activator.CreateInstance(form), Form)
+            f.Show()
+            Application.DoEvents()
+            Dim list = CType(f.Controls.Find("lsvList", True)(0), ListView)
+            Dim before = list.Items.Count
+            Click(f, "btnAdd") : Enter(f, Key & "1", "Một " & Key)
+            Click(f, "btnAdd") : Enter(f, Key & "2", "Hai " & Key)
+            Assert.Equal(before + 2, list.Items.Count)
+            Assert.Contains(Key & "2|Hai " & Key, Texts(list))
+            Dim n = Said.Count
+            Click(f, "btnAdd") : Enter(f, Key & "1", "Ba")
+            Click(f, "btnCancel")
+            Assert.Equal({"Mã đã tồn tại!"}, Said.Skip(n).Select(Function(m) m.Split("|"c)(0)))
+            Assert.Equal(before + 2, list.Items.Count)
+            Pick(list, Key & "2")
+            Click(f, "btnEdit") : Enter(f, Key & "2", "Hai sửa " & Key)
+            Assert.Contains(Key & "2|Hai sửa " & Key, Texts(list))
+            Pick(list, Key & "2")
+            Reply = DialogResult.Yes
+            Click(f, "btnDelete")
+            Assert.Equal(before + 1, list.Items.Count)
+            Assert.DoesNotContain(Key & "2", Texts(list).Select(Function(t) t.Split("|"c)(0)))
+            ' Cleans up through the form as well.
+            Pick(list, Key & "1")
+            Click(f, "btnDelete")
         End Using
     End Sub
 End Class
