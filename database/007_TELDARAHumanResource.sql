@@ -6314,8 +6314,7 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- take their parameters); bit9ReportMain.Get_strSQL_rptQTTTGL / rptQTTTSK / rptQTTChuyen
 -- ("EXEC iNQTT…_TuNgayDenNgayUNION …"), Get_strSQL_rptDS_NghiViec, rptQTCT, rptQTDT, rptLDThoiVu_HocSinhHocNghe
 -- ("exec pr_…, N'…'", a comma before the first argument); GetSQLString_LuongCNVC (dates unquoted);
--- bit1CongThucTinhLuong_Class.LoadData_tinhluong ("…, nam)"); bit1LoaiNghiPhep
--- ("PKG_LST_HRM_LOAINGHIPHEP.LoadByPK" and ":MA_LOAI_NP" parameters, an Oracle package).
+-- bit1CongThucTinhLuong_Class.LoadData_tinhluong ("…, nam)").
 -- bit2QTrHDLD.ExistHD1: dbo.val_bit2_QT_revert_list(1, 2, …) takes one argument per id.
 -- bit2NhanSuBangLuong_v1.Exist_ThangTruoc reads Db.Return_Value (a RETURN status): the stand-in sends
 -- none; bit2NhanSuBangLuong_v1_exist_thangtruoc returns the count as its result.
@@ -6347,5 +6346,49 @@ DELIMITER //
 CREATE PROCEDURE DTOC_SCALAR_QUERY()
 BEGIN
   SELECT TEN_DTOC FROM DTOC ORDER BY ID_DTOC DESC LIMIT 1;
+END //
+DELIMITER ;
+-- bit1LoaiNghiPhep calls the Oracle package PKG_LST_HRM_LOAINGHIPHEP; its procedures are defined under
+-- the last part of their names, as the other schema-prefixed calls are.
+DROP PROCEDURE IF EXISTS LoadByPK;
+DELIMITER //
+CREATE PROCEDURE LoadByPK(IN p_ID_LOAI_NP INT)
+BEGIN
+  SELECT l.* FROM LST_HRM_LOAINGHIPHEP l WHERE l.ID_LOAI_NP = p_ID_LOAI_NP;
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS LoadTable;
+DELIMITER //
+CREATE PROCEDURE LoadTable()
+BEGIN
+  SELECT l.* FROM LST_HRM_LOAINGHIPHEP l ORDER BY l.MA_LOAI_NP;
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS LoadTable_NP;
+DELIMITER //
+CREATE PROCEDURE LoadTable_NP()
+BEGIN
+  SELECT l.* FROM LST_HRM_LOAINGHIPHEP l ORDER BY l.MA_LOAI_NP;
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS `Insert`;
+DELIMITER //
+CREATE PROCEDURE `Insert`(IN p_MA_LOAI_NP VARCHAR(50), IN p_TEN_LOAI_NP VARCHAR(255), IN p_GHI_CHU VARCHAR(1000))
+BEGIN
+  INSERT INTO LST_HRM_LOAINGHIPHEP (MA_LOAI_NP, TEN_LOAI_NP, GHI_CHU) VALUES (p_MA_LOAI_NP, p_TEN_LOAI_NP, p_GHI_CHU);
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS `Update`;
+DELIMITER //
+CREATE PROCEDURE `Update`(IN p_ID_LOAI_NP INT, IN p_MA_LOAI_NP VARCHAR(50), IN p_TEN_LOAI_NP VARCHAR(255), IN p_GHI_CHU VARCHAR(1000))
+BEGIN
+  UPDATE LST_HRM_LOAINGHIPHEP SET MA_LOAI_NP = p_MA_LOAI_NP, TEN_LOAI_NP = p_TEN_LOAI_NP, GHI_CHU = p_GHI_CHU WHERE ID_LOAI_NP = p_ID_LOAI_NP;
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS `Delete`;
+DELIMITER //
+CREATE PROCEDURE `Delete`(IN p_ID_LOAI_NP INT)
+BEGIN
+  DELETE FROM LST_HRM_LOAINGHIPHEP WHERE ID_LOAI_NP = p_ID_LOAI_NP;
 END //
 DELIMITER ;

@@ -174,7 +174,7 @@ Public Class bit1LoaiNghiPhep
     ''' is returned, a failed lookup reads the same as "not found".
     ''' </summary>
     Public Function Exist(Optional ByVal MA_LOAI_NP As String = "") As Boolean
-        Const _sFth As String = "Select MA_LOAI_NP from LST_HRM_LOAINGHIPHEP  WHere MA_LOAI_NP=:MA_LOAI_NP"
+        Const _sFth As String = "Select COUNT(*) from LST_HRM_LOAINGHIPHEP  WHere MA_LOAI_NP=@p_MA_LOAI_NP"
         Try
             Dim _params(0) As CoreLib.DbParameter
             _params(0) = New CoreLib.DbParameter("p_MA_LOAI_NP", IIf(MA_LOAI_NP <> "", MA_LOAI_NP, Me.MA_LOAI_NP), False)
@@ -193,7 +193,7 @@ Public Class bit1LoaiNghiPhep
     ''' would be excluded.
     ''' </summary>
     Public Function ExistExID(Optional ByVal MA_LOAI_NP As String = "", Optional ByVal ExID_LOAI_NP As Integer = 0) As Boolean
-        Const _sFth As String = "Select MA_LOAI_NP from LST_HRM_LOAINGHIPHEP  Where MA_LOAI_NP=:MA_LOAI_NP and ID_LOAI_NP<>:ID_LOAI_NP"
+        Const _sFth As String = "Select COUNT(*) from LST_HRM_LOAINGHIPHEP  Where MA_LOAI_NP=@p_MA_LOAI_NP and ID_LOAI_NP<>@p_ID_LOAI_NP"
         Try
             Dim _params(1) As CoreLib.DbParameter
             _params(0) = New CoreLib.DbParameter("p_MA_LOAI_NP", IIf(MA_LOAI_NP <> "", MA_LOAI_NP, Me.MA_LOAI_NP), False)

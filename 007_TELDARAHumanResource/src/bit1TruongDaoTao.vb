@@ -216,7 +216,7 @@ Public Class bit1TruongDaoTao
   ''' </summary>
   Public Function Exist(ByVal MA_TDTAO As String, ByVal ID_TDTAO As Integer) As Boolean
     Dim strSQL As String
-    ' True only when this code already belongs to this same ID.
+    ' True when another row already has this code.
     strSQL = "SELECT * FROM HR_TRUONGDAOTAO WHERE MA_TDTAO = @MA_TDTAO AND ID_TDTAO <> " & ID_TDTAO
 
     Try

@@ -111,7 +111,7 @@ Partial Class frmHDONG
         '
         'ImageList1
         '
-        Me.ImageList1.ImageStream = CType(resources.GetObject(""), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "")
         Me.ImageList1.Images.SetKeyName(1, "")
@@ -129,7 +129,7 @@ Partial Class frmHDONG
         '
         'imlButtonFace1
         '
-        Me.imlButtonFace1.ImageStream = CType(resources.GetObject(""), System.Windows.Forms.ImageListStreamer)
+        Me.imlButtonFace1.ImageStream = CType(resources.GetObject("imlButtonFace1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imlButtonFace1.TransparentColor = System.Drawing.Color.Transparent
         Me.imlButtonFace1.Images.SetKeyName(0, "")
         Me.imlButtonFace1.Images.SetKeyName(1, "")
@@ -144,7 +144,7 @@ Partial Class frmHDONG
         '
         'imlButtonFace2
         '
-        Me.imlButtonFace2.ImageStream = CType(resources.GetObject(""), System.Windows.Forms.ImageListStreamer)
+        Me.imlButtonFace2.ImageStream = CType(resources.GetObject("imlButtonFace2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imlButtonFace2.TransparentColor = System.Drawing.Color.Transparent
         Me.imlButtonFace2.Images.SetKeyName(0, "")
         Me.imlButtonFace2.Images.SetKeyName(1, "")

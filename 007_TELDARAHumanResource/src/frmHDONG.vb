@@ -11,8 +11,8 @@ Public Class frmHDONG
     Dim strF6 As String = ""
     Dim strF7 As String = ""
     Dim strError As String = ""
-    Dim strColMA As String = ""
-    Dim strColTEN As String = ""
+    Dim strColMA As String = "MA_HDONG"
+    Dim strColTEN As String = "TEN_HDONG"
     Dim strTitle As String = ""
     Dim tbData As DataTable
     Dim SelectIndex As Integer = 0

@@ -97,7 +97,7 @@ Public Class frmHRM_LoaiNP
     ''' here does not reach ControlStateChange.
     ''' </summary>
     Private Sub frmHRM_LoaiNP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-        lsvList.DataColumns = New String() {CODE_TINH_TRANG & "" & FormCaption, CODE_TINH_TRANG & "" & ThongBao}
+        lsvList.DataColumns = New String() {"MA_LOAI_NP;" & FormCaption, "TEN_LOAI_NP;" & ThongBao}
         dt = CType(objLC.LoadTable(), DataTable)
         Me.ActionState = 0
         If dt.Rows.Count > 0 Then

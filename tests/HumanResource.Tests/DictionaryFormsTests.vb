@@ -79,8 +79,12 @@ Public Class DictionaryFormsTests
         Return t
     End Function
 
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
     Private Shared Sub Click(f As Form, button As String)
-        CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items(button).PerformClick()
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
         Application.DoEvents()
     End Sub
 
@@ -98,9 +102,9 @@ Public Class DictionaryFormsTests
     End Sub
 
     Private Sub Enter(f As Form, code As String, name As String)
-        Dim boxes = f.Controls.Find("GroupBox1", True)(0).Controls.OfType(Of TextBox)().ToList()
-        boxes.First(Function(b) b.Name.StartsWith("txtMA")).Text = code
-        boxes.First(Function(b) b.Name.StartsWith("txtTEN")).Text = name
+        Dim boxes = f.GetType().GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.PropertyType Is GetType(TextBox)).ToList()
+        CType(boxes.First(Function(b) b.Name.StartsWith("txtMA")).GetValue(f), TextBox).Text = code
+        CType(boxes.First(Function(b) b.Name.StartsWith("txtTEN")).GetValue(f), TextBox).Text = name
         Click(f, "btnSave")
     End Sub
 
@@ -123,7 +127,7 @@ Public Class DictionaryFormsTests
         Using answering = Answer(), f = CType(Activator.CreateInstance(form), Form)
             f.Show()
             Application.DoEvents()
-            Dim list = CType(f.Controls.Find("lsvList", True)(0), ListView)
+            Dim list = Ctl(Of ListView)(f, "lsvList")
             Dim before = list.Items.Count
             Click(f, "btnAdd") : Enter(f, Key & "1", "Một " & Key)
             Click(f, "btnAdd") : Enter(f, Key & "2", "Hai " & Key)
