@@ -6392,3 +6392,19 @@ BEGIN
   DELETE FROM LST_HRM_LOAINGHIPHEP WHERE ID_LOAI_NP = p_ID_LOAI_NP;
 END //
 DELIMITER ;
+-- frmLoaiDoiTuong (clsDanhmucL1 on table bit1LoaiDoiTuong): its list and row delete by the names
+-- clsDanhmucL1 builds from the table and key column.
+DROP PROCEDURE IF EXISTS spd_bit1LoaiDoiTuong;
+DELIMITER //
+CREATE PROCEDURE spd_bit1LoaiDoiTuong()
+BEGIN
+  SELECT t.* FROM bit1LoaiDoiTuong t ORDER BY t.MA_LOAI_DT;
+END //
+DELIMITER ;
+DROP PROCEDURE IF EXISTS sp_bit1LoaiDoiTuongID_LOAI_DT_DEL;
+DELIMITER //
+CREATE PROCEDURE sp_bit1LoaiDoiTuongID_LOAI_DT_DEL(IN p_ID_LOAI_DT INT)
+BEGIN
+  DELETE FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = p_ID_LOAI_DT;
+END //
+DELIMITER ;

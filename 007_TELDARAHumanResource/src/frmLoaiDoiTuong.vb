@@ -4,8 +4,8 @@ Imports C1.Win.C1FlexGrid
 
 Public Class frmLoaiDoiTuong
     Dim oDMLDT As New clsDanhmucL1, dtData As DataTable
-    Dim cTitle As String = "", cTableName As String = "", cPrimary As String = "", cKey As String() = {""}
-    Dim cCaption As String() = {""}
+    Dim cTitle As String = "Loại đối tượng", cTableName As String = "bit1LoaiDoiTuong", cPrimary As String = "ID_LOAI_DT", cKey As String() = {"MA_LOAI_DT"}
+    Dim cCaption As String() = {"MA_LOAI_DT;Mã loại đối tượng", "TEN_LOAI_DT;Tên loại đối tượng"}
 
     ''' <summary>
     ''' 21 is add mode and 31 is edit mode. Any other value returns to view mode.

@@ -67,7 +67,7 @@ Public Class frmTy_Gia
         Dim i As Integer
 
         Call ClearGrid()
-        dtTyGia = CType(Db.LoadTable("" & CStr(CInt(DomainNam.Text)) & "", False), DataTable)
+        dtTyGia = CType(Db.LoadTable("SELECT THANG, NAM, NGAY_Q_DOI, TY_GIA FROM LST_HRM_TyGiaTT WHERE NAM = @NAM", {New DbParameter("@NAM", CInt(DomainNam.Text), False)}, False), DataTable)
         For Thg = 1 To 12
             C1ty_gia.Rows(Thg)(1) = CStr(Thg)
             If dtTyGia.Rows.Count > 0 Then

@@ -151,4 +151,45 @@ Public Class DictionaryFormsTests
             Click(f, "btnDelete")
         End Using
     End Sub
+
+    ' frmLoaiDoiTuong is a grid of the table bit1LoaiDoiTuong: new rows are saved together, a row is deleted at once.
+    <Fact>
+    Public Sub StaffCategoryGridSavesNewRowsAndDeletesOne()
+        Using answering = Answer(), f As New frmLoaiDoiTuong()
+            f.Show()
+            Application.DoEvents()
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gList")
+            Click(f, "btnAdd")
+            Dim data = CType(grid.DataSource, DataTable)
+            data.Rows.Add(data.NewRow()) : data.Rows(data.Rows.Count - 1)("MA_LOAI_DT") = Key & "1" : data.Rows(data.Rows.Count - 1)("TEN_LOAI_DT") = "Một"
+            data.Rows.Add(data.NewRow()) : data.Rows(data.Rows.Count - 1)("MA_LOAI_DT") = Key & "2" : data.Rows(data.Rows.Count - 1)("TEN_LOAI_DT") = "Hai"
+            Click(f, "btnSave")
+            Dim saved = Db.LoadTable("SELECT ID_LOAI_DT FROM bit1LoaiDoiTuong WHERE MA_LOAI_DT LIKE @K ORDER BY MA_LOAI_DT", {New DbParameter("@K", Key & "%", False)}, False)
+            Assert.Equal(2, saved.Rows.Count)
+            grid.Row = grid.FindRow(Key & "2", grid.Rows.Fixed, grid.Cols("MA_LOAI_DT").Index, False)
+            Reply = DialogResult.Yes
+            Click(f, "btnDelete")
+            Assert.Equal({Key & "1"}, Db.LoadTable("SELECT MA_LOAI_DT FROM bit1LoaiDoiTuong WHERE MA_LOAI_DT LIKE @K", {New DbParameter("@K", Key & "%", False)}, False).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            Db.Execute("DELETE FROM bit1LoaiDoiTuong WHERE MA_LOAI_DT LIKE @K", {New DbParameter("@K", Key & "%", False)}, False)
+        End Using
+    End Sub
+
+    ' frmTy_Gia keeps one rate a month of the chosen year: a month with a rate and a date is saved, the others are not.
+    <Fact>
+    Public Sub ExchangeRateFormSavesTheMonthsThatHaveARate()
+        Dim year = 2090 + New Random().Next(9)
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
+        Using f As New frmTy_Gia()
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(year)
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1ty_gia")
+            grid(3, 2) = 24500.5 : grid(3, 3) = New Date(year, 3, 31)
+            Ctl(Of Button)(f, "BtnChap_nhan").PerformClick()
+        End Using
+        Dim rows = Db.LoadTable("SELECT THANG, TY_GIA FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
+        Assert.Equal({3}, rows.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
+        Assert.Equal(24500.5D, CDec(rows.Rows(0)(1)))
+    End Sub
 End Class

@@ -465,6 +465,9 @@ Namespace C1.Win.C1FlexGrid
             If map IsNot Nothing AndAlso MapLookup(map, v, text) Then Return text
             Return FormatValue(v, FormatOf(row, col))
         End Function
+        Public Function GetDataDisplay(row As Integer, colName As String) As String
+            Return GetDataDisplay(row, ColIndexOrThrow(colName))
+        End Function
         Friend Shared Function FormatValue(v As Object, fmt As String) As String
             If v Is Nothing OrElse IsDBNull(v) Then Return ""
             If fmt <> "" AndAlso TypeOf v Is IFormattable Then
