@@ -17,7 +17,8 @@
 '   FROM/JOIN dbo.fnX(args) -> the rows of CALL fnX(args) in a temporary table fnX (see below)
 '   DELETE t WHERE ... -> DELETE FROM t WHERE ...; a column named SEPARATOR (reserved in MariaDB) -> `SEPARATOR`
 '   SET NOCOUNT/ANSI_.../DATEFORMAT ... dropped; DECLARE @v type [= x] -> SET @v = x; PRINT dropped
-'   EXEC proc @a = 1, 2 -> CALL proc(...) with the arguments in the procedure's own parameter order
+'   EXEC proc @a = 1, 2 -> CALL proc(...) with the arguments in the procedure's own parameter order; a batch
+'   that starts with a procedure's name (proc 1 / [proc] @a = 1) runs it as EXEC does
 '   IF cond stmt [ELSE stmt] and BEGIN ... END, WHILE -> a MariaDB compound statement (BEGIN NOT ATOMIC ...)
 '   BEGIN TRAN / COMMIT TRAN / ROLLBACK TRAN -> START TRANSACTION / COMMIT / ROLLBACK
 '   CREATE TABLE #t / DROP TABLE #t -> temporary tables; T-SQL column types in CREATE/ALTER TABLE mapped.
@@ -105,6 +106,8 @@
                 If k < r.Tk.Count AndAlso r.Tk(k).Is_("DEFINER") Then k += 3
                 If k < r.Tk.Count AndAlso r.Tk(k).Is_("PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "VIEW", "EVENT") Then Return sql
             End If
+            If (r.Tk(0).Kind = "W"c OrElse r.Tk(0).Kind = "Q"c) AndAlso Not StartWords.Any(Function(w) r.Tk(0).Is_(w)) AndAlso Not r.Tk(0).Is_("WITH") AndAlso
+               lookup(ProcName(r.Tk(0).Text)) IsNot Nothing Then r.Tk.Insert(0, New Tok("W"c, "EXEC"))
             Dim nodes = r.ParseList(i, False)
             Return String.Join(";" & vbLf, nodes.Select(Function(n) r.EmitNode(n, False)).Where(Function(s) s.Trim() <> ""))
         End Function

@@ -3,7 +3,7 @@
 # loads database/*.sql in name order into TELDARA, then starts the SQL Server stand-in
 # (stubs/SqlServer, TDS on 127.0.0.1:11433) under Mono in the background.
 #   stubs/SqlServer/run.sh [--fresh|--reload]
-#     --fresh: new data folder and database; --reload: database TELDARA dropped and database/*.sql loaded again
+#     --fresh: new data folder and database; --reload: databases dropped and database/*.sql loaded again
 # Safe to run again: MariaDB is left running, the stand-in is restarted.
 set -euo pipefail
 HERE="$(cd "$(dirname "$0")" && pwd)"
@@ -41,7 +41,10 @@ if ! mariadb_up; then
   mariadb_up || { echo "MariaDB did not start:"; tail -20 $RUNDIR/mariadbd.err; exit 1; }
 fi
 if [ $FRESH = 1 ] || [ $RELOAD = 1 ] || ! "${SQL[@]}" -e "USE TELDARA" 2>/dev/null; then
-  "${SQL[@]}" -e "DROP DATABASE IF EXISTS TELDARA; CREATE DATABASE TELDARA CHARACTER SET utf8mb4 COLLATE utf8mb4_unicode_ci"
+  for d in $("${SQL[@]}" -N -e "SHOW DATABASES" | grep -vxE "information_schema|mysql|performance_schema|sys"); do
+    "${SQL[@]}" -e "DROP DATABASE \`$d\`"   # TELDARA and the other databases that database/*.sql creates
+  done
+  "${SQL[@]}" -e "CREATE DATABASE TELDARA CHARACTER SET utf8mb4 COLLATE utf8mb4_unicode_ci"
   for f in "$ROOT"/database/*.sql; do
     [ -e "$f" ] || continue
     echo "loading $(basename "$f")"

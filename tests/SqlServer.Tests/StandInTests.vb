@@ -97,6 +97,9 @@ Public Class StandInTests
                 Using cmd As New SqlCommand("EXEC tst_spBoPhan @ID_DV = 8, @Ten = N'Kế'", c)
                     Assert.Equal(3, cmd.ExecuteScalar())
                 End Using
+                Using cmd As New SqlCommand("[tst_spBoPhan]" & vbCrLf & "@ID_DV=7, @Ten='Kh'", c)
+                    Assert.Equal(2, cmd.ExecuteScalar())
+                End Using
             Finally
                 Exec(c, "DROP PROCEDURE tst_spBoPhan")
                 Exec(c, "DROP TABLE tst_BoPhan")
