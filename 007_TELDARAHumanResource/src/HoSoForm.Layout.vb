@@ -632,6 +632,7 @@ Partial Public Class HoSoForm
         Me.btnRefresh.Location = New System.Drawing.Point(165, 5)
         Me.btnRefresh.Width = 100
         Me.grdThongKe.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdThongKe.Rows.Count = 1 ' the list holds no rows until a search fills it
         Me.c1tpgDanhSach.Text = "Danh sách"
         Me.c1tpgDanhSach.Controls.Add(Me.grdThongKe)
         Me.c1tpgDanhSach.Controls.Add(Me.grpFilter)

@@ -69,4 +69,69 @@ Public Class StaffRecordsTests
         AddThroughHoSoForm(NewDepartment(key), key & "X", "", #1/1/1990#)
         Assert.Equal(0, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM bit2NhanSuHoSo WHERE MA_HS = @MA OR MA_DT = @MA", {P("@MA", key & "X")}, False)))
     End Sub
+    ' Opens an existing record in the given mode on its CV page (the list's edit opens it so).
+    Private Shared Function OpenRecord(idDt As Integer, mode As Integer) As HoSoForm
+        Dim f As New HoSoForm(idDt, 0, 1)
+        f.GetType().GetMethod("OpenMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {mode})
+        f.Show()
+        Application.DoEvents()
+        Ctl(Of TabControl)(f, "tabCtrlMain").SelectedTab = Ctl(Of TabPage)(f, "tpgLyLich")
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function IdOf(code As String) As Integer
+        Return CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", code)}, False))
+    End Function
+
+    <Fact>
+    Public Sub HoSoForm_EditsTheRecordChosenInTheList()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        AddThroughHoSoForm(NewDepartment(key), key & "E", key & " Old", #5/5/1991#)
+        Dim f = OpenRecord(IdOf(key & "E"), 31)
+        Try
+            Assert.Equal(key & " Old", Ctl(Of TextBox)(f, "txtHoTen").Text)
+            Ctl(Of TextBox)(f, "txtHoTen").Text = key & " New"
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal(key & " New", CStr(Db.ExecuteScalar("SELECT TEN_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key & "E")}, False)))
+    End Sub
+
+    <Fact>
+    Public Sub HoSoForm_DeletesTheRecordOnItsCVPage_WhenConfirmed()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        AddThroughHoSoForm(NewDepartment(key), key & "D", key & " Gone", #5/5/1991#)
+        Dim f = OpenRecord(IdOf(key & "D"), 0)
+        Dim yes As New Timer With {.Interval = 200}
+        AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.DialogResult = DialogResult.Yes)
+        Try
+            yes.Start()
+            Ctl(Of Button)(f, "btnDelete").PerformClick()
+        Finally
+            yes.Dispose()
+            f.Close()
+        End Try
+        Assert.Equal(0, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key & "D")}, False)))
+    End Sub
+
+    <Fact>
+    Public Sub DanhSachForm_EditWithNoRowChosen_SaysSoAndOpensNoRecord()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim list As New DanhSachForm()
+        Try
+            list.Show()
+            Application.DoEvents()
+            list.DoFilter(NewDepartment(key))
+            Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+            Ctl(Of ToolStripButton)(list, "btnSua").PerformClick()
+            Dim opened = Application.OpenForms.Cast(Of Form)().Where(Function(x) Not before.Contains(x)).ToList()
+            Assert.Empty(opened.OfType(Of HoSoForm)())
+            Assert.Contains(opened, Function(x) x.Controls.Count > 0 AndAlso x.Controls(0).Text.StartsWith("Nhân viên chưa được chọn"))
+            opened.ForEach(Sub(x) x.Close())
+        Finally
+            list.Close()
+        End Try
+    End Sub
 End Class
