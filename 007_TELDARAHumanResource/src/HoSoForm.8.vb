@@ -40,6 +40,7 @@ Partial Public Class HoSoForm
             ' Load runs first so record fields not assigned below keep their stored values.
             ' Loading after the assignments would overwrite the form's input.
             .Load(e)
+            .ID_DT = e ' a miss clears the key, and the row is written under this employee
             ' A combo with no selection, or a non-numeric value, is stored as 0.
             .txtLoaiDV = IIf(IsNumeric(cboLoaiDV.SelectedValue), cboLoaiDV.SelectedValue, 0)                 'Loại đơn vị
             .txtPhongBan = IIf(IsNumeric(cmbBP.SelectedValue), cmbBP.SelectedValue, 0)           'Phòng ban

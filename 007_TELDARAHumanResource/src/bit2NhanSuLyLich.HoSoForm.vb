@@ -193,22 +193,86 @@ Partial Public Class bit2NhanSuLyLich
     Public Property txtDanToc As Object
     Public Property txtTonGiao As Object
     Public Property txtHonNhan As Object
-    Public Property txtVanHoa As Object
-    Public Property txtChuyenMon As Object
-    Public Property txtNgoaiNgu As Object
-    Public Property txtTinHoc As Object
-    Public Property txtNgachLuong As Object
     Public Property txtBacLuong As Object
     Public Property txtMANV As Object
     Public Property txtMobiPhone As Object
     Public Property txtEmail As Object
     Public Property txtHoTen As Object
-    Public Property txtNoiVaoDoan As Object
-    Public Property txtNoiVaoDang As Object
     Public Property txtCanCuoc As Object
     Public Property txtNgaySinh As Object
-    Public Property txtNgayVaoDoan As Object
-    Public Property txtNgayVaoDang As Object
     Public Property txtNgayCap As Object
     Public Property txtNgayKhai As Object
+    ''' <summary>The background page's save sets the CV fields under these names.</summary>
+    Public Property txtVanHoa As Object
+        Get
+            Return ID_VHOA
+        End Get
+        Set(ByVal value As Object)
+            ID_VHOA = CInt(value)
+        End Set
+    End Property
+    Public Property txtChuyenMon As Object
+        Get
+            Return ID_CMON
+        End Get
+        Set(ByVal value As Object)
+            ID_CMON = CInt(value)
+        End Set
+    End Property
+    Public Property txtNgoaiNgu As Object
+        Get
+            Return ID_NNGU
+        End Get
+        Set(ByVal value As Object)
+            ID_NNGU = CInt(value)
+        End Set
+    End Property
+    Public Property txtTinHoc As Object
+        Get
+            Return ID_THOC
+        End Get
+        Set(ByVal value As Object)
+            ID_THOC = CInt(value)
+        End Set
+    End Property
+    Public Property txtNgachLuong As Object
+        Get
+            Return ID_CBAC
+        End Get
+        Set(ByVal value As Object)
+            ID_CBAC = CInt(value)
+        End Set
+    End Property
+    Public Property txtNoiVaoDoan As Object
+        Get
+            Return NOI_KN_DOAN
+        End Get
+        Set(ByVal value As Object)
+            NOI_KN_DOAN = CStr(value)
+        End Set
+    End Property
+    Public Property txtNoiVaoDang As Object
+        Get
+            Return NOI_KN_DANG
+        End Get
+        Set(ByVal value As Object)
+            NOI_KN_DANG = CStr(value)
+        End Set
+    End Property
+    Public Property txtNgayVaoDoan As Object
+        Get
+            Return NGAY_DOAN
+        End Get
+        Set(ByVal value As Object)
+            NGAY_DOAN = CDate(value)
+        End Set
+    End Property
+    Public Property txtNgayVaoDang As Object
+        Get
+            Return NGAY_DANG_DB
+        End Get
+        Set(ByVal value As Object)
+            NGAY_DANG_DB = CDate(value)
+        End Set
+    End Property
 End Class

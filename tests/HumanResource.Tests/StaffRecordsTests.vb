@@ -134,4 +134,38 @@ Public Class StaffRecordsTests
             list.Close()
         End Try
     End Sub
+    <Fact>
+    Public Sub HoSoForm_SavesTheBackgroundPageUnderTheEmployee()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        AddThroughHoSoForm(NewDepartment(key), key & "Y", key & " Yen", #5/5/1991#)
+        Dim id As Integer = IdOf(key & "Y")
+        Dim f = OpenRecord(id, 31)
+        Try
+            Ctl(Of TabControl)(f, "tabCtrlMain").SelectedTab = Ctl(Of TabPage)(f, "tpgSoYeu")
+            Application.DoEvents()
+            Ctl(Of TextBox)(f, "txtNoi_Vdoan").Text = "Ha Noi"
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal("Ha Noi", CStr(Db.ExecuteScalar("SELECT NOI_KN_DOAN FROM bit2NhanSuLyLich WHERE ID_DT = @ID", {P("@ID", id)}, False)))
+    End Sub
+    <Fact>
+    Public Sub HoSoForm_RelativesPageListsTheEmployeesRelatives()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        AddThroughHoSoForm(NewDepartment(key), key & "R", key & " Rel", #5/5/1991#)
+        Dim id As Integer = IdOf(key & "R")
+        Db.Execute("INSERT INTO LST_HRM_QHGD (ID_DT, ID_QHE, HO_TEN, NAM_SINH) VALUES (@ID, 2, @T, '1960')", {P("@ID", id), P("@T", key & " Mai")}, False)
+        Dim f = OpenRecord(id, 0)
+        Try
+            Ctl(Of TabControl)(f, "tabCtrlMain").SelectedTab = Ctl(Of TabPage)(f, "tpgQHGD")
+            Application.DoEvents()
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1FgridQuanhe")
+            Assert.Equal(1, grid.Rows.Count - grid.Rows.Fixed)
+            Assert.Equal(key & " Mai", CStr(grid(grid.Rows.Fixed, "HO_TEN")))
+            Assert.Equal("Mẹ", grid.GetDataDisplay(grid.Rows.Fixed, grid.Cols("QHGD_TEN_QHGD").Index))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

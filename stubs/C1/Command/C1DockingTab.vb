@@ -61,6 +61,8 @@ Namespace C1.Win.C1Command
             Dim a As New SelectedIndexChangingEventArgs(e.TabPageIndex)
             RaiseEvent SelectedIndexChanging(Me, a)
             If a.Cancel Then e.Cancel = True
+            ' A disabled page's tab cannot be chosen.
+            If e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
             MyBase.OnSelecting(e)
         End Sub
     End Class
