@@ -2132,7 +2132,8 @@ DROP PROCEDURE IF EXISTS spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE;
 DELIMITER //
 CREATE PROCEDURE spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE(IN ID_DT INT)
 BEGIN
-  SELECT t.* FROM bit2NhanSuAnhThe t WHERE t.ID_DT = ID_DT;
+  -- the staff list's photo panel reads the picture as AnhThe
+  SELECT t.*, t.ANH AS AnhThe FROM bit2NhanSuAnhThe t WHERE t.ID_DT = ID_DT;
 END //
 DELIMITER ;
 

@@ -31,7 +31,6 @@ Partial Public Class DanhSachForm : Inherits CoreLib.FormBase16
             Return _ID
         End Get
     End Property
-    Private nhanSuHoSo As New bit2NhanSuHoSo
     Public Sub GetCurrentID_DT()
         ' Row is -1 when nothing is selected and below Rows.Fixed on a header row; both clear the
         ' selection to 0 and empty strings rather than reading a cell.

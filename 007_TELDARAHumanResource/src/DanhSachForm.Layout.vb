@@ -268,6 +268,8 @@ Partial Public Class DanhSachForm
         Me.btnOption.Text = "Tùy chọn"
         Me.btnImport.Text = "Nhập Excel"
         Me.btnViewImage.Text = "Ảnh"
+        Me.btnViewImage.CheckOnClick = True
+        Me.btnViewImage.Checked = True
         Me.btnPrint.Text = "In (F8)"
         Me.btnPrintHRMInfo.Text = "In hồ sơ"
         Me.btnPrintQuanHeMoRong.Text = "Quan hệ gia đình"
@@ -481,6 +483,7 @@ Partial Public Class DanhSachForm
         Me.Name = "DanhSachForm"
         Me.Text = "Danh sách nhân sự"
         AddHandler Me.btnSelectImage.Click, AddressOf Me.mnu_AnhThe_Browse
+        AddHandler Me.btnViewImage.Click, AddressOf Me.mnu_AnhThe_Show
         AddHandler Me.btnSaveImage.Click, AddressOf Me.LuuAnhThe_Click
         AddHandler Me.btnDeleteImage.Click, AddressOf Me.XoaAnhThe_Click
         AddHandler Me.btnMove2BP.Click, AddressOf Me.btnChuyenBoPhan_Click

@@ -143,6 +143,13 @@ Partial Public Class DanhSachForm
         End Get
     End Property
 
+    ''' <summary>The employee picked in the list: GetCurrentID_DT fills it, the photo piece reads it as bNhanSuHoSo.</summary>
+    Private ReadOnly Property nhanSuHoSo As bit2NhanSuHoSo
+        Get
+            Return bNhanSuHoSo
+        End Get
+    End Property
+
     ''' <summary>The employee picked in the list (GetCurrentID_DT fills it).</summary>
     Private ReadOnly Property ctrl As bit2NhanSuHoSo
         Get

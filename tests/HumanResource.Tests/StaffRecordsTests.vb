@@ -168,4 +168,35 @@ Public Class StaffRecordsTests
             f.Close()
         End Try
     End Sub
+    <Fact>
+    Public Sub DanhSachForm_SavesThePhotoOfThePickedEmployee_AndShowsItAgain()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim bp As Integer = NewDepartment(key)
+        AddThroughHoSoForm(bp, key & "P", key & " Pic", #5/5/1991#)
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), key & ".png")
+        Using b As New Bitmap(30, 40)
+            b.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        Dim list As New DanhSachForm()
+        Try
+            list.Show()
+            Application.DoEvents()
+            list.DoFilter(bp)
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(list, "dgList")
+            grid.Row = grid.Rows.Fixed
+            ' What "Chọn ảnh" leaves after the user picks the file.
+            Ctl(Of PictureBox)(list, "picAnhThe").Image = Image.FromFile(file)
+            Ctl(Of TextBox)(list, "txt_AnhThe").Tag = file
+            Ctl(Of Button)(list, "btnSaveImage").PerformClick()
+            Assert.Equal(key & ".png", CStr(Db.ExecuteScalar("SELECT FILENAME FROM bit2NhanSuAnhThe WHERE ID_DT = @ID", {P("@ID", IdOf(key & "P"))}, False)))
+            Ctl(Of PictureBox)(list, "picAnhThe").Image = Nothing
+            Dim view = Ctl(Of ToolStripButton)(list, "btnViewImage")
+            view.PerformClick()
+            view.PerformClick()
+            Assert.NotNull(Ctl(Of PictureBox)(list, "picAnhThe").Image)
+            Assert.Equal(key & " Pic", Ctl(Of Label)(list, "lblMA_DT").Text)
+        Finally
+            list.Close()
+        End Try
+    End Sub
 End Class
