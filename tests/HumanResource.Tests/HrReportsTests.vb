@@ -64,4 +64,39 @@ Public Class HrReportsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ReportOptions_KeepOnlyTheLastTickedOptionAndSaveIt()
+        Dim f As New frmReport_Options()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = CType(f.Controls.Find("C1hienthi", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+            ' Ticking option 3, then option 2 (a boolean cell's edit toggles it).
+            grid.StartEditing(3, grid.Cols("IsUsed").Index)
+            grid.StartEditing(2, grid.Cols("IsUsed").Index)
+            CType(f.Controls.Find("btnnhan", True)(0), Button).PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Dim saved = frmReport_Options.TableConfig().Select("IsUsed = True")
+        Assert.Equal({2L}, saved.Select(Function(r) CLng(r("ID"))).ToArray())
+        Assert.Equal(frmReport_Options.Options_Print.ID_BP, frmReport_Options.TuyChonIn)
+    End Sub
+
+    <Fact>
+    Public Sub Payslips_WithoutAStaffMember_SayCodesOwnMessageAndShowNoReport()
+        Dim f As New BangKeLuongReportForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+            CType(f.GetType().GetProperty("btnOK", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripButton).PerformClick()
+            Dim opened = Application.OpenForms.Cast(Of Form)().Where(Function(x) Not before.Contains(x)).ToList()
+            Assert.Equal({"Bạn chưa chọn nhân viên!"}, opened.Select(Function(x) x.Controls(0).Text).ToArray())
+            opened.ForEach(Sub(x) x.Close())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
