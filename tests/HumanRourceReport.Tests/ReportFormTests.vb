@@ -85,4 +85,22 @@ Public Class ReportFormTests
         Assert.Equal({"A", "B"}, Run(f, "c1ddBoPhan"))
     End Sub
 
+    <Fact>
+    Public Sub ChooseColumnsListsTheReportDataColumnsAndTakesEachOnce()
+        Dim f As New frmHienThiBaoCaoDong()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = CType(Box(f, "GridView"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim fields = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow)().ToArray()
+            Assert.Equal({"MA_DT", "Mã nhân viên"}, {CStr(fields(0)("FName")), CStr(fields(0)("FCaption"))})
+            grid.Row = 4
+            CType(Box(f, "btnAdd"), Button).PerformClick()
+            CType(Box(f, "btnAdd"), Button).PerformClick()
+            Assert.Equal({"NGAY_SINH"}, frmHienThiBaoCaoDong.fdtIn.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("FName"))).ToArray())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
