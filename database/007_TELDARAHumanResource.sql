@@ -2132,8 +2132,8 @@ DROP PROCEDURE IF EXISTS spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE;
 DELIMITER //
 CREATE PROCEDURE spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE(IN ID_DT INT)
 BEGIN
-  -- the staff list's photo panel reads the picture as AnhThe
-  SELECT t.*, t.ANH AS AnhThe FROM bit2NhanSuAnhThe t WHERE t.ID_DT = ID_DT;
+  -- the staff list and the staff record read the picture as AnhThe, the record its tax code as MaSoThue
+  SELECT t.*, t.ANH AS AnhThe, h.MS_THUE AS MaSoThue FROM bit2NhanSuAnhThe t LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = t.ID_DT WHERE t.ID_DT = ID_DT;
 END //
 DELIMITER ;
 

@@ -6,7 +6,6 @@ Partial Public Class HoSoForm
 #End Region
 
 #Region "Khai Bao Bien"
-    Private m_FileHinhAnh As String
 #End Region
 
 #Region "Nut lenh"
@@ -223,7 +222,7 @@ Partial Public Class HoSoForm
                     ' The photo is saved only when a path is given and an image is loaded.
                     If txtDuongDanAnh.Text <> "" Then
                         If picHinhAnh.Image IsNot Nothing Then
-                            LuuHinhAnh(m_ID_DT)
+                            LuuHinhAnh(Me.bit2NhanSuHoSo.ID_DT)
                         End If
                     End If
 

@@ -858,6 +858,13 @@ Partial Public Class HoSoForm
         End Get
     End Property
 
+    ''' <summary>The photo file picked for the record (the picker keeps it in txtPath).</summary>
+    Private ReadOnly Property m_FileHinhAnh As String
+        Get
+            Return Me.txtPath.Text.Trim
+        End Get
+    End Property
+
     Private Sub LuuHinhAnh(ByVal id As Integer)
         SaveAnhThe(id)
     End Sub

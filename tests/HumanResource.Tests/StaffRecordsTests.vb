@@ -18,7 +18,7 @@ Public Class StaffRecordsTests
     End Function
 
     ' Fills the record's CV page (file no., staff code, name, birth date) and clicks Save.
-    Private Shared Sub AddThroughHoSoForm(idBp As Integer, code As String, name As String, born As Date)
+    Private Shared Sub AddThroughHoSoForm(idBp As Integer, code As String, name As String, born As Date, Optional photo As String = Nothing)
         Dim f As New HoSoForm(0, idBp, 1)
         f.GetType().GetMethod("OpenMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {21})
         Try
@@ -30,6 +30,7 @@ Public Class StaffRecordsTests
             Ctl(Of TextBox)(f, "txtMaNhanVien").Text = code
             Ctl(Of TextBox)(f, "txtHoTen").Text = name
             Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dpNgaySinh").Value = born
+            If photo IsNot Nothing Then PickPhoto(f, photo)
             Ctl(Of Button)(f, "btnSave").PerformClick()
             Application.DoEvents()
         Finally
@@ -198,5 +199,31 @@ Public Class StaffRecordsTests
         Finally
             list.Close()
         End Try
+    End Sub
+    ' Puts a picked photo file on the record's CV page, as its photo picker does.
+    Private Shared Sub PickPhoto(f As HoSoForm, file As String)
+        Using b As New Bitmap(30, 40)
+            b.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        Ctl(Of PictureBox)(f, "PicImage2").Image = Image.FromFile(file)
+        Ctl(Of TextBox)(f, "txtPath").Text = file
+    End Sub
+
+    <Fact>
+    Public Sub HoSoForm_KeepsThePhotoUnderTheRecord_WhenAddedAndWhenEdited()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim tmp As String = IO.Path.GetTempPath()
+        AddThroughHoSoForm(NewDepartment(key), key & "F", key & " Foto", #5/5/1991#, IO.Path.Combine(tmp, key & "1.png"))
+        Dim id As Integer = IdOf(key & "F")
+        Dim photo As Func(Of String) = Function() CStr(Db.ExecuteScalar("SELECT FILENAME FROM bit2NhanSuAnhThe WHERE ID_DT = @ID", {P("@ID", id)}, False))
+        Assert.EndsWith(key & "1.png", photo())
+        Dim f = OpenRecord(id, 31)
+        Try
+            PickPhoto(f, IO.Path.Combine(tmp, key & "2.png"))
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Assert.EndsWith(key & "2.png", photo())
     End Sub
 End Class
