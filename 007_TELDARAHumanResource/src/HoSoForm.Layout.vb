@@ -648,7 +648,10 @@ Partial Public Class HoSoForm
         Me.optNu.Text = "Nữ"
         Me.optC_Dang.Text = "Đảng viên"
         Me.optK_Dang.Text = "Không là Đảng viên"
-        Me.AddFields(Me.GrpGtinh, "", Me.optNam, "", Me.optNu, "", Me.optC_Dang, "", Me.optK_Dang)
+        ' The party pair sits in its own panel, so choosing a gender does not clear it.
+        Dim dang As New System.Windows.Forms.FlowLayoutPanel() With {.AutoSize = True, .FlowDirection = System.Windows.Forms.FlowDirection.TopDown, .Margin = New System.Windows.Forms.Padding(0)}
+        dang.Controls.AddRange(New System.Windows.Forms.Control() {Me.optC_Dang, Me.optK_Dang})
+        Me.AddFields(Me.GrpGtinh, "", Me.optNam, "", Me.optNu, "", dang)
         Me.GrpTt_bt.Text = "Tình trạng hôn nhân"
         Me.optDocthan.Text = "Độc thân"
         Me.optCo_gd.Text = "Có gia đình"
