@@ -104,7 +104,7 @@ Partial Public Class DanhSachForm
         Me.btnViewImage.Name = "btnViewImage"
         Me.btnImport = New System.Windows.Forms.ToolStripButton()
         Me.btnImport.Name = "btnImport"
-        Me.SearchPanel1 = New C1.Win.C1FlexGrid.C1FlexGridSearchPanel()
+        Me.SearchPanel1 = New SearchPanel()
         Me.SearchPanel1.Name = "SearchPanel1"
         Me.c1tpBaoHiemXaHoi = New C1.Win.C1Command.C1DockingTabPage()
         Me.c1tpBaoHiemXaHoi.Name = "c1tpBaoHiemXaHoi"

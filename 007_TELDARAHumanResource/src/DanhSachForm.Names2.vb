@@ -55,7 +55,6 @@ Partial Public Class DanhSachForm
     Friend WithEvents txt_AnhThe As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txt_AnhThe")
     Friend WithEvents txtTimKiem As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txtTimKiem")
     Friend WithEvents ucThongTin As InfoPanel = Named(New InfoPanel(), "ucThongTin")
-    Friend WithEvents pnlTimKiem As SearchPanel = Named(New SearchPanel(), "pnlTimKiem")
 
     Private ReadOnly Property DanhSachGrid As TELDARA.Controls.GridControl
         Get
@@ -171,6 +170,13 @@ Partial Public Class DanhSachForm
             Me.Controls.Clear()
         End Sub
     End Class
+
+    ''' <summary>The search box above the list.</summary>
+    Private ReadOnly Property pnlTimKiem As SearchPanel
+        Get
+            Return DirectCast(Me.SearchPanel1, SearchPanel)
+        End Get
+    End Property
 
     ''' <summary>The list's search box; GanLuoi attaches it to the grid it searches.</summary>
     Friend Class SearchPanel

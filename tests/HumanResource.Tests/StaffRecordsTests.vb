@@ -226,4 +226,23 @@ Public Class StaffRecordsTests
         End Try
         Assert.EndsWith(key & "2.png", photo())
     End Sub
+    <Fact>
+    Public Sub DanhSachForm_SearchBoxAboveTheListKeepsOnlyMatchingStaff()
+        Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim bp As Integer = NewDepartment(key)
+        AddThroughHoSoForm(bp, key & "A", key & " Anh", #3/15/1990#)
+        AddThroughHoSoForm(bp, key & "B", key & " Bao", #7/1/1985#)
+        Dim list As New DanhSachForm()
+        Try
+            list.Show()
+            Application.DoEvents()
+            list.DoFilter(bp)
+            Ctl(Of Control)(list, "SearchPanel1").Controls(0).Text = "Bao"
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(list, "dgList")
+            Dim shown = Enumerable.Range(grid.Rows.Fixed, grid.Rows.Count - grid.Rows.Fixed).Where(Function(r) grid.Rows(r).Visible).Select(Function(r) CStr(grid(r, "HO_TEN"))).ToArray()
+            Assert.Equal({key & " Bao"}, shown)
+        Finally
+            list.Close()
+        End Try
+    End Sub
 End Class
