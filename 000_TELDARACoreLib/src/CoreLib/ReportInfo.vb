@@ -57,8 +57,17 @@ Namespace CoreLib
             Return If(Not String.IsNullOrEmpty(source) AndAlso ProcName.IsMatch(source), eDataSourceType.StoredProcedure, eDataSourceType.Text)
         End Function
 
-        Public Overridable Property ColumnInfo As New List(Of DataField)
-        Public Overridable Property SignatureList As New List(Of DataField)
+        Public Overridable Property ColumnInfo As List(Of DataField)
+        Public Overridable Property SignatureList As List(Of DataField)
+
+        ''' <summary>
+        ''' Both lists start empty in their own fields: an initializer would run an overriding
+        ''' setter (ReportsClass's), whose default list from the "Common" settings would then never load.
+        ''' </summary>
+        Public Sub New()
+            _ColumnInfo = New List(Of DataField)
+            _SignatureList = New List(Of DataField)
+        End Sub
         Public Property SignatureDate As String = ""
         Public Property GroupOnColumns As String = ""
         Public Property TotalOnColumns As String = ""

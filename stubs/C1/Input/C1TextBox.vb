@@ -26,21 +26,25 @@ Namespace C1.Win.C1Input
         Office2010Blue = 3
     End Enum
 
-    ''' <summary>Which parts of a FormatInfo follow the control's own settings.</summary>
+    ''' <summary>
+    ''' Which parts of a FormatInfo follow the control's own settings. The numbers of the first six are
+    ''' the ones the designers saved: 218 beside an own CustomFormat (FormatType, NullText, EmptyAsNull,
+    ''' TrimStart, TrimEnd), 220 beside an own FormatType (CustomFormat and the same four).
+    ''' </summary>
     <Flags>
     Public Enum FormatInfoInheritFlags
         None = 0
-        FormatType = 1
-        CustomFormat = 2
-        NullText = 4
-        EmptyAsNull = 8
-        TrimStart = 16
-        TrimEnd = 32
-        NegativeInRed = 64
-        CalendarInPopup = 128
-        AllowSpinLoop = 256
-        ClearAsBackspace = 512
-        All = 1023
+        FormatType = 2
+        CustomFormat = 4
+        NullText = 8
+        EmptyAsNull = 16
+        TrimStart = 64
+        TrimEnd = 128
+        NegativeInRed = 256
+        CalendarInPopup = 512
+        AllowSpinLoop = 1024
+        ClearAsBackspace = 2048
+        All = 4062
     End Enum
 
     ''' <summary>
