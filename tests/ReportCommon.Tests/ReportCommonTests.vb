@@ -77,6 +77,32 @@ Public Class ReportCommonTests
     End Sub
 
     <Fact>
+    Public Sub ExportOfAReportWithoutColumnListTakesTheCommonColumns()
+        Dim rpt As New ReportsClass With {.ReportSource = "SELECT NGAY_CT, SO_CT, TIEN FROM BITvSoCai WHERE SO_CT = @SO_CT", .Name = P.Account}
+        rpt.ReportSourceParameterList = New List(Of DbParameter) From {New DbParameter("@SO_CT", P.Account & "A")}
+        Dim folder = LocaleFile.Folder
+        LocaleFile.Folder = Path.Combine(Path.GetDirectoryName(GetType(ReportCommonTests).Assembly.Location), "Settings")
+        Try
+            rpt.LoadReportSourceSet()
+            rpt.UpdateColumnInfo()
+        Finally
+            LocaleFile.Folder = folder
+        End Try
+        Dim file = Path.Combine(Path.GetTempPath(), P.Account & "C.xlsx")
+        Using CloseDialogs()
+            rpt.SaveExcel(file, CType(rpt.ReportSourceSet, DataTable).DefaultView)
+        End Using
+        Using s = IO.File.OpenRead(file)
+            Dim sheet = New XSSFWorkbook(s).GetSheetAt(0)
+            Dim texts = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(i) sheet.GetRow(i)).Where(Function(r) r IsNot Nothing) _
+                .SelectMany(Function(r) r.Cells).Where(Function(c) c.CellType = NPOI.SS.UserModel.CellType.String).Select(Function(c) c.StringCellValue).ToList()
+            Assert.Contains("Số CT", texts)
+            Assert.Contains(P.Account & "A", texts)
+        End Using
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
     Public Sub OpeningBalanceIsTheDayBeforeThePeriod()
         ' From 6 February the 5 February posting is already in the opening balance.
         Assert.Equal(700D, Ledger(#2/6/2099#, #2/28/2099#).OpeningValue)

@@ -305,8 +305,14 @@ Namespace C1.Win.C1Input
             Return True
         End Function
 
-        Protected Overrides Sub OnEnter(e As EventArgs)
-            MyBase.OnEnter(e)
+        ' The box shows EditFormat while it holds the focus and DisplayFormat otherwise (Focused is set
+        ' by GotFocus and cleared by LostFocus, not yet on Enter).
+        Protected Overrides Sub OnGotFocus(e As EventArgs)
+            MyBase.OnGotFocus(e)
+            If FormatString(EditFormat) <> FormatString(DisplayFormat) AndAlso UpdateValueWithCurrentText() Then ShowValue()
+        End Sub
+        Protected Overrides Sub OnLostFocus(e As EventArgs)
+            MyBase.OnLostFocus(e)
             If FormatString(EditFormat) <> FormatString(DisplayFormat) AndAlso UpdateValueWithCurrentText() Then ShowValue()
         End Sub
         Private _textTyped As Boolean
