@@ -58,8 +58,8 @@ Public Class frmCongThucLuong_BoPhan
 
         cmbID_DV.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
         cmbID_DV.DataColumns = New String() {"Công thức của bộ phận", "Công thức của nhân viên"}
-        cmbID_DV.DisplayMember = "sTenDV"
-        cmbID_DV.ValueMember = "ID"
+        cmbID_DV.DisplayMember = "TEN_DV"
+        cmbID_DV.ValueMember = "ID_DV"
         cmbID_DV.Datasource = New TELDARA.Dictionary.DonViClass().LoadTable()
 
         If (cmbID_DV.Items.Count > 0) Then

@@ -41,7 +41,7 @@ Public Class frmDoanhThu_BoPhan_HRM
         cmbID_DV.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
         cmbID_DV.DataColumns = New String() {"MA_DV", "TEN_DV"}
         cmbID_DV.DisplayMember = "TEN_DV"
-        cmbID_DV.ValueMember = "ID"
+        cmbID_DV.ValueMember = "ID_DV"
         cmbID_DV.Datasource = New DonViClass().LoadTable()
 
         If Me.cmbID_DV.Items.Count > 0 Then
