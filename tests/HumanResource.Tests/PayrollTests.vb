@@ -81,4 +81,46 @@ Public Class PayrollTests
         ds.ReadXml(file)
         Assert.True(ds.Tables(0).Columns.Contains("CHK"))
     End Sub
+
+    ' Three people of a new department with salary records, a timesheet and a payroll sheet on it;
+    ' the sheet is computed when first loaded. By hand (26 standard days; insurance 8 / 1.5 / 1 %,
+    ' BHXH/BHYT on at most 46.8M; deductions 11M + 4.4M a dependant; PIT by the brackets):
+    '   A 20M, 26 days, meal 730k: gross 20.73M, insurance 2.1M, taxable 7.63M, PIT 513k, net 18.117M
+    '   B 13M, 24 days + 2 overtime days at 150 %, 1 dependant: gross 12M + 1.5M, insurance 1.365M,
+    '     taxable below 0, no PIT, net 12.135M
+    '   C 60M, 26 days: insurance 3.744M + 702k + 600k, taxable 43.954M, PIT 7.7385M, net 47.2155M
+    <Fact>
+    Public Sub PayrollOfThreePeopleIsComputedFromTheirSalaryRecordsAndTimesheet()
+        Dim key As String = "L" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {New DbParameter("@MA", key, False)}, False)
+        Dim bp As Integer = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {New DbParameter("@MA", key, False)}, False))
+        Dim people = {("A", 20000000D, 730000D, 0, 26D, 0D), ("B", 13000000D, 0D, 1, 24D, 2D), ("C", 60000000D, 0D, 0, 26D, 0D)}
+        Dim bc As New bit2NhanSuBangCong With {.MA_BANG_CONG = key, .ID_DV = 1, .ID_BP = bp, .NAM = 2026, .THANG = 11,
+            .TU_NGAY = #11/1/2026#, .DEN_NGAY = #11/30/2026#, .CONG_CHUAN = 26, .NGAY_TAO = Now, .NGAY_SUA = Now}
+        bc.Insert()
+        Dim ids As New Dictionary(Of String, Integer)
+        For Each x In people
+            Dim pars = {New DbParameter("@BP", bp, False), New DbParameter("@MA", key & x.Item1, False), New DbParameter("@ML", x.Item2, False),
+                        New DbParameter("@AN", x.Item3, False), New DbParameter("@PT", x.Item4, False)}
+            Db.Execute("INSERT INTO bit2NhanSuHoSo (ID_DV, ID_BP, MA_DT, TEN_DT) VALUES (1, @BP, @MA, @MA)", pars, False)
+            ids(x.Item1) = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", pars, False))
+            pars(0) = New DbParameter("@BP", ids(x.Item1), False)
+            Db.Execute("INSERT INTO QD_TANGLUONG (ID_DT, NGAY_TGL, MUC_LUONG, PC_TIEN_AN, CO_BHXH, CO_BHYT, CO_BHTN, CO_THUE_TN, THUETN_SO_NGUOI_PHU_THUOC) " &
+                       "VALUES (@BP, '2026-01-01', @ML, @AN, 1, 1, 1, 1, @PT)", pars, False)
+            Dim line As New bit2NhanSuBangCongChiTiet With {.ID_DT = ids(x.Item1), .ID_BANG_CONG = bc.ID_BANG_CONG, .CONG_CHUAN = 26,
+                .CONG_TINH_LUONG = x.Item5, .CONG_LAM_THEM1 = x.Item6, .CONG_LAM_THEM = x.Item6}
+            line.Insert()
+        Next
+        Dim sheet As New bit2NhanSuBangLuong With {.MA_BANG_LUONG = key, .NAM = 2026, .THANG = 11, .TU_NGAY = #11/1/2026#,
+            .DEN_NGAY = #11/30/2026#, .ID_DV = 1, .ID_BP = bp, .ID_BANG_CONG = bc.ID_BANG_CONG}
+        sheet.Insert()
+        Dim rows = sheet.LoadBangLuong(sheet.ID_BANG_LUONG, 0, 0).Rows.Cast(Of DataRow)().ToDictionary(Function(r) CInt(r("ID_DT")))
+        Dim fig = Function(p As String, c As String) CDec(rows(ids(p))(c))
+        Dim insurance = Function(p As String) fig(p, "TIEN_BHXH") + fig(p, "TIEN_BHYT") + fig(p, "TIEN_BHTN")
+        Assert.Equal({20730000D, 2100000D, 513000D, 18117000D}, {fig("A", "TONG_THU_NHAP"), insurance("A"), fig("A", "THUETN_TIEN_THUE"), fig("A", "TIEN_THUC_LINH")})
+        Assert.Equal({13500000D, 1365000D, 0D, 12135000D}, {fig("B", "TONG_THU_NHAP"), insurance("B"), fig("B", "THUETN_TIEN_THUE"), fig("B", "TIEN_THUC_LINH")})
+        Assert.Equal({60000000D, 5046000D, 7738500D, 47215500D}, {fig("C", "TONG_THU_NHAP"), insurance("C"), fig("C", "THUETN_TIEN_THUE"), fig("C", "TIEN_THUC_LINH")})
+        ' the program's own bracket walk gives the same tax on the same taxable income
+        Assert.Equal(7738500D, New bit2NhanSuBangTinhThueThuNhap().TinhThueThuNhap(fig("C", "THUETN_TIEN_TINH_THUE")))
+    End Sub
 End Class
