@@ -1423,7 +1423,8 @@ DROP PROCEDURE IF EXISTS spd_bit1CongDoan_LoadTable;
 DELIMITER //
 CREATE PROCEDURE spd_bit1CongDoan_LoadTable()
 BEGIN
-  SELECT t.* FROM bit1CongDoan t;
+  -- title / ID_BP: the names frmDonGiaLuong_BP's stage tree shows and keys its nodes by
+  SELECT t.*, t.TEN_CD AS title, t.ID_CD AS ID_BP FROM bit1CongDoan t;
 END //
 DELIMITER ;
 
@@ -5433,14 +5434,16 @@ CREATE TABLE IF NOT EXISTS bit1DongiaCongdoan (
   GHI_CHU VARCHAR(1000) NULL
 );
 
--- frmDonGiaLuong_BP: the stage prices of a department (0 = all) with the stage and product names
+-- frmDonGiaLuong_BP: the prices of the stage chosen in its tree (the node's ID_BP is the stage's
+-- ID_CD, under which the form files new prices; 0 = all), keyed ID_Khoan as the form reads them,
+-- with the stage and product names
 DROP PROCEDURE IF EXISTS spBit1DongiaCongdoan_sel;
 DELIMITER //
 CREATE PROCEDURE spBit1DongiaCongdoan_sel(IN p_ID_BP INT)
 BEGIN
-  SELECT g.*, c.MA_CD, c.TEN_CD, n.MA_NL, n.TEN_NL
+  SELECT g.*, g.ID_GIACD AS ID_Khoan, c.MA_CD, c.TEN_CD, n.MA_NL, n.TEN_NL
     FROM bit1DongiaCongdoan g LEFT JOIN bit1CongDoan c ON c.ID_CD = g.ID_CD LEFT JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL
-   WHERE IFNULL(p_ID_BP, 0) = 0 OR g.ID_BP = p_ID_BP OR g.ID_BP = 0
+   WHERE IFNULL(p_ID_BP, 0) = 0 OR g.ID_CD = p_ID_BP
    ORDER BY c.MA_CD, n.MA_NL;
 END //
 DELIMITER ;
