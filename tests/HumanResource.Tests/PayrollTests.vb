@@ -152,4 +152,25 @@ Public Class PayrollTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SalaryFormulaEditedOnItsRowIsSaved()
+        Dim code As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim id As Integer = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_CT), 0) + 1 FROM Sys_Thamso_TinhLuong", False))
+        Db.Execute("INSERT INTO Sys_Thamso_TinhLuong (ID_CT, MA_CT, TEN_CT, CONG_THUC) VALUES (@ID, @MA, 'Lương thời gian', '')",
+                   {New DbParameter("@ID", id, False), New DbParameter("@MA", code, False)}, False)
+        Dim f As New CongThucTinhLuongForm
+        f.Show() : Application.DoEvents()
+        Try
+            Dim grd = CType(Ctl(f, "c1gThamSo_CongThuc"), C1.Win.C1FlexGrid.C1FlexGrid)
+            grd.Select(grd.FindRow(code, grd.Rows.Fixed, grd.Cols("MA_CT").Index, False), grd.Cols.Fixed)
+            Application.DoEvents()
+            Click(f, "btnEdit_Click")
+            CType(Ctl(f, "txtCong_Thuc"), TextBox).Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
+            Click(f, "btnSave_Click")
+            Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(Db.ExecuteScalar("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = @ID", {New DbParameter("@ID", id, False)}, False)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class
