@@ -173,4 +173,36 @@ Public Class PayrollTests
             f.Close()
         End Try
     End Sub
+
+    ' Loading a timesheet from Excel: the sheet's rows fill the grid, Apply keeps the chosen staff-code
+    ' and days columns, and the next load offers them again.
+    <Fact>
+    Public Sub TimesheetLoadedFromExcelKeepsTheChosenColumnsForTheNextLoad()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "bangcong_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim book As New C1.C1Excel.C1XLBook
+        Dim sheet = book.Sheets(0)
+        sheet(0, 0).Value = "MA_NV" : sheet(0, 1).Value = "HO_TEN" : sheet(0, 2).Value = "SO_CONG"
+        For i As Integer = 1 To 3
+            sheet(i, 0).Value = "NV0" & i : sheet(i, 1).Value = "Người " & i : sheet(i, 2).Value = 20 + i
+        Next
+        book.Save(file)
+        Dim load = Function() As LoadBangCongForm
+                       Dim f As New LoadBangCongForm
+                       f.Show() : Application.DoEvents()
+                       CType(Ctl(f, "c1ddFilePath"), Control).Text = file
+                       Click(f, "btnLoadData_Click")
+                       Return f
+                   End Function
+        Dim first = load()
+        Assert.Equal(3, CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Count - CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Fixed)
+        first.LookupField = "MA_NV" : first.ValueField = "SO_CONG"
+        Click(first, "btnApply_Click")
+        Assert.Equal(DialogResult.OK, first.DialogResult)
+        Dim second = load()
+        Try
+            Assert.Equal({"MA_NV", "SO_CONG"}, {second.LookupField, second.ValueField})
+        Finally
+            second.Close()
+        End Try
+    End Sub
 End Class
