@@ -128,9 +128,6 @@ Public Class PayrollTests
     Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
         Dim stage As New bit1CongDoan With {.MA_CD = "D" & Guid.NewGuid().ToString("N").Substring(0, 6), .TEN_CD = "Công đoạn thử"}
         stage.Insert()
-        ' the stand-in grid has no add-new row, so the list starts with one price
-        Dim first As New Bit1DongiaCongdoan_Class With {.ID_CD = stage.ID_CD, .GIA1 = 1000, .GHI_CHU = "Sợi 20"}
-        first.Insert()
         Dim f As New frmDonGiaLuong_BP
         f.Show() : Application.DoEvents()
         Try
@@ -138,16 +135,16 @@ Public Class PayrollTests
             tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Công đoạn thử" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             Click(f, "btnAdd_Click")
+            ' the stage has no price yet: it is typed into the grid's empty new row
             Dim grd = CType(Ctl(f, "c1Danhsach"), C1.Win.C1FlexGrid.C1FlexGrid)
-            Dim dt = CType(grd.DataSource, DataTable)
-            Dim r = dt.NewRow()
-            r("GIA1") = 1500 : r("GIA2") = 1800 : r("GHI_CHU") = "Sợi 30"
-            dt.Rows.Add(r)
+            Dim newRow = grd.Rows.Count - 1
+            grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = "Sợi 30"
+            grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
             Click(f, "btnSave_Click")
             Assert.Equal(1500D, CDec(Db.ExecuteScalar("SELECT GIA1 FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
-            Assert.Equal({"Sợi 20", "Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).OrderBy(Function(x) x).ToArray())
+            Assert.Equal({"Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
         Finally
             f.Close()
         End Try

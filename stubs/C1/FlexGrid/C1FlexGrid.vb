@@ -424,6 +424,10 @@ Namespace C1.Win.C1FlexGrid
                 c.Caption = If(value Is Nothing, "", value.ToString())
                 Return True
             End If
+            If r.IsNewRowLine AndAlso c.Prop IsNot Nothing AndAlso _list IsNot Nothing Then
+                CType(_list, IBindingList).AddNew()     ' the rows reload: the new item stands where the empty row was
+                r = _rows(row)
+            End If
             If r._dataIndex >= 0 AndAlso c.Prop IsNot Nothing AndAlso _list IsNot Nothing Then
                 Dim item As Object = _list(r._dataIndex)
                 If value Is Nothing Then value = DBNull.Value
@@ -432,7 +436,7 @@ Namespace C1.Win.C1FlexGrid
                     drv.Row(c.Prop.Name) = value
                 Else
                     c.Prop.SetValue(item, value)
-                    TryCast(item, IEditableObject)?.EndEdit()
+                    If Not r.IsNew Then TryCast(item, IEditableObject)?.EndEdit()
                 End If
             Else
                 Dim t As Type = c.DataType
@@ -621,6 +625,7 @@ Namespace C1.Win.C1FlexGrid
                 For i As Integer = 0 To _list.Count - 1
                     _rows.List.Add(New Row() With {.Grid = Me, ._dataIndex = i})
                 Next
+                If AllowAddNew AndAlso TryCast(_list, IBindingList)?.AllowNew Then _rows.List.Add(New Row() With {.Grid = Me, .IsNewRowLine = True})
             End If
             _rows.Renumber()
             Dim r As Integer = keepRow
@@ -757,6 +762,7 @@ Namespace C1.Win.C1FlexGrid
             OnBeforeSelChange(e)
             If e.Cancel Then Return
             Dim rowChanged As Boolean = (_row <> r)
+            If rowChanged AndAlso _row >= 0 AndAlso _row < _rows.Count AndAlso _rows(_row).IsNew Then TryCast(_rows(_row).DataSource, IEditableObject)?.EndEdit()
             Dim cursorChanged As Boolean = rowChanged OrElse _col <> c
             _row = r : _col = c : _rowSel = rs : _colSel = cs
             If show AndAlso r >= 0 AndAlso c >= 0 Then ShowCell(r, c)

@@ -47,7 +47,19 @@ Namespace C1.Win.C1FlexGrid
 
     Partial Public Class C1FlexGridBase
 
+        ''' <summary>A bound grid shows an empty row at the bottom; a value typed into it adds an item to the data
+        ''' source, which is ended when the cursor leaves its row.</summary>
         Public Property AllowAddNew As Boolean
+            Get
+                Return _allowAddNew
+            End Get
+            Set(value As Boolean)
+                If _allowAddNew = value Then Return
+                _allowAddNew = value
+                If IsBound Then LoadRows()
+            End Set
+        End Property
+        Private _allowAddNew As Boolean
         ''' <summary>The Delete key removes the current row (and its data item in a bound grid).</summary>
         Public Property AllowDelete As Boolean
         ''' <summary>Kept for the designer; cells are drawn one by one.</summary>
@@ -225,8 +237,8 @@ Namespace C1.Win.C1FlexGrid
             If bl IsNot Nothing AndAlso bl.AllowNew Then
                 Dim item As Object = bl.AddNew()
                 TryCast(item, IEditableObject)?.EndEdit()
-                If Rows.Count = Rows.Fixed + _list.Count - 1 Then LoadRows()
-                Return Rows(Rows.Count - 1)
+                If Not Rows.List.Exists(Function(x) x._dataIndex = _list.Count - 1) Then LoadRows()
+                Return Rows.List.Find(Function(x) x._dataIndex = _list.Count - 1)
             End If
             Dim r As New Row()
             Rows.Insert(Rows.Count, r)

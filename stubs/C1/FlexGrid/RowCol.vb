@@ -67,6 +67,7 @@ Namespace C1.Win.C1FlexGrid
         Friend ReadOnly Checks As New Dictionary(Of Column, CheckEnum)
         Friend ReadOnly CellStyles As New Dictionary(Of Column, CellStyle)
         Friend _dataIndex As Integer = -1
+        Friend IsNewRowLine As Boolean      ' the empty row at the bottom of a bound grid that allows adding
         Friend _node As Node
         Friend IsSubtotal As Boolean
         Friend SubtotalLevel As Integer
@@ -149,7 +150,7 @@ Namespace C1.Win.C1FlexGrid
         Public ReadOnly Property IsNew As Boolean
             Get
                 Dim drv As DataRowView = TryCast(DataSource, DataRowView)
-                Return drv IsNot Nothing AndAlso drv.IsNew
+                Return drv IsNot Nothing AndAlso drv.IsNew OrElse IsNewRowLine
             End Get
         End Property
         ''' <summary>In ListBox selection mode each row is selected on its own; otherwise True selects the row.</summary>
