@@ -1294,7 +1294,8 @@ CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_
 -- The staff, work, contract and salary lists under the names ThongKeNhanSu's lists (expiring contracts,
 -- due pay rises) and QuaTrinhNghiPhepForm read them: views over the staff records, the contracts
 -- (bit2_QT_HDLD) and the salary decisions (QD_TANGLUONG). A person's key is both ID and NhanVienID;
--- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running.
+-- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running;
+-- NgayHetHan is the end of the contract in force (a contract followed by a later one no longer lapses).
 CREATE OR REPLACE VIEW NS_NhanVien AS
   SELECT h.ID_DT AS ID, h.ID_DT AS NhanVienID, h.MA_DT AS MaSoNV, h.TEN_DT AS HoVaTen, 1 AS HienTai FROM bit2NhanSuHoSo h;
 CREATE OR REPLACE VIEW NS_CongTac AS
@@ -1308,7 +1309,8 @@ CREATE OR REPLACE VIEW NS_QuaTrinhHopDong AS
          NULL AS LoaiLaoDong, NULL AS NhomThuNhapID, NULL AS NghiViecID,
          CASE WHEN c.NGAY_KTHD IS NOT NULL AND c.NGAY_KTHD <= CURDATE() THEN 2 ELSE 3 END AS HetHan,
          0 AS DaTra, c.ID_QTHDLD AS Stt, c.NGAY_BDHD AS Ngay, NULL AS NguoiTao, NULL AS NgayTao, NULL AS Gio_BD, NULL AS Gio_KT,
-         c.NGAY_KTHD AS NgayKetThuc, c.NGAY_KTHD AS NgayHetHan, 1 AS TinhTrang
+         c.NGAY_KTHD AS NgayKetThuc,
+         CASE WHEN NOT EXISTS (SELECT 1 FROM bit2_QT_HDLD n WHERE n.ID_DT = c.ID_DT AND n.ID_QTHDLD > c.ID_QTHDLD) THEN c.NGAY_KTHD END AS NgayHetHan, 1 AS TinhTrang
     FROM bit2_QT_HDLD c LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT;
 CREATE OR REPLACE VIEW NS_QuaTrinhLuong AS
   SELECT q.ID_QTTGL AS ID, q.ID_DT AS NhanVienID, q.ID_DT, q.ID_DT AS ID_USERS_DT, q.HE_SO_LUONG AS HESO,
@@ -6331,11 +6333,40 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- "[Get_QTKYLUAT_FROM] @ID_DT = n, @FIELDSORT = ''" / "GetListChild @ID_BP_ME = n, …" batches name
 -- procedures defined here; they run once a batch that starts with a (schema.)procedure name is
 -- executed as that procedure, as T-SQL does (CoreLib's Db sends "schema.name" as text, not as a call).
--- bit2NhanSuNghiHuu: "… WHERE ID_DT = :ID_DT" (Oracle-style parameters, not bound),
--- "OBDANOR.ds_nhansu_Huu" & " AND …" and "bvbnhansu.SELECT_ID_DT_Huu_theoBP" & " WHERE …" (names with
--- conditions glued on); bit2QTrKhenThuong "DT_NV_goal:25/1110" and "ESS_MANAGEPCO_Goal.DT_BP_TGD:7/1110";
+-- bit2NhanSuNghiHuu: "… WHERE ID_DT = :ID_DT" (Oracle-style parameters, not bound);
+-- bit2QTrKhenThuong "DT_NV_goal:25/1110" and "ESS_MANAGEPCO_Goal.DT_BP_TGD:7/1110";
 -- bit2QTrTangGiamLuong "bitsql_load_bp_by_id_bo_phan_me" & id; bit2NhanSuHoSoCols "{call sp_…(…)}"
 -- (ODBC call syntax; the sp_LST_HRM_HoSoCols… procedures exist).
 -- QuaTrinhLuongForm's UPDATE_QUATRINH_LUONG(@ID_DOITUONG, @ID_QUATRINH): nothing in the code says what
 -- it changes (no column holds a person's current salary record), so it is not written.
 -- bit2QTrKyLuat.LoadBP(0) reads BANG_CAP_TRINH_DO (a degree table, as a department list; no caller).
+
+-- ---------------------------------------------------------------- staff lists: retirement (DanhSachNghiHuuForm)
+-- bit2NhanSuNghiHuu.LoadDS_Huu reads "SELECT * FROM bvbnhansu.SELECT_ID_DT_Huu_theoBP WHERE ID_BP = n": the
+-- retirement list of a department (OBDANOR.hrm_nghi_huu) under the names the form reads. AddDS_Huu reads
+-- "SELECT * FROM OBDANOR.ds_nhansu_Huu DT WHERE 1 = 1 AND DT.ID_BP = n ...": the department's staff who
+-- reach retirement age (sysSetting HRM TuoiNghiHuuNam / TuoiNghiHuuNu; 60 / 55 when unset) by the end of
+-- this year and are not on the retirement list yet.
+CREATE DATABASE IF NOT EXISTS bvbnhansu CHARACTER SET utf8mb4 COLLATE utf8mb4_unicode_ci;
+CREATE OR REPLACE VIEW bvbnhansu.SELECT_ID_DT_Huu_theoBP AS
+  SELECT n.ID_DT AS ID, n.ID_DT, n.ID_BP, h.MA_DT, h.TEN_DT,
+         TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
+         SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, n.NGAY_NGHI AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
+         n.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, n.NGAY_NGHI AS RetirementDate, n.NGAY_QD AS RetirementDeliverDate,
+         n.SO_QD AS RetirementDocumentNo, IF(n.NGAY_NGHI <= NOW(), 1, 0) AS WorkStatus, n.SO_QD, n.NGAY_QD, n.NGAY_NGHI, n.THANG_TC, n.GHI_CHU
+    FROM TELDARA.bit2NhanSuHoSo h JOIN OBDANOR.hrm_nghi_huu n ON n.ID_DT = h.ID_DT
+    LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = n.ID_BP;
+CREATE OR REPLACE VIEW OBDANOR.ds_nhansu_Huu AS
+  SELECT h.ID_DT AS ID, h.ID_DT, h.ID_BP, h.MA_DT, h.TEN_DT,
+         TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
+         SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, r.NGAY_NGHI_HUU AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
+         h.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, r.NGAY_NGHI_HUU AS RetirementDate, NULL AS RetirementDeliverDate,
+         NULL AS RetirementDocumentNo, 0 AS WorkStatus
+    FROM TELDARA.bit2NhanSuHoSo h
+    JOIN (SELECT x.ID_DT, DATE_ADD(x.NGAY_SINH, INTERVAL IFNULL((SELECT CAST(s.VALUE AS SIGNED) FROM TELDARA.sysSetting s
+                  WHERE s.ID_DV = 0 AND s.SECTION = 'HRM' AND s.FIELD = 'Value'
+                    AND s.NAME = IF(x.GIOI_TINH <> 0, 'TuoiNghiHuuNam', 'TuoiNghiHuuNu') LIMIT 1), IF(x.GIOI_TINH <> 0, 60, 55)) YEAR) AS NGAY_NGHI_HUU
+            FROM TELDARA.bit2NhanSuHoSo x) r ON r.ID_DT = h.ID_DT
+    LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE r.NGAY_NGHI_HUU < MAKEDATE(YEAR(CURDATE()) + 1, 1)
+     AND NOT EXISTS (SELECT 1 FROM OBDANOR.hrm_nghi_huu n WHERE n.ID_DT = h.ID_DT);

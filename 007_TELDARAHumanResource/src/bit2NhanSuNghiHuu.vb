@@ -343,7 +343,7 @@ Public Class bit2NhanSuNghiHuu
     Public Function LoadDS_Huu(ByVal ID_BP As Integer) As DataTable
         Dim sSQL As String
         Dim _table As DataTable
-        sSQL = "bvbnhansu.SELECT_ID_DT_Huu_theoBP"
+        sSQL = "SELECT * FROM bvbnhansu.SELECT_ID_DT_Huu_theoBP"
         Try
             ' ID_BP is an Integer, so only its digits are added to the statement text.
             sSQL = sSQL & " WHERE ID_BP = " & ID_BP
@@ -360,7 +360,7 @@ Public Class bit2NhanSuNghiHuu
     Public Function AddDS_Huu(ByVal ID_BP As Integer, Optional ByVal ID_DTs As String = "") As DataTable
         Dim sSQL As String
         Dim _table As DataTable
-        sSQL = "OBDANOR.ds_nhansu_Huu"
+        sSQL = "SELECT * FROM OBDANOR.ds_nhansu_Huu DT WHERE 1 = 1"
         Try
             ' The list is cleaned before it is concatenated into the query, so only digits, minus
             ' signs and commas from ID_DTs reach the SQL text.

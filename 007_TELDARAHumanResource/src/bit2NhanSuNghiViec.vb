@@ -425,7 +425,7 @@ Partial Public Class bit2NhanSuNghiViec
     Public Function LoadDS_NghiViec(ByVal ID_BP As Integer) As DataTable
         Dim _sSQL As String = "pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec"
         Try
-            _sSQL = String.Concat(_sSQL, INPUT_ID_BP & " = ", CStr(ID_BP))
+            _sSQL = String.Concat(_sSQL, " " & INPUT_ID_BP & " = ", CStr(ID_BP))
             Return db.LoadTable(_sSQL, False)
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, MethodBase.GetCurrentMethod.Name, "")
@@ -443,11 +443,11 @@ Partial Public Class bit2NhanSuNghiViec
             If ID_BP <> 0 AndAlso Trim(ID_DTs) <> "" Then
                 ' Single quotes inside ID_DTs are doubled so the value stays within its quoted
                 ' literal.
-                _sSQL = String.Concat(New String() {_sSQL, " And " & INPUT_ID_BP & " = ", CStr(ID_BP), " And " & INPUT_ID_DTs & " = '", Replace(ID_DTs, "'", "''"), "'"})
+                _sSQL = String.Concat(New String() {_sSQL, " " & INPUT_ID_BP & " = ", CStr(ID_BP), ", " & INPUT_ID_DTs & " = '", Replace(ID_DTs, "'", "''"), "'"})
             ElseIf ID_BP <> 0 AndAlso Trim(ID_DTs) = "" Then
-                _sSQL = String.Concat(_sSQL, " And " & INPUT_ID_BP & " = ", CStr(ID_BP))
+                _sSQL = String.Concat(_sSQL, " " & INPUT_ID_BP & " = ", CStr(ID_BP))
             Else
-                _sSQL = String.Concat(_sSQL, INPUT_ID_DTs & " = '", Replace(ID_DTs, "'", "''"), "'")
+                _sSQL = String.Concat(_sSQL, " " & INPUT_ID_DTs & " = '", Replace(ID_DTs, "'", "''"), "'")
             End If
             Return db.LoadTable(_sSQL, False)
         Catch ex As Exception

@@ -687,6 +687,18 @@
             Return SplitCommas(a, b).Select(Function(r) Emit(r.Item1, r.Item2)).ToList()
         End Function
 
+        ''' <summary>FORMAT(date, 'yyyyMMdd'): a .NET date pattern in a literal -> DATE_FORMAT; other formats stay.</summary>
+        Private Function EmitFormat(a As Integer, b As Integer) As String
+            Dim p = SplitCommas(a, b)
+            If p.Count <> 2 OrElse p(1).Item2 - p(1).Item1 <> 1 OrElse Tk(p(1).Item1).Kind <> "S"c Then Return Nothing
+            Dim pattern = Tk(p(1).Item1).Text.Trim("'"c)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(pattern, "^(yyyy|yy|MM|dd|HH|mm|ss|[-/ :.])+$") Then Return Nothing
+            For Each m In {"yyyy:%Y", "yy:%y", "MM:%m", "dd:%d", "HH:%H", "mm:%i", "ss:%s"}
+                pattern = pattern.Replace(m.Split(":"c)(0), m.Split(":"c)(1))
+            Next
+            Return "DATE_FORMAT(" & Emit(p(0).Item1, p(0).Item2) & ", '" & pattern & "')"
+        End Function
+
         Private Shared Function Unit(part As String) As String
             Select Case part.ToLowerInvariant().Trim("'"c, "`"c)
                 Case "year", "yy", "yyyy" : Return "YEAR"
@@ -769,6 +781,7 @@
                 Case "REPLICATE" : Return "REPEAT(" & Emit(a, b) & ")"
                 Case "IIF" : Return "IF(" & Emit(a, b) & ")"
                 Case "DB_NAME" : Return "DATABASE()"
+                Case "FORMAT" : Return EmitFormat(a, b)
                 Case "SUSER_SNAME", "USER_NAME", "SUSER_NAME" : Return "CURRENT_USER()"
                 Case "CAST"
                     Dim asAt = FindWord(a, b, "AS")
