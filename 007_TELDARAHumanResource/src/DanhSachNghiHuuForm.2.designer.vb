@@ -46,7 +46,7 @@ Partial Class DanhSachNghiHuuForm
         isLoad = False
         Me.cbxOrganization.DataSourceType = enmDataSourceType.DataTable
         Me.cbxOrganization.ShowColumns(New String() {"", ""})
-        Me.cbxOrganization.DisplayMember = "Ten"
+        Me.cbxOrganization.DisplayMember = "TEN_DV"
         Me.cbxOrganization.ValueMember = "ID_DV"
         Me.cbxOrganization.DataSource = New DonViClass().LoadTable()
         If Me.cbxOrganization.Items.Count > 0 Then
@@ -73,7 +73,7 @@ Partial Class DanhSachNghiHuuForm
             End If
             dt = New BoPhanClass().LoadTableByDonVi(m_ID_DV)
             Me.tvwDepartment.Nodes.Clear()
-            Me.tvwDepartment.AddTreeNode(dt, "ten_root", "ID_BP", "ten")
+            Me.tvwDepartment.AddTreeNode(dt, "TEN_BP", "ID_BP", "ID_BP_ME")
             If m_ID_BP <> 0 Then
                 nodeResult = Me.tvwDepartment.SearchNode(m_ID_BP, Me.tvwDepartment.Nodes)
                 If nodeResult IsNot Nothing Then
