@@ -5159,7 +5159,7 @@ BEGIN
 END //
 DELIMITER ;
 
--- every leaver, with the columns the leavers grid reads (ma_nv, ho_ten, NgayNghiViec ...)
+-- every leaver, with the columns the leavers grid and its pick list read (ma_nv, ho_ten, NgayNghiViec, ID, HOTEN ...)
 DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems;
 DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems()
@@ -5235,7 +5235,8 @@ DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec(IN p_ID_BP INT)
 BEGIN
   SELECT n.*, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, b.TEN_BP, n.NGAY_ThoiViec AS NgayNghiViec, n.NGAY_QD AS TuNgay,
-         n.SO_QD AS Noiphanphat, n.ID_LyDoThoiViec AS Loaingaynghi, IF(n.NGAY_ThoiViec <= NOW(), 1, 0) AS TrangThai, 0 AS CHECKED
+         n.SO_QD AS Noiphanphat, n.ID_LyDoThoiViec AS Loaingaynghi, IF(n.NGAY_ThoiViec <= NOW(), 1, 0) AS TrangThai, 0 AS CHECKED,
+         n.ID_DT AS ID, h.TEN_DT AS HOTEN, h.MA_DT AS MANHANVIEN, n.GHI_CHU AS LYDONGHI, NULL AS HEPNUGUI, h.DIEN_THOAI AS SODIENTHOAI, NULL AS QTNL
     FROM HRM_DanhSach_NghiViec n JOIN bit2NhanSuHoSo h ON h.ID_DT = n.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE IFNULL(p_ID_BP, 0) = 0 OR n.ID_BP = p_ID_BP
    ORDER BY n.NGAY_ThoiViec, h.MA_DT;
@@ -5247,7 +5248,8 @@ DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec;
 DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec(IN p_ID_BP INT, IN p_ID_DTs VARCHAR(4000))
 BEGIN
-  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, h.ID_BP, b.TEN_BP, 0 AS CHECKED
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, h.ID_BP, b.TEN_BP, 0 AS CHECKED,
+         h.ID_DT AS ID, h.TEN_DT AS HOTEN, h.MA_DT AS MANHANVIEN, NULL AS LYDONGHI, NULL AS HEPNUGUI, h.DIEN_THOAI AS SODIENTHOAI, NULL AS QTNL
     FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
      AND NOT EXISTS (SELECT 1 FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = h.ID_DT)

@@ -445,6 +445,7 @@ Partial Public Class TreeViewControl
                             End If
                             '----> Trạng thái Checked của Datarow
                             _BitsNode.RowInfo = dr
+                            _BitsNode.Tag = dr
                             ' DataIndex is the row's position in the table at load time and does
                             ' not follow later inserts or deletes.
                             _BitsNode.DataIndex = dtDatasource.Rows.IndexOf(dr)

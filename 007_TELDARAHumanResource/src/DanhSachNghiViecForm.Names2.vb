@@ -107,6 +107,7 @@ Partial Public Class DanhSachNghiViecForm
                         count += HRM_DSNghiViec.Delete(CInt(r("ID_BP", DataRowVersion.Original)), CInt(r("ID_DT", DataRowVersion.Original)))
                     Case DataRowState.Added, DataRowState.Modified
                         If IsDBNull(r("ID_BP")) Then r("ID_BP") = m_ID_BP
+                        If IsDBNull(r("ID_DT")) Then r("ID_DT") = r(NGHIVIEC.ID)
                         HRM_DSNghiViec.ImportFromDR(r)
                         If HRM_DSNghiViec.Exist(HRM_DSNghiViec.ID_BP, HRM_DSNghiViec.ID_DT) Then
                             count += HRM_DSNghiViec.Update()
