@@ -6372,3 +6372,19 @@ CREATE OR REPLACE VIEW OBDANOR.ds_nhansu_Huu AS
     LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE r.NGAY_NGHI_HUU < MAKEDATE(YEAR(CURDATE()) + 1, 1)
      AND NOT EXISTS (SELECT 1 FROM OBDANOR.hrm_nghi_huu n WHERE n.ID_DT = h.ID_DT);
+
+-- ---------------------------------------------------------------- staff lists: advances (DanhSachTamUngReportForm)
+-- "SP_DANH_SACH_TAM_UNG 'month','year','0,5,9'": the advances (DT_QTTAMUNG) paid in that month to the staff of
+-- the ticked departments (0 stands for none), with the staff and department names.
+DROP PROCEDURE IF EXISTS SP_DANH_SACH_TAM_UNG;
+DELIMITER //
+CREATE PROCEDURE SP_DANH_SACH_TAM_UNG(IN p_THANG INT, IN p_NAM INT, IN p_PHONG_BAN VARCHAR(4000))
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.MA_BP, b.TEN_BP, t.LAN, t.NGAY_TU, t.LOAI_TIEN, t.TIEN_NT, t.TY_GIA, t.TIEN_VN,
+         t.MUC_LUONG, t.GHI_CHU
+    FROM DT_QTTAMUNG t JOIN bit2NhanSuHoSo h ON h.ID_DT = t.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE MONTH(t.NGAY_TU) = p_THANG AND YEAR(t.NGAY_TU) = p_NAM
+     AND FIND_IN_SET(h.ID_BP, REPLACE(IFNULL(p_PHONG_BAN, ''), ' ', '')) > 0
+   ORDER BY b.MA_BP, h.MA_DT, t.NGAY_TU;
+END //
+DELIMITER ;
