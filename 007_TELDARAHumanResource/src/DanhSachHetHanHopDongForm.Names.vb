@@ -54,4 +54,9 @@ Partial Public Class DanhSachHetHanHopDongForm
         lblCount = lblDanhSach
         MyBase.OnLoad(e)
     End Sub
+
+    ''' <summary>"Lấy dữ liệu" lists the contracts again for the dates chosen.</summary>
+    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+        BindingToGrid()
+    End Sub
 End Class

@@ -29,6 +29,18 @@ Partial Public Class DanhSachSapTangLuongForm
         End Sub
     End Class
 
+    ''' <summary>The filter's search button is the one btnDuyet's code handles.</summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        btnDuyet = btnSearch
+        MyBase.OnLoad(e)
+    End Sub
+
+    ''' <summary>LoadData (btnDuyet) lists the pay rises again for the dates chosen.</summary>
+    Public Overrides Function ActionLoadData() As Boolean
+        Load_DanhSach()
+        Return True
+    End Function
+
     ''' <summary>Opens a report form (its source and dates set by the caller) as a dialog.</summary>
     Private NotInheritable Class CrystalReportViewerTemplateForm
         Public Shared Sub View(ByVal frm As Form)

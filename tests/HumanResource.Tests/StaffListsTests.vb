@@ -1,0 +1,147 @@
+' 007's staff lists as a user reads them: people in two departments with contracts, pay rises,
+' retirement ages, leaving and advances that put some of them in each list and some out.
+Public Class StaffListsTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Object, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Function Codes(table As DataTable, column As String, key As String) As String()
+        Return table.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(column))).Where(Function(c) c.StartsWith(key)).Distinct().OrderBy(Function(c) c).ToArray()
+    End Function
+
+    ' Two departments and four people: A and B in the first, C and D in the second.
+    Private Shared Function Setup(key As String, births As Date()) As Integer()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Dim ids As New List(Of Integer)
+        For Each d In {"1", "2"}
+            Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key & d)}, False)
+            ids.Add(CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key & d)}, False)))
+        Next
+        For i = 0 To 3
+            Dim code = key & "ABCD".Substring(i, 1)
+            Db.Execute("INSERT INTO bit2NhanSuHoSo (ID_DV, ID_BP, MA_DT, TEN_DT, NGAY_SINH, GIOI_TINH) VALUES (1, @BP, @MA, @MA, @NS, @GT)",
+                       {P("@BP", ids(i \ 2)), P("@MA", code), P("@NS", births(i)), P("@GT", If(i Mod 2 = 0, 1, 0))}, False)
+            ids.Add(CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", code)}, False)))
+        Next
+        Return ids.ToArray() ' bp1, bp2, A, B, C, D
+    End Function
+
+    Private Shared Function Key() As String
+        Return "L" & Guid.NewGuid().ToString("N").Substring(0, 6)
+    End Function
+
+    Private Shared ReadOnly Young As Date() = {#1/1/1990#, #1/1/1991#, #1/1/1992#, #1/1/1993#}
+
+    Private Shared Sub Contract(idDt As Integer, starts As Date, ends As Date)
+        Db.Execute("INSERT INTO bit2_QT_HDLD (ID_DT, NGAY_KY_HDLD, NGAY_BDHD, NGAY_KTHD) VALUES (@DT, @BD, @BD, @KT)", {P("@DT", idDt), P("@BD", starts), P("@KT", ends)}, False)
+    End Sub
+
+    <Fact>
+    Public Sub ExpiringContracts_ListsLapsedContractsNotRenewed()
+        Dim k = Key(), id = Setup(k, Young), t = Date.Today
+        Contract(id(2), t.AddYears(-1), t.AddDays(-1))      ' A: ended two days ago
+        Contract(id(3), t.AddYears(-1), t.AddDays(60))      ' B: runs on
+        Contract(id(4), t.AddYears(-2), t.AddDays(-2))      ' C: ended, then renewed
+        Contract(id(4), t.AddDays(-1), t.AddYears(1))
+        Contract(id(5), t.AddYears(-3), t.AddDays(-200))    ' D: lapsed long ago, not renewed
+        Dim f As New DanhSachHetHanHopDongForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_BD").Value = t.AddDays(-5)
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_KT").Value = t
+            Ctl(Of Button)(f, "btnNext").PerformClick()
+            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdHSNS").DataSource, DataTable)
+            Assert.Equal({k & "A", k & "D"}, Codes(rows, "MaSoNV", k))
+            Assert.Equal(1, rows.Select("MaSoNV = '" & k & "A'").Length)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DuePayRises_ListsRisesDatedWithinTheDates()
+        Dim k = Key(), id = Setup(k, Young), t = Date.Today
+        For Each r In {({id(2), 3}), ({id(3), 40}), ({id(4), 0}), ({id(5), -2})}
+            Db.Execute("INSERT INTO QD_TANGLUONG (ID_DT, NGAY_TGL, HE_SO_LUONG, Huy) VALUES (@DT, @NG, 2.34, 0)", {P("@DT", r(0)), P("@NG", t.AddDays(r(1)))}, False)
+        Next
+        Dim f As New DanhSachSapTangLuongForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "txtDateFrom").Value = t
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "txtDateTo").Value = t.AddDays(30)
+            Ctl(Of Button)(f, "btnSearch").PerformClick()
+            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "GrList").DataSource, DataTable)
+            Assert.Equal({k & "A", k & "C"}, Codes(rows, "MaSoNV", k))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Leavers_ListsTheChosenDepartmentsLeavers()
+        Dim k = Key(), id = Setup(k, Young)
+        For Each who In {({id(0), id(2)}), ({id(1), id(4)})}
+            Dim nv As New bit2NhanSuNghiViec(who(0), who(1), "QD-" & k, Date.Today, Date.Today, 0, "")
+            nv.Insert()
+        Next
+        Dim f As New DanhSachNghiViecForm(0, id(0), 1)
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDanhSach").DataSource, DataTable)
+            Assert.Equal({k & "A"}, Codes(rows, "MA_DT", k))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Retirement_ListsTheDepartmentsRetireesAndOffersThoseOfRetirementAge()
+        Dim t = Date.Today, k = Key()
+        Dim id = Setup(k, {t.AddYears(-60).AddDays(-10), t.AddYears(-40), t.AddYears(-61), t.AddYears(-56)})
+        Db.Execute("INSERT INTO OBDANOR.hrm_nghi_huu (ID_DT, ID_BP, NGAY_NGHI) VALUES (@DT, @BP, @NG)", {P("@DT", id(5)), P("@BP", id(1)), P("@NG", t)}, False)
+        Dim f As New DanhSachNghiHuuForm(0, id(1), 1)
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "m_Grid").DataSource, DataView).ToTable()
+            Assert.Equal({k & "D"}, Codes(rows, "MA_DT", k))
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal({k & "A"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(id(0)), "MA_DT", k))
+    End Sub
+
+    <Fact>
+    Public Sub Advances_ListsTheMonthsAdvancesOfTheTickedDepartments()
+        Dim k = Key(), id = Setup(k, Young)
+        For Each a In {({id(2), #12/5/2024#}), ({id(3), #11/5/2024#}), ({id(4), #12/6/2024#})}
+            Db.Execute("INSERT INTO DT_QTTAMUNG (ID_DT, NGAY_TU, TIEN_VN) VALUES (@DT, @NG, 1000000)", {P("@DT", a(0)), P("@NG", a(1))}, False)
+        Next
+        Dim f As New DanhSachTamUngReportForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of ComboBox)(f, "cmbthang").Text = "12"
+            Ctl(Of ComboBox)(f, "cmbNam").Text = "2024"
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1Bo_Phan")
+            For i = 0 To grid.Rows.Count - 1
+                grid.Rows(i)("Chon") = (CStr(grid.Rows(i)("Phong_ban")) = CStr(id(0)))
+            Next
+            Ctl(Of Button)(f, "BtnIn").PerformClick()
+            Dim report = Application.OpenForms.OfType(Of frmBaoCao1)().Last()
+            Assert.Equal({k & "A"}, Codes(report.fdatatable, "MA_DT", k))
+            report.Close()
+        Finally
+            f.Close()
+        End Try
+    End Sub
+End Class
