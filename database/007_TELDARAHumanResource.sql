@@ -1295,7 +1295,8 @@ CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_
 -- due pay rises) and QuaTrinhNghiPhepForm read them: views over the staff records, the contracts
 -- (bit2_QT_HDLD) and the salary decisions (QD_TANGLUONG). A person's key is both ID and NhanVienID;
 -- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running;
--- NgayHetHan is the end of the contract in force (a contract followed by a later one no longer lapses).
+-- NgayHetHan is the day a person's latest contract lapsed, once it has (a contract followed by a later one
+-- does not lapse).
 CREATE OR REPLACE VIEW NS_NhanVien AS
   SELECT h.ID_DT AS ID, h.ID_DT AS NhanVienID, h.MA_DT AS MaSoNV, h.TEN_DT AS HoVaTen, 1 AS HienTai FROM bit2NhanSuHoSo h;
 CREATE OR REPLACE VIEW NS_CongTac AS
@@ -1310,7 +1311,8 @@ CREATE OR REPLACE VIEW NS_QuaTrinhHopDong AS
          CASE WHEN c.NGAY_KTHD IS NOT NULL AND c.NGAY_KTHD <= CURDATE() THEN 2 ELSE 3 END AS HetHan,
          0 AS DaTra, c.ID_QTHDLD AS Stt, c.NGAY_BDHD AS Ngay, NULL AS NguoiTao, NULL AS NgayTao, NULL AS Gio_BD, NULL AS Gio_KT,
          c.NGAY_KTHD AS NgayKetThuc,
-         CASE WHEN NOT EXISTS (SELECT 1 FROM bit2_QT_HDLD n WHERE n.ID_DT = c.ID_DT AND n.ID_QTHDLD > c.ID_QTHDLD) THEN c.NGAY_KTHD END AS NgayHetHan, 1 AS TinhTrang
+         CASE WHEN c.NGAY_KTHD <= CURDATE() AND NOT EXISTS (SELECT 1 FROM bit2_QT_HDLD n WHERE n.ID_DT = c.ID_DT AND n.ID_QTHDLD > c.ID_QTHDLD)
+              THEN c.NGAY_KTHD END AS NgayHetHan, 1 AS TinhTrang
     FROM bit2_QT_HDLD c LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT;
 CREATE OR REPLACE VIEW NS_QuaTrinhLuong AS
   SELECT q.ID_QTTGL AS ID, q.ID_DT AS NhanVienID, q.ID_DT, q.ID_DT AS ID_USERS_DT, q.HE_SO_LUONG AS HESO,

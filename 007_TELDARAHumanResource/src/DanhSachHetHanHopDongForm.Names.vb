@@ -55,8 +55,8 @@ Partial Public Class DanhSachHetHanHopDongForm
         MyBase.OnLoad(e)
     End Sub
 
-    ''' <summary>"Lấy dữ liệu" lists the contracts again for the dates chosen.</summary>
-    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
+    ''' <summary>The filter button under the dates lists the contracts again for the dates chosen.</summary>
+    Private Sub btnFilter_Click(sender As Object, e As EventArgs) Handles btnFilter.Click
         BindingToGrid()
     End Sub
 End Class

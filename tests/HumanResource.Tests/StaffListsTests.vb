@@ -43,7 +43,7 @@ Public Class StaffListsTests
     End Sub
 
     <Fact>
-    Public Sub ExpiringContracts_ListsLapsedContractsNotRenewed()
+    Public Sub ExpiringContracts_ListsContractsEndingWithinTheDatesAndThoseLapsedNotRenewed()
         Dim k = Key(), id = Setup(k, Young), t = Date.Today
         Contract(id(2), t.AddYears(-1), t.AddDays(-1))      ' A: ended two days ago
         Contract(id(3), t.AddYears(-1), t.AddDays(60))      ' B: runs on
@@ -54,12 +54,14 @@ Public Class StaffListsTests
         Try
             f.Show()
             Application.DoEvents()
-            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_BD").Value = t.AddDays(-5)
-            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_KT").Value = t
-            Ctl(Of Button)(f, "btnNext").PerformClick()
-            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdHSNS").DataSource, DataTable)
-            Assert.Equal({k & "A", k & "D"}, Codes(rows, "MaSoNV", k))
-            Assert.Equal(1, rows.Select("MaSoNV = '" & k & "A'").Length)
+            For Each w In {({-5, 0, 2}), ({30, 90, 3})}   ' past days: A, D; next days: B expiring as well
+                Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_BD").Value = t.AddDays(w(0))
+                Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "c1d_KT").Value = t.AddDays(w(1))
+                Ctl(Of Button)(f, "btnFilter").PerformClick()
+                Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdHSNS").DataSource, DataTable)
+                Assert.Equal(If(w(2) = 2, {k & "A", k & "D"}, {k & "A", k & "B", k & "D"}), Codes(rows, "MaSoNV", k))
+                Assert.Equal(w(2), rows.Select("MaSoNV LIKE '" & k & "%'").Length)
+            Next
         Finally
             f.Close()
         End Try
