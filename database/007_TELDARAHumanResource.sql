@@ -6364,8 +6364,8 @@ CREATE OR REPLACE VIEW OBDANOR.ds_nhansu_Huu AS
   SELECT h.ID_DT AS ID, h.ID_DT, h.ID_BP, h.MA_DT, h.TEN_DT,
          TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
          SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, r.NGAY_NGHI_HUU AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
-         h.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, r.NGAY_NGHI_HUU AS RetirementDate, NULL AS RetirementDeliverDate,
-         NULL AS RetirementDocumentNo, 0 AS WorkStatus
+         h.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, r.NGAY_NGHI_HUU AS RetirementDate, CAST(NULL AS DATETIME) AS RetirementDeliverDate,
+         CAST(NULL AS CHAR(255)) AS RetirementDocumentNo, 0 AS WorkStatus
     FROM TELDARA.bit2NhanSuHoSo h
     JOIN (SELECT x.ID_DT, DATE_ADD(x.NGAY_SINH, INTERVAL IFNULL((SELECT CAST(s.VALUE AS SIGNED) FROM TELDARA.sysSetting s
                   WHERE s.ID_DV = 0 AND s.SECTION = 'HRM' AND s.FIELD = 'Value'
