@@ -123,6 +123,23 @@ Public Class StaffListsTests
     End Sub
 
     <Fact>
+    Public Sub Recruitment_ListsThoseOnTheRecruitmentList()
+        Dim k = Key(), id = Setup(k, Young)
+        For Each who In {id(3), id(4)}
+            Db.Execute("INSERT INTO bit2NhanSuTuyenDung (ID_DT, NGAY_TD) VALUES (@DT, @NG)", {P("@DT", who), P("@NG", Date.Today)}, False)
+        Next
+        Dim f As New DanhSachTuyenDungForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim rows = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDanhSach").DataSource, DataView).ToTable()
+            Assert.Equal({k & "B", k & "C"}, Codes(rows, "Ma_DSTrangThai", k))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Advances_ListsTheMonthsAdvancesOfTheTickedDepartments()
         Dim k = Key(), id = Setup(k, Young)
         For Each a In {({id(2), #12/5/2024#}), ({id(3), #11/5/2024#}), ({id(4), #12/6/2024#})}
