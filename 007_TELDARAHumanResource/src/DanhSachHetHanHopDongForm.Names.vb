@@ -54,4 +54,9 @@ Partial Public Class DanhSachHetHanHopDongForm
         lblCount = lblDanhSach
         MyBase.OnLoad(e)
     End Sub
+
+    ''' <summary>The filter button under the dates lists the contracts again for the dates chosen.</summary>
+    Private Sub btnFilter_Click(sender As Object, e As EventArgs) Handles btnFilter.Click
+        BindingToGrid()
+    End Sub
 End Class
