@@ -10,7 +10,7 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 dlls=$(ls tests/*/bin/Debug/*.Tests.dll 2>/dev/null)
 [ -n "$dlls" ] || { echo "0 passed, 0 failed"; exit 1; }
 rm -f /tmp/teldara-tests.xml
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" $dlls -noappdomain -parallel none -xml /tmp/teldara-tests.xml
+LANG=vi_VN.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" $dlls -noappdomain -parallel none -xml /tmp/teldara-tests.xml
 python3 - <<'PY'
 import sys, xml.etree.ElementTree as ET
 try:
