@@ -150,6 +150,14 @@ Public Class StaffRecordsTests
             f.Close()
         End Try
         Assert.Equal("Ha Noi", CStr(Db.ExecuteScalar("SELECT NOI_KN_DOAN FROM bit2NhanSuLyLich WHERE ID_DT = @ID", {P("@ID", id)}, False)))
+        f = OpenRecord(id, 0)
+        Try
+            Ctl(Of TabControl)(f, "tabCtrlMain").SelectedTab = Ctl(Of TabPage)(f, "tpgSoYeu")
+            Application.DoEvents()
+            Assert.Equal("Ha Noi", Ctl(Of TextBox)(f, "txtNoi_Vdoan").Text)
+        Finally
+            f.Close()
+        End Try
     End Sub
     <Fact>
     Public Sub HoSoForm_RelativesPageListsTheEmployeesRelatives()
