@@ -1294,7 +1294,9 @@ CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_
 -- The staff, work, contract and salary lists under the names ThongKeNhanSu's lists (expiring contracts,
 -- due pay rises) and QuaTrinhNghiPhepForm read them: views over the staff records, the contracts
 -- (bit2_QT_HDLD) and the salary decisions (QD_TANGLUONG). A person's key is both ID and NhanVienID;
--- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running.
+-- HienTai marks the current work record / the latest contract; HetHan 2 = ended by today, 3 = running;
+-- NgayHetHan is the day a person's latest contract lapsed, once it has (a contract followed by a later one
+-- does not lapse).
 CREATE OR REPLACE VIEW NS_NhanVien AS
   SELECT h.ID_DT AS ID, h.ID_DT AS NhanVienID, h.MA_DT AS MaSoNV, h.TEN_DT AS HoVaTen, 1 AS HienTai FROM bit2NhanSuHoSo h;
 CREATE OR REPLACE VIEW NS_CongTac AS
@@ -1308,7 +1310,9 @@ CREATE OR REPLACE VIEW NS_QuaTrinhHopDong AS
          NULL AS LoaiLaoDong, NULL AS NhomThuNhapID, NULL AS NghiViecID,
          CASE WHEN c.NGAY_KTHD IS NOT NULL AND c.NGAY_KTHD <= CURDATE() THEN 2 ELSE 3 END AS HetHan,
          0 AS DaTra, c.ID_QTHDLD AS Stt, c.NGAY_BDHD AS Ngay, NULL AS NguoiTao, NULL AS NgayTao, NULL AS Gio_BD, NULL AS Gio_KT,
-         c.NGAY_KTHD AS NgayKetThuc, c.NGAY_KTHD AS NgayHetHan, 1 AS TinhTrang
+         c.NGAY_KTHD AS NgayKetThuc,
+         CASE WHEN c.NGAY_KTHD <= CURDATE() AND NOT EXISTS (SELECT 1 FROM bit2_QT_HDLD n WHERE n.ID_DT = c.ID_DT AND n.ID_QTHDLD > c.ID_QTHDLD)
+              THEN c.NGAY_KTHD END AS NgayHetHan, 1 AS TinhTrang
     FROM bit2_QT_HDLD c LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = c.ID_DT;
 CREATE OR REPLACE VIEW NS_QuaTrinhLuong AS
   SELECT q.ID_QTTGL AS ID, q.ID_DT AS NhanVienID, q.ID_DT, q.ID_DT AS ID_USERS_DT, q.HE_SO_LUONG AS HESO,
@@ -1423,7 +1427,8 @@ DROP PROCEDURE IF EXISTS spd_bit1CongDoan_LoadTable;
 DELIMITER //
 CREATE PROCEDURE spd_bit1CongDoan_LoadTable()
 BEGIN
-  SELECT t.* FROM bit1CongDoan t;
+  -- title / ID_BP: the names frmDonGiaLuong_BP's stage tree shows and keys its nodes by
+  SELECT t.*, t.TEN_CD AS title, t.ID_CD AS ID_BP FROM bit1CongDoan t;
 END //
 DELIMITER ;
 
@@ -2132,7 +2137,8 @@ DROP PROCEDURE IF EXISTS spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE;
 DELIMITER //
 CREATE PROCEDURE spPYTinhLuong_CARDSERVICE_Select_DIEM_DANH_ANH_THE(IN ID_DT INT)
 BEGIN
-  SELECT t.* FROM bit2NhanSuAnhThe t WHERE t.ID_DT = ID_DT;
+  -- the staff list and the staff record read the picture as AnhThe, the record its tax code as MaSoThue
+  SELECT t.*, t.ANH AS AnhThe, h.MS_THUE AS MaSoThue FROM bit2NhanSuAnhThe t LEFT JOIN bit2NhanSuHoSo h ON h.ID_DT = t.ID_DT WHERE t.ID_DT = ID_DT;
 END //
 DELIMITER ;
 
@@ -5157,7 +5163,7 @@ BEGIN
 END //
 DELIMITER ;
 
--- every leaver, with the columns the leavers grid reads (ma_nv, ho_ten, NgayNghiViec ...)
+-- every leaver, with the columns the leavers grid and its pick list read (ma_nv, ho_ten, NgayNghiViec, ID, HOTEN ...)
 DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems;
 DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_GetAllItems()
@@ -5233,7 +5239,8 @@ DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_LoadDS_NghiViec(IN p_ID_BP INT)
 BEGIN
   SELECT n.*, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, b.TEN_BP, n.NGAY_ThoiViec AS NgayNghiViec, n.NGAY_QD AS TuNgay,
-         n.SO_QD AS Noiphanphat, n.ID_LyDoThoiViec AS Loaingaynghi, IF(n.NGAY_ThoiViec <= NOW(), 1, 0) AS TrangThai, 0 AS CHECKED
+         n.SO_QD AS Noiphanphat, n.ID_LyDoThoiViec AS Loaingaynghi, IF(n.NGAY_ThoiViec <= NOW(), 1, 0) AS TrangThai, 0 AS CHECKED,
+         n.ID_DT AS ID, h.TEN_DT AS HOTEN, h.MA_DT AS MANHANVIEN, n.GHI_CHU AS LYDONGHI, NULL AS HEPNUGUI, h.DIEN_THOAI AS SODIENTHOAI, NULL AS QTNL
     FROM HRM_DanhSach_NghiViec n JOIN bit2NhanSuHoSo h ON h.ID_DT = n.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE IFNULL(p_ID_BP, 0) = 0 OR n.ID_BP = p_ID_BP
    ORDER BY n.NGAY_ThoiViec, h.MA_DT;
@@ -5245,7 +5252,8 @@ DROP PROCEDURE IF EXISTS pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec;
 DELIMITER //
 CREATE PROCEDURE pr_HRM_bf_HRM_DanhSach_NghiViec_AddDS_NghiViec(IN p_ID_BP INT, IN p_ID_DTs VARCHAR(4000))
 BEGIN
-  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, h.ID_BP, b.TEN_BP, 0 AS CHECKED
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.MA_DT AS ma_nv, h.TEN_DT AS ho_ten, h.ID_BP, b.TEN_BP, 0 AS CHECKED,
+         h.ID_DT AS ID, h.TEN_DT AS HOTEN, h.MA_DT AS MANHANVIEN, NULL AS LYDONGHI, NULL AS HEPNUGUI, h.DIEN_THOAI AS SODIENTHOAI, NULL AS QTNL
     FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
      AND NOT EXISTS (SELECT 1 FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = h.ID_DT)
@@ -5433,14 +5441,16 @@ CREATE TABLE IF NOT EXISTS bit1DongiaCongdoan (
   GHI_CHU VARCHAR(1000) NULL
 );
 
--- frmDonGiaLuong_BP: the stage prices of a department (0 = all) with the stage and product names
+-- frmDonGiaLuong_BP: the prices of the stage chosen in its tree (the node's ID_BP is the stage's
+-- ID_CD, under which the form files new prices; 0 = all), keyed ID_Khoan as the form reads them,
+-- with the stage and product names
 DROP PROCEDURE IF EXISTS spBit1DongiaCongdoan_sel;
 DELIMITER //
 CREATE PROCEDURE spBit1DongiaCongdoan_sel(IN p_ID_BP INT)
 BEGIN
-  SELECT g.*, c.MA_CD, c.TEN_CD, n.MA_NL, n.TEN_NL
+  SELECT g.*, g.ID_GIACD AS ID_Khoan, c.MA_CD, c.TEN_CD, n.MA_NL, n.TEN_NL
     FROM bit1DongiaCongdoan g LEFT JOIN bit1CongDoan c ON c.ID_CD = g.ID_CD LEFT JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL
-   WHERE IFNULL(p_ID_BP, 0) = 0 OR g.ID_BP = p_ID_BP OR g.ID_BP = 0
+   WHERE IFNULL(p_ID_BP, 0) = 0 OR g.ID_CD = p_ID_BP
    ORDER BY c.MA_CD, n.MA_NL;
 END //
 DELIMITER ;
@@ -6330,14 +6340,57 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- "[Get_QTKYLUAT_FROM] @ID_DT = n, @FIELDSORT = ''" / "GetListChild @ID_BP_ME = n, …" batches name
 -- procedures defined here; they run once a batch that starts with a (schema.)procedure name is
 -- executed as that procedure, as T-SQL does (CoreLib's Db sends "schema.name" as text, not as a call).
--- bit2NhanSuNghiHuu: "… WHERE ID_DT = :ID_DT" (Oracle-style parameters, not bound),
--- "OBDANOR.ds_nhansu_Huu" & " AND …" and "bvbnhansu.SELECT_ID_DT_Huu_theoBP" & " WHERE …" (names with
--- conditions glued on); bit2QTrKhenThuong "DT_NV_goal:25/1110" and "ESS_MANAGEPCO_Goal.DT_BP_TGD:7/1110";
+-- bit2NhanSuNghiHuu: "… WHERE ID_DT = :ID_DT" (Oracle-style parameters, not bound);
+-- bit2QTrKhenThuong "DT_NV_goal:25/1110" and "ESS_MANAGEPCO_Goal.DT_BP_TGD:7/1110";
 -- bit2QTrTangGiamLuong "bitsql_load_bp_by_id_bo_phan_me" & id; bit2NhanSuHoSoCols "{call sp_…(…)}"
 -- (ODBC call syntax; the sp_LST_HRM_HoSoCols… procedures exist).
 -- QuaTrinhLuongForm's UPDATE_QUATRINH_LUONG(@ID_DOITUONG, @ID_QUATRINH): nothing in the code says what
 -- it changes (no column holds a person's current salary record), so it is not written.
 -- bit2QTrKyLuat.LoadBP(0) reads BANG_CAP_TRINH_DO (a degree table, as a department list; no caller).
+
+-- ---------------------------------------------------------------- staff lists: retirement (DanhSachNghiHuuForm)
+-- bit2NhanSuNghiHuu.LoadDS_Huu reads "SELECT * FROM bvbnhansu.SELECT_ID_DT_Huu_theoBP WHERE ID_BP = n": the
+-- retirement list of a department (OBDANOR.hrm_nghi_huu) under the names the form reads. AddDS_Huu reads
+-- "SELECT * FROM OBDANOR.ds_nhansu_Huu DT WHERE 1 = 1 AND DT.ID_BP = n ...": the department's staff who
+-- reach retirement age (sysSetting HRM TuoiNghiHuuNam / TuoiNghiHuuNu; 60 / 55 when unset) by the end of
+-- this year and are not on the retirement list yet.
+CREATE DATABASE IF NOT EXISTS bvbnhansu CHARACTER SET utf8mb4 COLLATE utf8mb4_unicode_ci;
+CREATE OR REPLACE VIEW bvbnhansu.SELECT_ID_DT_Huu_theoBP AS
+  SELECT n.ID_DT AS ID, n.ID_DT, n.ID_BP, h.MA_DT, h.TEN_DT,
+         TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
+         SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, n.NGAY_NGHI AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
+         n.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, n.NGAY_NGHI AS RetirementDate, n.NGAY_QD AS RetirementDeliverDate,
+         n.SO_QD AS RetirementDocumentNo, IF(n.NGAY_NGHI <= NOW(), 1, 0) AS WorkStatus, n.SO_QD, n.NGAY_QD, n.NGAY_NGHI, n.THANG_TC, n.GHI_CHU
+    FROM TELDARA.bit2NhanSuHoSo h JOIN OBDANOR.hrm_nghi_huu n ON n.ID_DT = h.ID_DT
+    LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = n.ID_BP;
+CREATE OR REPLACE VIEW OBDANOR.ds_nhansu_Huu AS
+  SELECT h.ID_DT AS ID, h.ID_DT, h.ID_BP, h.MA_DT, h.TEN_DT,
+         TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
+         SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, r.NGAY_NGHI_HUU AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
+         h.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, r.NGAY_NGHI_HUU AS RetirementDate, CAST(NULL AS DATETIME) AS RetirementDeliverDate,
+         CAST(NULL AS CHAR(255)) AS RetirementDocumentNo, 0 AS WorkStatus
+    FROM TELDARA.bit2NhanSuHoSo h
+    JOIN (SELECT x.ID_DT, DATE_ADD(x.NGAY_SINH, INTERVAL IFNULL((SELECT CAST(s.VALUE AS SIGNED) FROM TELDARA.sysSetting s
+                  WHERE s.ID_DV = 0 AND s.SECTION = 'HRM' AND s.FIELD = 'Value'
+                    AND s.NAME = IF(x.GIOI_TINH <> 0, 'TuoiNghiHuuNam', 'TuoiNghiHuuNu') LIMIT 1), IF(x.GIOI_TINH <> 0, 60, 55)) YEAR) AS NGAY_NGHI_HUU
+            FROM TELDARA.bit2NhanSuHoSo x) r ON r.ID_DT = h.ID_DT
+    LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE r.NGAY_NGHI_HUU < MAKEDATE(YEAR(CURDATE()) + 1, 1)
+     AND NOT EXISTS (SELECT 1 FROM OBDANOR.hrm_nghi_huu n WHERE n.ID_DT = h.ID_DT);
+
+-- ---------------------------------------------------------------- staff lists: advances (DanhSachTamUngReportForm)
+-- "SP_DANH_SACH_TAM_UNG 'month','year','0,5,9'": the advances (DT_QTTAMUNG) paid in that month to the staff of
+-- the ticked departments (0 stands for none), with the staff and department names.
+DROP PROCEDURE IF EXISTS SP_DANH_SACH_TAM_UNG;
+DELIMITER //
+CREATE PROCEDURE SP_DANH_SACH_TAM_UNG(IN p_THANG INT, IN p_NAM INT, IN p_PHONG_BAN VARCHAR(4000))
+BEGIN
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.MA_BP, b.TEN_BP, t.LAN, t.NGAY_TU, t.LOAI_TIEN, t.TIEN_NT, t.TY_GIA, t.TIEN_VN,
+         t.MUC_LUONG, t.GHI_CHU
+    FROM DT_QTTAMUNG t JOIN bit2NhanSuHoSo h ON h.ID_DT = t.ID_DT LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
+   WHERE MONTH(t.NGAY_TU) = p_THANG AND YEAR(t.NGAY_TU) = p_NAM
+     AND FIND_IN_SET(h.ID_BP, REPLACE(IFNULL(p_PHONG_BAN, ''), ' ', '')) > 0
+   ORDER BY b.MA_BP, h.MA_DT, t.NGAY_TU;
 
 -- HR dictionaries (h10)
 -- bit1DanToc.Insert reads the new row's name back through DTOC_SCALAR_QUERY.

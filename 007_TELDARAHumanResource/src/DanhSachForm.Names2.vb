@@ -55,7 +55,6 @@ Partial Public Class DanhSachForm
     Friend WithEvents txt_AnhThe As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txt_AnhThe")
     Friend WithEvents txtTimKiem As System.Windows.Forms.TextBox = Named(New System.Windows.Forms.TextBox(), "txtTimKiem")
     Friend WithEvents ucThongTin As InfoPanel = Named(New InfoPanel(), "ucThongTin")
-    Friend WithEvents pnlTimKiem As SearchPanel = Named(New SearchPanel(), "pnlTimKiem")
 
     Private ReadOnly Property DanhSachGrid As TELDARA.Controls.GridControl
         Get
@@ -143,6 +142,13 @@ Partial Public Class DanhSachForm
         End Get
     End Property
 
+    ''' <summary>The employee picked in the list: GetCurrentID_DT fills it, the photo piece reads it as bNhanSuHoSo.</summary>
+    Private ReadOnly Property nhanSuHoSo As bit2NhanSuHoSo
+        Get
+            Return bNhanSuHoSo
+        End Get
+    End Property
+
     ''' <summary>The employee picked in the list (GetCurrentID_DT fills it).</summary>
     Private ReadOnly Property ctrl As bit2NhanSuHoSo
         Get
@@ -164,6 +170,13 @@ Partial Public Class DanhSachForm
             Me.Controls.Clear()
         End Sub
     End Class
+
+    ''' <summary>The search box above the list.</summary>
+    Private ReadOnly Property pnlTimKiem As SearchPanel
+        Get
+            Return DirectCast(Me.SearchPanel1, SearchPanel)
+        End Get
+    End Property
 
     ''' <summary>The list's search box; GanLuoi attaches it to the grid it searches.</summary>
     Friend Class SearchPanel

@@ -81,4 +81,125 @@ Public Class PayrollTests
         ds.ReadXml(file)
         Assert.True(ds.Tables(0).Columns.Contains("CHK"))
     End Sub
+
+    ' Three people of a new department with salary records, a timesheet and a payroll sheet on it;
+    ' the sheet is computed when first loaded. By hand (26 standard days; insurance 8 / 1.5 / 1 %,
+    ' BHXH/BHYT on at most 46.8M; deductions 11M + 4.4M a dependant; PIT by the brackets):
+    '   A 20M, 26 days, meal 730k: gross 20.73M, insurance 2.1M, taxable 7.63M, PIT 513k, net 18.117M
+    '   B 13M, 24 days + 2 overtime days at 150 %, 1 dependant: gross 12M + 1.5M, insurance 1.365M,
+    '     taxable below 0, no PIT, net 12.135M
+    '   C 60M, 26 days: insurance 3.744M + 702k + 600k, taxable 43.954M, PIT 7.7385M, net 47.2155M
+    <Fact>
+    Public Sub PayrollOfThreePeopleIsComputedFromTheirSalaryRecordsAndTimesheet()
+        Dim key As String = "L" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {New DbParameter("@MA", key, False)}, False)
+        Dim bp As Integer = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {New DbParameter("@MA", key, False)}, False))
+        Dim people = {("A", 20000000D, 730000D, 0, 26D, 0D), ("B", 13000000D, 0D, 1, 24D, 2D), ("C", 60000000D, 0D, 0, 26D, 0D)}
+        Dim bc As New bit2NhanSuBangCong With {.MA_BANG_CONG = key, .ID_DV = 1, .ID_BP = bp, .NAM = 2026, .THANG = 11,
+            .TU_NGAY = #11/1/2026#, .DEN_NGAY = #11/30/2026#, .CONG_CHUAN = 26, .NGAY_TAO = Now, .NGAY_SUA = Now}
+        bc.Insert()
+        Dim ids As New Dictionary(Of String, Integer)
+        For Each x In people
+            Dim pars = {New DbParameter("@BP", bp, False), New DbParameter("@MA", key & x.Item1, False), New DbParameter("@ML", x.Item2, False),
+                        New DbParameter("@AN", x.Item3, False), New DbParameter("@PT", x.Item4, False)}
+            Db.Execute("INSERT INTO bit2NhanSuHoSo (ID_DV, ID_BP, MA_DT, TEN_DT) VALUES (1, @BP, @MA, @MA)", pars, False)
+            ids(x.Item1) = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", pars, False))
+            pars(0) = New DbParameter("@BP", ids(x.Item1), False)
+            Db.Execute("INSERT INTO QD_TANGLUONG (ID_DT, NGAY_TGL, MUC_LUONG, PC_TIEN_AN, CO_BHXH, CO_BHYT, CO_BHTN, CO_THUE_TN, THUETN_SO_NGUOI_PHU_THUOC) " &
+                       "VALUES (@BP, '2026-01-01', @ML, @AN, 1, 1, 1, 1, @PT)", pars, False)
+            Dim line As New bit2NhanSuBangCongChiTiet With {.ID_DT = ids(x.Item1), .ID_BANG_CONG = bc.ID_BANG_CONG, .CONG_CHUAN = 26,
+                .CONG_TINH_LUONG = x.Item5, .CONG_LAM_THEM1 = x.Item6, .CONG_LAM_THEM = x.Item6}
+            line.Insert()
+        Next
+        Dim sheet As New bit2NhanSuBangLuong With {.MA_BANG_LUONG = key, .NAM = 2026, .THANG = 11, .TU_NGAY = #11/1/2026#,
+            .DEN_NGAY = #11/30/2026#, .ID_DV = 1, .ID_BP = bp, .ID_BANG_CONG = bc.ID_BANG_CONG}
+        sheet.Insert()
+        Dim rows = sheet.LoadBangLuong(sheet.ID_BANG_LUONG, 0, 0).Rows.Cast(Of DataRow)().ToDictionary(Function(r) CInt(r("ID_DT")))
+        Dim fig = Function(p As String, c As String) CDec(rows(ids(p))(c))
+        Dim insurance = Function(p As String) fig(p, "TIEN_BHXH") + fig(p, "TIEN_BHYT") + fig(p, "TIEN_BHTN")
+        Assert.Equal({20730000D, 2100000D, 513000D, 18117000D}, {fig("A", "TONG_THU_NHAP"), insurance("A"), fig("A", "THUETN_TIEN_THUE"), fig("A", "TIEN_THUC_LINH")})
+        Assert.Equal({13500000D, 1365000D, 0D, 12135000D}, {fig("B", "TONG_THU_NHAP"), insurance("B"), fig("B", "THUETN_TIEN_THUE"), fig("B", "TIEN_THUC_LINH")})
+        Assert.Equal({60000000D, 5046000D, 7738500D, 47215500D}, {fig("C", "TONG_THU_NHAP"), insurance("C"), fig("C", "THUETN_TIEN_THUE"), fig("C", "TIEN_THUC_LINH")})
+        ' the program's own bracket walk gives the same tax on the same taxable income
+        Assert.Equal(7738500D, New bit2NhanSuBangTinhThueThuNhap().TinhThueThuNhap(fig("C", "THUETN_TIEN_TINH_THUE")))
+    End Sub
+
+    <Fact>
+    Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
+        Dim stage As New bit1CongDoan With {.MA_CD = "D" & Guid.NewGuid().ToString("N").Substring(0, 6), .TEN_CD = "Công đoạn thử"}
+        stage.Insert()
+        Dim f As New frmDonGiaLuong_BP
+        f.Show() : Application.DoEvents()
+        Try
+            Dim tree = CType(Ctl(f, "trvCD"), TELDARA.Controls.TreeViewControl)
+            tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Công đoạn thử" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
+            Application.DoEvents()
+            Click(f, "btnAdd_Click")
+            ' the stage has no price yet: it is typed into the grid's empty new row
+            Dim grd = CType(Ctl(f, "c1Danhsach"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim newRow = grd.Rows.Count - 1
+            grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = "Sợi 30"
+            grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
+            Click(f, "btnSave_Click")
+            Assert.Equal(1500D, CDec(Db.ExecuteScalar("SELECT GIA1 FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
+            tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
+            Application.DoEvents()
+            Assert.Equal({"Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalaryFormulaEditedOnItsRowIsSaved()
+        Dim code As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim id As Integer = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_CT), 0) + 1 FROM Sys_Thamso_TinhLuong", False))
+        Db.Execute("INSERT INTO Sys_Thamso_TinhLuong (ID_CT, MA_CT, TEN_CT, CONG_THUC) VALUES (@ID, @MA, 'Lương thời gian', '')",
+                   {New DbParameter("@ID", id, False), New DbParameter("@MA", code, False)}, False)
+        Dim f As New CongThucTinhLuongForm
+        f.Show() : Application.DoEvents()
+        Try
+            Dim grd = CType(Ctl(f, "c1gThamSo_CongThuc"), C1.Win.C1FlexGrid.C1FlexGrid)
+            grd.Select(grd.FindRow(code, grd.Rows.Fixed, grd.Cols("MA_CT").Index, False), grd.Cols.Fixed)
+            Application.DoEvents()
+            Click(f, "btnEdit_Click")
+            CType(Ctl(f, "txtCong_Thuc"), TextBox).Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
+            Click(f, "btnSave_Click")
+            Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(Db.ExecuteScalar("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = @ID", {New DbParameter("@ID", id, False)}, False)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Loading a timesheet from Excel: the sheet's rows fill the grid, Apply keeps the chosen staff-code
+    ' and days columns, and the next load offers them again.
+    <Fact>
+    Public Sub TimesheetLoadedFromExcelKeepsTheChosenColumnsForTheNextLoad()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "bangcong_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim book As New C1.C1Excel.C1XLBook
+        Dim sheet = book.Sheets(0)
+        sheet(0, 0).Value = "MA_NV" : sheet(0, 1).Value = "HO_TEN" : sheet(0, 2).Value = "SO_CONG"
+        For i As Integer = 1 To 3
+            sheet(i, 0).Value = "NV0" & i : sheet(i, 1).Value = "Người " & i : sheet(i, 2).Value = 20 + i
+        Next
+        book.Save(file)
+        Dim load = Function() As LoadBangCongForm
+                       Dim f As New LoadBangCongForm
+                       f.Show() : Application.DoEvents()
+                       CType(Ctl(f, "c1ddFilePath"), Control).Text = file
+                       Click(f, "btnLoadData_Click")
+                       Return f
+                   End Function
+        Dim first = load()
+        Assert.Equal(3, CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Count - CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Fixed)
+        first.LookupField = "MA_NV" : first.ValueField = "SO_CONG"
+        Click(first, "btnApply_Click")
+        Assert.Equal(DialogResult.OK, first.DialogResult)
+        Dim second = load()
+        Try
+            Assert.Equal({"MA_NV", "SO_CONG"}, {second.LookupField, second.ValueField})
+        Finally
+            second.Close()
+        End Try
+    End Sub
 End Class
