@@ -12,7 +12,6 @@ Public Class DictionaryFormsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Console.WriteLine("SAID: " & String.Join(" / ", Said))
         Db.Execute("DELETE FROM tblDMBIENCHE WHERE MA_BCHE LIKE @K", {New DbParameter("@K", Key & "%", False)}, False)
     End Sub
 
