@@ -10,6 +10,7 @@ Partial Public Class ListViewControl
         End Get
         Set(value As Object)
             mDataSourceSet = value
+            If TypeOf value Is DataTable Then Fill(CType(value, DataTable))
         End Set
     End Property
     Public Property IdColumnName As String

@@ -103,7 +103,7 @@ Public Class bit1PhuongXa
             arrPara(2) = New DbParameter("@ID_HUYEN", ID_HUYEN, False)
             _rc = Db.Execute(query, arrPara, False)
 
-            ID_PXA = CInt(Db.ExecuteScalar("SELECT ID_PXA FROM [ListPXA_Master] WHERE [MA_PXA] = @MA_PXA ", False))
+            ID_PXA = CInt(Db.ExecuteScalar("SELECT ID_PXA FROM [ListPXA_Master] WHERE [MA_PXA] = @MA_PXA ", arrPara, False))
             Application.DoEvents()
 
             ' The change log uses action code 21 for add, 31 for edit and 40 for delete, each with
@@ -212,12 +212,9 @@ Public Class bit1PhuongXa
         Dim q As String
         q = "ListPXA_GetData"
         _rc = Nothing
-        If ID_HUYEN > 0 Then
-            q &= " WHERE [ID_HUYEN] = " & ID_HUYEN
-        End If
-        q &= ""
         Try
-            _rc = Db.LoadTable(q, False)
+            ' The district goes to the procedure as its parameter; 0 lists every district's wards.
+            _rc = Db.LoadTable(q, {New DbParameter("@ID_HUYEN", ID_HUYEN, False)}, False)
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "LoadPXA", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -82,7 +82,7 @@ Partial Public Class frmPXA : Inherits FormBase16
     Private Sub UpdateLanguageID(ByRef obj As bit1PhuongXa)
         ' The district is written to fOBJ_PXA. cmdSave passes that same object, so all three
         ' fields end up on one record.
-        fOBJ_PXA.ID_HUYEN = CInt(cboSearchField.SelectedRow(""))
+        fOBJ_PXA.ID_HUYEN = CInt(cboSearchField.SelectedRow("ID_HUYEN"))
         obj.MA_PXA = txtCode.Text
         obj.TEN_PXA = txtName.Text
     End Sub
@@ -93,9 +93,9 @@ Partial Public Class frmPXA : Inherits FormBase16
         M_QH = CType(M_OBJ_QH.LoadHuyen(), DataTable)
         With cboSearchField
             .DataSourceType = BitsComboBox.enmDataSourceType.DataView
-            .DisplayColumns = New String() {""}
-            .DisplayMember = ""
-            .ValueMember = ""
+            .DisplayColumns = New String() {"TEN_HUYEN"}
+            .DisplayMember = "TEN_HUYEN"
+            .ValueMember = "ID_HUYEN"
             .DataSource = M_QH.DefaultView
         End With
         dgdMain.SetColumnHeaders(New String() {"", "", ""})
@@ -141,7 +141,7 @@ Partial Public Class frmPXA : Inherits FormBase16
         If CallerForm IsNot Nothing Then CallerForm.HasChanged = True
 
         If cboSearchField.SelectedIndex >= 0 Then
-            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("")))
+            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("ID_HUYEN")))
         Else
             M_TABLE = fOBJ_PXA.LoadPXA(0)
         End If
@@ -192,7 +192,7 @@ Partial Public Class frmPXA : Inherits FormBase16
         ' The list is reloaded for the chosen district, or with 0 when none is selected, which is
         ' also the value Load uses.
         If cboSearchField.SelectedIndex >= 0 Then
-            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("")))
+            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedRow("ID_HUYEN")))
         Else
             M_TABLE = fOBJ_PXA.LoadPXA(0)
         End If

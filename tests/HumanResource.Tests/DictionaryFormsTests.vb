@@ -93,7 +93,7 @@ Public Class DictionaryFormsTests
 
     ' As a click does: the row gets the focus and becomes the only one selected.
     Private Shared Sub Pick(list As ListView, code As String)
-        Dim item = list.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = code)
+        Dim item = list.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(x) x.Text = code))
         list.SelectedItems.Clear()
         item.Focused = True
         item.Selected = True
@@ -190,5 +190,39 @@ Public Class DictionaryFormsTests
         Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
         Assert.Equal({3}, rows.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
         Assert.Equal(24500.5D, CDec(rows.Rows(0)(1)))
+    End Sub
+
+    ' frmPXA lists wards with their district: a ward is added under the chosen district, renamed, then deleted.
+    <Fact>
+    Public Sub WardIsAddedUnderTheChosenDistrictEditedAndDeleted()
+        Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {New DbParameter("@M", Key, False)}, False)
+        Dim district = CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {New DbParameter("@M", Key, False)}, False))
+        Dim ward = "SELECT TEN_PXA FROM ListPXA_Master WHERE MA_PXA = @M AND ID_HUYEN = @H"
+        Try
+            Using answering = Answer(), f As New frmPXA()
+                f.Show()
+                Application.DoEvents()
+                Dim combo = Ctl(Of ComboBox)(f, "cboSearchField")
+                combo.Focus()
+                combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(Function(i) CInt(CType(combo.Items(i), DataRowView)("ID_HUYEN")) = district)
+                Click(f, "tstNew")
+                Ctl(Of TextBox)(f, "txtCode").Text = Key & "1" : Ctl(Of TextBox)(f, "txtName").Text = "Phường Một"
+                Click(f, "tstSave")
+                Dim args = {New DbParameter("@M", Key & "1", False), New DbParameter("@H", district, False)}
+                Assert.Equal("Phường Một", CStr(Db.ExecuteScalar(ward, args, False)))
+                Dim list = Ctl(Of ListView)(f, "dgdMain")
+                Pick(list, Key & "1")
+                Click(f, "tstEdit")
+                Ctl(Of TextBox)(f, "txtName").Text = "Phường Hai"
+                Click(f, "tstSave")
+                Assert.Equal("Phường Hai", CStr(Db.ExecuteScalar(ward, args, False)))
+                Reply = DialogResult.Yes
+                Click(f, "tstDelete")
+                Assert.Null(Db.ExecuteScalar(ward, args, False))
+            End Using
+        Finally
+            Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
+            Db.Execute("DELETE FROM DMQUANHUYEN WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
+        End Try
     End Sub
 End Class
