@@ -6333,7 +6333,7 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- spHRM2_rptDanhSach_ThuKho, spHRM2_rptLuongCNVC, spHRM_rptBangTraLuong_SanXuat_NgayThuong (bit9ReportMain).
 -- Names that are not procedures in this database: UNREADABLE_2 (frmReportMain, hidden string),
 -- DM_PR_GQCONGTHUVIEC (frmBangLuong.HienThi, a raw SqlCommand to another system's procedure),
--- FNC_UNICODE_TO_TCVN3 (bit1BienChe, a font-encoding converter), HRM_QTTangGiamLuong_Update /
+-- HRM_QTTangGiamLuong_Update /
 -- _TN_Update (DataAccess.UpdateTable targets in QuaTrinhLuongForm, DataAccess undefined),
 -- Procedures called under a schema prefix (OBDANOR.insert_nhansu_nghihuu, HR.wsp_GetTPGiaDinh,
 -- ReportDA.HR_sp1BacLuongLoad, ESS_MANAGEPCO_Goal.DT_NV_QTKT_ins…) are defined under the last part, and
@@ -6459,5 +6459,29 @@ DELIMITER //
 CREATE PROCEDURE sp_bit1LoaiDoiTuongID_LOAI_DT_DEL(IN p_ID_LOAI_DT INT)
 BEGIN
   DELETE FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = p_ID_LOAI_DT;
+END //
+DELIMITER ;
+-- bit1BienChe.Insert reads its name back through dbo.FNC_UNICODE_TO_TCVN3: Vietnamese text in Unicode
+-- re-encoded in TCVN3 (ABC), the one-byte font encoding (each letter becomes the character of its
+-- TCVN3 byte; TCVN3 has no capitals with tone marks, so those take the small letter's byte).
+DROP FUNCTION IF EXISTS FNC_UNICODE_TO_TCVN3;
+DELIMITER //
+CREATE FUNCTION FNC_UNICODE_TO_TCVN3(p_TEXT VARCHAR(4000)) RETURNS VARCHAR(4000)
+BEGIN
+  DECLARE src VARCHAR(100) CHARACTER SET utf8mb4 COLLATE utf8mb4_bin DEFAULT 'àáảãạăằắẳẵặâầấẩẫậđèéẻẽẹêềếểễệìíỉĩịòóỏõọôồốổỗộơờớởỡợùúủũụưừứửữựỳýỷỹỵĂÂĐÊÔƠƯ';
+  DECLARE dst VARCHAR(100) CHARACTER SET utf8mb4 COLLATE utf8mb4_bin DEFAULT CONVERT(CONVERT(UNHEX('B5B8B6B7B9A8BBBEBCBDC6A9C7CAC8C9CBAECCD0CECFD1AAD2D5D3D4D6D7DDD8DCDEDFE3E1E2E4ABE5E8E6E7E9ACEAEDEBECEEEFF3F1F2F4ADF5F8F6F7F9FAFDFBFCFEA1A2A7A3A4A5A6') USING latin1) USING utf8mb4);
+  DECLARE result VARCHAR(4000) CHARACTER SET utf8mb4 DEFAULT '';
+  DECLARE c VARCHAR(1) CHARACTER SET utf8mb4 COLLATE utf8mb4_bin;
+  DECLARE i INT DEFAULT 1;
+  DECLARE k INT;
+  IF p_TEXT IS NULL THEN RETURN NULL; END IF;
+  WHILE i <= CHAR_LENGTH(p_TEXT) DO
+    SET c = SUBSTRING(p_TEXT, i, 1);
+    SET k = LOCATE(c, src);
+    IF k = 0 THEN SET k = LOCATE(LOWER(c), src); END IF;
+    SET result = CONCAT(result, IF(k > 0, SUBSTRING(dst, k, 1), c));
+    SET i = i + 1;
+  END WHILE;
+  RETURN result;
 END //
 DELIMITER ;
