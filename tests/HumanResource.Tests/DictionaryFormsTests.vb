@@ -109,6 +109,12 @@ Public Class DictionaryFormsTests
 
     <Theory>
     <InlineData(GetType(frmCMON))>
+    <InlineData(GetType(frmBCHE))>
+    <InlineData(GetType(frmCBAC))>
+    <InlineData(GetType(frmCTRI))>
+    <InlineData(GetType(frmCVU))>
+    <InlineData(GetType(frmQHE))>
+    <InlineData(GetType(frmTINH))>
     <InlineData(GetType(frmDTOC))>
     <InlineData(GetType(frmLHDT))>
     <InlineData(GetType(frmNNGU))>
@@ -224,5 +230,19 @@ Public Class DictionaryFormsTests
             Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
             Db.Execute("DELETE FROM DMQUANHUYEN WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
         End Try
+    End Sub
+
+    ' frmTCHAT_HD checks only for an empty code: such a row is not saved and the form stays in add mode.
+    <Fact>
+    Public Sub ContractKindWithoutACodeIsNotSaved()
+        Dim rows = CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM Hru_TinhChatHopDong", False))
+        Using f As New frmTCHAT_HD()
+            f.Show()
+            Application.DoEvents()
+            Click(f, "btnAdd") : Enter(f, "  ", "Không mã " & Key)
+            Assert.Equal(21, f.ActionState)
+            Assert.True(Ctl(Of ToolStripButton)(f, "btnSave").Visible)
+        End Using
+        Assert.Equal(rows, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM Hru_TinhChatHopDong", False)))
     End Sub
 End Class
