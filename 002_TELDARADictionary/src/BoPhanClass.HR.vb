@@ -25,4 +25,10 @@ Partial Public Class BoPhanClass
         Return CoreLib.Db.LoadTable("SELECT b.* FROM bit1BoPhan b WHERE (@ID_DV = 0 OR b.ID_DV = @ID_DV) AND EXISTS (SELECT 1 FROM bit2NhanSuHoSo h WHERE h.ID_BP = b.ID_BP) ORDER BY b.MA_BP",
                             {New CoreLib.DbParameter("@ID_DV", ID_DV)})
     End Function
+
+    ''' <summary>The departments of unit ID_DV (0: every unit), with their name, key and parent key also as ID, TenBoPhan and IDDonVi (shown text, key, parent key of the timesheet's tree).</summary>
+    Public Function GetTableBoPhan(ByVal ID_DV As Integer) As DataTable
+        Return CoreLib.Db.LoadTable("SELECT b.*, b.TEN_BP AS ID, b.ID_BP AS TenBoPhan, b.ID_BP_ME AS IDDonVi FROM bit1BoPhan b WHERE (@ID_DV = 0 OR b.ID_DV = @ID_DV) ORDER BY b.MA_BP",
+                            {New CoreLib.DbParameter("@ID_DV", ID_DV)})
+    End Function
 End Class

@@ -11,13 +11,13 @@ Partial Public Class BangChamCongForm
     Private _dtBoPhan As DataTable
 
     ''' <summary>
-    ''' Returns the first non-zero value in columns "Ngày 1" to "Ngày 31" of row _r, not its day
+    ''' Returns the first non-zero value in columns "VALUE1" to "VALUE31" of row _r, not its day
     ''' number, or 0 if every day is zero. All 31 columns must exist.
     ''' </summary>
     Public Function CheckValue(_r As Integer) As Integer
         Dim _day As Decimal = 0
         For _i As Integer = 1 To 31
-            _day = CDec(_day + IsNull(_dtChamCong.Rows(_r)("Ngày " & _i), 0))
+            _day = CDec(_day + IsNull(_dtChamCong.Rows(_r)("VALUE" & _i), 0))
             If _day <> 0 Then
                 Exit For
             End If
@@ -39,7 +39,7 @@ Partial Public Class BangChamCongForm
         End If
         _dtBoPhan = CType(New BoPhanClass().GetTableBoPhan(_idDonVi), DataTable)
         treeView1.Nodes.Clear()
-        treeView1.AddTreeNode(_dtBoPhan, "ID", "TenBoPhan", "IDDonVi", Nothing)
+        treeView1.AddTreeNode(_dtBoPhan, "ID", "TenBoPhan", "IDDonVi")
         treeView1.ExpandAll()
         LoadData()
     End Sub
