@@ -66,11 +66,8 @@ Partial Public Class BangChamCongForm
         End Get
     End Property
 
-    Private ReadOnly Property btnDong As ToolStripButton
-        Get
-            Return btnClose
-        End Get
-    End Property
+    ''' <summary>The layout has no close button (the window's own closes the form): the Escape key finds this one hidden.</summary>
+    Private ReadOnly btnDong As New ToolStripButton With {.Visible = False}
 
     Private Sub BangChamCongForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         mBangChamCong = cls
