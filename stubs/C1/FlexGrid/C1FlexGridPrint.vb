@@ -1,7 +1,8 @@
 ' Stand-in for ComponentOne C1FlexGrid (C1.Win.C1FlexGrid): PrintGrid, which lays the grid's shown
 ' rows and columns (the fixed rows as headings on every page, the columns scaled to the page width)
 ' out on A4 pages, shows them in a preview window and, from its Print button, sends the same pages
-' to the printer through a PrintDocument. The flags are taken as given.
+' to the printer through a PrintDocument, or with no printer saves them as PNG files as reports do
+' (TELDARA_PRINT_DIR). The flags are taken as given.
 Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Windows.Forms
@@ -63,7 +64,15 @@ Namespace C1.Win.C1FlexGrid
                 Dim strip As New ToolStrip With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden}
                 Dim printButton As New ToolStripButton("Print")
                 strip.Items.Add(printButton)
-                AddHandler printButton.Click, Sub() doc.Print()
+                Dim images As New List(Of Bitmap)
+                AddHandler printButton.Click, Sub()
+                                                  Dim folder As String = Global.C1.Win.FlexReport.ReportPrinter.PrintFolder()
+                                                  If folder Is Nothing Then doc.Print() : Return
+                                                  Dim baseName As String = Global.C1.Win.FlexReport.ReportPrinter.PageFileBase(docName)
+                                                  For i As Integer = 0 To images.Count - 1
+                                                      images(i).Save(IO.Path.Combine(folder, baseName & "_p" & (i + 1) & ".png"), Imaging.ImageFormat.Png)
+                                                  Next
+                                              End Sub
                 nextRow = 0
                 Dim more As Boolean
                 Do
@@ -73,6 +82,7 @@ Namespace C1.Win.C1FlexGrid
                         g.Clear(Color.White)
                         more = drawPage(g, New Rectangle(50, 50, 727, 1069))
                     End Using
+                    images.Add(page)
                     pages.Controls.Add(New PictureBox With {.Image = page, .SizeMode = PictureBoxSizeMode.AutoSize, .BorderStyle = BorderStyle.FixedSingle})
                 Loop While more
                 preview.Controls.Add(pages)

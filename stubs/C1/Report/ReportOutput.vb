@@ -76,25 +76,38 @@ Namespace C1.Win.FlexReport
         End Function
 
         Sub Print(report As C1FlexReport)
-            Dim folder As String = Environment.GetEnvironmentVariable("TELDARA_PRINT_DIR")
-            Dim hasPrinter As Boolean = False
-            Try
-                hasPrinter = PrinterSettings.InstalledPrinters.Count > 0
-            Catch ex As Exception
-            End Try
-            If String.IsNullOrEmpty(folder) AndAlso hasPrinter Then
+            Dim folder As String = PrintFolder()
+            If folder Is Nothing Then
                 CreateDocument(report).Print()
                 Return
             End If
-            If String.IsNullOrEmpty(folder) Then folder = Path.Combine(Path.GetTempPath(), "TELDARA-Print")
-            Directory.CreateDirectory(folder)
-            Dim baseName As String = SafeName(If(report.ReportName, "Report")) & "_" & DateTime.Now.ToString("yyyyMMdd_HHmmss_fff", CultureInfo.InvariantCulture)
+            Dim baseName As String = PageFileBase(If(report.ReportName, "Report"))
             For i As Integer = 0 To report.Pages.Count - 1
                 Using bmp As Bitmap = PagePainter.ToBitmap(report.Pages(i), 150)
                     bmp.Save(Path.Combine(folder, baseName & "_p" & (i + 1).ToString(CultureInfo.InvariantCulture) & ".png"), Imaging.ImageFormat.Png)
                 End Using
             Next
         End Sub
+
+        ''' <summary>The folder that takes printed pages as PNG files; Nothing when a printer is installed and
+        ''' TELDARA_PRINT_DIR is not set.</summary>
+        Function PrintFolder() As String
+            Dim folder As String = Environment.GetEnvironmentVariable("TELDARA_PRINT_DIR")
+            Dim hasPrinter As Boolean = False
+            Try
+                hasPrinter = PrinterSettings.InstalledPrinters.Count > 0
+            Catch ex As Exception
+            End Try
+            If String.IsNullOrEmpty(folder) AndAlso hasPrinter Then Return Nothing
+            If String.IsNullOrEmpty(folder) Then folder = Path.Combine(Path.GetTempPath(), "TELDARA-Print")
+            Directory.CreateDirectory(folder)
+            Return folder
+        End Function
+
+        ''' <summary>The document's name and the time: the start of its page files' names.</summary>
+        Function PageFileBase(name As String) As String
+            Return SafeName(name) & "_" & DateTime.Now.ToString("yyyyMMdd_HHmmss_fff", CultureInfo.InvariantCulture)
+        End Function
 
         Private Function SafeName(s As String) As String
             If s = "" Then s = "Report"
