@@ -12,10 +12,10 @@ Partial Public Class QuaTrinhTamUngForm
 
     ''' <summary>The staff of the picked department.</summary>
     Private Sub TreeDonVi_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TreeDonVi.AfterSelect
-        ' Each department node carries its row in Tag; its key is the column the tree was built on.
-        Dim bp As DataRow = If(e.Node Is Nothing, Nothing, TryCast(e.Node.Tag, DataRow))
+        ' Each department node carries its row (RowInfo); its key is the column the tree was built on (PartName).
+        Dim bp As DataRow = If(e.Node Is Nothing, Nothing, TryCast(e.Node, TELDARA.Controls.TreeNodeEx)?.RowInfo)
         m_ID_BP = 0
-        If bp IsNot Nothing Then m_ID_BP = CIntDef(bp(If(bp.Table.Columns.Contains("Key"), "Key", "ID_BP")), 0)
+        If bp IsNot Nothing Then m_ID_BP = CIntDef(bp(If(bp.Table.Columns.Contains("PartName"), "PartName", "ID_BP")), 0)
         GridTamUng.DataSource = m_ThongTinNhanSu.LoadDanhSach(SessionHelper.ID_DV, m_ID_BP)
         GridTamUng.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         LoadTamUng()

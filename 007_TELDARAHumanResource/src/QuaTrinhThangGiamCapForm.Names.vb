@@ -132,6 +132,8 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Public Sub LoadDonVi()
         m_bLoading = False
         cboDonVi.DataSourceType = TELDARA.Controls.BitsComboBox.enmDataSourceType.DataTable
+        cboDonVi.DisplayMember = "TEN_DV"
+        cboDonVi.ValueMember = "ID_DV"
         cboDonVi.DataSource = New TELDARA.Dictionary.DonViClass().LoadTable()
         If cboDonVi.Items.Count > 0 Then
             If m_ID_DV <> 0 Then cboDonVi.SelectedValue = m_ID_DV
@@ -157,8 +159,8 @@ Partial Public Class QuaTrinhThangGiamCapForm
 
     ''' <summary>The staff of the picked department; the last person is picked again.</summary>
     Public Sub c1gDanhSach_Load()
-        ' Each department node carries its row in Tag.
-        Dim bp As DataRow = If(tvwDonVi.SelectedNode Is Nothing, Nothing, TryCast(tvwDonVi.SelectedNode.Tag, DataRow))
+        ' Each department node carries its row (RowInfo).
+        Dim bp As DataRow = If(tvwDonVi.SelectedNode Is Nothing, Nothing, TryCast(tvwDonVi.SelectedNode, TELDARA.Controls.TreeNodeEx)?.RowInfo)
         If bp IsNot Nothing AndAlso bp.Table.Columns.Contains("ID_BP") Then m_ID_BP = CIntDef(bp("ID_BP"), m_ID_BP)
         m_dtData = m_ThongTinNhanSu.LoadDanhSach(m_ID_DV, m_ID_BP)
         grdNhanVien.DataSource = m_dtData

@@ -38,9 +38,10 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     Sub LoadDonVi()
         blnByAction = False
         cmbIDThuyenChuyen.DataSourceType = BitsComboBox.enmDataSourceType.DataTable
-        cmbIDThuyenChuyen.DMField = New String() {"ID", "TEN"}
+        cmbIDThuyenChuyen.DMField = New String() {"MA_DV", "TEN_DV"}
         cmbIDThuyenChuyen.DMFieldHint = "Tên"
-        cmbIDThuyenChuyen.DisplayMember = ""
+        cmbIDThuyenChuyen.DisplayMember = "TEN_DV"
+        cmbIDThuyenChuyen.ValueMember = "ID_DV"
         cmbIDThuyenChuyen.DataSource = New DonViClass().LoadTable()
         If cmbIDThuyenChuyen.Items.Count > 0 Then
             If m_ID_DV <> 0 Then
@@ -70,7 +71,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             End If
             dtBoPhan = _BoPhan.LoadTableByDonVi(m_ID_DV)
             TreeView.Nodes.Clear()
-            TreeView.AddTreeNode(dtBoPhan, "", "ID", "Bộ phận")
+            TreeView.AddTreeNode(dtBoPhan, "TEN_BP", "ID_BP", "ID_BP_ME")
             ' The previous department is reselected only if its node exists in the new unit's
             ' tree.
             If m_ID_BP <> 0 Then
@@ -97,7 +98,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             m_ID_BP = 0
             Dim hrm_thu As New bit2NhanSuHoSo
             If TreeView.SelectedItem IsNot Nothing Then
-                m_ID_BP = TreeView.SelectedItem("ID")
+                m_ID_BP = TreeView.SelectedItem("ID_BP")
             End If
             dt_QuaTrinh = _ThongTinNhanSu.LoadData(m_ID_DV, m_ID_BP)
             ' Redraw stays off while binding and auto-sizing, so the grid repaints once.

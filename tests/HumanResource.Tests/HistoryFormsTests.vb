@@ -1,0 +1,67 @@
+' 007's history forms as a user keeps them: a person of a new department, a history row added,
+' changed and deleted through each form's own toolbar, and the checks the forms make.
+Public Class HistoryFormsTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    ' A department and one person in it; returns (ID_BP, ID_DT).
+    Private Shared Function NewPerson(key As String) As Integer()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
+        Return {bp, CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))}
+    End Function
+
+    ' Answers the next message box with the given button (the forms ask before deleting).
+    Private Shared Sub Answer(result As DialogResult)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.GetType().FullName.Contains("MessageBox") Then f.DialogResult = result : t.Stop()
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Scalar(sql As String, idDt As Integer) As Object
+        Return Db.ExecuteScalar(sql, {P("@DT", idDt)}, False)
+    End Function
+
+    <Fact>
+    Public Sub Advance_AddedEditedAndDeletedThroughQuaTrinhTamUngForm()
+        Dim key As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        Dim f As New QuaTrinhTamUngForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "TreeDonVi")
+            tree.SelectedNode = tree.SearchNode(ids(0), tree.Nodes)
+            Application.DoEvents()
+            Ctl(Of ToolStripButton)(f, "ToolItemNew").PerformClick()
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dtNgay").Value = #5/4/2026#
+            Ctl(Of TextBox)(f, "txtTamUng").Text = "1500000"
+            Ctl(Of TextBox)(f, "txtLyDo").Text = key
+            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
+            Assert.Equal(1500000D, CDec(Scalar("SELECT TIEN_VN FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
+
+            Ctl(Of TextBox)(f, "txtTamUng").Text = "2000000"
+            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
+            Assert.Equal(2000000D, CDec(Scalar("SELECT SUM(TIEN_VN) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
+
+            Answer(DialogResult.Yes)
+            Ctl(Of ToolStripButton)(f, "ToolItemDelete").PerformClick()
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+End Class
