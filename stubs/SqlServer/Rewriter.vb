@@ -17,7 +17,8 @@
 '   FROM/JOIN dbo.fnX(args) -> the rows of CALL fnX(args) in a temporary table fnX (see below)
 '   DELETE t WHERE ... -> DELETE FROM t WHERE ...; a column named SEPARATOR (reserved in MariaDB) -> `SEPARATOR`
 '   SET NOCOUNT/ANSI_.../DATEFORMAT ... dropped; DECLARE @v type [= x] -> SET @v = x; PRINT dropped
-'   EXEC proc @a = 1, 2 -> CALL proc(...) with the arguments in the procedure's own parameter order
+'   EXEC proc @a = 1, 2 -> CALL proc(...) with the arguments in the procedure's own parameter order; a batch
+'   that starts with a procedure's name (proc 1 / [proc] @a = 1) runs it as EXEC does
 '   IF cond stmt [ELSE stmt] and BEGIN ... END, WHILE -> a MariaDB compound statement (BEGIN NOT ATOMIC ...)
 '   BEGIN TRAN / COMMIT TRAN / ROLLBACK TRAN -> START TRANSACTION / COMMIT / ROLLBACK
 '   CREATE TABLE #t / DROP TABLE #t -> temporary tables; T-SQL column types in CREATE/ALTER TABLE mapped.
@@ -105,6 +106,8 @@
                 If k < r.Tk.Count AndAlso r.Tk(k).Is_("DEFINER") Then k += 3
                 If k < r.Tk.Count AndAlso r.Tk(k).Is_("PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "VIEW", "EVENT") Then Return sql
             End If
+            If (r.Tk(0).Kind = "W"c OrElse r.Tk(0).Kind = "Q"c) AndAlso Not StartWords.Any(Function(w) r.Tk(0).Is_(w)) AndAlso Not r.Tk(0).Is_("WITH") AndAlso
+               lookup(ProcName(r.Tk(0).Text)) IsNot Nothing Then r.Tk.Insert(0, New Tok("W"c, "EXEC"))
             Dim nodes = r.ParseList(i, False)
             Return String.Join(";" & vbLf, nodes.Select(Function(n) r.EmitNode(n, False)).Where(Function(s) s.Trim() <> ""))
         End Function
@@ -687,6 +690,18 @@
             Return SplitCommas(a, b).Select(Function(r) Emit(r.Item1, r.Item2)).ToList()
         End Function
 
+        ''' <summary>FORMAT(date, 'yyyyMMdd'): a .NET date pattern in a literal -> DATE_FORMAT; other formats stay.</summary>
+        Private Function EmitFormat(a As Integer, b As Integer) As String
+            Dim p = SplitCommas(a, b)
+            If p.Count <> 2 OrElse p(1).Item2 - p(1).Item1 <> 1 OrElse Tk(p(1).Item1).Kind <> "S"c Then Return Nothing
+            Dim pattern = Tk(p(1).Item1).Text.Trim("'"c)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(pattern, "^(yyyy|yy|MM|dd|HH|mm|ss|[-/ :.])+$") Then Return Nothing
+            For Each m In {"yyyy:%Y", "yy:%y", "MM:%m", "dd:%d", "HH:%H", "mm:%i", "ss:%s"}
+                pattern = pattern.Replace(m.Split(":"c)(0), m.Split(":"c)(1))
+            Next
+            Return "DATE_FORMAT(" & Emit(p(0).Item1, p(0).Item2) & ", '" & pattern & "')"
+        End Function
+
         Private Shared Function Unit(part As String) As String
             Select Case part.ToLowerInvariant().Trim("'"c, "`"c)
                 Case "year", "yy", "yyyy" : Return "YEAR"
@@ -769,6 +784,7 @@
                 Case "REPLICATE" : Return "REPEAT(" & Emit(a, b) & ")"
                 Case "IIF" : Return "IF(" & Emit(a, b) & ")"
                 Case "DB_NAME" : Return "DATABASE()"
+                Case "FORMAT" : Return EmitFormat(a, b)
                 Case "SUSER_SNAME", "USER_NAME", "SUSER_NAME" : Return "CURRENT_USER()"
                 Case "CAST"
                     Dim asAt = FindWord(a, b, "AS")
