@@ -104,7 +104,7 @@ Partial Public Class QuaTrinhBHXHForm
             ' Reading this property also refreshes m_ID_BP, to 0 when no department node is
             ' selected.
             If BoPhanMainControl.SelectedNode IsNot Nothing Then
-                m_ID_BP = LNum(BoPhanMainControl.SelectedRow("KeyVal"), 0)
+                m_ID_BP = LNum(BoPhanMainControl.SelectedRow("ID_BP"), 0)
             Else
                 m_ID_BP = 0
             End If

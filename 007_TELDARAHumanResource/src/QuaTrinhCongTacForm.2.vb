@@ -74,7 +74,7 @@ Partial Public Class QuaTrinhCongTacForm
         Dim dt As DataTable = Me.RU8d6JVKse9.LoadTableByDonVi(m_ID_DV) : Me.cboBoPhan.DataSource = dt
 
         Me.TreeView_Grid.Nodes.Clear()
-        Me.TreeView_Grid.AddTreeNode(dt, "ID_DT", "Type", "DanToc")
+        Me.TreeView_Grid.AddTreeNode(dt, "TEN_BP", "ID_BP", "ID_BP_ME")
 
         If m_ID_BP <> 0 Then
             Dim node As Object = Me.TreeView_Grid.SearchNode(m_ID_BP, Me.TreeView_Grid.Nodes, Nothing)
@@ -99,11 +99,11 @@ Partial Public Class QuaTrinhCongTacForm
 
     Public ReadOnly Property ID_BP() As Integer
         Get
-            ' This getter overwrites m_ID_BP with the selected node's Type value, or with 0
+            ' This getter overwrites m_ID_BP with the selected node's ID_BP value, or with 0
             ' when no node is selected.
             m_ID_BP = 0
             If Me.TreeView_Grid.SelectedNode IsNot Nothing Then
-                m_ID_BP = CInt(Nz(Me.TreeView_Grid.SelectedRow("Type"), 0))
+                m_ID_BP = CInt(Nz(Me.TreeView_Grid.SelectedRow("ID_BP"), 0))
             End If
             Return m_ID_BP
         End Get

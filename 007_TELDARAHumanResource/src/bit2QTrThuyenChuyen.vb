@@ -377,7 +377,7 @@ Partial Public Class bit2QTrThuyenChuyen
         Dim sSQL As String = ""
         ' The ID is joined into the command text as a number; with the default 0 the procedure
         ' receives ID_DT= 0.
-        sSQL = "spd_Load_QTTHUYENCHUYEN ID_DT= " & ID_DT
+        sSQL = "spd_Load_QTTHUYENCHUYEN @ID_DT= " & ID_DT
         ' Starting from an empty table means a failed query still returns a usable, row-less
         ' DataTable.
         Dim dTable As New DataTable()

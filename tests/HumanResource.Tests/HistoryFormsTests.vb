@@ -64,4 +64,42 @@ Public Class HistoryFormsTests
             f.Close()
         End Try
     End Sub
+
+    ' Opens a history form on the person's department (its tree node picked) and the person.
+    Private Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
+        Dim f = CType(Activator.CreateInstance(GetType(T), ids(1), ids(0), 1), T)
+        f.Show()
+        Application.DoEvents()
+        Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
+        tv.SelectedNode = tv.SearchNode(ids(0), tv.Nodes)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub InsuranceBook_AddedEditedAndDeletedThroughQuaTrinhBHXHForm()
+        Dim key As String = "B" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        Dim f = Open(Of QuaTrinhBHXHForm)(ids, "BoPhanMainControl")
+        Try
+            Ctl(Of ToolStripButton)(f, "btnAdd").PerformClick()
+            Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key
+            Dim qt = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grvQuaTrinhBHXH").DataSource, DataTable)
+            qt.Rows.Add(qt.NewRow())
+            Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
+            Assert.Equal(key, CStr(Scalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @DT", ids(1))))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @DT", ids(1))))
+
+            Ctl(Of ToolStripButton)(f, "btnEdit").PerformClick()
+            Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key & "9"
+            Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
+            Assert.Equal(key & "9", CStr(Scalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @DT", ids(1))))
+
+            Answer(DialogResult.Yes)
+            Ctl(Of ToolStripButton)(f, "btnDelete").PerformClick()
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @DT", ids(1))))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class
