@@ -1697,7 +1697,8 @@ DROP PROCEDURE IF EXISTS spd_pub_select_bit1LoaiHopDongNhanSu;
 DELIMITER //
 CREATE PROCEDURE spd_pub_select_bit1LoaiHopDongNhanSu(IN ID_HDONG INT)
 BEGIN
-  SELECT t.* FROM bit1LoaiHopDongNhanSu t WHERE ID_HDONG IS NULL OR t.ID_HDONG = ID_HDONG;
+  SELECT t.*, t.MA_HDONG AS MA_LOAIHD, t.TEN_HDONG AS TEN_LOAIHD, CAST(NULL AS SIGNED) AS NVD_SOTHANG
+    FROM bit1LoaiHopDongNhanSu t WHERE ID_HDONG IS NULL OR t.ID_HDONG = ID_HDONG;
 END //
 DELIMITER ;
 
@@ -4070,15 +4071,16 @@ END //
 DELIMITER ;
 
 -- ---------------------------------------------------------------- contracts (bit2QTrHDLD)
--- LoadID_DT: the staff to pick a contract for (one when ID_DT > 0).
+-- LoadID_DT: the person's contracts (QuaTrinhHopDongForm's list), with the contract type's code (MA_LOAIHD)
+-- and the sector group (MA_NHOM_NGANH) its grid maps to names; the text argument is sent empty.
 DROP PROCEDURE IF EXISTS spt_bit2_DTHDLD_s1;
 DELIMITER //
 CREATE PROCEDURE spt_bit2_DTHDLD_s1(IN p_ID_DT INT, IN p_FILTER VARCHAR(255))
 BEGIN
-  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.TEN_BP FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
-   WHERE (IFNULL(p_ID_DT, 0) = 0 OR h.ID_DT = p_ID_DT)
-     AND (IFNULL(p_FILTER, '') = '' OR h.MA_DT LIKE CONCAT('%', p_FILTER, '%') OR h.TEN_DT LIKE CONCAT('%', p_FILTER, '%'))
-   ORDER BY h.MA_DT;
+  SELECT t.*, l.MA_HDONG AS MA_LOAIHD, CAST(NULL AS CHAR(50)) AS MA_NHOM_NGANH
+    FROM bit2_QT_HDLD t LEFT JOIN bit1LoaiHopDongNhanSu l ON l.ID_HDONG = t.ID_HDONG
+   WHERE t.ID_DT = p_ID_DT
+   ORDER BY t.NGAY_BDHD, t.ID_QTHDLD;
 END //
 DELIMITER ;
 
@@ -5332,7 +5334,8 @@ DELIMITER //
 CREATE PROCEDURE spLoadDanhSach4GioiTinh(IN p_ID_BPs VARCHAR(4000), IN p_ExcludeThis INT, IN p_GIOI_TINH INT)
 BEGIN
   DECLARE vList VARCHAR(4000) DEFAULT REPLACE(REPLACE(IFNULL(p_ID_BPs, '0'), ' ', ''), ';', ',');
-  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.MA_BP, b.TEN_BP, h.ID_DV, h.NGAY_SINH, h.GIOI_TINH, h.NGAY_VAO_CTY
+  SELECT h.ID_DT, h.MA_DT, h.TEN_DT, h.ID_BP, b.MA_BP, b.TEN_BP, h.ID_DV, h.NGAY_SINH, h.GIOI_TINH, h.NGAY_VAO_CTY,
+         h.ID_DT AS ID_NhanSu, h.TEN_DT AS HoTen
     FROM bit2NhanSuHoSo h LEFT JOIN bit1BoPhan b ON b.ID_BP = h.ID_BP
    WHERE h.GIOI_TINH = IFNULL(p_GIOI_TINH, h.GIOI_TINH)
      AND IF(vList IN ('', '0'), IFNULL(p_ExcludeThis, 0) = 0, (FIND_IN_SET(h.ID_BP, vList) > 0) = (IFNULL(p_ExcludeThis, 0) = 0))
@@ -6314,7 +6317,7 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 
 -- ---------------------------------------------------------------- not served here (callers named)
 -- Statements a caller builds so that no procedure can answer them as written (the VB text needs a
--- mend first): bit2QTrHDLD.LoadID_DT / MinNGAY_BDHD / MaxNGAY_KTHD glue the id to the name
+-- mend first): bit2QTrHDLD.MinNGAY_BDHD / MaxNGAY_KTHD glue the id to the name
 -- ("spt_bit2_DTHDLD_s1" & ID_DT, no space; the procedures exist with (ID_DT, text));
 -- bit1PhuongXa.LoadPXA appends " WHERE ..." to "ListPXA_GetData" (the procedure takes @ID_HUYEN);
 -- clsHRM_DonGiaLuongMem.LoadID_DonGiaLuongMem and LoadTable_BP glue ids into the name;
@@ -6393,3 +6396,12 @@ BEGIN
    ORDER BY b.MA_BP, h.MA_DT, t.NGAY_TU;
 END //
 DELIMITER ;
+
+-- history forms (QuaTrinh…Form, HeSoLuongForm, LichNghiForm)
+-- Sector groups, the contract list's second drop-down (QuaTrinhHopDongForm.setDataMapDefault reads
+-- MA_NHOM_NGANH with MA_QUOC_GIA / TEN_QUOC_GIA shown).
+CREATE TABLE IF NOT EXISTS NS_NHOMNGHANH (
+  MA_NHOM_NGANH VARCHAR(50) NOT NULL PRIMARY KEY,
+  MA_QUOC_GIA VARCHAR(50) NULL,
+  TEN_QUOC_GIA VARCHAR(255) NULL
+);

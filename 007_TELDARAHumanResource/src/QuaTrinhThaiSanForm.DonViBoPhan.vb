@@ -38,9 +38,9 @@ Partial Public Class QuaTrinhThaiSanForm
     Public Sub LoadDonVi()
         m_BlockEvents = False
         Me.obbDonVi.DataSourceType = BitsComboBox.enmDataSourceType.Table
-        Me.obbDonVi.VisibleColumns = New String() {"MaDonVi", "TenDonVi"}
-        Me.obbDonVi.ValueMember = "ID_DonVi"
-        Me.obbDonVi.DisplayMember = "TenDonVi"
+        Me.obbDonVi.VisibleColumns = New String() {"MA_DV", "TEN_DV"}
+        Me.obbDonVi.ValueMember = "ID_DV"
+        Me.obbDonVi.DisplayMember = "TEN_DV"
         Me.obbDonVi.DataSource = (New TELDARA.Dictionary.DonViClass).LoadTable()
 
         If Me.obbDonVi.Items.Count > 0 Then
@@ -74,7 +74,7 @@ Partial Public Class QuaTrinhThaiSanForm
         End If
         dt = m_bpManaged.LoadTableByDonVi(m_ID_DV)
         Me.TreeDataEntry.Nodes.Clear()
-        Me.TreeDataEntry.AddTreeNode(dt, "ID_BoPhanCha", "ID_BoPhan", "TenBoPhan")
+        Me.TreeDataEntry.AddTreeNode(dt, "TEN_BP", "ID_BP", "ID_BP_ME")
         If Me.m_ID_BP <> 0 Then
             selectNode = Me.TreeDataEntry.SearchNode(m_ID_BP, Me.TreeDataEntry.Nodes)
             If selectNode IsNot Nothing Then
@@ -99,7 +99,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
         Dim objHoSo As New bit2NhanSuHoSo
         If Me.TreeDataEntry.SelectedNodeData IsNot Nothing Then
-            Me.m_ID_BP = CInt(Me.TreeDataEntry.SelectedNodeData("ID_BoPhan"))
+            Me.m_ID_BP = CInt(Me.TreeDataEntry.SelectedNodeData("ID_BP"))
         End If
         dtADS = Me.m_ManNhanSu.LoadDanhSach4GioiTinh(False, CStr(m_ID_BP), False)
 

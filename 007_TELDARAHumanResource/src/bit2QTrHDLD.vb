@@ -774,7 +774,7 @@ Public Class bit2QTrHDLD
     Public Function LoadID_DT(Optional ID_DT As Integer = 0) As DataTable
         Dim sql As String
         Dim dt As DataTable
-        sql = "spt_bit2_DTHDLD_s1" & ID_DT & ",''"
+        sql = "spt_bit2_DTHDLD_s1 " & ID_DT & ",''"
         dt = New DataTable
         Try
             dt = Db.LoadTable(sql, False)
