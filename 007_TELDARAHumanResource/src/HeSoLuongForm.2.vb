@@ -334,6 +334,6 @@ Partial Public Class HeSoLuongForm
         Me.ToolStrip1.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
-
+        NoiDieuKhien()
     End Sub
 End Class

@@ -75,6 +75,32 @@ Partial Public Class HeSoLuongForm
         grid.AutoSizeColumns(columns, mode)
     End Sub
 
+    ''' <summary>
+    ''' The layout's controls under the names the pieces use: its two combos and number box hold the pay scale,
+    ''' the grade step and the coefficient (labelled so), its error provider and Close button are the form's;
+    ''' add, edit, delete, save and cancel (which the layout lacks) join its toolbar, whose other buttons have no
+    ''' command here and are hidden.
+    ''' </summary>
+    Private Sub NoiDieuKhien()
+        cmbNgach = cboDonVi
+        cmbID_BAC_LUONG = txtMaCB
+        txtHE_SO_LUONG = txtFilter
+        erHoSo = ErrorProvider1
+        btnClose = cmdClose
+        Label2.Text = "Ngạch lương"
+        Label1.Text = "Bậc lương"
+        lblHoDem.Text = "Hệ số lương"
+        Me.Text = "Hệ số lương"
+        For Each b As ToolStripItem In New ToolStripItem() {cmdFilter, cmdChot, cmdPrintThongBao, cmdCustomized, cmdOpen, cmdExportTemplates, cmdImport, cmdExport, lbPageIndex}
+            b.Visible = False
+        Next
+        btnAdd = New ToolStripButton("Thêm") : btnEdit = New ToolStripButton("Sửa") : btnDelete = New ToolStripButton("Xóa")
+        btnSave = New ToolStripButton("Lưu") : btnCancel = New ToolStripButton("Hủy")
+        For Each b As ToolStripItem In New ToolStripItem() {btnCancel, btnSave, btnDelete, btnEdit, btnAdd}
+            ToolStrip1.Items.Insert(0, b)
+        Next
+    End Sub
+
     ''' <summary>Enter moves to the next field, as in the other forms.</summary>
     Private Sub Handled_EscapeControl(ByVal frm As Form, ByVal e As KeyEventArgs)
         If e.KeyCode = Keys.Enter Then

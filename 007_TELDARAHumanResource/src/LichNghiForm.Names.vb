@@ -58,8 +58,9 @@ Partial Public Class LichNghiForm
         grid.AutoSizeColumns(columns, mode)
     End Sub
 
-    ''' <summary>True when the cell holds nothing (Nothing, DBNull or blank text).</summary>
+    ''' <summary>True when the cell holds nothing (Nothing, DBNull or blank text) or lies outside the grid.</summary>
     Private Function IsEmptyCell(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer) As Boolean
+        If row < 0 OrElse col < 0 OrElse row >= grid.Rows.Count OrElse col >= grid.Cols.Count Then Return True
         Return CStrSafe(grid(row, col)).Trim() = ""
     End Function
 End Class

@@ -102,4 +102,51 @@ Public Class HistoryFormsTests
             f.Close()
         End Try
     End Sub
+
+    ' Fills the coefficient form's scale, step and value and clicks Save.
+    Private Shared Sub SaveCoefficient(f As HeSoLuongForm, ngach As Integer, bac As Integer, value As Double, button As String)
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
+        Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbNgach").SelectedValue = ngach
+        Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbID_BAC_LUONG").SelectedValue = bac
+        Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "txtHE_SO_LUONG").Value = value
+        Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
+        Dim key As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        NewPerson(key)
+        Dim ngach = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_NGACH), 0) + 1 FROM tblHRM_NAMNGACHLUONG", Nothing, False))
+        Db.Execute("INSERT INTO tblHRM_NAMNGACHLUONG (ID_NGACH, MA_NGACH, TEN_NGACH) VALUES (@ID, @MA, @MA)", {P("@ID", ngach), P("@MA", key)}, False)
+        Dim bac = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_BAC_LUONG), 0) + 1 FROM bit1BacLuong", Nothing, False))
+        Db.Execute("INSERT INTO bit1BacLuong (ID_BAC_LUONG, MA_BAC_LUONG, TEN_BAC_LUONG) VALUES (@ID, @MA, @MA)", {P("@ID", bac), P("@MA", key)}, False)
+        Dim count = Function() CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False))
+        Dim f As New HeSoLuongForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            SaveCoefficient(f, ngach, bac, 2.34, "btnAdd")
+            Assert.Equal(2.34D, CDec(Db.ExecuteScalar("SELECT HE_SO_LUONG FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False)))
+        Finally
+            f.Close()
+        End Try
+        ' Opened again, the form holds the first coefficient of its list (this one, the list's only row).
+        For Each edit As Boolean In {True, False}
+            f = New HeSoLuongForm()
+            Try
+                f.Show()
+                Application.DoEvents()
+                If edit Then
+                    SaveCoefficient(f, ngach, bac, 2.67, "btnEdit")
+                    Assert.Equal(2.67D, CDec(Db.ExecuteScalar("SELECT HE_SO_LUONG FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False)))
+                Else
+                    Answer(DialogResult.Yes)
+                    Ctl(Of ToolStripButton)(f, "btnDelete").PerformClick()
+                    Assert.Equal(0, count())
+                End If
+            Finally
+                f.Close()
+            End Try
+        Next
+    End Sub
 End Class

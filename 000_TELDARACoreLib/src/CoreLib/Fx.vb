@@ -231,6 +231,14 @@ Namespace CoreLib
             Return ThongBao(message, buttons, icon, alignment, caption, defaultButton)
         End Function
 
+        ''' <summary>With a number of seconds in place of the buttons: the message in the alert window that closes itself.</summary>
+        Public Function ShowMessage(ByVal message As String, ByVal seconds As Integer,
+                                    Optional ByVal icon As MessageBoxIcon = MessageBoxIcon.Information,
+                                    Optional ByVal alignment As ContentAlignment = ContentAlignment.MiddleLeft) As DialogResult
+            Alert(message, seconds, icon, alignment)
+            Return DialogResult.OK
+        End Function
+
         ''' <summary>Moves the grid's cursor to the cell when isSelect (and the row is a data row); repaints it when refresh.</summary>
         Public Sub C1Grid_OnSelect(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal isSelect As Boolean, ByVal row As Integer, ByVal col As Integer, Optional ByVal refresh As Boolean = True)
             If grid Is Nothing Then Return
