@@ -316,6 +316,7 @@ Partial Public Class DanhSachForm
         Me.SearchPanel1.Height = 28
         Me.dgList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgList.ContextMenuStrip = Me.mnuCacQuaTrinh
+        AddHandler Me.mnuCacQuaTrinh.ItemClicked, Sub(s, ev) ShowQuaTrinh(ev.ClickedItem.Name, If(dgList.Row < dgList.Rows.Fixed, 0, CInt(dgList(dgList.Row, MyNames.ID))))
         Me.Label3.Text = "Bộ phận"
         Me.Label3.Location = New System.Drawing.Point(8, 22)
         Me.Label3.AutoSize = True

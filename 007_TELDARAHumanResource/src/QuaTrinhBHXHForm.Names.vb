@@ -72,6 +72,10 @@ Partial Public Class QuaTrinhBHXHForm
         Me.Controls.Add(pnlTrai)
         Me.Controls.Add(ToolStrip)
         pnlPhai.BringToFront()
+        ' The designer piece's own panels (another screen's tabs and header, used by no code) would cover these.
+        For Each c As Control In New Control() {tabDuLieuChung, tabDuLieuDetail, pnViewInfo, pnViewHeader}
+            c.Visible = False
+        Next
     End Sub
 
 #Region "Names joined to the controls"
