@@ -36,7 +36,7 @@ Public Class HistoryFormsTests
     End Function
 
     <Fact>
-    Public Sub Advance_AddedEditedAndDeletedThroughQuaTrinhTamUngForm()
+    Public Sub Advance_AddedEditedAndDeletedThroughQuaTrinhTamUngForm_AnAmountThatIsNoNumberIsNotSaved()
         Dim key As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim ids = NewPerson(key)
         Dim f As New QuaTrinhTamUngForm()
@@ -48,8 +48,11 @@ Public Class HistoryFormsTests
             Application.DoEvents()
             Ctl(Of ToolStripButton)(f, "ToolItemNew").PerformClick()
             Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dtNgay").Value = #5/4/2026#
-            Ctl(Of TextBox)(f, "txtTamUng").Text = "1500000"
             Ctl(Of TextBox)(f, "txtLyDo").Text = key
+            Ctl(Of TextBox)(f, "txtTamUng").Text = "1.5tr"
+            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
+            Ctl(Of TextBox)(f, "txtTamUng").Text = "1500000"
             Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
             Assert.Equal(1500000D, CDec(Scalar("SELECT TIEN_VN FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
 
@@ -148,5 +151,26 @@ Public Class HistoryFormsTests
                 f.Close()
             End Try
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Discipline_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhKyLuatForm()
+        Dim key As String = "D" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        For Each d As Date In {#2/1/2025#, #3/1/2026#}
+            Db.Execute("INSERT INTO DT_QTKYLUAT (ID_DT, SO_QD, NGAY_KQD) VALUES (@DT, @SO, @NGAY)", {P("@DT", ids(1)), P("@SO", key), P("@NGAY", d)}, False)
+        Next
+        Dim f = Open(Of QuaTrinhKyLuatForm)(ids, "trvBP")
+        Try
+            Assert.Equal(2, CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1QuaTrinhKyLuat").DataSource, DataTable).Rows.Count)
+            Answer(DialogResult.No)
+            Ctl(Of ToolStripButton)(f, "bXoa").PerformClick()
+            Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @DT", ids(1))))
+            Answer(DialogResult.Yes)
+            Ctl(Of ToolStripButton)(f, "bXoa").PerformClick()
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @DT", ids(1))))
+        Finally
+            f.Close()
+        End Try
     End Sub
 End Class
