@@ -323,7 +323,7 @@ Partial Public Class QuaTrinhPhuCapForm
         Me.toolbar.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
-
+        NoiDieuKhien()
     End Sub
 
 #End Region

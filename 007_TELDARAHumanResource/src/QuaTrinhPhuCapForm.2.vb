@@ -79,7 +79,7 @@ Partial Public Class QuaTrinhPhuCapForm
             ' node is selected.
             m_ID_BP = 0
             If Not Me.trvBP.SelectedNode Is Nothing Then
-                m_ID_BP = CIntDef(Me.trvBP.SelectedRow("ID"), 0)
+                m_ID_BP = CIntDef(Me.trvBP.SelectedRow("ID_BP"), 0)
             End If
 
             Return m_ID_BP

@@ -125,3 +125,18 @@ Partial Public Class QuaTrinhPhuCapForm
         End Sub
     End Class
 End Class
+
+Partial Public Class QuaTrinhPhuCapForm
+    ''' <summary>The layout's department tree, list and name label under the names the pieces use (the pieces
+    ''' show the staff and then the picked person's allowances in the one list); edit, close and the count,
+    ''' which the layout lacks, join its toolbar.</summary>
+    Private Sub NoiDieuKhien()
+        trvBP = tbTechnical
+        c1gDanhSach1 = ogData
+        lblNV = lblThongTin
+        btnEdit = New ToolStripButton("Sửa")
+        btnClose = New ToolStripButton("Đóng")
+        lblCount = New ToolStripLabel("0")
+        toolbar.Items.AddRange(New ToolStripItem() {btnEdit, btnClose, lblCount})
+    End Sub
+End Class
