@@ -5704,7 +5704,9 @@ CREATE TABLE IF NOT EXISTS bit2NhanSuLichLamViecChiTiet (
   NGAY29 VARCHAR(50) NULL, NGAY30 VARCHAR(50) NULL, NGAY31 VARCHAR(50) NULL
 );
 
--- Social/health insurance books (bit2NhanSuBHXH.Sql.vb; DONG_BH 1 when the book is issued);
+-- Social/health insurance books (bit2NhanSuBHXH.Sql.vb; DONG_BH 1 when the book is issued; HeSoLuong the
+-- salary coefficient the insurance is paid on and NgayVaoLam the date the insurance starts (the book's
+-- date when none is given), which the callers of Load_HSLuong / Load_NgayVaoLam read);
 -- NS_BHXH is the name bit2NhanSuBHXH.Load_BHXH_Info reads them under.
 CREATE TABLE IF NOT EXISTS bit2NhanSuBHXH (
   ID_BHXH INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -5716,7 +5718,9 @@ CREATE TABLE IF NOT EXISTS bit2NhanSuBHXH (
   NGAY_BATDAU DATETIME NULL,
   GHI_CHU VARCHAR(1000) NULL,
   ID_TRAM INT NULL,
-  DONG_BH INT NOT NULL DEFAULT 0
+  DONG_BH INT NOT NULL DEFAULT 0,
+  HeSoLuong DECIMAL(18,4) NULL,
+  NgayVaoLam DATETIME AS (IFNULL(NGAY_BATDAU, NGAY_BHXH)) VIRTUAL
 );
 CREATE OR REPLACE VIEW NS_BHXH AS SELECT b.* FROM bit2NhanSuBHXH b;
 

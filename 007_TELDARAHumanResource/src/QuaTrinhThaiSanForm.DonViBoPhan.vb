@@ -175,7 +175,7 @@ Partial Public Class QuaTrinhThaiSanForm
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).LoadTable(m_ID_DT)
         If dt.Rows.Count > 0 Then
-            Me.lblSoBHXH.Text = dt.Rows(0).Item("SoSoBHXH").ToString()
+            Me.lblSoBHXH.Text = dt.Rows(0).Item("MA_BHXH").ToString()
         Else
             Me.lblSoBHXH.Text = ""
         End If
