@@ -27,13 +27,13 @@ Partial Public Class QuaTrinhCongTacForm
         Call InitializeComponent()
     End Sub
     ''' <summary>
-    ''' Builds the form already scoped to the given department and unit, replacing the defaults set
+    ''' Builds the form already scoped to the given person, department and unit, replacing the defaults set
     ''' by the field initializers.
     ''' </summary>
     Public Sub New(ByVal m_ID_DT As Integer, ByVal mID_BP As Integer, ByVal mID_DV As Integer)
         Call InitializeComponent()
         Me.m_ID_BP = mID_BP
-        m_ID_DT = m_ID_DT
+        Me.m_ID_DT = m_ID_DT
         Me.m_ID_DV = mID_DV
     End Sub
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
