@@ -1,4 +1,4 @@
-' 007's history forms as a user keeps them: a person of a new department, a history row added,
+' 007's history forms as a user keeps them: a person of a new department, history rows added,
 ' changed and deleted through each form's own toolbar, and the checks the forms make.
 Public Class HistoryFormsTests
 
@@ -10,6 +10,15 @@ Public Class HistoryFormsTests
         Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
     End Function
 
+    Private Shared Sub Click(f As Form, button As String)
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
+    End Sub
+
+    ' The query's one number, @K given.
+    Private Shared Function Num(sql As String, k As Integer) As Decimal
+        Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
+    End Function
+
     ' A department and one person in it; returns (ID_BP, ID_DT).
     Private Shared Function NewPerson(key As String) As Integer()
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
@@ -18,6 +27,18 @@ Public Class HistoryFormsTests
         Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
         Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
         Return {bp, CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))}
+    End Function
+
+    ' Opens a history form (on the person, when it takes one) and picks the person's department in its tree.
+    Private Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
+        Dim f = CType(If(GetType(T).GetConstructor({GetType(Integer), GetType(Integer), GetType(Integer)}) Is Nothing,
+                         Activator.CreateInstance(GetType(T)), Activator.CreateInstance(GetType(T), ids(1), ids(0), 1)), T)
+        f.Show()
+        Application.DoEvents()
+        Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
+        tv.SelectedNode = tv.SearchNode(ids(0), tv.Nodes)
+        Application.DoEvents()
+        Return f
     End Function
 
     ' Answers the next message box with the given button (the forms ask before deleting).
@@ -31,53 +52,26 @@ Public Class HistoryFormsTests
         t.Start()
     End Sub
 
-    Private Shared Function Scalar(sql As String, idDt As Integer) As Object
-        Return Db.ExecuteScalar(sql, {P("@DT", idDt)}, False)
-    End Function
-
     <Fact>
     Public Sub Advance_AddedEditedAndDeletedThroughQuaTrinhTamUngForm_AnAmountThatIsNoNumberIsNotSaved()
-        Dim key As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim ids = NewPerson(key)
-        Dim f As New QuaTrinhTamUngForm()
+        Dim ids = NewPerson("T" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Const SUM As String = "SELECT IFNULL(SUM(TIEN_VN), -1) FROM DT_QTTAMUNG WHERE ID_DT = @K"
+        Dim f = Open(Of QuaTrinhTamUngForm)(ids, "TreeDonVi")
         Try
-            f.Show()
-            Application.DoEvents()
-            Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "TreeDonVi")
-            tree.SelectedNode = tree.SearchNode(ids(0), tree.Nodes)
-            Application.DoEvents()
-            Ctl(Of ToolStripButton)(f, "ToolItemNew").PerformClick()
+            Click(f, "ToolItemNew")
             Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dtNgay").Value = #5/4/2026#
-            Ctl(Of TextBox)(f, "txtLyDo").Text = key
-            Ctl(Of TextBox)(f, "txtTamUng").Text = "1.5tr"
-            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
-            Ctl(Of TextBox)(f, "txtTamUng").Text = "1500000"
-            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
-            Assert.Equal(1500000D, CDec(Scalar("SELECT TIEN_VN FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
-
-            Ctl(Of TextBox)(f, "txtTamUng").Text = "2000000"
-            Ctl(Of ToolStripButton)(f, "ToolItemSave").PerformClick()
-            Assert.Equal(2000000D, CDec(Scalar("SELECT SUM(TIEN_VN) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
-
+            For Each amount In {"1.5tr", "1500000", "2000000"}
+                Ctl(Of TextBox)(f, "txtTamUng").Text = amount
+                Click(f, "ToolItemSave")
+                Assert.Equal(If(amount = "1.5tr", -1D, CDec(amount)), Num(SUM, ids(1)))
+            Next
             Answer(DialogResult.Yes)
-            Ctl(Of ToolStripButton)(f, "ToolItemDelete").PerformClick()
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTTAMUNG WHERE ID_DT = @DT", ids(1))))
+            Click(f, "ToolItemDelete")
+            Assert.Equal(-1D, Num(SUM, ids(1)))
         Finally
             f.Close()
         End Try
     End Sub
-
-    ' Opens a history form on the person's department (its tree node picked) and the person.
-    Private Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
-        Dim f = CType(Activator.CreateInstance(GetType(T), ids(1), ids(0), 1), T)
-        f.Show()
-        Application.DoEvents()
-        Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
-        tv.SelectedNode = tv.SearchNode(ids(0), tv.Nodes)
-        Application.DoEvents()
-        Return f
-    End Function
 
     <Fact>
     Public Sub InsuranceBook_AddedEditedAndDeletedThroughQuaTrinhBHXHForm()
@@ -85,68 +79,47 @@ Public Class HistoryFormsTests
         Dim ids = NewPerson(key)
         Dim f = Open(Of QuaTrinhBHXHForm)(ids, "BoPhanMainControl")
         Try
-            Ctl(Of ToolStripButton)(f, "btnAdd").PerformClick()
-            Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key
-            Dim qt = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grvQuaTrinhBHXH").DataSource, DataTable)
-            qt.Rows.Add(qt.NewRow())
-            Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
-            Assert.Equal(key, CStr(Scalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @DT", ids(1))))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @DT", ids(1))))
-
-            Ctl(Of ToolStripButton)(f, "btnEdit").PerformClick()
-            Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key & "9"
-            Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
-            Assert.Equal(key & "9", CStr(Scalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @DT", ids(1))))
-
+            For Each button In {"btnAdd", "btnEdit"}
+                Click(f, button)
+                Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key & button
+                Dim qt = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grvQuaTrinhBHXH").DataSource, DataTable)
+                If button = "btnAdd" Then qt.Rows.Add(qt.NewRow())
+                Click(f, "btnSave")
+                Assert.Equal(key & button, CStr(Db.ExecuteScalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @K", {P("@K", ids(1))}, False)))
+                Assert.Equal(1D, Num("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @K", ids(1)))
+            Next
             Answer(DialogResult.Yes)
-            Ctl(Of ToolStripButton)(f, "btnDelete").PerformClick()
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @DT", ids(1))))
+            Click(f, "btnDelete")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @K", ids(1)))
         Finally
             f.Close()
         End Try
-    End Sub
-
-    ' Fills the coefficient form's scale, step and value and clicks Save.
-    Private Shared Sub SaveCoefficient(f As HeSoLuongForm, ngach As Integer, bac As Integer, value As Double, button As String)
-        Ctl(Of ToolStripButton)(f, button).PerformClick()
-        Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbNgach").SelectedValue = ngach
-        Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbID_BAC_LUONG").SelectedValue = bac
-        Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "txtHE_SO_LUONG").Value = value
-        Ctl(Of ToolStripButton)(f, "btnSave").PerformClick()
     End Sub
 
     <Fact>
     Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
         Dim key As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 6)
         NewPerson(key)
-        Dim ngach = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_NGACH), 0) + 1 FROM tblHRM_NAMNGACHLUONG", Nothing, False))
+        Dim ngach = CInt(Num("SELECT IFNULL(MAX(ID_NGACH), 0) + @K FROM tblHRM_NAMNGACHLUONG", 1))
         Db.Execute("INSERT INTO tblHRM_NAMNGACHLUONG (ID_NGACH, MA_NGACH, TEN_NGACH) VALUES (@ID, @MA, @MA)", {P("@ID", ngach), P("@MA", key)}, False)
-        Dim bac = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_BAC_LUONG), 0) + 1 FROM bit1BacLuong", Nothing, False))
+        Dim bac = CInt(Num("SELECT IFNULL(MAX(ID_BAC_LUONG), 0) + @K FROM bit1BacLuong", 1))
         Db.Execute("INSERT INTO bit1BacLuong (ID_BAC_LUONG, MA_BAC_LUONG, TEN_BAC_LUONG) VALUES (@ID, @MA, @MA)", {P("@ID", bac), P("@MA", key)}, False)
-        Dim count = Function() CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False))
-        Dim f As New HeSoLuongForm()
-        Try
-            f.Show()
-            Application.DoEvents()
-            SaveCoefficient(f, ngach, bac, 2.34, "btnAdd")
-            Assert.Equal(2.34D, CDec(Db.ExecuteScalar("SELECT HE_SO_LUONG FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False)))
-        Finally
-            f.Close()
-        End Try
-        ' Opened again, the form holds the first coefficient of its list (this one, the list's only row).
-        For Each edit As Boolean In {True, False}
-            f = New HeSoLuongForm()
+        Const HSL As String = "SELECT IFNULL(MAX(HE_SO_LUONG), 0) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K"
+        ' Opened again after adding, the form holds the first coefficient of its list (this one, the only row).
+        For Each button In {"btnAdd", "btnEdit", "btnDelete"}
+            Dim f As New HeSoLuongForm()
             Try
                 f.Show()
                 Application.DoEvents()
-                If edit Then
-                    SaveCoefficient(f, ngach, bac, 2.67, "btnEdit")
-                    Assert.Equal(2.67D, CDec(Db.ExecuteScalar("SELECT HE_SO_LUONG FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @N", {P("@N", ngach)}, False)))
-                Else
-                    Answer(DialogResult.Yes)
-                    Ctl(Of ToolStripButton)(f, "btnDelete").PerformClick()
-                    Assert.Equal(0, count())
+                If button = "btnDelete" Then Answer(DialogResult.Yes)
+                Click(f, button)
+                If button <> "btnDelete" Then
+                    Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbNgach").SelectedValue = ngach
+                    Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbID_BAC_LUONG").SelectedValue = bac
+                    Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "txtHE_SO_LUONG").Value = If(button = "btnAdd", 2.34, 2.67)
+                    Click(f, "btnSave")
                 End If
+                Assert.Equal(If(button = "btnAdd", 2.34D, If(button = "btnEdit", 2.67D, 0D)), Num(HSL, ngach))
             Finally
                 f.Close()
             End Try
@@ -155,20 +128,18 @@ Public Class HistoryFormsTests
 
     <Fact>
     Public Sub Discipline_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhKyLuatForm()
-        Dim key As String = "D" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim ids = NewPerson(key)
+        Dim ids = NewPerson("D" & Guid.NewGuid().ToString("N").Substring(0, 6))
         For Each d As Date In {#2/1/2025#, #3/1/2026#}
-            Db.Execute("INSERT INTO DT_QTKYLUAT (ID_DT, SO_QD, NGAY_KQD) VALUES (@DT, @SO, @NGAY)", {P("@DT", ids(1)), P("@SO", key), P("@NGAY", d)}, False)
+            Db.Execute("INSERT INTO DT_QTKYLUAT (ID_DT, NGAY_KQD) VALUES (@DT, @NGAY)", {P("@DT", ids(1)), P("@NGAY", d)}, False)
         Next
         Dim f = Open(Of QuaTrinhKyLuatForm)(ids, "trvBP")
         Try
             Assert.Equal(2, CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1QuaTrinhKyLuat").DataSource, DataTable).Rows.Count)
-            Answer(DialogResult.No)
-            Ctl(Of ToolStripButton)(f, "bXoa").PerformClick()
-            Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @DT", ids(1))))
-            Answer(DialogResult.Yes)
-            Ctl(Of ToolStripButton)(f, "bXoa").PerformClick()
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @DT", ids(1))))
+            For Each reply In {DialogResult.No, DialogResult.Yes}
+                Answer(reply)
+                Click(f, "bXoa")
+                Assert.Equal(If(reply = DialogResult.No, 2D, 0D), Num("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @K", ids(1)))
+            Next
         Finally
             f.Close()
         End Try
