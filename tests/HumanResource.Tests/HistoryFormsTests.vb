@@ -1,0 +1,147 @@
+' 007's history forms as a user keeps them: a person of a new department, history rows added,
+' changed and deleted through each form's own toolbar, and the checks the forms make.
+Public Class HistoryFormsTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, button As String)
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
+    End Sub
+
+    ' The query's one number, @K given.
+    Private Shared Function Num(sql As String, k As Integer) As Decimal
+        Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
+    End Function
+
+    ' A department and one person in it; returns (ID_BP, ID_DT).
+    Private Shared Function NewPerson(key As String) As Integer()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
+        Return {bp, CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))}
+    End Function
+
+    ' Opens a history form (on the person, when it takes one) and picks the person's department in its tree.
+    Private Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
+        Dim f = CType(If(GetType(T).GetConstructor({GetType(Integer), GetType(Integer), GetType(Integer)}) Is Nothing,
+                         Activator.CreateInstance(GetType(T)), Activator.CreateInstance(GetType(T), ids(1), ids(0), 1)), T)
+        f.Show()
+        Application.DoEvents()
+        Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
+        tv.SelectedNode = tv.SearchNode(ids(0), tv.Nodes)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ' Answers the next message box with the given button (the forms ask before deleting).
+    Private Shared Sub Answer(result As DialogResult)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.GetType().FullName.Contains("MessageBox") Then f.DialogResult = result : t.Stop()
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub Advance_AddedEditedAndDeletedThroughQuaTrinhTamUngForm_AnAmountThatIsNoNumberIsNotSaved()
+        Dim ids = NewPerson("T" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Const SUM As String = "SELECT IFNULL(SUM(TIEN_VN), -1) FROM DT_QTTAMUNG WHERE ID_DT = @K"
+        Dim f = Open(Of QuaTrinhTamUngForm)(ids, "TreeDonVi")
+        Try
+            Click(f, "ToolItemNew")
+            Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dtNgay").Value = #5/4/2026#
+            For Each amount In {"1.5tr", "1500000", "2000000"}
+                Ctl(Of TextBox)(f, "txtTamUng").Text = amount
+                Click(f, "ToolItemSave")
+                Assert.Equal(If(amount = "1.5tr", -1D, CDec(amount)), Num(SUM, ids(1)))
+            Next
+            Answer(DialogResult.Yes)
+            Click(f, "ToolItemDelete")
+            Assert.Equal(-1D, Num(SUM, ids(1)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InsuranceBook_AddedEditedAndDeletedThroughQuaTrinhBHXHForm()
+        Dim key As String = "B" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        Dim f = Open(Of QuaTrinhBHXHForm)(ids, "BoPhanMainControl")
+        Try
+            For Each button In {"btnAdd", "btnEdit"}
+                Click(f, button)
+                Ctl(Of TextBox)(f, "txtMA_BHXH").Text = key & button
+                Dim qt = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grvQuaTrinhBHXH").DataSource, DataTable)
+                If button = "btnAdd" Then qt.Rows.Add(qt.NewRow())
+                Click(f, "btnSave")
+                Assert.Equal(key & button, CStr(Db.ExecuteScalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @K", {P("@K", ids(1))}, False)))
+                Assert.Equal(1D, Num("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @K", ids(1)))
+            Next
+            Answer(DialogResult.Yes)
+            Click(f, "btnDelete")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @K", ids(1)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
+        Dim key As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        NewPerson(key)
+        Dim ngach = CInt(Num("SELECT IFNULL(MAX(ID_NGACH), 0) + @K FROM tblHRM_NAMNGACHLUONG", 1))
+        Db.Execute("INSERT INTO tblHRM_NAMNGACHLUONG (ID_NGACH, MA_NGACH, TEN_NGACH) VALUES (@ID, @MA, @MA)", {P("@ID", ngach), P("@MA", key)}, False)
+        Dim bac = CInt(Num("SELECT IFNULL(MAX(ID_BAC_LUONG), 0) + @K FROM bit1BacLuong", 1))
+        Db.Execute("INSERT INTO bit1BacLuong (ID_BAC_LUONG, MA_BAC_LUONG, TEN_BAC_LUONG) VALUES (@ID, @MA, @MA)", {P("@ID", bac), P("@MA", key)}, False)
+        Const HSL As String = "SELECT IFNULL(MAX(HE_SO_LUONG), 0) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K"
+        ' Opened again after adding, the form holds the first coefficient of its list (this one, the only row).
+        For Each button In {"btnAdd", "btnEdit", "btnDelete"}
+            Dim f As New HeSoLuongForm()
+            Try
+                f.Show()
+                Application.DoEvents()
+                If button = "btnDelete" Then Answer(DialogResult.Yes)
+                Click(f, button)
+                If button <> "btnDelete" Then
+                    Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbNgach").SelectedValue = ngach
+                    Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbID_BAC_LUONG").SelectedValue = bac
+                    Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "txtHE_SO_LUONG").Value = If(button = "btnAdd", 2.34, 2.67)
+                    Click(f, "btnSave")
+                End If
+                Assert.Equal(If(button = "btnAdd", 2.34D, If(button = "btnEdit", 2.67D, 0D)), Num(HSL, ngach))
+            Finally
+                f.Close()
+            End Try
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Discipline_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhKyLuatForm()
+        Dim ids = NewPerson("D" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        For Each d As Date In {#2/1/2025#, #3/1/2026#}
+            Db.Execute("INSERT INTO DT_QTKYLUAT (ID_DT, NGAY_KQD) VALUES (@DT, @NGAY)", {P("@DT", ids(1)), P("@NGAY", d)}, False)
+        Next
+        Dim f = Open(Of QuaTrinhKyLuatForm)(ids, "trvBP")
+        Try
+            Assert.Equal(2, CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1QuaTrinhKyLuat").DataSource, DataTable).Rows.Count)
+            For Each reply In {DialogResult.No, DialogResult.Yes}
+                Answer(reply)
+                Click(f, "bXoa")
+                Assert.Equal(If(reply = DialogResult.No, 2D, 0D), Num("SELECT COUNT(*) FROM DT_QTKYLUAT WHERE ID_DT = @K", ids(1)))
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+End Class
