@@ -6398,6 +6398,8 @@ BEGIN
    WHERE MONTH(t.NGAY_TU) = p_THANG AND YEAR(t.NGAY_TU) = p_NAM
      AND FIND_IN_SET(h.ID_BP, REPLACE(IFNULL(p_PHONG_BAN, ''), ' ', '')) > 0
    ORDER BY b.MA_BP, h.MA_DT, t.NGAY_TU;
+END //
+DELIMITER ;
 
 -- HR dictionaries (h10)
 -- bit1DanToc.Insert reads the new row's name back through DTOC_SCALAR_QUERY.
