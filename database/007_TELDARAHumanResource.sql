@@ -1260,9 +1260,12 @@ CREATE TABLE IF NOT EXISTS bit2QTrNghiPhep (
   DEN_NGAY DATETIME NULL,
   SO_NGAY_NGHI DECIMAL(18,4) NULL,
   ID_LOAI_NGHI INT NULL,
-  PHAN_TRAM VARCHAR(255) NULL,
+  PHAN_TRAM DECIMAL(18,4) NULL,
   TIEN_BHXH DECIMAL(18,4) NULL,
-  GHI_CHU VARCHAR(1000) NULL
+  GHI_CHU VARCHAR(1000) NULL,
+  SO_NGAY_PHEP DECIMAL(18,4) NULL,
+  HE_SO DECIMAL(18,4) NULL,
+  PHEP_NAM_CON DECIMAL(18,4) NULL
 );
 
 CREATE TABLE IF NOT EXISTS bit2QuyLuong (
@@ -6430,7 +6433,7 @@ DROP PROCEDURE IF EXISTS LoadTable_NP;
 DELIMITER //
 CREATE PROCEDURE LoadTable_NP()
 BEGIN
-  SELECT l.* FROM LST_HRM_LOAINGHIPHEP l ORDER BY l.MA_LOAI_NP;
+  SELECT l.*, l.ID_LOAI_NP AS ID_Ref, l.MA_LOAI_NP AS Ma, l.TEN_LOAI_NP AS Ten FROM LST_HRM_LOAINGHIPHEP l ORDER BY l.MA_LOAI_NP;
 END //
 DELIMITER ;
 DROP PROCEDURE IF EXISTS `Insert`;
@@ -6503,3 +6506,17 @@ CREATE TABLE IF NOT EXISTS NS_NHOMNGHANH (
   MA_QUOC_GIA VARCHAR(50) NULL,
   TEN_QUOC_GIA VARCHAR(255) NULL
 );
+
+-- leave history (h9d)
+-- QuaTrinhNghiPhepForm's leave rows (bit2QTrNghiPhep.LoadID_DT, saved by the form's UpdateDataTable) under the
+-- names its grid and checks read: from/to day, days off, the year's leave days, remaining annual leave, the
+-- reason (the row's note), the kind (ID_Ref, shown through LoadTable_NP), the coefficient, the rate and the
+-- amount the rate gives (DAYS); the rows are bit2QTrNghiPhep's, which the payroll reads too.
+CREATE OR REPLACE VIEW bit2QTrNghiPhep_NhanVien AS
+  SELECT t.ID_QTNP, t.ID_DT, t.ID_LOAI_NGHI AS ID_Ref, t.TU_NGAY AS NHANVIEN_TUNGAY, t.DEN_NGAY AS NHANVIEN_DENNGAY,
+         t.SO_NGAY_NGHI AS NHANVIEN_CONGNGAY, t.SO_NGAY_PHEP AS NHANVIEN_PHEPNAM, t.PHEP_NAM_CON AS PHEPNAMCON,
+         t.GHI_CHU AS NHANVIEN_LYDO, t.HE_SO AS HESO, t.PHAN_TRAM AS TYLE, t.TIEN_BHXH AS DAYS
+    FROM bit2QTrNghiPhep t;
+-- As read: with the person the salary coefficient is looked up by (ValidateEdit's ID_USERS_DT).
+CREATE OR REPLACE VIEW bit2QTrNghiPhep_NhanVienDoc AS
+  SELECT v.*, v.ID_DT AS ID_USERS_DT FROM bit2QTrNghiPhep_NhanVien v;

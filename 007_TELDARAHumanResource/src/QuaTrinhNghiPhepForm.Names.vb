@@ -413,7 +413,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     ''' <summary>Writes the changed rows: the leave history (bit2QTrNghiPhep) or the yearly leave days (HRM_QTrNghiPhep); returns the rows written.</summary>
     Private Function UpdateDataTable(ByVal name As String, ByVal table As DataTable, ByVal parameters As Object) As Integer
         If name = "UPDATE_QUATRINHNGHIPHEP1" Then Return Db.SaveTable(table, "HRM_QTrNghiPhep", "ID_QTNP")
-        Return Db.SaveTable(table, "bit2QTrNghiPhep", "ID_QTNP")
+        Return Db.SaveTable(table, "bit2QTrNghiPhep_NhanVien", "ID_QTNP")
     End Function
 
     ''' <summary>Shows a report form.</summary>

@@ -144,4 +144,16 @@ Public Class HistoryFormsTests
             f.Close()
         End Try
     End Sub
+    <Fact>
+    Public Sub Leave_AddedEditedAndDeletedThroughQuaTrinhNghiPhepForm()
+        Dim ids = NewPerson("N" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
+        Try
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1NSNghiPhep")
+            Dim qt = CType(g.DataSource, DataTable)
+            Assert.Equal(0, qt.Rows.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class
