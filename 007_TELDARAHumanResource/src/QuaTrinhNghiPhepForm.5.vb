@@ -3,9 +3,9 @@ Imports TELDARA.CoreLib
 
 Partial Public Class QuaTrinhNghiPhepForm
     Inherits TELDARA.CoreLib.FormBase16
-    Dim theNgayPhep As bit2NhanSuNgayPhep
+    Dim theNgayPhep As New bit2NhanSuNgayPhep
 
-    Dim theQTNP As bit2QTrNghiPhep
+    Dim theQTNP As New bit2QTrNghiPhep
 
     Dim dt1 As DataTable
     Dim dtData As DataTable

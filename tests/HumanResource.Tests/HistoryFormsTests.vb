@@ -147,11 +147,24 @@ Public Class HistoryFormsTests
     <Fact>
     Public Sub Leave_AddedEditedAndDeletedThroughQuaTrinhNghiPhepForm()
         Dim ids = NewPerson("N" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Db.Execute("INSERT INTO bit2_QT_HDLD (ID_DT) VALUES (@DT)", {P("@DT", ids(1))}, False)
+        Const ROW As String = "SELECT IFNULL(SUM(SO_NGAY_NGHI * 100 + ID_LOAI_NGHI), -1) FROM bit2QTrNghiPhep WHERE ID_DT = @K"
         Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
         Try
             Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1NSNghiPhep")
-            Dim qt = CType(g.DataSource, DataTable)
-            Assert.Equal(0, qt.Rows.Count)
+            For Each button In {"btnAdd", "btnEdit"}
+                Click(f, button)
+                ' Adding writes into the grid's empty last line; editing changes the row above it.
+                Dim r = g.Rows.Count - If(button = "btnAdd", 1, 2)
+                g(r, "ID_Ref") = 1 : g(r, "NHANVIEN_TUNGAY") = #6/1/2026# : g(r, "NHANVIEN_DENNGAY") = #6/3/2026#
+                g(r, "NHANVIEN_LYDO") = "Việc riêng" : g(r, "NHANVIEN_PHEPNAM") = 12 : g(r, "HESO") = 2.34
+                g(r, "NHANVIEN_CONGNGAY") = If(button = "btnAdd", 2, 3)
+                Click(f, "btnSave")
+                Assert.Equal(If(button = "btnAdd", 201D, 301D), Num(ROW, ids(1)))
+            Next
+            Answer(DialogResult.Yes)
+            Click(f, "btnDelete")
+            Assert.Equal(-1D, Num(ROW, ids(1)))
         Finally
             f.Close()
         End Try
