@@ -165,6 +165,14 @@ Public Class HistoryFormsTests
             Answer(DialogResult.Yes)
             Click(f, "btnDelete")
             Assert.Equal(-1D, Num(ROW, ids(1)))
+            ' The second tab: the year's leave days and the days taken.
+            Ctl(Of C1.Win.C1Command.C1DockingTab)(f, "tabMain").SelectedIndex = 1
+            Click(f, "btnAdd")
+            g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gNgayPhep")
+            Dim n = g.Rows.Count - 1
+            g(n, "NAM") = 2026 : g(n, "SOPHEPNAM") = 14 : g(n, "NHANVIEN_CONGNGAY") = 3
+            Click(f, "btnSave")
+            Assert.Equal(1403D, Num("SELECT SUM(SO_NGAY_PHEP * 100 + SO_NGAY_NGHI) FROM HRM_QTrNghiPhep WHERE NAM = 2026 AND ID_DT = @K", ids(1)))
         Finally
             f.Close()
         End Try
