@@ -177,4 +177,21 @@ Public Class HistoryFormsTests
             f.Close()
         End Try
     End Sub
+    <Fact>
+    Public Sub Leave_EndingOnItsFirstDayIsNotSavedByQuaTrinhNghiPhepForm()
+        Dim ids = NewPerson("E" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
+        Try
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1NSNghiPhep")
+            Click(f, "btnAdd")
+            Dim r = g.Rows.Count - 1
+            g(r, "ID_Ref") = 1 : g(r, "NHANVIEN_TUNGAY") = #6/1/2026# : g(r, "NHANVIEN_DENNGAY") = #6/1/2026#
+            g(r, "NHANVIEN_LYDO") = "x" : g(r, "NHANVIEN_PHEPNAM") = 12 : g(r, "HESO") = 1 : g(r, "NHANVIEN_CONGNGAY") = 1
+            Answer(DialogResult.OK)
+            Click(f, "btnSave")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM bit2QTrNghiPhep WHERE ID_DT = @K", ids(1)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class
