@@ -3,9 +3,7 @@
 ' out on A4 pages, shows them in a preview window and, from its Print button, sends the same pages
 ' to the printer through a PrintDocument, or with no printer saves them as PNG files as reports do
 ' (TELDARA_PRINT_DIR). The flags are taken as given.
-Imports System.Drawing
 Imports System.Drawing.Printing
-Imports System.Windows.Forms
 
 Namespace C1.Win.C1FlexGrid
 
