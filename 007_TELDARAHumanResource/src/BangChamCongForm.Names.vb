@@ -191,13 +191,4 @@ Partial Public Class BangChamCongForm
     Private Sub XuatExcel(ByVal grid As TELDARA.Controls.GridControl, ByVal tieuDe As String)
         grid.SaveExcelByTELDARA(tieuDe)
     End Sub
-
-    Private Function ShowMessage(ByVal text As String, ByVal seconds As Integer, ByVal icon As MessageBoxIcon, ByVal align As ContentAlignment) As DialogResult
-        Fx.Alert(text, seconds, icon, align)
-        Return DialogResult.OK
-    End Function
-
-    Private Function ShowMessage(ByVal text As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon, ByVal align As ContentAlignment, ByVal caption As String, ByVal defaultButton As eDefaultButton) As DialogResult
-        Return Fx.ThongBao(text, buttons, icon, align, caption, defaultButton)
-    End Function
 End Class
