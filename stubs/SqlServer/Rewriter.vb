@@ -9,7 +9,7 @@
 '   SCOPE_IDENTITY()/@@IDENTITY -> LAST_INSERT_ID(), @@ROWCOUNT -> ROW_COUNT(), NEWID() -> UUID(),
 '   CHARINDEX -> LOCATE, DATALENGTH -> LENGTH, REPLICATE -> REPEAT, IIF -> IF, DB_NAME() -> DATABASE()
 '   CAST(x AS type) / CONVERT(type, x [, style]) -> CAST with MariaDB's types, DATE_FORMAT/STR_TO_DATE
-'   for date styles; CAST(x AS BIT) -> tsql_bit(x) (a helper function the stand-in installs, so that the
+'   for date styles; FORMAT(date, 'yyyyMMdd') (a date pattern) -> DATE_FORMAT; CAST(x AS BIT) -> tsql_bit(x) (a helper function the stand-in installs, so that the
 '   column comes back as a bit); DATEPART/DATENAME/DATEADD/DATEDIFF -> YEAR()/MONTH()/.../DATE_ADD/...
 '   a + b where an operand is a string literal or a string expression -> CONCAT(a, b, ...)
 '   SELECT TOP n ... -> SELECT ... LIMIT n; SELECT alias = expr -> expr AS alias; SELECT @v = expr -> INTO @v
