@@ -74,7 +74,7 @@ Partial Public Class LichNghiForm
     Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         flx1.Clear()
         m_Mode = MenuSelection.VIEW
-        dt = CType(fOBJ.GetDataTable(), DataTable)
+        dt = CType(fOBJ.GetDataTable(), DataTable) : mDtLnngay = dt
         flx1.DataSource = dt
         flx1.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         flx1.AutoSizeRows()
@@ -168,7 +168,7 @@ Partial Public Class LichNghiForm
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
         Reset()
-        m_Mode = MenuSelection.ADD_NEW
+        m_Mode = MenuSelection.ADD_NEW : _status = m_Mode
         MakeButtons(m_Mode)
         ' The grid stays disabled while adding so the selection cannot change under the new entry;
         ' the view branch of MakeButtons enables it again.

@@ -15,7 +15,7 @@ Partial Public Class LichNghiForm
     Private mDtLnngay As DataTable
 
     Private Sub cmdEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEdit.Click
-        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
+        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, "ID_LICHNGHI"))
         If fOBJ.ID_LICHNGHI <= 0 Then
             MsgboxInfo("Không có dữ liệu !", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
@@ -31,7 +31,7 @@ Partial Public Class LichNghiForm
 
     Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDelete.Click
         If mDtLnngay.Rows.Count <= 1 Then Exit Sub
-        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, ""))
+        fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, "ID_LICHNGHI"))
         fOBJ.TenNhanVien = CStr(flx1(flx1.Row, ""))
         If fOBJ.ID_LICHNGHI <= 0 Then Exit Sub
         If MsgboxShow("Nghỉ phép [" & fOBJ.TenNhanVien & "]", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
@@ -99,7 +99,7 @@ Partial Public Class LichNghiForm
         Me.Close()
     End Sub
 
-    Private Sub flx1_AfterRowColChange(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs) Handles flx1.AfterRowColChange
+    Private Sub flx1_AfterRowColChange(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs)
         ' The detail controls are left as they are while _status is 21, 31, 70 or 40, so a row
         ' move cannot overwrite them.
         If _status = 21 Or _status = 31 Or _status = 70 Or _status = 40 Then Exit Sub

@@ -16,44 +16,44 @@ Partial Public Class LichNghiForm
 
       ' More than one row means there is at least one row past the first.
       If flx1.Rows.Count > 1 Then
-         fOBJ.ID_LICHNGHI = CInt(IsNull(flx1(flx1.Row, ""), 0))
-         txtMA_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
-         txtTEN_LICH_NGHI.Text = flx1(flx1.Row, "").ToString()
-         C1dNGAY.Value = flx1(flx1.Row, "")
-         c1nHS_LUONG.Value = flx1(flx1.Row, "")
-         txtDIEN_GIAI.Text = CStr(flx1(flx1.Row, ""))
+         fOBJ.ID_LICHNGHI = CInt(IsNull(flx1(flx1.Row, "ID_LICHNGHI"), 0))
+         txtMA_LICH_NGHI.Text = flx1(flx1.Row, "MA_LICHNGHI").ToString()
+         txtTEN_LICH_NGHI.Text = flx1(flx1.Row, "TEN_LICHNGHI").ToString()
+         C1dNGAY.Value = flx1(flx1.Row, "NGAY_NGHI")
+         c1nHS_LUONG.Value = flx1(flx1.Row, "HESO_CONG")
+         txtDIEN_GIAI.Text = CStr(flx1(flx1.Row, "DIEN_GIAI"))
 
-         If flx1(flx1.Row, "") = True Then
+         If flx1(flx1.Row, "LAP_NGAY") = True Then
             rdLAP_NGAY.Checked = True
          Else
             rdLAP_NGAY.Checked = False
          End If
 
-         If flx1(flx1.Row, "") = True Then
+         If flx1(flx1.Row, "LAP_THU") = True Then
             rdLAP_THU.Checked = True
          Else
             rdLAP_THU.Checked = False
          End If
 
-         If flx1(flx1.Row, "") = True Then
+         If flx1(flx1.Row, "LAP_THANG") = True Then
             rdLAP_THANG.Checked = True
          Else
             rdLAP_THANG.Checked = False
          End If
 
-         If flx1(flx1.Row, "") = True Then
+         If flx1(flx1.Row, "LAP_NAM") = True Then
             rdLAP_NAM.Checked = True
          Else
             rdLAP_NAM.Checked = False
          End If
 
-         If flx1(flx1.Row, "") = True Then
+         If flx1(flx1.Row, "AP_DUNG") = True Then
             chkAP_DUNG.Checked = True
          Else
             chkAP_DUNG.Checked = False
          End If
 
-         o = flx1(flx1.Row, "").ToString()
+         o = flx1(flx1.Row, "RGB_COLOR").ToString()
 
          ' An empty colour string shows white.
          If o = "" Then

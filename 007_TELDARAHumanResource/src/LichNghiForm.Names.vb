@@ -67,7 +67,15 @@ End Class
 
 ''' <summary>The holiday list and the fields LichNghiForm reads and sets under its names.</summary>
 Partial Public Class bit1LichNghi
+    ''' <summary>The count box's value, which the entry keeps (and the form shows again) as HESO_CONG.</summary>
     Public Property SO_NGAY As Integer
+        Get
+            Return CInt(HESO_CONG)
+        End Get
+        Set(ByVal value As Integer)
+            HESO_CONG = value
+        End Set
+    End Property
     Public Property NGHI_LE As Boolean
     Public Property CO_LUONG As Boolean
     Public Property LAP_LAI As Boolean
