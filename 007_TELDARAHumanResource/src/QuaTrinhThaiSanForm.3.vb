@@ -40,7 +40,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
                 ' The empty test must come first because CDbl on an empty value throws. The ElseIf
                 ' only converts a value known to be non-empty and rejects zero or negative counts.
-                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)(""))) Then
+                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)("ID_LOAI_NGHI_THAISAN"))) Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
@@ -49,7 +49,7 @@ Partial Public Class QuaTrinhThaiSanForm
                         ' The first row is always reported as 1.
                         sLoiDong = sLoiDong & "" & CStr(j + 1 - soDongXoa) & ""
                     End If
-                ElseIf CDbl(m_dtThaiSan.Rows(j)("")) <= 0 Then
+                ElseIf CDbl(m_dtThaiSan.Rows(j)("ID_LOAI_NGHI_THAISAN")) <= 0 Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
@@ -57,13 +57,13 @@ Partial Public Class QuaTrinhThaiSanForm
                     End If
                 End If
 
-                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)(""))) Then
+                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)("PHAN_TRAM"))) Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
                         sLoiDong = sLoiDong & "" & CStr(j + 1 - soDongXoa) & ""
                     End If
-                ElseIf CDbl(m_dtThaiSan.Rows(j)("")) <= 0 Then
+                ElseIf CDbl(m_dtThaiSan.Rows(j)("PHAN_TRAM")) <= 0 Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
@@ -71,13 +71,13 @@ Partial Public Class QuaTrinhThaiSanForm
                     End If
                 End If
 
-                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)(""))) Then
+                If String.IsNullOrEmpty(CostConverter.ToString(m_dtThaiSan.Rows(j)("SO_NGAY_NGHI"))) Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
                         sLoiDong = sLoiDong & "" & CStr(j + 1 - soDongXoa) & ""
                     End If
-                ElseIf CDbl(m_dtThaiSan.Rows(j)("")) <= 0 Then
+                ElseIf CDbl(m_dtThaiSan.Rows(j)("SO_NGAY_NGHI")) <= 0 Then
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
@@ -109,6 +109,7 @@ Partial Public Class QuaTrinhThaiSanForm
         ' loading the lists does not trigger reloads.
         m_bDaLoad = False
         LoadDonVi()
+        m_bDaLoad = True
     End Sub
 
     Private Sub cboDonVi_SelectedValueChanged(sender As Object, e As EventArgs) Handles obbDonVi.SelectedValueChanged
