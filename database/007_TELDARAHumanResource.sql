@@ -759,15 +759,10 @@ CREATE TABLE IF NOT EXISTS tbl_bit2HS_QTrCongTac (
   ID_QTCT INT NOT NULL AUTO_INCREMENT PRIMARY KEY
 );
 
-CREATE TABLE IF NOT EXISTS tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline (
-  ID_DT INT NULL,
-  TU_NGAY DATETIME NULL
-);
-
-CREATE TABLE IF NOT EXISTS tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline_PRINT (
-  ID_DT INT NULL,
-  TU_NGAY DATETIME NULL
-);
+-- bit2QTrCongTac.LoadID_DT / LoadID_DT_print: the person's work-history rows, as the table holds them.
+DROP TABLE IF EXISTS tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline, tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline_PRINT;
+CREATE OR REPLACE VIEW tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline AS SELECT * FROM tbl_bit2HS_QTrCongTac;
+CREATE OR REPLACE VIEW tbl_bit2HS_QTrCongTac_ID_DT_RewardAndDiscipline_PRINT AS SELECT * FROM tbl_bit2HS_QTrCongTac;
 
 CREATE TABLE IF NOT EXISTS tongiao (
   ID_TGIAO INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -5361,15 +5356,18 @@ BEGIN
 END //
 DELIMITER ;
 
--- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department and position names
+-- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department and position names,
+-- under the names QuaTrinhThuyenChuyenForm reads (its UpdateDataTable saves them back under the table's)
 DROP PROCEDURE IF EXISTS spd_Load_QTTHUYENCHUYEN;
 DELIMITER //
 CREATE PROCEDURE spd_Load_QTTHUYENCHUYEN(IN p_ID_DT INT)
 BEGIN
-  SELECT t.*, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI, v.TEN_CVU AS TEN_CV FROM DT_QTTHUYENCHUYEN t
+  SELECT t.ID_QTTCHUYEN, t.ID_DT, t.ID_BP_CU AS ID_DON_VI_CU, t.ID_BP_MOI AS ID_DON_VI_MOI, t.TO_NHOM_CU, t.TO_NHOM_MOI, t.ID_CV,
+         t.NGAY_KQD AS NGAY_QUYET_DINH, t.NGAY_CHUYEN AS NGAY_HIEU_LUC, t.SO_QD AS SO_QUYET_DINH, t.LYDO_CHUYEN AS LY_DO,
+         t.NGUOI_KQD AS NGUOI_KY, t.GHICHU AS GHI_CHU, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI, v.TEN_CVU AS TEN_CV FROM DT_QTTHUYENCHUYEN t
     LEFT JOIN bit1BoPhan c ON c.ID_BP = t.ID_BP_CU LEFT JOIN bit1BoPhan m ON m.ID_BP = t.ID_BP_MOI
     LEFT JOIN PM_1CHUCVU v ON v.ID_CVU = t.ID_CV
-   WHERE IFNULL(p_ID_DT, 0) = 0 OR t.ID_DT = p_ID_DT
+   WHERE t.ID_DT = p_ID_DT
    ORDER BY t.NGAY_CHUYEN;
 END //
 DELIMITER ;

@@ -112,7 +112,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             If m_ID_DT <> 0 Then
                 ' The search for the remembered employee ID starts below the fixed rows in the
                 ' column named "". The cell selected is the first scrollable column.
-                grdDinhKem.Select(grdDinhKem.FindRow(m_ID_DT, grdDinhKem.Rows.Fixed, grdDinhKem.Cols("").Index, False), grdDinhKem.Cols.Fixed + 1)
+                grdDinhKem.Select(grdDinhKem.FindRow(m_ID_DT, grdDinhKem.Rows.Fixed, grdDinhKem.Cols("ID_DT").Index, False), grdDinhKem.Cols.Fixed + 1)
             End If
             lblCount.Text = dt_QuaTrinh.Rows.Count.ToString()
             LoadQuaTrinh()
@@ -129,7 +129,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         m_ID_DT = 0
         Try
             If grdDinhKem.Row <> -1 AndAlso grdDinhKem.Rows.Count - grdDinhKem.Rows.Fixed > 0 Then
-                m_ID_DT = CInt(grdDinhKem(grdDinhKem.Row, ""))
+                m_ID_DT = CInt(grdDinhKem(grdDinhKem.Row, "ID_DT"))
                 Label14.Text = CStr(grdDinhKem(grdDinhKem.RowSel, "MAHS"))
             Else
                 Label14.Text = ""

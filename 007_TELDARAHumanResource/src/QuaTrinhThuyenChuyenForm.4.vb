@@ -170,10 +170,10 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             For i As Integer = 0 To Me.dtLSTC.Rows.Count - 1
                 ' Deleted rows are skipped because reading their current values throws.
                 If Me.dtLSTC.Rows(i).RowState <> DataRowState.Deleted Then
-                    If String.IsNullOrEmpty(CStr(Me.dtLSTC.Rows(i).Item(""))) Then
+                    If String.IsNullOrEmpty(Convert.ToString(Me.dtLSTC.Rows(i).Item("ID_DT"))) Then
                         ' New rows without an owner id get the selected employee's id before
                         ' saving.
-                        Me.dtLSTC.Rows(i).Item("") = Me.m_ID_DT
+                        Me.dtLSTC.Rows(i).Item("ID_DT") = Me.m_ID_DT
                     End If
                 End If
             Next

@@ -360,7 +360,7 @@ Partial Public Class bit2QTrThuyenChuyen
     Public Function Delete_All(Optional ID_DT As Long = 0) As Integer
         Dim iReturn As Integer
         Dim sSQL As String
-        sSQL = "DELETE FROM DT_QTTHUYENCHUYEN"
+        sSQL = "DELETE FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @ID_DT"
         Try
             Dim _params As DbParameter() = New DbParameter(0) {}
             ' An argument of 0 or less uses Me.ID_DT, and the log line records Me.ID_DT.

@@ -2,25 +2,25 @@
 ' changed and deleted through each form's own toolbar, and the checks the forms make.
 Public Class HistoryFormsTests
 
-    Private Shared Function P(name As String, value As Object) As DbParameter
+    Friend Shared Function P(name As String, value As Object) As DbParameter
         Return New DbParameter(name, value, False)
     End Function
 
-    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+    Friend Shared Function Ctl(Of T)(f As Form, name As String) As T
         Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
     End Function
 
-    Private Shared Sub Click(f As Form, button As String)
+    Friend Shared Sub Click(f As Form, button As String)
         Ctl(Of ToolStripButton)(f, button).PerformClick()
     End Sub
 
     ' The query's one number, @K given.
-    Private Shared Function Num(sql As String, k As Integer) As Decimal
+    Friend Shared Function Num(sql As String, k As Integer) As Decimal
         Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
     End Function
 
     ' A department and one person in it; returns (ID_BP, ID_DT).
-    Private Shared Function NewPerson(key As String) As Integer()
+    Friend Shared Function NewPerson(key As String) As Integer()
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
         Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
@@ -30,7 +30,7 @@ Public Class HistoryFormsTests
     End Function
 
     ' Opens a history form (on the person, when it takes one) and picks the person's department in its tree.
-    Private Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
+    Friend Shared Function Open(Of T As Form)(ids As Integer(), tree As String) As T
         Dim f = CType(If(GetType(T).GetConstructor({GetType(Integer), GetType(Integer), GetType(Integer)}) Is Nothing,
                          Activator.CreateInstance(GetType(T)), Activator.CreateInstance(GetType(T), ids(1), ids(0), 1)), T)
         f.Show()
@@ -42,7 +42,7 @@ Public Class HistoryFormsTests
     End Function
 
     ' Answers the next message box with the given button (the forms ask before deleting).
-    Private Shared Sub Answer(result As DialogResult)
+    Friend Shared Sub Answer(result As DialogResult)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()

@@ -1,0 +1,41 @@
+' 007's transfer, work and contract histories as a user keeps them (helpers of HistoryFormsTests).
+Public Class HistoryContractWorkTests
+    Private Shared Function Sql(text As String, ParamArray args As Object()) As Object
+        Dim ps = args.Select(Function(a, i) HistoryFormsTests.P("@" & i, a)).ToArray()
+        Return Db.ExecuteScalar(text, ps, False)
+    End Function
+
+    <Fact>
+    Public Sub Transfer_AddedEditedAndDeletedThroughQuaTrinhThuyenChuyenForm_NotToTheSameDepartment()
+        Dim key As String = "C" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = HistoryFormsTests.NewPerson(key)
+        Dim other = HistoryFormsTests.NewPerson(key & "O")
+        Sql("INSERT INTO bit2_QT_HDLD (ID_DT) VALUES (@0)", ids(1))
+        Sql("INSERT INTO DT_QTTHUYENCHUYEN (ID_DT, ID_BP_CU, ID_BP_MOI) VALUES (@0, @1, @1)", other(1), other(0))
+        Const ROW As String = "SELECT IFNULL(MAX(CONCAT(ID_BP_MOI, '/', IFNULL(SO_QD, ''))), '-') FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @0"
+        Dim f = HistoryFormsTests.Open(Of QuaTrinhThuyenChuyenForm)(ids, "TreeView")
+        Try
+            Dim g = HistoryFormsTests.Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdQuaTrinhThuyenChuyen")
+            HistoryFormsTests.Click(f, "btAdd")
+            Dim r = g.Rows.Count - 1
+            g(r, "NGAY_QUYET_DINH") = #3/2/2026# : g(r, "NGAY_HIEU_LUC") = #4/1/2026#
+            For Each target In {ids(0), other(0)}
+                g(r, "ID_DON_VI_CU") = ids(0) : g(r, "ID_DON_VI_MOI") = target
+                If target = ids(0) Then HistoryFormsTests.Answer(DialogResult.OK)
+                HistoryFormsTests.Click(f, "btSave")
+                Assert.Equal(If(target = ids(0), "-", other(0) & "/"), CStr(Sql(ROW, ids(1))))
+            Next
+            HistoryFormsTests.Click(f, "btEdit")
+            g(g.Rows.Count - 2, "SO_QUYET_DINH") = key
+            HistoryFormsTests.Click(f, "btSave")
+            Assert.Equal(other(0) & "/" & key, CStr(Sql(ROW, ids(1))))
+            HistoryFormsTests.Answer(DialogResult.Yes)
+            HistoryFormsTests.Click(f, "btDelete")
+            Assert.Equal("-", CStr(Sql(ROW, ids(1))))
+            Assert.Equal(other(0) & "/", CStr(Sql(ROW, other(1))))
+        Finally
+            HistoryFormsTests.Answer(DialogResult.Yes)
+            f.Close()
+        End Try
+    End Sub
+End Class
