@@ -111,7 +111,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             blnByAction = True
             If m_ID_DT <> 0 Then
                 ' The search for the remembered employee ID starts below the fixed rows in the
-                ' column named "". The cell selected is the first scrollable column.
+                ' ID_DT column. The cell selected is the first scrollable column.
                 grdDinhKem.Select(grdDinhKem.FindRow(m_ID_DT, grdDinhKem.Rows.Fixed, grdDinhKem.Cols("ID_DT").Index, False), grdDinhKem.Cols.Fixed + 1)
             End If
             lblCount.Text = dt_QuaTrinh.Rows.Count.ToString()

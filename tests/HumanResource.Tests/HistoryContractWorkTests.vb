@@ -34,8 +34,40 @@ Public Class HistoryContractWorkTests
             Assert.Equal("-", CStr(Sql(ROW, ids(1))))
             Assert.Equal(other(0) & "/", CStr(Sql(ROW, other(1))))
         Finally
-            HistoryFormsTests.Answer(DialogResult.Yes)
+            HistoryFormsTests.Click(f, "btCancel")
             f.Close()
         End Try
+    End Sub
+
+    ' The person's rows of the table are listed; the form's delete asks, keeps them on No and deletes only them on Yes.
+    Private Shared Sub ListedAndDeletedOnlyWhenConfirmed(Of T As Form)(table As String, tree As String, grid As String, delete As String)
+        Dim key As String = "W" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = HistoryFormsTests.NewPerson(key), other = HistoryFormsTests.NewPerson(key & "O")
+        For Each id In {ids(1), other(1)}
+            Sql("INSERT INTO " & table & " (ID_DT) VALUES (@0)", id)
+        Next
+        Dim count = "SELECT COUNT(*) FROM " & table & " WHERE ID_DT = @0"
+        Dim f = HistoryFormsTests.Open(Of T)(ids, tree)
+        Try
+            Assert.Equal(1, CType(HistoryFormsTests.Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, grid).DataSource, DataTable).Rows.Count)
+            For Each reply In {DialogResult.No, DialogResult.Yes}
+                HistoryFormsTests.Answer(reply)
+                HistoryFormsTests.Click(f, delete)
+                Assert.Equal(If(reply = DialogResult.No, 1, 0), CInt(Sql(count, ids(1))))
+            Next
+            Assert.Equal(1, CInt(Sql(count, other(1))))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WorkHistory_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhCongTacForm()
+        ListedAndDeletedOnlyWhenConfirmed(Of QuaTrinhCongTacForm)("tbl_bit2HS_QTrCongTac", "TreeView_Grid", "SGrid_Grid", "ToolStripButton_Delete")
+    End Sub
+
+    <Fact>
+    Public Sub Contracts_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhHopDongForm()
+        ListedAndDeletedOnlyWhenConfirmed(Of QuaTrinhHopDongForm)("bit2_QT_HDLD", "trvBP", "c1gQTHDLD", "btnDelete")
     End Sub
 End Class
