@@ -290,7 +290,7 @@ Public Class bit2QTrDaoTao
 
         Status = 0
 
-        SQL = "Delete DT_QuaTrinh where 1=1"
+        SQL = "Delete DT_QuaTrinh where 1=1 AND ID_DT = @ID_DT"
 
         Try
             Dim [ParamArray](0) As CoreLib.DbParameter
