@@ -38,10 +38,10 @@ Partial Public Class QuaTrinhKyLuatForm
             If dtTo.Rows(z).RowState = DataRowState.Deleted Then Continue For
             Dim strDong As String = ""
             If IsDBNull(dtTo.Rows(z)("NGAY_KQD")) Then
-                strDong = "Dòng " & (z + 1 - soDongXoa) & ": chưa nhập ngày kỷ luật. "
+                strDong = "" & (z + 1 - soDongXoa) & ""
             End If
             If Trim(dtTo.Rows(z)("LYDO_KL").ToString()) = "" Then
-                strDong = "Dòng " & (z + 1 - soDongXoa) & ": chưa nhập nội dung kỷ luật. "
+                strDong = "" & (z + 1 - soDongXoa) & ""
             End If
             If strDong <> "" Then
                 strLoi = strLoi & strDong
@@ -54,7 +54,7 @@ Partial Public Class QuaTrinhKyLuatForm
         Next
         ' An empty error list means every remaining row passed.
         If strLoi = "" Then Return True
-        MessageBox.Show("Vui lòng nhập đầy đủ thông tin khi đã chọn. " & strLoi, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+        MessageBox.Show("" & strLoi, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         Return False
     End Function
 
@@ -100,7 +100,7 @@ Partial Public Class QuaTrinhKyLuatForm
             If KiemTraDonVi() Then
                 LoadBoPhan()
             Else
-                ShowNotify("Vui lòng lưu hoặc hủy thay đổi trước khi chọn phòng ban khác.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' The combo is put back to the value kept in its Tag.
                 SetComboValue(cboDonVi, cboDonVi.Tag)
             End If
@@ -144,7 +144,7 @@ Partial Public Class QuaTrinhKyLuatForm
             MessageBox.Show("Chưa chọn đối tượng", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Return
         End If
-        If MessageBox.Show("Bạn có muốn xóa tất cả quá trình kỷ luật của " & lblNV.Text & " không?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then Return
+        If MessageBox.Show("" & lblNV.Text & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> DialogResult.Yes Then Return
         Me.bit2QTrKyLuat.Delete_AllQTCT(m_ID_DT)
         LoadDuLieu()
     End Sub
@@ -177,7 +177,7 @@ Partial Public Class QuaTrinhKyLuatForm
             c1QuaTrinhKyLuat.FinishEditing(False)
             Me.BindingContext(dtTo).EndCurrentEdit()
             If dtTo.GetChanges() Is Nothing Then
-                ShowNotify("Không có thay đổi để lưu.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ChangeCurrentType(Me.CurrentType)
                 Return
             End If
@@ -191,10 +191,10 @@ Partial Public Class QuaTrinhKyLuatForm
                 End If
             Next
             If UpdateTable("", dtTo, Nothing) > 0 Then
-                ShowNotify("Đã lưu quá trình kỷ luật.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 LoadDuLieu()
             Else
-                ShowNotify("Không có dòng nào được lưu.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                ShowNotify("", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End If
             Me.CurrentType = 0
             ChangeCurrentType(Me.CurrentType)
