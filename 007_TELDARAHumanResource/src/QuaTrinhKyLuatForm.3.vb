@@ -37,10 +37,10 @@ Partial Public Class QuaTrinhKyLuatForm
             ' any value is read.
             If dtTo.Rows(z).RowState = DataRowState.Deleted Then Continue For
             Dim strDong As String = ""
-            If IsDBNull(dtTo.Rows(z)("")) Then
+            If IsDBNull(dtTo.Rows(z)("NGAY_KQD")) Then
                 strDong = "" & (z + 1 - soDongXoa) & ""
             End If
-            If Trim(dtTo.Rows(z)("").ToString()) = "" Then
+            If Trim(dtTo.Rows(z)("LYDO_KL").ToString()) = "" Then
                 strDong = "" & (z + 1 - soDongXoa) & ""
             End If
             If strDong <> "" Then
@@ -48,7 +48,7 @@ Partial Public Class QuaTrinhKyLuatForm
                 ' Only new rows that failed the check get the person ID here; rows already in the
                 ' table keep their stored value.
                 If dtTo.Rows(z).RowState = DataRowState.Added Then
-                    dtTo.Rows(z)("") = m_ID_DT
+                    dtTo.Rows(z)("ID_DT") = m_ID_DT
                 End If
             End If
         Next
@@ -186,8 +186,8 @@ Partial Public Class QuaTrinhKyLuatForm
             ' without it.
             For s As Integer = 0 To dtTo.Rows.Count - 1
                 If dtTo.Rows(s).RowState = DataRowState.Deleted Then Continue For
-                If IsDBNull(dtTo.Rows(s)("")) Then
-                    dtTo.Rows(s)("") = m_ID_DT
+                If IsDBNull(dtTo.Rows(s)("ID_DT")) Then
+                    dtTo.Rows(s)("ID_DT") = m_ID_DT
                 End If
             Next
             If UpdateTable("", dtTo, Nothing) > 0 Then
