@@ -21,13 +21,25 @@ Public Class HistoryHealthTests
         Return CStr(Db.ExecuteScalar(sql, {New DbParameter("@K", k, False)}, False))
     End Function
 
-    ' A woman in a department of her own; returns (ID_BP, ID_DT).
-    Private Shared Function Woman(code As String) As Integer()
+    ' A woman in a department of her own, under a new code that starts with the letter; returns (ID_BP, ID_DT).
+    Private Shared Function Woman(letter As String) As Integer()
+        Dim code = letter & Guid.NewGuid().ToString("N").Substring(0, 7)
         Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @K, @K)", {New DbParameter("@K", code, False)}, False)
         Dim bp = CInt(Value("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @K", code))
         Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV, GIOI_TINH) VALUES (@K, @K, @K, " & bp & ", 1, 0)", {New DbParameter("@K", code, False)}, False)
         Return {bp, CInt(Value("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @K", code))}
     End Function
+
+    ' Shows the form, takes the steps and closes it.
+    Private Shared Sub Use(f As Form, steps As Action)
+        f.Show()
+        Application.DoEvents()
+        Try
+            steps()
+        Finally
+            f.Close()
+        End Try
+    End Sub
 
     ' Gives the next message box the given answer.
     Private Shared Sub Reply(answer As DialogResult)
@@ -46,9 +58,7 @@ Public Class HistoryHealthTests
         ' The form deletes no entry while the list holds only one, so another stands beside it.
         Db.Execute("INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI) VALUES (@K, @K)", {New DbParameter("@K", "x" & code, False)}, False)
         Dim f As New LichNghiForm()
-        f.Show()
-        Application.DoEvents()
-        Try
+        Use(f, Sub()
             Dim grid = CType(Member(f, "flx1"), C1.Win.C1FlexGrid.C1FlexGrid)
             Dim count = CType(Member(f, "c1nHS_LUONG"), C1.Win.C1Input.C1NumericEdit)
             Press(f, "btnAdd")
@@ -70,19 +80,15 @@ Public Class HistoryHealthTests
                 End If
                 Assert.Equal(If(button = "btnEdit", "Tết Dương lịch 2", "-"), Value(ROW, code))
             Next
-        Finally
-            f.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Maternity_AddedEditedAndDeletedThroughQuaTrinhThaiSanForm_ARowWithoutItsKindIsNotSaved()
-        Dim ids = Woman("M" & Guid.NewGuid().ToString("N").Substring(0, 7))
+        Dim ids = Woman("M")
         Const TOTAL As String = "SELECT IFNULL(SUM(SO_NGAY_NGHI), -1) FROM bit2QtrThaiSan WHERE ID_DT = @K"
         Dim f As New QuaTrinhThaiSanForm()
-        f.Show()
-        Application.DoEvents()
-        Try
+        Use(f, Sub()
             ' Opened from the menu: the user picks her department, then her in the staff list.
             Dim tree = CType(Member(f, "TreeDataEntry"), TELDARA.Controls.TreeViewControl)
             tree.SelectedNode = tree.SearchNode(ids(0), tree.Nodes)
@@ -105,22 +111,18 @@ Public Class HistoryHealthTests
                 Press(f, "btnSave")
                 Assert.Equal(days, CDec(Value(TOTAL, ids(1))))
             Next
-        Finally
-            f.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HealthChecks_EditedOnlyWithALabourContract_DeletedThroughQuaTrinhKhamSucKhoeForm()
-        Dim ids = Woman("K" & Guid.NewGuid().ToString("N").Substring(0, 7))
+        Dim ids = Woman("K")
         Const CHECKS As String = "SELECT COUNT(*) FROM DT_QTTTSK WHERE ID_DT = @K"
         For Each d In {#3/1/2025#, #3/1/2026#}
             Db.Execute("INSERT INTO DT_QTTTSK (ID_DT, NGAY_KHAM, TTSK) VALUES (@K, @D, 'Loại 1')", {New DbParameter("@K", ids(1), False), New DbParameter("@D", d, False)}, False)
         Next
         Dim f As New QuaTrinhKhamSucKhoeForm(ids(1), ids(0), 1)
-        f.Show()
-        Application.DoEvents()
-        Try
+        Use(f, Sub()
             Dim grid = CType(Member(f, "GridChiTiet"), C1.Win.C1FlexGrid.C1FlexGrid)
             Assert.Equal(2, CType(grid.DataSource, DataTable).Rows.Count)
             For Each contract In {False, True}
@@ -133,8 +135,6 @@ Public Class HistoryHealthTests
             Reply(DialogResult.Yes)
             Press(f, "ToolStripButton4")
             Assert.Equal("0", Value(CHECKS, ids(1)))
-        Finally
-            f.Close()
-        End Try
+        End Sub)
     End Sub
 End Class
