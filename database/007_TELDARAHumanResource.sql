@@ -6544,3 +6544,27 @@ DELIMITER ;
 -- The base salary (lương cơ sở, 2.340.000 đồng, as MUC_DONG_BHXH_TOI_DA's note gives it) that QuaTrinhNghiPhepForm
 -- figures a leave row's amount on.
 INSERT INTO NS_LUONGCOBAN (LUONG) SELECT 2340000 FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM NS_LUONGCOBAN);
+
+-- h4b
+-- Salary history (QuaTrinhLuongForm): its check reads a salary change's effective date as Ngayhl, the date the
+-- rest of the program reads as NGAY_TGL (bit2QTrTangGiamLuong.NgayHieuLuc, the payroll's salary in force);
+-- whichever name a statement sets is copied to the other.
+ALTER TABLE QD_TANGLUONG ADD COLUMN IF NOT EXISTS Ngayhl DATETIME NULL;
+DROP TRIGGER IF EXISTS QD_TANGLUONG_bi;
+DELIMITER //
+CREATE TRIGGER QD_TANGLUONG_bi BEFORE INSERT ON QD_TANGLUONG FOR EACH ROW
+BEGIN
+  SET NEW.NGAY_TGL = IFNULL(NEW.NGAY_TGL, NEW.Ngayhl), NEW.Ngayhl = NEW.NGAY_TGL;
+  -- The form writes every column of a new row, the unticked insurance/tax flags as NULL: they stay unticked.
+  SET NEW.CO_BHXH = IFNULL(NEW.CO_BHXH, 0), NEW.CO_BHYT = IFNULL(NEW.CO_BHYT, 0), NEW.CO_BHTN = IFNULL(NEW.CO_BHTN, 0),
+      NEW.CO_KPCD = IFNULL(NEW.CO_KPCD, 0), NEW.CO_THUE_TN = IFNULL(NEW.CO_THUE_TN, 0);
+END //
+DELIMITER ;
+DROP TRIGGER IF EXISTS QD_TANGLUONG_bu;
+DELIMITER //
+CREATE TRIGGER QD_TANGLUONG_bu BEFORE UPDATE ON QD_TANGLUONG FOR EACH ROW
+BEGIN
+  IF NOT (NEW.Ngayhl <=> OLD.Ngayhl) THEN SET NEW.NGAY_TGL = NEW.Ngayhl; ELSE SET NEW.Ngayhl = NEW.NGAY_TGL; END IF;
+END //
+DELIMITER ;
+UPDATE QD_TANGLUONG SET Ngayhl = NGAY_TGL WHERE Ngayhl IS NULL AND NGAY_TGL IS NOT NULL;

@@ -1,0 +1,92 @@
+' 007's salary histories as a user keeps them: a person of a new department, salary changes added,
+' changed and deleted through the form's own toolbar, and the date check it makes.
+Public Class HistorySalaryTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, button As String)
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
+    End Sub
+
+    Private Shared Function Num(sql As String, k As Integer) As Decimal
+        Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
+    End Function
+
+    ' A department and one person in it, opened in the form; returns the form and the person's ID_DT.
+    Private Shared Function Open(Of T As Form)(key As String, ByRef idDT As Integer) As T
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
+        idDT = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))
+        Dim f = CType(Activator.CreateInstance(GetType(T), idDT, bp, 1), T)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ' Answers the next message box with the given button.
+    Private Shared Sub Answer(result As DialogResult)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.GetType().FullName.Contains("MessageBox") Then f.DialogResult = result : t.Stop()
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub SalaryChange_AddedEditedAndDeletedThroughQuaTrinhLuongForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhLuongForm)("L" & Guid.NewGuid().ToString("N").Substring(0, 6), id)
+        Const ROW As String = "SELECT IFNULL(SUM(HE_SO_LUONG * 100 + MONTH(NGAY_TGL)), -1) FROM QD_TANGLUONG WHERE ID_DT = @K"
+        Try
+            Dim dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
+            Click(f, "btnThem")
+            Dim r = dt.NewRow()
+            dt.Rows.Add(r)
+            r("Ngayhl") = #3/1/2026# : r("HE_SO_LUONG") = 2.34
+            Click(f, "tsSave")
+            Assert.Equal(237D, Num(ROW, id))
+            ' Saved rows are read again; the change is made on the row as read.
+            dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
+            Click(f, "btnSua")
+            dt.Rows(0)("Ngayhl") = #4/1/2026# : dt.Rows(0)("HE_SO_LUONG") = 2.67
+            Click(f, "tsSave")
+            Assert.Equal(271D, Num(ROW, id))
+            Answer(DialogResult.Yes)
+            Click(f, "btnDelete")
+            Assert.Equal(-1D, Num(ROW, id))
+        Finally
+            Click(f, "btnCancel")
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalaryChange_DatedBeforeTheContractIsNotSavedByQuaTrinhLuongForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhLuongForm)("C" & Guid.NewGuid().ToString("N").Substring(0, 6), id)
+        Try
+            Db.Execute("INSERT INTO bit2_QT_HDLD (ID_DT, NGAY_HIEU_LUC) VALUES (@DT, @NGAY)", {P("@DT", id), P("@NGAY", #1/1/2026#)}, False)
+            Dim dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
+            Click(f, "btnThem")
+            dt.Rows.Add(dt.NewRow())
+            dt.Rows(0)("Ngayhl") = #12/1/2025#
+            Answer(DialogResult.OK)
+            Click(f, "tsSave")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM QD_TANGLUONG WHERE ID_DT = @K", id))
+        Finally
+            Click(f, "btnCancel")
+            f.Close()
+        End Try
+    End Sub
+End Class
