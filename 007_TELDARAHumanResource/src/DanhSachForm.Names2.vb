@@ -321,7 +321,7 @@ Partial Public Class DanhSachForm
         frm.Show()
     End Sub
 
-    ''' <summary>Opens the history form the menu item names (btnQuaTrinhX opens QuaTrinhXForm) for the employee.</summary>
+    ''' <summary>Opens the history form the menu item names (btnQuaTrinhX opens QuaTrinhXForm, two by shorter names) for the employee.</summary>
     Private Sub ShowQuaTrinh(ByVal key As String, ByVal idDT As Integer)
         QuaTrinhModule.OpenQuaTrinh(key, idDT, ID_BP, 0)
     End Sub
@@ -329,6 +329,8 @@ Partial Public Class DanhSachForm
     Private NotInheritable Class QuaTrinhModule
         Public Shared Sub OpenQuaTrinh(ByVal key As String, ByVal idDT As Integer, ByVal idBP As Integer, ByVal idDV As Integer)
             Dim name As String = If(key.StartsWith("btn"), key.Substring(3), key) & "Form"
+            ' The salary and pay-grade items name their forms by shorter names.
+            name = name.Replace("QuaTrinhTangLuongForm", "QuaTrinhLuongForm").Replace("QuaTrinhThangCapForm", "QuaTrinhThangGiamCapForm")
             Dim t As Type = GetType(DanhSachForm).Assembly.GetType("TELDARA.HumanResource." & name, False)
             If t Is Nothing Then Exit Sub
             Dim frm As Form = Nothing

@@ -53,6 +53,7 @@ Partial Public Class QuaTrinhLuongForm
         Me.Controls.Add(SplitContainer1)
         Me.Controls.Add(LblQT_Daotao)
         Me.Controls.Add(ToolStrip)
+        SplitContainer1.Size = Me.ClientSize : SplitContainer1.SplitterDistance = 260 ' again, at the form's width
         SplitContainer1.BringToFront()
         Me.KeyPreview = True
         Me.Name = "QuaTrinhLuongForm"
@@ -341,6 +342,10 @@ Partial Public Class QuaTrinhLuongForm
         g2 = dtQuaTrinhLuongTN
         _GridMain.DataSource = dtQuaTrinhLuong
         grdDetails2.DataSource = dtQuaTrinhLuongTN
+        ' Each column's style carries its name, the tag the edit handler reads.
+        For Each col As C1.Win.C1FlexGrid.Column In _GridMain.Cols
+            col.StyleNew.UserData = col.Name
+        Next
         SetEnabled(m_ID_DT <> 0, btnThem, btnSua)
         SetEnabled(dtQuaTrinhLuong IsNot Nothing AndAlso dtQuaTrinhLuong.Rows.Count > 0, btnDelete)
     End Sub

@@ -49,19 +49,19 @@ Public Class HistorySalaryTests
         Dim f = Open(Of QuaTrinhLuongForm)("L" & Guid.NewGuid().ToString("N").Substring(0, 6), id)
         Const ROW As String = "SELECT IFNULL(SUM(HE_SO_LUONG * 100 + MONTH(NGAY_TGL)), -1) FROM QD_TANGLUONG WHERE ID_DT = @K"
         Try
-            Dim dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
-            Click(f, "btnThem")
-            Dim r = dt.NewRow()
-            dt.Rows.Add(r)
-            r("Ngayhl") = #3/1/2026# : r("HE_SO_LUONG") = 2.34
-            Click(f, "tsSave")
-            Assert.Equal(237D, Num(ROW, id))
-            ' Saved rows are read again; the change is made on the row as read.
-            dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
-            Click(f, "btnSua")
-            dt.Rows(0)("Ngayhl") = #4/1/2026# : dt.Rows(0)("HE_SO_LUONG") = 2.67
-            Click(f, "tsSave")
-            Assert.Equal(271D, Num(ROW, id))
+            Dim g = Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain")
+            For Each button In {"btnThem", "btnSua"}
+                Click(f, button)
+                ' Adding types into the grid's empty last line; editing changes the saved row above it.
+                Dim r = g.Rows.Count - If(button = "btnThem", 1, 2)
+                For Each cell In {"Ngayhl", "HE_SO_LUONG"}
+                    g.StartEditing(r, g.Cols(cell).Index)
+                    g.Editor.Text = If(cell = "HE_SO_LUONG", If(button = "btnThem", "2.34", "2.67"), If(button = "btnThem", "2026-03-01", "2026-04-01"))
+                    g.FinishEditing(False)
+                Next
+                Click(f, "tsSave")
+                Assert.Equal(If(button = "btnThem", 237D, 271D), Num(ROW, id))
+            Next
             Answer(DialogResult.Yes)
             Click(f, "btnDelete")
             Assert.Equal(-1D, Num(ROW, id))
