@@ -90,15 +90,15 @@ Partial Public Class QuaTrinhPhuCapForm
         m_bIsChuaChon = False
         Dim dt As DataTable
         dt = m_thongtinnhansu.LoadDanhSach(ID_DV, ID_BP)
-        c1gDanhSach1.Redraw = False
-        c1gDanhSach1.DataSource = dt
-        G_SET_SIZE_COLUMN(c1gDanhSach1, Nothing, AutoSizeModeEnum.AllCells)
-        c1gDanhSach1.Redraw = True
-        c1gDanhSach1.SelectionMode = SelectionModeEnum.Default
+        c1gDanhSach.Redraw = False
+        c1gDanhSach.DataSource = dt
+        G_SET_SIZE_COLUMN(c1gDanhSach, Nothing, AutoSizeModeEnum.AllCells)
+        c1gDanhSach.Redraw = True
+        c1gDanhSach.SelectionMode = SelectionModeEnum.Default
         m_bIsChuaChon = True
         ' Reselects the previous employee before LoadChiTiet resets m_ID_DT.
         If m_ID_DT <> 0 Then
-            c1gDanhSach1.Select(c1gDanhSach1.FindRow(m_ID_DT, c1gDanhSach1.Rows.Fixed, c1gDanhSach1.Cols("ID_DT").Index, False), c1gDanhSach1.Cols.Fixed + 1)
+            c1gDanhSach.Select(c1gDanhSach.FindRow(m_ID_DT, c1gDanhSach.Rows.Fixed, c1gDanhSach.Cols("ID_DT").Index, False), c1gDanhSach.Cols.Fixed + 1)
         End If
         lblCount.Text = dt.Rows.Count.ToString
         LoadChiTiet()
@@ -109,9 +109,9 @@ Partial Public Class QuaTrinhPhuCapForm
         m_ID_DT = 0
         ' Needs at least one data row beyond the fixed rows; otherwise m_ID_DT stays 0 and the
         ' history for ID 0 is loaded.
-        If c1gDanhSach1.Row <> -1 AndAlso c1gDanhSach1.Rows.Count - c1gDanhSach1.Rows.Fixed > 0 Then
-            m_ID_DT = CInt(c1gDanhSach1(c1gDanhSach1.Row, "ID_DT"))
-            lblNV.Text = CStr(c1gDanhSach1(c1gDanhSach1.RowSel, "HO_TEN"))
+        If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+            m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
+            lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
         Else
             lblNV.Text = ""
         End If
@@ -156,7 +156,7 @@ Partial Public Class QuaTrinhPhuCapForm
         ' and show only save and cancel.
         If FormState = 21 Or FormState = 31 Then
             trvBP.Enabled = False
-            c1gDanhSach1.Enabled = False
+            c1gDanhSach.Enabled = False
             c1gDanhSach1.AllowEditing = True
             c1gDanhSach1.AllowAddNew = True
             c1gDanhSach1.Focus()
@@ -165,10 +165,10 @@ Partial Public Class QuaTrinhPhuCapForm
             SetVisible(True, tbbSave, tbbUndo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Else
             trvBP.Enabled = True
-            c1gDanhSach1.Enabled = True
+            c1gDanhSach.Enabled = True
             c1gDanhSach1.AllowEditing = False
             c1gDanhSach1.AllowAddNew = False
-            c1gDanhSach1.Select()
+            c1gDanhSach.Select()
             SetVisible(True, tbbNew, tbbDrop, btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetVisible(False, tbbSave, tbbUndo, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         End If

@@ -127,12 +127,16 @@ Partial Public Class QuaTrinhPhuCapForm
 End Class
 
 Partial Public Class QuaTrinhPhuCapForm
-    ''' <summary>The layout's department tree, list and name label under the names the pieces use (the pieces
-    ''' show the staff and then the picked person's allowances in the one list); edit, close and the count,
-    ''' which the layout lacks, join its toolbar.</summary>
+    Friend WithEvents c1gDanhSach As TELDARA.Controls.GridControl
+
+    ''' <summary>The layout's department tree, its two lists (the staff above, the picked person's allowances
+    ''' below, "Chi tiết") and name label under the names the pieces use; picking a person loads their
+    ''' allowances; edit, close and the count, which the layout lacks, join its toolbar.</summary>
     Private Sub NoiDieuKhien()
         trvBP = tbTechnical
-        c1gDanhSach1 = ogData
+        c1gDanhSach = ogData
+        c1gDanhSach1 = ogColumn
+        AddHandler c1gDanhSach.AfterRowColChange, AddressOf c1gDanhSach_AfterRowColChange
         lblNV = lblThongTin
         btnEdit = New ToolStripButton("Sửa")
         btnClose = New ToolStripButton("Đóng")

@@ -18,14 +18,15 @@ Public Class HistorySalaryTests
         Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
     End Function
 
-    ' A department and one person in it, opened in the form; returns the form and the person's ID_DT.
-    Private Shared Function Open(Of T As Form)(key As String, ByRef idDT As Integer) As T
+    ' A department and one person in it (with the row the statement adds, @DT the person), opened in the form.
+    Private Shared Function Open(Of T As Form)(key As String, ByRef idDT As Integer, Optional row As String = Nothing) As T
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
         Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
         Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
         Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
         idDT = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))
+        If row IsNot Nothing Then Db.Execute(row, {P("@DT", idDT)}, False)
         Dim f = CType(Activator.CreateInstance(GetType(T), idDT, bp, 1), T)
         f.Show()
         Application.DoEvents()
@@ -86,6 +87,40 @@ Public Class HistorySalaryTests
             Assert.Equal(0D, Num("SELECT COUNT(*) FROM QD_TANGLUONG WHERE ID_DT = @K", id))
         Finally
             Click(f, "btnCancel")
+            f.Close()
+        End Try
+    End Sub
+    ' Allowances (only listed and deleted: the form's checks read its rows under another vocabulary).
+    <Fact>
+    Public Sub Allowances_DeletedOnlyWhenConfirmedAndEditedOnlyUnderContractThroughQuaTrinhPhuCapForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhPhuCapForm)("P" & Guid.NewGuid().ToString("N").Substring(0, 6), id, "INSERT INTO HRM_QTrPhuCap (ID_DT, PC_CVU) VALUES (@DT, 500000)")
+        Try
+            Click(f, "btnEdit")
+            Assert.False(Ctl(Of TELDARA.Controls.GridControl)(f, "ogColumn").AllowEditing)
+            For Each reply In {DialogResult.No, DialogResult.Yes}
+                Answer(reply)
+                Click(f, "tbbDrop")
+                Assert.Equal(If(reply = DialogResult.No, 1D, 0D), Num("SELECT COUNT(*) FROM HRM_QTrPhuCap WHERE ID_DT = @K", id))
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Pay-grade changes as a user reaches them: F3 adds, Ctrl+F8 deletes (the layout hides both buttons).
+    <Fact>
+    Public Sub GradeChanges_BegunOnlyUnderContractAndDeletedThroughQuaTrinhThangGiamCapForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhThangGiamCapForm)("G" & Guid.NewGuid().ToString("N").Substring(0, 6), id, "INSERT INTO QD_TANGLUONG (ID_DT, HE_SO_LUONG) VALUES (@DT, 2.34)")
+        Dim key = Sub(k As Keys) f.GetType().GetMethod("frm_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, New KeyEventArgs(k)})
+        Try
+            key(Keys.F3)
+            Assert.False(Ctl(Of TELDARA.Controls.GridControl)(f, "grdQuaTrinh").AllowEditing)
+            Answer(DialogResult.Yes)
+            key(Keys.Control Or Keys.F8)
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM QD_TANGLUONG WHERE ID_DT = @K", id))
+        Finally
             f.Close()
         End Try
     End Sub
