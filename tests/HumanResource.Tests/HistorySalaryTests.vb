@@ -1,0 +1,127 @@
+' 007's salary histories as a user keeps them: a person of a new department, salary changes added,
+' changed and deleted through the form's own toolbar, and the date check it makes.
+Public Class HistorySalaryTests
+
+    Private Shared Function P(name As String, value As Object) As DbParameter
+        Return New DbParameter(name, value, False)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, button As String)
+        Ctl(Of ToolStripButton)(f, button).PerformClick()
+    End Sub
+
+    Private Shared Function Num(sql As String, k As Integer) As Decimal
+        Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
+    End Function
+
+    ' A department and one person in it (with the row the statement adds, @DT the person), opened in the form.
+    Private Shared Function Open(Of T As Form)(key As String, ByRef idDT As Integer, Optional row As String = Nothing) As T
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
+        idDT = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))
+        If row IsNot Nothing Then Db.Execute(row, {P("@DT", idDT)}, False)
+        Dim f = CType(Activator.CreateInstance(GetType(T), idDT, bp, 1), T)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ' Answers the next message box with the given button.
+    Private Shared Sub Answer(result As DialogResult)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.GetType().FullName.Contains("MessageBox") Then f.DialogResult = result : t.Stop()
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub SalaryChange_AddedEditedAndDeletedThroughQuaTrinhLuongForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhLuongForm)("L" & Guid.NewGuid().ToString("N").Substring(0, 6), id)
+        Const ROW As String = "SELECT IFNULL(SUM(HE_SO_LUONG * 100 + MONTH(NGAY_TGL)), -1) FROM QD_TANGLUONG WHERE ID_DT = @K"
+        Try
+            Dim g = Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain")
+            For Each button In {"btnThem", "btnSua"}
+                Click(f, button)
+                ' Adding types into the grid's empty last line; editing changes the saved row above it.
+                Dim r = g.Rows.Count - If(button = "btnThem", 1, 2)
+                For Each cell In {"Ngayhl", "HE_SO_LUONG"}
+                    g.StartEditing(r, g.Cols(cell).Index)
+                    g.Editor.Text = If(cell = "HE_SO_LUONG", If(button = "btnThem", "2.34", "2.67"), If(button = "btnThem", "2026-03-01", "2026-04-01"))
+                    g.FinishEditing(False)
+                Next
+                Click(f, "tsSave")
+                Assert.Equal(If(button = "btnThem", 237D, 271D), Num(ROW, id))
+            Next
+            Answer(DialogResult.Yes)
+            Click(f, "btnDelete")
+            Assert.Equal(-1D, Num(ROW, id))
+        Finally
+            Click(f, "btnCancel")
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalaryChange_DatedBeforeTheContractIsNotSavedByQuaTrinhLuongForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhLuongForm)("C" & Guid.NewGuid().ToString("N").Substring(0, 6), id)
+        Try
+            Db.Execute("INSERT INTO bit2_QT_HDLD (ID_DT, NGAY_HIEU_LUC) VALUES (@DT, @NGAY)", {P("@DT", id), P("@NGAY", #1/1/2026#)}, False)
+            Dim dt = CType(Ctl(Of TELDARA.Controls.GridControl)(f, "_GridMain").DataSource, DataTable)
+            Click(f, "btnThem")
+            dt.Rows.Add(dt.NewRow())
+            dt.Rows(0)("Ngayhl") = #12/1/2025#
+            Answer(DialogResult.OK)
+            Click(f, "tsSave")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM QD_TANGLUONG WHERE ID_DT = @K", id))
+        Finally
+            Click(f, "btnCancel")
+            f.Close()
+        End Try
+    End Sub
+    ' Allowances (only listed and deleted: the form's checks read its rows under another vocabulary).
+    <Fact>
+    Public Sub Allowances_DeletedOnlyWhenConfirmedAndEditedOnlyUnderContractThroughQuaTrinhPhuCapForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhPhuCapForm)("P" & Guid.NewGuid().ToString("N").Substring(0, 6), id, "INSERT INTO HRM_QTrPhuCap (ID_DT, PC_CVU) VALUES (@DT, 500000)")
+        Try
+            Click(f, "btnEdit")
+            Assert.False(Ctl(Of TELDARA.Controls.GridControl)(f, "ogColumn").AllowEditing)
+            For Each reply In {DialogResult.No, DialogResult.Yes}
+                Answer(reply)
+                Click(f, "tbbDrop")
+                Assert.Equal(If(reply = DialogResult.No, 1D, 0D), Num("SELECT COUNT(*) FROM HRM_QTrPhuCap WHERE ID_DT = @K", id))
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Pay-grade changes as a user reaches them: F3 adds, Ctrl+F8 deletes (the layout hides both buttons).
+    <Fact>
+    Public Sub GradeChanges_BegunOnlyUnderContractAndDeletedThroughQuaTrinhThangGiamCapForm()
+        Dim id As Integer
+        Dim f = Open(Of QuaTrinhThangGiamCapForm)("G" & Guid.NewGuid().ToString("N").Substring(0, 6), id, "INSERT INTO QD_TANGLUONG (ID_DT, HE_SO_LUONG) VALUES (@DT, 2.34)")
+        Dim key = Sub(k As Keys) f.GetType().GetMethod("frm_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, New KeyEventArgs(k)})
+        Try
+            key(Keys.F3)
+            Assert.False(Ctl(Of TELDARA.Controls.GridControl)(f, "grdQuaTrinh").AllowEditing)
+            Answer(DialogResult.Yes)
+            key(Keys.Control Or Keys.F8)
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM QD_TANGLUONG WHERE ID_DT = @K", id))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+End Class
