@@ -55,8 +55,8 @@ Public Class HistoryHealthTests
     Public Sub Holiday_AddedEditedAndDeletedThroughLichNghiForm_OneWithoutACountIsNotSaved()
         Dim code = "H" & Guid.NewGuid().ToString("N").Substring(0, 7)
         Const ROW As String = "SELECT IFNULL(MAX(CONCAT(TEN_LICHNGHI, ' ', CAST(HESO_CONG AS SIGNED))), '-') FROM bit1LichNghi WHERE MA_LICHNGHI = @K"
-        ' The form deletes no entry while the list holds only one, so another stands beside it.
-        Db.Execute("INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI) VALUES (@K, @K)", {New DbParameter("@K", "x" & code, False)}, False)
+        ' The form deletes no entry while the list holds only one, so another stands beside it, with every field the form writes.
+        Db.Execute("INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI, DIEN_GIAI, LAP_THU, LAP_NGAY, LAP_THANG, LAP_NAM) VALUES (@K, @K, '', 0, 0, 0, 0)", {New DbParameter("@K", "x" & code, False)}, False)
         Dim f As New LichNghiForm()
         Use(f, Sub()
             Dim grid = CType(Member(f, "flx1"), C1.Win.C1FlexGrid.C1FlexGrid)

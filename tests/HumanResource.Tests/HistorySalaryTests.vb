@@ -57,7 +57,7 @@ Public Class HistorySalaryTests
                 Dim r = g.Rows.Count - If(button = "btnThem", 1, 2)
                 For Each cell In {"Ngayhl", "HE_SO_LUONG"}
                     g.StartEditing(r, g.Cols(cell).Index)
-                    g.Editor.Text = If(cell = "HE_SO_LUONG", If(button = "btnThem", "2.34", "2.67"), If(button = "btnThem", "2026-03-01", "2026-04-01"))
+                    g.Editor.Text = If(cell = "HE_SO_LUONG", If(button = "btnThem", 2.34D, 2.67D).ToString(), If(button = "btnThem", "2026-03-01", "2026-04-01"))
                     g.FinishEditing(False)
                 Next
                 Click(f, "tsSave")
