@@ -17,6 +17,8 @@ Module Program
             MessageBox.Show(ex.Message, "TELDARA", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End Try
+        ' A form's unhandled error is shown and the program goes on, as .NET's own error dialog lets it (Mono would end it).
+        AddHandler Application.ThreadException, Sub(sender, e) MessageBox.Show(e.Exception.Message, "TELDARA", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Application.Run(New MainForm())
     End Sub
 End Module
