@@ -5357,19 +5357,23 @@ BEGIN
 END //
 DELIMITER ;
 
--- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department and position names,
--- under the names QuaTrinhThuyenChuyenForm reads (its UpdateDataTable saves them back under the table's)
+-- A transfer under the names QuaTrinhThuyenChuyenForm reads and saves (its list and its UpdateDataTable).
+CREATE OR REPLACE VIEW DT_QTTHUYENCHUYEN_QuyetDinh AS
+  SELECT t.ID_QTTCHUYEN, t.ID_DT, t.ID_BP_CU AS ID_DON_VI_CU, t.ID_BP_MOI AS ID_DON_VI_MOI, t.TO_NHOM_CU, t.TO_NHOM_MOI, t.ID_CV,
+         t.NGAY_KQD AS NGAY_QUYET_DINH, t.NGAY_CHUYEN AS NGAY_HIEU_LUC, t.SO_QD AS SO_QUYET_DINH, t.LYDO_CHUYEN AS LY_DO,
+         t.NGUOI_KQD AS NGUOI_KY, t.GHICHU AS GHI_CHU
+    FROM DT_QTTHUYENCHUYEN t;
+
+-- bit2QTrThuyenChuyen.LoadID_DT: the staff member's transfers with the department and position names
 DROP PROCEDURE IF EXISTS spd_Load_QTTHUYENCHUYEN;
 DELIMITER //
 CREATE PROCEDURE spd_Load_QTTHUYENCHUYEN(IN p_ID_DT INT)
 BEGIN
-  SELECT t.ID_QTTCHUYEN, t.ID_DT, t.ID_BP_CU AS ID_DON_VI_CU, t.ID_BP_MOI AS ID_DON_VI_MOI, t.TO_NHOM_CU, t.TO_NHOM_MOI, t.ID_CV,
-         t.NGAY_KQD AS NGAY_QUYET_DINH, t.NGAY_CHUYEN AS NGAY_HIEU_LUC, t.SO_QD AS SO_QUYET_DINH, t.LYDO_CHUYEN AS LY_DO,
-         t.NGUOI_KQD AS NGUOI_KY, t.GHICHU AS GHI_CHU, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI, v.TEN_CVU AS TEN_CV FROM DT_QTTHUYENCHUYEN t
-    LEFT JOIN bit1BoPhan c ON c.ID_BP = t.ID_BP_CU LEFT JOIN bit1BoPhan m ON m.ID_BP = t.ID_BP_MOI
+  SELECT t.*, c.TEN_BP AS TEN_BP_CU, m.TEN_BP AS TEN_BP_MOI, v.TEN_CVU AS TEN_CV FROM DT_QTTHUYENCHUYEN_QuyetDinh t
+    LEFT JOIN bit1BoPhan c ON c.ID_BP = t.ID_DON_VI_CU LEFT JOIN bit1BoPhan m ON m.ID_BP = t.ID_DON_VI_MOI
     LEFT JOIN PM_1CHUCVU v ON v.ID_CVU = t.ID_CV
    WHERE t.ID_DT = p_ID_DT
-   ORDER BY t.NGAY_CHUYEN;
+   ORDER BY t.NGAY_HIEU_LUC;
 END //
 DELIMITER ;
 

@@ -88,17 +88,10 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         LoadQuaTrinh()
     End Sub
 
-    ' The list's columns (spd_Load_QTTHUYENCHUYEN gives them under the names the form reads) and the table's.
-    Private Shared ReadOnly TableColumns As String(,) = {{"ID_DON_VI_CU", "ID_BP_CU"}, {"ID_DON_VI_MOI", "ID_BP_MOI"}, {"NGAY_QUYET_DINH", "NGAY_KQD"},
-        {"NGAY_HIEU_LUC", "NGAY_CHUYEN"}, {"SO_QUYET_DINH", "SO_QD"}, {"LY_DO", "LYDO_CHUYEN"}, {"NGUOI_KY", "NGUOI_KQD"}, {"GHI_CHU", "GHICHU"}}
-
-    ''' <summary>Writes the changed transfer rows to their table (key ID_QTTCHUYEN) under its column names; returns the rows written.</summary>
+    ''' <summary>Writes the changed transfer rows to their table (key ID_QTTCHUYEN), through the view that holds it under the
+    ''' form's names; returns the rows written.</summary>
     Private Function UpdateDataTable(ByVal name As String, ByVal table As DataTable, ByVal parameters As Object) As Integer
-        Dim rows As DataTable = table.Copy()
-        For i As Integer = 0 To TableColumns.GetLength(0) - 1
-            If rows.Columns.Contains(TableColumns(i, 0)) Then rows.Columns(TableColumns(i, 0)).ColumnName = TableColumns(i, 1)
-        Next
-        Return Db.SaveTable(rows, "DT_QTTHUYENCHUYEN", "ID_QTTCHUYEN")
+        Return Db.SaveTable(table, "DT_QTTHUYENCHUYEN_QuyetDinh", "ID_QTTCHUYEN")
     End Function
 
     ''' <summary>Opens a form in the same main window as its owner.</summary>
