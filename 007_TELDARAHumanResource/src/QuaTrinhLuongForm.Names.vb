@@ -19,7 +19,7 @@ Partial Public Class QuaTrinhLuongForm
         Label1 = New Label() With {.Text = "Bộ phận", .Dock = DockStyle.Top, .Height = 16}
         C1TreeView1 = New C1TreeView() With {.Name = "C1TreeView1", .Dock = DockStyle.Top, .Height = 220}
         c1gDanhSach = New GridControl() With {.Name = "c1gDanhSach", .Dock = DockStyle.Fill, .AllowEditing = False}
-        SplitContainer1 = New SplitContainer() With {.Name = "SplitContainer1", .Dock = DockStyle.Fill, .SplitterDistance = 260}
+        SplitContainer1 = New SplitContainer() With {.Name = "SplitContainer1", .Dock = DockStyle.Fill}
         SplitContainer1.Panel1.Controls.AddRange(New Control() {c1gDanhSach, C1TreeView1, Label1})
 
         lblNV = New Label() With {.Name = "lblNV", .Dock = DockStyle.Top, .Height = 22, .ForeColor = Color.DarkBlue}
@@ -53,7 +53,7 @@ Partial Public Class QuaTrinhLuongForm
         Me.Controls.Add(SplitContainer1)
         Me.Controls.Add(LblQT_Daotao)
         Me.Controls.Add(ToolStrip)
-        SplitContainer1.Size = Me.ClientSize : SplitContainer1.SplitterDistance = 260 ' again, at the form's width
+        SplitContainer1.Size = Me.ClientSize : SplitContainer1.SplitterDistance = 260 ' once it has the form's width
         SplitContainer1.BringToFront()
         Me.KeyPreview = True
         Me.Name = "QuaTrinhLuongForm"
