@@ -1,40 +1,40 @@
-' 007's transfer, work and contract histories as a user keeps them (helpers of HistoryFormsTests).
+' 007's transfer, work and contract histories as a user keeps them (steps of HistoryFormSteps).
 Public Class HistoryContractWorkTests
     Private Shared Function Sql(text As String, ParamArray args As Object()) As Object
-        Dim ps = args.Select(Function(a, i) HistoryFormsTests.P("@" & i, a)).ToArray()
+        Dim ps = args.Select(Function(a, i) P("@" & i, a)).ToArray()
         Return Db.ExecuteScalar(text, ps, False)
     End Function
 
     <Fact>
     Public Sub Transfer_AddedEditedAndDeletedThroughQuaTrinhThuyenChuyenForm_NotToTheSameDepartment()
         Dim key As String = "C" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim ids = HistoryFormsTests.NewPerson(key)
-        Dim other = HistoryFormsTests.NewPerson(key & "O")
+        Dim ids = NewPerson(key)
+        Dim other = NewPerson(key & "O")
         Sql("INSERT INTO bit2_QT_HDLD (ID_DT) VALUES (@0)", ids(1))
         Sql("INSERT INTO DT_QTTHUYENCHUYEN (ID_DT, ID_BP_CU, ID_BP_MOI) VALUES (@0, @1, @1)", other(1), other(0))
         Const ROW As String = "SELECT IFNULL(MAX(CONCAT(ID_BP_MOI, '/', IFNULL(SO_QD, ''))), '-') FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @0"
-        Dim f = HistoryFormsTests.Open(Of QuaTrinhThuyenChuyenForm)(ids, "TreeView")
+        Dim f = Open(Of QuaTrinhThuyenChuyenForm)(ids, "TreeView")
         Try
-            Dim g = HistoryFormsTests.Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdQuaTrinhThuyenChuyen")
-            HistoryFormsTests.Click(f, "btAdd")
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdQuaTrinhThuyenChuyen")
+            Click(f, "btAdd")
             Dim r = g.Rows.Count - 1
             g(r, "NGAY_QUYET_DINH") = #3/2/2026# : g(r, "NGAY_HIEU_LUC") = #4/1/2026#
             For Each target In {ids(0), other(0)}
                 g(r, "ID_DON_VI_CU") = ids(0) : g(r, "ID_DON_VI_MOI") = target
-                If target = ids(0) Then HistoryFormsTests.Answer(DialogResult.OK)
-                HistoryFormsTests.Click(f, "btSave")
+                If target = ids(0) Then Answer(DialogResult.OK)
+                Click(f, "btSave")
                 Assert.Equal(If(target = ids(0), "-", other(0) & "/"), CStr(Sql(ROW, ids(1))))
             Next
-            HistoryFormsTests.Click(f, "btEdit")
+            Click(f, "btEdit")
             g(g.Rows.Count - 2, "SO_QUYET_DINH") = key
-            HistoryFormsTests.Click(f, "btSave")
+            Click(f, "btSave")
             Assert.Equal(other(0) & "/" & key, CStr(Sql(ROW, ids(1))))
-            HistoryFormsTests.Answer(DialogResult.Yes)
-            HistoryFormsTests.Click(f, "btDelete")
+            Answer(DialogResult.Yes)
+            Click(f, "btDelete")
             Assert.Equal("-", CStr(Sql(ROW, ids(1))))
             Assert.Equal(other(0) & "/", CStr(Sql(ROW, other(1))))
         Finally
-            HistoryFormsTests.Click(f, "btCancel")
+            Click(f, "btCancel")
             f.Close()
         End Try
     End Sub
@@ -42,17 +42,17 @@ Public Class HistoryContractWorkTests
     ' The person's rows of the table are listed; the form's delete asks, keeps them on No and deletes only them on Yes.
     Private Shared Sub ListedAndDeletedOnlyWhenConfirmed(Of T As Form)(table As String, tree As String, grid As String, delete As String)
         Dim key As String = "W" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim ids = HistoryFormsTests.NewPerson(key), other = HistoryFormsTests.NewPerson(key & "O")
+        Dim ids = NewPerson(key), other = NewPerson(key & "O")
         For Each id In {ids(1), other(1)}
             Sql("INSERT INTO " & table & " (ID_DT) VALUES (@0)", id)
         Next
         Dim count = "SELECT COUNT(*) FROM " & table & " WHERE ID_DT = @0"
-        Dim f = HistoryFormsTests.Open(Of T)(ids, tree)
+        Dim f = Open(Of T)(ids, tree)
         Try
-            Assert.Equal(1, CType(HistoryFormsTests.Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, grid).DataSource, DataTable).Rows.Count)
+            Assert.Equal(1, CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, grid).DataSource, DataTable).Rows.Count)
             For Each reply In {DialogResult.No, DialogResult.Yes}
-                HistoryFormsTests.Answer(reply)
-                HistoryFormsTests.Click(f, delete)
+                Answer(reply)
+                Click(f, delete)
                 Assert.Equal(If(reply = DialogResult.No, 1, 0), CInt(Sql(count, ids(1))))
             Next
             Assert.Equal(1, CInt(Sql(count, other(1))))

@@ -7,15 +7,6 @@ Public Class HistoryHealthTests
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
     End Sub
 
-    ' A form's control (or other member kept as a property) by name.
-    Private Shared Function Member(f As Form, name As String) As Object
-        Return f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f)
-    End Function
-
-    Private Shared Sub Press(f As Form, button As String)
-        CType(Member(f, button), ToolStripItem).PerformClick()
-    End Sub
-
     ' The query's one value for @K, as text.
     Private Shared Function Value(sql As String, k As Object) As String
         Return CStr(Db.ExecuteScalar(sql, {New DbParameter("@K", k, False)}, False))
@@ -23,11 +14,9 @@ Public Class HistoryHealthTests
 
     ' A woman in a department of her own, under a new code that starts with the letter; returns (ID_BP, ID_DT).
     Private Shared Function Woman(letter As String) As Integer()
-        Dim code = letter & Guid.NewGuid().ToString("N").Substring(0, 7)
-        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @K, @K)", {New DbParameter("@K", code, False)}, False)
-        Dim bp = CInt(Value("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @K", code))
-        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV, GIOI_TINH) VALUES (@K, @K, @K, " & bp & ", 1, 0)", {New DbParameter("@K", code, False)}, False)
-        Return {bp, CInt(Value("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @K", code))}
+        Dim ids = NewPerson(letter & Guid.NewGuid().ToString("N").Substring(0, 7))
+        Db.Execute("UPDATE bit2NhanSuHoSo SET GIOI_TINH = 0 WHERE ID_DT = @K", {P("@K", ids(1))}, False)
+        Return ids
     End Function
 
     ' Shows the form, takes the steps and closes it.
@@ -41,16 +30,6 @@ Public Class HistoryHealthTests
         End Try
     End Sub
 
-    ' Gives the next message box the given answer.
-    Private Shared Sub Reply(answer As DialogResult)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name.Contains("MessageBox"))
-                               If box IsNot Nothing Then box.DialogResult = answer : t.Stop()
-                           End Sub
-        t.Start()
-    End Sub
-
     <Fact>
     Public Sub Holiday_AddedEditedAndDeletedThroughLichNghiForm_OneWithoutACountIsNotSaved()
         Dim code = "H" & Guid.NewGuid().ToString("N").Substring(0, 7)
@@ -59,24 +38,24 @@ Public Class HistoryHealthTests
         Db.Execute("INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI, DIEN_GIAI, LAP_THU, LAP_NGAY, LAP_THANG, LAP_NAM) VALUES (@K, @K, '', 0, 0, 0, 0)", {New DbParameter("@K", "x" & code, False)}, False)
         Dim f As New LichNghiForm()
         Use(f, Sub()
-            Dim grid = CType(Member(f, "flx1"), C1.Win.C1FlexGrid.C1FlexGrid)
-            Dim count = CType(Member(f, "c1nHS_LUONG"), C1.Win.C1Input.C1NumericEdit)
-            Press(f, "btnAdd")
-            CType(Member(f, "txtMA_LICH_NGHI"), TextBox).Text = code
-            CType(Member(f, "txtTEN_LICH_NGHI"), TextBox).Text = "Tết"
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "flx1")
+            Dim count = Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "c1nHS_LUONG")
+            Click(f, "btnAdd")
+            Ctl(Of TextBox)(f, "txtMA_LICH_NGHI").Text = code
+            Ctl(Of TextBox)(f, "txtTEN_LICH_NGHI").Text = "Tết"
             For Each days In {0, 2}
                 count.Value = days
-                If days = 0 Then Reply(DialogResult.OK)
-                Press(f, "btnSave")
+                If days = 0 Then Answer(DialogResult.OK)
+                Click(f, "btnSave")
                 Assert.Equal(If(days = 0, "-", "Tết 2"), Value(ROW, code))
             Next
             For Each button In {"btnEdit", "btnDelete"}
                 grid.Select(grid.FindRow(code, grid.Rows.Fixed, grid.Cols("MA_LICHNGHI").Index, False), 1)
-                If button = "btnDelete" Then Reply(DialogResult.Yes)
-                Press(f, button)
+                If button = "btnDelete" Then Answer(DialogResult.Yes)
+                Click(f, button)
                 If button = "btnEdit" Then
-                    CType(Member(f, "txtTEN_LICH_NGHI"), TextBox).Text = "Tết Dương lịch"
-                    Press(f, "btnSave")
+                    Ctl(Of TextBox)(f, "txtTEN_LICH_NGHI").Text = "Tết Dương lịch"
+                    Click(f, "btnSave")
                 End If
                 Assert.Equal(If(button = "btnEdit", "Tết Dương lịch 2", "-"), Value(ROW, code))
             Next
@@ -90,25 +69,25 @@ Public Class HistoryHealthTests
         Dim f As New QuaTrinhThaiSanForm()
         Use(f, Sub()
             ' Opened from the menu: the user picks her department, then her in the staff list.
-            Dim tree = CType(Member(f, "TreeDataEntry"), TELDARA.Controls.TreeViewControl)
+            Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "TreeDataEntry")
             tree.SelectedNode = tree.SearchNode(ids(0), tree.Nodes)
-            CType(Member(f, "c1gDanhSach"), C1.Win.C1FlexGrid.C1FlexGrid).Select(1, 1)
-            Dim list = Function() CType(CType(Member(f, "grdLuoi"), C1.Win.C1FlexGrid.C1FlexGrid).DataSource, DataTable)
-            Press(f, "btnAdd")
+            Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gDanhSach").Select(1, 1)
+            Dim list = Function() CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdLuoi").DataSource, DataTable)
+            Click(f, "btnAdd")
             Dim r = list().NewRow()
             r("SO_NGAY_NGHI") = 30
             list().Rows.Add(r)
-            Reply(DialogResult.OK)
-            Press(f, "btnSave")
+            Answer(DialogResult.OK)
+            Click(f, "btnSave")
             Assert.Equal(-1D, CDec(Value(TOTAL, ids(1))))
             r("ID_LOAI_NGHI_THAISAN") = 1 : r("PHAN_TRAM") = "100"
-            Press(f, "btnSave")
+            Click(f, "btnSave")
             Assert.Equal(30D, CDec(Value(TOTAL, ids(1))))
             ' Rows are changed and deleted in the same adding state, which opens the whole list for editing.
             For Each days In {60D, -1D}
-                Press(f, "btnAdd")
+                Click(f, "btnAdd")
                 If days > 0 Then list().Rows(0)("SO_NGAY_NGHI") = days Else list().Rows(0).Delete()
-                Press(f, "btnSave")
+                Click(f, "btnSave")
                 Assert.Equal(days, CDec(Value(TOTAL, ids(1))))
             Next
         End Sub)
@@ -123,17 +102,17 @@ Public Class HistoryHealthTests
         Next
         Dim f As New QuaTrinhKhamSucKhoeForm(ids(1), ids(0), 1)
         Use(f, Sub()
-            Dim grid = CType(Member(f, "GridChiTiet"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "GridChiTiet")
             Assert.Equal(2, CType(grid.DataSource, DataTable).Rows.Count)
             For Each contract In {False, True}
                 If contract Then Db.Execute("INSERT INTO bit2_QT_HDLD (ID_DT) VALUES (@K)", {New DbParameter("@K", ids(1), False)}, False)
-                Press(f, "ToolStripButton5")
+                Click(f, "ToolStripButton5")
                 ' Editing shows the save button.
-                Assert.Equal(contract, CType(Member(f, "ToolStripButton3"), ToolStripItem).Visible)
+                Assert.Equal(contract, Ctl(Of ToolStripItem)(f, "ToolStripButton3").Visible)
             Next
-            Press(f, "ToolStripButton2")
-            Reply(DialogResult.Yes)
-            Press(f, "ToolStripButton4")
+            Click(f, "ToolStripButton2")
+            Answer(DialogResult.Yes)
+            Click(f, "ToolStripButton4")
             Assert.Equal("0", Value(CHECKS, ids(1)))
         End Sub)
     End Sub

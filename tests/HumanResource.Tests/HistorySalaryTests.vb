@@ -2,47 +2,16 @@
 ' changed and deleted through the form's own toolbar, and the date check it makes.
 Public Class HistorySalaryTests
 
-    Private Shared Function P(name As String, value As Object) As DbParameter
-        Return New DbParameter(name, value, False)
-    End Function
-
-    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
-    End Function
-
-    Private Shared Sub Click(f As Form, button As String)
-        Ctl(Of ToolStripButton)(f, button).PerformClick()
-    End Sub
-
-    Private Shared Function Num(sql As String, k As Integer) As Decimal
-        Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
-    End Function
-
     ' A department and one person in it (with the row the statement adds, @DT the person), opened in the form.
     Private Shared Function Open(Of T As Form)(key As String, ByRef idDT As Integer, Optional row As String = Nothing) As T
-        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
-            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
-        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
-        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
-        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
-        idDT = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))
+        Dim ids = NewPerson(key)
+        idDT = ids(1)
         If row IsNot Nothing Then Db.Execute(row, {P("@DT", idDT)}, False)
-        Dim f = CType(Activator.CreateInstance(GetType(T), idDT, bp, 1), T)
+        Dim f = CType(Activator.CreateInstance(GetType(T), idDT, ids(0), 1), T)
         f.Show()
         Application.DoEvents()
         Return f
     End Function
-
-    ' Answers the next message box with the given button.
-    Private Shared Sub Answer(result As DialogResult)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If f.GetType().FullName.Contains("MessageBox") Then f.DialogResult = result : t.Stop()
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
 
     <Fact>
     Public Sub SalaryChange_AddedEditedAndDeletedThroughQuaTrinhLuongForm()
