@@ -78,10 +78,6 @@ Public Class DictionaryFormsTests
         Return t
     End Function
 
-    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
-    End Function
-
     Private Shared Sub Click(f As Form, button As String)
         Ctl(Of ToolStripButton)(f, button).PerformClick()
         Application.DoEvents()

@@ -1,4 +1,4 @@
-' 007's transfer, work and contract histories as a user keeps them (steps of HistoryFormSteps).
+' 007's transfer, work and contract histories as a user keeps them (steps of FormSteps).
 Public Class HistoryContractWorkTests
     Private Shared Function Sql(text As String, ParamArray args As Object()) As Object
         Dim ps = args.Select(Function(a, i) P("@" & i, a)).ToArray()

@@ -2,14 +2,6 @@
 ' retirement ages, leaving and advances that put some of them in each list and some out.
 Public Class StaffListsTests
 
-    Private Shared Function P(name As String, value As Object) As DbParameter
-        Return New DbParameter(name, value, False)
-    End Function
-
-    Private Shared Function Ctl(Of T)(f As Object, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
-    End Function
-
     Private Shared Function Codes(table As DataTable, column As String, key As String) As String()
         Return table.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(column))).Where(Function(c) c.StartsWith(key)).Distinct().OrderBy(Function(c) c).ToArray()
     End Function

@@ -2,14 +2,6 @@
 ' form (HoSoForm) and the staff list (DanhSachForm) showing each department's people.
 Public Class StaffRecordsTests
 
-    Private Shared Function P(name As String, value As Object) As DbParameter
-        Return New DbParameter(name, value, False)
-    End Function
-
-    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(f), T)
-    End Function
-
     Private Shared Function NewDepartment(key As String) As Integer
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
