@@ -318,6 +318,7 @@ Public Class KyKeToanForm
 
             ActionState = enmActionState.View
             setFormState(ActionState)
+            loadData()
 
             If Me.Owner IsNot Nothing Then
                 ' Sets the owner's ReLoad property by name so the owner knows its data changed.
@@ -521,13 +522,15 @@ Public Class KyKeToanForm
         End If
 
         ' The lock is toggled from the grid cell's current state. The database is written first,
-        ' then the cell is updated to match, using the m_clsKKT kept in sync by RowColChange.
+        ' then the period the buttons read and the cell are updated to match.
         If grdList.GetCellCheck(grdList.Row, grdList.Cols("DA_KHOA").Index) = Global.C1.Win.C1FlexGrid.CheckEnum.Checked Then
             m_clsKKT.Update___DA_KHOA(m_clsKKT.ID_KKT, False)
+            m_clsKKT.DA_KHOA = False
 
             grdList.SetCellCheck(grdList.Row, grdList.Cols("DA_KHOA").Index, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
         Else
             m_clsKKT.Update___DA_KHOA(m_clsKKT.ID_KKT, True)
+            m_clsKKT.DA_KHOA = True
             grdList.SetCellCheck(grdList.Row, grdList.Cols("DA_KHOA").Index, Global.C1.Win.C1FlexGrid.CheckEnum.Checked)
         End If
         UpdateButtonText___DA_KHOA()

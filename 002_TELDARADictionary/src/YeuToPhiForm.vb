@@ -102,7 +102,7 @@ Public Class YeuToPhiForm
         FORM_VIEW(Me.ActionState)
     End Sub
 
-    Private Sub frmDMTai_khoan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmDMTai_khoan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then
             ActionHelp()
         ElseIf e.KeyCode = Keys.F4 Then                   'Thêm

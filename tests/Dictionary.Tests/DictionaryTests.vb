@@ -198,4 +198,75 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    ' The forms as the start opens them: a control of the form by its name, a key pressed on the form.
+    Private Shared Function Ctl(f As Form, name As String) As Object
+        Return f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Private Shared Sub Press(f As Form, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
+    End Sub
+
+    <Fact>
+    Public Sub ExchangeRateTypedWithDecimalsIsSavedWithThem()
+        Dim d = New Date(1900, 1, 1).AddDays(New Random().Next(30000))
+        Using f As New TyGiaForm
+            f.Show()
+            Application.DoEvents()
+            CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+            CType(Ctl(f, "cmbTEN_TT"), Object).SelectedValue = 1
+            CType(Ctl(f, "cmbDateTime"), DateTimePicker).Value = d
+            CType(Ctl(f, "txtTG"), Object).Value = 24800.5D
+            CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+        End Using
+        Try
+            Assert.Equal(24800.5D, CDec(Db.ExecuteScalar("SELECT TY_GIA FROM bit1TyGia WHERE ID_TT = 1 AND NGAY_AD = @D", New DbParameter("@D", d))))
+        Finally
+            Db.Execute("DELETE FROM bit1TyGia WHERE ID_TT = 1 AND NGAY_AD = @D", New DbParameter("@D", d))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EscapeWhileAddingACostFactorCancelsAndKeepsTheFormOpen()
+        Using f As New YeuToPhiForm
+            f.Show()
+            Application.DoEvents()
+            CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+            Press(f, Keys.Escape)
+            Assert.False(f.IsDisposed)
+            Assert.True(CType(Ctl(f, "btnAdd"), ToolStripButton).Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccountingPeriodSavedIsListedAndItsLockIsReadAtOnce()
+        SessionHelper.Load("admin", 1)
+        Dim year = 2100 + New Random().Next(800)
+        Using f As New KyKeToanForm
+            f.Show()
+            Application.DoEvents()
+            CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+            CType(Ctl(f, "dtmTU_NGAY"), Object).Value = New Date(year, 1, 1)
+            CType(Ctl(f, "dtmDEN_NGAY"), Object).Value = New Date(year, 12, 31)
+            CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+            Try
+                Dim grid = CType(Ctl(f, "grdList"), TELDARA.Controls.GridControl)
+                Dim row = grid.FindRow(year, grid.Rows.Fixed, grid.Cols("NAM_TC").Index, False)
+                Assert.True(row > 0)
+                grid.Row = row
+                Dim t As New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If w.GetType().Name = "InputForm" Then w.Controls.OfType(Of TextBox)().First().Text = "admin" : w.DialogResult = DialogResult.OK : t.Stop()
+                                       Next
+                                   End Sub
+                t.Start()
+                CType(Ctl(f, "btnKhoaSo"), ToolStripButton).PerformClick()
+                Assert.True(f.SelectedKyKeToan.DA_KHOA)
+            Finally
+                Db.Execute("DELETE FROM bit1KyKeToan WHERE NAM_TC = @Y AND ID_DV = 1", New DbParameter("@Y", year))
+            End Try
+        End Using
+    End Sub
+
 End Class

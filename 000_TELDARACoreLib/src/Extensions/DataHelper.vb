@@ -151,6 +151,15 @@ Namespace Extensions
             End Try
         End Function
 
+        ''' <summary>
+        ''' GetValue(x, 0) without a type: a number comes back as it is (a price or rate keeps its
+        ''' decimals); anything else as GetValue(Of Integer).
+        ''' </summary>
+        Public Function GetValue(ByVal value As Object, ByVal defaultValue As Integer) As Object
+            If value IsNot Nothing AndAlso IsNumericType(value.GetType()) Then Return value
+            Return GetValue(Of Integer)(value, defaultValue)
+        End Function
+
         ''' <summary>The value as Integer, or defaultValue when it does not convert.</summary>
         <Extension()>
         Public Function AsInt(ByVal value As IConvertible, Optional ByVal defaultValue As Integer = 0) As Integer
