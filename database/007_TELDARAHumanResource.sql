@@ -1290,7 +1290,6 @@ CREATE TABLE IF NOT EXISTS clsHRM_CongThuc_TinhLuong_Main (
 CREATE OR REPLACE VIEW NS_LOAINGHIPHEP AS SELECT l.ID_LOAI_NP AS ID, l.MA_LOAI_NP AS CODE, l.TEN_LOAI_NP AS NAME FROM LST_HRM_LOAINGHIPHEP l;
 -- family relation kinds of the staff's relatives: the relation dictionary (dcQHGD, frmQHE)
 CREATE OR REPLACE VIEW Sys_LST_QHE AS SELECT q.ID_QHE, q.MA_QHE AS MA, q.TEN_QHE AS TEN, q.ID_QHE AS THU_TU FROM dcQHGD q;
-CREATE OR REPLACE VIEW bit_BANG_LUONG_v1 AS SELECT v.* FROM bit2NhanSuBangLuong_v1 v;
 
 -- The staff, work, contract and salary lists under the names ThongKeNhanSu's lists (expiring contracts,
 -- due pay rises) and QuaTrinhNghiPhepForm read them: views over the staff records, the contracts
@@ -5603,21 +5602,6 @@ BEGIN
    WHERE v.NAM = p_NAM AND (IFNULL(p_ID_BP, 0) = 0 OR h.ID_BP = p_ID_BP)
    GROUP BY h.ID_DT, h.MA_DT, h.TEN_DT, b.TEN_BP
    ORDER BY b.TEN_BP, h.MA_DT;
-END //
-DELIMITER ;
-
--- GetSQLString_DT5Nam: headcount at the end of each of the five years up to the given one (staff who
--- had joined by then and had not left), with men and women
-DROP PROCEDURE IF EXISTS spHRM_rptTongSoLuongNhanVien;
-DELIMITER //
-CREATE PROCEDURE spHRM_rptTongSoLuongNhanVien(IN p_NAM INT)
-BEGIN
-  SELECT y.NAM, COUNT(h.ID_DT) AS TONG_SO, SUM(IF(h.GIOI_TINH = 1, 1, 0)) AS NAM_GIOI, SUM(IF(h.GIOI_TINH = 1, 0, 1)) AS NU_GIOI
-    FROM (SELECT p_NAM - 4 AS NAM UNION ALL SELECT p_NAM - 3 UNION ALL SELECT p_NAM - 2 UNION ALL SELECT p_NAM - 1 UNION ALL SELECT p_NAM) y
-    LEFT JOIN bit2NhanSuHoSo h ON IFNULL(h.NGAY_VAO_CTY, '1900-01-01') < MAKEDATE(y.NAM + 1, 1)
-         AND NOT EXISTS (SELECT 1 FROM HRM_DanhSach_NghiViec n WHERE n.ID_DT = h.ID_DT AND n.NGAY_ThoiViec < MAKEDATE(y.NAM + 1, 1))
-   GROUP BY y.NAM
-   ORDER BY y.NAM;
 END //
 DELIMITER ;
 
