@@ -434,9 +434,9 @@ Namespace CoreLib
             If Not e.Cancel AndAlso Not DesignMode Then ActionSaveSettings()
         End Sub
 
-        ''' <summary>Validates the visible controls only (Mono's Close validates hidden ones too, which .NET does not).</summary>
+        ''' <summary>What Close validates: Mono's Close validates every control, .NET's only the focused one, as this does.</summary>
         Public Overrides Function ValidateChildren() As Boolean
-            Return ValidateChildren(ValidationConstraints.Visible)
+            Return ActiveControl Is Nothing OrElse CBool(GetType(ContainerControl).GetMethod("ValidateControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Me, {ActiveControl}))
         End Function
 
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
