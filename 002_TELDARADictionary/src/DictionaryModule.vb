@@ -29,7 +29,7 @@ Public Module DictionaryModule
     End Function
 #End Region
 
-    Public Sub importFromExcel(TypeName As String, TableName As String, idColumn As String, uniqueColumn As String, GroupID As Integer)
+    Public Sub importFromExcel(TypeName As String, TableName As String, idColumn As String, uniqueColumn As String, GroupID As Integer, Optional owner As IWin32Window = Nothing)
         Dim frm As New ImportDataForm()
         frm.m_TypeName = TypeName
         frm.m_TableName = TableName
@@ -42,7 +42,7 @@ Public Module DictionaryModule
             frm.m_AddNewOption = True
         End If
         frm.m_DefaultValue = GroupID
-        frm.ShowDialog()
+        frm.ShowDialog(owner)
     End Sub
 
 End Module

@@ -10,7 +10,7 @@ Namespace Global.TELDARA.Importer
     ''' row of the sheet holds column names; the columns whose names the table has are imported, the
     ''' identity column never. A row whose unique column value is already in the table updates that
     ''' row; any other row is added when "add new" is chosen. m_DefaultValue fills the table's group
-    ''' column (ID_NHOM_…) in rows that give none.
+    ''' column (ID_NHOM_NL for the id column ID_NL) in rows that give none.
     ''' </summary>
     Public Class ImportDataForm
         Inherits Form
@@ -205,7 +205,7 @@ Namespace Global.TELDARA.Importer
             Dim groupColumn As String = Nothing
             If m_DefaultValue <> 0 Then
                 For Each dc As DataColumn In schema.Columns
-                    If dc.ColumnName.StartsWith("ID_NHOM_", StringComparison.OrdinalIgnoreCase) AndAlso Not cols.Contains(dc.ColumnName) Then
+                    If String.Equals(dc.ColumnName, "ID_NHOM_" & m_IdColumnName.Substring(3), StringComparison.OrdinalIgnoreCase) AndAlso Not cols.Contains(dc.ColumnName) Then
                         groupColumn = dc.ColumnName
                         Exit For
                     End If

@@ -118,7 +118,8 @@ Partial Public Class NguonLucForm
 
     End Sub
     Private Sub btnImport_Click(sender As Object, e As EventArgs) Handles btnImport.Click
-        importFromExcel(Me.GetType().Name, "bit1NguonLuc", "ID_NL", "MA_NL", m_ID_NHOM_NL)
+        importFromExcel(Me.GetType().Name, "bit1NguonLuc", "ID_NL", "MA_NL", m_ID_NHOM_NL, Me)
+        If ReLoad Then loadDanhSachNguonLuc()
     End Sub
 #Region "-----------don vi tinh---------"
     Public Sub Select___ID_DVTCB()
