@@ -269,4 +269,53 @@ Public Class DictionaryTests
         End Using
     End Sub
 
+    ' Goods imported from Excel through the goods form's own button (NguonLucForm → importFromExcel → ImportDataForm).
+    <Fact>
+    Public Sub ImportedGoodsTakeTheShownGroupAndAreListed()
+        SessionHelper.Load("admin", 1)
+        Dim item = Code()
+        Dim xlsx = Path.Combine(Path.GetTempPath(), item & ".xlsx")
+        ' The import form, once open, reads the file and imports; its message is answered, then it is closed.
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim boxes = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().FullName.Contains("MessageBox")).ToList()
+                               boxes.ForEach(Sub(m) m.DialogResult = DialogResult.OK)
+                               Dim imp = Application.OpenForms.OfType(Of TELDARA.Importer.ImportDataForm)().FirstOrDefault()
+                               If imp Is Nothing OrElse boxes.Count > 0 Then Return
+                               If imp.Tag Is Nothing Then
+                                   imp.Tag = 1
+                                   imp.OpenWorkbook(xlsx)
+                                   imp.BeginInvoke(New Action(AddressOf CType(Ctl(imp, "btnImport"), Button).PerformClick))
+                               Else
+                                   t.Stop() : imp.Close()
+                               End If
+                           End Sub
+        Try
+            Using f As New NguonLucForm()
+                f.Show()
+                Application.DoEvents()
+                Dim group = CType(Ctl(f, "cmbID_NHOM_NL"), TELDARA.Controls.ComboListControl)
+                group.SelectedIndex = 0
+                ' A sheet of one item of the kind the list shows.
+                Dim wb As New XSSFWorkbook()
+                Dim sh = wb.CreateSheet("NL")
+                sh.CreateRow(0).CreateCell(0).SetCellValue("MA_NL")
+                sh.GetRow(0).CreateCell(1).SetCellValue("BIT_LOAI_NL")
+                sh.CreateRow(1).CreateCell(0).SetCellValue(item)
+                sh.GetRow(1).CreateCell(1).SetCellValue(f.m_BIT_LOAI_NL)
+                Using fs As New FileStream(xlsx, FileMode.Create)
+                    wb.Write(fs)
+                End Using
+                t.Start()
+                CType(Ctl(f, "btnImport"), ToolStripButton).PerformClick()
+                Assert.Equal(group.SelectedValue, Db.ExecuteScalar("SELECT ID_NHOM_NL FROM bit1NguonLuc WHERE MA_NL = @M", New DbParameter("@M", item)))
+                Dim grid = CType(Ctl(f, "grdNguonLucList"), C1.Win.C1FlexGrid.C1FlexGrid)
+                Assert.True(grid.FindRow(item, grid.Rows.Fixed, grid.Cols("MA_NL").Index, False) > 0)
+            End Using
+        Finally
+            Db.Execute("DELETE FROM bit1NguonLuc WHERE MA_NL = @M", New DbParameter("@M", item))
+            File.Delete(xlsx)
+        End Try
+    End Sub
+
 End Class

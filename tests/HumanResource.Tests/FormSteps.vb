@@ -14,6 +14,11 @@ Friend Module FormSteps
         Ctl(Of ToolStripButton)(f, button).PerformClick()
     End Sub
 
+    ' Runs a form's click handler by its name, as its button would.
+    Friend Sub RunHandler(f As Form, handler As String)
+        f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
     ' The query's one number, @K given.
     Friend Function Num(sql As String, k As Integer) As Decimal
         Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))

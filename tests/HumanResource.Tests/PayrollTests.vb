@@ -9,21 +9,13 @@ Public Class PayrollTests
         SessionHelper.Load("admin", 1)
     End Sub
 
-    Private Shared Function Ctl(f As Form, name As String) As Object
-        Return f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-    End Function
-
-    Private Shared Sub Click(f As Form, handler As String)
-        f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub PayrollPeriodIsSetFromTheChosenMonthAndYear()
         Dim f As New frmThiet_lap_tinh_luong
         f.Show() : Application.DoEvents()
-        CType(Ctl(f, "DomainThang"), DomainUpDown).Text = "1"
-        CType(Ctl(f, "DomainNam"), DomainUpDown).Text = CStr(Today.Year - 1)
-        Click(f, "BtnChap_nhan_Click")
+        Ctl(Of DomainUpDown)(f, "DomainThang").Text = "1"
+        Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(Today.Year - 1)
+        RunHandler(f, "BtnChap_nhan_Click")
         Assert.Equal(1, OpsionGlobalVar.Instance.CurrenPeriod_MM)
         Assert.Equal(Today.Year - 1, OpsionGlobalVar.Instance.CurrenPeriod_YYYY)
         Assert.True(f.IsDisposed)
@@ -36,12 +28,12 @@ Public Class PayrollTests
         Dim old As Decimal = CDec(row("GIA_TRI"))
         Dim f As New ThamSoTinhLuongForm
         f.Show() : Application.DoEvents()
-        Dim lsv = CType(Ctl(f, "lsvList"), TELDARA.Controls.ListViewControl)
+        Dim lsv = Ctl(Of TELDARA.Controls.ListViewControl)(f, "lsvList")
         Dim item = lsv.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "GIAM_TRU_PHU_THUOC")
         item.Focused = True : item.Selected = True : Application.DoEvents()
-        Click(f, "btnEdit_Click")
-        CType(Ctl(f, "c1nGia_Tri"), C1.Win.C1Input.C1NumericEdit).Value = 4500000D
-        Click(f, "btnSave_Click")
+        RunHandler(f, "btnEdit_Click")
+        Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "c1nGia_Tri").Value = 4500000D
+        RunHandler(f, "btnSave_Click")
         Try
             Assert.Equal(4500000D, CDec(Db.ExecuteScalar("SELECT GIA_TRI FROM LST_ThamSoHT_TinhLuong WHERE MA_TS = 'GIAM_TRU_PHU_THUOC'", False)))
         Finally
@@ -55,12 +47,12 @@ Public Class PayrollTests
         Dim code As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim f As New DinhMucThueThuNhapForm
         f.Show() : Application.DoEvents()
-        Dim grd = CType(Ctl(f, "c1nPTR_TTN"), C1.Win.C1FlexGrid.C1FlexGrid)
+        Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1nPTR_TTN")
         Assert.True(grd.Rows.Count > 7)
-        Click(f, "btnEdit_Click")
+        RunHandler(f, "btnEdit_Click")
         Dim r As Integer = grd.Rows.Count - 1
         grd(r, "MA_DM") = code : grd(r, "TEN_DM") = "Bậc thử" : grd(r, "TIEN_MIN") = 80000000 : grd(r, "TIEN_MAX") = 90000000 : grd(r, "PTR_TTN") = 35
-        Click(f, "btnSave_Click")
+        RunHandler(f, "btnSave_Click")
         Try
             Assert.Equal(35D, CDec(Db.ExecuteScalar("SELECT PTR_TTN FROM bit1DinhMucThueThuNhap WHERE MA_DM = '" & code & "'", False)))
         Finally
@@ -75,7 +67,7 @@ Public Class PayrollTests
         If IO.File.Exists(file) Then IO.File.Delete(file)
         Dim f As New frmCopy_PreviousMonth
         f.Show() : Application.DoEvents()
-        Click(f, "btnSave_Click")
+        RunHandler(f, "btnSave_Click")
         f.Close()
         Dim ds As New DataSet
         ds.ReadXml(file)
@@ -131,16 +123,16 @@ Public Class PayrollTests
         Dim f As New frmDonGiaLuong_BP
         f.Show() : Application.DoEvents()
         Try
-            Dim tree = CType(Ctl(f, "trvCD"), TELDARA.Controls.TreeViewControl)
+            Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "trvCD")
             tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Công đoạn thử" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
-            Click(f, "btnAdd_Click")
+            RunHandler(f, "btnAdd_Click")
             ' the stage has no price yet: it is typed into the grid's empty new row
-            Dim grd = CType(Ctl(f, "c1Danhsach"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1Danhsach")
             Dim newRow = grd.Rows.Count - 1
             grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = "Sợi 30"
             grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
-            Click(f, "btnSave_Click")
+            RunHandler(f, "btnSave_Click")
             Assert.Equal(1500D, CDec(Db.ExecuteScalar("SELECT GIA1 FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
@@ -159,12 +151,12 @@ Public Class PayrollTests
         Dim f As New CongThucTinhLuongForm
         f.Show() : Application.DoEvents()
         Try
-            Dim grd = CType(Ctl(f, "c1gThamSo_CongThuc"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gThamSo_CongThuc")
             grd.Select(grd.FindRow(code, grd.Rows.Fixed, grd.Cols("MA_CT").Index, False), grd.Cols.Fixed)
             Application.DoEvents()
-            Click(f, "btnEdit_Click")
-            CType(Ctl(f, "txtCong_Thuc"), TextBox).Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
-            Click(f, "btnSave_Click")
+            RunHandler(f, "btnEdit_Click")
+            Ctl(Of TextBox)(f, "txtCong_Thuc").Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
+            RunHandler(f, "btnSave_Click")
             Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(Db.ExecuteScalar("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = @ID", {New DbParameter("@ID", id, False)}, False)))
         Finally
             f.Close()
@@ -186,14 +178,14 @@ Public Class PayrollTests
         Dim load = Function() As LoadBangCongForm
                        Dim f As New LoadBangCongForm
                        f.Show() : Application.DoEvents()
-                       CType(Ctl(f, "c1ddFilePath"), Control).Text = file
-                       Click(f, "btnLoadData_Click")
+                       Ctl(Of Control)(f, "c1ddFilePath").Text = file
+                       RunHandler(f, "btnLoadData_Click")
                        Return f
                    End Function
         Dim first = load()
         Assert.Equal(3, CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Count - CType(first.DataGrid, C1.Win.C1FlexGrid.C1FlexGrid).Rows.Fixed)
         first.LookupField = "MA_NV" : first.ValueField = "SO_CONG"
-        Click(first, "btnApply_Click")
+        RunHandler(first, "btnApply_Click")
         Assert.Equal(DialogResult.OK, first.DialogResult)
         Dim second = load()
         Try

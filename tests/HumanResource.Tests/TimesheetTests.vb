@@ -9,14 +9,6 @@ Public Class TimesheetTests
         SessionHelper.Load("admin", 1)
     End Sub
 
-    Private Shared Function Ctl(f As Form, name As String) As Object
-        Return f.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-    End Function
-
-    Private Shared Sub Click(f As Form, handler As String)
-        f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
-    End Sub
-
     ''' <summary>A department of its own with one person; the form opened on it in November 2026.</summary>
     Private Shared Function OpenOnNewDepartment(ByRef idDT As Integer, ByRef idBP As Integer) As BangChamCongForm
         Dim key As String = "C" & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -27,8 +19,8 @@ Public Class TimesheetTests
         idDT = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", pars, False))
         Dim f As New BangChamCongForm
         f.Show() : Application.DoEvents()
-        CType(Ctl(f, "dtNgayChamCong"), C1.Win.C1Input.C1DateEdit).Value = #11/15/2026#
-        Dim tree = CType(Ctl(f, "tvMain"), TELDARA.Controls.TreeViewControl)
+        Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "dtNgayChamCong").Value = #11/15/2026#
+        Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "tvMain")
         Dim bp As Integer = idBP
         tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_BP")) = bp)
         Application.DoEvents()
@@ -40,11 +32,11 @@ Public Class TimesheetTests
         Dim idDT, idBP As Integer
         Dim f = OpenOnNewDepartment(idDT, idBP)
         Try
-            Dim grd = CType(Ctl(f, "gridView"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "gridView")
             Assert.Equal(grd.Rows.Fixed + 1, grd.Rows.Count)
-            Click(f, "btnHieuChinh_Click")
+            RunHandler(f, "btnHieuChinh_Click")
             grd(grd.Rows.Fixed, "VALUE2") = 1D : grd(grd.Rows.Fixed, "VALUE3") = 0.5D
-            Click(f, "btnLuu_Click")
+            RunHandler(f, "btnLuu_Click")
             Dim row = New bit2NhanSuBangChamCong_Class().LoadChamCong(idBP, #11/1/2026#).Rows(0)
             Assert.Equal({1D, 0.5D, 0D}, {CDec(row("VALUE2")), CDec(row("VALUE3")), CDec(If(IsDBNull(row("VALUE4")), 0D, row("VALUE4")))})
             Assert.Equal(idDT, CInt(row("ID")))
@@ -58,13 +50,13 @@ Public Class TimesheetTests
         Dim idDT, idBP As Integer
         Dim f = OpenOnNewDepartment(idDT, idBP)
         Try
-            Dim grd = CType(Ctl(f, "gridView"), C1.Win.C1FlexGrid.C1FlexGrid)
-            Click(f, "btnHieuChinh_Click")
+            Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "gridView")
+            RunHandler(f, "btnHieuChinh_Click")
             grd(grd.Rows.Fixed, "VALUE5") = 1D
-            Click(f, "btnLuu_Click")
-            Click(f, "btnHieuChinh_Click")
+            RunHandler(f, "btnLuu_Click")
+            RunHandler(f, "btnHieuChinh_Click")
             grd(grd.Rows.Fixed, "VALUE5") = 0D
-            Click(f, "btnLuu_Click")
+            RunHandler(f, "btnLuu_Click")
             Assert.False(New bit2NhanSuBangChamCong_Class().Exist(idDT, #11/1/2026#))
         Finally
             f.Close()

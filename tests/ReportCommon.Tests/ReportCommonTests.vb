@@ -185,4 +185,19 @@ Public Class ReportCommonTests
             t.Stop()
         End Try
     End Sub
+
+    ' The voucher search and the error check close (Đóng) as soon as they are asked, without a pick list for
+    ' a box the user never left ("Yếu tố" with no cost factor, "Đơn vị" showing its text "Chọn đơn vị");
+    ' a pick list that opens all the same is closed unanswered, which keeps its form open.
+    <Fact>
+    Public Sub SearchFormsCloseWithoutOpeningAPickList()
+        Using CloseDialogs()
+            For Each f As FormBase16 In {New TimKiemChungTuForm, New KiemTraLoiForm}
+                f.Show()
+                Application.DoEvents()
+                CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items("btnClose").PerformClick()
+                Assert.True(f.IsDisposed, f.Name)
+            Next
+        End Using
+    End Sub
 End Class
