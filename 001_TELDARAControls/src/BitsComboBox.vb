@@ -836,7 +836,7 @@ Public Class BitsComboBox
                     If SelectionLength > 0 Then
                         Dim startPos As Integer = Me.SelectionStart
                         Dim selLen As Integer = Me.SelectionLength
-                        Dim s As String = Me.AccessibilityObject.Value
+                        Dim s As String = If(Me.AccessibilityObject.Value, Me.Text) ' Mono has none; .NET reports the text
                         ' The accessible value is used unless it equals Text with its first "&"
                         ' removed, ignoring case. In that case Text itself is used, because
                         ' SelectionStart and SelectionLength count characters of Text. For

@@ -51,4 +51,35 @@ Public Class InputControlTests
         c.Text = "zzz"
         Assert.Equal(1, c.SelectedIndex)
     End Sub
+
+    <Fact>
+    Public Sub BitsComboBox_typing_over_the_selected_text_gives_the_typed_item()
+        Dim c As New BitsComboBox() With {.AutoFillStyle = BitsComboBox.enmAutoFillStyle.ItemText}
+        c.Items.AddRange({"2025", "2026"})
+        ' Keys as Mono delivers them (WM_CHAR, WM_KEYUP; a digit's key code is its character); a message box the
+        ' control shows on a fault is closed.
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim type = Sub(keys As String)
+                       For Each k In keys
+                           For Each msg In {&H102, &H101}
+                               wndProc.Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(AscW(k)), IntPtr.Zero)})
+                           Next
+                       Next
+                   End Sub
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
+        closer.Start()
+        Using f As New Form()
+            f.Controls.Add(c)
+            f.Show()
+            c.Text = "2025"
+            c.Focus()
+            c.SelectAll()
+            type("2")
+            Assert.Equal("025", c.SelectedText)
+            type("026")
+            Assert.Equal("2026", c.Text)
+        End Using
+        closer.Stop()
+    End Sub
 End Class
