@@ -169,18 +169,18 @@ Partial Public Class frmDonGiaLuong_BP
         Dim drTT As DataRow
         Dim ColName As String
         ColName = sender.Cols(e.Col).Name.ToString
-        If ColName = "Ma_Khoan" Then
+        If ColName = "MA_NL" Then
             ' An empty code skips the lookup, so the cell can be cleared.
             If Me.c1Danhsach.Editor.Text = "" Then Exit Sub
-            drTT = Db_Category.SelectList(Me, sender, dtTT, "v*", "Ten_Khoan", "Ma_Khoan", Me.c1Danhsach.Editor.Text, "", "")
+            drTT = Db_Category.SelectList(Me, sender, dtTT, "ID_NL;TEN_NL", "", "MA_NL", Me.c1Danhsach.Editor.Text, "", "")
             ' When the code is not found in the catalogue, the edit is cancelled and the typed
             ' value is not accepted.
             If drTT Is Nothing Then
                 e.Cancel = True
                 Exit Sub
             End If
-            ' The unit price of the chosen catalogue entry is copied into the same grid row.
-            sender(sender.Row, "Dg_Khoan") = drTT("Dg_Khoan")
+            ' SelectList has put the chosen entry's ID_NL and TEN_NL into the row (the catalogue
+            ' holds no piece price to copy).
         End If
     End Sub
 End Class
