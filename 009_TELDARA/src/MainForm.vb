@@ -84,7 +84,6 @@ Public Class MainForm
 
         Const luong As String = "Chấm công, lương, thuế, bảo hiểm"
         AddForm(luong, "Bảng chấm công", Function() New HumanResource.BangChamCongForm())
-        AddForm(luong, "Nạp bảng công từ Excel", Function() New HumanResource.LoadBangCongForm())
         AddForm(luong, "Thiết lập kỳ tính lương", Function() New HumanResource.frmThiet_lap_tinh_luong())
         AddForm(luong, "Tham số tính lương", Function() New HumanResource.ThamSoTinhLuongForm())
         AddForm(luong, "Công thức tính lương", Function() New HumanResource.CongThucTinhLuongForm())
