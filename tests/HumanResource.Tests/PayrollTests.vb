@@ -49,6 +49,8 @@ Public Class PayrollTests
         f.Show() : Application.DoEvents()
         Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1nPTR_TTN")
         Assert.True(grd.Rows.Count > 7)
+        ' the columns the form reads by position (2, 4, 5, 6) and by name are the ones shown
+        Assert.Equal({"MA_DM", "TEN_DM", "TIEN_MIN", "TIEN_MAX", "PTR_TTN"}, grd.Cols.Cast(Of C1.Win.C1FlexGrid.Column)().Where(Function(c) c.Visible AndAlso c.Index > 1).Select(Function(c) c.Name))
         RunHandler(f, "btnEdit_Click")
         Dim r As Integer = grd.Rows.Count - 1
         grd(r, "MA_DM") = code : grd(r, "TEN_DM") = "Bậc thử" : grd(r, "TIEN_MIN") = 80000000 : grd(r, "TIEN_MAX") = 90000000 : grd(r, "PTR_TTN") = 35
@@ -131,9 +133,10 @@ Public Class PayrollTests
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1Danhsach")
             Dim newRow = grd.Rows.Count - 1
             grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = "Sợi 30"
+            grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
             grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
             RunHandler(f, "btnSave_Click")
-            Assert.Equal(1500D, CDec(Db.ExecuteScalar("SELECT GIA1 FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
+            Assert.Equal("1500.0000 Thép tấm 5mm", CStr(Db.ExecuteScalar("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             Assert.Equal({"Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
