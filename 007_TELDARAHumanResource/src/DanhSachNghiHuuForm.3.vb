@@ -51,6 +51,8 @@ Partial Public Class DanhSachNghiHuuForm
                             Dim oNewRow As DataRowView = m_DSActived.AddNew()
                             oNewRow.BeginEdit()
                             oNewRow("ID") = R("ID")
+                            oNewRow("MA_DT") = R("MA_DT")
+                            oNewRow("TEN_DT") = R("TEN_DT")
                             oNewRow("HO_DEM") = R("HO_DEM")
                             oNewRow("TEN") = R("TEN")
                             oNewRow("TEN_BO_PHAN") = R("TEN_BO_PHAN")

@@ -741,7 +741,10 @@ Partial Public Class HoSoForm
         Return flow
     End Function
 
-    ''' <summary>Puts a group's boxes in rows of caption and box (a box with no caption fills its row).</summary>
+    ''' <summary>
+    ''' Puts a group's boxes in rows of caption and box (a box with no caption fills its row), each in
+    ''' its own cell: Mono's error icon joins the table beside its box and would take the next cell.
+    ''' </summary>
     Private Sub AddFields(ByVal group As System.Windows.Forms.Control, ByVal ParamArray captionsAndBoxes() As Object)
         Dim table As New System.Windows.Forms.TableLayoutPanel()
         table.ColumnCount = 2
@@ -752,11 +755,11 @@ Partial Public Class HoSoForm
             Dim caption As String = CStr(captionsAndBoxes(i))
             If TypeOf box Is System.Windows.Forms.TextBox OrElse TypeOf box Is System.Windows.Forms.ComboBox Then box.Width = 200
             If caption = "" Then
-                table.Controls.Add(box)
+                table.Controls.Add(box, 0, i \ 2)
                 table.SetColumnSpan(box, 2)
             Else
-                table.Controls.Add(New System.Windows.Forms.Label() With {.Text = caption, .AutoSize = True, .Anchor = System.Windows.Forms.AnchorStyles.Left})
-                table.Controls.Add(box)
+                table.Controls.Add(New System.Windows.Forms.Label() With {.Text = caption, .AutoSize = True, .Anchor = System.Windows.Forms.AnchorStyles.Left}, 0, i \ 2)
+                table.Controls.Add(box, 1, i \ 2)
             End If
         Next
         group.Controls.Add(table)

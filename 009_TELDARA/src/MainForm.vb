@@ -45,7 +45,6 @@ Public Class MainForm
         AddForm(nhanSu, "Danh sách hết hạn hợp đồng", Function() New HumanResource.DanhSachHetHanHopDongForm())
         AddForm(nhanSu, "Danh sách sắp tăng lương", Function() New HumanResource.DanhSachSapTangLuongForm())
         AddForm(nhanSu, "Danh sách nghỉ việc", Function() New HumanResource.DanhSachNghiViecForm())
-        AddForm(nhanSu, "Báo cáo nghỉ việc (ngày thôi việc)", Function() New HumanResource.DanhSachNghiViecReportForm())
         AddForm(nhanSu, "Danh sách nghỉ hưu", Function() New HumanResource.DanhSachNghiHuuForm())
         AddForm(nhanSu, "Danh sách tuyển dụng", Function() New HumanResource.DanhSachTuyenDungForm())
         AddForm(nhanSu, "Đề nghị hưởng chế độ ốm đau", Function() New HumanResource.DanhSachDeNghiHuongCheDoOmDauForm())

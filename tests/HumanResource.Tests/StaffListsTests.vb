@@ -115,6 +115,31 @@ Public Class StaffListsTests
     End Sub
 
     <Fact>
+    Public Sub Retirement_PickListShowsCodeAndName_AndThePickedJoinTheListWithThem()
+        Dim k = Key(), id = Setup(k, {Date.Today.AddYears(-61), #1/1/1991#, #1/1/1992#, #1/1/1993#}), shown As String() = Nothing
+        Dim f As New DanhSachNghiHuuForm(0, id(0), 1), pick As New Timer With {.Interval = 200}
+        AddHandler pick.Tick, Sub()
+                                  For Each l In Application.OpenForms.OfType(Of TELDARA.CoreSystem.SelectCheckedListClass)().ToList()
+                                      Dim box = l.Controls.OfType(Of CheckedListBox)().Single()
+                                      shown = box.Items.Cast(Of String)().ToArray()
+                                      box.SetItemChecked(0, True) : l.DialogResult = DialogResult.OK : pick.Stop()
+                                  Next
+                              End Sub
+        Try
+            f.Show()
+            Application.DoEvents()
+            pick.Start()
+            Ctl(Of Button)(f, "btChonNV").PerformClick()
+            Assert.Equal({k & "A - " & k & "A"}, shown)
+            Dim row = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "m_Grid").DataSource, DataView)(0)
+            Assert.Equal(k & "A" & k & "A", String.Concat(row("MA_DT"), row("TEN_DT")))
+        Finally
+            pick.Dispose()
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Recruitment_ListsThoseOnTheRecruitmentList()
         Dim k = Key(), id = Setup(k, Young)
         For Each who In {id(3), id(4)}

@@ -78,6 +78,21 @@ Public Class StaffRecordsTests
     End Function
 
     <Fact>
+    Public Sub HoSoForm_EmptyRecordSaved_EachBoxStaysBesideItsCaption()
+        NewDepartment("S" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim f = OpenRecord(0, 21)
+        Try
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+            Application.DoEvents()
+            Dim box = Ctl(Of TextBox)(f, "txtMaNhanVien")
+            Dim caption = box.Parent.Controls.OfType(Of Label)().Single(Function(l) l.Text = "Mã nhân viên")
+            Assert.True(caption.Right <= box.Left AndAlso caption.Top < box.Bottom AndAlso box.Top < caption.Bottom)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub HoSoForm_EditsTheRecordChosenInTheList()
         Dim key As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 6)
         AddThroughHoSoForm(NewDepartment(key), key & "E", key & " Old", #5/5/1991#)
