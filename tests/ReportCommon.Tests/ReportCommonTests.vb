@@ -186,6 +186,20 @@ Public Class ReportCommonTests
         End Try
     End Sub
 
+    ' The voucher search's condition boxes beside the wide ones (dates, accounts, unit, voucher no., amount, warehouse,
+    ' lot…) are drawn wide enough for a date once the form is shown.
+    <Fact>
+    Public Sub VoucherSearchConditionBoxesShowTheirText()
+        Using f As New TimKiemChungTuForm
+            f.Show()
+            Application.DoEvents()
+            Dim need = TextRenderer.MeasureText("31/12/2099", f.Font).Width
+            For Each n In "c1dTU_NGAY c1dDEN_NGAY cmbTaiKhoan cmbTaiKhoanDoiUng cmbDonVi txtSO_CT cmbNhomDoiTuong c1nTIEN_MIN drdNguonLuc cmbKho drdLoHang".Split(" "c)
+                Assert.True(f.Controls.Find(n, True)(0).Width > need, n)
+            Next
+        End Using
+    End Sub
+
     ' The voucher search and the error check close (Đóng) as soon as they are asked, without a pick list for
     ' a box the user never left ("Yếu tố" with no cost factor, "Đơn vị" showing its text "Chọn đơn vị");
     ' a pick list that opens all the same is closed unanswered, which keeps its form open.

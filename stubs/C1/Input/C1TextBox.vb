@@ -334,6 +334,10 @@ Namespace C1.Win.C1Input
             End If
             MyBase.OnValidating(e)
         End Sub
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            Global.C1.TableCell.LeaveWidth(Me)
+        End Sub
     End Class
 
 End Namespace

@@ -96,6 +96,10 @@ Namespace C1.Win.C1List
             Controls.Add(_button)
             Splits.Add(New C1ListSplit())
         End Sub
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            Global.C1.TableCell.LeaveWidth(Me)
+        End Sub
 
         Public ReadOnly Property Columns As New C1DataColumnCollection()
         Public ReadOnly Property Splits As New List(Of C1ListSplit)
