@@ -5520,7 +5520,8 @@ DELIMITER ;
 
 -- Load_CongPhep_BangLuong: the year's leave entitlement (HRM_QTrNghiPhep; none: the parameter
 -- PL_NAMNHAT), the annual-leave days taken (bit2QTrNghiPhep rows of that year whose leave type is P)
--- and what is left
+-- and what is left; SO_LAN_NGHI the year's leave rows of any type (the leave history's count of times off,
+-- read with what is left through bit2NhanSuBHXH.LoadTable)
 DROP PROCEDURE IF EXISTS sp_BangLuong_LoadCongPhep;
 DELIMITER //
 CREATE PROCEDURE sp_BangLuong_LoadCongPhep(IN p_NAM INT, IN p_ID_DT INT)
@@ -5530,7 +5531,8 @@ BEGIN
            IFNULL((SELECT SUM(q.SO_NGAY_PHEP) FROM HRM_QTrNghiPhep q WHERE q.ID_DT = h.ID_DT AND q.NAM = p_NAM), fnHRM_ThamSo('PL_NAMNHAT', 12)) AS PHEPN,
            IFNULL((SELECT SUM(IFNULL(n.SO_NGAY_NGHI, DATEDIFF(n.DEN_NGAY, n.TU_NGAY) + 1)) FROM bit2QTrNghiPhep n
                     LEFT JOIN LST_HRM_LOAINGHIPHEP l ON l.ID_LOAI_NP = n.ID_LOAI_NGHI
-                   WHERE n.ID_DT = h.ID_DT AND YEAR(n.TU_NGAY) = p_NAM AND (l.MA_LOAI_NP = 'P' OR n.ID_LOAI_NGHI IS NULL OR n.ID_LOAI_NGHI = 0)), 0) AS CPHEP
+                   WHERE n.ID_DT = h.ID_DT AND YEAR(n.TU_NGAY) = p_NAM AND (l.MA_LOAI_NP = 'P' OR n.ID_LOAI_NGHI IS NULL OR n.ID_LOAI_NGHI = 0)), 0) AS CPHEP,
+           (SELECT COUNT(*) FROM bit2QTrNghiPhep n WHERE n.ID_DT = h.ID_DT AND YEAR(n.TU_NGAY) = p_NAM) AS SO_LAN_NGHI
       FROM bit2NhanSuHoSo h WHERE IFNULL(p_ID_DT, 0) = 0 OR h.ID_DT = p_ID_DT) x
    ORDER BY x.ID_DT;
 END //

@@ -613,6 +613,11 @@ Partial Public Class bit2NhanSuBHXH
 
 		Try
 			dt = Db.LoadTable(sSQL, False)
+			' Beside each book, the person's leave this year as the payroll counts it (QuaTrinhNghiPhepForm shows
+			' them): the times off and the annual-leave days left.
+			Dim phep As DataRow = Db.SelectTableSP("sp_BangLuong_LoadCongPhep", {New DbParameter("@NAM", Today.Year, False), New DbParameter("@ID_DT", ID_DT, False)}).Rows(0)
+			dt.Columns.Add(New DataColumn("SoLanNghiPhep", GetType(Integer)) With {.DefaultValue = phep("SO_LAN_NGHI")})
+			dt.Columns.Add(New DataColumn("NgayPhepConLai", GetType(Double)) With {.DefaultValue = phep("PHEP_CON_LAI")})
 		Catch ex As Exception
 			LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Fx.Alert(App.Message_Error & ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Information, System.Drawing.ContentAlignment.MiddleLeft)

@@ -128,6 +128,22 @@ Public Class HistoryFormsTests
         End Try
     End Sub
     <Fact>
+    Public Sub Leave_TheYearsTimesOffAndAnnualLeaveLeftShownByQuaTrinhNghiPhepForm()
+        Dim ids = NewPerson("S" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim args = {P("@DT", ids(1)), P("@D", Today)}
+        ' An insured person with 14 leave days this year, who took 3 of them and was 3 days ill.
+        Db.Execute("INSERT INTO bit2NhanSuBHXH (ID_DT, MA_BHXH) VALUES (@DT, 'x')", args, False)
+        Db.Execute("INSERT INTO HRM_QTrNghiPhep (ID_DT, NAM, SO_NGAY_PHEP) VALUES (@DT, YEAR(@D), 14)", args, False)
+        Db.Execute("INSERT INTO bit2QTrNghiPhep (ID_DT, TU_NGAY, DEN_NGAY, SO_NGAY_NGHI, ID_LOAI_NGHI) SELECT @DT, @D, @D, 3, ID_LOAI_NP FROM LST_HRM_LOAINGHIPHEP WHERE MA_LOAI_NP IN ('P', 'O')", args, False)
+        Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
+        Try
+            Assert.Equal("2", Ctl(Of Label)(f, "txtSoLanNghi").Text)
+            Assert.Equal("Phép còn lại: 11", Ctl(Of Label)(f, "Label9").Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+    <Fact>
     Public Sub Leave_EndingOnItsFirstDayIsNotSavedByQuaTrinhNghiPhepForm()
         Dim ids = NewPerson("E" & Guid.NewGuid().ToString("N").Substring(0, 6))
         Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
