@@ -321,9 +321,9 @@ Partial Public Class DanhSachForm
         frm.Show()
     End Sub
 
-    ''' <summary>Opens the history form the menu item names (btnQuaTrinhX opens QuaTrinhXForm, two by shorter names) for the employee.</summary>
+    ''' <summary>Opens the history form the menu item names (btnQuaTrinhX opens QuaTrinhXForm, two by shorter names) for the employee, in the list's unit.</summary>
     Private Sub ShowQuaTrinh(ByVal key As String, ByVal idDT As Integer)
-        QuaTrinhModule.OpenQuaTrinh(key, idDT, ID_BP, 0)
+        QuaTrinhModule.OpenQuaTrinh(key, idDT, ID_BP, ID_DV)
     End Sub
 
     Private NotInheritable Class QuaTrinhModule

@@ -34,8 +34,8 @@ Partial Public Class QuaTrinhBHXHForm
 
 #Region "Xu ly nut Save"
     ''' <summary>
-    ''' Stops at the first empty required field in the order below, marks it and moves focus there.
-    ''' Returns True only when every field is filled.
+    ''' Stops at the first empty required field in the order below, marks it, shows its message and
+    ''' moves focus there. Returns True only when every field is filled.
     ''' </summary>
     Private Function KiemTraDuLieuBatBuoc() As Boolean
         Dim bolResult As Boolean
@@ -91,6 +91,7 @@ Partial Public Class QuaTrinhBHXHForm
             Case 0
                 strMsg = ""
         End Select
+        If strMsg <> "" Then ShowMessage(strMsg, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
 
         If intState = 0 Then
             bolResult = True

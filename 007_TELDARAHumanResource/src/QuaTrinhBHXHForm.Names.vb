@@ -151,34 +151,36 @@ Partial Public Class QuaTrinhBHXHForm
         End Get
     End Property
 
-    ' The card-panel piece's names for the card panel's own controls.
+    ' The save's required-field check (KiemTraDuLieuBatBuoc) under its names for the book page's fields: the
+    ' book number, the date it was filled in and the BHXH date. The page has no separate book-number list and
+    ' no decrease date, so those two names read the number and the BHXH date checked before them.
     Private ReadOnly Property txtInsuranceBookNo As TextBox
         Get
-            Return txMaSoThe
+            Return txtMA_BHXH
         End Get
     End Property
 
     Private ReadOnly Property DateLoSo As C1DateEdit
         Get
-            Return calendarEdit1
+            Return C1DtNGAY_BHXH
         End Get
     End Property
 
-    Private ReadOnly Property cboFBookNo As BitsComboBox
+    Private ReadOnly Property cboFBookNo As TextBox
         Get
-            Return lkLoaiThe
+            Return txtMA_BHXH
         End Get
     End Property
 
     Private ReadOnly Property DateGhiTang As C1DateEdit
         Get
-            Return dtNgayTangTheoQD
+            Return C1DtNGAY_BATDAU
         End Get
     End Property
 
     Private ReadOnly Property DateGhiGiam As C1DateEdit
         Get
-            Return dtNgayGiamTheoQD
+            Return C1DtNGAY_BATDAU
         End Get
     End Property
 #End Region
@@ -419,6 +421,7 @@ Partial Public Class QuaTrinhBHXHForm
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Try
             grvQuaTrinhBHXH.FinishEditing(False)
+            If Not KiemTraDuLieuBatBuoc() Then Exit Sub
             LayThongTinBHXH()
             bit2NhanSuBHXH.ID_DT = m_ID_DT
             If m_ID_BHXH = 0 Then

@@ -47,6 +47,20 @@ Public Class HistoryFormsTests
     End Sub
 
     <Fact>
+    Public Sub InsuranceBook_EmptyIsNotSavedByQuaTrinhBHXHForm()
+        Dim ids = NewPerson("Y" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim f = Open(Of QuaTrinhBHXHForm)(ids, "BoPhanMainControl")
+        Try
+            Click(f, "btnAdd")
+            Answer(DialogResult.OK)
+            Click(f, "btnSave")
+            Assert.Equal(0D, Num("SELECT COUNT(*) FROM bit2NhanSuBHXH WHERE ID_DT = @K", ids(1)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
         Dim key As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 6)
         NewPerson(key)
