@@ -44,6 +44,7 @@ Partial Public Class HeSoLuongForm
     Private Sub LoadGrid()
         IsNotFunction = False
         HeSoLuong = New bit1HeSoLuong
+        DTNGACHLUONG = HeSoLuong
         dtHeSoLuong = HeSoLuong.List
         FillDataToGrid(grdDetail, dtHeSoLuong)
         InitC1FlexGrid(grdDetail, Nothing, AutoSizeModeEnum.ColWidth)
@@ -174,12 +175,12 @@ Partial Public Class HeSoLuongForm
             ' count above zero. Otherwise the form stays in its editing state.
             If dem > 0 Then
                 ShowMessage("Số bản ghi trước đó là: " & dem & "", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                ' LoadGrid replaces HeSoLuong with a new instance, so SyncData has to run
-                ' again before SetFormStatus calls ShowData, or the form would show the new
-                ' instance instead of what was just saved.
+                ' LoadGrid replaces HeSoLuong with a new instance, so the grid's current row
+                ' is loaded into it before SetFormStatus calls ShowData: the form shows, edits
+                ' and deletes that row (a copy without its key would be inserted again).
                 LoadGrid()
                 Action = 0
-                SyncData()
+                HeSoLuong.LoadFromRow(grdDetail.Rows(grdDetail.Row))
                 SetFormStatus(Action)
                 If Not ExcelReportControl Is Nothing Then
                     ExcelReportControl.IsChanged = True

@@ -14,11 +14,11 @@ Partial Public Class HeSoLuongForm
 
 #Region "Private Method"
     ''' <summary>
-    ''' Reloads the editor only while editing an existing entry, and only when the grid moves to a
-    ''' different data row.
+    ''' Loads the picked row into the editor (not while the list is being loaded), only when the grid
+    ''' moves to a different data row.
     ''' </summary>
-    Private Sub ThiepNhan_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs)
-        If Me.DangSua = False Then Exit Sub
+    Private Sub ThiepNhan_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles grdDetail.AfterRowColChange
+        If Me.IsNotFunction = False Then Exit Sub
         ' While adding, picking a grid row must not overwrite the new entry being typed.
         If Me.State = eSTATE.Adding Then Exit Sub
         ' A column move within the same row keeps the user's unsaved edits.

@@ -60,14 +60,22 @@ Public Class HistoryFormsTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
-        Dim key As String = "K" & Guid.NewGuid().ToString("N").Substring(0, 6)
+    ' A person (for the connection), a new pay scale and as many new grade steps; returns (scale, first step).
+    Private Shared Function NewScale(key As String, steps As Integer) As Integer()
         NewPerson(key)
         Dim ngach = CInt(Num("SELECT IFNULL(MAX(ID_NGACH), 0) + @K FROM tblHRM_NAMNGACHLUONG", 1))
         Db.Execute("INSERT INTO tblHRM_NAMNGACHLUONG (ID_NGACH, MA_NGACH, TEN_NGACH) VALUES (@ID, @MA, @MA)", {P("@ID", ngach), P("@MA", key)}, False)
         Dim bac = CInt(Num("SELECT IFNULL(MAX(ID_BAC_LUONG), 0) + @K FROM bit1BacLuong", 1))
-        Db.Execute("INSERT INTO bit1BacLuong (ID_BAC_LUONG, MA_BAC_LUONG, TEN_BAC_LUONG) VALUES (@ID, @MA, @MA)", {P("@ID", bac), P("@MA", key)}, False)
+        For i = 0 To steps - 1
+            Db.Execute("INSERT INTO bit1BacLuong (ID_BAC_LUONG, MA_BAC_LUONG, TEN_BAC_LUONG) VALUES (@ID, @MA, @MA)", {P("@ID", bac + i), P("@MA", key & i)}, False)
+        Next
+        Return {ngach, bac}
+    End Function
+
+    <Fact>
+    Public Sub SalaryCoefficient_AddedEditedAndDeletedThroughHeSoLuongForm()
+        Dim scale = NewScale("K" & Guid.NewGuid().ToString("N").Substring(0, 6), 1)
+        Dim ngach = scale(0), bac = scale(1)
         Const HSL As String = "SELECT IFNULL(MAX(HE_SO_LUONG), 0) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K"
         ' Opened again after adding, the form holds the first coefficient of its list (this one, the only row).
         For Each button In {"btnAdd", "btnEdit", "btnDelete"}
@@ -88,6 +96,35 @@ Public Class HistoryFormsTests
                 f.Close()
             End Try
         Next
+    End Sub
+
+    <Fact>
+    Public Sub SalaryCoefficient_PickedInTheListIsTheOneHeSoLuongFormEdits()
+        Dim scale = NewScale("Q" & Guid.NewGuid().ToString("N").Substring(0, 6), 2)
+        Dim ngach = scale(0)
+        Dim hsl = CInt(Num("SELECT IFNULL(MAX(ID_HE_SO_LUONG), 0) + @K FROM BIT1_HE_SO_LUONG", 1))
+        ' Two coefficients of the scale, on its two steps; the second is picked in the list.
+        For i = 0 To 1
+            Db.Execute("INSERT INTO BIT1_HE_SO_LUONG (ID_HE_SO_LUONG, ID_NGACH_LUONG, ID_BAC_LUONG, HE_SO_LUONG) VALUES (@ID, @NG, @BAC, 2)", {P("@ID", hsl + i), P("@NG", ngach), P("@BAC", scale(1) + i)}, False)
+        Next
+        Dim f As New HeSoLuongForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDetail")
+            g.Select(g.FindRow(hsl + 1, g.Rows.Fixed, g.Cols("ID_HE_SO_LUONG").Index, False), g.Cols.Fixed)
+            ' Edited once when picked, and again right after that save.
+            For Each value In {3.33D, 4.44D}
+                Click(f, "btnEdit")
+                Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "txtHE_SO_LUONG").Value = value
+                Click(f, "btnSave")
+                Assert.Equal(2D + value, Num("SELECT SUM(HE_SO_LUONG) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K", ngach))
+            Next
+            Assert.Equal(4.44D, Num("SELECT HE_SO_LUONG FROM BIT1_HE_SO_LUONG WHERE ID_HE_SO_LUONG = @K", hsl + 1))
+        Finally
+            f.Close()
+            Db.Execute("DELETE FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K", {P("@K", ngach)}, False)
+        End Try
     End Sub
 
     <Fact>
