@@ -92,7 +92,7 @@ Public Class frmTy_Gia
     End Sub
 
     Private Function Int_Khong_Rong(ByVal Hang As Integer) As Boolean
-        If CStr(C1ty_gia.Rows(Hang)(2)) <> "" And Not IsDBNull(CDate(C1ty_gia.Rows(Hang)(3))) Then
+        If CStr(C1ty_gia.Rows(Hang)(2)) <> "" AndAlso Not IsDBNull(C1ty_gia.Rows(Hang)(3)) Then
             Int_Khong_Rong = True
             Exit Function
         End If

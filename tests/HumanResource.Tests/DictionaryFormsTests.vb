@@ -175,23 +175,45 @@ Public Class DictionaryFormsTests
         End Using
     End Sub
 
+    ' Opens frmTy_Gia on the year (its rows read in), fills its grid (row = month, column 2 the rate, 3 the date) and accepts.
+    Private Shared Sub SaveRates(year As Integer, fill As Action(Of C1.Win.C1FlexGrid.C1FlexGrid))
+        Using f As New frmTy_Gia()
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(year)
+            RunHandler(f, "DomainNam_SelectedItemChanged")
+            fill(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1ty_gia"))
+            Ctl(Of Button)(f, "BtnChap_nhan").PerformClick()
+        End Using
+    End Sub
+
     ' frmTy_Gia keeps one rate a month of the chosen year: a month with a rate and a date is saved, the others are not.
     <Fact>
     Public Sub ExchangeRateFormSavesTheMonthsThatHaveARate()
         Dim year = 2090 + New Random().Next(9)
         Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
-        Using f As New frmTy_Gia()
-            f.Show()
-            Application.DoEvents()
-            Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(year)
-            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1ty_gia")
-            grid(3, 2) = 24500.5 : grid(3, 3) = New Date(year, 3, 31)
-            Ctl(Of Button)(f, "BtnChap_nhan").PerformClick()
-        End Using
+        SaveRates(year, Sub(grid)
+                            grid(3, 2) = 24500.5 : grid(3, 3) = New Date(year, 3, 31)
+                        End Sub)
         Dim rows = Db.LoadTable("SELECT THANG, TY_GIA FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
         Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
         Assert.Equal({3}, rows.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
         Assert.Equal(24500.5D, CDec(rows.Rows(0)(1)))
+    End Sub
+
+    ' A month kept with a rate and no date (read back as DBNull) does not stop the year's later saves.
+    <Fact>
+    Public Sub ExchangeRateYearStillSavesAfterAMonthWithoutADate()
+        Dim year = 2080 + New Random().Next(9)
+        Dim n = {New DbParameter("@N", year, False)}
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", n, False)
+        SaveRates(year, Sub(grid) grid(2, 2) = 100)
+        SaveRates(year, Sub(grid)
+                            grid(4, 2) = 200 : grid(4, 3) = New Date(year, 4, 30)
+                        End Sub)
+        Dim months = Db.LoadTable("SELECT THANG FROM LST_HRM_TyGiaTT WHERE NAM = @N ORDER BY THANG", n, False).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray()
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", n, False)
+        Assert.Equal({2, 4}, months)
     End Sub
 
     ' frmPXA lists wards with their district: a ward is added under the chosen district, renamed, then deleted.
