@@ -6298,6 +6298,16 @@ SELECT x.* FROM (
   SELECT 'KM' AS MA_TCHAT_HD, 'Ký mới' AS TEN_TCHAT_HD UNION ALL SELECT 'GH', 'Gia hạn' UNION ALL SELECT 'PL', 'Phụ lục điều chỉnh') x
 WHERE NOT EXISTS (SELECT 1 FROM bit1TinhChatHopDong t);
 
+-- Districts (DMQUANHUYEN, the district list of the wards form frmPXA; the districts form frmQHUYEN is out of the
+-- build): Hà Nội's inner districts under their administrative codes; no province list is kept, ID_TINH stays empty.
+INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN)
+SELECT x.* FROM (
+  SELECT '001' AS MA_HUYEN, 'Quận Ba Đình' AS TEN_HUYEN UNION ALL SELECT '002', 'Quận Hoàn Kiếm'
+  UNION ALL SELECT '003', 'Quận Tây Hồ' UNION ALL SELECT '004', 'Quận Long Biên' UNION ALL SELECT '005', 'Quận Cầu Giấy'
+  UNION ALL SELECT '006', 'Quận Đống Đa' UNION ALL SELECT '007', 'Quận Hai Bà Trưng' UNION ALL SELECT '008', 'Quận Hoàng Mai'
+  UNION ALL SELECT '009', 'Quận Thanh Xuân') x
+WHERE NOT EXISTS (SELECT 1 FROM DMQUANHUYEN d);
+
 -- Condition operators (bit9Operators)
 INSERT INTO sys_Operators (OprID, OprName, Description, NumericOpr, StringOpr, BooleanOpr, DateTimeOpr, RelationOpr)
 SELECT x.* FROM (

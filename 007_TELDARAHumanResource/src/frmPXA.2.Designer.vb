@@ -96,7 +96,7 @@
         Me.cboSearchField.SelectedValue = Nothing
         Me.cboSearchField.Size = New System.Drawing.Size(132, 22)
         Me.cboSearchField.TabIndex = 1
-        Me.cboSearchField.Tag = ""
+        Me.cboSearchField.Tag = 1
         '
         'lblSearchField
         '
@@ -282,7 +282,7 @@
         Me.tstDelete.Name = "tstDelete"
         Me.tstDelete.Size = New System.Drawing.Size(73, 22)
         Me.tstDelete.Text = "@en;Delete||@vi;Delete_VN"
-        Me.tstDelete.Visible = False
+        Me.tstDelete.Visible = True
         '
         'tstSave
         '
@@ -292,7 +292,7 @@
         Me.tstSave.Name = "tstSave"
         Me.tstSave.Size = New System.Drawing.Size(71, 22)
         Me.tstSave.Text = "@en;Save||@vi;msg_Save"
-        Me.tstSave.Visible = False
+        Me.tstSave.Visible = True
         '
         'tstSearch
         '
@@ -337,7 +337,7 @@
         Me.tstEdit.Name = "tstEdit"
         Me.tstEdit.Size = New System.Drawing.Size(86, 22)
         Me.tstEdit.Text = ""
-        Me.tstEdit.Visible = False
+        Me.tstEdit.Visible = True
         '
         'tstExport
         '
@@ -364,7 +364,7 @@
         Me.tstRefresh.Name = "tstRefresh"
         Me.tstRefresh.Size = New System.Drawing.Size(88, 22)
         Me.tstRefresh.Text = ""
-        Me.tstRefresh.Visible = False
+        Me.tstRefresh.Visible = True
         '
         'frmPXA
         '

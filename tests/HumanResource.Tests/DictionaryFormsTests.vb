@@ -216,11 +216,13 @@ Public Class DictionaryFormsTests
         Assert.Equal({2, 4}, months)
     End Sub
 
-    ' frmPXA lists wards with their district: a ward is added under the chosen district, renamed, then deleted.
+    ' frmPXA lists wards with their district (one stands there already): a ward is added under the chosen district,
+    ' renamed, then deleted.
     <Fact>
     Public Sub WardIsAddedUnderTheChosenDistrictEditedAndDeleted()
         Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {New DbParameter("@M", Key, False)}, False)
         Dim district = CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {New DbParameter("@M", Key, False)}, False))
+        Db.Execute("INSERT INTO ListPXA_Master (MA_PXA, TEN_PXA, ID_HUYEN) VALUES (@M, @M, @H)", {New DbParameter("@M", Key & "0", False), New DbParameter("@H", district, False)}, False)
         Dim ward = "SELECT TEN_PXA FROM ListPXA_Master WHERE MA_PXA = @M AND ID_HUYEN = @H"
         Try
             Using answering = Answer(), f As New frmPXA()
@@ -229,6 +231,8 @@ Public Class DictionaryFormsTests
                 Dim combo = Ctl(Of ComboBox)(f, "cboSearchField")
                 combo.Focus()
                 combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(Function(i) CInt(CType(combo.Items(i), DataRowView)("ID_HUYEN")) = district)
+                ' The buttons are laid out on the toolbar or in its overflow menu, none is hidden.
+                Assert.All({"tstNew", "tstSave", "tstEdit", "tstDelete"}, Sub(b) Assert.NotEqual(ToolStripItemPlacement.None, Ctl(Of ToolStripButton)(f, b).Placement))
                 Click(f, "tstNew")
                 Ctl(Of TextBox)(f, "txtCode").Text = Key & "1" : Ctl(Of TextBox)(f, "txtName").Text = "Phường Một"
                 Click(f, "tstSave")
