@@ -193,9 +193,14 @@ CREATE TABLE IF NOT EXISTS HR_TRUONGDAOTAO (
   TEN_TDTAO VARCHAR(255) NULL
 );
 
+-- A department's salary formula: frmCongThucLuong_BoPhan lists the rows under ID_CT_BP, sMaCT and sTenCT
+-- (clsLST_CongThucLuong_BoPhan reads ID_BP and ID_CT).
 CREATE TABLE IF NOT EXISTS LST_CongThucLuong_BoPhan (
+  ID_CT_BP INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   ID_BP INT NULL,
-  ID_CT INT NULL
+  ID_CT INT NULL,
+  sMaCT VARCHAR(50) NULL,
+  sTenCT VARCHAR(255) NULL
 );
 
 CREATE TABLE IF NOT EXISTS LST_HRM_BHXH (
@@ -3143,7 +3148,8 @@ DROP PROCEDURE IF EXISTS cmdHRM_CongThuc_TinhLuong_Main_GetAll;
 DELIMITER //
 CREATE PROCEDURE cmdHRM_CongThuc_TinhLuong_Main_GetAll()
 BEGIN
-  SELECT t.* FROM clsHRM_CongThuc_TinhLuong_Main t;
+  -- frmCongThucLuong_BoPhan's formula list shows sTenCT and sICode.
+  SELECT t.*, t.TEN_CT AS sTenCT, t.ID_CT_Main AS sICode FROM clsHRM_CongThuc_TinhLuong_Main t;
 END //
 DELIMITER ;
 

@@ -254,6 +254,25 @@ Public Class DictionaryFormsTests
         End Try
     End Sub
 
+    ' frmCongThucLuong_BoPhan opens on the first unit and lists that department's formula, shown through the formula list.
+    <Fact>
+    Public Sub DepartmentFormulaFormListsTheDepartmentsFormula()
+        Db.Execute("INSERT INTO clsHRM_CongThuc_TinhLuong_Main (TEN_CT) VALUES (@K)", {New DbParameter("@K", Key, False)}, False)
+        Dim ct = {New DbParameter("@C", Db.ExecuteScalar("SELECT ID_CT_Main FROM clsHRM_CongThuc_TinhLuong_Main WHERE TEN_CT = @K", {New DbParameter("@K", Key, False)}, False), False), New DbParameter("@K", Key, False)}
+        Db.Execute("INSERT INTO LST_CongThucLuong_BoPhan (ID_BP, ID_CT, sTenCT) VALUES (1, @C, @K)", ct, False)
+        Try
+            Using f As New frmCongThucLuong_BoPhan()
+                f.Show()
+                Application.DoEvents()
+                Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gCongThuc_CT")
+                Assert.Contains(Key, Enumerable.Range(grid.Rows.Fixed, grid.Rows.Count - grid.Rows.Fixed).Select(Function(r) grid.GetDataDisplay(r, "sTenCT")))
+            End Using
+        Finally
+            Db.Execute("DELETE FROM LST_CongThucLuong_BoPhan WHERE ID_CT = @C", ct, False)
+            Db.Execute("DELETE FROM clsHRM_CongThuc_TinhLuong_Main WHERE ID_CT_Main = @C", ct, False)
+        End Try
+    End Sub
+
     ' frmTCHAT_HD checks only for an empty code: such a row is not saved and the form stays in add mode.
     <Fact>
     Public Sub ContractKindWithoutACodeIsNotSaved()
