@@ -193,9 +193,14 @@ CREATE TABLE IF NOT EXISTS HR_TRUONGDAOTAO (
   TEN_TDTAO VARCHAR(255) NULL
 );
 
+-- A department's salary formula: frmCongThucLuong_BoPhan lists the rows under ID_CT_BP, sMaCT and sTenCT
+-- (clsLST_CongThucLuong_BoPhan reads ID_BP and ID_CT).
 CREATE TABLE IF NOT EXISTS LST_CongThucLuong_BoPhan (
+  ID_CT_BP INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   ID_BP INT NULL,
-  ID_CT INT NULL
+  ID_CT INT NULL,
+  sMaCT VARCHAR(50) NULL,
+  sTenCT VARCHAR(255) NULL
 );
 
 CREATE TABLE IF NOT EXISTS LST_HRM_BHXH (
@@ -3143,7 +3148,8 @@ DROP PROCEDURE IF EXISTS cmdHRM_CongThuc_TinhLuong_Main_GetAll;
 DELIMITER //
 CREATE PROCEDURE cmdHRM_CongThuc_TinhLuong_Main_GetAll()
 BEGIN
-  SELECT t.* FROM clsHRM_CongThuc_TinhLuong_Main t;
+  -- frmCongThucLuong_BoPhan's formula list shows sTenCT and sICode.
+  SELECT t.*, t.TEN_CT AS sTenCT, t.ID_CT_Main AS sICode FROM clsHRM_CongThuc_TinhLuong_Main t;
 END //
 DELIMITER ;
 
@@ -6299,6 +6305,16 @@ INSERT INTO bit1TinhChatHopDong (MA_TCHAT_HD, TEN_TCHAT_HD)
 SELECT x.* FROM (
   SELECT 'KM' AS MA_TCHAT_HD, 'Ký mới' AS TEN_TCHAT_HD UNION ALL SELECT 'GH', 'Gia hạn' UNION ALL SELECT 'PL', 'Phụ lục điều chỉnh') x
 WHERE NOT EXISTS (SELECT 1 FROM bit1TinhChatHopDong t);
+
+-- Districts (DMQUANHUYEN, the district list of the wards form frmPXA; the districts form frmQHUYEN is out of the
+-- build): Hà Nội's inner districts under their administrative codes; no province list is kept, ID_TINH stays empty.
+INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN)
+SELECT x.* FROM (
+  SELECT '001' AS MA_HUYEN, 'Quận Ba Đình' AS TEN_HUYEN UNION ALL SELECT '002', 'Quận Hoàn Kiếm'
+  UNION ALL SELECT '003', 'Quận Tây Hồ' UNION ALL SELECT '004', 'Quận Long Biên' UNION ALL SELECT '005', 'Quận Cầu Giấy'
+  UNION ALL SELECT '006', 'Quận Đống Đa' UNION ALL SELECT '007', 'Quận Hai Bà Trưng' UNION ALL SELECT '008', 'Quận Hoàng Mai'
+  UNION ALL SELECT '009', 'Quận Thanh Xuân') x
+WHERE NOT EXISTS (SELECT 1 FROM DMQUANHUYEN d);
 
 -- Condition operators (bit9Operators)
 INSERT INTO sys_Operators (OprID, OprName, Description, NumericOpr, StringOpr, BooleanOpr, DateTimeOpr, RelationOpr)

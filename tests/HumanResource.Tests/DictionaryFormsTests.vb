@@ -175,30 +175,54 @@ Public Class DictionaryFormsTests
         End Using
     End Sub
 
+    ' Opens frmTy_Gia on the year (its rows read in), fills its grid (row = month, column 2 the rate, 3 the date) and accepts.
+    Private Shared Sub SaveRates(year As Integer, fill As Action(Of C1.Win.C1FlexGrid.C1FlexGrid))
+        Using f As New frmTy_Gia()
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(year)
+            RunHandler(f, "DomainNam_SelectedItemChanged")
+            fill(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1ty_gia"))
+            Ctl(Of Button)(f, "BtnChap_nhan").PerformClick()
+        End Using
+    End Sub
+
     ' frmTy_Gia keeps one rate a month of the chosen year: a month with a rate and a date is saved, the others are not.
     <Fact>
     Public Sub ExchangeRateFormSavesTheMonthsThatHaveARate()
         Dim year = 2090 + New Random().Next(9)
         Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
-        Using f As New frmTy_Gia()
-            f.Show()
-            Application.DoEvents()
-            Ctl(Of DomainUpDown)(f, "DomainNam").Text = CStr(year)
-            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1ty_gia")
-            grid(3, 2) = 24500.5 : grid(3, 3) = New Date(year, 3, 31)
-            Ctl(Of Button)(f, "BtnChap_nhan").PerformClick()
-        End Using
+        SaveRates(year, Sub(grid)
+                            grid(3, 2) = 24500.5 : grid(3, 3) = New Date(year, 3, 31)
+                        End Sub)
         Dim rows = Db.LoadTable("SELECT THANG, TY_GIA FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
         Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", {New DbParameter("@N", year, False)}, False)
         Assert.Equal({3}, rows.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
         Assert.Equal(24500.5D, CDec(rows.Rows(0)(1)))
     End Sub
 
-    ' frmPXA lists wards with their district: a ward is added under the chosen district, renamed, then deleted.
+    ' A month kept with a rate and no date (read back as DBNull) does not stop the year's later saves.
+    <Fact>
+    Public Sub ExchangeRateYearStillSavesAfterAMonthWithoutADate()
+        Dim year = 2080 + New Random().Next(9)
+        Dim n = {New DbParameter("@N", year, False)}
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", n, False)
+        SaveRates(year, Sub(grid) grid(2, 2) = 100)
+        SaveRates(year, Sub(grid)
+                            grid(4, 2) = 200 : grid(4, 3) = New Date(year, 4, 30)
+                        End Sub)
+        Dim months = Db.LoadTable("SELECT THANG FROM LST_HRM_TyGiaTT WHERE NAM = @N ORDER BY THANG", n, False).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray()
+        Db.Execute("DELETE FROM LST_HRM_TyGiaTT WHERE NAM = @N", n, False)
+        Assert.Equal({2, 4}, months)
+    End Sub
+
+    ' frmPXA lists wards with their district (one stands there already): a ward is added under the chosen district,
+    ' renamed, then deleted.
     <Fact>
     Public Sub WardIsAddedUnderTheChosenDistrictEditedAndDeleted()
         Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {New DbParameter("@M", Key, False)}, False)
         Dim district = CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {New DbParameter("@M", Key, False)}, False))
+        Db.Execute("INSERT INTO ListPXA_Master (MA_PXA, TEN_PXA, ID_HUYEN) VALUES (@M, @M, @H)", {New DbParameter("@M", Key & "0", False), New DbParameter("@H", district, False)}, False)
         Dim ward = "SELECT TEN_PXA FROM ListPXA_Master WHERE MA_PXA = @M AND ID_HUYEN = @H"
         Try
             Using answering = Answer(), f As New frmPXA()
@@ -207,6 +231,8 @@ Public Class DictionaryFormsTests
                 Dim combo = Ctl(Of ComboBox)(f, "cboSearchField")
                 combo.Focus()
                 combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(Function(i) CInt(CType(combo.Items(i), DataRowView)("ID_HUYEN")) = district)
+                ' The buttons are laid out on the toolbar or in its overflow menu, none is hidden.
+                Assert.All({"tstNew", "tstSave", "tstEdit", "tstDelete"}, Sub(b) Assert.NotEqual(ToolStripItemPlacement.None, Ctl(Of ToolStripButton)(f, b).Placement))
                 Click(f, "tstNew")
                 Ctl(Of TextBox)(f, "txtCode").Text = Key & "1" : Ctl(Of TextBox)(f, "txtName").Text = "Phường Một"
                 Click(f, "tstSave")
@@ -225,6 +251,25 @@ Public Class DictionaryFormsTests
         Finally
             Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
             Db.Execute("DELETE FROM DMQUANHUYEN WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
+        End Try
+    End Sub
+
+    ' frmCongThucLuong_BoPhan opens on the first unit and lists that department's formula, shown through the formula list.
+    <Fact>
+    Public Sub DepartmentFormulaFormListsTheDepartmentsFormula()
+        Db.Execute("INSERT INTO clsHRM_CongThuc_TinhLuong_Main (TEN_CT) VALUES (@K)", {New DbParameter("@K", Key, False)}, False)
+        Dim ct = {New DbParameter("@C", Db.ExecuteScalar("SELECT ID_CT_Main FROM clsHRM_CongThuc_TinhLuong_Main WHERE TEN_CT = @K", {New DbParameter("@K", Key, False)}, False), False), New DbParameter("@K", Key, False)}
+        Db.Execute("INSERT INTO LST_CongThucLuong_BoPhan (ID_BP, ID_CT, sTenCT) VALUES (1, @C, @K)", ct, False)
+        Try
+            Using f As New frmCongThucLuong_BoPhan()
+                f.Show()
+                Application.DoEvents()
+                Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gCongThuc_CT")
+                Assert.Contains(Key, Enumerable.Range(grid.Rows.Fixed, grid.Rows.Count - grid.Rows.Fixed).Select(Function(r) grid.GetDataDisplay(r, "sTenCT")))
+            End Using
+        Finally
+            Db.Execute("DELETE FROM LST_CongThucLuong_BoPhan WHERE ID_CT = @C", ct, False)
+            Db.Execute("DELETE FROM clsHRM_CongThuc_TinhLuong_Main WHERE ID_CT_Main = @C", ct, False)
         End Try
     End Sub
 
