@@ -426,6 +426,7 @@ Partial Public Class QuaTrinhBHXHForm
             bit2NhanSuBHXH.ID_DT = m_ID_DT
             If m_ID_BHXH = 0 Then
                 bit2NhanSuBHXH.Insert()
+                m_ID_BHXH = bit2NhanSuBHXH.ID_BHXH
             Else
                 bit2NhanSuBHXH.ID_BHXH = m_ID_BHXH
                 bit2NhanSuBHXH.Update()

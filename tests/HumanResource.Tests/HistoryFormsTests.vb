@@ -36,7 +36,7 @@ Public Class HistoryFormsTests
                 If button = "btnAdd" Then qt.Rows.Add(qt.NewRow())
                 Click(f, "btnSave")
                 Assert.Equal(key & button, CStr(Db.ExecuteScalar("SELECT MA_BHXH FROM bit2NhanSuBHXH WHERE ID_DT = @K", {P("@K", ids(1))}, False)))
-                Assert.Equal(1D, Num("SELECT COUNT(*) FROM bit2QTrBHXH WHERE ID_DT = @K", ids(1)))
+                Assert.Equal(1D, Num("SELECT COUNT(*) FROM bit2QTrBHXH q JOIN bit2NhanSuBHXH b ON b.ID_BHXH = q.ID_BHXH WHERE q.ID_DT = @K", ids(1)))
             Next
             Answer(DialogResult.Yes)
             Click(f, "btnDelete")
