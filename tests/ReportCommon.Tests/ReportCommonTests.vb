@@ -201,14 +201,21 @@ Public Class ReportCommonTests
     End Sub
 
     ' The voucher search and the error check close (Đóng) as soon as they are asked, without a pick list for
-    ' a box the user never left ("Yếu tố" with no cost factor, "Đơn vị" showing its text "Chọn đơn vị");
-    ' a pick list that opens all the same is closed unanswered, which keeps its form open.
+    ' a box the user never left ("Yếu tố" with no cost factor, "Đơn vị" showing its text "Chọn đơn vị"), and the
+    ' voucher search also after every box was tabbed through with nothing typed (its optional boxes take an empty
+    ' text); a pick list that opens all the same is closed unanswered, which keeps its form open.
     <Fact>
     Public Sub SearchFormsCloseWithoutOpeningAPickList()
         Using CloseDialogs()
             For Each f As FormBase16 In {New TimKiemChungTuForm, New KiemTraLoiForm}
                 f.Show()
                 Application.DoEvents()
+                If TypeOf f Is TimKiemChungTuForm Then
+                    For i = 1 To 40
+                        f.SelectNextControl(f.ActiveControl, True, True, True, True)
+                        Application.DoEvents()
+                    Next
+                End If
                 CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items("btnClose").PerformClick()
                 Assert.True(f.IsDisposed, f.Name)
             Next

@@ -216,13 +216,13 @@ Namespace CoreLib
 
     ''' <summary>Select-list modes under other names (see eSelectListMode).</summary>
     Public Enum SelectMode As Integer
-        MustExistText = 1
-        AllowText = 2
+        MustExistText = 0
+        AllowText = 1
     End Enum
 
     Public Enum eShowSelectList As Integer
         None = 0
-        EditMode = 3
+        EditMode = 1
     End Enum
 
     ''' <summary>Picture helpers.</summary>
@@ -243,13 +243,14 @@ Namespace CoreLib
 End Namespace
 
 ' In the root namespace: the dictionaries' combos use it with only TELDARA.Controls/Extensions imported.
-''' <summary>What a combo's select list does: nothing (None, SelectOnly), or opens the list to pick/add rows.</summary>
+''' <summary>What a combo's select list does, in the numbers the designers set: nothing (None, SelectOnly: 0), or
+''' the list for typed text that matches no row, an empty box allowed (SelectOrAdd, RemoveBound, SharpColumns: 1).</summary>
 Public Enum eSelectListMode As Integer
     None = 0
-    SelectOnly = 1
-    SelectOrAdd = 2
-    RemoveBound = 3
-    SharpColumns = 4
+    SelectOnly = 0
+    SelectOrAdd = 1
+    RemoveBound = 1
+    SharpColumns = 1
 End Enum
 
 
