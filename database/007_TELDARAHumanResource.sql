@@ -6372,21 +6372,21 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 -- "SELECT * FROM OBDANOR.ds_nhansu_Huu DT WHERE 1 = 1 AND DT.ID_BP = n ...": the department's staff who
 -- reach retirement age (sysSetting HRM TuoiNghiHuuNam / TuoiNghiHuuNu; 60 / 55 when unset) by the end of
 -- this year and are not on the retirement list yet; the pick list shows them as "code - name".
+-- The list gives the decision, typed into the grid, under the names the save reads (RetirementDocumentNo,
+-- RetirementDeliverDate); the save's other names are columns the form works out from those a picked row
+-- fills as well (AddSaveColumns, DanhSachNghiHuuForm.Names.vb), so neither view gives them.
 CREATE DATABASE IF NOT EXISTS bvbnhansu CHARACTER SET utf8mb4 COLLATE utf8mb4_unicode_ci;
 CREATE OR REPLACE VIEW bvbnhansu.SELECT_ID_DT_Huu_theoBP AS
   SELECT n.ID_DT AS ID, n.ID_DT, n.ID_BP, h.MA_DT, h.TEN_DT,
          TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
          SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, n.NGAY_NGHI AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
-         n.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, n.NGAY_NGHI AS RetirementDate, n.NGAY_QD AS RetirementDeliverDate,
-         n.SO_QD AS RetirementDocumentNo, IF(n.NGAY_NGHI <= NOW(), 1, 0) AS WorkStatus, n.SO_QD, n.NGAY_QD, n.NGAY_NGHI, n.THANG_TC, n.GHI_CHU
+         n.SO_QD AS RetirementDocumentNo, n.NGAY_QD AS RetirementDeliverDate, n.THANG_TC, n.GHI_CHU
     FROM TELDARA.bit2NhanSuHoSo h JOIN OBDANOR.hrm_nghi_huu n ON n.ID_DT = h.ID_DT
     LEFT JOIN TELDARA.bit1BoPhan b ON b.ID_BP = n.ID_BP;
 CREATE OR REPLACE VIEW OBDANOR.ds_nhansu_Huu AS
   SELECT h.ID_DT AS ID, h.ID_DT, h.ID_BP, h.MA_DT, h.TEN_DT,
          TRIM(SUBSTRING(h.TEN_DT, 1, CHAR_LENGTH(h.TEN_DT) - CHAR_LENGTH(SUBSTRING_INDEX(h.TEN_DT, ' ', -1)))) AS HO_DEM,
          SUBSTRING_INDEX(h.TEN_DT, ' ', -1) AS TEN, b.TEN_BP AS TEN_BO_PHAN, r.NGAY_NGHI_HUU AS THOI_DIEM_NGHI, 0 AS CHO_THOI_VIEC,
-         h.ID_DT AS PersonnelCode, h.TEN_DT AS EmployeeName, r.NGAY_NGHI_HUU AS RetirementDate, CAST(NULL AS DATETIME) AS RetirementDeliverDate,
-         CAST(NULL AS CHAR(255)) AS RetirementDocumentNo, 0 AS WorkStatus,
          CONCAT(h.MA_DT, ' - ', h.TEN_DT) AS THONG_TIN_DS_DOI_TUONG_NGHI_HUU
     FROM TELDARA.bit2NhanSuHoSo h
     JOIN (SELECT x.ID_DT, DATE_ADD(x.NGAY_SINH, INTERVAL IFNULL((SELECT CAST(s.VALUE AS SIGNED) FROM TELDARA.sysSetting s

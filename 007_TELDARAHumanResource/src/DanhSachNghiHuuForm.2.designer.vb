@@ -100,7 +100,7 @@ Partial Class DanhSachNghiHuuForm
             _col.DefaultValue = False
             dt.Table.Columns.Add(_col)
             dtNV = dt.Table.Copy().DefaultView
-            dtNV.Table.Clear() : m_DSActived = dt : m_DSNghiHuu = dtNV : dvData = dt : dvNhanVien = dtNV : m_EndLoadUI = True
+            dtNV.Table.Clear() : m_DSActived = dt : m_DSNghiHuu = dtNV : AddSaveColumns(dt.Table) : TieSaveViews() : m_EndLoadUI = True
             Me.m_Grid.Redraw = False
             Me.m_Grid.DataSource = dt
             Me.m_Grid.AutoSizeCols(Nothing, TELDARA.CoreLib.AutoSizeModeEnum.ActiveCell)

@@ -117,6 +117,30 @@ Partial Public Class DanhSachNghiHuuForm
     ''' <summary>Adds staff due to retire, picked from their list.</summary>
     Private Sub AddNewRow()
         LoadDSNghiHuu()
+        TieSaveViews()
+    End Sub
+
+    ''' <summary>
+    ''' The save reads the list on screen (dvData; the pick shows a copy of it) and the rows taken off
+    ''' it (dvNhanVien: its deleted rows), whose records it deletes.
+    ''' </summary>
+    Private Sub TieSaveViews()
+        dvData = m_DSActived
+        dvNhanVien = New DataView(m_DSActived.Table, "", "", DataViewRowState.Deleted)
+    End Sub
+
+    ''' <summary>
+    ''' The save's names over the columns a picked row fills (ID, TEN_DT, THOI_DIEM_NGHI), so picked
+    ''' rows carry them. WorkStatus is read as the retirement record takes it (Status, the key of
+    ''' Exist/Delete with the staff id): the department, the one the list is of and a picked person's own.
+    ''' </summary>
+    Private Sub AddSaveColumns(ByVal tbl As DataTable)
+        tbl.Columns("ID_BP").DefaultValue = m_ID_BP
+        tbl.Columns.Add("PersonnelCode", GetType(Integer), "ID")
+        tbl.Columns.Add("EmployeeName", GetType(String), "TEN_DT")
+        tbl.Columns.Add("RetirementDate", GetType(DateTime), "THOI_DIEM_NGHI")
+        tbl.Columns.Add("WorkStatus", GetType(Integer), "ID_BP")
+        tbl.Columns.Add("DepartmentID", GetType(Integer), "ID_BP")
     End Sub
 
     Private Sub UpdateStatistic(ByVal label As Label)
@@ -124,7 +148,7 @@ Partial Public Class DanhSachNghiHuuForm
     End Sub
 
     Private Sub btChonNV_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btChonNV.Click
-        LoadDSNghiHuu()
+        AddNewRow()
     End Sub
 
     Private Sub btRutChonNV_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btRutChonNV.Click

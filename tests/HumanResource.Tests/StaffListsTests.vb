@@ -115,7 +115,7 @@ Public Class StaffListsTests
     End Sub
 
     <Fact>
-    Public Sub Retirement_PickListShowsCodeAndName_AndThePickedJoinTheListWithThem()
+    Public Sub Retirement_PickListShowsCodeAndName_AndThePickedJoinTheListWithThem_AndAreSavedOntoIt()
         Dim k = Key(), id = Setup(k, {Date.Today.AddYears(-61), #1/1/1991#, #1/1/1992#, #1/1/1993#}), shown As String() = Nothing
         Dim f As New DanhSachNghiHuuForm(0, id(0), 1), pick As New Timer With {.Interval = 200}
         AddHandler pick.Tick, Sub()
@@ -133,6 +133,9 @@ Public Class StaffListsTests
             Assert.Equal({k & "A - " & k & "A"}, shown)
             Dim row = CType(Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "m_Grid").DataSource, DataView)(0)
             Assert.Equal(k & "A" & k & "A", String.Concat(row("MA_DT"), row("TEN_DT")))
+            row("RetirementDocumentNo") = k : row("RetirementDeliverDate") = Date.Today   ' the decision typed, then saved
+            RunHandler(f, "btnDongYTinhTrang_Click")
+            Assert.Equal(id(0), CInt(Num("SELECT ID_BP FROM OBDANOR.hrm_nghi_huu WHERE ID_DT = @K", id(2))))
         Finally
             pick.Dispose()
             f.Close()
