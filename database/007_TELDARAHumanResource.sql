@@ -6317,6 +6317,13 @@ SELECT x.* FROM (
   UNION ALL SELECT '009', 'Quận Thanh Xuân') x
 WHERE NOT EXISTS (SELECT 1 FROM DMQUANHUYEN d);
 
+-- Production stages (bit1CongDoan, the tree of the piece-price form frmDonGiaLuong_BP, whose prices are filed under
+-- the picked stage; the slips that name stages are out of the build and no form adds one)
+INSERT INTO bit1CongDoan (MA_CD, TEN_CD)
+SELECT x.* FROM (
+  SELECT 'CD01' AS MA_CD, 'Chuẩn bị' AS TEN_CD UNION ALL SELECT 'CD02', 'Gia công' UNION ALL SELECT 'CD03', 'Hoàn thiện') x
+WHERE NOT EXISTS (SELECT 1 FROM bit1CongDoan c);
+
 -- Condition operators (bit9Operators)
 INSERT INTO sys_Operators (OprID, OprName, Description, NumericOpr, StringOpr, BooleanOpr, DateTimeOpr, RelationOpr)
 SELECT x.* FROM (

@@ -110,6 +110,8 @@ Partial Public Class frmPXA : Inherits FormBase16
         fltAdd = True
         FormMode = 0
         UpdateData(FormMode)
+        ' From here on a district picked in cboSearchField lists its wards (cmbID_PXA_SelectedIndexChanged).
+        _bLoad = True
     End Sub
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles MyBase.Closed

@@ -216,21 +216,25 @@ Public Class DictionaryFormsTests
         Assert.Equal({2, 4}, months)
     End Sub
 
-    ' frmPXA lists wards with their district (one stands there already): a ward is added under the chosen district,
-    ' renamed, then deleted.
+    ' frmPXA lists wards with their district (one stands there already, another district's ward too): picking the
+    ' district lists only its ward; a ward is added under the chosen district, renamed, then deleted.
     <Fact>
     Public Sub WardIsAddedUnderTheChosenDistrictEditedAndDeleted()
         Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {New DbParameter("@M", Key, False)}, False)
         Dim district = CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {New DbParameter("@M", Key, False)}, False))
         Db.Execute("INSERT INTO ListPXA_Master (MA_PXA, TEN_PXA, ID_HUYEN) VALUES (@M, @M, @H)", {New DbParameter("@M", Key & "0", False), New DbParameter("@H", district, False)}, False)
+        Db.Execute("INSERT INTO ListPXA_Master (MA_PXA, TEN_PXA, ID_HUYEN) SELECT @M, @M, MIN(ID_HUYEN) FROM DMQUANHUYEN WHERE ID_HUYEN <> @H", {New DbParameter("@M", Key, False), New DbParameter("@H", district, False)}, False)
         Dim ward = "SELECT TEN_PXA FROM ListPXA_Master WHERE MA_PXA = @M AND ID_HUYEN = @H"
         Try
             Using answering = Answer(), f As New frmPXA()
                 f.Show()
                 Application.DoEvents()
                 Dim combo = Ctl(Of ComboBox)(f, "cboSearchField")
-                combo.Focus()
+                Dim list = Ctl(Of ListView)(f, "dgdMain")
+                Pick(list, Key)    ' the other district's ward: the box shows its district
+                combo.Focus() : Application.DoEvents()
                 combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(Function(i) CInt(CType(combo.Items(i), DataRowView)("ID_HUYEN")) = district)
+                Assert.Equal({Key & "0"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
                 ' The buttons are laid out on the toolbar or in its overflow menu, none is hidden.
                 Assert.All({"tstNew", "tstSave", "tstEdit", "tstDelete"}, Sub(b) Assert.NotEqual(ToolStripItemPlacement.None, Ctl(Of ToolStripButton)(f, b).Placement))
                 Click(f, "tstNew")
@@ -238,7 +242,6 @@ Public Class DictionaryFormsTests
                 Click(f, "tstSave")
                 Dim args = {New DbParameter("@M", Key & "1", False), New DbParameter("@H", district, False)}
                 Assert.Equal("Phường Một", CStr(Db.ExecuteScalar(ward, args, False)))
-                Dim list = Ctl(Of ListView)(f, "dgdMain")
                 Pick(list, Key & "1")
                 Click(f, "tstEdit")
                 Ctl(Of TextBox)(f, "txtName").Text = "Phường Hai"
@@ -249,7 +252,7 @@ Public Class DictionaryFormsTests
                 Assert.Null(Db.ExecuteScalar(ward, args, False))
             End Using
         Finally
-            Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
+            Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H OR MA_PXA = @M", {New DbParameter("@H", district, False), New DbParameter("@M", Key, False)}, False)
             Db.Execute("DELETE FROM DMQUANHUYEN WHERE ID_HUYEN = @H", {New DbParameter("@H", district, False)}, False)
         End Try
     End Sub

@@ -118,15 +118,15 @@ Public Class PayrollTests
         Assert.Equal(7738500D, New bit2NhanSuBangTinhThueThuNhap().TinhThueThuNhap(fig("C", "THUETN_TIEN_TINH_THUE")))
     End Sub
 
+    ' The price goes under a stage that database/007 seeds (no form in the build adds one).
     <Fact>
     Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
-        Dim stage As New bit1CongDoan With {.MA_CD = "D" & Guid.NewGuid().ToString("N").Substring(0, 6), .TEN_CD = "Công đoạn thử"}
-        stage.Insert()
+        Dim stage As New bit1CongDoan With {.ID_CD = CInt(Db.ExecuteScalar("SELECT ID_CD FROM bit1CongDoan WHERE MA_CD = 'CD01'", False))}
         Dim f As New frmDonGiaLuong_BP
         f.Show() : Application.DoEvents()
         Try
             Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "trvCD")
-            tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Công đoạn thử" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
+            tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Chuẩn bị" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             RunHandler(f, "btnAdd_Click")
             ' the stage has no price yet: it is typed into the grid's empty new row
@@ -142,6 +142,7 @@ Public Class PayrollTests
             Assert.Equal({"Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
         Finally
             f.Close()
+            Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
         End Try
     End Sub
 
