@@ -375,9 +375,9 @@ Public Class bit2NhanSuNghiHuu
                     sSQL = sSQL & " AND DT.ID_BP = " & ID_BP
                 End If
             Else
-                ' With a department and a non-empty list both filters apply. For example ID_BP = 3
-                ' and "'12', 7" give " AND DT.ID_BP = 3 AND DT.ID_DT IN (12,7) ".
-                sSQL = sSQL & " AND DT.ID_BP = " & ID_BP & " AND DT.ID_DT IN (" & ID_DTs & ") "
+                ' With a department and a non-empty list, the listed people are left out of that
+                ' department. For example ID_BP = 3 and "'12', 7" give " AND DT.ID_BP = 3 AND DT.ID_DT NOT IN (12,7) ".
+                sSQL = sSQL & " AND DT.ID_BP = " & ID_BP & " AND DT.ID_DT NOT IN (" & ID_DTs & ") "
             End If
             _table = Db.LoadTable(sSQL, False)
 

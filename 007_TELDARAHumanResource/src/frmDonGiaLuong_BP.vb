@@ -38,6 +38,7 @@ Partial Public Class frmDonGiaLuong_BP
         If Me.ActionState = 21 Or Me.ActionState = 31 Then
             'Sua va Them
             Me.trvCD.Enabled = False
+            Me.c1Danhsach.Enabled = True
             Me.c1Danhsach.AllowEditing = True
             Me.c1Danhsach.AllowAddNew = True
             Me.c1Danhsach.Focus()
@@ -96,6 +97,8 @@ Partial Public Class frmDonGiaLuong_BP
                     Db.Insert()
                 End If
             Next
+            ' The stage's list is read again, so the saved rows carry their ID_Khoan and are no longer changes.
+            Load_DanhSach(CInt(Me.trvCD.SelectedInfo("ID_BP")))
             Fx.Alert("Bạn không thể cập nhật nếu như không sửa đổi dữ liệu.........!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Me.ActionState = 0
             ShowControls(Me.ActionState)

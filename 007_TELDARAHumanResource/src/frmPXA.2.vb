@@ -83,21 +83,23 @@ Partial Public Class frmPXA
         If cboSearchField.Tag = 1 Then Exit Sub
 
         If cboSearchField.SelectedIndex >= 0 Then
-            _dtData = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedValue & ""))
+            M_TABLE = fOBJ_PXA.LoadPXA(CInt(cboSearchField.SelectedValue & ""))
         Else
             ' With no ward picked, 0 is passed as the ward ID.
-            _dtData = fOBJ_PXA.LoadPXA(0)
+            M_TABLE = fOBJ_PXA.LoadPXA(0)
         End If
 
         dgdMain.Items.Clear()
-        If _dtData.Rows.Count > 0 Then
+        If M_TABLE.Rows.Count > 0 Then
             ' _bLoad is cleared during binding so this handler returns early if the rebinding
             ' raises it again.
             _bLoad = False
-            dgdMain.DataSource = _dtData
+            dgdMain.DataSource = M_TABLE
             _bLoad = True
             dgdMain.Refresh()
             dgdMain.Items(0).Selected = True
+            ' While browsing, the district's first ward becomes the current record, as after a save or delete.
+            If FormMode = 0 Then fIndex = 0 : UpdateData(FormMode)
         Else
             ' -1 marks that no list row is current.
             fIndex = -1

@@ -235,6 +235,7 @@ Public Class DictionaryFormsTests
                 combo.Focus() : Application.DoEvents()
                 combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(Function(i) CInt(CType(combo.Items(i), DataRowView)("ID_HUYEN")) = district)
                 Assert.Equal({Key & "0"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
+                Assert.Equal(Key & "0", Ctl(Of TextBox)(f, "txtCode").Text)    ' its ward is the current record
                 ' The buttons are laid out on the toolbar or in its overflow menu, none is hidden.
                 Assert.All({"tstNew", "tstSave", "tstEdit", "tstDelete"}, Sub(b) Assert.NotEqual(ToolStripItemPlacement.None, Ctl(Of ToolStripButton)(f, b).Placement))
                 Click(f, "tstNew")

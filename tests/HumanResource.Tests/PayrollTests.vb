@@ -118,7 +118,8 @@ Public Class PayrollTests
         Assert.Equal(7738500D, New bit2NhanSuBangTinhThueThuNhap().TinhThueThuNhap(fig("C", "THUETN_TIEN_TINH_THUE")))
     End Sub
 
-    ' The price goes under a stage that database/007 seeds (no form in the build adds one).
+    ' The price goes under a stage that database/007 seeds (no form in the build adds one); a second price added
+    ' and saved in the same opening adds one row, not the first again.
     <Fact>
     Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
         Dim stage As New bit1CongDoan With {.ID_CD = CInt(Db.ExecuteScalar("SELECT ID_CD FROM bit1CongDoan WHERE MA_CD = 'CD01'", False))}
@@ -128,21 +129,24 @@ Public Class PayrollTests
             Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "trvCD")
             tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Chuẩn bị" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
-            RunHandler(f, "btnAdd_Click")
-            ' the stage has no price yet: it is typed into the grid's empty new row
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1Danhsach")
-            Dim newRow = grd.Rows.Count - 1
-            grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = "Sợi 30"
-            grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
-            grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
-            RunHandler(f, "btnSave_Click")
-            Assert.Equal("1500.0000 Thép tấm 5mm", CStr(Db.ExecuteScalar("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)))
+            For Each note In {"Sợi 30", "Sợi 31"}   ' two prices, one after the other in this opening, each saved
+                RunHandler(f, "btnAdd_Click")
+                Assert.True(grd.Enabled)
+                ' the stage has no price yet: it is typed into the grid's empty new row
+                Dim newRow = grd.Rows.Count - 1
+                grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = note
+                grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
+                grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
+                RunHandler(f, "btnSave_Click")
+            Next
+            Assert.Equal({"1500.0000 Thép tấm 5mm Sợi 30", "1500.0000 Thép tấm 5mm Sợi 31"}, Db.LoadTable("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL, ' ', g.GHI_CHU) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
-            Assert.Equal({"Sợi 30"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
+            Assert.Equal({"Sợi 30", "Sợi 31"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
         Finally
             f.Close()
-            Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU = 'Sợi 30'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
+            Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
         End Try
     End Sub
 

@@ -112,6 +112,8 @@ Public Class StaffListsTests
             f.Close()
         End Try
         Assert.Equal({k & "A"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(id(0)), "MA_DT", k))
+        ' with D already on the list, the pick leaves her out and still offers the department's other due person
+        Assert.Equal({k & "C"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(id(1), CStr(id(5))), "MA_DT", k))
     End Sub
 
     <Fact>

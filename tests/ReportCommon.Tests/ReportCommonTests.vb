@@ -203,7 +203,8 @@ Public Class ReportCommonTests
     ' The voucher search and the error check close (Đóng) as soon as they are asked, without a pick list for
     ' a box the user never left ("Yếu tố" with no cost factor, "Đơn vị" showing its text "Chọn đơn vị"), and the
     ' voucher search also after every box was tabbed through with nothing typed (its optional boxes take an empty
-    ' text); a pick list that opens all the same is closed unanswered, which keeps its form open.
+    ' text, and an account typed after that, before its list was loaded, is no error); a pick list that opens all
+    ' the same is closed unanswered, which keeps its form open.
     <Fact>
     Public Sub SearchFormsCloseWithoutOpeningAPickList()
         Using CloseDialogs()
@@ -215,6 +216,8 @@ Public Class ReportCommonTests
                         f.SelectNextControl(f.ActiveControl, True, True, True, True)
                         Application.DoEvents()
                     Next
+                    Dim account = f.Controls.Find("cmbTaiKhoan", True)(0)
+                    account.Focus() : account.Text = "111"    ' typed after tabbing through, before its list was ever loaded
                 End If
                 CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items("btnClose").PerformClick()
                 Assert.True(f.IsDisposed, f.Name)

@@ -44,11 +44,15 @@ Namespace C1.Win.C1List
         Inherits System.Collections.ObjectModel.Collection(Of C1DataColumn)
         Default Public Overloads ReadOnly Property Item(name As String) As C1DataColumn
             Get
-                Dim c As C1DataColumn = Me.FirstOrDefault(Function(x) String.Equals(x.DataField, name, StringComparison.OrdinalIgnoreCase))
+                Dim c As C1DataColumn = ByField(name)
                 If c Is Nothing Then Throw New ArgumentException("Column not found: " & name)
                 Return c
             End Get
         End Property
+        ''' <summary>The column bound to the field name (case-insensitive), or Nothing.</summary>
+        Friend Function ByField(name As String) As C1DataColumn
+            Return Me.FirstOrDefault(Function(x) String.Equals(x.DataField, name, StringComparison.OrdinalIgnoreCase))
+        End Function
     End Class
 
     ''' <summary>How a column shows in the drop-down.</summary>
@@ -253,7 +257,8 @@ Namespace C1.Win.C1List
             Return Find(text, start, field, True)
         End Function
         Private Function Find(text As String, start As Integer, field As String, exact As Boolean) As Integer
-            Dim col As C1DataColumn = Columns(field)
+            Dim col As C1DataColumn = Columns.ByField(field)
+            If col Is Nothing Then Return -1
             For r As Integer = Math.Max(0, start) To ListCount - 1
                 Dim t As String = col.CellText(r)
                 If If(exact, String.Equals(t, text, StringComparison.CurrentCultureIgnoreCase),
