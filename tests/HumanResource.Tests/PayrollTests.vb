@@ -143,7 +143,7 @@ Public Class PayrollTests
             Assert.Equal({"1500.0000 Thép tấm 5mm Sợi 30", "1500.0000 Thép tấm 5mm Sợi 31"}, Db.LoadTable("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL, ' ', g.GHI_CHU) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
-            Assert.Equal({"Sợi 30", "Sợi 31"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).ToArray())
+            Assert.Equal({"Sợi 30", "Sợi 31"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).OrderBy(Function(x) x).ToArray())   ' same stage and product: their order isn't set
         Finally
             f.Close()
             Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
