@@ -51,7 +51,7 @@ Partial Public Class frmDonGiaLuong_BP
         Else
             'Xem
             Me.trvCD.Enabled = True
-            Me.c1Danhsach.Enabled = False
+            Me.c1Danhsach.Enabled = True
             Me.c1Danhsach.AllowEditing = False
             Me.c1Danhsach.AllowAddNew = False
             Me.SetControlsVisible(True, Me.btnEdit, Me.btnDelete, Me.btnPrint, _
@@ -124,11 +124,11 @@ Partial Public Class frmDonGiaLuong_BP
             ' Only fixed header rows remain, so there is nothing to delete.
             If Me.c1Danhsach.Rows.Count <= Me.c1Danhsach.Rows.Fixed Then Exit Sub
             If Fx.ThongBao("Bạn có muốn xóa dữ liệu này không ?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "MB01V11", TELDARA.CoreLib.eDefaultButton.Button1) = DialogResult.Yes Then
-                ' The row is removed from the grid only after the database delete returns. If the
-                ' delete throws, the row stays visible.
+                ' The stage's list is read again (so it holds no deleted row as a change) only after the
+                ' database delete returns. If the delete throws, the row stays visible.
                 Db.Delete(CInt(Me.c1Danhsach(Me.c1Danhsach.Row, "ID_Khoan")))
                 Fx.Alert("Đơn giá đã được xóa khỏi cơ sở dữ liệu", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-                Me.c1Danhsach.Rows.Remove(Me.c1Danhsach.Row)
+                Load_DanhSach(CInt(Me.trvCD.SelectedInfo("ID_BP")))
             End If
         Catch ex As Exception
             Fx.Alert("Đơn giá không xóa được vì không đủ quyền hạn bạn xóa dữ liệu", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

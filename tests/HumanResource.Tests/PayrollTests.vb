@@ -130,20 +130,27 @@ Public Class PayrollTests
             tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Chuẩn bị" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1Danhsach")
-            For Each note In {"Sợi 30", "Sợi 31"}   ' two prices, one after the other in this opening, each saved
-                RunHandler(f, "btnAdd_Click")
-                Assert.True(grd.Enabled)
-                ' the stage has no price yet: it is typed into the grid's empty new row
-                Dim newRow = grd.Rows.Count - 1
-                grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = note
-                grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
-                grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
-                RunHandler(f, "btnSave_Click")
-            Next
+            Dim addPrice = Sub(note As String)   ' a price added and saved
+                               RunHandler(f, "btnAdd_Click")
+                               Assert.True(grd.Enabled)
+                               ' it is typed into the grid's empty new row
+                               Dim newRow = grd.Rows.Count - 1
+                               grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = note
+                               grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
+                               grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
+                               RunHandler(f, "btnSave_Click")
+                           End Sub
+            addPrice("Sợi 30") : addPrice("Sợi 31")   ' two prices, one after the other in this opening
             Assert.Equal({"1500.0000 Thép tấm 5mm Sợi 30", "1500.0000 Thép tấm 5mm Sợi 31"}, Db.LoadTable("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL, ' ', g.GHI_CHU) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             Assert.Equal({"Sợi 30", "Sợi 31"}, CType(grd.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x("GHI_CHU"))).OrderBy(Function(x) x).ToArray())   ' same stage and product: their order isn't set
+            ' the second price picked in the read-only list and deleted; a third one added and saved after it
+            Assert.True(grd.Enabled)
+            grd.Row = grd.FindRow("Sợi 31", grd.Rows.Fixed, grd.Cols("GHI_CHU").Index, False)
+            Answer(DialogResult.Yes) : RunHandler(f, "btnDelete_Click")
+            addPrice("Sợi 32")
+            Assert.Equal({"Sợi 30", "Sợi 32"}, Db.LoadTable("SELECT GHI_CHU FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
         Finally
             f.Close()
             Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
