@@ -35,11 +35,11 @@ namespace TELDARA.ZipHelper
             fs.Close();
             zipStream.PutNextEntry(entry);
             zipStream.Write(buffer, 0, buffer.Length);
-            if (deleteSourceAfterComplted)
-                File.Delete(sourceFilePath);
 
             zipStream.Finish();
             zipStream.Close();
+            if (deleteSourceAfterComplted)
+                File.Delete(sourceFilePath);
         }
 
 
