@@ -164,7 +164,7 @@ Public Class BitsComboBox
         Set(value As DataRow)
             If mLoadingType = enmDataSourceType.TableMapItem Then
                 If Me.SelectedItem IsNot Nothing Then
-                    CType(Me.SelectedItem, BitsComboItem).RowInfo = value
+                    CType(Me.SelectedItem, DataRowView).Row.ItemArray = value.ItemArray
                 End If
             End If
         End Set
@@ -178,7 +178,7 @@ Public Class BitsComboBox
                     If Me.SelectedItem IsNot Nothing Then
                         ' In table mode each call builds a new BitsComboItem around the selected
                         ' row, so changes made to the returned object do not reach the list.
-                        Thisitem = New BitsComboItem(CStr(Me.SelectedItem.Text), "", "", "")
+                        Thisitem = New BitsComboItem(Me.GetItemText(Me.SelectedItem), "", "", "")
 
                         Thisitem.RowInfo = CType(Me.SelectedItem, System.Data.DataRowView).Row
                     Else
@@ -317,6 +317,9 @@ Public Class BitsComboBox
     ''' </summary>
     Private Function InitDataIndex(ByVal dtDataSource As Object) As Boolean
         Try
+            If mMappingColumns.Length < 5 Then
+                ReDim Preserve mMappingColumns(4)
+            End If
             'Khởi tạo DataIndex đầu tiên (IndexColumn)
             If mDataColumns IsNot Nothing Then
                 If mDataColumns.Length > 0 Then
@@ -363,7 +366,7 @@ Public Class BitsComboBox
             'giữ nguyên giá trị khai báo DisplayMember nếu có gán trước đó để tí so sánh với index đại diện trong mảng ColumnIndex
             If mColumnNum = 1 Then
                 mMappingColumns(0).DataIndex = 0
-                mMappingColumns(0).Width = Me.DropDownWidth
+                mMappingColumns(0).Width = Me.DropDownWidth - 20
                 mDisplayMIndex = 0
 
                 If Me.DisplayMember <> "" Then  'nếu đã gán nghĩa là lấy cột đó
@@ -399,10 +402,10 @@ Public Class BitsComboBox
 
                 If sourceTable IsNot Nothing Then
                     ' The slot array is cut down to the table's column count, so a 3-column table
-                    ' leaves slots 0 to 2. Nothing in this class enlarges it again, and later
-                    ' bindings work with the shortened array.
+                    ' leaves slots 0 to 2. The next mapping restores the full array.
                     If sourceTable.Columns.Count < mMappingColumns.Length Then
                         ReDim Preserve mMappingColumns(sourceTable.Columns.Count - 1)
+                        If mColumnNum > sourceTable.Columns.Count Then mColumnNum = sourceTable.Columns.Count
                     End If
 
                     Dim index As Integer
@@ -540,11 +543,13 @@ Public Class BitsComboBox
         End Get
         Set(ByVal value As String())
             If value Is Nothing Then
+                mDataColumns = Nothing
                 mColumnNum = 1 'Default
             Else
                 If value.Length > 4 Then
                     MsgBox("Số cột tối đa là 4")
                     mColumnNum = 4
+                    mDataColumns = value
                     ReDim Preserve mDataColumns(3)
                 Else
                     mDataColumns = value
@@ -605,18 +610,21 @@ Public Class BitsComboBox
         Set(ByVal value As Object)
             ' BeginUpdate holds off redraws while the columns are mapped and the source is bound.
             BeginUpdate()
-            ' Mapping must run before the base binding, because it may set DisplayMember, which
-            ' the binding then uses. Nothing skips the mapping and only clears the binding.
-            If value IsNot Nothing Then
-                'bắt buộc phải đi trước để gán DisplayMemer và ValueMember
-                'Chú thích: Khi lưu trữ Item vào DataSource
-                'chú ý bắt buộc ta phải nhập đầy đủ dữ liệu, ví dụ dòng 1 có 5 cột dữ liệu, dòng duối là 4 cột, ta cũng
-                'phải insert 1 "" vào ở trường thiếu thì khi save nó mới đẩy row khác lên được.
-                InitDataIndex(value)
-            End If
+            Try
+                ' Mapping must run before the base binding, because it may set DisplayMember, which
+                ' the binding then uses. Nothing skips the mapping and only clears the binding.
+                If value IsNot Nothing Then
+                    'bắt buộc phải đi trước để gán DisplayMemer và ValueMember
+                    'Chú thích: Khi lưu trữ Item vào DataSource
+                    'chú ý bắt buộc ta phải nhập đầy đủ dữ liệu, ví dụ dòng 1 có 5 cột dữ liệu, dòng duối là 4 cột, ta cũng
+                    'phải insert 1 "" vào ở trường thiếu thì khi save nó mới đẩy row khác lên được.
+                    InitDataIndex(value)
+                End If
 
-            MyBase.DataSource = value
-            EndUpdate()
+                MyBase.DataSource = value
+            Finally
+                EndUpdate()
+            End Try
         End Set
     End Property
 
@@ -1088,10 +1096,12 @@ Public Class BitsComboBox
                             Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
                             DrawBorder(g, HighlightBorderColor)
                             DrawHighlightedArrow(g, False)
+                            g.Dispose()
                         Else
                             Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
                             DrawBorder(g, mNormalBorderColor)
                             DrawNormalArrow(g, True)
+                            g.Dispose()
                         End If
                     Case &H2A3  'mouse leave
                         'Trường hợp chúng ta xử lý bỏ hẳn
@@ -1129,10 +1139,12 @@ Public Class BitsComboBox
                                 Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
                                 Dim brush As Brush = New SolidBrush(mDropDownBackColor)
                                 Dim w As Integer = SystemInformation.VerticalScrollBarWidth - arrowWidth
+                                Dim boxLeft, boxTop, boxWidth, boxHeight As Integer
+                                ArrowBoxPosition(boxLeft, boxTop, boxWidth, boxHeight)
 
-                                g.FillRectangle(brush, New Rectangle(Me.Left - w, Me.Top - 1, SystemInformation.VerticalScrollBarWidth + 1, Me.Height + 2))
+                                g.FillRectangle(brush, New Rectangle(boxLeft - w, boxTop - 1, SystemInformation.VerticalScrollBarWidth + 1, boxHeight + 2))
                                 Dim p As Pen = New Pen(HighlightBorderColor)
-                                g.DrawRectangle(p, Me.Left - w - 1, Me.Top - 2, SystemInformation.VerticalScrollBarWidth + 2, Me.Height + 4)
+                                g.DrawRectangle(p, boxLeft - w - 1, boxTop - 2, SystemInformation.VerticalScrollBarWidth + 2, boxHeight + 4)
 
                                 DrawArrow(g, False)
                                 g.Dispose()
@@ -1328,9 +1340,13 @@ Public Class BitsComboBox
             Else
                 '----TypeofDatasource Is BitsComboItem (Kiểu Bits_Combo)-----
                 For i As Integer = 0 To Items.Count - 1
-                    ' Outside table mode ColumnIndex is ignored, and each item's Text member is
-                    ' read late-bound.
-                    TempString = Items(i).Text
+                    ' Outside table mode ColumnIndex is ignored. Each item's Text member is read
+                    ' late-bound, or ToString is used in NormalItem mode.
+                    If LoadingType = enmDataSourceType.NormalItem Then
+                        TempString = Items(i).ToString
+                    Else
+                        TempString = Items(i).Text
+                    End If
                     If bMatchCase = False Then
                         TempString = TempString.ToLower
                         sSearchText = sSearchText.ToLower
