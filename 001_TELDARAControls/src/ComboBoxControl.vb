@@ -26,10 +26,10 @@ Public Class ComboItemsControl
     <ComponentModel.Browsable(False)>
     Public Shadows Property ValueMember As String
         Get
-            Return ItemsDisplayMember
+            Return ItemsValueMember
         End Get
         Set(value As String)
-            ItemsDisplayMember = value
+            ItemsValueMember = value
         End Set
     End Property
     

@@ -293,6 +293,7 @@ Namespace C1.Win.C1Input
             End Set
         End Property
         Public Property ItemsDisplayMember As String = ""
+        Public Property ItemsValueMember As String = ""
         Public Property ItemsDataSource As Object
             Get
                 Return _itemsDataSource
