@@ -65,13 +65,16 @@ Public Module ControlExtentions
         Try
             Dim ds As Object = ComboListObject.DataSource
             If ds IsNot Nothing AndAlso ComboListObject.Row >= 0 Then
-                ' Only an exact DataTable or DataView is read, with the row index taken from the
-                ' view order. A BindingSource, which SetupDataSource uses for other source types,
-                ' or a subclass of either type gives Nothing with no error.
+                ' Only an exact DataTable or DataView, or a BindingSource whose items are
+                ' DataRowView, is read, with the row index taken from the view order. Other
+                ' sources, or a subclass of either type, give Nothing with no error.
                 If ds.GetType Is GetType(DataTable) Then
                     result = CType(ds.DefaultView(ComboListObject.Row).Row, DataRow)
                 ElseIf ds.GetType Is GetType(DataView) Then
                     result = CType(ds(ComboListObject.Row).Row, DataRow)
+                ElseIf TypeOf ds Is BindingSource Then
+                    Dim drv As DataRowView = TryCast(CType(ds, BindingSource)(ComboListObject.Row), DataRowView)
+                    If drv IsNot Nothing Then result = drv.Row
                 End If
             End If
         Catch ex As Exception
