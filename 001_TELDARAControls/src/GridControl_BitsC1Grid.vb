@@ -85,6 +85,7 @@ Partial Public Class GridControl
     Private m_TreeMode As Boolean = False
     Private m_IDCol As String = ""
     Private m_TreeDatasource As DataTable
+    Private m_TreeSort As String = ""
     Public ReadOnly Property TreeMode() As Boolean
         Get
             Return m_TreeMode
@@ -133,7 +134,7 @@ Partial Public Class GridControl
         Else
             If DataSource Is Nothing Then Return -1
             If MyBase.Rows(MyBase.Row).DataIndex >= 0 Then
-                Return DataSource.Rows(MyBase.Rows(MyBase.Row).DataIndex)
+                Return MyBase.Rows(MyBase.Row).DataIndex
             Else
                 Return -1
             End If
@@ -658,7 +659,7 @@ Partial Public Class GridControl
             End If
         Next
         Me.Row = iRow
-        Me.Select(iRow, iCol, True)
+        Me.Select(iRow, Me.Col, True)
         If setFocus Then Me.Focus()
         If Err.Number <> 0 Then
             Call LogHelper.SaveToFile(Err.Description, "", "")
@@ -801,7 +802,7 @@ Partial Public Class GridControl
                             Case "csDateTimeEdit"
                                 Me.Cols(iColumn).Format = mCulture.DateTimeFormat.FullDateTimePattern
                             Case Else
-
+                                Me.Cols(iColumn).Format = tmpStyleName
                         End Select
                     Case GetType(Decimal).ToString, _
                         GetType(Double).ToString, _
@@ -872,6 +873,8 @@ Partial Public Class GridControl
                             End If
                             Dim tb As TextBox = CType(Cols(iColumn).Editor, TextBox)
                             tb.CharacterCasing = CharacterCasing.Lower
+                        Else
+                            Me.Cols(iColumn).Format = tmpStyleName
                         End If
                     Case Else
 
@@ -956,8 +959,7 @@ Partial Public Class GridControl
                 cs.ForeColor = Color.White
             End If
 
-            ' ScrollBars are not set back here. OnEnter applies ScrollBarsEnter again when
-            ' ScrollAutoHide is on.
+            ' ScrollBars are set back once the columns are arranged.
             Dim iOriginalScrollBars As ScrollBars = Me.ScrollBars
             Dim iOrgSBE As ScrollBars = Me.ScrollBarsEnter
 
@@ -1063,6 +1065,7 @@ Partial Public Class GridControl
                 MyBase.Cols(i).Visible = False
             Next
             Me.ScrollBarsEnter = iOrgSBE
+            MyBase.ScrollBars = iOriginalScrollBars
             If MyBase.Rows.Count > MyBase.Rows.Fixed Then MyBase.Row = MyBase.Rows.Fixed
             If MyBase.Cols.Count > MyBase.Cols.Fixed Then MyBase.Col = MyBase.Cols.Fixed
 
@@ -1447,7 +1450,7 @@ Partial Public Class GridControl
                     strWhere = _ParentIDColumn & " = '" & _CurrentIDValue.ToString.Replace("'", "''") & "'"
                 End If
             End If
-            ' sortColumns orders only the top level. AddTreeNode selects children without a sort,
+            ' sortColumns orders only the top level. AddTreeNode applies it to its first select only,
             ' so deeper levels keep table order.
             Dim rootRows() As DataRow = m_TreeDatasource.Select(strWhere, sortColumns)
             If rootRows.Length <= 0 Then
@@ -1461,6 +1464,7 @@ Partial Public Class GridControl
             End If
 
 
+            m_TreeSort = sortColumns
             AddTreeNode(_CurrentIDValue, iLevel, m_TreeDatasource, _IDColumn, _ParentIDColumn, indexOfColumnCheck, _CheckedDataColumn)
 
             If Me.Rows.Count > Me.Rows.Fixed Then
@@ -1532,7 +1536,8 @@ Partial Public Class GridControl
                 strSearch = _ParentColumn & " = '" & _CurrentIDValue.ToString.Replace("'", "''") & "'"
             End If
         End If
-        Dim ChildRows() As DataRow = _Datasource.Select(strSearch)
+        Dim ChildRows() As DataRow = _Datasource.Select(strSearch, m_TreeSort)
+        m_TreeSort = ""
         If ChildRows.Length <= 0 Then Exit Sub
         For i As Integer = 0 To ChildRows.Length - 1
             ' A child with an empty ID is skipped together with everything beneath it.
