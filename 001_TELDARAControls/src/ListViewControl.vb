@@ -909,7 +909,7 @@ Partial Public Class ListViewControl
                 Dim vTxt(mHeaderColumns.Length - 1) As String
                 Dim sIndent As String = ""
                 If mIdxLevelCol >= 0 Then
-                    If vRowInfo(mIdxLevelCol) >= 1 Then
+                    If Not IsDBNull(vRowInfo(mIdxLevelCol)) AndAlso vRowInfo(mIdxLevelCol) >= 1 Then
                         ' The indent is (level - 1) × Indent copies of IndentChar; level 3 with
                         ' Indent 6 and "-" gives 12 dashes. Only the first character of IndentChar
                         ' is used, and level 1 or below gets no indent.
@@ -918,9 +918,9 @@ Partial Public Class ListViewControl
                 End If
                 Dim iMaxDataIndex As Integer = vRowInfo.ItemArray.Length - 1
                 For i As Integer = 0 To mHeaderColumns.Length - 1
-                    ' The guard compares the display position with the row width. A position past
-                    ' the row's last column gets an empty cell.
-                    If i <= iMaxDataIndex Then
+                    ' The guard compares the data index with the row width. An index past the
+                    ' row's last column gets an empty cell.
+                    If mHeaderColumns(i).DataIndex <= iMaxDataIndex Then
                         If TypeOf vRowInfo(mHeaderColumns(i).DataIndex) Is DateTime Then
                             ' Dates show as short dates in the current culture, booleans as "x" or
                             ' blank, and DBNull as an empty string.
@@ -965,7 +965,7 @@ Partial Public Class ListViewControl
                 '4. BITS PHÂN BIỆT BẬC CỦA ITEM BẰNG MÀU NỀN => SET MÀU TẠI ĐÂY CHO PHÙ HỢP VỚI LEVEL TỪ 1...3
                 If mUseLevelColor Then
                     If mIdxLevelCol >= 0 Then
-                        If UseLevelColor Then
+                        If UseLevelColor AndAlso Not IsDBNull(vRowInfo(mIdxLevelCol)) Then
                             ' Level 1 or less gets LightCyan, up to 2 Azure, up to 3 MintCream,
                             ' and anything higher White. The tests are numeric, so 2.5 gets
                             ' MintCream.
@@ -1017,7 +1017,7 @@ Partial Public Class ListViewControl
             End If
 
             '1. KHỞI TẠO CHỈ SỐ CỘT
-            InitDataIndex()
+            If Not InitDataIndex() Then Exit Sub
 
             '2. LOAD ITEM CAPTION THEO ID GỐC
             Dim vRoot As ListViewItemEx
@@ -1080,7 +1080,11 @@ Partial Public Class ListViewControl
             End If
             Dim vBitsItem As ListViewItemEx
             Dim vRowInfor As DataRow
-            InitDataIndex()
+            If Not InitDataIndex() Then
+                EndUpdate()
+                IsBusy = False
+                Exit Sub
+            End If
             If ValueMember <> "" Then
                 For Each vRowInfor In mSourceData.Rows
                     vBitsItem = NewBitsItem(vRowInfor)
@@ -1102,6 +1106,8 @@ Partial Public Class ListViewControl
             EndUpdate()
             IsBusy = False
         Catch ex As Exception
+            EndUpdate()
+            IsBusy = False
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             MsgBox("Fill SourceTable:" & vbCrLf & ex.Message)
         End Try
@@ -1128,7 +1134,11 @@ Partial Public Class ListViewControl
             End If
             Dim vBitsItem As ListViewItemEx
             Dim vRowInfo As DataRowView
-            InitDataIndex()
+            If Not InitDataIndex() Then
+                EndUpdate()
+                IsBusy = False
+                Exit Sub
+            End If
             If ValueMember <> "" Then
                 For Each vRowInfo In mSourceData
                     vBitsItem = NewBitsItem(vRowInfo.Row)
@@ -1150,6 +1160,8 @@ Partial Public Class ListViewControl
             EndUpdate()
             IsBusy = False
         Catch ex As Exception
+            EndUpdate()
+            IsBusy = False
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             MsgBox("Fill SourceTable:" & vbCrLf & ex.Message)
         End Try
@@ -1179,7 +1191,11 @@ Partial Public Class ListViewControl
                 EndUpdate()
                 Exit Sub
             End If
-            InitDataIndex()
+            If Not InitDataIndex() Then
+                IsBusy = False
+                EndUpdate()
+                Exit Sub
+            End If
             Dim vRowInfor As DataRow
             Dim vBitsItem As ListViewItemEx
             For Each vRowInfor In mSourceData.Rows
@@ -1193,6 +1209,8 @@ Partial Public Class ListViewControl
             IsBusy = False
             EndUpdate()
         Catch ex As Exception
+            IsBusy = False
+            EndUpdate()
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             MsgBox("Fill SourceTable:" & vbCrLf & ex.Message)
         End Try
@@ -1440,9 +1458,9 @@ L0:
                                 If .Items.Item(i).SubItems.Item(Column).Text Like sSearchText Then
                                     .Items.Item(i).Selected = True
                                     .Items.Item(i).EnsureVisible()
-                                    ' Exit For here leaves only the column loop; the outer item
-                                    ' loop carries on.
-                                    If Not .MultiSelect Then Exit For
+                                    ' GoTo L0 leaves both loops at once, where Exit For would only
+                                    ' leave the column loop.
+                                    If Not .MultiSelect Then GoTo L0
                                 End If
                             Next
                         End If
@@ -1461,7 +1479,7 @@ L0:
                                     If InStr(.Items.Item(i).SubItems.Item(Column).Text.ToLower, sSearchText.ToLower) <> 0 Then
                                         .Items.Item(i).Selected = True
                                         .Items.Item(i).EnsureVisible()
-                                        If Not .MultiSelect Then Exit For
+                                        If Not .MultiSelect Then GoTo L0
                                     End If
                                 Next
                             End If
@@ -1529,6 +1547,7 @@ L0:
         EndUpdate()
         Exit Sub
 L1:
+        EndUpdate()
     End Sub
 
     Public Sub FindFirst(ByVal sSearchText As String, Optional ByVal bMatchCase As Boolean = False)
