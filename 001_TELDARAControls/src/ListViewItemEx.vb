@@ -61,6 +61,7 @@ Public Class ListViewItemEx
 	Public Overrides Function Clone() As Object
 		Dim fl As ListViewItemEx = MyBase.Clone
 		fl.RowInfo = RowInfo
+		fl.KeyValue = KeyValue
 		Return fl
 	End Function
 
