@@ -61,6 +61,8 @@ Public Class TreeNodeEx
                 ' positions still count, and the index returned is into Rows.
                 If _DataTable.Rows(iIndex).RowState = DataRowState.Deleted Then
                     Continue For
+                ElseIf _DataTable.Rows(iIndex).IsNull(_Key) Then
+                    Continue For
                 ElseIf _DataTable.Rows(iIndex).Item(_Key) = _Value Then
                     Return iIndex
                 End If
