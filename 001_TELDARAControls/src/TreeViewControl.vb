@@ -377,11 +377,14 @@ Partial Public Class TreeViewControl
         RootRow(Me.mIdentifyColumn) = 0
         Me.BeginUpdate()
         Me.AddBitsNode(RootRow, RootNodeText)
-        ' TreeRoot is read from TopNode, so the rows attach under whichever node is first visible
-        ' at this point.
-        Me.AddTreeNode(CType(mSourceData, DataTable), Me.TreeRoot)
+        ' The rows attach under the node that holds RootRow.
+        Dim RootNode As TreeNodeEx = Nothing
+        For Each n As TreeNode In Me.Nodes
+            If TypeOf n Is TreeNodeEx AndAlso CType(n, TreeNodeEx).RowInfo Is RootRow Then RootNode = CType(n, TreeNodeEx)
+        Next
+        Me.AddTreeNode(CType(mSourceData, DataTable), RootNode)
         Me.EndUpdate()
-        Me.TreeRoot.Expand()
+        RootNode.Expand()
     End Sub
 
     <System.ComponentModel.Category("Bits Propeties"), System.ComponentModel.Description("Load Data có cấu trúc phân cấp vào TreeView với trường hiển thị là .Text và Tag chứa ROW các thông tin của 1 Row")> Public Overloads Sub AddTreeNode(ByVal dtDatasource As DataTable, ByVal DisplayColumn As String, ByVal IdentifyColumn As String, ByVal ParentColumn As String, ByVal CheckDetailColumn As String, Optional ByRef CurrentNode As TreeNodeEx = Nothing)
@@ -535,7 +538,7 @@ Partial Public Class TreeViewControl
                 DestinationNode = Me.SearchNode(DEST_ID, Me.Nodes)
                 If Not DestinationNode Is Nothing Then
                     'CheckImageIndex xác định tiếp Node phía đích(DestinationNode) là Node con nếu SourceNode có id đích không phụ thuộc DestinationNode.
-                    If InStr(DestinationNode.FullPath, SourceNode.FullPath, CompareMethod.Binary) > 0 Then
+                    If (DestinationNode.FullPath + Me.PathSeparator).StartsWith(SourceNode.FullPath + Me.PathSeparator, StringComparison.Ordinal) Then
                         MsgBox("Không chuyển được")
                         Return False
                     End If
