@@ -130,9 +130,9 @@ Public Class BoPhanClass
             params(4) = New DbParameter("@TEL", TEL, False)
             params(5) = New DbParameter("@GHI_CHU", GHI_CHU, False)
             params(6) = New DbParameter("@CHI_TIET", CHI_TIET, False)
-            numRowAffected = Db.Execute(sSQL, params)
+            Me.ID_BP = Db.ExecuteScalar(sSQL & "; SELECT IsNULL(CAST(SCOPE_IDENTITY() AS INT),0)", params)
+            numRowAffected = IIf(Me.ID_BP > 0, 1, 0)
             If ID_BP_ME <> 0 Then Db.Execute("UPDATE bit1BoPhan SET CHI_TIET = 0 WHERE ID_BP = @ID_BP_ME", New DbParameter() {New DbParameter("@ID_BP_ME", ID_BP_ME, False)})
-            Me.ID_BP = Db.ExecuteScalar("SELECT IsNULL(Max(ID_BP),0) FROM bit1BoPhan")
             LogHelper.SaveToDB(21, "Thêm mới bản ghi ID_BP=" & ID_BP)
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
@@ -164,7 +164,7 @@ Public Class BoPhanClass
             params(6) = New DbParameter("@GHI_CHU", GHI_CHU, False)
             params(7) = New DbParameter("@CHI_TIET", CHI_TIET, False)
             numRowAffected = Db.Execute(sSQL, params)
-            Db.Execute("UPDATE bit1BoPhan SET CHI_TIET = 1 WHERE ID_BP = @ID_BP_ME", New DbParameter() {New DbParameter("@ID_BP_ME", ID_BP_ME, False)})
+            Db.Execute("UPDATE bit1BoPhan SET CHI_TIET = 0 WHERE ID_BP = @ID_BP_ME", New DbParameter() {New DbParameter("@ID_BP_ME", ID_BP_ME, False)})
             LogHelper.SaveToDB(31, "Sửa bản ghi ID_BP=" & ID_BP)
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
@@ -183,7 +183,7 @@ Public Class BoPhanClass
             Dim params(0) As DbParameter
             params(0) = New DbParameter("@ID_BP", IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
             numRowAffected = Db.Execute(sSQL, params)
-            LogHelper.SaveToDB(40, "Xóa bản ghi ID_BP=" & Me.ID_BP)
+            LogHelper.SaveToDB(40, "Xóa bản ghi ID_BP=" & IIf(ID_BP > 0, ID_BP, Me.ID_BP))
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
