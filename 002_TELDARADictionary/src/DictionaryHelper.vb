@@ -252,7 +252,7 @@ Public Class DictionaryHelper
 
 			ControlObject.SelectionMode = SelectionModeEnum.Default
 			ControlObject.IsBusy = False
-			ControlObject.SelectItem(SessionHelper.UserID, "ID_DV")
+			ControlObject.SelectItem(SessionHelper.ID_DV, "ID_DV")
 
 			Return _DT
 		Catch ex As Exception
@@ -303,7 +303,7 @@ Public Class DictionaryHelper
 
 			ControlObject.SelectionMode = SelectionModeEnum.Default
 			ControlObject.IsBusy = False
-			ControlObject.SelectItem(SessionHelper.UserID, "ID_DV")
+			ControlObject.SelectItem(SessionHelper.ID_DV, "ID_DV")
 
 			Return _DT
 		Catch ex As Exception
