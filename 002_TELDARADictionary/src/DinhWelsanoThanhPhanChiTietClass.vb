@@ -325,8 +325,8 @@ Public Class DinhWelsanoThanhPhanChiTietClass
             _listPara.Add(New TELDARA.CoreLib.DbParameter("@ID_TPCT", IIf(_ID_TPCT > 0, _ID_TPCT, ID_TPCT), False))
 
             Result = Db.Execute(sSQL, _listPara, False)
-            ' The audit text names the instance's ID_TPCT.
-            LogHelper.SaveToDB(40, "Xóa bản ghi ID_TPCT=" & Me.ID_TPCT.ToString(), "", "", "", "")
+            ' The audit text names the ID_TPCT that was passed to the delete statement.
+            LogHelper.SaveToDB(40, "Xóa bản ghi ID_TPCT=" & IIf(_ID_TPCT > 0, _ID_TPCT, ID_TPCT).ToString(), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
