@@ -599,8 +599,12 @@ Public Class DoiTuongClass
             Dim args As New List(Of CoreLib.DbParameter)() From { _
                 New CoreLib.DbParameter("@ID_DT", IIf(_ID_DT <> 0, _ID_DT, Me.m_ID_DT)) _
             }
+            Dim strMA_DT As String = Me.MA_DT
+            If _ID_DT <> 0 AndAlso _ID_DT <> Me.m_ID_DT Then
+                strMA_DT = DataHelper.Parse(Of String)(Db.ExecuteScalar("SELECT MA_DT FROM dbo.bit1DoiTuong WHERE ID_DT = @ID_DT", New List(Of CoreLib.DbParameter)() From {New CoreLib.DbParameter("@ID_DT", _ID_DT)}))
+            End If
             Db.Execute("DELETE dbo.bit1DoiTuong WHERE ID_DT = @ID_DT", args)
-            LogHelper.SaveToDB(ActionType.Delete, "Xóa bản ghi MA_DT=" & Me.MA_DT.ToString())
+            LogHelper.SaveToDB(ActionType.Delete, "Xóa bản ghi MA_DT=" & strMA_DT)
             Return True
         Catch ex As Exception
             LogManager.LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
