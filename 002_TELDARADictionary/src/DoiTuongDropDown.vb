@@ -39,7 +39,7 @@ Public Class DoiTuongDropDown
             Else
                 ' The loaded data set is checked first, and the table is queried only when no
                 ' row was found there.
-                If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, IdField, value)
+                If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, IdField, value) Else RowInfo = Nothing
                 If RowInfo Is Nothing Then
                     Dim row = Db.SelectItems(TableName, IdField, value)
                     If row.Length > 0 Then
@@ -69,7 +69,7 @@ Public Class DoiTuongDropDown
                 MyBase.ID = 0
             ElseIf DataHelper.IsEmpty(MyBase.ID) Then
                 If Not DataHelper.IsEmpty(KeyValue) Then
-                    If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, KeyField, KeyValue)
+                    If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, KeyField, KeyValue) Else RowInfo = Nothing
                     If RowInfo Is Nothing Then
                         Dim row = Db.SelectItems(TableName, KeyField, KeyValue)
                         If row.Length > 0 Then
