@@ -380,7 +380,7 @@ Public Class DonViClass
             ' ID_DV.
             _params(0) = New TELDARA.CoreLib.DbParameter("@ID_DV", IIf(_ID_DV > 0, _ID_DV, Me.ID_DV))
             iFalse = Db.Execute(sFalse, _params)
-            Call CoreLib.LogHelper.SaveToDB(40, "Xóa bản ghi " & "ID_DV=" & ID_DV.ToString, "", "", "", "")
+            Call CoreLib.LogHelper.SaveToDB(40, "Xóa bản ghi " & "ID_DV=" & IIf(_ID_DV > 0, _ID_DV, Me.ID_DV).ToString, "", "", "", "")
         Catch ex As System.Exception
             LogService.Error(MethodInfo.GetCurrentMethod.Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
