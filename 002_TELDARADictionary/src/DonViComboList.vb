@@ -145,7 +145,7 @@ Public Class DonViComboList
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
         ' Validation is skipped in design mode and when SelectListMode is zero or less. Mode 1
         ' accepts empty text.
-        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then Exit Sub
+        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then MyBase.OnValidating(e) : Exit Sub
         ' Only text that matches no list item opens the search list, filtered by that text. Rights
         ' filtering applies when DataSourceType is UserRight.
         If MyBase.SelectedIndex < 0 Then
@@ -173,10 +173,13 @@ Public Class DonViComboList
             IsBusy = True
             Cursor = Cursors.WaitCursor
             Dim _table = m_clsDonVi.LoadTable(DataSourceType, "*")
+            Dim _currentId As Integer = m_clsDonVi.GetValue(Of Integer)(ValueMember, 0)
             DisplayFields = ControlExtentions.SetupDataSource(Me, _table, DisplayColumns, ValueMember)
-            ' When the value is ID_DV, the session's unit is preselected. Otherwise the selection
-            ' is cleared.
-            If ValueMember = "ID_DV" Then
+            ' A value already held by the model is kept. Otherwise, when the value is ID_DV, the
+            ' session's unit is preselected, and in other cases the selection is cleared.
+            If _currentId <> 0 Then
+                SelectedValue = _currentId
+            ElseIf ValueMember = "ID_DV" Then
                 SelectedValue = SessionHelper.ID_DV
             Else
                 SelectedIndex = -1
