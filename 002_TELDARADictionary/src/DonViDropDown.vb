@@ -49,7 +49,7 @@ Public Class DonViDropDown
                     If MyBase.ID.IsEmpty Then
                         If Not DataHelper.IsEmpty(KeyValue) Then
                             ' The loaded set is searched first, then the table by code.
-                            If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, KeyField, KeyValue)
+                            If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, KeyField, KeyValue) Else RowInfo = Nothing
                             If RowInfo Is Nothing Then
                                 Dim drs As DataRow() = Db.SelectItems(TableName, KeyField, KeyValue)
                                 If drs.Length > 0 Then
@@ -79,7 +79,7 @@ Public Class DonViDropDown
                 MyBase.ID = value
             ElseIf value <> 0 Then
                 ' The loaded set is searched first, then the table by id.
-                If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, IdField, value)
+                If DataSourceSet IsNot Nothing Then RowInfo = Db.GetRowInfo(DataSourceSet, IdField, value) Else RowInfo = Nothing
                 If RowInfo Is Nothing Then
                     Dim drs As DataRow() = Db.SelectItems(TableName, IdField, value)
                     If drs.Length > 0 Then
