@@ -26,9 +26,9 @@ Public Class DonViTinhForm
             DisplayForm(fOBJDVT)
             ' fLoad is set only after the first fill and the explicit pick of row 0. Selection
             ' events raised while filling are ignored by lsvList_SelectedIndexChanged. If the
-            ' table is empty here, fLoad stays False.
-            fLoad = True
+            ' table is empty here, fLoad is still set once this check is done.
         End If
+        fLoad = True
         FORM_VIEW(ActionState)
     End Sub
 
@@ -95,6 +95,7 @@ Public Class DonViTinhForm
            App.BackColorAlternate, _
           90)
         e.Graphics.FillRectangle(g, 0, 0, Me.Width, Me.Height)
+        g.Dispose()
     End Sub
 
     Private Sub Form_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
@@ -111,7 +112,7 @@ Public Class DonViTinhForm
                 Me.Close()
             ElseIf rs = DialogResult.Yes Then
                 btnSave_Click(btnSave, e)
-                Me.Close()
+                If btnSave.Visible = False Then Me.Close()
 
             End If
         Else
