@@ -766,13 +766,13 @@ Public Class KhoClass
 		If App.LanguageMode = LanguageModes.None Then Return
 
 		' With the default names this builds a mapping on table "bit1Kho_Localized", key column
-		' "Id", and transform "Name:TEN_KHO_Localized_Localized".
+		' "Id", and transform "Name:TEN_KHO_Localized".
 		Dim _mappings As List(Of MappingInfo) = New List(Of MappingInfo) From { _
 			Db.CreateLocalizationConfig( _
 				String.Format("{0}_Localized", TableName), _
 				"Id", _
 				sourceColumn, _
-				String.Format("{0}_Localized", transformMappings) _
+				transformMappings _
 			) _
 		}
 		Db.MappingDataTable(sourceTable, _mappings, languageMode)
