@@ -41,6 +41,9 @@ Public Class KhoForm
                 btnAdd_Click(btnAdd, e)
             End If
         Else
+            If ActionState = E_ACTION_STATE.Edit AndAlso Not (btnEdit.Visible AndAlso btnEdit.Enabled) Then
+                ActionState = E_ACTION_STATE.None
+            End If
             FORM_VIEW(ActionState)
         End If
     End Sub
@@ -87,6 +90,9 @@ Public Class KhoForm
                 txtThu_kho.Clear()
                 txtdien_giai.Clear()
                 cmbDonVi.SelectedValue = SessionHelper.ID_DV
+                cmbBoPhan.SelectedIndex = -1
+                cmbID_KHO_NHAN.SelectedIndex = -1
+                cmbPP_TINH_GIA.SelectedIndex = -1
                 txttel.Clear()
                 txtfax.Clear()
             End If
@@ -197,6 +203,7 @@ Public Class KhoForm
     Private Sub Loadcombo()
         cmbDonVi.LoadDataSource(DonViClass.LoadingEnum.All)
         cmbBoPhan.LoadDataSource()
+        AddCachTinhGiaToCombo(cmbPP_TINH_GIA)
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
