@@ -139,7 +139,7 @@ Public Class LoaiNguonLucClass
             ' An argument of 0 or less deletes by this object's own ID_LOAI_NL.
             pPara(0) = New DbParameter("@ID_LOAI_NL", IIf(ID_LOAI_NL > 0, ID_LOAI_NL, Me.ID_LOAI_NL))
             Delete = Db.Execute(pstrSQL, pPara)
-            LogHelper.SaveToDB(40, "Xóa b?n ghi ID_LOAI_NL=" & Me.ID_LOAI_NL)
+            LogHelper.SaveToDB(40, "Xóa b?n ghi ID_LOAI_NL=" & If(ID_LOAI_NL > 0, ID_LOAI_NL, Me.ID_LOAI_NL))
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
