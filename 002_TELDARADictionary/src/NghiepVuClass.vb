@@ -339,7 +339,7 @@ Public Class NghiepVuClass
         Try
             Dim pParameters As New List(Of DbParameter) From {New DbParameter("@ID_NVU", IIf(_ID_NVU <> 0, _ID_NVU, m_ID_NVU), False)}
             Db.Execute("DELETE dbo.bit1NghiepVu" & " WHERE ID_NVU = @ID_NVU", pParameters, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(21, "Xóa bản ghi bit1NghiepVu.ID_NVU = " & ID_NVU.ToString(), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(21, "Xóa bản ghi bit1NghiepVu.ID_NVU = " & IIf(_ID_NVU <> 0, _ID_NVU, m_ID_NVU).ToString(), "", "", "", "")
             ' True means no exception was raised, not that a row was removed. A missing ID still
             ' returns True.
             Return True
