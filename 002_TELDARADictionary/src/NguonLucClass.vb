@@ -630,7 +630,7 @@ Partial Public Class NguonLucClass
     <Obsolete("LoaiNL = LA_HH;LA_SP;LA_VT sẽ không sử dụng ở phiên bản tiếp theo, Sử dụng BIT_LOAI_NL để thay thế")>
     Public Function SelectList(ByVal _OwnerForm As Object, ByVal _ControlObject As Object, ByRef _DataSource As DataTable, ByVal _ResultColumns As String, ByVal LoaiNguonLucStrings As String, ByVal _KeyColumn As String, Optional ByRef _KeyValue As Object = Nothing, Optional ByVal _FilterValue As String = "", Optional ByVal _DefaultFilter As String = "") As DataRow
         Dim _BIT_LOAI_NL As Integer = ConvertBIT_LOAI_NL(LoaiNguonLucStrings)
-        Return SelectList(_OwnerForm, _ControlObject, _BIT_LOAI_NL, _DataSource, _ResultColumns, _KeyColumn, _KeyValue, _FilterValue, "")
+        Return SelectList(_OwnerForm, _ControlObject, _BIT_LOAI_NL, _DataSource, _ResultColumns, _KeyColumn, _KeyValue, _FilterValue, _DefaultFilter)
     End Function
     Public Function LoadTheoNhom(Optional ByVal ID_NHOM_NL As Integer = 0) As DataTable
         Dim _FilterString As String = ""
@@ -930,7 +930,7 @@ Partial Public Class NguonLucClass
             objParam(0) = New CoreLib.DbParameter("@BIT_LOAI_NL", _BIT_LOAI_NL)
             objParam(1) = New CoreLib.DbParameter("@ID_NL", _ID_NL)
             CoreLib.Db.Execute(sSQL, objParam)
-            CoreLib.LogHelper.SaveToDB(30, "Update bản ghi ID_NL=" & Me.ID_NL.ToString())
+            CoreLib.LogHelper.SaveToDB(30, "Update bản ghi ID_NL=" & _ID_NL.ToString())
         Catch ex As Exception
             LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error + ex.Message, , , ContentAlignment.MiddleLeft)
@@ -1019,7 +1019,7 @@ Partial Public Class NguonLucClass
             ' All customer links for the item are removed. The rows-affected count is
             ' returned, or 0 on error.
             RowEff = CoreLib.Db.Execute(sSQL, objParam)
-            CoreLib.LogHelper.SaveToDB(40, "lstNL_CLS.DeleteALL(): Xóa bản ghi ,ID_NL=" & Me.ID_NL)
+            CoreLib.LogHelper.SaveToDB(40, "lstNL_CLS.DeleteALL(): Xóa bản ghi ,ID_NL=" & ID_NL)
         Catch ex As Exception
             LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.ThongBao(ex.Message, , , ContentAlignment.MiddleLeft)
@@ -1209,8 +1209,8 @@ Partial Public Class NguonLucClass
     Public Function QuyDoiDonViTinh(ByVal ID_NL As Integer, ByVal SO_LUONG As Decimal, ByVal ID_DVT_QD As Integer) As Decimal
         Try
             ' The shortcut compares against this instance's own ID_DVT, not the unit of the
-            ' ID_NL argument. It only applies when the instance already holds that record.
-            If ID_DVT_QD = Me.ID_DVT Then Return SO_LUONG
+            ' ID_NL argument. It is taken only when the instance already holds that record.
+            If ID_DVT_QD = Me.ID_DVT AndAlso ID_NL = Me.ID_NL Then Return SO_LUONG
             'Xác định tỷ lệ
             Dim foundRows() As DataRow = Me.LoadNguonLucDonViTinhQuyDoi(ID_NL).Select("ID_DVT=" & ID_DVT_QD)
             Dim Ty_LE As Decimal = 1D
