@@ -186,7 +186,7 @@ Public Class NguonLucDVTQDClass
          ' As in Load, a positive _ID overrides the ID property.
          Params(0) = New DbParameter("@ID", IIf(_ID > 0, _ID, ID), False)
          ret = Db.Execute(strSQL, Params, False)
-         LogHelper.SaveToDB(ActionLogType.Delete, "Xóa bản ghi ID=" + ID.ToString, "", "", "", "")
+         LogHelper.SaveToDB(ActionLogType.Delete, "Xóa bản ghi ID=" + CInt(IIf(_ID > 0, _ID, ID)).ToString, "", "", "", "")
 
 
       Catch ex As Exception
