@@ -97,6 +97,7 @@ Partial Public Class NguonLucForm
 
         Else
             BoolEnable = False
+            txtMA_NL.Enabled = False
             Me.ActiveControl = grdNguonLucList
             grdNguonLucList.Select()
             grdNguonLucList.FocusEx()
