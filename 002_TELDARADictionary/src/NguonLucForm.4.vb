@@ -134,7 +134,6 @@ Partial Public Class NguonLucForm
 
         ''BIT_LOAI_NL
         If Parameters("BIT_LOAI_NL") IsNot Nothing Then
-            m_BIT_LOAI_NL = CInt(Parameters("BIT_LOAI_NL"))
             If Not Integer.TryParse(CStr(Parameters("BIT_LOAI_NL")), m_BIT_LOAI_NL) Then
                 ThongBao("Qúy vị chú ý: Tham số BIT_LOAI_NL không hợp lệ")
                 Me.Close()
