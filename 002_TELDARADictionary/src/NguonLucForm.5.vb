@@ -435,7 +435,9 @@ Partial Public Class NguonLucForm
             fDialog.Filter = "*.JPG|*.jpg|*.PNG|*.png|*.BMP|*.bmp|*.GIF|*.gif"
             If fDialog.ShowDialog() = DialogResult.OK Then
                 If fDialog.FileName <> "" Then
-                    picProductImage.Image = Image.FromFile(fDialog.FileName)
+                    Dim oldImage As Image = picProductImage.Image
+                    picProductImage.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(fDialog.FileName)))
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                     ' Images wider than 600 px are scaled to 400 px wide, keeping the aspect
                     ' ratio. For 1200x900, persent = 800/1200 ≈ 0.667 and h = 900 - 600 = 300,
                     ' giving 400x300.
@@ -443,28 +445,32 @@ Partial Public Class NguonLucForm
                         TELDARA.CoreLib.Fx.ThongBao("Chương trình tự động chuẩn hóa độ rộng ảnh tối đa 400px", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                         Dim persent = CDec((picProductImage.Image.Width - 400) / picProductImage.Image.Width)
                         Dim h = picProductImage.Image.Height - persent * picProductImage.Image.Height
-                        picProductImage.Image = CType(ImageHelper.ResizeImage(picProductImage.Image, 400, h, Drawing2D.InterpolationMode.HighQualityBicubic), Bitmap)
+                        Dim loaded As Image = picProductImage.Image
+                        picProductImage.Image = CType(ImageHelper.ResizeImage(loaded, 400, h, Drawing2D.InterpolationMode.HighQualityBicubic), Bitmap)
+                        loaded.Dispose()
                         Using ms As System.IO.MemoryStream = New System.IO.MemoryStream()
                             ' Resized images are stored as BMP whatever the source format was.
                             picProductImage.Image.Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
-                            m_bit2Image.FileContent = ms.GetBuffer
+                            m_bit2Image.FileContent = ms.ToArray()
                             ms.Close()
                         End Using
                     ElseIf picProductImage.Image.Height > 600 Then
                         TELDARA.CoreLib.Fx.ThongBao("Chương trình tự động chuẩn hóa độ cao ảnh tối đa 400px", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                         Dim persent = CDec((picProductImage.Image.Height - 400) / picProductImage.Image.Height)
                         Dim w = picProductImage.Image.Width - persent * picProductImage.Image.Width
-                        picProductImage.Image = CType(ImageHelper.ResizeImage(picProductImage.Image, w, 400, Drawing2D.InterpolationMode.HighQualityBicubic), Bitmap)
+                        Dim loaded As Image = picProductImage.Image
+                        picProductImage.Image = CType(ImageHelper.ResizeImage(loaded, w, 400, Drawing2D.InterpolationMode.HighQualityBicubic), Bitmap)
+                        loaded.Dispose()
                         Using ms As System.IO.MemoryStream = New System.IO.MemoryStream()
                             picProductImage.Image.Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
-                            m_bit2Image.FileContent = ms.GetBuffer
+                            m_bit2Image.FileContent = ms.ToArray()
                             ms.Close()
                         End Using
                     Else
                         Using ms As System.IO.MemoryStream = New System.IO.MemoryStream()
                             ' Images within both limits keep their original file format.
                             picProductImage.Image.Save(ms, picProductImage.Image.RawFormat)
-                            m_bit2Image.FileContent = ms.GetBuffer
+                            m_bit2Image.FileContent = ms.ToArray()
                             ms.Close()
                         End Using
                     End If
