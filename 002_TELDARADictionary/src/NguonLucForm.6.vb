@@ -58,7 +58,9 @@ Partial Public Class NguonLucForm
                 picProductImage.Tag = m_bit2Image.FileName
                 If m_bit2Image.FileContent.Length > 0 Then
                     Using ms As New MemoryStream(m_bit2Image.FileContent)
-                        picProductImage.Image = Image.FromStream(ms)
+                        Using img As Image = Image.FromStream(ms)
+                            picProductImage.Image = New Bitmap(img)
+                        End Using
                         ms.Close()
                     End Using
                 Else
@@ -139,7 +141,7 @@ Partial Public Class NguonLucForm
     Private Sub txtFilterDVT_TextChanged(sender As Object, e As EventArgs) Handles txtFilterDVT.TextChanged
         If m_dtDVT Is Nothing Then Return
         ' Single quotes are doubled so the typed text stays inside the quoted RowFilter literal.
-        Dim sFilter = txtFilterDVT.Text.Replace("'", "''")
+        Dim sFilter = txtFilterDVT.Text.EscapeRowFilerWildcards()
         If String.IsNullOrEmpty(sFilter) Then
             m_dtDVT.DefaultView.RowFilter = ""
         Else
@@ -220,7 +222,7 @@ Partial Public Class NguonLucForm
                 End If
             Else
                 ' insert
-                clsNguonLucDVTQD.Insert()
+                If Parse(Of Int32)(dtChanges.Rows(i)("TransState")) >= 0 Then clsNguonLucDVTQD.Insert()
             End If
         Next
         ' Walk backwards because deleting an Added row drops it from Rows at once, which would
