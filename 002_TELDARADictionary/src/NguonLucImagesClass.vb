@@ -324,7 +324,7 @@ Public Class NguonLucImagesClass
             ' matches the property.
             Dim _db As DbParameter() = {New DbParameter("@FileID", IIf(_FileID > 0, _FileID, FileID))}
             _Result = Db.Execute(SQL, _db)
-            LogHelper.SaveToDB(40, "Xóa bản ghi FileID=" & FileID.ToString)
+            LogHelper.SaveToDB(40, "Xóa bản ghi FileID=" & IIf(_FileID > 0, _FileID, FileID).ToString)
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
