@@ -454,7 +454,7 @@ Public Class NguonLucSubClass
 			' that ID_NL is removed.
 			arrParams(0) = New DbParameter("@ID_NL", IIf(_ID_NL > 0, _ID_NL, ID_NL))
 			rowsAffected = Db.Execute(strSQL, arrParams)
-			LogHelper.SaveToDB(eLog.Xoa, "Xóa bản ghi ID_NL=" & ID_NL.ToString)
+			LogHelper.SaveToDB(eLog.Xoa, "Xóa bản ghi ID_NL=" & IIf(_ID_NL > 0, _ID_NL, ID_NL).ToString)
 		Catch ex As Exception
 			LogManager.LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
 			Fx.Alert(App.Message_Error & ex.Message)
@@ -710,7 +710,7 @@ Public Class NguonLucSubClass
         Try
             Dim sKey As String = strSQL.GetHashCode
             dt = DefaultCache.GetCache(sKey)
-            If dt Is Nothing OrElse dt IsNot Nothing And Db.CompareChanged(sKey, Me.TableName) < 0 Then
+            If dt Is Nothing OrElse dt IsNot Nothing And (Db.CompareChanged(sKey, Me.TableName) < 0 Or Db.CompareChanged(sKey, "bit1NguonLuc") < 0) Then
                 dt = Db.LoadTable(strSQL)
                 DefaultCache.SetCache(sKey, dt)
                 DefaultCache.CommitChanged(sKey)
