@@ -527,10 +527,11 @@ Public Class NhanSuHoSoDropDownModel
                 ResetValue()
             End If
         Catch ex As Exception
-            ' Read errors are logged, shown to the user and swallowed. The fields keep whatever
-            ' they held before the call, and the caller is not told the load failed.
+            ' Read errors are logged, shown to the user and swallowed. The fields are reset as
+            ' for a missing row, and the caller is not told the load failed.
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            ResetValue()
         End Try
     End Sub
 
@@ -700,7 +701,7 @@ Public Class NhanSuHoSoDropDownModel
             _Params.Add(New DbParameter("@ID_DT", IIf(_ID_DT > 0, _ID_DT, ID_DT), False))
             _Result = Db.Execute(_sql, _Params, False)
             'Save log for delete
-            LogHelper.SaveToDB(LogAction.Delete, "Xóa bản ghi ID_DT=" & ID_DT.ToString, "", "", "", "")
+            LogHelper.SaveToDB(LogAction.Delete, "Xóa bản ghi ID_DT=" & IIf(_ID_DT > 0, _ID_DT, ID_DT).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -745,14 +746,15 @@ Public Class NhanSuHoSoDropDownModel
             Dim _Params As New List(Of DbParameter)()
             _Params.Add(New DbParameter("@MA_DT", MA_DT, False))
             _Params.Add(New DbParameter("@ID_DT", ExID_DT, False))
-            ' A query failure is caught below and also ends in False. A False result therefore
-            ' does not prove the code is free.
+            ' A query failure is reported and rethrown below, so a False result means the code
+            ' is free.
             If CInt(Db.ExecuteScalar(_sql, _Params, False)) > 0 Then
                 Return True
             End If
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Throw New Exception(ex.Message)
         End Try
         Return False
     End Function
