@@ -227,7 +227,7 @@ Public Class NhomDoiTuongClass
             Dim _listPara As New List(Of DbParameter)
             _listPara.Add(New DbParameter("@ID_NHOM_DT", IIf(_ID_NHOM_DT <> 0, _ID_NHOM_DT, m_ID_NHOM_DT)))
             Db.Execute("DELETE dbo.bit1NhomDoiTuong WHERE ID_NHOM_DT = @ID_NHOM_DT", _listPara)
-            LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_DT=" & ID_NHOM_DT.ToString)
+            LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_DT=" & IIf(_ID_NHOM_DT <> 0, _ID_NHOM_DT, m_ID_NHOM_DT).ToString)
             ' True means the DELETE ran without error, not that a row existed for the ID.
             Return True
         Catch objE As Exception
