@@ -115,11 +115,11 @@ Public Class NhomDonViTinhMainClass
 			db_params(1) = New DbParameter("@TEN_NHOM_DVT", Me.TEN_NHOM_DVT)
 			db_params(2) = New DbParameter("@ID_DVTCB", Me.ID_DVTCB)
 
+			' The new ID is read back in the same batch with SCOPE_IDENTITY, so it is this
+			' insert's own row. IsNull makes it 0 if no identity value was produced.
+			Me.ID_NHOM_DVT = Db.ExecuteScalar(sqlInsert & "; SELECT IsNULL(CAST(SCOPE_IDENTITY() AS INT),0)", db_params)
 			' The result is the affected-row count. It stays 0 when the insert fails.
-			result = Db.Execute(sqlInsert, db_params)
-			' The new ID is read back as the highest ID in the table. IsNull makes it 0 if the
-			' table is empty. If this read fails, result still holds the insert's row count.
-			Me.ID_NHOM_DVT = Db.ExecuteScalar("SELECT IsNULL(Max(ID_NHOM_DVT),0) FROM bit1DonViTinhGroupMain")
+			result = 1
 			LogHelper.SaveToDB(21, "Thêm mới bản ghi ID_NHOM_DVT=" & Me.ID_NHOM_DVT, "", "", "", "")
 		Catch ex As Exception
 			LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
@@ -176,7 +176,7 @@ Public Class NhomDonViTinhMainClass
 			db_params(0) = New DbParameter("@ID_NHOM_DVT", IIf(ID_NHOM_DVT > 0, ID_NHOM_DVT, Me.ID_NHOM_DVT))
 
 			result = Db.Execute(sqlDelete, db_params)
-			LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_DVT=" & Me.ID_NHOM_DVT, "", "", "", "")
+			LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_DVT=" & IIf(ID_NHOM_DVT > 0, ID_NHOM_DVT, Me.ID_NHOM_DVT), "", "", "", "")
 		Catch ex As Exception
 			LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Fx.ThongBao(App.Message_Error & ex.Message)
