@@ -137,7 +137,7 @@ Public Class NhomDonViTinhSubClass
             sParams(0) = New DbParameter("@ID_NHOM_DVT", IIf(ID_NHOM_DVT > 0, ID_NHOM_DVT, Me.ID_NHOM_DVT))
             sParams(1) = New DbParameter("@ID_DVT", IIf(ID_DVT > 0, ID_DVT, Me.ID_DVT))
             rs = Db.Execute(strSQL, sParams)
-            Call TELDARA.CoreLib.LogHelper.SaveToDB(eLogTable.DELETE_RECORD, "Xóa bản ghi ,ID_DVT=" & Me.ID_DVT)
+            Call TELDARA.CoreLib.LogHelper.SaveToDB(eLogTable.DELETE_RECORD, "Xóa bản ghi ,ID_DVT=" & If(ID_DVT > 0, ID_DVT, Me.ID_DVT))
         Catch ex As Exception
             LogManager.LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
@@ -270,7 +270,7 @@ Public Class NhomDonViTinhSubClass
             Dim sParams As DbParameter() = lstParams.ToArray()
 
             rs = Db.Execute(strSQL, sParams)
-            Call TELDARA.CoreLib.LogHelper.SaveToDB(eLogTable.DELETE_RECORD, "Xóa bản ghi ,ID_DVT=" & ID_DVT)
+            Call TELDARA.CoreLib.LogHelper.SaveToDB(eLogTable.DELETE_RECORD, "Xóa bản ghi ,ID_NHOM_DVT=" & ID_NHOM_DVT & ",ID_DVT NOT IN (" & strID_DVT & ")")
         Catch ex As Exception
             LogManager.LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message)
