@@ -236,7 +236,7 @@ Public Class NhomNguonLucClass
             Dim dbParams(0) As DbParameter
             dbParams(0) = New DbParameter("@ID_NHOM_NL", IIf(_ID_NHOM_NL > 0, _ID_NHOM_NL, ID_NHOM_NL), False)
             intResult = CType(Db.Execute(strSQL, dbParams, False), Integer)
-            LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_NL=" & ID_NHOM_NL.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bản ghi ID_NHOM_NL=" & IIf(_ID_NHOM_NL > 0, _ID_NHOM_NL, ID_NHOM_NL).ToString, "", "", "", "")
         Catch Ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, Ex)
             Fx.Alert(App.Message_Error & Ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -510,7 +510,8 @@ Public Class NhomNguonLucClass
         Dim ID_NHOM_NL As Integer = 0
 
         Try
-            Return CType(Db.LoadTable(strSql, False).Rows(0)(0), Integer)
+            Dim dtGroup As DataTable = Db.LoadTable(strSql, False)
+            If dtGroup.Rows.Count > 0 Then Return CType(dtGroup.Rows(0)(0), Integer)
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.ThongBao(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
