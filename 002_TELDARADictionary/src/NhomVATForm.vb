@@ -135,6 +135,8 @@ Public Class NhomVATForm
                 End If
                 If Fx.ThongBao("Quý vị có muốn xoá nhóm VAT: ''" & m_NhomVAT.TEN_NHOM_VAT & "'' không?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
                     m_NhomVAT.Delete(m_NhomVAT.ID_NHOM_VAT)
+                    m_NhomVAT.ResetValue()
+                    showNhomVAT()
                     fdtData = m_NhomVAT.LoadTable()
                     lsvNhomVAT.Items.Clear()
                     ActionState = 0
@@ -227,7 +229,11 @@ Public Class NhomVATForm
         Else
             Exit Sub
         End If
-        If lsvNhomVAT.FocusedItem Is Nothing Then Exit Sub
+        If lsvNhomVAT.FocusedItem Is Nothing Then
+            showNhomVAT()
+            setFormState(0)
+            Exit Sub
+        End If
         fIndex = lsvNhomVAT.FocusedItem.Index
         If fIndex >= 0 Then
             ' Refill the fields from the selected row, dropping whatever was typed.
