@@ -7,7 +7,8 @@ Imports TELDARA.LogManager
 	
 ''' <summary>
 ''' Holds one row of bit1QuocGia. Every database method catches its own exceptions, logs them and
-''' shows a message, so callers only see 0, False or Nothing on failure.
+''' shows a message, so callers only see 0, False or Nothing on failure (True from a duplicate-code
+''' check, so the code is not taken as free).
 ''' </summary>
 Public Class QuocGiaClass
 
@@ -94,12 +95,13 @@ Public Class QuocGiaClass
 		Dim mSQL As String = "INSERT INTO [bit1QuocGia] (MA_QGIA, TEN_QGIA)  VALUES (@MA_QGIA, @TEN_QGIA)"
 			
 		Try
-			mResult = Db.Execute(mSQL, _
+			Dim dtID As DataTable = Db.LoadTable(mSQL & "; SELECT isNULL(CAST(SCOPE_IDENTITY() AS INT),0) AS ID_QGIA", _
 				New DbParameter() {New DbParameter("@MA_QGIA", MA_QGIA, False), New DbParameter("@TEN_QGIA", TEN_QGIA, False)}, False)
+			mResult = 1
 				
-			' The new entry's ID is read back as the highest ID in the table after the insert, not
-			' from the insert statement itself; isNULL yields 0 only when the table has no rows.
-			ID_QGIA = Db.ExecuteScalar("SELECT isNULL(Max(ID_QGIA),0) FROM bit1QuocGia", False)
+			' The new entry's ID is read back in the same batch as the insert, so only the row
+			' inserted here is returned; isNULL yields 0 only when no identity value was produced.
+			If (dtID.Rows.Count > 0) Then ID_QGIA = CInt(dtID.Rows(0)(0))
 			
 			' Save system log
 			LogHelper.SaveToDB(21, "lstQGIA_CLS.Insert(): Thêm m?i b?n ghi ID_QGIA=" & ID_QGIA, "", "", "", "")
@@ -200,6 +202,7 @@ Public Class QuocGiaClass
 		Catch ex As Exception
 			LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			ThongBao(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+			Return True
 		End Try
 		Return False
 	End Function
@@ -220,6 +223,7 @@ Public Class QuocGiaClass
 		Catch ex As Exception
 			LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+			Return True
 		End Try
 		Return False
 	End Function
