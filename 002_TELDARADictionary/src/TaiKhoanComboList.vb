@@ -150,7 +150,7 @@ Public Class TaiKhoanComboList
         ' Skips validation in the designer, when the pick list is off, and for empty text in
         ' EditMode.
         If DesignMode Or SelectListMode <= eShowSelectList.None Or (SelectListMode = eShowSelectList.EditMode And String.IsNullOrEmpty(Text)) Then
-            Return
+            MyBase.OnValidating(e) : Return
         ElseIf SelectedIndex < 0 Then
             Dim Text As String = Me.Text
             Dim selectedField As String = String.Join(";", {ValueMember, DisplayMember})
@@ -203,7 +203,7 @@ Public Class TaiKhoanComboList
             If DataSourceWithDetailOnly Then
                 MyBase.SelectedIndex = 0
             ElseIf ValueMember = "ID_TK" Then 'Nếu là MA_TK thì chọn theo ID_TK, sau đó lấy giá trị MA_TK tương ứng
-                SelectedValue = SessionHelper.CurrencyID
+                MyBase.SelectedValue = Extensions.PropertyHelper.GetValue(Of Integer)(Model, ValueMember, 0)
             Else
                 MyBase.SelectedIndex = 0
             End If
