@@ -122,7 +122,7 @@ Public Class TienTeComboList
             If LinkField.Equals("TY_GIA", StringComparison.OrdinalIgnoreCase) Then
                 LinkControlValue = GetTyGia(id_tt)
             Else
-                LinkControlValue = GetValue(LinkField, "")
+                LinkControlValue = Model.GetValue(LinkField, "")
             End If
         End If
     End Sub
@@ -176,7 +176,7 @@ Public Class TienTeComboList
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
         ' And binds tighter than Or, so an empty text skips the lookup only when SelectListMode is
         ' 1. Mode 0 or below never validates.
-        If DesignMode Or SelectListMode <= 0 Or SelectListMode = 1 And String.IsNullOrEmpty(Text) Then Exit Sub
+        If DesignMode Or SelectListMode <= 0 Or SelectListMode = 1 And String.IsNullOrEmpty(Text) Then MyBase.OnValidating(e) : Exit Sub
 
         If SelectedIndex < 0 Then
             Dim searchString = Text
@@ -249,6 +249,7 @@ Public Class TienTeComboList
 
             ' Lấy dữ liệu từ Model
             Dim tblTienTe As DataTable = Nothing
+            Dim currentId As Integer = Model.GetValue(ValueMember, 0)
             If DataSourceWithExtraValue Then
                 tblTienTe = m_clsTienTe.LoadTableWithExtraValue()
             Else
@@ -258,12 +259,13 @@ Public Class TienTeComboList
             ' SET dữ liệu cho control
             DisplayFields = Me.SetupDataSource(tblTienTe, DisplayColumns, ValueMember)
 
-            ' A list with the extra value starts on its first row. Otherwise the session's home
-            ' currency is preselected.
+            ' A list with the extra value starts on its first row. Otherwise the model's current
+            ' currency, or else the session's home currency, is preselected.
             If DataSourceWithExtraValue Then
                 SelectedIndex = 0
             ElseIf ValueMember = "ID_TT" Then
-                SelectedValue = SessionHelper.CurrencyID
+                If currentId = 0 Then currentId = SessionHelper.CurrencyID
+                SelectedValue = currentId
             Else
                 SelectedIndex = 0
             End If
