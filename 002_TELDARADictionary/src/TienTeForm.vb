@@ -101,8 +101,8 @@ Public Class TienTeForm
             lsvTT.Items(0).Selected = True
             fOBJTIEN_TE.ImportFromDR(CType(lsvTT.Items(0), Controls.ListViewItemEx).RowInfo)
             DisplayForm(fOBJTIEN_TE)
-            fLoad = True
         End If
+        fLoad = True
         FORM_VIEW(Me.ActionState)
     End Sub
 
@@ -116,6 +116,7 @@ Public Class TienTeForm
             )
 
         e.Graphics.FillRectangle(brush, 0, 0, Me.Width, Me.Height)
+        brush.Dispose()
     End Sub
 
     Private Sub Form_Closed(sender As Object, e As EventArgs) Handles Me.Closed
@@ -195,7 +196,9 @@ Public Class TienTeForm
                 Me.Close()
             ElseIf ds = DialogResult.Yes Then
                 btnSave_Click(btnSave, e)
-                Me.Close()
+                If Not btnSave.Visible Then
+                    Me.Close()
+                End If
             End If
         Else
             Me.Close()
@@ -204,6 +207,12 @@ Public Class TienTeForm
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Me.ActionState = eAction.AddNew
+        For i As Integer = 0 To lsvTT.Items.Count - 1
+            If CType(CType(lsvTT.Items(i), Controls.ListViewItemEx).RowInfo()("ID_TT"), Integer) = fOBJTIEN_TE.ID_TT Then
+                Index = i
+                Exit For
+            End If
+        Next
         FORM_VIEW(eAction.AddNew)
     End Sub
 
