@@ -117,6 +117,7 @@ Public Class TinhThanhPhoForm
         Dim LBrush As New System.Drawing.Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height),
                                                                 TELDARA.CoreLib.App.BackColorForm, TELDARA.CoreLib.App.BackColorAlternate, 90.0F)
         e.Graphics.FillRectangle(LBrush, 0, 0, Me.Width, Me.Height)
+        LBrush.Dispose()
 
     End Sub
 
