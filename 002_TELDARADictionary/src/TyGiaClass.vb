@@ -100,11 +100,11 @@ Public Class TyGiaClass
             args(2) = New DbParameter("@NGAY_AD", NGAY_AD)
             args(3) = New DbParameter("@USER_ID", USER_ID)
 
-            n = Db.Execute(SQL, args)
-            ID_TG = Db.ExecuteScalar("SELECT isNULL(Max(ID_TG),0) FROM bit1TyGia")
-            ' Takes the largest ID_TG in the table after the insert, so the object gets the newest
-            ' key in the table, or 0 when the table is empty. The function still returns the
-            ' affected row count, not this key.
+            Dim dtIns As DataTable = Db.LoadTable(SQL & "; SELECT @@ROWCOUNT AS N, CAST(SCOPE_IDENTITY() AS INT) AS NEW_ID", args)
+            n = dtIns.Rows(0)("N")
+            ID_TG = dtIns.Rows(0)("NEW_ID")
+            ' Reads the key made by this insert in the same batch, so the object gets its own
+            ' new key. The function still returns the affected row count, not this key.
             Application.DoEvents()
             LogHelper.SaveToDB(21, "lstTT_TG_CLS.Insert(): Thêm mới bản ghi ,NGAY_AD=" & NGAY_AD)
         Catch ex As Exception
@@ -184,8 +184,8 @@ Public Class TyGiaClass
             ' Null columns leave the current field values as they were.
             If Not IsDBNull(drlstTT_TG("ID_TG")) Then ID_TG = drlstTT_TG("ID_TG")
             If Not IsDBNull(drlstTT_TG("ID_TT")) Then ID_TT = drlstTT_TG("ID_TT")
-            ' Read as Double and then stored as Decimal.
-            If Not IsDBNull(drlstTT_TG("TY_GIA")) Then TY_GIA = CDbl(drlstTT_TG("TY_GIA"))
+            ' Read and stored as Decimal.
+            If Not IsDBNull(drlstTT_TG("TY_GIA")) Then TY_GIA = CDec(drlstTT_TG("TY_GIA"))
             If Not IsDBNull(drlstTT_TG("NGAY_AD")) Then NGAY_AD = drlstTT_TG("NGAY_AD")
             If Not IsDBNull(drlstTT_TG("USER_ID")) Then USER_ID = drlstTT_TG("USER_ID")
         Catch ex As Exception
@@ -290,6 +290,7 @@ Public Class TyGiaClass
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(ex.Message)
+            Return True
         End Try
         Return False
     End Function
@@ -330,6 +331,7 @@ Public Class TyGiaClass
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(ex.Message)
+            Return True
         End Try
         Return False
     End Function
