@@ -37,7 +37,6 @@ Public Class TyGiaForm
         Else
             Me.txtTG.ReadOnly = True
 
-            Me.txtTG.Value = 0
             Me.SetControlsVisible(True, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint)
             Me.SetControlsVisible(False, Me.btnCancel, Me.btnSave)
             Me.ListTGTT.Enabled = True
@@ -85,9 +84,9 @@ Public Class TyGiaForm
             ' current record.
             Me.ListTGTT.Items(0).Selected = True
             m_clsTyGia.GETfromDR(CType(Me.ListTGTT.Items(0), ListViewItemEx).RowInfo)
-            fLoad = True
             DisplayForm(m_clsTyGia)
         End If
+        fLoad = True
         ' Applies the button layout for whatever ActionState the form was opened with.
         FORM_VIEW(Me.ActionState)
     End Sub
@@ -97,8 +96,9 @@ Public Class TyGiaForm
     ''' App.BackColorAlternate.
     ''' </summary>
     Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim objBrush As New System.Drawing.Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), App.BackColorForm, App.BackColorAlternate, 90.0F)
-        e.Graphics.FillRectangle(objBrush, 0, 0, Me.Width, Me.Height)
+        Using objBrush As New System.Drawing.Drawing2D.LinearGradientBrush(New Rectangle(0, 0, Me.Width, Me.Height), App.BackColorForm, App.BackColorAlternate, 90.0F)
+            e.Graphics.FillRectangle(objBrush, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
 #End Region
@@ -122,7 +122,9 @@ Public Class TyGiaForm
                 Me.Close()
             ElseIf r = System.Windows.Forms.DialogResult.Yes Then
                 btnSave_Click(btnSave, e)
-                Me.Close()
+                If Me.ActionState = eActionState.Normal Then
+                    Me.Close()
+                End If
             End If
         Else
             Me.Close()
@@ -131,6 +133,11 @@ Public Class TyGiaForm
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ActionState = eActionState.Insert
+        For i As Integer = 0 To Me.ListTGTT.Items.Count - 1
+            If CInt(CType(Me.ListTGTT.Items(i), ListViewItemEx).RowInfo("ID_TG")) = m_clsTyGia.ID_TG Then
+                Index = i
+            End If
+        Next i
         FORM_VIEW(eActionState.Insert)
     End Sub
 
@@ -179,7 +186,6 @@ Public Class TyGiaForm
             ' A duplicate currency and date is rejected before any write. The form stays in Insert
             ' mode, so the user can change the entry and save again.
             If m_clsTyGia.ExistDate(m_clsTyGia.NGAY_AD, m_clsTyGia.ID_TT) = True Then
-                MsgBox(m_clsTyGia.ID_TT)
                 Fx.ThongBao("Ngày tỷ giá đã tồn tại", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             Else
