@@ -230,9 +230,10 @@ Public Class EmailReportForm
             m_EmailObject.FromName = EmailFromName.Text
             'Nội dung đính kèm (Trích dẫn)
             If AttachmentContentCheck.Checked AndAlso C1ReportObject IsNot Nothing Then
-                ' GetTempFileName creates an empty file on disk, so it is deleted once the HTML
-                ' has been rendered into memory.
+                ' GetTempFileName creates an empty file on disk, so it is deleted after the HTML
+                ' render into memory, whether or not the render succeeds.
                 Dim tempFile As String = Path.GetTempFileName
+                Try
                 Using ms As New MemoryStream
                     Dim filter As C1.Win.C1Document.Export.ExportFilter = New C1.Win.C1Document.Export.HtmlFilter
                     filter.ShowOptions = False
@@ -249,7 +250,9 @@ Public Class EmailReportForm
                     End If
                     ms.Close()
                 End Using
+                Finally
                 If File.Exists(tempFile) Then File.Delete(tempFile)
+                End Try
             End If
             'Tạo tệp đính kèm
             GenerateFileName()
