@@ -283,7 +283,7 @@ Public Class JReportForm
         SetDefaultValue(fieldName, Me.dtmFromDate.Value)
 
         fieldName = Me.dtmToDate.Name.Replace("Date", "").Replace("dtm", "")
-        SetDefaultValue(Me.dtmToDate.Name, Me.dtmToDate.Value)
+        SetDefaultValue(fieldName, Me.dtmToDate.Value)
 
         ' These codes must stay in step with the decoding in ActionLoadSettings.
         Dim mode As Integer = 0
@@ -357,6 +357,7 @@ Public Class JReportForm
             Dialogs.EndCurrentEdit(Me)
             ActionAccept()
         Catch ex As System.Exception
+            Me.Cursor = Cursors.Default
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Dialogs.ThongBao(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         End Try
@@ -721,7 +722,7 @@ Public Class JReportForm
                             DirectCast(field.BindingSource, C1.Win.C1Input.C1DateEdit).Name = $"{field.Name}{field.BindingName}"
                             DirectCast(field.BindingSource, C1.Win.C1Input.C1DateEdit).VisibleButtons = Global.C1.Win.C1Input.DropDownControlButtonFlags.DropDown
                             DirectCast(field.BindingSource, C1.Win.C1Input.C1DateEdit).FormatType = Global.C1.Win.C1Input.FormatTypeEnum.ShortDate
-                            If Not DataHelper.IsEmpty(field.DefaultValue) Then
+                            If DataHelper.IsEmpty(field.DefaultValue) Then
                                 DirectCast(field.BindingSource, C1.Win.C1Input.C1DateEdit).Value = Today.Date
                             Else
                                 DirectCast(field.BindingSource, C1.Win.C1Input.C1DateEdit).Value = field.DefaultValue
@@ -937,7 +938,7 @@ Public Class JReportForm
 
     Public Sub UpdateReportSourceParameters()
         Dim tmpList As New List(Of DbParameter)
-        ' If the report has no source parameters, the previous list is kept as it is, not cleared.
+        ' If the report has no source parameters, the list is replaced by an empty one.
         If Not Me.ReportInfo.ReportSourceParameters.IsEmpty Then
             Dim parameterList As List(Of String) = Db.GetSqlParameters(Me.m_ReportInfo.ReportSourceParameters)
             For i As Integer = 0 To parameterList.Count - 1 Step 1
@@ -959,8 +960,8 @@ Public Class JReportForm
                     tmpList.Add(New DbParameter(parameter, DBNull.Value, False))
                 End If
             Next
-            Me.m_ReportSourceParameterList = tmpList
         End If
+        Me.m_ReportSourceParameterList = tmpList
 
     End Sub
 
