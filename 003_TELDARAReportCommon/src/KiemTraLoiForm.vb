@@ -157,7 +157,7 @@ Public Class KiemTraLoiForm
             FlexGroupData.Grid.FormatColumns(ColumnInfo, AutoSizeModeEnum.AllColumns)
             FlexGroupData.AllowFiltering = True
             FlexGroupData.Visible = True
-            If m_DataSource.Rows.Count > 0 Then
+            If m_DataSource IsNot Nothing AndAlso m_DataSource.Rows.Count > 0 Then
                 ' Tag keeps the format template so Text can be rebuilt on each search. For
                 ' example, 12 rows give "Tìm thấy 12 bản ghi".
                 lblRecNo.Text = String.Format(CStr(lblRecNo.Tag), m_DataSource.Rows.Count)
