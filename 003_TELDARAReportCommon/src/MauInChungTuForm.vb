@@ -105,6 +105,11 @@ Public Class MauInChungTuForm
                 End If
             Next
         End If
+        ' The check boxes and local overrides set above are no edits: stored rows stay unchanged
+        ' for Save.
+        For Each row As DataRow In m_dtReports.Rows
+            If row.RowState = DataRowState.Modified Then row.AcceptChanges()
+        Next
 
 
         ' ToDictionary throws when two entries share a ReportUI, ignoring case, unless Distinct
@@ -472,6 +477,7 @@ Public Class MauInChungTuForm
         Me.BindingContext(m_dtReports).EndCurrentEdit()
 
         For i As Integer = 0 To m_dtReports.Rows.Count - 1
+            If m_dtReports.Rows(i).RowState = DataRowState.Unchanged Then Continue For
             m_dtReports.Rows(i)("ReportTag") = Me.ReportTag
             If DataHelper.IsEmpty(m_dtReports.Rows(i)("ReportGID")) Then
                 ' Rows without a GUID get a new one; ReportCode falls back to ReportName.
@@ -528,6 +534,7 @@ Public Class MauInChungTuForm
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If Dialogs.ThongBao("Quý vị có chắc chắn hủy bỏ những thay đổi không?", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+            Me.LoadFormData()
             SetFormState(ActionStateEnum.DoNothing)
         End If
     End Sub
