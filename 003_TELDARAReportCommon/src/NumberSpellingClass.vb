@@ -275,9 +275,12 @@ Public Class NumberSpellingClass
                 If Not IsNumeric(wholeNumb) Then
                     wholeNumb = "số không hợp lệ"
                 Else
-                    ' No zero fallback here: a zero integer part produces no words.
+                    ' A zero or empty integer part reads "không".
                     wholeNumb = NumberToWord(wholeNumb)
                 End If
+            End If
+            If wholeNumb = "" Then
+                wholeNumb = "không"
             End If
 
             decimalNumb = decimalNumb.Replace(decimalSymBol, "")
@@ -377,14 +380,14 @@ Public Class NumberSpellingClass
                             ' mươi mốt".
                             strNumberName = strNumberName & arrNumbers(Ten) & " mươi"
                             If SNum <> 1 And SNum <> 5 Then strNumberName = strNumberName & arrNumbers(SNum)
-                            If SNum = 1 And Ten > 1 Then strNumberName = strNumberName & " mốt "
+                            If SNum = 1 And Ten > 1 Then strNumberName = strNumberName & " mốt"
                             If SNum = 5 Then strNumberName = strNumberName & " lăm"
                         End If
                     Else
                         ' "linh" bridges a zero tens digit only when words precede it, as in
                         ' 105 "một trăm linh năm". A lone 5 stays "năm".
                         If SNum <> 0 And strNumberName <> "" Then
-                            strNumberName = strNumberName & " linh "
+                            strNumberName = strNumberName & " linh"
                         End If
                         strNumberName = strNumberName & arrNumbers(SNum)
                     End If
