@@ -97,7 +97,7 @@ Partial Public Class ReportsClass
 			' plain values here.
 			args(0) = New DbParameter("@ReportID", IIf((_ReportID > 0), _ReportID, ReportID), False)
 			kq = Db.Execute(cmdText, args, False)
-			LogHelper.SaveToDB(Enums.ActionType.Delete, "Xóa bản ghi ReportID=" & ReportID.ToString(), "", "", "", "")
+			LogHelper.SaveToDB(Enums.ActionType.Delete, "Xóa bản ghi ReportID=" & args(0).Value.ToString(), "", "", "", "")
 		Catch ex As Exception
 			LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
 			Dialogs.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
