@@ -240,8 +240,11 @@ Public Class ReportFormBase : Inherits FormBase
 
   Public Sub UpdateReportSourceParameters()
     Dim lst As New List(Of DbParameter)
-    ' With no source parameters the previously built list is left unchanged.
-    If DataHelper.IsEmpty(ReportInfo.ReportSourceParameters) Then Return
+    ' With no source parameters the list is replaced by an empty one.
+    If DataHelper.IsEmpty(ReportInfo.ReportSourceParameters) Then
+      m_ReportSourceParameterList = lst
+      Return
+    End If
     Dim parameterList As List(Of String) = Db.GetSqlParameters(ReportInfo.ReportSourceParameters)
     For i As Integer = 0 To parameterList.Count - 1
       Dim parameterName As String = parameterList(i).ToString.Trim
@@ -362,7 +365,7 @@ Public Class ReportFormBase : Inherits FormBase
       drdAccount.ID = GetDefaultValue(key, 0)
       ' An ID of 0 means nothing was saved under "ID_TK", so the account code is tried next.
       If drdAccount.ID = 0 Then
-        key = "AccountCode"
+        key = "MA_TK"
         drdAccount.KeyValue = GetDefaultValue(key, drdAccount.Text)
       End If
     End If
@@ -422,7 +425,7 @@ Public Class ReportFormBase : Inherits FormBase
 
     key = dtmToDate.Name.Replace("Date", "").Replace("dtm", "")
 
-    SetDefaultValue(dtmToDate.Name, dtmToDate.Value)
+    SetDefaultValue(key, dtmToDate.Value)
 
     ' This must keep the same numbering that ActionLoadSettings reads back.
     Dim reportMode As Integer = 0
@@ -461,7 +464,7 @@ Public Class ReportFormBase : Inherits FormBase
 
     ' The defaults below are written into the ReportInfo object held in ReportList, so they remain
     ' on that report for later runs while the form is open.
-    If chkAccumulated.Checked AndAlso String.IsNullOrEmpty(ReportInfo.AccumulatedColumn) Then
+    If chkAccumulated.Checked AndAlso cmbCurrency.NOI_TE AndAlso String.IsNullOrEmpty(ReportInfo.AccumulatedColumn) Then
       ReportInfo.AccumulatedColumn = "DU_CUOI"
     End If
 
@@ -520,6 +523,7 @@ Public Class ReportFormBase : Inherits FormBase
         Dialogs.EndCurrentEdit(Me)
         ActionAccept()
       Catch ex As Exception
+        Cursor = Cursors.Default
         LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
         Dialogs.ThongBao(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
       End Try
