@@ -203,7 +203,7 @@ Public Class ReportGroupsClass
             Dim ps(0) As DbParameter
             ps(0) = New DbParameter("@GroupID", IIf(_GroupID > Nothing, _GroupID, Me.GroupID), False)
             kq = Db.Execute(strSQL, ps, False)
-            LogHelper.SaveToDB(LogAction.Delete, "Xóa bản ghi GroupID=" & Me.GroupID.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(LogAction.Delete, "Xóa bản ghi GroupID=" & IIf(_GroupID > Nothing, _GroupID, Me.GroupID).ToString(), "", "", "", "")
         Catch ex As System.Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Dialogs.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
