@@ -114,7 +114,7 @@ Public Class ReportManagementClass
         Dim r As Integer = 0
         Dim sSQL As String
         sSQL = "INSERT INTO [bit9ReportGroups] (ParentID, GroupCode, GroupName, SubSystemID, IsContainer) " &
-        " VALUES (@ParentID, @GroupCode, @GroupName, @SubSystemID, @IsContainer)"
+        " VALUES (@ParentID, @GroupCode, @GroupName, @SubSystemID, @IsContainer); SELECT CAST(SCOPE_IDENTITY() AS int)"
         Try
             Dim p(4) As DbParameter
             p(0) = New DbParameter("@ParentID", pParentID, False)
@@ -122,12 +122,12 @@ Public Class ReportManagementClass
             p(2) = New DbParameter("@GroupName", pGroupName, False)
             p(3) = New DbParameter("@SubSystemID", pSubSystemID, False)
             p(4) = New DbParameter("@IsContainer", pIsContainer, False)
-            ' r is set before the new id is read back, so a failure after the insert still returns
-            ' the insert's row count.
-            r = Db.Execute(sSQL, p, False)
-            ' The new GroupID is taken as the largest GroupID in the table, with 0 when the table
-            ' is empty.
-            pGroupID = Db.ExecuteScalar("SELECT IsNULL(Max(GroupID),0) FROM bit9ReportGroups", False)
+            ' The insert and the read of its new id run as one batch; r is set to the one row
+            ' inserted once the batch succeeds.
+            Dim newID As Object = Db.ExecuteScalar(sSQL, p, False)
+            r = 1
+            ' The new GroupID is the identity value created by this insert.
+            pGroupID = CInt(newID)
             LogHelper.SaveToDB(eLogAction.Insert, "Thêm mới bản ghi GroupID=" & pGroupID, "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
@@ -172,7 +172,7 @@ Public Class ReportManagementClass
             ' Uses the same fallback as Load: a positive argument wins, otherwise pGroupID.
             p(0) = New DbParameter("@GroupID", IIf(GroupID > 0, GroupID, pGroupID), False)
             r = Db.Execute(sSQL, p, False)
-            LogHelper.SaveToDB(eLogAction.Delete, "Xóa bản ghi GroupID=" & pGroupID, "", "", "", "")
+            LogHelper.SaveToDB(eLogAction.Delete, "Xóa bản ghi GroupID=" & IIf(GroupID > 0, GroupID, pGroupID), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Dialogs.ThongBao(App.Message_Error & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
