@@ -165,10 +165,10 @@ Public Class ReportPreviewForm
                 lblReportMessage.ForeColor = Color.White
                 lblReportMessage.Visible = True
             End If
-            FlexReport1.Culture = CoreLib.App.CultureInfo
             ' FlexReport1 is declared WithEvents, so assigning ReportObject.Report moves the
             ' Handles FlexReport1 handlers below onto that instance.
             FlexReport1 = ReportObject.Report
+            FlexReport1.Culture = CoreLib.App.CultureInfo
             ' The timeout is 1800 seconds, which is 30 minutes for the data query.
             FlexReport1.DataSource.CommandTimeOut = 1800
             FlexReport1.RenderAsync()
