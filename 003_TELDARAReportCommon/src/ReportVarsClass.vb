@@ -179,7 +179,7 @@ Public Class ReportVarsClass
 
             parameters(0) = New DbParameter("@VarID", IIf(_VarID > 0, _VarID, VarID), False)
             intrc = Db.Execute(SQLstring, parameters, False)
-            LogHelper.SaveToDB(40, "Xóa bản ghi VarID=" + Me.VarID.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bản ghi VarID=" + CStr(IIf(_VarID > 0, _VarID, VarID)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Dialogs.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -432,7 +432,7 @@ Public Class ReportVarsClass
     Private m_DataSource As DataTable
     Public Property DataSource As DataTable
         Get
-            ' Loaded once for each instance, on first read. Rows inserted later by GetVar are not
+            ' Loaded once for each instance, on first read. Rows inserted later by GetVar are also
             ' added to this table.
             If m_DataSource Is Nothing Then m_DataSource = LoadTable()
             Return m_DataSource
@@ -499,7 +499,16 @@ Public Class ReportVarsClass
                 VarValue = _DefaultValue
                 VarDescription = _VarDescription
                 VarType = 0
-                Insert()
+                If Insert() > 0 Then
+                    Dim dr As DataRow = DataSource.NewRow()
+                    dr("VarID") = VarID
+                    dr("VarGID") = VarGID
+                    dr("VarName") = VarName
+                    dr("VarType") = VarType
+                    dr("VarValue") = VarValue
+                    dr("VarDescription") = VarDescription
+                    DataSource.Rows.Add(dr)
+                End If
             End If
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
@@ -532,7 +541,7 @@ Public Class ReportVarsClass
     End Function
     Public Function Show(ByVal _VarName As String) As Object
         Try
-            GetVar(_VarName, DBNull.Value, String.Empty)
+            GetVar(_VarName, String.Empty, String.Empty)
             Return VarValue
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
