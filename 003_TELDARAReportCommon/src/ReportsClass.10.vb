@@ -242,7 +242,7 @@ Partial Public Class ReportsClass
                 m_Labels.Add("TEN_NHOM_VAT", "Tên nhóm VAT")
                 'Kho, nguồn lực
                 m_Labels.Add("MA_KHO", "Mã kho")
-                m_Labels.Add("TEN_KHO", "Mã kho")
+                m_Labels.Add("TEN_KHO", "Tên kho")
                 m_Labels.Add("MA_KHO_NHAN", "Kho nhận")
                 m_Labels.Add("MA_NHOM_NL", "Nhóm nguồn lực")
                 m_Labels.Add("TEN_NHOM_NL", "Tên nhóm nguồn lực")
