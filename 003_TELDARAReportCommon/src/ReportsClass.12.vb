@@ -21,9 +21,9 @@ Partial Public Class ReportsClass
         End If
         ' Cleared here so the check before building reflects only messages added after this point.
         Errors.Clear()
-        ' This checks the column list the instance already holds. The _ColumnInfo string is
-        ' applied only after the styles are built.
-        If ColumnInfo.Count <= 0 Then
+        ' This checks the column list the instance already holds, unless a _ColumnInfo string is
+        ' passed. The _ColumnInfo string is applied only after the styles are built.
+        If ColumnInfo.Count <= 0 AndAlso TELDARA.Extensions.DataHelper.IsEmpty(_ColumnInfo) Then
             Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Errors.Add("Không xác định cột dữ liệu cần in!")
             Dialogs.ThongBao($"Xin Quý vị lưu ý:{vbCrLf}{String.Join(vbCrLf & " - ", Errors.ToArray)}{vbCrLf}{vbCrLf}Liên hệ hỗ trợ tại: {TELDARA.CoreLib.App.WebSite}", MessageBoxButtons.OK, MessageBoxIcon.Information, System.Drawing.ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1)
@@ -252,7 +252,7 @@ Partial Public Class ReportsClass
                 xlWriteCellRange(varSheet, rowHeader, rowHeader, colHeader, colHeader + 1,
                                  Me.OpeningValue0Description, varXLStyle_Footer_Bold)
                 'PS RECPAY
-                If Not (TELDARA.Extensions.DataHelper.IsEmpty(Me.LeftColumn) Or TELDARA.Extensions.DataHelper.IsEmpty(Me.LeftColumn)) Then
+                If Not (TELDARA.Extensions.DataHelper.IsEmpty(Me.LeftColumn) Or TELDARA.Extensions.DataHelper.IsEmpty(Me.RightColumn)) Then
                     'Tính cột Giá trị
                     rowHeader += 1
                     colHeader = colTotal - 2
@@ -304,6 +304,7 @@ Partial Public Class ReportsClass
                 xlWriteCellRange(varSheet, rowHeader, rowHeader, colHeader, colHeader + 1,
                                  Me.OpeningValue0Description, varXLStyle_Footer_Bold)
             End If
+            colHeader = varRecRowCol
             rowHeader += 1
             Dim hasGroupHeader As Boolean = False
             ' Groups are keyed by the slug of HeaderGroup, so captions with the same slug share
@@ -432,9 +433,9 @@ Partial Public Class ReportsClass
             End If
             Dim stt As Integer = 0
             For i As Integer = 0 To _DataViewSource.Count - 1
-                ' The limit is compared with the data row index i, counted from the first data
-                ' row. The warning is shown once and the remaining rows are dropped.
-                If i >= maxRow Then
+                ' The limit is compared with the sheet row index, header rows included. The
+                ' warning is shown once and the remaining rows are dropped.
+                If rowHeader >= maxRow Then
                     Dialogs.ThongBao("Quý khách lưu ý: Dữ liệu vượt quá giới hạn của Excel(File excel có thể thiếu dữ liệu)", MessageBoxButtons.OK, MessageBoxIcon.Information, System.Drawing.ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1)
                     Exit For
                 End If
@@ -480,6 +481,7 @@ Partial Public Class ReportsClass
                             Else
                                 varSheet(rowHeader, colHeader + j).Style = dicCellStyles.Item(ic.Name)
                             End If
+                            j += 1
                         Else
                             If ic.Name.Equals("STT", StringComparison.OrdinalIgnoreCase) Then
                                 'Add STT cho những cột không tham gia vào add source lên grid.
@@ -529,25 +531,23 @@ Partial Public Class ReportsClass
                     If ic_TotalCol.Visible AndAlso ic_TotalCol.DataIndex >= 0 AndAlso ic_TotalCol.TotalOn Then
                         ' The "Tổng cộng" label spans from colHeader up to the column before the
                         ' first totalled one. Example: with colHeader 0 and the first totalled
-                        ' column at visible index 4, the label covers columns 0 to 3. A result of
-                        ' 0 or less is raised to 1, so the label always spans at least two cells.
+                        ' column at visible index 4, the label covers columns 0 to 3. When no
+                        ' totalled column is found, the label spans two cells.
                         If varColTotle <= 0 Then
-                            varColTotle = colHeader + ic_TotalCol.VisibleIndex - 1
+                            varColTotle = ic_TotalCol.VisibleIndex
                         End If
-                        ' Sums every row of the underlying table, not just the rows in the view,
-                        ' so rows hidden by the view's filter and rows past the Excel limit are
-                        ' still counted. Field(Of Decimal) requires the totalled column to hold
-                        ' Decimal values with no nulls; otherwise the cast throws and the catch
-                        ' block reports it.
-                        Dim totalValue As Decimal = _DataViewSource.Table.AsEnumerable.Sum(Function(aRow) aRow.Field(Of Decimal)(ic_TotalCol.Name))
+                        ' Sums the rows in the view, so rows hidden by the view's filter are not
+                        ' counted, while rows past the Excel limit still are. Nulls count as zero
+                        ' and other numeric types are converted to Decimal.
+                        Dim totalValue As Decimal = _DataViewSource.Cast(Of DataRowView)().Sum(Function(aRow) If(IsDBNull(aRow(ic_TotalCol.Name)), 0D, Convert.ToDecimal(aRow(ic_TotalCol.Name))))
                         varSheet(rowHeader, colHeader + ic_TotalCol.VisibleIndex).Value = totalValue
                         varSheet(rowHeader, colHeader + ic_TotalCol.VisibleIndex).Style = dicCellStyles.Item(ic_TotalCol.Name & "Bold")
                     End If
                 Next
                 If varColTotle <= 0 Then
-                    varColTotle = 1
+                    varColTotle = 2
                 End If
-                xlWriteCellRange(varSheet, rowHeader, rowHeader, colHeader, colHeader + varColTotle, "Tổng cộng", varXLStyle_Footer_Bold_empty)
+                xlWriteCellRange(varSheet, rowHeader, rowHeader, colHeader, colHeader + varColTotle - 1, "Tổng cộng", varXLStyle_Footer_Bold_empty)
             End If
             ' SignMerge is the number of extra columns each signature block spans. Example: 8
             ' visible columns and 3 signatures give 8 \ 3 - 1 = 1, so each block is two columns
