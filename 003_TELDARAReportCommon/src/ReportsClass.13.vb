@@ -275,10 +275,10 @@ Partial Public Class ReportsClass
                 Next
             End If
             For r As Integer = 0 To _DataViewSource.Count - 1
-                ' Only the data row index is counted here. When it reaches the limit the user
-                ' is warned once and the remaining rows are dropped, but the file is still
-                ' saved.
-                If r >= _MaxRows Then
+                ' The sheet row index is counted here, header rows included. When it reaches the
+                ' limit the user is warned once and the remaining rows are dropped, but the file
+                ' is still saved.
+                If _Row >= _MaxRows Then
                     ThongBao("Quý khách lưu ý: Dữ liệu vượt quá giới hạn của Excel(File excel có thể thiếu dữ liệu)",
                              MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                     Exit For
@@ -311,6 +311,7 @@ Partial Public Class ReportsClass
                             Else
                                 _Sheet(_Row, _StartColumn + _Col).Style = _ColumnDictionary(_GridColumn.Name)
                             End If
+                            _Col += 1
                         Else
                             If _GridColumn.DataIndex < 0 Then
                                 _Sheet(_Row, _StartColumn + _GridColumn.VisibleIndex).Value = DBNull.Value
@@ -353,9 +354,9 @@ Partial Public Class ReportsClass
                 _Row += 2
                 Dim _SignatureIndex As Integer = _StartColumn
                 For Each item In SignatureList
-                    XLWriteCellRange(_Sheet, _Row, _Row, _SignatureIndex, _SignatureIndex + _SiginatureWidth, item.Caption, SignatureStyle)
+                    XLWriteCellRange(_Sheet, _Row, _Row, _SignatureIndex, _SignatureIndex + _SiginatureWidth - 1, item.Caption, SignatureStyle)
                     If Not item.Description.IsEmpty Then
-                        XLWriteCellRange(_Sheet, _Row + 1, _Row + 1, _SignatureIndex, _SignatureIndex + _SiginatureWidth, item.Description, SignatureDescriptionStyle)
+                        XLWriteCellRange(_Sheet, _Row + 1, _Row + 1, _SignatureIndex, _SignatureIndex + _SiginatureWidth - 1, item.Description, SignatureDescriptionStyle)
                     End If
                     If Not DataHelper.IsEmpty(item.DefaultValue) Then
 
@@ -364,7 +365,7 @@ Partial Public Class ReportsClass
                         If String.Equals(CType(item.DefaultValue, String), "UserFullName", StringComparison.OrdinalIgnoreCase) Then item.DefaultValue = SessionHelper.UserFullName
                         ' The default value goes six rows below the caption, which leaves room
                         ' between them for a handwritten signature.
-                        XLWriteCellRange(_Sheet, _Row + 6, _Row + 6, _SignatureIndex, _SignatureIndex + _SiginatureWidth, item.DefaultValue, SignatureDefaultValueStyle)
+                        XLWriteCellRange(_Sheet, _Row + 6, _Row + 6, _SignatureIndex, _SignatureIndex + _SiginatureWidth - 1, item.DefaultValue, SignatureDefaultValueStyle)
                     End If
                     _SignatureIndex += _SiginatureWidth
                 Next
