@@ -372,7 +372,7 @@ Partial Public Class ReportsClass
                     ' Opening stock is the closing stock of the day before the start date. A
                     ' start date of the 1st of a month reads the stock at the end of the last
                     ' day of the previous month.
-                    Dim nd As Date = varTU_NGAY.AddDays(-1)
+                    Dim nd As Date = If(varTU_NGAY = Date.MinValue, varTU_NGAY, varTU_NGAY.AddDays(-1))
                     Dim idKho As Integer = varID_KHO,
                         idNhomNguonLuc As Integer = varID_NHOM_NL,
                         idNguonLuc As Integer = varID_NL,
@@ -380,7 +380,7 @@ Partial Public Class ReportsClass
                         idHopDong As Integer = varID_HDONG,
                         idLo As Integer = varID_LO,
                         idDonVi As Integer = varIdDonVi
-                    Dim dtKho As DataTable = ReportHelper.CuoiKyKho(nd, idDonVi, idKho, idNguonLuc, bitLoaiNguonLuc, idNhomNguonLuc, idHopDong, idLo)
+                    Dim dtKho As DataTable = If(varTU_NGAY = Date.MinValue, Nothing, ReportHelper.CuoiKyKho(nd, idDonVi, idKho, idNguonLuc, bitLoaiNguonLuc, idNhomNguonLuc, idHopDong, idLo))
                     If dtKho IsNot Nothing Then
                         If ShowValue0 Then
                             ' Sum over an empty table gives DBNull, so 0 is passed as the
@@ -482,9 +482,8 @@ Partial Public Class ReportsClass
             If ReportSourceSet.[GetType]() Is GetType(DataTable) Then
                 dt = CType(MyBase.ReportSourceSet, DataTable)
             ElseIf ReportSourceSet.[GetType]() Is GetType(DataView) Then
-                ' For a DataView the sums run over the underlying Table. Every row of the
-                ' table is counted, not only the rows the view filters or shows.
-                dt = CType(MyBase.ReportSourceSet, DataView).Table
+                ' For a DataView the sums run over the rows the view filters and shows.
+                dt = CType(MyBase.ReportSourceSet, DataView).ToTable()
             Else
                 Return
             End If
