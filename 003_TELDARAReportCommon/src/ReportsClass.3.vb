@@ -271,6 +271,7 @@ Partial Public Class ReportsClass
             ' from the new id. AccountName is kept as is.
             If (Not AccountId = value) Then
                 AccountCode = ""
+                m_LoaiPhatSinh = 0
             End If
             AccountId = value
         End Set
@@ -305,7 +306,7 @@ Partial Public Class ReportsClass
     Public ReadOnly Property LoaiPhatSinh() As Integer
         Get
             If m_LoaiPhatSinh = 0 Then
-                m_LoaiPhatSinh = m_TaiKhoan.GetLoaiPhatSinh(AccountCode)
+                m_LoaiPhatSinh = m_TaiKhoan.GetLoaiPhatSinh(varMA_TK)
             End If
             Return m_LoaiPhatSinh
         End Get
