@@ -220,10 +220,11 @@ Partial Public Class ReportsClass
 
             Dim reportFileContent() As Byte = CType(result, Byte())
             ' FileMode.Create overwrites an existing file of the same name.
-            Dim stream As FileStream = New FileStream(OutputFile, FileMode.Create, FileAccess.ReadWrite)
-            stream.Write(reportFileContent, 0, reportFileContent.Length)
-            stream.Flush()
-            stream.Close()
+            Using stream As FileStream = New FileStream(OutputFile, FileMode.Create, FileAccess.ReadWrite)
+                stream.Write(reportFileContent, 0, reportFileContent.Length)
+                stream.Flush()
+                stream.Close()
+            End Using
         Catch ex As Exception
             ' On failure the caller gets an empty string, the same as for a missing report.
             OutputFile = ""
@@ -381,7 +382,7 @@ Partial Public Class ReportsClass
             Return False
         End If
         Cursor.Current = Cursors.WaitCursor
-        Dim _fs As FileStream
+        Dim _fs As FileStream = Nothing
         Dim _fi As FileInfo
         Dim _data() As Byte = Nothing
         Try
@@ -408,6 +409,7 @@ Partial Public Class ReportsClass
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             CoreLib.Dialogs.ThongBao(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         Finally
+            If _fs IsNot Nothing Then _fs.Close()
             _fs = Nothing
             _fi = Nothing
             _data = Nothing
@@ -456,7 +458,7 @@ Partial Public Class ReportsClass
             prs(2) = New DbParameter("@ReportID", ReportID, False)
             prs(3) = New DbParameter("@DateModified", DateTime.Now, False)
             Result = Db.Execute(strSQL, prs, False)
-            LogHelper.SaveToDB(eLogType.Update, "Chuyen nhom ReportID=" & Me.ReportID, "", "", "", "")
+            LogHelper.SaveToDB(eLogType.Update, "Chuyen nhom ReportID=" & ReportID.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
 
