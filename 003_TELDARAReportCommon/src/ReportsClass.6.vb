@@ -385,9 +385,11 @@ Partial Public Class ReportsClass
         Dim streamIn As Stream = Assembly.GetExecutingAssembly().GetManifestResourceStream(_ResourceWithNamespace)
 
         If Not streamIn Is Nothing Then
-            Dim xmlTextReader As New XmlTextReader(streamIn)
-            xmlResource.Load(xmlTextReader)
-            streamIn.Flush()
+            Using xmlTextReader As New XmlTextReader(streamIn)
+                xmlResource.Load(xmlTextReader)
+                streamIn.Flush()
+            End Using
+            streamIn.Dispose()
             streamIn = Nothing
         End If
 
