@@ -139,9 +139,9 @@ Partial Public Class ReportsClass
 #Region "   Sub LoadReportDefinition()"
 
     Public Function LoadReportDefinition() As C1.Win.FlexReport.C1FlexReport
-        ' Any runtime error from here on jumps straight to L_, which records Err.Description in
-        ' Errors. A successful load also jumps to L_ with Err.Number = 0.
-        On Error GoTo L_
+        ' A runtime error from here on resumes at the next statement, and each source checks
+        ' Err.Number before trying the next one. A successful load jumps to L_ with Err.Number = 0.
+        On Error Resume Next
         Loaded = False
         m_ErrorDescription = String.Empty
         Cursor.Current = Cursors.WaitCursor
@@ -535,7 +535,7 @@ L_:
                     If String.IsNullOrEmpty(CType(Field, C1.Win.FlexReport.Field).Text) OrElse Not LocaleHelper.SetLocalizedText(Field, PrefixKey, "", "Caption") Then Continue For
                 End If
             ElseIf Field.GetType Is GetType(C1.Win.FlexReport.SubreportField) Then
-                LocalizeReport(CType(Field, C1.Win.FlexReport.SubreportField).Subreport)
+                If CType(Field, C1.Win.FlexReport.SubreportField).Subreport IsNot Nothing Then LocalizeReport(CType(Field, C1.Win.FlexReport.SubreportField).Subreport)
             End If
 
         Next
