@@ -115,14 +115,15 @@ Partial Public Class ReportsClass
             ' Lookup order is the given path (relative to the current directory), then
             ' D:\TELDARA\Data, then C:\TELDARA\Data. The last candidate is used even if it does
             ' not exist.
+            Dim sFileName As String = sDatabase
             If Not File.Exists(sDatabase) Then
-                sDatabase = Path.Combine("D:\TELDARA\Data", Db.DB_DATABASE & ".mdf")
+                sDatabase = Path.Combine("D:\TELDARA\Data", sFileName)
             End If
             If Not File.Exists(sDatabase) Then
-                sDatabase = Path.Combine("C:\TELDARA\Data", Db.DB_DATABASE & ".mdf")
+                sDatabase = Path.Combine("C:\TELDARA\Data", sFileName)
             End If
 
-            sCurrentConnectionString = "Server=" & Db.DB_SERVER.Replace("(TELDARA.ENGINE)", "(LocalDb)") & "\v11.0;Initial Catalog=" & Db.DB_DATABASE & ";Integrated Security=SSPI;AttachDBFileName = " & sDatabase & ";"
+            sCurrentConnectionString = "Server=" & Microsoft.VisualBasic.Strings.Replace(Db.DB_SERVER, "(TELDARA.ENGINE)", "(LocalDb)", 1, -1, CompareMethod.Text) & "\v11.0;Initial Catalog=" & Db.DB_DATABASE & ";Integrated Security=SSPI;AttachDBFileName = " & sDatabase & ";"
 
             Return sCurrentConnectionString
 
@@ -133,17 +134,18 @@ Partial Public Class ReportsClass
             If Not sDatabase.ToUpper.EndsWith(".MDF") And Not sDatabase.ToUpper.EndsWith(".DATA") Then
                 sDatabase = sDatabase & ".mdf"
             End If
+            Dim sFileName As String = sDatabase
             If sDatabase.ToUpper.EndsWith(".MDF") Or sDatabase.ToUpper.EndsWith(".DATA") Then
                 If Not File.Exists(sDatabase) Then
-                    sDatabase = Path.Combine("D:\TELDARA\Data", Db.DB_DATABASE & ".mdf")
+                    sDatabase = Path.Combine("D:\TELDARA\Data", sFileName)
                 End If
                 If Not File.Exists(sDatabase) Then
-                    sDatabase = Path.Combine("C:\TELDARA\Data", Db.DB_DATABASE & ".mdf")
+                    sDatabase = Path.Combine("C:\TELDARA\Data", sFileName)
                 End If
             End If
 
 
-            sCurrentConnectionString = "Server=" & Db.DB_SERVER.Replace("(TELDARA.Engine)", "(localdb)") & ";Initial Catalog=" & Db.DB_DATABASE & ";Integrated Security=SSPI;AttachDBFileName = " & sDatabase & ";"
+            sCurrentConnectionString = "Server=" & Microsoft.VisualBasic.Strings.Replace(Db.DB_SERVER, "(TELDARA.Engine)", "(localdb)", 1, -1, CompareMethod.Text) & ";Initial Catalog=" & Db.DB_DATABASE & ";Integrated Security=SSPI;AttachDBFileName = " & sDatabase & ";"
 
             Return sCurrentConnectionString
 
