@@ -165,9 +165,8 @@ Partial Public Class ReportsClass
                 ElseIf lngTotalTwips <= cntA2 Then
                     .PaperSize = Printing.PaperKind.A3
 
-                    ' This branch is only reached with a total of at most 23760, below 25200
-                    ' (cntA2 + cntDef), so A3 always ends up portrait here.
-                    If lngTotalTwips <= cntA2 + cntDef Then
+                    ' A3 is portrait up to 18288 (cntA3 + cntDef), and landscape above that.
+                    If lngTotalTwips <= cntA3 + cntDef Then
                         .Orientation = C1.Win.FlexReport.OrientationEnum.Portrait
 
                     Else
@@ -177,9 +176,8 @@ Partial Public Class ReportsClass
                 ElseIf lngTotalTwips <= cntA1 Then
                     .PaperSize = Printing.PaperKind.A2
 
-                    ' This branch is only reached with a total of at most 33696, below 35136
-                    ' (cntA1 + cntDef), so A2 always ends up portrait here.
-                    If lngTotalTwips <= cntA1 + cntDef Then
+                    ' A2 is portrait up to 25200 (cntA2 + cntDef), and landscape above that.
+                    If lngTotalTwips <= cntA2 + cntDef Then
                         .Orientation = C1.Win.FlexReport.OrientationEnum.Portrait
 
                     Else
@@ -650,6 +648,7 @@ Partial Public Class ReportsClass
             ' column.
             Dim cLeft As New Rectangle(0, 0, 0, m_Report.Sections(SectionTypeEnum.Header).Height / 2)
             Dim cRight As New Rectangle(0, 0, 0, secDetail.Height)
+            Dim placedGroups As New HashSet(Of String)
             For Each clm As DataField In ContentColumns
                 If (clm.Visible) Then
                     With secPageHeader
@@ -661,13 +660,14 @@ Partial Public Class ReportsClass
 
                         Else
                             Dim groupName As String = clm.HeaderGroup.ToSlugString("_")
-                            ' Left = 0 is read as "group caption not yet placed". The first
+                            ' A group missing from placedGroups has no caption yet. The first
                             ' member places the caption and stores the group's x position in
                             ' Left.
-                            If (fieldLibrary(groupName).Left = 0) Then
+                            If Not placedGroups.Contains(groupName) Then
                                 'First col
                                 cLeft = New Rectangle(cRight.Left, 0, fieldLibrary(groupName).WidthInTwips, .Height / 2)
                                 fieldLibrary(groupName).Left = cRight.Left
+                                placedGroups.Add(groupName)
                                 Dim fld1 As Field = CreateField(secPageHeader, fieldLibrary(groupName), cLeft, ColumnHeaderFont, False, False, True, False, IIf(clm.VisibleIndex > 0, True, False), False, False, False)
                                 fld1.Format = String.Empty
                                 fld1.Anchor = AnchorEnum.TopLeft
