@@ -145,7 +145,7 @@ Public Class TablePreviewForm
     
     ''' <summary>
     ''' Bolds rows whose BoldStateColumn value parses as True. The named style is created once and
-    ''' then reused. Every other row is reset to Normal, so calling this again after a refresh
+    ''' then reused. Every other data row is reset to Normal, so calling this again after a refresh
     ''' clears stale bolding. It does nothing if the column name is empty or the grid lacks that
     ''' column.
     ''' </summary>
@@ -164,6 +164,7 @@ Public Class TablePreviewForm
 
                 Dim FixedCount = FlexGroupData.Grid.Rows.Fixed
                 For iRow As Integer = FixedCount To FlexGroupData.Grid.Rows.Count - 1
+                    If FlexGroupData.Grid.Rows(iRow).IsNode Then Continue For
                     If DataHelper.Parse(Of Boolean)(FlexGroupData.Grid(iRow, ReportObject.BoldStateColumn)) Then
                         FlexGroupData.Grid.Rows(iRow).Style = style
                     Else
@@ -685,7 +686,7 @@ Public Class TablePreviewForm
                      & "ONG_BA:Ông(Bà);TEN_DT:Đối tượng;DIA_CHI:Địa chỉ;MS_THUE:Mã số thuế;SO_LUONG:Số lượng;" _
                      & "GIA:Giá;TIEN:Tiền;TIEN:Tiền (NT);MA_TK_NO:TK Nợ;MA_TK_NO:TK Có;"
 
-                    _reportObject.Title = "Sổ chi tiết tài khoản"
+                    _reportObject.Title = "Bảng kê chi tiết chứng từ"
                     _reportObject.ReportSource = bitvSpName
 
                     _reportObject.HasOpeningValue = False
