@@ -315,7 +315,7 @@ Public Class TreePreviewForm
 			' This handler is wired only to btnExportXmlExcel, so ExpressExport is True here.
 			' sender.Name is late bound.
 			ExportReportSource(SaveFileDialog.FileName, "xls", IIf(sender.Name = btnExportExcel.Name, False, True))
-			Process.Start(SaveFileDialog.FileName)
+			If System.IO.File.Exists(SaveFileDialog.FileName) Then Process.Start(SaveFileDialog.FileName)
 			Me.Cursor = Cursors.Default
 		End If
 	End Sub
