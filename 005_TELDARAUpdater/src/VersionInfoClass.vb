@@ -511,7 +511,8 @@ Public Class VersionInfoClass
 
         Dim iWebHttp As HttpWebRequest
         Dim iwebHttpResponse As HttpWebResponse
-        Dim handle1 As FileStream
+        Dim handle1 As FileStream = Nothing
+        Dim s As Stream = Nothing
         Dim bytBuffer(999) As Byte
         Dim Count As Integer
         Dim strFileToWrite As String
@@ -544,11 +545,8 @@ Public Class VersionInfoClass
             End If
 
             handle1 = New FileStream(strFileToWrite, FileMode.Create)
-            Dim s As Stream = iWebHttp.GetResponse.GetResponseStream
-            If iwebHttpResponse.ContentLength <= 0 Then
-                Return False
-            End If
-            If Not pProgress Is Nothing Then
+            s = iWebHttp.GetResponse.GetResponseStream
+            If Not pProgress Is Nothing AndAlso iwebHttpResponse.ContentLength > 0 Then
                 pProgress.Maximum = CInt(iwebHttpResponse.ContentLength)
             End If
             Do
@@ -576,7 +574,10 @@ Public Class VersionInfoClass
             End If
             Return True
         Catch
+            If Not s Is Nothing Then s.Close()
+            If Not handle1 Is Nothing Then handle1.Close()
             If strFileOriginal <> "" Then
+                If File.Exists(Client_Filename) Then File.Delete(Client_Filename)
                 File.Move(strFileOriginal, Client_Filename)
             End If
 
