@@ -43,16 +43,21 @@ Module mdlBitsUpdater
 
     End Function
     ''' <summary>
-    ''' Returns the first same-named process whose Id differs from this one, or Nothing when this is
-    ''' the only copy.
+    ''' Returns the first same-named process started from this executable (or whose executable cannot be read) whose Id differs
+    ''' from this one, or Nothing when this is the only copy.
     ''' </summary>
     Public Function checkInstance() As Process
         Dim us = Process.GetCurrentProcess()
         Dim proccess() As Process = Process.GetProcessesByName(us.ProcessName)
         For Each proc As Process In proccess
-            If Not (proc.Id = us.Id) AndAlso (Reflection.Assembly.GetExecutingAssembly.Location = us.MainModule.FileName) Then
-                Return proc
-            End If
+            Try
+                If Not (proc.Id = us.Id) AndAlso (Reflection.Assembly.GetExecutingAssembly.Location = proc.MainModule.FileName) Then
+                    Return proc
+                End If
+            Catch
+                ' A process whose module cannot be read (elevated, or of another bitness) counts as a copy.
+                If Not (proc.Id = us.Id) Then Return proc
+            End Try
         Next
         Return Nothing
     End Function
