@@ -152,7 +152,7 @@ Partial Public Class BanHangForm
         Dim i, j As Integer
         ' The upper bound is taken once, before any row is deleted.
         i = GetRowCount2(GetTableRows(_costDetailTable)) - 1
-        For j = 0 To i
+        For j = i To 0 Step -1
             If IsEqualCondition(GetRowField(GetRowAt(GetTableRows(_costDetailTable), j), GetResourceString(15590)), MA_DK, False) Then
                 DeleteDataRow(GetRowAt(GetTableRows(_costDetailTable), j))
             End If
