@@ -95,7 +95,7 @@ Partial Public Class BanHangForm
         _row = (New Dictionary.DoiTuongClass).SelectList(Me, e, _objectTable, GetResourceString(146), m_BIT_LOAI_DT, GetResourceString(146), Nothing, False, "", "")
         If (_row Is Nothing) Then Exit Sub
         SetC1TextBoxValue(GetSalutation(Me), _row(GetResourceString(146)).ToString())
-        SetC1TextBoxValue(GetSalutation(Me), _row(GetResourceString(10748)).ToString())
+        SetC1TextBoxValue(GetCustomerName(Me), _row(GetResourceString(10748)).ToString())
         SetC1TextBoxValue(GetAddress(Me), _row(GetResourceString(11240)).ToString())
         SetC1TextBoxValue(GetTaxCode(Me), _row(GetResourceString(11258)).ToString())
         GetOptions().SetValue(GetResourceString(10764), _row(GetResourceString(10764)))
