@@ -114,7 +114,7 @@ Partial Public Class BanHangForm
                         drNEW(FN.MA_TK_CO) = _voucher.DK1_MA_TK_CO
                     End If
 
-                    If _voucher.DK1_TAB Then
+                    If _voucher.DK2_TAB Then
                         drNEW(FN.ID_TK_NO2) = _voucher.DK2_ID_TK_NO
                         drNEW(FN.MA_TK_NO2) = _voucher.DK2_MA_TK_NO
                         drNEW(FN.ID_TK_CO2) = _voucher.DK2_ID_TK_CO
