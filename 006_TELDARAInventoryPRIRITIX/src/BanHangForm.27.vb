@@ -59,9 +59,9 @@ Partial Public Class BanHangForm
         idPsXuat = CInt(GetDebitGrid(Me).GetData(GetDebitGrid(Me).Row, GetResourceString(15590)))
         If ShowMessage(GetResourceString(19032), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
             GetDebitGrid(Me).SetData(GetDebitGrid(Me).Row, GetResourceString(13882), -1)
+            deletePSXUAT(idPsXuat)
         End If
         Me.BindingContext(GoodsDetailTable).EndCurrentEdit()
-        deletePSXUAT(idPsXuat)
         CallByName(sender, GetResourceString(19142), CallType.Method)
         totalPhatSinh()
     End Sub
