@@ -240,7 +240,7 @@ Partial Public Class BanHangForm
                     drResource = drSelected
                     ' From here on the code reads drResource, so the fill-in steps below depend on
                     ' a product having been found.
-                    If drResource Is Nothing Then e.Cancel = True
+                    If drResource Is Nothing Then e.Cancel = True : Exit Sub
                     ' Stores the whole product DataRow in the row's source column. The two account
                     ' cases read it back to decide whether a blank account may stay blank.
                     CallByName(sender, GetResourceString(19618), CallType.Method, e.Row, prefix & GetResourceString(10130), drResource)
