@@ -25,8 +25,8 @@ Partial Public Class BanHangForm
         Select Case columnName
             Case GetResourceString(11146)
                 ' This only warns. The edited date is kept even when it is later than the voucher
-                ' date. Both values must convert with CDate.
-                If CDate(sender(e.Row, e.Col)) > CDate(GetTextValue(GetVoucherDate(Me))) Then
+                ' date. An empty cell is skipped; otherwise both values must convert with CDate.
+                If Not IsDataEmpty(sender(e.Row, e.Col)) AndAlso CDate(sender(e.Row, e.Col)) > CDate(GetTextValue(GetVoucherDate(Me))) Then
                     ShowMessage(GetResourceString(20574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 End If
 
@@ -151,7 +151,7 @@ Partial Public Class BanHangForm
                     End If
                 End If
 
-            Case GetResourceString(10778)
+            Case colPrefix & GetResourceString(10778)
                 If CallByName(sender, GetResourceString(10466), CallType.Get, e.Row, e.Col) = "" Then
                     sender(e.Row, colPrefix & GetResourceString(10794)) = 0
                 Else
