@@ -101,6 +101,7 @@ Partial Public Class BanHangForm
             message = String.Empty
             If TransactionHelper.IsLocked(GetPsId(_goodsIssue), 32, message) Then
                 message = CStr(ConcatThreeStrings(FormatTextPair(GetResourceString(20840), GetDocumentNumber(_goodsIssue)), GetResourceString(19024), message))
+                ShowMessage(message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
         End If
