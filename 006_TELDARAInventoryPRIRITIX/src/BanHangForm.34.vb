@@ -46,7 +46,7 @@ Partial Public Class BanHangForm
                 Case prefix & "MA_DT"
                     ' The lookup is skipped when the editor is blank and both the code and name
                     ' cells in the row are empty, so an optional field can stay empty.
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "MA_DT"), 0)) OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_DT"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "MA_DT"), "")) <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_DT"), "")) <> "" Then
                         resultRow = DirectCast(_salesCustomer, DoiTuongClass).SelectList(Me, sender, _objectTable, "(MA_DT LIKE '" & prefix & "%' OR TEN_DT LIKE '" & prefix & "%')", m_BIT_LOAI_DT, "MA_DT", sender.Editor.Text, False, "", "")
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -55,7 +55,7 @@ Partial Public Class BanHangForm
 
                 Case prefix & "TEN_DT"
                     ' Name columns check only their own cell, not the paired code cell.
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_DT"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_DT"), "")) <> "" Then
                         resultRow = DirectCast(_salesCustomer, DoiTuongClass).SelectList(Me, sender, _objectTable, "(MA_DT LIKE '" & prefix & "%' OR TEN_DT LIKE '%" & prefix & "%')", m_BIT_LOAI_DT, "MA_DT", sender.Editor.Text, False, "", "")
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -69,7 +69,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "MA_SP"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "MA_SP"), 0)) OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_SP"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "MA_SP"), "")) <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_SP"), "")) <> "" Then
                         ' Product columns are searched in ProductTable as stock items, by the
                         ' MA_NX and TEN_NX fields.
                         resultRow = _fundSource.SelectList(Me, sender, eLoaiNguonLuc.eTonKho, ProductTable, "(MA_NX LIKE '" & prefix & "%' OR TEN_NX LIKE '" & prefix & "%')", "MA_NX", sender.Editor.Text, "", "")
@@ -79,7 +79,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "TEN_SP"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_SP"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_SP"), "")) <> "" Then
                         resultRow = _fundSource.SelectList(Me, sender, eLoaiNguonLuc.eTonKho, ProductTable, "(MA_NX LIKE '" & prefix & "%' OR TEN_NX LIKE '%" & prefix & "%')", "MA_NX", sender.Editor.Text, "", "")
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -87,7 +87,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "MA_KM"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "MA_KM"), 0)) OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_KM"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "MA_KM"), "")) <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_KM"), "")) <> "" Then
                         resultRow = _expenseItem.SelectList(Me, sender, m_dtKM, "(MA_KM LIKE '" & prefix & "%' OR TEN_KM LIKE '" & prefix & "%')", "MA_KM", sender.Editor.Text)
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -95,7 +95,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "TEN_KM"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_KM"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_KM"), "")) <> "" Then
                         resultRow = _expenseItem.SelectList(Me, sender, m_dtKM, "(MA_KM LIKE '" & prefix & "%' OR TEN_KM LIKE '%" & prefix & "%')", "MA_KM", sender.Editor.Text)
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -103,7 +103,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "MA_VV"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "MA_VV"), 0)) OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_VV"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "MA_VV"), "")) <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_VV"), "")) <> "" Then
                         resultRow = _caseData.SelectList(Me, sender, m_dtVV, "(MA_VV LIKE '" & prefix & "%' OR TEN_VV LIKE '" & prefix & "%')", "MA_VV", sender.Editor.Text)
                         If resultRow Is Nothing Then
                             e.Cancel = True
@@ -111,7 +111,7 @@ Partial Public Class BanHangForm
                     End If
 
                 Case prefix & "TEN_VV"
-                    If sender.Editor.Text <> "" OrElse CBool(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_VV"), 0)) Then
+                    If sender.Editor.Text <> "" OrElse CStr(GetDataValue(sender.GetData(sender.Row, prefix & "TEN_VV"), "")) <> "" Then
                         resultRow = _caseData.SelectList(Me, sender, m_dtVV, "(MA_VV LIKE '" & prefix & "%' OR TEN_VV LIKE '%" & prefix & "%')", "MA_VV", sender.Editor.Text)
                         If resultRow Is Nothing Then
                             e.Cancel = True
