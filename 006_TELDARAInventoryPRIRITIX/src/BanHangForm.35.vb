@@ -109,7 +109,7 @@ Partial Public Class BanHangForm
         If GetDataValue(CallByName(sender, GetResourceString(17036), CallType.Get), 0) <> 0 Then
             SetControlTabStop(GetCalculateCpButton(Me), True)
         Else
-            SetControlTabStop(GetCalculateCpButton(Me), True)
+            SetControlTabStop(GetCalculateCpButton(Me), False)
         End If
     End Sub
 
