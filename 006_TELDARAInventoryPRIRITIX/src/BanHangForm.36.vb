@@ -56,6 +56,8 @@ Partial Public Class BanHangForm
             End If
 
             lastIndex = GetDebitGrid(Me).Rows.Count - 1
+            ' A trailing new-entry row gets no share, so the row before it takes the remainder.
+            If lastIndex >= GetDebitGrid(Me).Rows.Fixed AndAlso IsRowNew(GetDebitGrid(Me).Rows(lastIndex)) Then lastIndex -= 1
             For index = GetDebitGrid(Me).Rows.Fixed To lastIndex
                 ' The new-entry row is not a sold line and gets no share.
                 If IsRowNew(GetDebitGrid(Me).Rows(index)) Then Continue For
@@ -71,7 +73,7 @@ Partial Public Class BanHangForm
                     ' The share on every matched row but the last is rounded, and the last takes
                     ' the remainder, so the shares add up exactly to tienCP. For example, a cost
                     ' of 90 over lines of 100 and 200 (total 300) gives 30, then 90 - 30 = 60.
-                    If dongCo <> GetDebitGrid(Me).Rows.Count - 1 Then
+                    If index <> lastIndex Then
                         GetCreditGrid(Me).Rows(dongCo)(prefix & "ThanhTien") = RoundAmount(thanhTien / tongTien * tienCP)
                         daPhanBo = CDec(daPhanBo + GetCreditGrid(Me).Rows(dongCo)(prefix & "ThanhTien"))
                     Else
