@@ -56,10 +56,10 @@ Partial Public Class BanHangForm
                 End If
                 Grid.Rows(i)("PHI_TN_NT") = 0
 
-                ' The last row takes the remainder rather than its rounded share, so the line
+                ' The last processed row takes the remainder rather than its rounded share, so the line
                 ' discounts always add up to the entered amount. Example: 100 over three equal
                 ' lines gives 33, 33, 34.
-                If i = Grid.Rows.Count - 1 Then
+                If i = Grid.Rows.Count - 1 OrElse Grid.Rows(i + 1).IsNew Then
                     Grid.Rows(i)("SO_TIEN_CK") = c1nSO_TIEN_CK_PB.Value - allocated
                 Else
                     ratio = DataHelper.Parse(Of Decimal)(Grid.Rows(i)("TIEN_HANG")) / _
