@@ -301,7 +301,7 @@ Partial Public Class BanHangForm
                         ' Filled only when the cell is empty. The amount below is therefore not
                         ' recomputed for a row that already has this code.
                         If IsDataEmpty(sender(_row, sColName)) Then
-                            sender(_row, sPrefix & GetResourceString(10990)) = GetDefaultSetting(Me, sGridName & sColName, Nothing)
+                            sender(_row, sPrefix & GetResourceString(10990)) = GetDefaultSetting(Me, sGridName & sColName, String.Empty)
                             sender(_row, sPrefix & GetResourceString(11016)) = GetDefaultSetting(Me, CStr(CallByName(sender, GetResourceString(10302), CallType.Get) & sPrefix & GetResourceString(11016)), Nothing)
                             ' Looks the code up in m_dtNVAT. The percentage is copied from that
                             ' row only when the row has none, so a percentage already entered is
