@@ -252,7 +252,7 @@ Partial Public Class BanHangForm
             ' Grid defaults use the same key shape as the debit grid: grid name, then prefix, then
             ' column name.
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10364)), GetCpMaTkNo(_voucher))
-            SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10572)), GetCpIdTkCo(_voucher))
+            SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10572)), GetCpIdTkNo(_voucher))
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10384)), GetCpMaTkCo(_voucher))
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10614)), GetCpIdTkCo(_voucher))
             ' These columns are fetched without an existence check, so the grid is expected to
@@ -272,7 +272,7 @@ Partial Public Class BanHangForm
             grid = DirectCast(GetGridK(Me), GridControl)
             colPrefix = CStr(ToStringValue(GetDataValue(ToObjectValue(GetControlTag(grid)), "")))
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10364)), GetCkMaTkNo(_voucher))
-            SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10572)), GetCkIdTkCo(_voucher))
+            SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10572)), GetCkIdTkNo(_voucher))
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10384)), GetCkMaTkCo(_voucher))
             SetDefaultSetting(Me, ConcatThreeStrings(GetControlName(grid), colPrefix, GetResourceString(10614)), GetCkIdTkCo(_voucher))
             SetRowColVisible(GetColumnByName(GetGridCols(grid), ConcatStrings(colPrefix, GetResourceString(10364))), Not GetCkTdk(_voucher))
