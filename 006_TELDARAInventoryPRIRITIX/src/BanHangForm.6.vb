@@ -116,7 +116,7 @@ Partial Public Class BanHangForm
         s_ColumnName = C_MA_DOI_TUONG_FIELD
         ' Unlike the other columns, this one is not checked first, so the grid must contain
         ' it.
-        GridObject.Cols(s_ColumnName).Style.Editor = myCombo
+        GridObject.Cols(s_ColumnName).Editor = myCombo
 
         s_ColumnName = C_DOI_TUONG_NO_FIELD
         If GridObject.Cols(s_ColumnName) IsNot Nothing Then
