@@ -67,8 +67,9 @@ Partial Public Class BanHangForm
         SetGridAllowAddNew(GetDebitGrid(Me), isEditing)
         SetGridAllowEditing(GetGridVat(Me), isEditing)
         SetGridAllowAddNew(GetGridVat(Me), isEditing)
-        ' GetGridK allows editing but never adding rows.
+        ' GetGridK allows editing; adding rows stays off unless state 31 turns it on below.
         SetGridAllowEditing(GetGridK(Me), isEditing)
+        SetGridAllowAddNew(GetGridK(Me), False)
         SetGridAllowEditing(GetCreditGrid(Me), isEditing)
         SetGridAllowAddNew(GetCreditGrid(Me), isEditing)
         ' This runs only in state 31, where isEditing is always True.
