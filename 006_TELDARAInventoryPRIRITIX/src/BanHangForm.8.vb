@@ -28,7 +28,7 @@ Partial Public Class BanHangForm
             ElseIf GetInvoiceId(RefInfo) <> 0 Then
                 _Editable = False
             End If
-            lockHDDT = isHDDT
+            lockHDDT = lockHDDT AndAlso isHDDT
         End If
 
         ' The header controls and all grids below follow the same _Editable value, so header and
