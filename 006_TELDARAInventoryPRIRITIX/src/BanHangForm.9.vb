@@ -51,8 +51,8 @@ Partial Public Class BanHangForm
         Else
             tien_chietkhau = CDec(GetDataValue(sender(rowIndex, "Tien1"), 0))
         End If
-        ' Tien2 = Tien × PTrCK5 / 100, rounded. Example: 200 × 7.5 / 100 = 15.
-        sender(rowIndex, "Tien2") = RoundAmount(CDec(GetDataValue(sender(rowIndex, "Tien"), 0) * GetDataValue(sender(rowIndex, "PTrCK5"), 0) / 100))
+        ' Tien2 = base × PTrCK5 / 100, rounded. Example: 200 × 7.5 / 100 = 15.
+        sender(rowIndex, "Tien2") = RoundAmount(CDec(tien_chietkhau * GetDataValue(sender(rowIndex, "PTrCK5"), 0) / 100))
     End Sub
 
     Public Sub TIEN_CK___TIEN2(sender As System.Object, rowIndex As System.Int32)
