@@ -146,11 +146,12 @@ Partial Public Class BanHangListForm
                     SelectNextControl(lblTuNgay, True, True, True, True)
                 End If
 
-                SetEnableScreen(False)
             End If
 
         Catch ex As Exception
             Common.MsgDialog(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+        Finally
+            SetEnableScreen(False)
         End Try
 
     End Sub
