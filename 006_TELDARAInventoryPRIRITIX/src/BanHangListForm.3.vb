@@ -14,7 +14,7 @@ Partial Public Class BanHangListForm
     Private Sub RefreshDetails(Optional ByVal Type As Integer = 0)
         If SplitContainer1.Panel2Collapsed Or flexPhatSinh.DataSource Is Nothing Then Exit Sub
         If Type = 0 Then
-            If flexPhatSinh.Row > 0 Or flexPhatSinh.Rows.Count - flexPhatSinh.Rows.Fixed > 0 Then
+            If flexPhatSinh.Row >= flexPhatSinh.Rows.Fixed AndAlso flexPhatSinh.Rows.Count - flexPhatSinh.Rows.Fixed > 0 Then
                 ' Type 0 means use the selected row's ID_PS. DBNull becomes 0.
                 Type = CInt(IIf(IsDBNull(flexPhatSinh(flexPhatSinh.Row, _colID_PS)), 0, flexPhatSinh(flexPhatSinh.Row, _colID_PS)))
             End If
