@@ -59,15 +59,15 @@ Partial Public Class BanHangListForm
         lstReport.Add(objReport)
 
         Dim objReportList As New ReportInfo()
-        ' Starts from a copy of the voucher report, so any field not overridden below, such as
-        ' the display name, carries over into the list entry.
+        ' Starts from a copy of the voucher report, so any field not overridden below
+        ' carries over into the list entry.
         Call TELDARA.Extensions.Extensions.CopyInfo(objReportList, objReport, False)
         Call SetReportUi(objReportList, GetSecondaryReportItem(Me).Name)
         Call SetReportDescription(objReportList, ReplaceText(GetSecondaryReportItem(Me).Text, GetIndexedResource(25958), ""))
         Call SetDefinitionFile(objReportList, GetIndexedResource(25964))
         Call SetReportName(objReportList, GetIndexedResource(26070))
         Call SetReportTitle(objReportList, GetIndexedResource(26126))
-        Call SetReportDescription(objReportList, GetIndexedResource(26126))
+        Call SetReportDisplayName(objReportList, GetIndexedResource(26126))
         Call SetReportSource(objReportList, GetIndexedResource(26152))
         Call SetReportSourceSub(objReportList, GetIndexedResource(26264))
         lstReport.Add(objReportList)
