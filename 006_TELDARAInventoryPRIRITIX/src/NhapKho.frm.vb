@@ -112,17 +112,17 @@ Partial Public Class NhapKhoForm
     Public Sub PTR_CK___TIEN_CK(sender As Object, rowIndex As Integer)
         Dim tongTien As Decimal
 
-        ' The percentage applies to the gross column when it is shown, else to TienHD. For
+        ' The percentage applies to the gross column when it is shown, else to unit price × quantity. For
         ' example, 200 × 7.5 / 100 = 15, rounded to whole units.
         If fgVoucher.Cols("TongTienNT0").Visible Then
             ' sender is indexed late-bound by row and column name, so it must be the grid.
             tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "TongTienNT0"), 0))
         Else
-            tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "TienHD"), 0))
+            tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "DonGiaNT0"), 0) * DataHelper.GetValue(sender(rowIndex, "SoLuong"), 0))
         End If
 
         sender(rowIndex, "TienCK01") = Math.Round(CDec(tongTien * DataHelper.GetValue(sender(rowIndex, "CK01"), 0) / 100))
-        sender(rowIndex, "TienHD") = DataHelper.GetValue(sender(rowIndex, "TongTienNT0"), 0) - DataHelper.GetValue(sender(rowIndex, "TienCK01"), 0) + DataHelper.GetValue(sender(rowIndex, "TienPhi"), 0)
+        sender(rowIndex, "TienHD") = tongTien - DataHelper.GetValue(sender(rowIndex, "TienCK01"), 0) + DataHelper.GetValue(sender(rowIndex, "TienPhi"), 0)
     End Sub
 
     Public Sub TIEN_CK___TIEN(sender As Object, rowIndex As Integer)
@@ -133,7 +133,7 @@ Partial Public Class NhapKhoForm
         If fgVoucher.Cols("TongTienNT0").Visible Then
             tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "TongTienNT0"), 0))
         Else
-            tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "TienHD"), 0))
+            tongTien = CDec(DataHelper.GetValue(sender(rowIndex, "DonGiaNT0"), 0) * DataHelper.GetValue(sender(rowIndex, "SoLuong"), 0))
         End If
 
         ck = CDec(DataHelper.GetValue(sender(rowIndex, "TienCK01"), 0))
@@ -185,7 +185,7 @@ Partial Public Class NhapKhoForm
     Public Sub SubTotal___TIEN_HD(sender As Object, rowIndex As Integer)
         'xu ly SubToltal
         If fgVoucher.Cols("TongTienNT0").Visible Then
-            fgVoucher(rowIndex, "TongTienNT0") = DataHelper.GetValue(fgVoucher(rowIndex, "TienHD"), 0) + DataHelper.GetValue(fgVoucher(rowIndex, "TienCK01"), 0)
+            fgVoucher(rowIndex, "TongTienNT0") = DataHelper.GetValue(fgVoucher(rowIndex, "TienHD"), 0) + DataHelper.GetValue(fgVoucher(rowIndex, "TienCK01"), 0) - DataHelper.GetValue(fgVoucher(rowIndex, "TienPhi"), 0)
         End If
     End Sub
 
