@@ -20,10 +20,10 @@ Partial Public Class NhapKhoForm
         ' equals neither form falls through to Case Else and is only stored as a default.
         Select Case w
             Case LookupText(11146)
-                ' Both sides go through CDate, so the cell and the document date must hold
-                ' convertible dates when this case runs. The warning only notifies and does
-                ' not change the cell.
-                If CDate(sender(e.Row, e.Col)) > CDate(GetTextBoxValue(GetDocumentDateEdit(Me))) Then
+                ' An empty cell is skipped. Otherwise both sides go through CDate, so the cell
+                ' and the document date must hold convertible dates. The warning only notifies
+                ' and does not change the cell.
+                If Not IsDataEmpty(sender(e.Row, e.Col)) AndAlso CDate(sender(e.Row, e.Col)) > CDate(GetTextBoxValue(GetDocumentDateEdit(Me))) Then
                     ShowNotification(LookupText(20574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 End If
 
@@ -151,7 +151,7 @@ Partial Public Class NhapKhoForm
                     End If
                 End If
 
-            Case LookupText(10778)
+            Case v & LookupText(10778)
                 If CallByName(sender, LookupText(10466), CallType.Get, e.Row, e.Col) = "" Then
                     sender(e.Row, v & LookupText(10794)) = 0
                 Else
