@@ -32,7 +32,7 @@ Partial Public Class NhapKhoForm
             Case LookupText(11146)
                 ' Only a date strictly later than the document date raises the notice. An
                 ' equal date passes, and the entered value is left in the cell either way.
-                If CDate(sender(e.Row, e.Col)) > CDate(GetTextBoxValue(GetVoucherDateBox(Me))) Then
+                If Not IsDataEmpty(sender(e.Row, e.Col)) AndAlso CDate(sender(e.Row, e.Col)) > CDate(GetTextBoxValue(GetVoucherDateBox(Me))) Then
                     ShowNotification(LookupText(20574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 End If
 
