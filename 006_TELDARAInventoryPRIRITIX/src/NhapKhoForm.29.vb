@@ -76,11 +76,12 @@ Partial Class NhapKhoForm
                     If CallByName(CallByName(sender, LookupText(10324), CallType.Get), LookupText(10448), CallType.Get, prefix & LookupText(10748)) > 0 Then
                         sender(e.Row, prefix & LookupText(10748)) = ""
                     End If
+                Else
+                    ' The cell's value is saved as the default only when it is not empty, like the
+                    ' other columns.
+                    SetFormDefaultValue(Me, gridName & prefix & LookupText(146), CallByName(sender, LookupText(10466), CallType.Get, e.Row, e.Col))
+                    SetFormDefaultValue(Me, gridName & prefix & LookupText(10764), GetDataValue(sender(e.Row, prefix & LookupText(10764)), 0))
                 End If
-                ' This branch has no Else, so the cell's value is saved as the default even when
-                ' it is empty, unlike the other columns.
-                SetFormDefaultValue(Me, gridName & prefix & LookupText(146), CallByName(sender, LookupText(10466), CallType.Get, e.Row, e.Col))
-                SetFormDefaultValue(Me, gridName & prefix & LookupText(10764), GetDataValue(sender(e.Row, prefix & LookupText(10764)), 0))
 
             Case prefix & LookupText(10778)
 
