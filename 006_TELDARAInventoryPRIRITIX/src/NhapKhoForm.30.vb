@@ -111,7 +111,7 @@ Partial Public Class NhapKhoForm
         If GetDataValue(CallByName(sender, LookupText(17036), CallType.Get), 0) <> 0 Then
             GetCalculateCkButton(Me).TabStop = True
         Else
-            GetCalculateCkButton(Me).TabStop = True
+            GetCalculateCkButton(Me).TabStop = False
         End If
     End Sub
 
