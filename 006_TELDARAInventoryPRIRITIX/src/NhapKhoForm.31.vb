@@ -47,7 +47,7 @@ Partial Public Class NhapKhoForm
                 End If
                 grdData.Rows(i)(TY_LE_CK) = 0
 
-                If i <> grdData.Rows.Count - 1 Then
+                If i <> grdData.Rows.Count - 1 AndAlso Not grdData.Rows(i + 1).IsNew Then
                     ' Each line's share is its amount over the subtotal times the discount.
                     ' For example, a 300 line in a 1,000 subtotal with a 100 discount gets 30.
                     grdData.Rows(i)(TIEN_CK_QD) = RoundAmount(CDec(grdData.Rows(i)(THANH_TIEN) / grdSubTotal(rowTong, THANH_TIEN) * txtTienCK.Value))
@@ -162,7 +162,7 @@ Partial Public Class NhapKhoForm
         If GetDataValue(sender.Value, 0) <> 0 Then
             cmdTinhGG.TabStop = True
         Else
-            cmdTinhGG.TabStop = True
+            cmdTinhGG.TabStop = False
         End If
     End Sub
 
