@@ -28,7 +28,7 @@ Partial Public Class NhapKhoForm
                 ' the shares always add up to the full discount. For example, with a discount
                 ' of 100 over three equal lines that each round to 33, the last line gets 100
                 ' - 66 = 34.
-                If rowIdx = GetRowCount(GetGridRows(GetGgGrid(Me))) - 1 Then
+                If rowIdx = GetRowCount(GetGridRows(GetGgGrid(Me))) - 1 OrElse IsNewRow(GetRowAt2(GetGridRows(GetGgGrid(Me)), rowIdx + 1)) Then
                     SetRowField(GetRowAt2(GetGridRows(GetGgGrid(Me)), rowIdx), LookupText(31978), _
                         SubtractValues(GetTextBoxValue(GetTienGgPbEdit(Me)), allocated))
                 ElseIf IsNotEqualValue(GetDataValue(GetRawValue(GetRowValue(GetRowAt2(GetGridRows(GetGgGrid(Me)), rowIdx), LookupText(11912))), 0), 0, False) Then
@@ -38,6 +38,8 @@ Partial Public Class NhapKhoForm
                     ' The running total adds the rounded value as stored in the row, so the
                     ' remainder on the last row covers the rounding differences.
                     allocated = ToDecimalValue(AddValues(allocated, GetRowValue(GetRowAt2(GetGridRows(GetGgGrid(Me)), rowIdx), LookupText(31978))))
+                Else
+                    SetRowField(GetRowAt2(GetGridRows(GetGgGrid(Me)), rowIdx), LookupText(31978), 0)
                 End If
                 ' Only rows with a nonzero share get the discount accounts and description.
                 ' Both the box value and its tag are copied, and an empty box leaves the row's
