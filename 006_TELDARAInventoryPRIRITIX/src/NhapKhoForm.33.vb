@@ -46,13 +46,15 @@ Partial Public Class NhapKhoForm
                 ' The last row takes the amount minus everything already allocated, so the rounded
                 ' shares always add up to the full amount. With three equal lines and 100 to
                 ' spread, rounded to whole units, the result is 33, 33 and 34.
-                If i = GetRowCount(GetGridRows(GetTnkGrid(Me))) - 1 Then
+                If i = GetRowCount(GetGridRows(GetTnkGrid(Me))) - 1 OrElse IsNewRow(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i + 1)) Then
                     SetRowField(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(32024), SubtractValues(GetTextBoxValue(GetTienTnkPbEdit(Me)), allocated))
                 ElseIf IsNotEqualValue(GetDataValue(GetRawValue(GetRowValue(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(11912))), 0), 0, False) Then
                     ' Each row's share is its line value over the subtotal, times the amount. A
                     ' line of 300 in a subtotal of 1,000, with 50 to spread, gets 15.
                     SetRowField(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(32024), RoundAmount(ToDecimalValue(MultiplyValues(DivideValues(GetRowValue(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(11912)), GetGridCell(GetSubtotalEdit(Me), subtotalRow, LookupText(11912))), GetTextBoxValue(GetTienTnkPbEdit(Me))))))
                     allocated = ToDecimalValue(AddValues(allocated, GetRowValue(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(32024))))
+                Else
+                    SetRowField(GetRowAt2(GetGridRows(GetTnkGrid(Me)), i), LookupText(32024), 0)
                 End If
                 ' Accounts and description go only to rows with a nonzero share. Rows with a zero
                 ' share have them blanked, so no row keeps an account without an amount.
