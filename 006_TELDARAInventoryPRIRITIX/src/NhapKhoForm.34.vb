@@ -50,6 +50,9 @@ Partial Public Class NhapKhoForm
             ' Phân bổ số tiền theo tỷ lệ giá trị từng dòng, dòng cuối nhận phần còn lại
             Dim tongPhanBo As Decimal = 0
 
+            Dim lastRow As Integer = GetRowCount(GetGridRows(GetTdbGrid(Me))) - 1
+            If lastRow >= GetGridFixedRowCount(GetGridRows(GetTdbGrid(Me))) AndAlso IsNewRow(GetRowAt2(GetGridRows(GetTdbGrid(Me)), lastRow)) Then lastRow -= 1
+
             Dim i As Integer
             For i = GetGridFixedRowCount(GetGridRows(GetTdbGrid(Me))) To GetRowCount(GetGridRows(GetTdbGrid(Me))) - 1
                 ' Rows from the new-entry row onward are never touched.
@@ -58,13 +61,15 @@ Partial Public Class NhapKhoForm
                 ' The last row takes the entered amount minus the rounded shares already stored.
                 ' With whole-unit rounding, 100 over three equal lines gives 33, 33, 34, so the
                 ' rows always add up to the entered amount.
-                If i = GetRowCount(GetGridRows(GetTdbGrid(Me))) - 1 Then
+                If i = lastRow Then
                     SetRowField(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(32044), GetTextBoxValue(GetTienTdbPbEdit(Me)) - tongPhanBo)
                 ElseIf GetDataValue(GetRowValue(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(11912)), 0) <> 0 Then
                     SetRowField(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(32044), RoundAmount(CDec(GetRowValue(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(11912)) / GetGridCell(GetSubtotalEdit(Me), subtotalRow, LookupText(11912)) * GetTextBoxValue(GetTienTdbPbEdit(Me)))))
                     ' The sum reads back the stored, rounded share, so the remainder matches what
                     ' the rows actually hold.
                     tongPhanBo = CDec(tongPhanBo + GetRowValue(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(32044)))
+                Else
+                    SetRowField(GetRowAt2(GetGridRows(GetTdbGrid(Me)), i), LookupText(32044), 0)
                 End If
 
                 ' Accounts and description are set only on rows with a nonzero share. An empty box
