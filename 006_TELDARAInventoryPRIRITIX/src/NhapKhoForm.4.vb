@@ -51,6 +51,11 @@ Partial Public Class NhapKhoForm
         ApplyControlsVisibility(Me, Not allowEdit, GetAddButton(Me), GetEditButton(Me), GetDeleteButton(Me), GetPrintButton(Me), GetSecondPrintButton(Me), GetCopyButton(Me), GetCreateVoucherPaymentButton(Me), Nothing, Nothing)
         ApplyControlsVisibility(Me, allowEdit, GetSaveButton(Me), GetCancelButton(Me), Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
+        ' In view mode the second print button follows the voucher-type rule set above.
+        If Not allowEdit AndAlso GetVoucherTypeId2(_voucher) <> 4 Then
+            SetItemVisible(GetSecondPrintButton(Me), False)
+        End If
+
         ' Runs after the visibility calls above, so when m_ID_LOAI_CT2 is 0 the create-payment
         ' button stays hidden even in view mode.
         If m_ID_LOAI_CT2 = 0 Then
