@@ -24,6 +24,7 @@ Partial Public Class NhapKhoForm
         End If
 
         SetIsBusy(Me, True)
+        Try
 
         ' Selection order: the stored payment ID first, then the foreign-currency item when
         ' m_TienNT is set, then the domestic currency.
@@ -49,9 +50,9 @@ Partial Public Class NhapKhoForm
             SetControlTag(GetTrangThaiComboBox(Me), True)
         End If
 
-        ' A stored rate overrides the combo's rate. A stored zero is shown as 1.
+        ' A stored rate overrides the combo's rate. A stored zero keeps the combo's rate.
         If CompareDecimals(GetTransactionExchangeRate(_goodsTransaction), Decimal.Zero) = 0 Then
-            SetTextBoxValue(GetNhapTyGiaEdit(Me), 1)
+            If GetComboSelectedIndex(GetTrangThaiComboBox(Me)) < 0 Then SetTextBoxValue(GetNhapTyGiaEdit(Me), 1)
         Else
             SetTextBoxValue(GetNhapTyGiaEdit(Me), GetTransactionExchangeRate(_goodsTransaction))
         End If
@@ -112,7 +113,9 @@ Partial Public Class NhapKhoForm
             TransactionId = GetTransactionId(_goodsTransaction)
         End If
 
+        Finally
         SetIsBusy(Me, False)
+        End Try
     End Sub
 
 #End Region
