@@ -85,23 +85,23 @@ Partial Public Class NhapKhoForm
             SetGridIsBusy(GetPstsTabGroup(Me), True)
             ' New rows get 0 in these columns instead of DBNull. The step is skipped when
             ' IndexOf returns -1 because the name is not a column of the table.
-            If m_PS0809.Columns.IndexOf(CStr(LookupText(30058))) > 0 Then
+            If m_PS0809.Columns.IndexOf(CStr(LookupText(30058))) >= 0 Then
                 m_PS0809.Columns(CStr(LookupText(30058))).DefaultValue = 0
             End If
-            If m_PS0809.Columns.IndexOf(CStr(LookupText(30076))) > 0 Then
+            If m_PS0809.Columns.IndexOf(CStr(LookupText(30076))) >= 0 Then
                 m_PS0809.Columns(CStr(LookupText(30076))).DefaultValue = 0
             End If
-            If m_PS0809.Columns.IndexOf(CStr(LookupText(30104))) > 0 Then
+            If m_PS0809.Columns.IndexOf(CStr(LookupText(30104))) >= 0 Then
                 m_PS0809.Columns(CStr(LookupText(30104))).DefaultValue = 0
             End If
             SetGridDataSource(GetPstsTabGroup(Me), m_PS0809)
             RestoreGridCaption(GetPstsTabGroup(Me), Nothing, AutoSizeModeEnum.AllCellsExceptHeader)
             SetGridIsBusy(GetPstsTabGroup(Me), False)
             MapCACH_TINHKH()
-            If m_PS0809.Columns.IndexOf(CStr(LookupText(30140))) > 0 Then
+            If m_PS0809.Columns.IndexOf(CStr(LookupText(30140))) >= 0 Then
                 ApplyFundSourceStyle(GetPstsTabGroup(Me), LookupText(30140))
             End If
-            If m_PS0809.Columns.IndexOf(CStr(LookupText(30164))) > 0 Then
+            If m_PS0809.Columns.IndexOf(CStr(LookupText(30164))) >= 0 Then
                 ApplyAssetTypeStyle(GetPstsTabGroup(Me), LookupText(30164))
             End If
         End If
