@@ -344,9 +344,9 @@ Partial Public Class NhapKhoForm
                                 LateIndexSetValue(sender, New Object() {_row, ConcatStrings(prefix, LookupText(10990)), GetFormDefaultValue(Me, ConcatStrings(gridName, fieldName), Nothing)}, Nothing)
                                 LateIndexSetValue(sender, New Object() {_row, ConcatStrings(prefix, LookupText(11016)), GetFormDefaultValue(Me, ConcatThreeStrings(gridName, prefix, LookupText(11016)), Nothing)}, Nothing)
                                 ' The row is looked up by the code just written. If no
-                                ' remembered code exists and the cell stays Nothing, ToString
-                                ' throws, and the outer Catch ends the remaining columns.
-                                infoRow = CType(GetDbRowInfo(LookupText(11042), LookupText(10990), LateIndexGetValue(sender, New Object() {_row, ConcatStrings(prefix, LookupText(10990))}, Nothing).ToString(), "", _connection), DataRow)
+                                ' remembered code exists and the cell stays Nothing, the
+                                ' lookup is made with an empty code.
+                                infoRow = CType(GetDbRowInfo(LookupText(11042), LookupText(10990), ToStringValue(GetDataValue(LateIndexGetValue(sender, New Object() {_row, ConcatStrings(prefix, LookupText(10990))}, Nothing), "")), "", _connection), DataRow)
                                 If infoRow IsNot Nothing Then
                                     ' A rate already in the row is kept. The looked-up value
                                     ' only fills an empty rate cell.
