@@ -126,10 +126,10 @@ Partial Public Class BangChamCongForm
             maNhanSu = 0
         End If
 
-        ' The picker is overwritten before loading. LoadChamCong then reads this reset value,
-        ' not the day the user picked, for every view mode.
-        Me.Ngay.Value = NgayDauThang(CDate(Me.Ngay.Value))
-        m_dtBangChamCong = CType(m_bitsThuTrongTuan.SQL_Lay_ChiTietBangChamCong_FullDay(maNhanSu, CDate(Me.Ngay.Value)), System.Data.DataTable)
+        ' The first day of the picked month is used for loading. LoadChamCong then reads
+        ' the day the user picked, for every view mode.
+        Dim ngayDauThangChon As Date = NgayDauThang(CDate(Me.Ngay.Value))
+        m_dtBangChamCong = CType(m_bitsThuTrongTuan.SQL_Lay_ChiTietBangChamCong_FullDay(maNhanSu, ngayDauThangChon), System.Data.DataTable)
 
         ' Redraw and IsLoading are switched off only while binding and restored right after.
         Me.LatticeView1.Redraw = False
