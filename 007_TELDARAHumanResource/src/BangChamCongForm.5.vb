@@ -97,7 +97,7 @@ Partial Public Class BangChamCongForm : Inherits FormBase16
                     If CheckValue(dong) = 0 Then
                         If Not IsDBNull(tblBangChamCong.Rows(dong)("ID")) Then
                             soDongBangChamCong += mBangChamCong.Xoa(CInt(Nz(tblBangChamCong.Rows(dong)("ID"), 0)), CDate(Nz(tblBangChamCong.Rows(dong)("Thang"), dtpThang.Value)))
-                            tblBangChamCong.Rows(dong)("ID") = 0
+                            tblBangChamCong.Rows(dong)("ID") = DBNull.Value
                         End If
                     Else
                         If IsDBNull(tblBangChamCong.Rows(dong)("ID")) Then
@@ -107,7 +107,12 @@ Partial Public Class BangChamCongForm : Inherits FormBase16
                             tblBangChamCong.Rows(dong)("Thang") = dtpThang.Value
                             Me.BindingContext(tblBangChamCong).EndCurrentEdit()
                             mBangChamCong.LoadFromRow(tblBangChamCong.Rows(dong))
-                            soDongBangChamCong += mBangChamCong.Insert()
+                            Try
+                                soDongBangChamCong += mBangChamCong.Insert()
+                            Catch
+                                tblBangChamCong.Rows(dong)("ID") = DBNull.Value
+                                Throw
+                            End Try
                         Else
                             mBangChamCong.LoadFromRow(tblBangChamCong.Rows(dong))
                             soDongBangChamCong += mBangChamCong.Update()
@@ -129,6 +134,7 @@ Partial Public Class BangChamCongForm : Inherits FormBase16
                     If IsDBNull(tblChiTiet.Rows(dongChiTiet)("MaCong")) Then
                         If Not IsDBNull(tblChiTiet.Rows(dongChiTiet)("IDChiTiet")) Then
                             soDongChiTiet += chiTiet.Delete(CInt(tblChiTiet.Rows(dongChiTiet)("IDChiTiet")))
+                            tblChiTiet.Rows(dongChiTiet)("IDChiTiet") = DBNull.Value
                         End If
                     Else
                         chiTiet.LoadFromRow(tblChiTiet.Rows(dongChiTiet))
