@@ -22,6 +22,7 @@ Partial Public Class BangChamCongForm
     Public Sub CalculateSoCong()
         Dim idValue As Integer
         Dim newRow As DataRow
+        Dim resetRow As DataRow
 
         If dtblData Is Nothing Then Return
         If c1gDanhSach.Row < c1gDanhSach.Rows.Fixed Or c1gDanhSach.Col < c1gDanhSach.Cols.Fixed Then Return
@@ -33,20 +34,21 @@ Partial Public Class BangChamCongForm
         If DataHelper.IsEmpty(idValue) Then
             If dtblData.DefaultView.Count > 0 Then
                 'Reset dữ liệu
-                dtblData.DefaultView(0)("COL_265936") = 0
-                dtblData.DefaultView(0)("COL_6688") = 0
-                dtblData.DefaultView(0)("COL_265950") = DBNull.Value
-                dtblData.DefaultView(0)("COL_185882") = 0
-                dtblData.DefaultView(0)("COL_265974") = 0
-                dtblData.DefaultView(0)("COL_186062") = 0
-                dtblData.DefaultView(0)("COL_265992") = 0
-                dtblData.DefaultView(0)("COL_266010") = 0
-                dtblData.DefaultView(0)("COL_7122") = ""
+                resetRow = dtblData.DefaultView(0).Row
+                resetRow("COL_265936") = 0
+                resetRow("COL_6688") = 0
+                resetRow("COL_265950") = DBNull.Value
+                resetRow("COL_185882") = 0
+                resetRow("COL_265974") = 0
+                resetRow("COL_186062") = 0
+                resetRow("COL_265992") = 0
+                resetRow("COL_266010") = 0
+                resetRow("COL_7122") = ""
                 ' The changed flag is written both before and after EndCurrentEdit. Keep the
                 ' second write so the committed row still carries it.
-                dtblData.DefaultView(0)("COL_445484") = True
+                resetRow("COL_445484") = True
                 Me.BindingContext(dtblData).EndCurrentEdit()
-                dtblData.DefaultView(0)("COL_445484") = True
+                resetRow("COL_445484") = True
             End If
             Return
         End If
