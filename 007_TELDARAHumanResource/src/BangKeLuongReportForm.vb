@@ -103,6 +103,7 @@ Public Class BangKeLuongReportForm
             Cursor = Cursors.Default
             frm.ShowPreview(Me)
         Catch ex As Exception
+            Cursor = Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
         End Try
@@ -124,6 +125,7 @@ Public Class BangKeLuongReportForm
             Cursor = Cursors.Default
             frm.ShowPreview(Me)
         Catch ex As Exception
+            Cursor = Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Sub
         End Try
