@@ -137,6 +137,7 @@ Public Class BangLuong1ReportForm
         Catch ex As Exception
             ' Any failure while building or previewing is shown as an alert instead of being
             ' raised.
+            Me.Cursor = Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
 
@@ -192,6 +193,7 @@ Public Class BangLuong1ReportForm
             End With
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
