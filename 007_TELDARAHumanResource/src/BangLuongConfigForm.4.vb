@@ -72,7 +72,7 @@ Partial Public Class BangLuongConfigForm
         txtNgay.Text = bl.Ngay
         txtGhiChu.Text = bl.GhiChu
         dtpTuNgay.Value = bl.TuNgay
-        dtpDenNgay.Value = dtpTuNgay.Value
+        dtpDenNgay.Value = bl.DenNgay
         numLuongCoBan.Value = bl.LuongCoBan
         numHeSo.Value = bl.HeSo
         cboCongTy.SelectedValue = bl.ID_CongTy
