@@ -120,9 +120,8 @@ Partial Public Class BangLuongForm
                     para.m_value = CDbl(Nz(_DataSource.Rows(_RowIndex)(colIndex), 0))
                 End If
             Else
-                ' Only the first character is used as the key, so parameters are told apart by
-                ' that character alone; a missing key gives 0.
-                st = para.m_name.Substring(0, 1)
+                ' The whole parameter name is used as the key; a missing key gives 0.
+                st = para.m_name
                 Dim value As Object = Nothing
 
                 If _TableLayout.ThamSoTinhLuong.TryGetValue(st, value) Then
