@@ -87,7 +87,7 @@ Partial Public Class BangLuongForm
                 newRow("CAPTION") = Me.MaR7nTgwY9.Rows(rowIndex)("CAPTION")
                 newRow("VISIBLE") = Me.MaR7nTgwY9.Rows(rowIndex)("VISIBLE")
                 newRow("USER_ORDER") = newRow("DEFAULT_ORDER")
-                Me.MaR7nTgwY9.Rows(rowIndex)("INFO_INDEX") = Me.MaR7nTgwY9.Rows.Count + 1
+                Me.MaR7nTgwY9.Rows(rowIndex)("INFO_INDEX") = Me.ColumnInfo.Rows.Count
                 Me.ColumnInfo.Rows.Add(newRow)
             End If
         Next
