@@ -124,7 +124,6 @@ Partial Public Class BangLuongForm
                         ElseIf IsDBNull(_bangLuongTable.Rows(rowIndex)(targetIndex)) Then
                             _bangLuongTable.Rows(rowIndex)(targetIndex) = found(0)(colName)
                         End If
-                        Exit For
                     End If
                 Next
             End If
