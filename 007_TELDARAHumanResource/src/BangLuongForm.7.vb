@@ -124,8 +124,8 @@ Partial Public Class BangLuongForm
 
             For iRowIndex = iStartRowIndex To iEndRowIndex
                 For Each lDrw In drcSearch
-                    CalculateFormula(Me.FlexGrid, iRowIndex, lDrw("Formula").ToString,
-                                      lDrw("ColumnType").ToString)
+                    CalculateFormula(Me.FlexGrid, iRowIndex, lDrw("Name").ToString,
+                                      lDrw("Formula").ToString)
                 Next
             Next
 
