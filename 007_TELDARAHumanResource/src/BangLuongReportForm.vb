@@ -92,7 +92,7 @@ Public Class BangLuongReportForm
     ''' </summary>
     Private Sub LoadInfo(Optional ByVal ConThucHien As Boolean = False)
 
-        Me._cur_THANG = "Thng " & Month(Me.c1dTHANG_NAM.Value) & "/" & Month(Me.c1dTHANG_NAM.Value) & " "
+        Me._cur_THANG = "Thng " & Month(Me.c1dTHANG_NAM.Value) & "/" & Year(Me.c1dTHANG_NAM.Value) & " "
         If Not DataHelper.IsEmpty(Me.c1ddMA_BP.Tag) Then
             Me._cur_THANG &= ", B Phn:  " & Me.c1ddMA_BP.Tag & " "
         End If
@@ -127,6 +127,7 @@ Public Class BangLuongReportForm
 
         Catch ex As Exception
             ' Errors are shown as an alert instead of leaving the event handler.
+            Me.Cursor = Cursors.Default
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -148,6 +149,7 @@ Public Class BangLuongReportForm
             rptInfo.ShowPreview(Me)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -164,6 +166,7 @@ Public Class BangLuongReportForm
             rptInfo.ShowPreview(Me)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -180,6 +183,7 @@ Public Class BangLuongReportForm
             rptInfo.ShowPreview(Me)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -196,6 +200,7 @@ Public Class BangLuongReportForm
             rptInfo.ShowPreview(Me)
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
