@@ -53,8 +53,9 @@ Partial Public Class BangTinhThueThuNhapChiTietForm
 
             MessageBoxUtil.Show(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             LogManager.Logger.Write(Environment.NewLine & ex.Message, "", "")
+            Return False
         End Try
-        ' Runs after the Try on both success and failure, so this method always returns False.
+        ' Runs after the Try only on success, so a failed save keeps the form marked as changed.
         Me.IsChanged = False
         Return Me.IsChanged
     End Function
