@@ -46,11 +46,13 @@ Partial Public Class BangTinhThueThuNhapChiTietForm
             End If
             '---------------------------------------------------------
 
-            With Me._dtLuongThang.DefaultView
-                ' Rows are walked in the view's current sort order, and the running amounts carry
-                ' over between consecutive rows with the same pkQuaTrinhLuongId. Rows of one id
-                ' must therefore sit next to each other in the view. Rows with id 0 are skipped
-                ' and do not count as a change of id.
+            Dim sSortTinhThue As String = Me._dtLuongThang.DefaultView.Sort
+            If sSortTinhThue <> "" Then sSortTinhThue = ", " & sSortTinhThue
+            With New DataView(Me._dtLuongThang, Me._dtLuongThang.DefaultView.RowFilter, "pkQuaTrinhLuongId" & sSortTinhThue, DataViewRowState.CurrentRows)
+                ' Rows are walked by pkQuaTrinhLuongId and then in the view's current sort order,
+                ' and the running amounts carry over between consecutive rows with the same
+                ' pkQuaTrinhLuongId, so rows of one id sit next to each other. Rows with id 0 are
+                ' skipped and do not count as a change of id.
                 For Index As Integer = 0 To .Count - 1
                     MaSoLuongCanNhan = CoreLib.Db.GetValue(Of Integer)(.Item(Index).Item("pkQuaTrinhLuongId"), 0)
                     If MaSoLuongCanNhan <> 0 Then
@@ -58,6 +60,7 @@ Partial Public Class BangTinhThueThuNhapChiTietForm
                         ' Output columns are cleared on every row so a rerun does not keep figures
                         ' from the previous run.
                         .Item(Index).Item("ThamSoQD13_TyLe2_Nhap") = Decimal.Zero
+                        .Item(Index).Item("ThueDongThemTNCN") = Decimal.Zero
                         .Item(Index).Item("ThamSoQD13_TyLe3_Nhap") = Decimal.Zero
                         .Item(Index).Item("ThamSoQD13_TyLe4_Nhap") = Decimal.Zero
                         .Item(Index).Item("ThamSoQD13_TyLe5_Nhap") = Decimal.Zero
@@ -145,7 +148,7 @@ Partial Public Class BangTinhThueThuNhapChiTietForm
 
                         '------------------------------------------------------------------
 
-                        TyLe1_MSL = CoreLib.Db.GetValue(Of Integer)(.Item(Index).Item("pkTyLe1MSL"), 0)
+                        TyLe1_MSL = CoreLib.Db.GetValue(Of Decimal)(.Item(Index).Item("pkTyLe1MSL"), Decimal.Zero)
 
                         ' A non-zero LuongThamiBHXH means a flat rate applies instead of the
                         ' allowances. Math.Round here rounds half to even, so 12345 × 10 / 100 =
@@ -320,7 +323,7 @@ Partial Public Class BangTinhThueThuNhapChiTietForm
         Me.Cursor = Cursors.WaitCursor
 
         If Me.optChiTiet.Checked = True Then
-            ' Sorting DefaultView also sets the order btnTinhLuong_Click walks the rows in.
+            ' Sorting DefaultView also sets the order btnTinhLuong_Click walks the rows of each id in.
             Me._dtLuongThang.DefaultView.Sort = "g_nguon"
 
             ' When both or neither of the columns are visible, grouping falls back to g_sua.
