@@ -94,9 +94,10 @@ Partial Public Class BangTinhThueThuNhapForm
         Catch ex As Exception
             Call NotifyMessage.Show(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Call LogManager.LogManager.WriteLog(MessageDictionary.UpdateError & ex.Message, "", "")
+            Return False
         End Try
 
-        ' Runs whether or not the detail save failed.
+        ' Runs only when the detail save succeeded.
         Me.SetFormState(FormActionState.None)
 
         Return MyBase.ActionSave()
