@@ -216,7 +216,7 @@ Partial Class CongThucTinhLuongForm
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(44, 91)
+        Me.Label3.Location = New System.Drawing.Point(44, 39)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(55, 15)
         Me.Label3.TabIndex = 28
@@ -233,7 +233,7 @@ Partial Class CongThucTinhLuongForm
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(33, 39)
+        Me.Label2.Location = New System.Drawing.Point(33, 91)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(66, 15)
         Me.Label2.TabIndex = 27
