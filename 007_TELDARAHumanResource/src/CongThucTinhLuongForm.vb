@@ -253,18 +253,18 @@ Public Class CongThucTinhLuongForm
         ' With only fixed rows there is nothing to remove.
         If c1gThamSo_CongThuc.Rows.Count <= c1gThamSo_CongThuc.Rows.Fixed Then Exit Sub
         Try
-            Db.BeginTransaction()
             If Fx.ThongBao(CStr("Bạn có chắc muốn xoá công thức " & c1gThamSo_CongThuc(c1gThamSo_CongThuc.Row, "TEN_CT") & " không?"), _
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "Xác nhận", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                Db.BeginTransaction()
                 _oCongThuc.ResetValue()
                 ' ID_CT is assigned after ResetValue so that the reset values are tied to the
                 ' selected row.
                 _oCongThuc.ID_CT = CInt(c1gThamSo_CongThuc(c1gThamSo_CongThuc.Row, "ID_CT"))
+                _oCongThuc.Update()
+                Db.Commit(False)
                 c1gThamSo_CongThuc(c1gThamSo_CongThuc.Row, "DATA_SELECT") = 0
                 c1gThamSo_CongThuc(c1gThamSo_CongThuc.Row, "READ_ONLY") = 0
                 c1gThamSo_CongThuc(c1gThamSo_CongThuc.Row, "CONG_THUC") = ""
-                _oCongThuc.Update()
-                Db.Commit(False)
                 Fx.Alert("Đã xoá công thức!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 _Action = 0
                 SetFormMode(_Action)
