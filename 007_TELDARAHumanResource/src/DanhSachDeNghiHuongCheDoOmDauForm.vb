@@ -12,7 +12,7 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
         MyBase.New()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        m_ID_DT = m_ID_DT
+        m_ID_DTs = CStr(m_ID_DT)
     End Sub
     Public Sub New()
         MyBase.New()
@@ -68,8 +68,8 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
                     .Item("Ho_va_ten") = DTbDS_DVTT.Rows(i).Item("Ho_va_ten")
                     .Item("Ma_so") = DTbDS_DVTT.Rows(i).Item("Ma_so")
                     .Item("Ma_nv_co") = DTbDS_DVTT.Rows(i).Item("Ma_nv_co")
-                    .Item("id_dt") = DTbDS_DVTT.Rows(i).Item("Ma_nv_moi")
-                    .Item("id_dt") = DTbDS_DVTT.Rows(i).Item("Ten_chuc_vu")
+                    .Item("Ma_nv_moi") = DTbDS_DVTT.Rows(i).Item("Ma_nv_moi")
+                    .Item("Ten_chuc_vu") = DTbDS_DVTT.Rows(i).Item("Ten_chuc_vu")
                     .Item("id_dt") = DTbDS_DVTT.Rows(i).Item("id_dt")
                     .Item("id_dt") = DTbDS_DVTT.Rows(i).Item("id_dt")
                     .Item("id_dt") = DTbDS_DVTT.Rows(i).Item("id_dt")
