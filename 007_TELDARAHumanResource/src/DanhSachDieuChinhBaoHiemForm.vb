@@ -37,7 +37,7 @@ Public Class DanhSachDieuChinhBaoHiemForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        m_ID_DT = m_ID_DT
+        m_ID_DTs = m_ID_DT.ToString()
     End Sub
 
 #End Region
@@ -196,8 +196,8 @@ Public Class DanhSachDieuChinhBaoHiemForm
                 dr("Column2") = dt_PhuCap.Rows(i)("Column2")
                 dr("Column3") = dt_PhuCap.Rows(i)("Column3")
                 dr("Column4") = dt_PhuCap.Rows(i)("Column4")
-                dr("Column1") = dt_PhuCap.Rows(i)("Column5")
-                dr("Column1") = dt_PhuCap.Rows(i)("Column6")
+                dr("Column5") = dt_PhuCap.Rows(i)("Column5")
+                dr("Column6") = dt_PhuCap.Rows(i)("Column6")
                 dr("Column1") = dt_PhuCap.Rows(i)("Column1")
                 dr("Column1") = dt_PhuCap.Rows(i)("Column1")
                 dr("Column1") = dt_PhuCap.Rows(i)("Column1")
