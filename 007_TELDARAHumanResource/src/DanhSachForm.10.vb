@@ -16,7 +16,7 @@ Partial Public Class DanhSachForm
 #End Region
 
     Private Sub TimKiem_Load(sender As System.Object, e2 As System.EventArgs)
-        If DanhSachGrid.Col >= DanhSachGrid.Cols.Count Then
+        If DanhSachGrid.Col >= 0 AndAlso DanhSachGrid.Col < DanhSachGrid.Cols.Count Then
             GetCurrentID_DT()
             ' Appending "" turns a Nothing Text into an empty string before CStr.
             XuLy.ChangeTyp(CStr(sender.Text + ""), dal.UidMaSo, dal.IntMaSo, 0)
