@@ -42,7 +42,6 @@ Partial Public Class DanhSachForm
                     Else
                         mobjInfo.Num02 = 0
                     End If
-                    mobjInfo.Num02 = CInt(NVL(grdChung.Rows(intRow)("NUMBER"), 0))
                 Case "NUM_03"
                     If grdChung.GetDataDisplay(intRow, "VALUE") <> "" Then
                         mobjInfo.Num03 = CInt(NVL(grdChung.Rows(intRow)("NUMBER"), 0))
