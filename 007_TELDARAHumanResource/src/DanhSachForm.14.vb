@@ -42,8 +42,8 @@ Partial Public Class DanhSachForm
     ''' is not empty, so clearing a cell never opens a list.
     ''' </summary>
     Private Sub subSelectDanhMuc(e As Object, i As ValidateEditEventArgs)
-        If c_1flexDanhSach.Editor IsNot Nothing Then
-            If c_1flexDanhSach.Editor.Text <> "" Then
+        If c_1flexLietKeUngVien.Editor IsNot Nothing Then
+            If c_1flexLietKeUngVien.Editor.Text <> "" Then
                 Dim o As String
                 ' Appending "" turns a Nothing UserData into an empty string, so a column with no
                 ' key falls through the Select Case and opens no list.
