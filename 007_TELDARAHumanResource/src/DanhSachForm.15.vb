@@ -98,7 +98,10 @@ Partial Public Class DanhSachForm
             f.FilterIndex = 3
             If f.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 If f.FileName <> "" Then
-                    Me.picAnhThe.Image = Image.FromFile(f.FileName)
+                    Dim old As Image = Me.picAnhThe.Image
+                    Me.picAnhThe.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f.FileName)))
+                    If Me.picAnhTheLon.Image Is old Then Me.picAnhTheLon.Image = Me.picAnhThe.Image
+                    If old IsNot Nothing Then old.Dispose()
                     Me.txt_AnhThe.Tag = f.FileName
                 End If
             End If
@@ -124,7 +127,7 @@ Partial Public Class DanhSachForm
                         ' RawFormat re-encodes the picture in the format it was loaded with, such
                         ' as JPEG or PNG.
                         Me.picAnhThe.Image.Save(s, Me.picAnhThe.Image.RawFormat)
-                        b = s.GetBuffer()
+                        b = s.ToArray()
                         s.Dispose()
                         objbit2NhanSuAnhThe = New bit2NhanSuAnhThe
                         objbit2NhanSuAnhThe.ID_NhanSu = ID_NhanSu
@@ -193,6 +196,7 @@ Partial Public Class DanhSachForm
                     objbit2NhanSuAnhThe.Delete(Me.bNhanSuHoSo.ID_DT)
                     Me.picAnhThe.Image = Nothing
                     Me.picAnhThe.Tag = ""
+                    Me.txt_AnhThe.Tag = ""
                     Me.AnhThe_ShowActualSize()
                 End If
             End If
