@@ -54,9 +54,11 @@ Partial Public Class DanhSachForm
             End If
         End If
 
-        ' Runs whichever branch was taken, even when nothing was deleted, so afterwards GetChanges
-        ' on this table returns Nothing until it is edited again.
-        dplDhmrv27.AcceptChanges()
+        ' Runs whichever branch was taken. Only rows marked deleted are accepted, so other pending
+        ' edits on this table stay in GetChanges until they are saved.
+        For Each m_Row As DataRow In dplDhmrv27.Select("", "", DataViewRowState.Deleted)
+            m_Row.AcceptChanges()
+        Next
     End Sub
 
     Private Sub btnLuu_Click(sender As Object, e As EventArgs)
@@ -160,7 +162,7 @@ Partial Public Class DanhSachForm
             LoadThongTin(JFmDHn3BxM.ID_DT)
         ElseIf m_TabName = tpLichSu.Name Then
             If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID_DT)
-        ElseIf m_TabName = CStr(chkHoSo.Checked) Then
+        Else
             dplDhmrv27.RejectChanges()
         End If
     End Sub
