@@ -33,8 +33,7 @@ Partial Public Class DanhSachNghiHuuForm
             Select Case (Loai_BC)
                 Case frmPrint_Options_QD_TB.LOAI_BAO_CAO.TB
                     nd = "tb." & Classes.clsThemTSTheoBP.truong_ID_Doi_Tuong & " = " & m_ID_DT.ToString()
-                Case frmPrint_Options_QD_TB.LOAI_BAO_CAO.QD
-                Case frmPrint_Options_QD_TB.LOAI_BAO_CAO.XN
+                Case frmPrint_Options_QD_TB.LOAI_BAO_CAO.QD, frmPrint_Options_QD_TB.LOAI_BAO_CAO.XN
                     nd = "dof." & Classes.clsDangKyOffMuaHe.truong_ID_Doi_Tuong & " = " & m_ID_DT.ToString()
             End Select
         Catch ex As Exception
