@@ -12,10 +12,12 @@ Public Class DanhSachNghiViecReportForm
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If Not dtpTuNgay.ValueIsDbNull Then
+        If Not dtpTuNgay.ValueIsDbNull AndAlso Not dtpDenNgay.ValueIsDbNull Then
             ' False marks a confirmed choice.
             dlgNgayThoiViec(CDate(dtpTuNgay.Value), CDate(dtpDenNgay.Value), False)
             Me.Close()
+        ElseIf Not dtpTuNgay.ValueIsDbNull Then
+            TELDARA.CoreLib.Fx.Alert("Chưa nhập ngày kết thúc", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
         Else
             TELDARA.CoreLib.Fx.Alert("Chưa nhập ngày bắt đầu", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
         End If
