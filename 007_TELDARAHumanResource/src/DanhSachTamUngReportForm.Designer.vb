@@ -171,7 +171,7 @@ Partial Class DanhSachTamUngReportForm
         Me.GroupBox1.Size = New System.Drawing.Size(380, 56)
         Me.GroupBox1.TabIndex = 18
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Mã nhân viên"
+        Me.GroupBox1.Text = "Thời gian"
         '
         'cmbthang
         '
