@@ -21,7 +21,7 @@ Public Class DanhSachTamUngReportForm
         Me.cmbNam.Text = "2020"
         Me.lbltieude.Text = ftieude
         ' Grid row i is filled from table row i. The grid has no fixed rows, so each row index
-        ' equals the table position, which C1Bo_Phan_Click relies on.
+        ' equals the table position.
         dtgrid = Db.LoadTable("SP_DANH_SACH_PHONG_BAN", False)
         If dtgrid.Rows.Count > 0 Then
             Me.C1Bo_Phan.Rows.Count = dtgrid.Rows.Count
@@ -93,7 +93,7 @@ Public Class DanhSachTamUngReportForm
     End Sub
 
     ''' <summary>
-    ''' A child is matched when its Cap_tren equals the parent's grid row index, not its Phong_ban.
+    ''' A child is matched when its Cap_tren equals the parent's Phong_ban.
     ''' Only rows below the clicked row are scanned, so children must come after their parent.
     ''' </summary>
     Private Sub C1Bo_Phan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C1Bo_Phan.Click
@@ -101,7 +101,7 @@ Public Class DanhSachTamUngReportForm
         With Me.C1Bo_Phan
             If .RowSel < 0 Then Exit Sub
             If .Rows(.RowSel)("Chon") = True Then
-                iCha = .RowSel
+                iCha = CInt(.Rows(.RowSel)("Phong_ban"))
                 i = .RowSel
                 Do While i < .Rows.Count - 1
                     i += 1
@@ -113,7 +113,7 @@ Public Class DanhSachTamUngReportForm
                     End If
                 Loop
             Else
-                iCha = .RowSel
+                iCha = CInt(.Rows(.RowSel)("Phong_ban"))
                 i = .RowSel
                 Do While i < .Rows.Count - 1
                     i += 1
