@@ -129,7 +129,7 @@ Partial Class DanhSachTuyenDungReportForm
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(125, 15)
         Me.Label2.TabIndex = 222
-        Me.Label2.Text = "Đến ngày"
+        Me.Label2.Text = "Bộ phận phòng ban"
         '
         'Label4
         '
@@ -138,7 +138,7 @@ Partial Class DanhSachTuyenDungReportForm
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(57, 15)
         Me.Label4.TabIndex = 224
-        Me.Label4.Text = "Bộ phận phòng ban"
+        Me.Label4.Text = "Đến ngày"
         '
         'GroupBox1
         '
