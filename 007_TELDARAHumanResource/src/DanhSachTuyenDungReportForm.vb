@@ -44,7 +44,7 @@ Public Class DanhSachTuyenDungReportForm
         strReportSource = strReportSource + ("" & Me.c1dTuNgay.Value & "" & Me.c1dDenNgay.Value & "")
         ' The department filter is added only when a department is selected.
         If Me.cmbID_BP.SelectedValue Is Nothing = False Then
-            strReportSource = strReportSource + (" AND NHAN_VIEN.ID_BP = '" & Me.cmbID_BP.SelectedValue)
+            strReportSource = strReportSource + (" AND NHAN_VIEN.ID_BP = '" & Me.cmbID_BP.SelectedValue & "'")
         End If
         ' Runs on each preview, so the path reflects the checkbox at click time.
         SetReportParam()
