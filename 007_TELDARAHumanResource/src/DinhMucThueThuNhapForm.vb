@@ -93,7 +93,7 @@ Public Class DinhMucThueThuNhapForm
         End If
         With Me.c1nPTR_TTN
             ' Drop the blank entry row added by edit mode so it is not reported as missing data.
-            If .Rows(.Rows.Count - 1)("MA_DM").ToString = "" Then
+            If .Rows(.Rows.Count - 1)("MA_DM").ToString = "" AndAlso .Rows(.Rows.Count - 1)("TIEN_MIN").ToString = "" AndAlso .Rows(.Rows.Count - 1)("TIEN_MAX").ToString = "" AndAlso .Rows(.Rows.Count - 1)("PTR_TTN").ToString = "" Then
                 .RemoveItem(.Rows.Count - 1)
             End If
             If .Rows.Count > 1 Then
@@ -148,7 +148,7 @@ Public Class DinhMucThueThuNhapForm
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If Me.c1nPTR_TTN.Rows.Count <= 0 Then
+        If Me.c1nPTR_TTN.Rows.Count <= 1 OrElse (Me.c1nPTR_TTN.Rows.Count = 2 AndAlso Trim(Me.c1nPTR_TTN.Rows(1)("ID_DM").ToString) = "") Then
             Fx.ThongBao("Không có dữ liệu để xóa.", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Exit Sub
         End If
