@@ -35,16 +35,19 @@ Public Class Form2
                     Catch ex As Exception
                         ThongBao("File bị lỗi" & ex.Message & ". Đã tạo lại file.", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1)
                         LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
+                        _Ds.Reset()
                         _Ds.Tables.Add(LoadTable("SELECT * FROM tblDictionary", False))
                         ' Later code finds the table only by the name Dong.
                         _Ds.Tables(0).TableName = "Dong"
                         _Ds.WriteXml(PathFile & "\DictionaryThao.xml", XmlWriteMode.WriteSchema)
+                        _Ds.Clear()
                         _Ds.ReadXml(PathFile & "\DictionaryThao.xml")
                     End Try
                 Else
                     _Ds.Tables.Add(LoadTable("SELECT * FROM tblDictionary", False))
                     _Ds.Tables(0).TableName = "Dong"
                     _Ds.WriteXml(PathFile & "\DictionaryThao.xml", XmlWriteMode.WriteSchema)
+                    _Ds.Clear()
                     _Ds.ReadXml(PathFile & "\DictionaryThao.xml")
                 End If
             Else
@@ -52,6 +55,7 @@ Public Class Form2
                 _Ds.Tables.Add(LoadTable("SELECT * FROM tblDictionary", False))
                 _Ds.Tables(0).TableName = "Dong"
                 _Ds.WriteXml(PathFile & "\DictionaryThao.xml", XmlWriteMode.WriteSchema)
+                _Ds.Clear()
                 _Ds.ReadXml(PathFile & "\DictionaryThao.xml")
             End If
         Catch ex As Exception
@@ -71,6 +75,10 @@ Public Class Form2
     End Sub
 
     Private Sub btnnhan_Click(sender As Object, e As EventArgs) Handles btnnhan.Click
+        If _Ds.Tables("Dong") Is Nothing Then
+            Me.Close()
+            Exit Sub
+        End If
         Dim id As Integer = _Ds.Tables!Dong.Rows.Count() - 1
         Dim i As Integer = 0
         While i <= id
