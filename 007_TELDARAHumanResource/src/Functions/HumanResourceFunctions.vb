@@ -125,6 +125,7 @@ Module HumanResourceFunctions
             ' Modal, so this call does not return until the history window is closed.
             .ShowDialog()
         End With
+        _View.Dispose()
 
     End Sub
 #End Region
@@ -386,7 +387,7 @@ Module HumanResourceFunctions
 
         Using dialog As New SaveFileDialog
             With dialog
-                .Filter = "Excel Workbook Files (*.xlsx)|*.xlsx"
+                .Filter = "Word Document Files (*.docx)|*.docx"
                 .FileName = strFileName
                 If .ShowDialog = DialogResult.OK Then
                     strFileName = .FileName
@@ -414,9 +415,9 @@ Module HumanResourceFunctions
     End Sub
 
     Private Sub ExportToExcel_DoWork(ByVal sender As Object, ByVal e As WaitWindowEventArgs)
-        ' Stays -1 when Db.SelectTableSP returns Nothing, because neither branch below then sets a
+        ' Stays empty when Db.SelectTableSP returns Nothing, because neither branch below then sets a
         ' result.
-        e.Result = -1
+        e.Result = String.Empty
         Try
             e.Window.Message = "Đang khởi tạo tập tin Word..."
 
