@@ -71,9 +71,9 @@ Partial Public Class HeSoLuongForm
             Me.erHoSo.SetError(Me.cmbNgach, "")
             If ObjectSender Is Nothing Then ObjectSender = Me.cmbNgach
         ElseIf Me.DTNGACHLUONG.CheckExist(CInt(Me.cmbNgach.SelectedValue), CInt(Me.cmbID_BAC_LUONG.SelectedValue)) Then
-            ' A duplicate scale and grade is an error only when adding; an edited entry would
-            ' match its own record.
-            If Me.State = eSTATE.Adding Then
+            ' A duplicate scale and grade is an error when adding, or when a record other than the
+            ' edited one holds the pair; an edited entry keeping its pair matches only its own record.
+            If Me.State = eSTATE.Adding OrElse Me.DTNGACHLUONG.LoadTable_HSL(CInt(Me.cmbNgach.SelectedValue), CInt(Me.cmbID_BAC_LUONG.SelectedValue)).Select("ID_HE_SO_LUONG <> " & Me.DTNGACHLUONG.ID).Length > 0 Then
                 iErrorCount += 1
                 Me.erHoSo.SetError(Me.cmbID_BAC_LUONG, "")
                 If ObjectSender Is Nothing Then ObjectSender = Me.cmbID_BAC_LUONG
