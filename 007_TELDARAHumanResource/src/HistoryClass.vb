@@ -157,6 +157,8 @@ Public Class HistoryClass
             DicDescription = ""
             m_KeyArray = New String() {}
             m_ShowColumnArray = New String() {}
+            m_NotNullColumnsDescription = ""
+            m_NotNullColumns = New String() {}
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
@@ -240,6 +242,11 @@ Public Class HistoryClass
         End Get
         Set(ByVal value As String)
             m_ShowColumnsDescription = value
+            If m_ShowColumnsDescription Is Nothing OrElse m_ShowColumnsDescription.Trim() = "" Then
+                m_ShowColumnArray = New String() {}
+            Else
+                m_ShowColumnArray = m_ShowColumnsDescription.Split(New Char() {","c})
+            End If
         End Set
     End Property
 
@@ -312,6 +319,7 @@ Public Class HistoryClass
             If strInfo = "" Then
                 ResetValue()
             Else
+                ResetValue()
                 strInfo = Fx.XmlTELDARA_GetQuoteContent(strInfo, "", "")
                 Dim htInfo As Hashtable = Fx.XmlTELDARA_ToHashTable(strInfo, "", "{"c, "")
                 TableName = CStr(DataHelper.GetValue(htInfo(""), _Type))
@@ -494,6 +502,7 @@ Public Class HistoryClass
 
     Public Function SelectRows(ByVal TableName As String, ByVal DataColumns As String, ByVal ShowColumns As String, ByVal SearchColumn As String, Optional ByRef SearchValue As String = Nothing, Optional ByRef DataSource As DataTable = Nothing) As DataRow()
         Try
+            m_RowsInfo = New DataRow() {}
             If DataSource IsNot Nothing Then
                 If SearchValue IsNot Nothing Then
                     If IsNumeric(SearchValue) Then
