@@ -93,7 +93,7 @@ Partial Public Class HistoryForm
             Else
                 Me.WindowState = FormWindowState.Normal
             End If
-        ElseIf i.KeyCode = Keys.F12 And Not Me.btnF12.Enabled Then
+        ElseIf i.KeyCode = Keys.F12 And Me.btnF12.Enabled Then
             btnF12_Click(Me.btnF12, i)
         ElseIf i.KeyCode = Keys.Return Then
             ' Enter stays with the grid while it has focus and does not confirm the form.
