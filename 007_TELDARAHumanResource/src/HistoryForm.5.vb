@@ -107,10 +107,11 @@ Partial Public Class HistoryForm : Inherits FormBase16
         ' The record is deleted through moGL first, and the grid row is removed only when more
         ' than 0 rows were reported.
         If moGL.DeleteData(moGL.KeyField, c1gList(c1gList.Row, moGL.KeyField)) <= 0 Then Exit Sub
+        Dim drvL_Row As DataRowView = TryCast(c1gList.Rows(c1gList.Row).DataSource, DataRowView)
         c1gList.RemoveItem(c1gList.Row)
-        ' AcceptChanges applies to the whole table, so the removed row is not deleted again on
-        ' save and any other unsaved edits are accepted too.
-        m_DataSource.AcceptChanges()
+        ' AcceptChanges applies only to the removed row, so it is not deleted again on save
+        ' and other unsaved edits stay pending.
+        If drvL_Row IsNot Nothing Then drvL_Row.Row.AcceptChanges()
         sender.Refresh()
     End Sub
 
