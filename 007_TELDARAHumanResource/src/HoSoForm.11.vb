@@ -57,7 +57,7 @@ Partial Public Class HoSoForm
 
         If cboBacLuong.SelectedIndex = -1 Then
             i += 1
-            SetErrorIcon(cbDiaChiThuongTru, ErrorProvider1, MessageString.Item(567166), ErrorIconAlignment.MiddleLeft)
+            SetErrorIcon(cboBacLuong, ErrorProvider1, MessageString.Item(567166), ErrorIconAlignment.MiddleLeft)
             cboBacLuong.Focus()
             sMsg = sMsg & MessageString.Item(567210)
         End If
