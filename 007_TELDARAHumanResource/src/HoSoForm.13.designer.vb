@@ -430,7 +430,6 @@ Partial Class HoSoForm
         '
         'GrpHDLD
         '
-        Me.GrpHDLD.Controls.Add(Me.Label33)
         Me.GrpHDLD.Font = New System.Drawing.Font("Times New Roman", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GrpHDLD.Location = New System.Drawing.Point(-167, -35)
         Me.GrpHDLD.Name = "GrpHDLD"
