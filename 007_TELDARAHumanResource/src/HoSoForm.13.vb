@@ -231,7 +231,9 @@ Partial Public Class HoSoForm
             If Trim(OpenFileDialog1.FileName) <> "" And txtPath.Text.Trim <> OpenFileDialog1.FileName.Trim Then
                 With PicImage2
                     ' Image.FromFile keeps the file open until the image is disposed.
+                    Dim oldImage As Image = .Image
                     .Image = Image.FromFile(OpenFileDialog1.FileName)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                     .SizeMode = PictureBoxSizeMode.StretchImage
                     .BorderStyle = BorderStyle.Fixed3D
                 End With
