@@ -135,7 +135,7 @@ Partial Public Class BanHangForm
         If GetDataValue(CallByName(sender, GetResourceString(17036), CallType.Get), 0) <> 0 Then
             SetControlTabStop(GetCalculateCkButton(Me), True)
         Else
-            SetControlTabStop(GetCalculateCkButton(Me), True)
+            SetControlTabStop(GetCalculateCkButton(Me), False)
         End If
     End Sub
 
