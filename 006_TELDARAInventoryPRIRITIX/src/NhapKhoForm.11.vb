@@ -58,7 +58,7 @@ Partial Public Class NhapKhoForm
         tmp_MA = "MA_DT"
         ' MA_DT is the one column set without an existence check, so the grid must always have
         ' it. MA_KH and MA_NHACC share this same partner combo.
-        sender.getColumn(tmp_MA).Style.Editor = cmb
+        sender.getColumn(tmp_MA).Editor = cmb
 
         tmp_MA = "MA_KH"
         If sender.getColumn(tmp_MA) IsNot Nothing Then
