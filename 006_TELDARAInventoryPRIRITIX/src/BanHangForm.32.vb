@@ -43,9 +43,9 @@ Partial Public Class BanHangForm
         Select Case _cot
             Case GetResourceString(11146)
                 ' A date strictly later than the voucher date raises a message only. The
-                ' edited value is kept and the handler goes on. CDate throws on a cell value
-                ' it cannot convert.
-                If CDate(LateIndexGetValue(sender, New Object() {e.Row, e.Col}, Nothing)) > CDate(GetTextValue(GetVoucherDate(Me))) Then
+                ' edited value is kept and the handler goes on. An empty cell is skipped; CDate
+                ' throws on any other cell value it cannot convert.
+                If Not IsDataEmpty(LateIndexGetValue(sender, New Object() {e.Row, e.Col}, Nothing)) AndAlso CDate(LateIndexGetValue(sender, New Object() {e.Row, e.Col}, Nothing)) > CDate(GetTextValue(GetVoucherDate(Me))) Then
                     ShowMessage(GetResourceString(20574), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 End If
             Case _prefix & GetResourceString(10364)
