@@ -122,10 +122,10 @@ Partial Public Class BanHangForm
             SetControlTag2(GetPaymentTermCombo(Me), GetSelectedFlag(GetPaymentTermCombo(Me)))
         End If
 
-        ' The stored rate replaces whatever rate the combo gave just above. A zero rate is
-        ' shown as 1, so a record with no rate still shows a usable multiplier.
+        ' The stored rate replaces whatever rate the combo gave just above. A zero rate keeps
+        ' the combo's rate, or 1 when the combo has no selection.
         If GetIssueExchangeRate(_goodsIssue) = 0 Then
-            SetC1TextBoxValue(GetUnitPrice(Me), 1)
+            If GetSelectedIndex(GetPaymentTermCombo(Me)) < 0 Then SetC1TextBoxValue(GetUnitPrice(Me), 1)
         Else
             SetC1TextBoxValue(GetUnitPrice(Me), GetIssueExchangeRate(_goodsIssue))
         End If
