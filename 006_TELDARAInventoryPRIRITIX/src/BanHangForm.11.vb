@@ -184,6 +184,7 @@ Partial Public Class BanHangForm
            ' The busy flag stays set while the parts load, so OnFormShown skips refreshing column
            ' visibility until loading is done.
            SetFormBusy(Me, True)
+           Try
            loadPSTH(ID_PS)
            loadPSCT()
            loadPSCP()
@@ -219,7 +220,9 @@ Partial Public Class BanHangForm
            End If
 
            loadXuatDichDanh()
+           Finally
            SetFormBusy(Me, False)
+           End Try
            ' These run after the busy flag is cleared and after the state may have been forced to
            ' 21.
            setviewMA_KHO()
