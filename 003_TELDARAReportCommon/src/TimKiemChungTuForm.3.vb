@@ -54,7 +54,7 @@ Partial Public Class TimKiemChungTuForm
             FlexGroupData.AllowFiltering = True
             FlexGroupData.Visible = True
 
-            If m_DataSource.Rows.Count > 0 Then
+            If Not m_DataSource Is Nothing AndAlso m_DataSource.Rows.Count > 0 Then
                 ' lblRecNo.Tag serves as a composite format string, and the row count fills {0}.
                 lblRecNo.Text = String.Format(lblRecNo.Tag, m_DataSource.Rows.Count)
                 lblRecNo.Visible = True
