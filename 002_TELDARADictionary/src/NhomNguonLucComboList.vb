@@ -148,8 +148,8 @@ Public Class NhomNguonLucComboList
                     Me.Model.ImportFromDR(dr)
                 End If
             End If
-            MyBase.OnValidating(e)
         End If
+        MyBase.OnValidating(e)
     End Sub
 
     <Browsable(False)>
