@@ -145,8 +145,8 @@ Public Class YeuToPhiComboList
                     Me.Model.ImportFromDR(dr)
                 End If
             End If
-            MyBase.OnValidating(e)
         End If
+        MyBase.OnValidating(e)
     End Sub
 
     Public Sub LoadDataSource()
