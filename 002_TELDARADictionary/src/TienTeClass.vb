@@ -563,7 +563,7 @@ Public Class TienTeClass
         Dim StrSQL As String = "Select * FROM [bit1TienTe] WHERE MA_TT=@MA_TT"
         Try
             ' A Nothing code is sent as an empty string. An error is logged and shown, then
-            ' reported as False, the same as "not found".
+            ' reported as True, so the code is not taken as free.
             Dim dtTemp As DataTable = Db.LoadTable(StrSQL, New DbParameter() {New DbParameter("@MA_TT", If(StrMATT, String.Empty))})
             If dtTemp.Rows.Count > 0 Then
                 Return True
@@ -573,6 +573,7 @@ Public Class TienTeClass
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(ex.Message, 5)
+            Return True
         End Try
         Return False
     End Function
@@ -590,6 +591,7 @@ Public Class TienTeClass
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(ex.Message, 5)
+            Return True
         End Try
         Return False
     End Function
