@@ -4,7 +4,8 @@ Imports TELDARA.LogManager
 
 ''' <summary>
 ''' Holds one row of bit1NhomVAT (VAT groups). Every database method catches its own exceptions, logs them
-''' and shows a message, so callers only see 0, False or Nothing on failure.
+''' and shows a message, so callers only see 0, False or Nothing on failure (True from a
+''' duplicate-code check, so the code is not taken as free).
 ''' </summary>
 Public Class NhomVATClass
 
@@ -145,6 +146,7 @@ Public Class NhomVATClass
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.ThongBao(App.Message_Error & ex.Message())
+            Return True
         End Try
         Return False
     End Function
