@@ -96,7 +96,7 @@ Public Class BoPhanComboList
         MyBase.ActionSelectedValueChanged()
     End Sub
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
-        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then Exit Sub
+        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then MyBase.OnValidating(e) : Exit Sub
         If MyBase.SelectedIndex < 0 Then
             Dim keyword As Object = MyBase.Text
             Dim dr = Model.SelectList(OwnerForm, Me, MyBase.DataSource, String.Join(";", {ValueMember, DisplayMember}), DisplayMember, keyword, FilterString)
@@ -116,8 +116,10 @@ Public Class BoPhanComboList
             Cursor = Cursors.WaitCursor
             Dim _table = m_clsBoPhan.LoadTableByDonVi(If(ID_DV <> 0, ID_DV, SessionHelper.ID_DV))
             If _table IsNot Nothing AndAlso FilterString <> "" Then _table.DefaultView.RowFilter = FilterString
+            Dim _currentId As Integer = m_clsBoPhan.GetValue(Of Integer)(ValueMember, 0)
             DisplayFields = ControlExtentions.SetupDataSource(Me, _table, DisplayColumns, ValueMember)
-            SelectedIndex = -1
+            ' A value already held by the model is kept; otherwise nothing is selected.
+            If _currentId <> 0 Then SelectedValue = _currentId Else SelectedIndex = -1
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
