@@ -97,7 +97,7 @@ Public Class KhoComboList
         MyBase.ActionSelectedValueChanged()
     End Sub
     Protected Overrides Sub OnValidating(e As CancelEventArgs)
-        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then Exit Sub
+        If DesignMode Or SelectListMode <= 0 Or (SelectListMode = 1 And String.IsNullOrEmpty(MyBase.Text)) Then MyBase.OnValidating(e) : Exit Sub
         If MyBase.SelectedIndex < 0 Then
             Dim keyword As Object = MyBase.Text
             Dim dr = Model.SelectList(OwnerForm, Me, MyBase.DataSource, String.Join(";", {ValueMember, DisplayMember}), DisplayMember, keyword, ID_DV, DataSourceByUserRight)
@@ -117,8 +117,10 @@ Public Class KhoComboList
             Cursor = Cursors.WaitCursor
             Dim _table = If(DataSourceByUserRight, m_clsKho.LoadTableUserRightKho(0, ID_DV), m_clsKho.LoadTable())
             If _table IsNot Nothing AndAlso FilterString <> "" Then _table.DefaultView.RowFilter = FilterString
+            Dim _currentId As Integer = m_clsKho.GetValue(Of Integer)(ValueMember, 0)
             DisplayFields = ControlExtentions.SetupDataSource(Me, _table, DisplayColumns, ValueMember)
-            SelectedIndex = -1
+            ' A value already held by the model is kept; otherwise nothing is selected.
+            If _currentId <> 0 Then SelectedValue = _currentId Else SelectedIndex = -1
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
