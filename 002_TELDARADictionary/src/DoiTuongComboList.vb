@@ -130,7 +130,10 @@ Public Class DoiTuongComboList
             Me.IsBusy = True
             Me.Cursor = Cursors.WaitCursor
             Dim dt As DataTable = m_clsDoiTuong.LoadTable(False)
+            Dim currentId As Integer = PropertyHelper.GetValue(Of Integer)(Model, MyBase.ValueMember, 0)
             Me.DisplayFields = Me.SetupDataSource(dt, Me.DisplayColumns, MyBase.ValueMember)
+            ' A value already held by the model is kept.
+            If currentId <> 0 Then Me.SelectedValue = currentId
         Catch ex As Exception
             LogManager.LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -155,7 +158,7 @@ Public Class DoiTuongComboList
     Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
         ' SelectOnly and lower modes are not checked, and the early return skips
         ' MyBase.OnValidating.
-        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then Return
+        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then MyBase.OnValidating(e) : Return
         If Me.SelectedIndex < 0 Then
 
             Dim sText = Me.Text
