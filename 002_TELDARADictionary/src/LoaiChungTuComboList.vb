@@ -137,9 +137,8 @@ Public Class LoaiChungTuComboList
     End Property
 
     Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
-        ' Modes ordered at or below SelectOnly skip the check. Returning here also skips
-        ' MyBase.OnValidating, so no Validating event is raised.
-        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then Return
+        ' Modes ordered at or below SelectOnly skip the check; the Validating event is still raised.
+        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then MyBase.OnValidating(e) : Return
         If Me.SelectedIndex < 0 Then
 
             Dim sText = Me.Text
@@ -166,7 +165,10 @@ Public Class LoaiChungTuComboList
             ' cleared.
             If String.IsNullOrEmpty(MyBase.DisplayMember) Then MyBase.DisplayMember = "MA_LOAI_CT"
             If String.IsNullOrEmpty(MyBase.ValueMember) Then MyBase.ValueMember = "ID_LOAI_CT"
+            Dim currentId As Integer = PropertyHelper.GetValue(Of Integer)(Model, MyBase.ValueMember, 0)
             Me.DisplayFields = Me.SetupDataSource(dt, Me.DisplayColumns, MyBase.ValueMember)
+            ' A value already held by the model is kept.
+            If currentId <> 0 Then Me.SelectedValue = currentId
         Catch ex As Exception
             LogManager.LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
