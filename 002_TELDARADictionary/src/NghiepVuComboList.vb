@@ -143,6 +143,7 @@ Public Class NghiepVuComboList
         ' Checking is skipped in design mode, for modes up to MustExistText, and for AllowText
         ' with empty text.
         If (DesignMode Or SelectListMode <= SelectMode.MustExistText Or (SelectListMode = SelectMode.AllowText And String.IsNullOrEmpty(Me.Text))) Then
+            MyBase.OnValidating(e)
             Return
         End If
         If (Me.SelectedIndex < 0) Then 'Không có thông tin đối tượng được chọn
@@ -176,7 +177,10 @@ Public Class NghiepVuComboList
             If String.IsNullOrEmpty(ValueMember) Then
                 ValueMember = "ID_NVU"
             End If
+            Dim currentId As Integer = Model.GetValue(Of Integer)(ValueMember, 0)
             DisplayFields = ControlExtentions.SetupDataSource(Me, dtb, DisplayColumns, ValueMember)
+            ' A value already held by the model is kept.
+            If currentId <> 0 Then SelectedValue = currentId
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
