@@ -138,7 +138,7 @@ Public Class NguonLucComboList
     Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
         ' Below or at SelectOnly nothing is checked. An early return also bypasses
         ' MyBase.OnValidating.
-        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then Return
+        If Me.DesignMode Or Me.SelectListMode <= eSelectListMode.SelectOnly Or (Me.SelectListMode = eSelectListMode.SelectOrAdd And String.IsNullOrEmpty(Me.Text)) Then MyBase.OnValidating(e) : Return
         If Me.SelectedIndex < 0 Then
 
             Dim sText = Me.Text
@@ -170,7 +170,10 @@ Public Class NguonLucComboList
             If String.IsNullOrEmpty(MyBase.DisplayMember) Then MyBase.DisplayMember = "MA_NL"
             ' Rows are keyed by ValueMember, hence the defaults when it is empty.
             If String.IsNullOrEmpty(MyBase.ValueMember) Then MyBase.ValueMember = "ID_NL"
+            Dim currentId As Integer = PropertyHelper.GetValue(Of Integer)(Model, MyBase.ValueMember, 0)
             Me.DisplayFields = Me.SetupDataSource(dt, Me.DisplayColumns, MyBase.ValueMember)
+            ' A value already held by the model is kept.
+            If currentId <> 0 Then Me.SelectedValue = currentId
         Catch ex As Exception
             LogManager.LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
