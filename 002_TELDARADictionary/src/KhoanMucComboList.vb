@@ -135,7 +135,7 @@ Public Class KhoanMucComboList
 
     Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
         'Ghi đè Validating (Hay trigger ko làm vậy, nếu ko sẽ bị OverRides
-        If DesignMode Or SelectListMode <= 0 Or SelectListMode = 1 And String.IsNullOrEmpty(Text) Then Exit Sub
+        If DesignMode Or SelectListMode <= 0 Or SelectListMode = 1 And String.IsNullOrEmpty(Text) Then MyBase.OnValidating(e) : Exit Sub
 
         '1. Nếu đang đứng ở SelectedIndex chưa chọn -> Đưa giá trị Text hiện tại lên cho Model.SelectList
         If SelectedIndex < 0 Then
