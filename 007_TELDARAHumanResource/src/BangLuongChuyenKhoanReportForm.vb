@@ -116,6 +116,7 @@ Public Class BangLuongChuyenKhoanReportForm
             Me.Cursor = System.Windows.Forms.Cursors.Default
             orpt.ShowPreview(Me)
         Catch ex As Exception
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
