@@ -24,8 +24,7 @@ Public Class TongHopThuNhapNamReportForm
         lbltieude.Text = fTieude
         _Datatable = Db.LoadTable("EXEC hrmBo_Phan_DanhSach", False)
         If _Datatable.Rows.Count > 0 Then
-            ' The grid has no fixed rows, so grid row i is department row i, which is what the
-            ' parent check in C1Bo_Phan_Click relies on.
+            ' The grid has no fixed rows, so grid row i is department row i.
             C1Bo_Phan.Rows.Count = _Datatable.Rows.Count
             For i As Integer = 0 To _Datatable.Rows.Count - 1
                 With C1Bo_Phan.Rows(i)
@@ -151,10 +150,9 @@ Public Class TongHopThuNhapNamReportForm
                 ' parent.
                 Do While i < .Rows.Count - 1
                     i += 1
-                    ' Bo_Phan_Cha is compared with the grid row index of the parent, and 0 means
-                    ' no parent; every scanned row needs a numeric value here. Only direct
-                    ' children are matched, not grandchildren.
-                    If CInt(.Rows(i)("Bo_Phan_Cha")) > 0 And CInt(.Rows(i)("Bo_Phan_Cha")) = selRow Then
+                    ' Bo_Phan_Cha (the parent's code) is compared with the parent's Ma_Bo_Phan,
+                    ' and "" means no parent. Only direct children are matched, not grandchildren.
+                    If CStr(.Rows(i)("Bo_Phan_Cha")) <> "" And CStr(.Rows(i)("Bo_Phan_Cha")) = CStr(.Rows(selRow)("Ma_Bo_Phan")) Then
                         .Rows(i)("Chon") = 1
                         ' A ticked child is locked so it cannot be unticked while its parent is
                         ' ticked.
@@ -166,7 +164,7 @@ Public Class TongHopThuNhapNamReportForm
                 i = .RowSel
                 Do While i < .Rows.Count - 1
                     i += 1
-                    If CInt(.Rows(i)("Bo_Phan_Cha")) > 0 And CInt(.Rows(i)("Bo_Phan_Cha")) = selRow Then
+                    If CStr(.Rows(i)("Bo_Phan_Cha")) <> "" And CStr(.Rows(i)("Bo_Phan_Cha")) = CStr(.Rows(selRow)("Ma_Bo_Phan")) Then
                         ' Unticking the parent only unlocks the children; their ticks are kept.
                         .Rows(i).AllowEditing = True
                     End If
