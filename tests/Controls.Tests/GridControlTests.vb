@@ -113,6 +113,21 @@ Public Class GridControlTests
     End Sub
 
     <Fact>
+    Public Sub RestoreCaption_gives_back_scroll_bars_and_a_date_format()
+        Dim dt As DataTable = Table()
+        dt.Columns.Add("Day", GetType(DateTime))
+        Dim g As TestGrid = BoundGrid(dt)
+        g.ScrollAutoHide = False
+        g.ScrollBars = ScrollBars.Both
+        g.Cols("Day").Format = "dd/MM/yyyy"
+        g.BackupCaption()
+        g.Cols("Day").Format = ""
+        g.RestoreCaption()
+        Assert.Equal(ScrollBars.Both, g.ScrollBars)
+        Assert.Equal("dd/MM/yyyy", g.Cols("Day").Format)
+    End Sub
+
+    <Fact>
     Public Sub SelectItem_without_a_match_falls_back_to_the_first_data_row()
         Dim g As TestGrid = BoundGrid(Table())
         Assert.Equal(3, g.SelectItem("C3", "Code"))

@@ -53,6 +53,17 @@ Public Class InputControlTests
     End Sub
 
     <Fact>
+    Public Sub BitsComboBox_binding_again_keeps_the_drop_down_width()
+        Dim dt As New DataTable()
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add("Alpha")
+        Dim c As New BitsComboBox() With {.DropDownWidth = 150}
+        c.Datasource = dt
+        c.Datasource = dt
+        Assert.Equal(150, c.DropDownWidth)
+    End Sub
+
+    <Fact>
     Public Sub BitsComboBox_typing_over_the_selected_text_gives_the_typed_item()
         Dim c As New BitsComboBox() With {.AutoFillStyle = BitsComboBox.enmAutoFillStyle.ItemText}
         c.Items.AddRange({"2025", "2026"})

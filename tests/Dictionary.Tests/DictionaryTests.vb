@@ -318,4 +318,249 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    ' A value set before the list is loaded stays chosen (and shown in the link box) when the list loads on first open.
+    <Fact>
+    Public Sub CurrencyAndAccountListsKeepTheChosenValueWhenTheyFirstLoad()
+        Dim c = Code()
+        Db.Execute("INSERT INTO bit1TienTe (MA_TT, TEN_TT, NOI_TE) VALUES (@M, @M, 0)", New DbParameter("@M", c))
+        Try
+            Dim id = CInt(Db.ExecuteScalar("SELECT ID_TT FROM bit1TienTe WHERE MA_TT = @M", New DbParameter("@M", c)))
+            Dim acc = CInt(Db.ExecuteScalar("SELECT ID_TK FROM bit1TaiKhoan WHERE MA_TK = '112'"))
+            Using f As New Form, tt As New TienTeComboList, tk As New TaiKhoanComboList, link As New TextBox
+                f.Controls.AddRange({tt, tk, link})
+                f.Show()
+                tt.LinkControl = link
+                tt.SelectedValue = id
+                Assert.Equal(c, link.Text)
+                tt.LoadDataSource()
+                Assert.Equal(id, CInt(tt.SelectedValue))
+                tk.SelectedValue = acc
+                tk.LoadDataSource()
+                Assert.Equal(acc, CInt(tk.SelectedValue))
+            End Using
+        Finally
+            Db.Execute("DELETE FROM bit1TienTe WHERE MA_TT = @M", New DbParameter("@M", c))
+        End Try
+    End Sub
+
+    ' Answers every message box with Yes until the returned timer is stopped.
+    Private Shared Function AnswerYes() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If w.GetType().FullName.Contains("MessageBox") Then w.DialogResult = DialogResult.Yes
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub CurrencyFormStaysOpenWhenTheSaveOnClosingIsRefused()
+        Dim t As Timer = Nothing
+        Try
+            Using f As New TienTeForm
+                f.Show()
+                Application.DoEvents()
+                ' Added with no code, then closed with Yes to saving: the save is refused, so the form stays open.
+                CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+                t = AnswerYes()
+                CType(Ctl(f, "btnClose"), ToolStripButton).PerformClick()
+                Assert.False(f.IsDisposed)
+            End Using
+        Finally
+            If t IsNot Nothing Then t.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExchangeRateFormShowsTheRateAndKeepsARefusedEntry()
+        Dim g As New TyGiaClass With {.ID_TT = 1, .NGAY_AD = New Date(1900, 1, 1).AddDays(New Random().Next(30000)), .TY_GIA = 23456.5D}
+        g.Insert()
+        Dim t As Timer = Nothing
+        Try
+            Using f As New TyGiaForm
+                f.Show()
+                Application.DoEvents()
+                Dim first = CType(CType(Ctl(f, "ListTGTT"), ListView).Items(0), TELDARA.Controls.ListViewItemEx).RowInfo
+                Assert.Equal(CDec(first("TY_GIA")), CDec(CType(Ctl(f, "txtTG"), Object).Value))
+                ' Added with no currency, then closed with Yes to saving: the save is refused, so the form stays open.
+                CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+                t = AnswerYes()
+                CType(Ctl(f, "btnClose"), ToolStripButton).PerformClick()
+                Assert.False(f.IsDisposed)
+            End Using
+        Finally
+            If t IsNot Nothing Then t.Stop()
+            g.Delete()
+        End Try
+    End Sub
+
+    ' A department edited under its parent leaves the parent a group (CHI_TIET 0), as adding it did.
+    <Fact>
+    Public Sub DepartmentParentStaysAGroupWhenItsChildIsEdited()
+        Dim parent As New BoPhanClass With {.ID_DV = 1, .MA_BP = Code(), .TEN_BP = "Phòng mẹ", .CHI_TIET = True}
+        parent.Insert()
+        Dim child As New BoPhanClass With {.ID_DV = 1, .ID_BP_ME = parent.ID_BP, .MA_BP = Code(), .TEN_BP = "Tổ con", .CHI_TIET = True}
+        child.Insert()
+        Try
+            child.TEN_BP = "Tổ con 2"
+            child.Update()
+            Assert.False(CBool(Db.ExecuteScalar("SELECT CHI_TIET FROM bit1BoPhan WHERE ID_BP = @ID", New DbParameter("@ID", parent.ID_BP))))
+        Finally
+            child.Delete()
+            parent.Delete()
+        End Try
+    End Sub
+
+    ' The partner and unit drop-downs, with no data set loaded, show the row of each new ID or code.
+    <Fact>
+    Public Sub DropDownsFollowEachNewIdOrCode()
+        Dim a = Code(), b = Code()
+        Dim args = New DbParameter() {New DbParameter("@A", a), New DbParameter("@B", b)}
+        Db.Execute("INSERT INTO bit1DoiTuong (MA_DT, TEN_DT) VALUES (@A, @A), (@B, @B)", args)
+        Db.Execute("INSERT INTO bit1DonVi (MA_DV, TEN_DV) VALUES (@A, @A)", args)
+        Try
+            Dim idA = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit1DoiTuong WHERE MA_DT = @A", args))
+            Dim dt As New DoiTuongDropDown
+            dt.ID = idA
+            dt.ID = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit1DoiTuong WHERE MA_DT = @B", args))
+            Assert.Equal(b, dt.KeyValue)
+            dt.KeyValue = a
+            Assert.Equal(idA, dt.ID)
+            Dim dv As New DonViDropDown
+            dv.ID = 1
+            dv.ID = CInt(Db.ExecuteScalar("SELECT ID_DV FROM bit1DonVi WHERE MA_DV = @A", args))
+            Assert.Equal(a, dv.KeyValue)
+        Finally
+            Db.Execute("DELETE FROM bit1DoiTuong WHERE MA_DT IN (@A, @B)", args)
+            Db.Execute("DELETE FROM bit1DonVi WHERE MA_DV = @A", args)
+        End Try
+    End Sub
+
+    ' A unit set in the unit list before the list is loaded stays chosen when the list first opens.
+    <Fact>
+    Public Sub UnitChosenBeforeTheUnitListLoadsIsKept()
+        SessionHelper.Load("admin", 1)
+        Dim m = Code()
+        Db.Execute("INSERT INTO bit1DonVi (MA_DV, TEN_DV) VALUES (@M, @M)", New DbParameter("@M", m))
+        Try
+            Dim id = CInt(Db.ExecuteScalar("SELECT ID_DV FROM bit1DonVi WHERE MA_DV = @M", New DbParameter("@M", m)))
+            Using f As New Form, c As New DonViComboList
+                f.Controls.Add(c)
+                f.Show()
+                c.SelectedValue = id
+                c.LoadDataSource()
+                Assert.Equal(id, c.SelectedValue)
+            End Using
+        Finally
+            Db.Execute("DELETE FROM bit1DonVi WHERE MA_DV = @M", New DbParameter("@M", m))
+        End Try
+    End Sub
+
+    ' The warehouse form: an edit keeps the stored pricing method; a new warehouse takes nothing of the row shown before.
+    <Fact>
+    Public Sub WarehouseEditKeepsPricingAndANewOneStartsEmpty()
+        SessionHelper.Load("admin", 1)
+        Dim b As New KhoClass With {.MA_KHO = Code(), .TEN_KHO = "Kho nhận", .ID_DV = 1}
+        b.Insert()
+        Dim a As New KhoClass With {.MA_KHO = Code(), .TEN_KHO = "Kho thử", .ID_DV = 1, .PP_TINH_GIA = 2, .ID_KHO_NHAN = b.ID_KHO}
+        a.Insert()
+        Dim c = Code()
+        Try
+            Using f As New KhoForm
+                f.Show()
+                Application.DoEvents()
+                Dim grid = CType(Ctl(f, "grdList"), TELDARA.Controls.GridControl)
+                grid.Row = grid.FindRow(a.MA_KHO, grid.Rows.Fixed, grid.Cols("MA_KHO").Index, False)
+                CType(Ctl(f, "btnEdit"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+                grid.Row = grid.FindRow(a.MA_KHO, grid.Rows.Fixed, grid.Cols("MA_KHO").Index, False)
+                CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "txtMA_KHO"), TextBox).Text = c
+                CType(Ctl(f, "txtTEN_KHO"), TextBox).Text = "Kho mới"
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+            End Using
+            Dim k As New KhoClass
+            k.Load(a.ID_KHO)
+            Assert.Equal(2, k.PP_TINH_GIA)
+            Assert.Equal(b.ID_KHO, k.ID_KHO_NHAN)
+            Assert.Equal(0, CInt(Db.ExecuteScalar("SELECT IFNULL(ID_KHO_NHAN, 0) FROM bit1Kho WHERE MA_KHO = @M", New DbParameter("@M", c))))
+        Finally
+            Db.Execute("DELETE FROM bit1Kho WHERE MA_KHO IN (@A, @B, @C)", New DbParameter() {New DbParameter("@A", a.MA_KHO), New DbParameter("@B", b.MA_KHO), New DbParameter("@C", c)})
+        End Try
+    End Sub
+
+    ' A unit conversion added to an item and removed again before saving is not written.
+    <Fact>
+    Public Sub UnitConversionRemovedBeforeSavingIsNotWritten()
+        SessionHelper.Load("admin", 1)
+        Dim m = Code()
+        Db.Execute("INSERT INTO bit1NguonLuc (MA_NL, TEN_NL, BIT_LOAI_NL) VALUES (@M, @M, 32)", New DbParameter("@M", m))
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_NL FROM bit1NguonLuc WHERE MA_NL = @M", New DbParameter("@M", m)))
+        Try
+            Using f As New NguonLucForm()
+                f.Show()
+                Application.DoEvents()
+                CType(Ctl(f, "c1tMain"), C1.Win.C1Command.C1DockingTab).SelectedTab = CType(Ctl(f, "tpgDonViTinhQuyDoi"), C1.Win.C1Command.C1DockingTabPage)
+                f.loadChiTietNguonLuc(id)
+                f.GetType().GetMethod("AddItemDVT", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {1})
+                Dim grid = CType(Ctl(f, "grdDonViTinhQuyDoi"), TELDARA.Controls.GridControl)
+                grid.Row = grid.Rows.Count - 1
+                For Each h In {"btnRemoveItem_Click", "btnSaveItem_Click"}
+                    f.GetType().GetMethod(h, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                Next
+            End Using
+            Assert.Equal(0, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM bit1NguonLucDVTQD WHERE ID_NL = @ID", New DbParameter("@ID", id))))
+        Finally
+            Db.Execute("DELETE FROM bit1NguonLucDVTQD WHERE ID_NL = @ID", New DbParameter("@ID", id))
+            Db.Execute("DELETE FROM bit1NguonLuc WHERE ID_NL = @ID", New DbParameter("@ID", id))
+        End Try
+    End Sub
+
+    ' Closing the unit-of-measure form while adding, answering Yes to saving with no code typed: the save is refused, the form stays open.
+    <Fact>
+    Public Sub UnitOfMeasureFormStaysOpenWhenTheSaveAskedOnClosingIsRefused()
+        Using f As New DonViTinhForm
+            f.Show()
+            Application.DoEvents()
+            CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+            Dim t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If w.GetType().FullName.Contains("MessageBox") Then w.DialogResult = DialogResult.Yes
+                                   Next
+                               End Sub
+            t.Start()
+            CType(Ctl(f, "btnClose"), ToolStripButton).PerformClick()
+            t.Stop()
+            Assert.False(f.IsDisposed)
+        End Using
+    End Sub
+
+    ' A department or warehouse set in its list before the list is loaded stays chosen when the list first opens.
+    <Fact>
+    Public Sub DepartmentAndWarehouseChosenBeforeTheirListsLoadAreKept()
+        SessionHelper.Load("admin", 1)
+        Dim bp As New BoPhanClass With {.ID_DV = 1, .MA_BP = Code(), .TEN_BP = "Phòng thử"}
+        bp.Insert()
+        Dim k As New KhoClass With {.MA_KHO = Code(), .TEN_KHO = "Kho thử", .ID_DV = 1}
+        k.Insert()
+        Try
+            Using f As New Form, bl As New BoPhanComboList, kl As New KhoComboList
+                f.Controls.AddRange({bl, kl})
+                f.Show()
+                bl.SelectedValue = bp.ID_BP
+                bl.LoadDataSource()
+                kl.SelectedValue = k.ID_KHO
+                kl.LoadDataSource()
+                Assert.Equal(bp.ID_BP, bl.SelectedValue)
+                Assert.Equal(k.ID_KHO, kl.SelectedValue)
+            End Using
+        Finally
+            bp.Delete()
+            k.Delete(k.ID_KHO)
+        End Try
+    End Sub
+
 End Class

@@ -128,6 +128,34 @@ Public Class HistoryFormsTests
     End Sub
 
     <Fact>
+    Public Sub SalaryCoefficient_EditedOntoAnotherOnesStepIsRefused()
+        Dim scale = NewScale("Q" & Guid.NewGuid().ToString("N").Substring(0, 6), 2)
+        Dim ngach = scale(0)
+        Dim hsl = CInt(Num("SELECT IFNULL(MAX(ID_HE_SO_LUONG), 0) + @K FROM BIT1_HE_SO_LUONG", 1))
+        For i = 0 To 1
+            Db.Execute("INSERT INTO BIT1_HE_SO_LUONG (ID_HE_SO_LUONG, ID_NGACH_LUONG, ID_BAC_LUONG, HE_SO_LUONG) VALUES (@ID, @NG, @BAC, 2)", {P("@ID", hsl + i), P("@NG", ngach), P("@BAC", scale(1) + i)}, False)
+        Next
+        Dim f As New HeSoLuongForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDetail")
+            g.Select(g.FindRow(hsl + 1, g.Rows.Fixed, g.Cols("ID_HE_SO_LUONG").Index, False), g.Cols.Fixed)
+            Click(f, "btnEdit")
+            Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cmbID_BAC_LUONG").SelectedValue = scale(1)
+            Try
+                Click(f, "btnSave")
+            Catch ex As Exception ' the refusal focuses the box through a hidden-string name
+            End Try
+            Assert.Equal(2D, Num("SELECT COUNT(DISTINCT ID_BAC_LUONG) FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K", ngach))
+            Answer(DialogResult.Yes) : Click(f, "btnCancel")
+        Finally
+            f.Close()
+            Db.Execute("DELETE FROM BIT1_HE_SO_LUONG WHERE ID_NGACH_LUONG = @K", {P("@K", ngach)}, False)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Discipline_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhKyLuatForm()
         Dim ids = NewPerson("D" & Guid.NewGuid().ToString("N").Substring(0, 6))
         For Each d As Date In {#2/1/2025#, #3/1/2026#}

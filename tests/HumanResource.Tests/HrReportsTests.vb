@@ -84,6 +84,30 @@ Public Class HrReportsTests
     End Sub
 
     <Fact>
+    Public Sub ReportDictionary_FirstOpenedListsEachFieldOnce()
+        Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
+            If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
+        Dim key As String = "D" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        For i As Integer = 1 To 3
+            Db.Execute("INSERT INTO tblDictionary (DictName, Value) VALUES (@N, '')", {P("@N", key & i)}, False)
+        Next
+        ' The program's folder holds no dictionary file yet.
+        Dim folder As String = Application.StartupPath & "\TemplateReports\DictionaryThao.xml"
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        Dim f As New Form2()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = CType(f.Controls.Find("C1hienthi", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+            Assert.Equal(3, CType(grid.DataSource, DataTable).Select("DictName LIKE '" & key & "%'").Length)
+        Finally
+            f.Close()
+            Db.Execute("DELETE FROM tblDictionary WHERE DictName LIKE @N", {P("@N", key & "%")}, False)
+            If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Payslips_WithoutAStaffMember_SayCodesOwnMessageAndShowNoReport()
         Dim f As New BangKeLuongReportForm()
         Try

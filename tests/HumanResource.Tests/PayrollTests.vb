@@ -53,7 +53,11 @@ Public Class PayrollTests
         Assert.Equal({"MA_DM", "TEN_DM", "TIEN_MIN", "TIEN_MAX", "PTR_TTN"}, grd.Cols.Cast(Of C1.Win.C1FlexGrid.Column)().Where(Function(c) c.Visible AndAlso c.Index > 1).Select(Function(c) c.Name))
         RunHandler(f, "btnEdit_Click")
         Dim r As Integer = grd.Rows.Count - 1
-        grd(r, "MA_DM") = code : grd(r, "TEN_DM") = "Bậc thử" : grd(r, "TIEN_MIN") = 80000000 : grd(r, "TIEN_MAX") = 90000000 : grd(r, "PTR_TTN") = 35
+        grd(r, "TIEN_MIN") = 80000000 : grd(r, "TIEN_MAX") = 90000000 : grd(r, "PTR_TTN") = 35
+        ' Saved with the code left out: the form says so and keeps the typed row.
+        Answer(DialogResult.OK) : RunHandler(f, "btnSave_Click")
+        Assert.Equal(35D, CDec(grd(r, "PTR_TTN")))
+        grd(r, "MA_DM") = code : grd(r, "TEN_DM") = "Bậc thử"
         RunHandler(f, "btnSave_Click")
         Try
             Assert.Equal(35D, CDec(Db.ExecuteScalar("SELECT PTR_TTN FROM bit1DinhMucThueThuNhap WHERE MA_DM = '" & code & "'", False)))
@@ -169,12 +173,18 @@ Public Class PayrollTests
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gThamSo_CongThuc")
             grd.Select(grd.FindRow(code, grd.Rows.Fixed, grd.Cols("MA_CT").Index, False), grd.Cols.Fixed)
             Application.DoEvents()
+            ' A delete answered No first: the save still reaches the database (read on a connection of its own).
+            Answer(DialogResult.No) : RunHandler(f, "btnDelete_Click")
             RunHandler(f, "btnEdit_Click")
             Ctl(Of TextBox)(f, "txtCong_Thuc").Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
             RunHandler(f, "btnSave_Click")
-            Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(Db.ExecuteScalar("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = @ID", {New DbParameter("@ID", id, False)}, False)))
+            Using c As New System.Data.SqlClient.SqlConnection(Db.ConnectionString)
+                c.Open()
+                Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(New System.Data.SqlClient.SqlCommand("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = " & id, c).ExecuteScalar()))
+            End Using
         Finally
             f.Close()
+            Db.RollBack()
         End Try
     End Sub
 

@@ -185,4 +185,30 @@ Public Class StaffListsTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Advances_TickingADepartmentTicksItsSubDepartments()
+        Dim k = Key(), id = Setup(k, Young)
+        Db.Execute("UPDATE bit1BoPhan SET ID_BP_ME = @ME WHERE ID_BP = @BP", {P("@ME", id(0)), P("@BP", id(1))}, False)
+        For Each who In {id(2), id(4)}
+            Db.Execute("INSERT INTO DT_QTTAMUNG (ID_DT, NGAY_TU, TIEN_VN) VALUES (@DT, @NG, 1000000)", {P("@DT", who), P("@NG", #12/5/2024#)}, False)
+        Next
+        Dim f As New DanhSachTamUngReportForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Ctl(Of ComboBox)(f, "cmbthang").Text = "12"
+            Ctl(Of ComboBox)(f, "cmbNam").Text = "2024"
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "C1Bo_Phan")
+            Dim r = Enumerable.Range(0, grid.Rows.Count).First(Function(i) CStr(grid.Rows(i)("Phong_ban")) = CStr(id(0)))
+            grid.Rows(r)("Chon") = True : grid.Select(r, 0)
+            RunHandler(f, "C1Bo_Phan_Click")
+            Ctl(Of Button)(f, "BtnIn").PerformClick()
+            Dim report = Application.OpenForms.OfType(Of frmBaoCao1)().Last()
+            Assert.Equal({k & "A", k & "C"}, Codes(report.fdatatable, "MA_DT", k))
+            report.Close()
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

@@ -58,6 +58,11 @@ Public Class TimesheetTests
             grd(grd.Rows.Fixed, "VALUE5") = 0D
             RunHandler(f, "btnLuu_Click")
             Assert.False(New bit2NhanSuBangChamCong_Class().Exist(idDT, #11/1/2026#))
+            ' Entered again before the month is reloaded: stored anew.
+            RunHandler(f, "btnHieuChinh_Click")
+            grd(grd.Rows.Fixed, "VALUE5") = 1D
+            RunHandler(f, "btnLuu_Click")
+            Assert.True(New bit2NhanSuBangChamCong_Class().Exist(idDT, #11/1/2026#))
         Finally
             f.Close()
         End Try

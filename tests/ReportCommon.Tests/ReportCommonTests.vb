@@ -72,6 +72,11 @@ Public Class ReportCommonTests
             Dim values = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(i) sheet.GetRow(i)).Where(Function(r) r IsNot Nothing) _
                 .SelectMany(Function(r) r.Cells).Where(Function(c) c.CellType = NPOI.SS.UserModel.CellType.Numeric).Select(Function(c) CDec(c.NumericCellValue)).ToList()
             Assert.Contains(650D, values)
+            ' Below the opening and closing balance lines each value stands under its own header.
+            Dim cells = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(i) sheet.GetRow(i)).Where(Function(r) r IsNot Nothing).SelectMany(Function(r) r.Cells).ToList()
+            Dim du = cells.First(Function(c) c.CellType = NPOI.SS.UserModel.CellType.String AndAlso c.StringCellValue = "Dư").ColumnIndex
+            Dim rowC = cells.First(Function(c) c.CellType = NPOI.SS.UserModel.CellType.String AndAlso c.StringCellValue = P.Account & "C").Row
+            Assert.Equal(650D, CDec(rowC.GetCell(du).NumericCellValue))
         End Using
         IO.File.Delete(file)
     End Sub
@@ -100,6 +105,25 @@ Public Class ReportCommonTests
             Assert.Contains(P.Account & "A", texts)
         End Using
         IO.File.Delete(file)
+    End Sub
+
+    ' A report file that does not load gives way to the automatic layout of the report's columns.
+    <Fact>
+    Public Sub ADamagedReportFileFallsBackToTheAutomaticLayout()
+        Dim file = Path.Combine(Path.GetTempPath(), P.Account & ".xml")
+        IO.File.WriteAllText(file, "<Reports><Report")
+        Dim rpt As New ReportsClass With {.ReportSource = "SELECT NGAY_CT, SO_CT, TIEN FROM BITvSoCai WHERE SO_CT = @SO_CT", .Name = P.Account, .DefinitionFile = file}
+        rpt.ReportSourceParameterList = New List(Of DbParameter) From {New DbParameter("@SO_CT", P.Account & "A")}
+        Dim folder = LocaleFile.Folder
+        LocaleFile.Folder = Path.Combine(Path.GetDirectoryName(GetType(ReportCommonTests).Assembly.Location), "Settings")
+        Try
+            rpt.LoadReportSourceSet()
+            rpt.UpdateColumnInfo()
+            Assert.Contains(rpt.LoadReportDefinition().Fields.OfType(Of C1.Win.FlexReport.Field)(), Function(f) f.Text = "Số CT")
+        Finally
+            LocaleFile.Folder = folder
+            IO.File.Delete(file)
+        End Try
     End Sub
 
     <Fact>
@@ -139,6 +163,9 @@ Public Class ReportCommonTests
         Dim tag As New DbParameter("@T", "ID_LOAI_CT=" & (P.FirstId Mod 100000 + 1))
         Db.Execute("INSERT INTO bit9Reports (ReportUI, ReportName, ReportTitle, ReportDescription, ReportFile, ReportSource, ReportSourceSub, ReportTag, ReportIndex, BranchID) " &
                    "VALUES ('btnThu', 'PhieuKeToan', 'Thử', 'Cũ', '', '', '', @T, 1, 0)", tag)
+        ' A second template the user leaves alone keeps its modification date.
+        Db.Execute("INSERT INTO bit9Reports (ReportUI, ReportName, ReportTitle, ReportDescription, ReportFile, ReportSource, ReportSourceSub, ReportTag, ReportIndex, BranchID, DateModified) " &
+                   "VALUES ('btnThu2', 'PhieuKeToan', 'Thử', 'Cũ', '', '', '', @T, 1, 0, '2000-01-01')", tag)
         Try
             Using f As New MauInChungTuForm With {.ID_LOAI_CT = P.FirstId Mod 100000 + 1}
                 f.Show()
@@ -148,7 +175,8 @@ Public Class ReportCommonTests
                 grid(grid.Rows.Fixed, "ReportDescription") = "Mới"
                 run("btnSave_Click", {Nothing, EventArgs.Empty})
             End Using
-            Assert.Equal("Mới", Db.ExecuteScalar("SELECT ReportDescription FROM bit9Reports WHERE ReportTag = @T", tag))
+            Assert.Equal("Mới", Db.ExecuteScalar("SELECT ReportDescription FROM bit9Reports WHERE ReportTag = @T AND ReportUI = 'btnThu'", tag))
+            Assert.Equal(#1/1/2000#, CDate(Db.ExecuteScalar("SELECT DateModified FROM bit9Reports WHERE ReportTag = @T AND ReportUI = 'btnThu2'", tag)))
         Finally
             Db.Execute("DELETE FROM bit9Reports WHERE ReportTag = @T", tag)
         End Try
@@ -164,8 +192,24 @@ Public Class ReportCommonTests
         Assert.Equal("Không đồng", s.SpellMoney(0))
         Assert.Equal("Một trăm đồng và năm sáu xu", s.SpellMoney("100.56"))
         Assert.Equal("Ba phẩy không năm", s.SpellNumber("3.05"))
+        Assert.Equal("Không phẩy năm", s.SpellNumber("0.5"))
+        Assert.Equal("Hai mươi mốt nghìn một trăm linh năm đồng", s.SpellMoney(21105))
         Assert.Equal("", s.SpellMoney("abc"))
     End Sub
+    ' A report text not stored yet is stored once with its default, however often it is read.
+    <Fact>
+    Public Sub AMissingReportTextIsStoredOnce()
+        Dim name As New DbParameter("@N", P.Account)
+        Try
+            Dim v As New ReportVarsClass
+            Assert.Equal("Ông A", v.GetVar(P.Account, "Ông A", ""))
+            Assert.Equal("Ông A", v.GetVar(P.Account, "Ông A", ""))
+            Assert.Equal(1, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM bit9ReportVars WHERE VarName = @N", name)))
+        Finally
+            Db.Execute("DELETE FROM bit9ReportVars WHERE VarName = @N", name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ConsolidationClosesTheTickedUnitsAccountBalances()
         Dim ngay = #2/28/2099#

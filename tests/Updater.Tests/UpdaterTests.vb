@@ -12,6 +12,7 @@ Public Class UpdaterTests
     Private ReadOnly files As New Dictionary(Of String, Byte())
     Private ReadOnly listener As New HttpListener()
     Private ReadOnly port As Integer
+    Private chunked As Boolean ' answer without a length header (chunked transfer)
 
     Public Sub New()
         Directory.CreateDirectory(work)
@@ -28,7 +29,7 @@ Public Class UpdaterTests
                 Dim ctx = listener.GetContext()
                 Dim body As Byte() = Nothing
                 If files.TryGetValue(ctx.Request.Url.AbsolutePath.TrimStart("/"c), body) Then
-                    ctx.Response.ContentLength64 = body.Length
+                    If chunked Then ctx.Response.SendChunked = True Else ctx.Response.ContentLength64 = body.Length
                     ctx.Response.OutputStream.Write(body, 0, body.Length)
                 Else
                     ctx.Response.StatusCode = 404
@@ -84,6 +85,14 @@ Public Class UpdaterTests
         Assert.True(f.ProcessUpdate(pack))
         File.Delete(pack)
         Assert.Equal("v2", File.ReadAllText(Path.Combine(deploy, "Docs", "Changes.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Responses_without_a_length_are_read_too()
+        chunked = True
+        Publish("2.0.0.0", work)
+        Assert.Equal(VersionInfoClass.eVersionState.Newer, Config("1.0.0.0").CheckServerVersion())
+        Download_installs_the_pack_into_the_deployment_folder()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
