@@ -85,7 +85,6 @@ Partial Public Class GridControl
     Private m_TreeMode As Boolean = False
     Private m_IDCol As String = ""
     Private m_TreeDatasource As DataTable
-    Private m_TreeSort As String = ""
     Public ReadOnly Property TreeMode() As Boolean
         Get
             Return m_TreeMode
@@ -1464,8 +1463,7 @@ Partial Public Class GridControl
             End If
 
 
-            m_TreeSort = sortColumns
-            AddTreeNode(_CurrentIDValue, iLevel, m_TreeDatasource, _IDColumn, _ParentIDColumn, indexOfColumnCheck, _CheckedDataColumn)
+            AddTreeNode(_CurrentIDValue, iLevel, m_TreeDatasource, _IDColumn, _ParentIDColumn, indexOfColumnCheck, _CheckedDataColumn, sortColumns)
 
             If Me.Rows.Count > Me.Rows.Fixed Then
                 Dim n As Node = Me.Rows(Me.Rows.Fixed).Node
@@ -1517,7 +1515,7 @@ Partial Public Class GridControl
     Private Sub AddTreeNode(_CurrentIDValue As Object, _Level As Integer,
                             _Datasource As DataTable,
                             _IdentifyColumn As String, _ParentColumn As String,
-                            Optional _CheckedColumnIndex As Integer = -1, Optional _CheckedDataColumn As String = "")
+                            Optional _CheckedColumnIndex As Integer = -1, Optional _CheckedDataColumn As String = "", Optional _SortColumns As String = "")
         Dim strSearch As String = ""
         If DataHelper.IsEmpty(_CurrentIDValue) Then
             If DataHelper.IsNumericType(_Datasource.Columns(_ParentColumn).DataType) Then
@@ -1536,8 +1534,7 @@ Partial Public Class GridControl
                 strSearch = _ParentColumn & " = '" & _CurrentIDValue.ToString.Replace("'", "''") & "'"
             End If
         End If
-        Dim ChildRows() As DataRow = _Datasource.Select(strSearch, m_TreeSort)
-        m_TreeSort = ""
+        Dim ChildRows() As DataRow = _Datasource.Select(strSearch, _SortColumns)
         If ChildRows.Length <= 0 Then Exit Sub
         For i As Integer = 0 To ChildRows.Length - 1
             ' A child with an empty ID is skipped together with everything beneath it.

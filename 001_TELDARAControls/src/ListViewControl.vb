@@ -1073,18 +1073,13 @@ Partial Public Class ListViewControl
             IsBusy = True
             Items.Clear()
             mSourceData = dtTableSource
-            If mSourceData Is Nothing OrElse mSourceData.Rows.Count <= 0 Then
+            If mSourceData Is Nothing OrElse mSourceData.Rows.Count <= 0 OrElse Not InitDataIndex() Then
                 EndUpdate()
                 IsBusy = False
                 Exit Sub
             End If
             Dim vBitsItem As ListViewItemEx
             Dim vRowInfor As DataRow
-            If Not InitDataIndex() Then
-                EndUpdate()
-                IsBusy = False
-                Exit Sub
-            End If
             If ValueMember <> "" Then
                 For Each vRowInfor In mSourceData.Rows
                     vBitsItem = NewBitsItem(vRowInfor)
@@ -1127,18 +1122,13 @@ Partial Public Class ListViewControl
             IsBusy = True
             Items.Clear()
             mSourceData = dvDataViewSource
-            If mSourceData Is Nothing OrElse mSourceData.Count <= 0 Then
+            If mSourceData Is Nothing OrElse mSourceData.Count <= 0 OrElse Not InitDataIndex() Then
                 EndUpdate()
                 IsBusy = False
                 Exit Sub
             End If
             Dim vBitsItem As ListViewItemEx
             Dim vRowInfo As DataRowView
-            If Not InitDataIndex() Then
-                EndUpdate()
-                IsBusy = False
-                Exit Sub
-            End If
             If ValueMember <> "" Then
                 For Each vRowInfo In mSourceData
                     vBitsItem = NewBitsItem(vRowInfo.Row)
@@ -1186,12 +1176,7 @@ Partial Public Class ListViewControl
             mSourceData = dtTableSource
             Items.Clear()
             mSourceData = dtTableSource
-            If mSourceData Is Nothing OrElse mSourceData.Rows.Count <= 0 Then
-                IsBusy = False
-                EndUpdate()
-                Exit Sub
-            End If
-            If Not InitDataIndex() Then
+            If mSourceData Is Nothing OrElse mSourceData.Rows.Count <= 0 OrElse Not InitDataIndex() Then
                 IsBusy = False
                 EndUpdate()
                 Exit Sub

@@ -207,30 +207,29 @@ Public Class TienTeForm
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Me.ActionState = eAction.AddNew
-        For i As Integer = 0 To lsvTT.Items.Count - 1
-            If CType(CType(lsvTT.Items(i), Controls.ListViewItemEx).RowInfo()("ID_TT"), Integer) = fOBJTIEN_TE.ID_TT Then
-                Index = i
-                Exit For
-            End If
-        Next
+        RememberIndex()
         FORM_VIEW(eAction.AddNew)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If lsvTT.Items.Count > 0 Then
             Me.ActionState = eAction.Edit
-            Dim i As Integer
-            For i = 0 To lsvTT.Items.Count - 1
-
-                ' Index records the list position of the current record so Save and Cancel can
-                ' reselect it.
-                If CType(CType(lsvTT.Items(i), Controls.ListViewItemEx).RowInfo()("ID_TT"), Integer) = fOBJTIEN_TE.ID_TT Then
-                    Index = i
-                    Exit For
-                End If
-            Next
+            RememberIndex()
             FORM_VIEW(Me.ActionState)
         End If
+    End Sub
+
+    Private Sub RememberIndex()
+        Dim i As Integer
+        For i = 0 To lsvTT.Items.Count - 1
+
+            ' Index records the list position of the current record so Save and Cancel can
+            ' reselect it.
+            If CType(CType(lsvTT.Items(i), Controls.ListViewItemEx).RowInfo()("ID_TT"), Integer) = fOBJTIEN_TE.ID_TT Then
+                Index = i
+                Exit For
+            End If
+        Next
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

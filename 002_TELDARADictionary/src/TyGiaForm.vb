@@ -133,11 +133,7 @@ Public Class TyGiaForm
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ActionState = eActionState.Insert
-        For i As Integer = 0 To Me.ListTGTT.Items.Count - 1
-            If CInt(CType(Me.ListTGTT.Items(i), ListViewItemEx).RowInfo("ID_TG")) = m_clsTyGia.ID_TG Then
-                Index = i
-            End If
-        Next i
+        RememberIndex()
         FORM_VIEW(eActionState.Insert)
     End Sub
 
@@ -145,16 +141,20 @@ Public Class TyGiaForm
 
         If ListTGTT.Items.Count > 0 Then
             ActionState = eActionState.Update
-            ' Remembers the list position of the current record so Save and Cancel can reselect
-            ' it.
-            For i As Integer = 0 To Me.ListTGTT.Items.Count - 1
-                If CInt(CType(Me.ListTGTT.Items(i), ListViewItemEx).RowInfo("ID_TG")) = m_clsTyGia.ID_TG Then
-                    Index = i
-                End If
-            Next i
+            RememberIndex()
             FORM_VIEW(ActionState)
             DisplayForm(m_clsTyGia)
         End If
+    End Sub
+
+    ' Remembers the list position of the current record so Save and Cancel can reselect
+    ' it.
+    Private Sub RememberIndex()
+        For i As Integer = 0 To Me.ListTGTT.Items.Count - 1
+            If CInt(CType(Me.ListTGTT.Items(i), ListViewItemEx).RowInfo("ID_TG")) = m_clsTyGia.ID_TG Then
+                Index = i
+            End If
+        Next i
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
