@@ -525,13 +525,7 @@ Public Class DictionaryTests
             f.Show()
             Application.DoEvents()
             CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
-            Dim t As New Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If w.GetType().FullName.Contains("MessageBox") Then w.DialogResult = DialogResult.Yes
-                                   Next
-                               End Sub
-            t.Start()
+            Dim t As Timer = AnswerYes()
             CType(Ctl(f, "btnClose"), ToolStripButton).PerformClick()
             t.Stop()
             Assert.False(f.IsDisposed)

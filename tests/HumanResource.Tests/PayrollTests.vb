@@ -180,7 +180,9 @@ Public Class PayrollTests
             RunHandler(f, "btnSave_Click")
             Using c As New System.Data.SqlClient.SqlConnection(Db.ConnectionString)
                 c.Open()
-                Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(New System.Data.SqlClient.SqlCommand("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = " & id, c).ExecuteScalar()))
+                Dim cmd As New System.Data.SqlClient.SqlCommand("SELECT CONG_THUC FROM Sys_Thamso_TinhLuong WHERE ID_CT = @ID", c)
+                cmd.Parameters.AddWithValue("@ID", id)
+                Assert.Equal("[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]", CStr(cmd.ExecuteScalar()))
             End Using
         Finally
             f.Close()
