@@ -11,15 +11,17 @@ Partial Public Class HoSoForm
             bit2NhanSuAnhThe = New bit2NhanSuAnhThe()
             Dim dtTmp = bit2NhanSuAnhThe.LoadID_DT(ID)
             If dtTmp.Rows.Count > 0 Then
-                ' A DBNull photo makes this cast throw; the Catch reports it and the tax code
-                ' stays unloaded.
-                Dim DataMemoryCard As Byte() = CType(dtTmp.Rows(0).Item("AnhThe"), Byte())
-                Dim ms As New IO.MemoryStream(DataMemoryCard)
-                PicImage2.Image = Image.FromStream(ms)
-                PicImage2.SizeMode = PictureBoxSizeMode.CenterImage
-                PicImage2.BorderStyle = BorderStyle.Fixed3D
+                ' A DBNull photo makes this cast throw; the Catch reports it after the tax code
+                ' has been loaded.
                 TxtMaSoThue.Text = dtTmp.Rows(0).Item("MaSoThue").ToString
                 MaSoThueTmp = dtTmp.Rows(0).Item("MaSoThue").ToString
+                Dim DataMemoryCard As Byte() = CType(dtTmp.Rows(0).Item("AnhThe"), Byte())
+                Dim ms As New IO.MemoryStream(DataMemoryCard)
+                Using img As Image = Image.FromStream(ms)
+                    PicImage2.Image = New Bitmap(img)
+                End Using
+                PicImage2.SizeMode = PictureBoxSizeMode.CenterImage
+                PicImage2.BorderStyle = BorderStyle.Fixed3D
                 ms.Dispose()
             Else
                 ' No record: clear both the box and its kept copy.
