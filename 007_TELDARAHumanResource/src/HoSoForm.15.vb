@@ -10,7 +10,7 @@ Partial Public Class HoSoForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Public Sub fillCombo()
-        ' Any exception from a loader ends the whole fill without a message, so the lists after
+        ' Any exception from a loader ends the whole fill with a message, so the lists after
         ' the failing call on that page stay unfilled.
         Try
             ' A FuncCode that matches no case loads nothing. Each call opens its own
@@ -40,8 +40,7 @@ Partial Public Class HoSoForm
 
 
                     Exit Select
-                Case "HoSoHtCty"
-                Case "HoSoHtCty4A"
+                Case "HoSoHtCty", "HoSoHtCty4A"
                     LoadCbo(Me.cboBacLuong2, ExecuteAssembly("NHOMLUONG"), "MACHUCDANHLUONG", "TENCHUCDANHLUONG", "", -1)
                     Exit Select
                 Case "TiemNang"
@@ -85,6 +84,7 @@ Partial Public Class HoSoForm
                     Exit Select
             End Select
         Catch ex As Exception
+            ShowMessage(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
 
