@@ -109,7 +109,7 @@ Partial Public Class HoSoForm
                 oThongKeNhanSu.LoadCbo(cboLiveDistrictTK, "", "", "", "", CInt(cboLiveProvinceTK.SelectedValue))
             Else
                 oThongKeNhanSu.LoadCbo(cboLiveDistrictTK, "", "", "", "", 0)
-                oThongKeNhanSu.LoadCbo(cboWardTK, "", "", "", "", 0)
+                oThongKeNhanSu.LoadCbo(cboLiveWardTK, "", "", "", "", 0)
             End If
         End If
     End Sub
@@ -128,6 +128,7 @@ Partial Public Class HoSoForm
         Dim i As Integer
         If tabMain.SelectedTab Is tabThongKe And grdThongKe.Visible Then
             dtLog = ExecSp("", False)
+            If dtLog Is Nothing Then Exit Sub
             For i = 0 To dtLog.Rows.Count - 1
                 If dtLog.Rows(i)("") = False Then
                     grdThongKe.Cols(Trim(dtLog.Rows(i)("").ToString)).Visible = False
