@@ -91,7 +91,7 @@ Partial Public Class HoSoForm
         Dim strFilename As String
         ' The folder and the saved file share this base path: the XML is written as this path
         ' plus ".xml", beside the folder rather than inside it.
-        strFilename = Application.StartupPath & "DanhMuc_FlexGrid"
+        strFilename = Path.Combine(Application.StartupPath, "DanhMuc_FlexGrid")
         Try
             If Not Directory.Exists(strFilename) Then
                 Directory.CreateDirectory(strFilename)
