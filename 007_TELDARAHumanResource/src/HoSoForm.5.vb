@@ -28,6 +28,7 @@ Partial Public Class HoSoForm
             Else
                 If IO.Directory.Exists(sPath) Then
                     If IO.File.Exists(sPath & "\tcKyLuat") Then
+                        If dsDaoTao Is Nothing Then dsDaoTao = New DataSet()
                         dsDaoTao.ReadXml(sPath & "\tcKyLuat")
                     Else
                         dsDaoTao = CoreDB.RunStore("PRO_LoadDTTab", False)
@@ -139,9 +140,9 @@ Partial Public Class HoSoForm
     Private Sub c1TabHSN_SelectedIndexChanging(ByVal eventSender As Object, ByVal eventArgs As SelectedIndexChangingEventArgs)
 
         If bNewInsert = True Then
-            ' While function code is 21 or 31, leaving any tab other than general information is
+            ' While function code is 21 or 31, moving to any tab other than general information is
             ' cancelled with a message.
-            If c1TabHSN.SelectedTab.Name <> c1tpgThongTinChung.Name And (MaChucNang = 21 Or MaChucNang = 31) Then
+            If c1TabHSN.TabPages(eventArgs.NewIndex).Name <> c1tpgThongTinChung.Name And (MaChucNang = 21 Or MaChucNang = 31) Then
                 MsgBox("Không có quyền chỉnh sửa phần sơ yếu lý lịch khi đang được điều chỉnh" _
                        , 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 eventArgs.Cancel = True
