@@ -168,6 +168,7 @@ Partial Public Class HoSoForm
             ' for that whole time.
             Me.Cursor = Cursors.WaitCursor
             frm.ShowDialog()
+            frm.Dispose()
             Me.Cursor = Cursors.Default
         End If
     End Sub
