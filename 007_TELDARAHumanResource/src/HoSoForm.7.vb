@@ -137,14 +137,13 @@ Partial Public Class HoSoForm
         If ID <= 0 Then Exit Sub
         bitNhanSuSucKhoe = sucKhoe
         bitNhanSuSucKhoe.id = ID
-        ' A blank height or weight is stored as 0. Non-blank text that CDbl cannot convert throws
-        ' instead.
-        If Trim(txtChieuCao.Text) <> "" Then
+        ' A blank or non-numeric height or weight is stored as 0.
+        If IsNumeric(Trim(txtChieuCao.Text)) Then
             bitNhanSuSucKhoe.ChieuCao = CDbl(txtChieuCao.Text)
         Else
             bitNhanSuSucKhoe.ChieuCao = 0
         End If
-        If Trim(txtCanNang.Text) <> "" Then
+        If IsNumeric(Trim(txtCanNang.Text)) Then
             bitNhanSuSucKhoe.CanNang = CDbl(txtCanNang.Text)
         Else
             bitNhanSuSucKhoe.CanNang = 0
