@@ -161,7 +161,7 @@ Partial Public Class HoSoForm
             Me.txtSoTaiKhoan.Text = .SO_TKNH
             Me.txtMaSoThue.Text = .MS_THUE
             If .BacLuong <> 0 Then
-                Me.cboBacLuong.SelectedIndex = .BacLuong
+                Me.cboBacLuong.SelectedValue = .BacLuong
             Else
                 Me.cboBacLuong.SelectedIndex = -1
                 Me.cboBacLuong.SelectedIndex = -1
