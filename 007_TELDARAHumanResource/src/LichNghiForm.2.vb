@@ -91,7 +91,7 @@ Partial Public Class LichNghiForm
         chkNUA_NGAY.Checked = False
         chkNGHI_LE.Checked = False
         chkLAP_LAI.Checked = False
-        chkNGHI_LE.Checked = False
+        chkCO_LUONG.Checked = False
         chkAP_DUNG.Checked = False
 
         ' A new entry defaults to the current date and time.
