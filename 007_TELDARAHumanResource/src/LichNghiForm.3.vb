@@ -30,14 +30,15 @@ Partial Public Class LichNghiForm
     End Sub
 
     Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDelete.Click
-        If mDtLnngay.Rows.Count <= 1 Then Exit Sub
+        If (flx1.Rows.Count - flx1.Rows.Fixed) <= 0 Then Exit Sub
         fOBJ.ID_LICHNGHI = CLng(flx1(flx1.Row, "ID_LICHNGHI"))
         fOBJ.TenNhanVien = CStr(flx1(flx1.Row, ""))
         If fOBJ.ID_LICHNGHI <= 0 Then Exit Sub
         If MsgboxShow("Nghỉ phép [" & fOBJ.TenNhanVien & "]", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
             fOBJ.Delete(fOBJ.ID_LICHNGHI)
             _status = 40
-            flx1.RemoveItem()
+            flx1.RemoveItem(flx1.Row)
+            _status = 0
         End If
         ' This runs whether or not the delete was confirmed.
         flx1.Enabled = True
@@ -117,7 +118,7 @@ Partial Public Class LichNghiForm
         txtTenBoPhan.Text = flx1(flx1.Row, "").ToString()
         cboNhanVien.Value = flx1(flx1.Row, "")
         cboLoaiNghi.Value = flx1(flx1.Row, "")
-        txtGhiChu.Text = CStr(flx1(flx1.Row, ""))
+        txtGhiChu.Text = CStr(Nz(flx1(flx1.Row, ""), ""))
 
         If flx1(flx1.Row, "") = True Then
             chkNghiSang.Checked = True
