@@ -137,12 +137,12 @@ Partial Public Class QuaTrinhBHXHForm
     Private Sub LoadThongTinBHXH()
         If Not Me.m_OnLoad Then Exit Sub
         Me.m_OnLoad = False
-        If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+        If c1gDanhSach.Row <> -1 AndAlso CType(c1gDanhSach.DataSource, DataTable).Rows.Count > 0 Then
             ' Grid row N reads table row N-1, which matches a single fixed header row above the
             ' data.
             Me.m_ID_DT = CInt(CType(c1gDanhSach.DataSource, DataTable).Rows(c1gDanhSach.Row - 1)("ID_DT"))
             Me.lblHoTen.Text = CStr(CType(c1gDanhSach.DataSource, DataTable).Rows(c1gDanhSach.Row - 1)("HoTen"))
-        ElseIf c1gDanhSach.Row = -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
+        ElseIf c1gDanhSach.Row = -1 AndAlso CType(c1gDanhSach.DataSource, DataTable).Rows.Count > 0 Then
             Me.m_ID_DT = CInt(CType(c1gDanhSach.DataSource, DataTable).Rows(0)("ID_DT"))
             Me.lblHoTen.Text = CStr(CType(c1gDanhSach.DataSource, DataTable).Rows(0)("HoTen"))
         Else
@@ -201,20 +201,20 @@ Partial Public Class QuaTrinhBHXHForm
         With QTrinh_BH_
             Me.txtSoSoBH.Text = .MA_BHXH
             Me.txtSoTheBHYT.Text = .MA_BHYT
-            ' Date.MinValue means no stored date. Only Checked is set then, and the picker's Value
-            ' is left as it was.
+            ' Date.MinValue means no stored date. The picker then shows today, not the date left
+            ' in it by the previous employee.
             If .BHXH_NgayDienVaoSo = Date.MinValue Then
-                Me.dtpBHXH_NgayDienVaoSo.Checked = True
+                Me.dtpBHXH_NgayDienVaoSo.Value = Date.Today
             Else
                 Me.dtpBHXH_NgayDienVaoSo.Value = .BHXH_NgayDienVaoSo
             End If
             If .BHXH_DeNghiNgay = Date.MinValue Then
-                Me.dtpBHXH_DeNghiNgay.Checked = True
+                Me.dtpBHXH_DeNghiNgay.Value = Date.Today
             Else
                 Me.dtpBHXH_DeNghiNgay.Value = .BHXH_DeNghiNgay
             End If
             If .BHYT_DeNghiNgay = Date.MinValue Then
-                Me.dtpBHYT_DeNghiNgay.Checked = True
+                Me.dtpBHYT_DeNghiNgay.Value = Date.Today
             Else
                 Me.dtpBHYT_DeNghiNgay.Value = .BHYT_DeNghiNgay
             End If
