@@ -118,7 +118,7 @@ Partial Public Class QuaTrinhBHXHForm
 
         strMsg = ""
         intSoDongXoa = 0
-        ' First pass counts deleted rows, used to adjust the row numbers shown to the user.
+        ' First pass counts deleted rows in the whole table.
         TongLuoi = m_dtSourCeBHXH.Rows.Count - 1
         For DongKiemTra = 0 To TongLuoi
             If m_dtSourCeBHXH.Rows(DongKiemTra).RowState = DataRowState.Deleted Then
@@ -126,8 +126,9 @@ Partial Public Class QuaTrinhBHXHForm
             End If
         Next
 
-        ' Row numbers in messages are the table index plus one minus the count of deleted rows in
-        ' the whole table. For example, index 4 with 2 deleted rows is reported as row 3.
+        ' Row numbers in messages are the table index plus one minus the count of deleted rows
+        ' before it. For example, index 4 with 2 deleted rows before it is reported as row 3.
+        intSoDongXoa = 0
         TongDong = m_dtSourCeBHXH.Rows.Count - 1
         For DongHienTaiTrenLuoi = 0 To TongDong
             ' Deleted rows are skipped because reading a field of a deleted DataRow throws.
@@ -164,6 +165,8 @@ Partial Public Class QuaTrinhBHXHForm
                         m_dtSourCeBHXH.Rows(DongHienTaiTrenLuoi)("ID_Insurance") = m_ID_BHXH
                     End If
                 End If
+            Else
+                intSoDongXoa += 1
             End If
         Next
 
