@@ -46,6 +46,7 @@ Partial Public Class QuaTrinhBHXHForm
                     drNew("Column3") = IIf(Not IsDBNull(dr("Column3")) AndAlso dr("Column3") <> 0, dr("Column3"), DBNull.Value)
                     drNew("Column4") = IIf(Not IsDBNull(dr("Column4")) AndAlso dr("Column4") <> 0, dr("Column4"), DBNull.Value)
                     drNew("Column5") = IIf(Not IsDBNull(dr("Column5")) AndAlso dr("Column5") <> 0, dr("Column5"), DBNull.Value)
+                    drNew("Column6") = IIf(Not IsDBNull(dr("Column6")), dr("Column6"), DBNull.Value)
                     drNew("Column7") = IIf(Not IsDBNull(dr("Column7")) AndAlso dr("Column7") <> 0, dr("Column7"), DBNull.Value)
                     ' Empty text is blanked the same way as zero amounts.
                     drNew("Column8") = IIf(Not IsDBNull(dr("Column8")) AndAlso dr("Column8") <> "", dr("Column8"), DBNull.Value)
