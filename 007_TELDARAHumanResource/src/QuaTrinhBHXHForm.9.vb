@@ -360,10 +360,10 @@ Partial Public Class QuaTrinhBHXHForm
                     End With
                     For ii As Integer = 0 To dtKQColCnt - 1
                         If dtMoTa.Columns(ii).DataType.ToString = GetType(String).ToString Then
-                            ' Formats the whole sheet column as text, including cells above the
-                            ' table. This repeats for every data row. It comes before the value
+                            ' Formats only this cell as text, so the label block values above in
+                            ' the same column keep their own format. It comes before the value
                             ' write for the same reason as the text format in the detail rows.
-                            exApp.Columns(ii + colIndex + 1).NumberFormat = "@"
+                            exApp.Cells(rowIndex + i, ii + colIndex + 1).NumberFormat = "@"
                         End If
                         exApp.Cells(rowIndex + i, ii + colIndex + 1).Value = dtMoTa.Rows(i)(ii)
                         With exApp.Cells(rowIndex + i, ii + colIndex + 1)
@@ -423,6 +423,15 @@ Partial Public Class QuaTrinhBHXHForm
             dtKQ = Nothing
             dtMoTa = Nothing
         Catch ex As Exception
+            If exApp IsNot Nothing Then
+                Try
+                    If Not exApp.Visible Then
+                        If exBooks IsNot Nothing Then exBooks.Close(False)
+                        exApp.Quit()
+                    End If
+                Catch
+                End Try
+            End If
             oSheet = Nothing
             exBooks = Nothing
             exApp = Nothing
