@@ -92,7 +92,7 @@ Partial Public Class QuaTrinhCongTacForm
             lastIndex = m_Table.Rows.Count - 1
             For i = 0 To lastIndex
                 If m_Table.Rows(i).RowState <> DataRowState.Deleted Then
-                    If String.IsNullOrEmpty(CStr(m_Table.Rows(i)(""))) Then
+                    If String.IsNullOrEmpty(Convert.ToString(m_Table.Rows(i)(""))) Then
                         m_Table.Rows(i)("") = m_ID_DT
                     End If
                 End If
@@ -115,7 +115,7 @@ Partial Public Class QuaTrinhCongTacForm
         Try
             If SGrid_Grid.AllowEditing Then
                 If SGrid_Grid.AllowDelete AndAlso Not e.Control AndAlso Not e.Shift AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                    If String.IsNullOrEmpty(CStr(SGrid_Grid(SGrid_Grid.Row, ""))) OrElse SGrid_Grid(SGrid_Grid.Row, "") Is Nothing Then
+                    If String.IsNullOrEmpty(Convert.ToString(SGrid_Grid(SGrid_Grid.Row, ""))) OrElse SGrid_Grid(SGrid_Grid.Row, "") Is Nothing Then
                         SGrid_Grid.RemoveItem(SGrid_Grid.Row)
                     Else
                         If MessageBoxHelper.Show(CStr("" & txtHoTen.Text & "" & bsQuaTrinh.Current("") & ""), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2) = DialogResult.Yes Then
