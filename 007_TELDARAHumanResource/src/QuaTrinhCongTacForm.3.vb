@@ -84,13 +84,14 @@ Partial Public Class QuaTrinhCongTacForm
             End If
         Next
 
+        soDongXoa = 0
         ' Deleted rows are skipped because reading fields of a Deleted DataRow throws.
         For j As Integer = 0 To sLrd6NHBKCY.Rows.Count - 1
             If sLrd6NHBKCY.Rows(j).RowState <> DataRowState.Deleted Then
                 ' Each check below overwrites loi, so a row reports only its last failing check.
                 loi = ""
                 If IsDBNull(sLrd6NHBKCY.Rows(j)("")) Then
-                    ' The shown row number is the 1-based position minus all deleted rows. For
+                    ' The shown row number is the 1-based position minus the deleted rows before it. For
                     ' example, j = 3 with one deleted row gives 3.
                     loi = "" & (j + 1 - soDongXoa) & ""
                 End If
@@ -107,6 +108,8 @@ Partial Public Class QuaTrinhCongTacForm
                 If loi <> "" Then
                     thongBao = thongBao & loi
                 End If
+            Else
+                soDongXoa += 1
             End If
         Next
 
