@@ -40,10 +40,11 @@ Partial Public Class QuaTrinhCongTacForm
         ds_chucvu.PrimaryKey = column
 
         ' When m_ID_DT is 0 the result is an empty table that still has its columns, not Nothing.
-        ' Otherwise it has exactly one row.
+        ' Otherwise it has exactly one row, or is Nothing when either record is not found.
         If m_ID_DT <> 0 Then
             Dim row As DataRow = ds.Rows.Find(m_ID_DT)
             Dim row_dv As DataRow = ds_chucvu.Rows.Find(m_ID_DV)
+            If row Is Nothing OrElse row_dv Is Nothing Then Return Nothing
             Dim new_rowSource As DataRow = dt.NewRow
             ' AndAlso keeps the comparison with "" from running on DBNull. Empty strings are
             ' stored as DBNull, so blank and missing values look the same.
