@@ -45,6 +45,7 @@ Partial Public Class QuaTrinhDaoTaoForm
             End If
         Next
 
+        c1 = 0
         c = WgodUoHZtxF.Rows.Count - 1
         For i As Integer = 0 To c
             ' Deleted rows must be skipped, because reading a field of a deleted DataRow throws
@@ -77,10 +78,12 @@ Partial Public Class QuaTrinhDaoTaoForm
 
                 If rowMsg <> "" Then
                     msg = msg & rowMsg
-                    If WgodUoHZtxF.Rows(i).RowState = DataRowState.Added Then
-                        WgodUoHZtxF.Rows(i)(GetText(6688)) = m_ID_DT
-                    End If
                 End If
+                If WgodUoHZtxF.Rows(i).RowState = DataRowState.Added Then
+                    WgodUoHZtxF.Rows(i)(GetText(6688)) = m_ID_DT
+                End If
+            Else
+                c1 += 1
             End If
         Next
 
