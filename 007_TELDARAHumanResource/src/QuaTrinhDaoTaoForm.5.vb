@@ -383,11 +383,9 @@ Partial Public Class QuaTrinhDaoTaoForm
                     ' individually.
                     For colData As Integer = 0 To TotalCell - 1
                         If tblDataSum.Columns(colData).DataType.ToString = GetType(Date).ToString Then
-                            ' Formats the whole sheet column, not just the cell, and repeating it
-                            ' for every row changes nothing. Because column B and the following
-                            ' columns also hold the label block values and heading text above, a
-                            ' numeric value there also displays as dd/MM/yyyy.
-                            oApp.Columns(colData + startCol + 1).NumberFormat = "dd/MM/yyyy"
+                            ' Formats only this cell, so the label block values and heading text
+                            ' above in the same column keep their own format.
+                            oApp.Cells(rowData + startRow, colData + startCol + 1).NumberFormat = "dd/MM/yyyy"
                         End If
                         'Cho nay la dien noi dung du lieu chi tiet
                         oApp.Cells(rowData + startRow, colData + startCol + 1).Value = tblDataSum.Rows(rowData)(colData)
