@@ -57,12 +57,12 @@ Partial Public Class QuaTrinhHopDongForm
                         Kxop6oja4BvO3Mf5rQbj(Me.bit2QTrHDLD, idXoa)
                         nhap = nhap + Me.bit2QTrHDLD.Delete(idXoa)
                     Else
-                        z2qL4Bjahy5HEAY0oYBX(Me.bit2QTrHDLD, r)
                         ' The column is set from m_ID_DT only when this test passes; otherwise the
                         ' row keeps its own value.
                         If svhwd9jcOntvbsBcOiWQ(pmtF36jcX0cKBd17qdlW(pehvM1jcatlJjsygOddH(r, bfVVhrj9ZyejxfyoWT8D(6688)))) Then
                             CL4p3ajce0rnu2Qc7rRP(r, bfVVhrj9ZyejxfyoWT8D(6688), m_ID_DT)
                         End If
+                        z2qL4Bjahy5HEAY0oYBX(Me.bit2QTrHDLD, r)
                         ' Exist(0) decides which of the two save calls runs for this row.
                         If Me.bit2QTrHDLD.Exist(0) Then
                             nhap = nhap + xA8OBYjasdsREwJAFn1B(Me.bit2QTrHDLD)
