@@ -194,7 +194,7 @@ Partial Public Class QuaTrinhLuongForm
             ' This needs both a current row and at least one non-fixed row.
             If Me.c1gDanhSach.Row <> -1 AndAlso Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed > 0 Then
                 m_ID_DT = CInt(Me.c1gDanhSach(Me.c1gDanhSach.Row, "MaDT"))
-                Me.lblNhanVien.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.RowSel, Internal_LanguageID(46698)))
+                Me.lblNhanVien.Text = CStr(Me.c1gDanhSach(Me.c1gDanhSach.Row, Internal_LanguageID(46698)))
             Else
                 Me.lblNhanVien.Text = ""
             End If
