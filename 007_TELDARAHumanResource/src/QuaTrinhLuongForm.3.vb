@@ -86,6 +86,7 @@ Partial Public Class QuaTrinhLuongForm
             End If
         Next
 
+        iDeleted = 0
         For i As Integer = 0 To g1.Rows.Count - 1
             If g1.Rows(i).RowState <> DataRowState.Deleted Then
                 strMsg = ""
@@ -116,6 +117,8 @@ Partial Public Class QuaTrinhLuongForm
                         End If
                     End If
                 End If
+            Else
+                iDeleted += 1
             End If
         Next
 
@@ -155,6 +158,7 @@ Partial Public Class QuaTrinhLuongForm
             End If
         Next
 
+        iDeleted = 0
         ' Each check adds its own entry, so one row can appear in the message several times.
         For i As Integer = 0 To g2.Rows.Count - 1
             If g2.Rows(i).RowState <> DataRowState.Deleted Then
@@ -193,6 +197,8 @@ Partial Public Class QuaTrinhLuongForm
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
+            Else
+                iDeleted += 1
             End If
         Next
 
