@@ -184,7 +184,7 @@ Partial Public Class QuaTrinhLuongForm
 	End Sub
 
 	Private Sub dtThoiDiemHuongLuong_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-		If Not getAppMode() = AppMode.HRM And Not getAppMode() = AppMode.Payroll Then
+		If getAppMode() = AppMode.HRM Or getAppMode() = AppMode.Payroll Then
 			loadLuongTheoThoiDiem()
 		End If
 	End Sub
