@@ -162,7 +162,7 @@ Partial Public Class QuaTrinhNghiPhepForm
 
         If Me.grdDanhSach.Row <> -1 AndAlso Me.grdDanhSach.Rows.Count - Me.grdDanhSach.Rows.Fixed > 0 Then
             m_ID_DT = CInt(Me.grdDanhSach(Me.grdDanhSach.Row, "ID_DT"))
-            Me.txtHoTen.Text = CStr(Me.grdDanhSach(Me.grdDanhSach.RowSel, "HoTen"))
+            Me.txtHoTen.Text = CStr(Me.grdDanhSach(Me.grdDanhSach.Row, "HoTen"))
         Else
             Me.txtHoTen.Text = ""
         End If
@@ -214,6 +214,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     Private Sub LoadSoLanNghiPhep()
         ' Nothing is loaded without a selected employee. Only the first row is read.
         If m_ID_DT = 0 Then
+            txtSoLanNghi.Text = ""
             Exit Sub
         End If
         Dim dtNgoaiNgu As DataTable = New bit2NhanSuBHXH().LoadTable(m_ID_DT)
