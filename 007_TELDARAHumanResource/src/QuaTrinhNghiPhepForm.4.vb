@@ -23,8 +23,12 @@ Partial Public Class QuaTrinhNghiPhepForm
             End If
         Next
 
+        counter = 0S
         For i As Integer = 0 To Me.dtPhieuDuyetNghiPhep.Rows.Count - 1
-            If Me.dtPhieuDuyetNghiPhep.Rows(i).RowState = DataRowState.Deleted Then Continue For
+            If Me.dtPhieuDuyetNghiPhep.Rows(i).RowState = DataRowState.Deleted Then
+                counter += 1S
+                Continue For
+            End If
             Dim cRowMsg As String = ""
 
             ' Convert.ToString turns DBNull into "", so a null and an empty value both count
@@ -33,8 +37,8 @@ Partial Public Class QuaTrinhNghiPhepForm
                 If i = 0 Then
                     cRowMsg = cRowMsg & "Dòng " & CStr(i + 1) & ": Chưa nhập Từ ngày. "
                 Else
-                    ' The row number shown is i + 1 minus the total deleted rows in the table.
-                    ' For example, with 5 rows of which 1 is deleted, index 3 shows "Dòng 3".
+                    ' The row number shown is i + 1 minus the deleted rows before this row.
+                    ' For example, with 5 rows of which index 1 is deleted, index 3 shows "Dòng 3".
                     ' Index 0 always shows 1.
                     cRowMsg = cRowMsg & "Dòng " & CStr(i + 1 - counter) & ": Chưa nhập Từ ngày. "
                 End If
@@ -140,8 +144,12 @@ Partial Public Class QuaTrinhNghiPhepForm
             End If
         Next
 
+        counter = 0S
         For i As Integer = 0 To Me.dtSoNghiPhepNam.Rows.Count - 1
-            If Me.dtSoNghiPhepNam.Rows(i).RowState = DataRowState.Deleted Then Continue For
+            If Me.dtSoNghiPhepNam.Rows(i).RowState = DataRowState.Deleted Then
+                counter += 1S
+                Continue For
+            End If
             Dim cRowMsg As String = ""
 
             If String.IsNullOrEmpty(Convert.ToString(Me.dtSoNghiPhepNam.Rows(i)("NAM"))) Then
