@@ -50,7 +50,7 @@ Partial Public Class QuaTrinhNghiPhepForm
                     Exit Sub
                 End If
 
-                If CDbl(C1NSNghiPhep.Editor.Text) <= 0 Then
+                If Not IsNumeric(C1NSNghiPhep.Editor.Text) OrElse CDbl(C1NSNghiPhep.Editor.Text) <= 0 Then
                     frmMain.WriteMessage("Phép năm còn phải lớn hơn 0!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                     C1NSNghiPhep(C1NSNghiPhep.Row, "DAYS") = 0
                     Exit Sub
@@ -85,8 +85,7 @@ Partial Public Class QuaTrinhNghiPhepForm
                 Dim dtHeSo As DataTable = GetDataTable(sqlHeSo, False)
                 Dim dtPhuCap As DataTable = GetDataTable(sqlPhuCap, False)
 
-                ' If there is no coefficient row, only a message is shown, and DAYS keeps its
-                ' previous value instead of being reset to 0.
+                ' If there is no coefficient row, a message is shown and DAYS is reset to 0.
                 If dtHeSo.Rows.Count > 0 Then
                     If dtPhuCap.Rows.Count > 0 Then
                         ' For example, (1,000,000 salary + 200,000 allowance) × 2 coefficient
@@ -99,6 +98,7 @@ Partial Public Class QuaTrinhNghiPhepForm
                     End If
                 Else
                     frmMain.WriteMessage("Không tìm thấy dữ liệu lương!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                    C1NSNghiPhep(C1NSNghiPhep.Row, "DAYS") = 0
                 End If
 
             ' These are the same checks and formula as PHEPNAMCON, with the roles swapped: the
@@ -110,7 +110,7 @@ Partial Public Class QuaTrinhNghiPhepForm
                     Exit Sub
                 End If
 
-                If CDbl(C1NSNghiPhep.Editor.Text) <= 0 Then
+                If Not IsNumeric(C1NSNghiPhep.Editor.Text) OrElse CDbl(C1NSNghiPhep.Editor.Text) <= 0 Then
                     frmMain.WriteMessage("Tỷ lệ phải lớn hơn 0!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                     C1NSNghiPhep(C1NSNghiPhep.Row, "DAYS") = 0
                     Exit Sub
@@ -150,6 +150,7 @@ Partial Public Class QuaTrinhNghiPhepForm
                     End If
                 Else
                     frmMain.WriteMessage("Không tìm thấy dữ liệu lương!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                    C1NSNghiPhep(C1NSNghiPhep.Row, "DAYS") = 0
                 End If
 
         End Select
