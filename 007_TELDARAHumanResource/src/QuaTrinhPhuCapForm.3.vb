@@ -49,6 +49,7 @@ Partial Public Class QuaTrinhPhuCapForm
                 iDeleted += 1
             End If
         Next
+        iDeleted = 0
         For i As Integer = 0 To m_dtDetail.Rows.Count - 1
             ' Rows marked Deleted stay in the table until changes are accepted, and reading their
             ' fields throws. They must be skipped before any Item access.
@@ -141,7 +142,7 @@ Partial Public Class QuaTrinhPhuCapForm
                     CDbl(CStrSafe(m_dtDetail.Rows(i).Item("PhuCap19"))) = 0 Then
                     ' A row is reported when all 19 allowances are zero, whether they were typed
                     ' as 0 or left empty and filled above.
-                    sMsg = "Dòng " & (i + 1 - iDeleted) & ": chưa nhập mức phụ cấp." & vbCrLf
+                    sMsg &= "Dòng " & (i + 1 - iDeleted) & ": chưa nhập mức phụ cấp." & vbCrLf
                 End If
                 If sMsg <> "" Then
                     sMaxCode &= sMsg
@@ -149,6 +150,8 @@ Partial Public Class QuaTrinhPhuCapForm
                         m_dtDetail.Rows(i).Item("ID_DT") = m_ID_DT
                     End If
                 End If
+            Else
+                iDeleted += 1
             End If
         Next
         If sMaxCode = "" Then
