@@ -146,7 +146,7 @@ Partial Public Class QuaTrinhPhuCapForm
             For index = 0 To maxIndex
                 ' Rows marked Deleted are skipped, because reading their fields throws.
                 If dtQuaTrinhPhuCap.Rows(index).RowState <> DataRowState.Deleted Then
-                    If String.IsNullOrEmpty(CStr(dtQuaTrinhPhuCap.Rows(index)("MaPC"))) Then
+                    If String.IsNullOrEmpty(dtQuaTrinhPhuCap.Rows(index)("MaPC").ToString()) Then
                         dtQuaTrinhPhuCap.Rows(index)("MaPC") = m_ID_DT
                     End If
                 End If
@@ -187,7 +187,7 @@ Partial Public Class QuaTrinhPhuCapForm
                 If i.KeyCode = Keys.F8 Or i.KeyCode = Keys.Delete Then
                     ' Only a row with a nonzero ID asks for confirmation. A row without an ID is
                     ' removed straight away.
-                    If Not String.IsNullOrEmpty(CStr(c1gDanhSach1(c1gDanhSach1.Row, "ID"))) AndAlso c1gDanhSach1(c1gDanhSach1.Row, "ID") <> 0 Then
+                    If Not String.IsNullOrEmpty(Convert.ToString(c1gDanhSach1(c1gDanhSach1.Row, "ID"))) AndAlso c1gDanhSach1(c1gDanhSach1.Row, "ID") <> 0 Then
                         If GPMsgBox("Bạn có muốn Xoá phụ cấp " & c1gDanhSach1(c1gDanhSach1.Row, "TenPhuCap") & " của " & lblNV.Text & " " & "trong " & cmbDonVi.SelectedItem("Ten") & " hay không?" _
                             , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
                             Exit Sub
