@@ -91,6 +91,7 @@ Partial Public Class QuaTrinhTamUngForm
         Else
             C9Wd8tbenabOGAOv3q6y(QX3T8ZbHuQqP1FwiBTRn(Me), 1, -1)
         End If
+        Me.aaZdmwPKJ3m = True
     End Sub
     Private Sub DK9dAAs6AN5(ByVal sender As Object, ByVal e As System.EventArgs)
 
