@@ -52,14 +52,9 @@ Partial Public Class QuaTrinhThaiSanForm
 
         msg = ""
         soDongXoa = 0
-        ' Deleted rows stay in Rows until changes are accepted, so they are counted first. For
-        ' rows after index 0 the count is subtracted from the shown row number: with one deleted
-        ' row, index 3 shows as row 3.
-        For k = 0 To rbdt.Rows.Count - 1
-            If rbdt.Rows(k).RowState = DataRowState.Deleted Then
-                soDongXoa += 1
-            End If
-        Next k
+        ' Deleted rows stay in Rows until changes are accepted, so they are counted as the loop
+        ' passes them. For rows after index 0 the count is subtracted from the shown row number:
+        ' with one deleted row before it, index 3 shows as row 3.
 
         For i = 0 To rbdt.Rows.Count - 1
             ' Reading a field of a deleted DataRow throws, so deleted rows are skipped entirely.
@@ -143,6 +138,8 @@ Partial Public Class QuaTrinhThaiSanForm
                 If rowMsg <> "" Then
                     msg = msg & rowMsg
                 End If
+            Else
+                soDongXoa += 1
             End If
         Next i
 
