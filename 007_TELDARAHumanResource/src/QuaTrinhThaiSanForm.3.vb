@@ -22,8 +22,8 @@ Partial Public Class QuaTrinhThaiSanForm
 
         sLoi = ""
         soDongXoa = 0
-        ' Every row marked Deleted is counted up front, so the row numbers in the error list can
-        ' be shifted down by that total.
+        ' Every row marked Deleted is counted up front. The validation loop below counts them again
+        ' as it goes, so each row number in the error list is shifted only by the deleted rows above it.
         soDongCuoi = m_dtThaiSan.Rows.Count - 1
         For i = 0 To soDongCuoi
             If m_dtThaiSan.Rows(i).RowState = DataRowState.Deleted Then
@@ -31,6 +31,7 @@ Partial Public Class QuaTrinhThaiSanForm
             End If
         Next
 
+        soDongXoa = 0
         soDong = m_dtThaiSan.Rows.Count - 1
         For j = 0 To soDong
             ' Reading a field of a row in the Deleted state throws, so deleted rows are skipped
@@ -44,8 +45,8 @@ Partial Public Class QuaTrinhThaiSanForm
                     If j = 0 Then
                         sLoiDong = sLoiDong & "" & CStr(j + 1) & ""
                     Else
-                        ' The reported number is the row position minus every deleted row. For
-                        ' example, index 5 with 2 deleted rows is reported as row 4 (5 + 1 - 2).
+                        ' The reported number is the row position minus every deleted row above it. For
+                        ' example, index 5 with 2 deleted rows above it is reported as row 4 (5 + 1 - 2).
                         ' The first row is always reported as 1.
                         sLoiDong = sLoiDong & "" & CStr(j + 1 - soDongXoa) & ""
                     End If
@@ -88,6 +89,8 @@ Partial Public Class QuaTrinhThaiSanForm
                 If sLoiDong <> "" Then
                     sLoi = sLoi & sLoiDong
                 End If
+            Else
+                soDongXoa = CShort(soDongXoa + 1)
             End If
         Next
 
