@@ -59,18 +59,17 @@ Partial Public Class QuaTrinhThaiSanForm
                 ' edited.
                 Dim strSQLHeSo As String = "EXEC spd_DanhSachNangBacLuong @idDT, " & ToSqlLiteral(grdLuoi(grdLuoi.Row, "NgayBatDau")) & ", -99999999"
                 strSQLHeSo = Replace(strSQLHeSo, "@idDT", "'" & m_ID_DT & "'")
-                ' This takes the most recent base salary by NgayApDung, not the one in force at
-                ' NgayBatDau. Rows(0) is read without a count check, so the table must hold at
-                ' least one row.
-                Dim strSQLLuongCoSo As String = "SELECT TOP 1 LuongCoSo FROM tblDM_LuongCoSo ORDER BY NgayApDung DESC"
+                ' This takes the base salary in force at NgayBatDau, the one with the latest
+                ' NgayApDung on or before it.
+                Dim strSQLLuongCoSo As String = "SELECT TOP 1 LuongCoSo FROM tblDM_LuongCoSo WHERE NgayApDung <= @NgayBatDau ORDER BY NgayApDung DESC"
                 Dim strSQLPhuCap As String = Replace("SELECT PhuCap FROM tblDM_PhuCapThaiSan WHERE idDT = @idDT", "@idDT", "'" & m_ID_DT & "'")
-                Dim dtLuongCoSo As DataTable = CType(gv.SQLRunQuery(strSQLLuongCoSo, False), DataTable)
+                Dim dtLuongCoSo As DataTable = Db.LoadTable(strSQLLuongCoSo, {New DbParameter("@NgayBatDau", grdLuoi(grdLuoi.Row, "NgayBatDau"), False)}, False)
                 Dim dtHeSo As DataTable = CType(gv.SQLRunQuery(strSQLHeSo, False), DataTable)
                 Dim dtPhuCap As DataTable = CType(gv.SQLRunQuery(strSQLPhuCap, False), DataTable)
 
-                ' Only the first row of each result is used. With no coefficient row, TroCap keeps
-                ' its previous value instead of being reset to 0.
-                If dtHeSo.Rows.Count > 0 Then
+                ' Only the first row of each result is used. With no coefficient or base salary
+                ' row, TroCap is reset to 0.
+                If dtHeSo.Rows.Count > 0 AndAlso dtLuongCoSo.Rows.Count > 0 Then
                     ' The employee's allowance is added to the base only when a row exists for
                     ' m_ID_DT; otherwise the base salary is used alone.
                     If dtPhuCap.Rows.Count > 0 Then
@@ -84,6 +83,7 @@ Partial Public Class QuaTrinhThaiSanForm
                     End If
                 Else
                     TELDARACommon.ShowMessageBox("Khong tim thay he so luong cua nhan vien!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                    grdLuoi(grdLuoi.Row, "TroCap") = 0
                 End If
                 Exit Sub
 
@@ -111,13 +111,13 @@ Partial Public Class QuaTrinhThaiSanForm
 
                 Dim strSQLHeSo As String = "EXEC spd_DanhSachNangBacLuong @idDT, " & ToSqlLiteral(grdLuoi(grdLuoi.Row, "NgayBatDau")) & ", -99999999"
                 strSQLHeSo = Replace(strSQLHeSo, "@idDT", "'" & m_ID_DT & "'")
-                Dim strSQLLuongCoSo As String = "SELECT TOP 1 LuongCoSo FROM tblDM_LuongCoSo ORDER BY NgayApDung DESC"
+                Dim strSQLLuongCoSo As String = "SELECT TOP 1 LuongCoSo FROM tblDM_LuongCoSo WHERE NgayApDung <= @NgayBatDau ORDER BY NgayApDung DESC"
                 Dim strSQLPhuCap As String = Replace("SELECT PhuCap FROM tblDM_PhuCapThaiSan WHERE idDT = @idDT", "@idDT", "'" & m_ID_DT & "'")
-                Dim dtLuongCoSo As DataTable = CType(gv.SQLRunQuery(strSQLLuongCoSo, False), DataTable)
+                Dim dtLuongCoSo As DataTable = Db.LoadTable(strSQLLuongCoSo, {New DbParameter("@NgayBatDau", grdLuoi(grdLuoi.Row, "NgayBatDau"), False)}, False)
                 Dim dtHeSo As DataTable = CType(gv.SQLRunQuery(strSQLHeSo, False), DataTable)
                 Dim dtPhuCap As DataTable = CType(gv.SQLRunQuery(strSQLPhuCap, False), DataTable)
 
-                If dtHeSo.Rows.Count > 0 Then
+                If dtHeSo.Rows.Count > 0 AndAlso dtLuongCoSo.Rows.Count > 0 Then
                     If dtPhuCap.Rows.Count > 0 Then
                         ' This is the same formula as the rate branch, but here the days come from
                         ' the editor and the rate from the committed cell.
@@ -127,6 +127,7 @@ Partial Public Class QuaTrinhThaiSanForm
                     End If
                 Else
                     TELDARACommon.ShowMessageBox("Khong tim thay he so luong cua nhan vien!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+                    grdLuoi(grdLuoi.Row, "TroCap") = 0
                 End If
                 Exit Sub
 
@@ -137,9 +138,12 @@ Partial Public Class QuaTrinhThaiSanForm
 
     ''' <summary>
     ''' Embedded quotes are doubled and the value is wrapped in quotes, e.g. O'Neil becomes
-    ''' 'O''Neil'.
+    ''' 'O''Neil'. Dates are written as yyyyMMdd HH:mm:ss whatever the local culture.
     ''' </summary>
     Private Shared Function ToSqlLiteral(ByVal value As Object) As String
+        If TypeOf value Is Date Then
+            Return "'" & CDate(value).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'"
+        End If
         Return "'" & Replace(Convert.ToString(value), "'", "''") & "'"
     End Function
 
@@ -154,7 +158,9 @@ Partial Public Class QuaTrinhThaiSanForm
             For iCol As Integer = leftCol To rightCol
                 colName = grdLuoi.Cols(iCol).Name
                 If colName = "SoNgay" Then
-                    total += grdLuoi(iRow, "SoNgay")
+                    If grdLuoi(iRow, "SoNgay") IsNot Nothing AndAlso Not IsDBNull(grdLuoi(iRow, "SoNgay")) AndAlso Convert.ToString(grdLuoi(iRow, "SoNgay")) <> "" Then
+                        total += CDbl(grdLuoi(iRow, "SoNgay"))
+                    End If
                 End If
             Next
         Next
