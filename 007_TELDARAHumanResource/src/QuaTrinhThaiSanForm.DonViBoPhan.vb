@@ -172,6 +172,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private Sub LoadSoBHXH()
         Dim dt As DataTable
+        Me.lblSoBHXH.Text = ""
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).LoadTable(m_ID_DT)
         If dt.Rows.Count > 0 Then
@@ -187,6 +188,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private Sub LoadHeSoLuong()
         Dim dt As DataTable
+        Me.lblHeSoLuong.Text = ""
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).Load_HSLuong(m_ID_DT)
         If dt.Rows.Count > 0 Then
@@ -198,6 +200,7 @@ Partial Public Class QuaTrinhThaiSanForm
 
     Private Sub LoadNgayVaoLam()
         Dim dt As DataTable
+        Me.c1dVaoCty.Value = ""
         If m_ID_DT = 0 Then Exit Sub
         dt = (New bit2NhanSuBHXH).Load_NgayVaoLam(m_ID_DT)
         If dt.Rows.Count > 0 Then
