@@ -166,7 +166,7 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             End With
         End If
 
-        lblTongSo.Text = DT.Rows.Count.ToString()
+        If DT IsNot Nothing Then lblTongSo.Text = DT.Rows.Count.ToString()
         Call LoadQuaTrinh()
     End Sub
 
@@ -179,7 +179,7 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
             Try
                 If grdNhanVien.Row <> -1 AndAlso grdNhanVien.Rows.Count - grdNhanVien.Rows.Fixed > 0 Then
                     m_ID_DT = CInt(grdNhanVien(grdNhanVien.Row, DecryptString(6688)))
-                    txtQuyetDinh.Text = CStr(grdNhanVien(grdNhanVien.RowSel, DecryptString(46698)))
+                    txtQuyetDinh.Text = CStr(grdNhanVien(grdNhanVien.Row, DecryptString(46698)))
                 Else
                     txtQuyetDinh.Text = ""
                 End If
@@ -206,6 +206,7 @@ Partial Public Class QuaTrinhThangGiamCapForm : Inherits FormBase16
                 coCay_chon = True
             Catch ex As Exception
                 WriteLog(MethodBase.GetCurrentMethod().Name, ex)
+                coCay_chon = True
             End Try
         End If
 
