@@ -83,9 +83,10 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Private Function AfterCheck() As Boolean
         Dim arrMsg As ArrayList = New ArrayList
         Dim iDeleted As Short = 0
+        Dim iDeletedBefore As Short = 0
         Dim sMsg As String
-        ' Deleted rows are counted first because the row numbers in the messages depend on
-        ' this total.
+        ' Deleted rows are counted first. The row numbers in the messages depend on the
+        ' deleted rows that come before each row.
         For x As Integer = 0 To m_DataTable.Rows.Count - 1
             If m_DataTable.Rows(x).RowState = DataRowState.Deleted Then
                 iDeleted += 1
@@ -102,16 +103,18 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 ' Both values must be non-null before CStr. They are compared as trimmed text,
                 ' so equal strings produce a report.
                 If Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Trim(CStr(m_DataTable.Rows(z)(""))) = Trim(CStr(m_DataTable.Rows(z)(""))) Then
-                    ' The reported number is the 1-based position minus every deleted row in
-                    ' the table. For example, z = 4 with 2 deleted rows gives 3.
-                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
+                    ' The reported number is the 1-based position minus the deleted rows before
+                    ' it. For example, z = 4 with 2 deleted rows before it gives 3.
+                    sMsg = "" & CStr(z + 1 - iDeletedBefore) & ""
                     arrMsg.Add(sMsg)
                 End If
                 ' A null in this field is reported as a missing value.
                 If IsDBNull(m_DataTable.Rows(z)("")) Then
-                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
+                    sMsg = "" & CStr(z + 1 - iDeletedBefore) & ""
                     arrMsg.Add(sMsg)
                 End If
+            Else
+                iDeletedBefore += 1
             End If
         Next
         ' Every report is joined into one dialog, and any report makes the check return False.
