@@ -146,7 +146,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 If cnPass.Rows(nR).RowState <> DataRowState.Deleted Then
                     ' Rows with no ID_DT value are new ones and get the current m_ID_DT, so
                     ' they are saved under this record.
-                    If String.IsNullOrEmpty(CStr(cnPass.Rows(nR)("ID_DT"))) Then
+                    If String.IsNullOrEmpty(Convert.ToString(cnPass.Rows(nR)("ID_DT"))) Then
                         cnPass.Rows(nR)("ID_DT") = m_ID_DT
                     End If
                 End If
@@ -175,7 +175,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 ' Rows with no ID are removed without asking. Rows with an ID need
                 ' confirmation. Either way, removal reaches the database only on Save.
                 If grdQuaTrinh.AllowEditing AndAlso Not e.Control AndAlso Not e.Alt AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                    If String.IsNullOrEmpty(CStr(grdQuaTrinh(grdQuaTrinh.Row, "ID"))) Then
+                    If String.IsNullOrEmpty(Convert.ToString(grdQuaTrinh(grdQuaTrinh.Row, "ID"))) Then
                         grdQuaTrinh.RemoveItem(grdQuaTrinh.Row)
                     ElseIf grdQuaTrinh(grdQuaTrinh.Row, "ID") Is Nothing Then
                         grdQuaTrinh.RemoveItem(grdQuaTrinh.Row)
