@@ -60,9 +60,9 @@ Partial Public Class QuaTrinhThangGiamCapForm
             Dim curQuaTrinh As DataRow = dtSapXep.NewRow()
             ' Blank text becomes DBNull so empty cells show as empty. Whitespace is not
             ' trimmed, so " " is kept.
-            curQuaTrinh("SoQuyetDinh") = IIf(Not IsDBNull(rowTang("SoQuyetDinh")) AndAlso rowTang("SoQuyetDinh") <> "", rowTang("SoQuyetDinh"), DBNull.Value)
-            curQuaTrinh("TuNgay") = IIf(Not IsDBNull(rowTang("TuNgay")), rowTang("TuNgay"), DBNull.Value)
-            curQuaTrinh("LoaiNghi") = IIf(Not IsDBNull(rowGiam("LoaiNghi")) AndAlso rowGiam("LoaiNghi") <> "", rowGiam("LoaiNghi"), DBNull.Value)
+            curQuaTrinh("SoQuyetDinh") = If(rowTang IsNot Nothing AndAlso Not IsDBNull(rowTang("SoQuyetDinh")) AndAlso rowTang("SoQuyetDinh") <> "", rowTang("SoQuyetDinh"), DBNull.Value)
+            curQuaTrinh("TuNgay") = If(rowTang IsNot Nothing AndAlso Not IsDBNull(rowTang("TuNgay")), rowTang("TuNgay"), DBNull.Value)
+            curQuaTrinh("LoaiNghi") = If(rowGiam IsNot Nothing AndAlso Not IsDBNull(rowGiam("LoaiNghi")) AndAlso rowGiam("LoaiNghi") <> "", rowGiam("LoaiNghi"), DBNull.Value)
             curQuaTrinh("GhiChu") = IIf(Not IsDBNull(dr("GhiChu")) AndAlso dr("GhiChu") <> "", dr("GhiChu"), DBNull.Value)
             dtSapXep.Rows.Add(curQuaTrinh)
         End If
