@@ -27,6 +27,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Me.btnEdit = New System.Windows.Forms.ToolStripButton()
         Me.btnAdd = New System.Windows.Forms.ToolStripButton()
         Me.btnOption = New System.Windows.Forms.ToolStripButton()
+        Me.lblCount = New System.Windows.Forms.ToolStripLabel()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -130,6 +131,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.WindowsDefaultBounds
         Me.Text = "Quá trình thăng giam cấp"
         Me.ToolStrip1.ResumeLayout(False)
+        Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
