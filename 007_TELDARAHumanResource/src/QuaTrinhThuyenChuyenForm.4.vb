@@ -53,7 +53,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                 ' or Delete removes only the current row.
                 If Me.grdQuaTrinhThuyenChuyen.AllowDelete AndAlso Not e.Shift AndAlso Not e.Control AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                     ' A row with an empty key cell is removed without asking.
-                    If String.IsNullOrEmpty(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, ""))) OrElse Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") Is Nothing Then
+                    If String.IsNullOrEmpty(Convert.ToString(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, ""))) OrElse Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") Is Nothing Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
                     ElseIf Show_MsgBox("" & Me.Label14.Text & "" & Me.Portal.HRM_Language("") & "" & Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "") & "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                         Me.grdQuaTrinhThuyenChuyen.RemoveItem(Me.grdQuaTrinhThuyenChuyen.Row)
@@ -130,7 +130,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     End Sub
 
     Private Sub LSTC_Sua(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btEdit.Click
-        If Me.m_ID_DT <= 0 OrElse Me.bit2QTrHDLD.Exists(Me.m_ID_DT) Then
+        If Me.m_ID_DT > 0 AndAlso Me.bit2QTrHDLD.Exists(Me.m_ID_DT) Then
             Me.FormState = 31
             Me.SetFormState(Me.FormState)
         Else
