@@ -56,18 +56,18 @@ Partial Public Class QuaTrinhThuyenChuyenForm
 
         ' With m_ID_DT at 0 the result has the columns but no row.
         If m_ID_DT <> 0 Then
-            ' Find returns Nothing when no key matches, so m_ID_DT must be an ID in dtTTCN and
-            ' m_ID_DV an HREmployeeID in dtDieuChinh.
+            ' Find returns Nothing when no key matches; the cells that row would fill are then
+            ' left DBNull.
             Dim rActive As DataRow = dtTTCN.Rows.Find(m_ID_DT)
             Dim vBPTT As DataRow = dtDieuChinh.Rows.Find(m_ID_DV)
             rReturn = dtReturn.NewRow()
             With rReturn
                 ' Empty strings are stored as DBNull so the report shows a blank cell.
-                .Item("PositionName") = IIf(Not IsNothing(rActive.Item("PositionName")) AndAlso rActive.Item("PositionName") <> "", rActive.Item("PositionName"), System.DBNull.Value)
+                .Item("PositionName") = If(rActive IsNot Nothing AndAlso Not IsNothing(rActive.Item("PositionName")) AndAlso Not IsDBNull(rActive.Item("PositionName")) AndAlso rActive.Item("PositionName") <> "", rActive.Item("PositionName"), System.DBNull.Value)
                 ' The value is copied as it is, so it must convert to Integer.
-                .Item("WorkingTime") = IIf(Not IsNothing(rActive.Item("WorkingTime")), rActive.Item("WorkingTime"), System.DBNull.Value)
-                .Item("JobtitleName") = IIf(Not IsNothing(vBPTT.Item("JobtitleName")) AndAlso vBPTT.Item("JobtitleName") <> "", vBPTT.Item("JobtitleName"), System.DBNull.Value)
-                .Item("BPTT") = IIf(Not IsNothing(rBPTT.Item("BPTT")) AndAlso rBPTT.Item("BPTT") <> "", rBPTT.Item("BPTT"), System.DBNull.Value)
+                .Item("WorkingTime") = If(rActive IsNot Nothing AndAlso Not IsNothing(rActive.Item("WorkingTime")), rActive.Item("WorkingTime"), System.DBNull.Value)
+                .Item("JobtitleName") = If(vBPTT IsNot Nothing AndAlso Not IsNothing(vBPTT.Item("JobtitleName")) AndAlso Not IsDBNull(vBPTT.Item("JobtitleName")) AndAlso vBPTT.Item("JobtitleName") <> "", vBPTT.Item("JobtitleName"), System.DBNull.Value)
+                .Item("BPTT") = IIf(Not IsNothing(rBPTT.Item("BPTT")) AndAlso Not IsDBNull(rBPTT.Item("BPTT")) AndAlso rBPTT.Item("BPTT") <> "", rBPTT.Item("BPTT"), System.DBNull.Value)
             End With
             dtReturn.Rows.Add(rReturn)
         End If
@@ -104,14 +104,14 @@ Partial Public Class QuaTrinhThuyenChuyenForm
         For Each rRow As DataRow In dtQuaTrinh.Rows
             rNew = dtReturn.NewRow()
             With rNew
-                .Item("Col1") = IIf(Not IsNothing(rRow.Item("Col1")) AndAlso rRow.Item("Col1") <> "", rRow.Item("Col1"), System.DBNull.Value)
+                .Item("Col1") = IIf(Not IsNothing(rRow.Item("Col1")) AndAlso Not IsDBNull(rRow.Item("Col1")) AndAlso rRow.Item("Col1") <> "", rRow.Item("Col1"), System.DBNull.Value)
                 .Item("Col2") = IIf(Not IsNothing(rRow.Item("Col2")), rRow.Item("Col2"), System.DBNull.Value)
-                .Item("Col3") = IIf(Not IsNothing(rRow.Item("Col3")) AndAlso rRow.Item("Col3") <> "", rRow.Item("Col3"), System.DBNull.Value)
-                .Item("Col4") = IIf(Not IsNothing(rRow.Item("Col4")) AndAlso rRow.Item("Col4") <> "", rRow.Item("Col4"), System.DBNull.Value)
-                .Item("Col5") = IIf(Not IsNothing(rRow.Item("Col5")) AndAlso rRow.Item("Col5") <> "", rRow.Item("Col5"), System.DBNull.Value)
+                .Item("Col3") = IIf(Not IsNothing(rRow.Item("Col3")) AndAlso Not IsDBNull(rRow.Item("Col3")) AndAlso rRow.Item("Col3") <> "", rRow.Item("Col3"), System.DBNull.Value)
+                .Item("Col4") = IIf(Not IsNothing(rRow.Item("Col4")) AndAlso Not IsDBNull(rRow.Item("Col4")) AndAlso rRow.Item("Col4") <> "", rRow.Item("Col4"), System.DBNull.Value)
+                .Item("Col5") = IIf(Not IsNothing(rRow.Item("Col5")) AndAlso Not IsDBNull(rRow.Item("Col5")) AndAlso rRow.Item("Col5") <> "", rRow.Item("Col5"), System.DBNull.Value)
                 .Item("Col6") = IIf(Not IsNothing(rRow.Item("Col6")), rRow.Item("Col6"), System.DBNull.Value)
-                .Item("Col7") = IIf(Not IsNothing(rRow.Item("Col7")) AndAlso rRow.Item("Col7") <> "", rRow.Item("Col7"), System.DBNull.Value)
-                .Item("Col8") = IIf(Not IsNothing(rRow.Item("Col8")) AndAlso rRow.Item("Col8") <> "", rRow.Item("Col8"), System.DBNull.Value)
+                .Item("Col7") = IIf(Not IsNothing(rRow.Item("Col7")) AndAlso Not IsDBNull(rRow.Item("Col7")) AndAlso rRow.Item("Col7") <> "", rRow.Item("Col7"), System.DBNull.Value)
+                .Item("Col8") = IIf(Not IsNothing(rRow.Item("Col8")) AndAlso Not IsDBNull(rRow.Item("Col8")) AndAlso rRow.Item("Col8") <> "", rRow.Item("Col8"), System.DBNull.Value)
             End With
             dtReturn.Rows.Add(rNew)
         Next
