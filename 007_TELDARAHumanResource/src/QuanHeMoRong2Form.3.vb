@@ -152,7 +152,7 @@ Partial Public Class QuanHeMoRong2Form
             Try
                 If dgjDanhSach.Row <> -1 AndAlso dgjDanhSach.Rows.Count - dgjDanhSach.Rows.Fixed > 0 Then
                     m_ID_DT = CInt(dgjDanhSach(dgjDanhSach.Row, "ID_DT"))
-                    txtNhanSu.Text = CStr(dgjDanhSach(dgjDanhSach.RowSel, "HoTen"))
+                    txtNhanSu.Text = CStr(dgjDanhSach(dgjDanhSach.Row, "HoTen"))
                 Else
                     txtNhanSu.Text = ""
                 End If
@@ -178,6 +178,7 @@ Partial Public Class QuanHeMoRong2Form
                 bLoadInitOK = True
             Catch ex As Exception
                 My.Application.Log.WriteException(ex)
+                bLoadInitOK = True
             End Try
         End If
     End Sub
@@ -195,7 +196,7 @@ Partial Public Class QuanHeMoRong2Form
             oQuanHe.ID_NhanSu = CInt(grdNguoiThayThe(grdNguoiThayThe.Row, "ID_NhanSu"))
         End If
         If Not IsNothing(grdNguoiThayThe(grdNguoiThayThe.Row, "ID_NguoiThayThe")) AndAlso Trim(CStr(grdNguoiThayThe(grdNguoiThayThe.Row, "ID_NguoiThayThe"))) <> "" Then
-            oQuanHe.ID_NhanSu = CInt(grdNguoiThayThe(grdNguoiThayThe.Row, "ID_NguoiThayThe"))
+            oQuanHe.ID_NguoiThayThe = CInt(grdNguoiThayThe(grdNguoiThayThe.Row, "ID_NguoiThayThe"))
         End If
         If Not IsNothing(grdNguoiThayThe(grdNguoiThayThe.Row, "GhiChu")) AndAlso Trim(CStr(grdNguoiThayThe(grdNguoiThayThe.Row, "GhiChu"))) <> "" Then
             oQuanHe.GhiChu = CStr(grdNguoiThayThe(grdNguoiThayThe.Row, "GhiChu"))
