@@ -74,7 +74,7 @@ Partial Public Class QuanHeMoRong2Form
         Me.cbLanhDao.AutoFill = TELDARA.Controls.BitsComboBox.enmAutoFillStyle.Disabled
         Me.cbLanhDao.BorderStyle = TELDARA.Controls.BitsComboBox.enmBorderStyle.None
         Me.cbLanhDao.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.cbLanhDao.DropDownHeight = 1
+        Me.cbLanhDao.DropDownHeight = 106
         Me.cbLanhDao.DataMember = Nothing
         Me.cbLanhDao.DataSource = Nothing
         Me.cbLanhDao.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
