@@ -44,12 +44,12 @@ Partial Public Class QuanHeMoRongForm
         ' The list stays empty while a load is in progress. IDs 5, 8 and 12 give "5,8,12", with no
         ' trailing comma.
         If m_boolLoadBoPhan = True Then
-            If m_data.Rows.Count > 0 Then
-                For i = 0 To m_data.Rows.Count - 1
-                    If i <> m_data.Rows.Count - 1 Then
-                        strLink = strLink & m_data.Rows(i).Item("ID") & ","
+            If data.Rows.Count > 0 Then
+                For i = 0 To data.Rows.Count - 1
+                    If i <> data.Rows.Count - 1 Then
+                        strLink = strLink & data.Rows(i).Item("ID") & ","
                     Else
-                        strLink = strLink & m_data.Rows(i).Item("ID")
+                        strLink = strLink & data.Rows(i).Item("ID")
                     End If
                 Next i
             End If
