@@ -12,7 +12,7 @@ Partial Public Class SearchForm
         If Me.action_status = 21 Then
             SetButtonsState()
             EnableAddMode()
-            Me.txtkeysearch.ReadOnly = True
+            Me.txtkeysearch.ReadOnly = False
         End If
         If Me.action_status = 31 Then
             SetButtonsState()
@@ -140,11 +140,11 @@ Partial Public Class SearchForm
             End If
             ' The list has already been edited in memory, so the status is switched to 21 and the
             ' handler calls itself to reuse the file-writing branch. On success, the nested call
-            ' also resets the status to 0 and re-enables the opener. saved is then set to 1
-            ' whatever the nested outcome.
+            ' also resets the status to 0 and re-enables the opener. saved stays 0 here, so the
+            ' nested call alone reports the outcome.
             Me.action_status = 21
             btnSave_Click(sender, e)
-            saved = 1
+            saved = 0
             ShowItemCount(Me.lstCondition.Items.Count)
         End If
 
@@ -157,7 +157,7 @@ Partial Public Class SearchForm
             End If
             Me.action_status = 0
             ChangeStatus(Me.action_status)
-            ' The opener is re-enabled only after a save reaches this point.
+            ' The opener is re-enabled once a save reaches this point.
             If Me.ToBeSuppressedForm IsNot Nothing Then
                 Me.ToBeSuppressedForm.Enabled = True
             End If
@@ -178,7 +178,7 @@ Partial Public Class SearchForm
 
     Private Sub SearchForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Me.ToBeSuppressedForm IsNot Nothing Then
-            Me.ToBeSuppressedForm.Dispose()
+            Me.ToBeSuppressedForm.Enabled = True
         End If
     End Sub
 
