@@ -27,6 +27,7 @@ Partial Public Class SearchForm
                     cboFirst06.SelectedValue = cboFirst06.Tag
                     cboFirst07.SelectedValue = cboFirst07.Tag
                     cboFirst08.SelectedValue = cboFirst08.Tag
+                    cboFirst09.SelectedValue = cboFirst09.Tag
                     cboFirst10.SelectedValue = cboFirst10.Tag
                     cboFirst11.SelectedValue = cboFirst11.Tag
                     cboFirst12.SelectedValue = cboFirst12.Tag
@@ -82,6 +83,7 @@ Partial Public Class SearchForm
                     cboSecond03.SelectedValue = cboSecond03.Tag
                     cboSecond08.SelectedValue = cboSecond08.Tag
                     cboSecond07.SelectedValue = cboSecond07.Tag
+                    cboSecond10.SelectedValue = cboSecond10.Tag
                 Else
                     _isCopyFromOtherForm = False
                     LoadCbo(cboSecond01, "", "", "", "", "", -1)
