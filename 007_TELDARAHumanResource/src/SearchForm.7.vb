@@ -56,7 +56,7 @@ Partial Public Class SearchForm
             If dt.Rows.Count > 0 Then
                 ' Null ID, Ten and DTCN cells are set to 0 or empty text, so later reads of these
                 ' cells get plain values.
-                For iRow = 0 To dt.Rows.Count - 1
+                For iRow = PN.Rows.Fixed To PN.Rows.Fixed + dt.Rows.Count - 1
                     If IsDBNull(PN.Rows(iRow)("ID")) Then
                         PN.Rows(iRow)("ID") = 0
                     End If
@@ -68,9 +68,7 @@ Partial Public Class SearchForm
                     End If
                 Next
                 Try
-                    m_ID_BP = _Global.GetInt(PN.Rows(1)("ID"))
-                    fTen_DT = _Global.GetString(PN(PN.Row, "Ten"))
-                    m_ID_DT = _Global.GetInt(PN.Rows(1)("DTCN"))
+                    GetCurrentID()
 
                 Catch ex As Exception
                     ShowMessage(ex.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
