@@ -58,7 +58,7 @@ Partial Public Class SearchForm
             Col = 0
             ' Each data value goes to Col + 1 because column 1 holds the row number.
             For rowIndex = 1 To GetDataRowCount()
-                For colIndex = 1 To Me.ListSelectedLot.Cols.Count - 2
+                For colIndex = 1 To Me.ListSelectedLot.Cols.Count - 1
                     If Me.ListSelectedLot.Cols(colIndex).Visible Then
                         Col = Col + 1
                         If Me.ListSelectedLot.Cols(colIndex).DataType.Name.ToString = "" And Not IsDBNull(Me.ListSelectedLot(rowIndex, colIndex)) Then
