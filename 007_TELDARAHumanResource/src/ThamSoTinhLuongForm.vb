@@ -135,7 +135,7 @@ Public Class ThamSoTinhLuongForm
                 Me.btnCancel.Visible = False
                 Me.txtMA_TS.ReadOnly = True
                 Me.txtDien_Giai.ReadOnly = True
-                Me.c1nGia_Tri.ReadOnly = False
+                Me.c1nGia_Tri.ReadOnly = True
                 Me.lsvList.Enabled = True
             End If
 
