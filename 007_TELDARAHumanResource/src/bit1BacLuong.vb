@@ -196,7 +196,7 @@ Public Class bit1BacLuong
 
 
             iResult = Db.Execute(sSql, prlst, False)
-            LogHelper.SaveToDB(40, "LST_HRM_BacLuong" & CStr(Me.ID_BAC_LUONG), "", "", "", "")
+            LogHelper.SaveToDB(40, "LST_HRM_BacLuong" & CStr(IIf(ID_BAC_LUONG > 0, ID_BAC_LUONG, Me.ID_BAC_LUONG)), "", "", "", "")
 
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
