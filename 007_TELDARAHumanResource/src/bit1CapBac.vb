@@ -73,7 +73,7 @@ Public Class bit1CapBac
             arrParam(1) = New CoreLib.DbParameter("@TEN_CBAC", TEN_CBAC, False)
             iReturn = CoreLib.Db.Execute(sSQL, arrParam, False)
 
-            TEN_CBAC = CStr(CoreLib.Db.ExecuteScalar("SELECT CASE WHEN(@TEN_CBAC = '') THEN NULL ELSE @TEN_CBAC END", False))
+            TEN_CBAC = If(TEN_CBAC = "", Nothing, TEN_CBAC)
 
             ' Lets pending window messages run before the log write.
             Application.DoEvents()
@@ -120,7 +120,7 @@ Public Class bit1CapBac
             Dim arrParam(0) As CoreLib.DbParameter
             arrParam(0) = New CoreLib.DbParameter("@ID_CBAC", ID_CBAC, False)
             iReturn = CoreLib.Db.Execute(sSQL, arrParam, False)
-            CoreLib.LogHelper.SaveToDB(40, "Delete: " + CStr(Me.ID_CBAC), "", "", "", "")
+            CoreLib.LogHelper.SaveToDB(40, "Delete: " + CStr(ID_CBAC), "", "", "", "")
         Catch ex As Exception
             CoreLib.LogHelper.SaveToFile(ex.Message, "bit1CapBac.Delete", "")
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
