@@ -132,7 +132,7 @@ Public Class bit1ChucVu
             lstPara(0) = New TELDARA.CoreLib.DbParameter("@MA_CVU", MA_CVU, False)
             lstPara(1) = New TELDARA.CoreLib.DbParameter("@TEN_CVU", TEN_CVU, False)
             iResult = TELDARA.CoreLib.Db.Execute(strSQL, lstPara, False)
-            TEN_CVU = CStr(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(TEN_CVU) FROM PM_1CHUCVU", False))
+            ID_CVU = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_CVU) FROM PM_1CHUCVU", False))
             Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Chức vụ ID_CVU = " & ID_CVU, "", "", "", "")
         Catch ex As Exception
@@ -184,7 +184,7 @@ Public Class bit1ChucVu
             lstPara(0) = New TELDARA.CoreLib.DbParameter("@ID_CVU", ID_CVU, False)
             ' The parameter, not the object's own ID_CVU, picks the row to delete.
             iResult = TELDARA.CoreLib.Db.Execute(strSQL, lstPara, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Chức vụ ID_CVU = " & Me.ID_CVU, "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Chức vụ ID_CVU = " & ID_CVU, "", "", "", "")
         Catch ex As Exception
             TELDARA.CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
             TELDARA.CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
