@@ -115,7 +115,7 @@ Public Class bit1CongThucTinhLuong_Class
         If (1 = 2) Then
             m_sSQL = ""
         Else
-            m_sSQL = "exec spd_tblCONG_THUC_TINH_LUONG_Insert @CONG_THUC,@TEN_CONG_THUC,@ID_CT output"
+            m_sSQL = "declare @ID_CT int; exec spd_tblCONG_THUC_TINH_LUONG_Insert @CONG_THUC,@TEN_CONG_THUC,@ID_CT output"
         End If
 
         Try
@@ -127,7 +127,7 @@ Public Class bit1CongThucTinhLuong_Class
 
             ' rt keeps its initial 0 when Execute or a later step throws, so 0 also means failure.
             rt = Db.Execute(m_sSQL, p)
-            ID_CT = Db.ExecuteScalar("SELECT ISNULL(MAX(ID_CT),0) + 1 FROM tblCONG_THUC_TINH_LUONG", False)
+            ID_CT = Db.ExecuteScalar("SELECT ISNULL(MAX(ID_CT),0) FROM tblCONG_THUC_TINH_LUONG", False)
             Application.DoEvents()
 
             LogHelper.SaveToDB(21, "Thêm mới công thức tính lương: " & ID_CT & "", "", "", "", "")
@@ -182,7 +182,7 @@ Public Class bit1CongThucTinhLuong_Class
             p(0) = New DbParameter("@ID_CT", IIf(ID_CT > 0, ID_CT, Me.ID_CT))
             ' When the call throws, rt stays 0 and no audit entry is written.
             rt = Db.Execute(m_sSQL, p)
-            LogHelper.SaveToDB(40, "Xóa công thức tính lương: " & Me.ID_CT & "", "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa công thức tính lương: " & IIf(ID_CT > 0, ID_CT, Me.ID_CT) & "", "", "", "", "")
 
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bllCONG_THUC_TINH_LUONG")
@@ -273,7 +273,7 @@ Public Class bit1CongThucTinhLuong_Class
     Public Function LoadData_tinhluong(Optional ByVal m_ID_DT As Integer = 0, Optional ByVal gthang As Integer = 0, Optional ByVal gnam As Integer = 0) As String
 
         ' This only builds the command text and runs nothing. The caller executes the string.
-        Return "exec spd_bangluong '" & m_ID_DT & "'," & gthang & "," & gnam & ")"
+        Return "exec spd_bangluong '" & m_ID_DT & "'," & gthang & "," & gnam
 
     End Function
 
