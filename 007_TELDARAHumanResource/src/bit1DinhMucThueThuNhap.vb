@@ -299,7 +299,7 @@ Public Class bit1DinhMucThueThuNhap
             intRowAffected = Db.Execute(sSQL, arrDbParam, False)
 
             'Ghi log vào database
-            LogHelper.SaveToDB(40, "bit1_DinhMucThueThuNhap" & Me.ID_DM.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "bit1_DinhMucThueThuNhap" & IIf(_ID_DM > 0, _ID_DM, Me.ID_DM).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
