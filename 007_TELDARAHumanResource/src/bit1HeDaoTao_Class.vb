@@ -164,7 +164,7 @@ Public Class bit1HeDaoTao_Class
             ' As in Load, an argument of 0 means the current ID_HDTAO.
             dbParameters(0) = New DbParameter("@ID_HDTAO", IIf(ID_HDTAO > 0, ID_HDTAO, Me.ID_HDTAO))
             result = Db.Execute(sql, dbParameters)
-            LogHelper.SaveToDB(40, "Delete Trình độ học vấn" & "ID=" & Me.ID_HDTAO.ToString)
+            LogHelper.SaveToDB(40, "Delete Trình độ học vấn" & "ID=" & IIf(ID_HDTAO > 0, ID_HDTAO, Me.ID_HDTAO).ToString)
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
