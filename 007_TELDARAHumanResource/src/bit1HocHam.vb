@@ -193,7 +193,7 @@ Public Class bit1HocHam
 
 
       ret = Db.Execute(cmdText, dbParams)
-      LogHelper.SaveToDB(40, "1 HH_" & Me.ID_HH.ToString, "", "", "", "")
+      LogHelper.SaveToDB(40, "1 HH_" & CStr(IIf(ID_HH > 0, ID_HH, Me.ID_HH)), "", "", "", "")
     Catch ex As Exception
       LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
       Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
