@@ -143,7 +143,7 @@ Public Class bit1HocVi
 			Dim pParam(0) As DbParameter
 			pParam(0) = New DbParameter(GetSQL(30124), IIf(ID_HVi > 0, ID_HVi, Me.ID_HVi), False)
 			intID = Db.Execute(strSQL, pParam, False)
-			LogHelper.SaveToDB(40, GetSQL(30748) & Me.ID_HVi.ToString, "", "", "", "")
+			LogHelper.SaveToDB(40, GetSQL(30748) & IIf(ID_HVi > 0, ID_HVi, Me.ID_HVi).ToString, "", "", "", "")
 		Catch ex As Exception
 			Dim strMethodName As String = System.Reflection.MethodBase.GetCurrentMethod.Name
 			LogService.Error(strMethodName, ex)
