@@ -275,7 +275,7 @@ Public Class bit1LichNghi
         iResult = 0
         ' The row is matched by ID_LICHNGHI, so the object must first hold the ID of a stored
         ' record, from Load or Insert. An ID that matches no row changes nothing.
-        sSQL = "UPDATE bit1LichNghi SET ID_LICHNGHI=@ID_LICHNGHI, MA_LICHNGHI=@MA_LICHNGHI, TEN_LICHNGHI=@TEN_LICHNGHI, NGAY_NGHI=@NGAY_NGHI, LAP_THU=@LAP_THU, LAP_NGAY=@LAP_NGAY, LAP_THANG=@LAP_THANG, LAP_NAM=@LAP_NAM, HESO_CONG=@HESO_CONG, RGB_COLOR=@RGB_COLOR, DIEN_GIAI=@DIEN_GIAI, AP_DUNG=@AP_DUNG WHERE ID_LICHNGHI=@ID_LICHNGHI"
+        sSQL = "UPDATE bit1LichNghi SET MA_LICHNGHI=@MA_LICHNGHI, TEN_LICHNGHI=@TEN_LICHNGHI, NGAY_NGHI=@NGAY_NGHI, LAP_THU=@LAP_THU, LAP_NGAY=@LAP_NGAY, LAP_THANG=@LAP_THANG, LAP_NAM=@LAP_NAM, HESO_CONG=@HESO_CONG, RGB_COLOR=@RGB_COLOR, DIEN_GIAI=@DIEN_GIAI, AP_DUNG=@AP_DUNG WHERE ID_LICHNGHI=@ID_LICHNGHI"
 
         Try
             Dim params(11) As DbParameter
@@ -314,7 +314,7 @@ Public Class bit1LichNghi
             ' object's ID is deleted.
             params(0) = New DbParameter("@ID_LICHNGHI", IIf(ID_LICHNGHI > 0, ID_LICHNGHI, Me.ID_LICHNGHI), False)
             iResult = Db.Execute(sSQL, params, False)
-            Call LogHelper.SaveToDB(40, "ID_LICHNGHI=" + Me.ID_LICHNGHI.ToString, "", "", "", "")
+            Call LogHelper.SaveToDB(40, "ID_LICHNGHI=" + CInt(IIf(ID_LICHNGHI > 0, ID_LICHNGHI, Me.ID_LICHNGHI)).ToString, "", "", "", "")
 
         Catch ex As System.Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
