@@ -160,7 +160,7 @@ Public Class bit1LoaiDaoDuc
                Dim params(0) As DbParameter
                params(0) = New DbParameter(SQLParam.ID_DDUC, IIf(ID_DDUC > 0, ID_DDUC, Me.ID_DDUC), False)
                i = Db.Execute(sSQL, params, False)
-               LogHelper.SaveToDB(LogType.Delete, "Xóa bit1LoaiDaoDuc: " & Me.ID_DDUC.ToString, "", "", "", "")
+               LogHelper.SaveToDB(LogType.Delete, "Xóa bit1LoaiDaoDuc: " & IIf(ID_DDUC > 0, ID_DDUC, Me.ID_DDUC).ToString, "", "", "", "")
            Catch ex As Exception
                LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
                Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
