@@ -156,7 +156,7 @@ Public Class bit1LoaiDoiTuong
 
             nResult = Db.Execute(sSQL, objParam, False)
 
-            LogHelper.SaveToDB(TELDARALogEvents.Delete, "Xóa loại đối tượng " & Me.ID_LOAI_DT, "", "", "", "")
+            LogHelper.SaveToDB(TELDARALogEvents.Delete, "Xóa loại đối tượng " & CInt(IIf(ID_LOAI_DT > 0, ID_LOAI_DT, Me.ID_LOAI_DT)), "", "", "", "")
 
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
