@@ -97,10 +97,9 @@ Public Class bit1LoaiHinhDaoTao
             ' Results keep this value even if a later step throws. They stay 0 only when this
             ' call itself fails.
             results = Db.Execute(strQuery, p, False)
-            ' After the insert, TEN_LHDT is replaced by the scalar this procedure returns.
-            ' ID_LHDT is not set here, so the log text below carries whatever ID the object
-            ' held before.
-            Me.TEN_LHDT = CStr(Db.ExecuteScalar("up1LoaiHinhDaoTao_TEN_LHDT", False))
+            ' After the insert, ID_LHDT is read back by the entered code, so the log text below
+            ' carries the new ID.
+            Me.ID_LHDT = CInt(Db.ExecuteScalar("SELECT MAX(ID_LHDT) FROM bit1LoaiHinhDaoTao WHERE MA_LHDT = @MA_LHDT", p, False))
             ' Pending window messages run here, before the log is written.
             Application.DoEvents()
 
@@ -147,7 +146,7 @@ Public Class bit1LoaiHinhDaoTao
             p(0) = New DbParameter("@ID_LHDT", ID_LHDT, False)
 
             results = Db.Execute(strQuery, p, False)
-            LogHelper.SaveToDB(LogManager.LogType.Delete, "Xóa mã loại hình đào tạo - ID: " & Me.ID_LHDT, "", "", "", "")
+            LogHelper.SaveToDB(LogManager.LogType.Delete, "Xóa mã loại hình đào tạo - ID: " & ID_LHDT, "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "up1LoaiHinhDaoTao_Del", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -215,7 +214,7 @@ Public Class bit1LoaiHinhDaoTao
         Dim strQuery As String = ""
         ' Leaves out the row with the given ID, so saving a record under its own unchanged
         ' code is not counted as a duplicate.
-        strWhere = " WHERE MA_LHDT =" & "'" & Replace(MA_LHDT, "'", "''") & "'" & " AND ID_LHDT <> " & ID_LHDT
+        strWhere = " WHERE MA_LHDT =" & "N'" & Replace(MA_LHDT, "'", "''") & "'" & " AND ID_LHDT <> " & ID_LHDT
         strQuery = "SELECT * FROM bit1LoaiHinhDaoTao" & strWhere
 
         Try
