@@ -159,7 +159,7 @@ Public Class bit1LoaiHopDongNhanSu
             Dim oParams(0) As DbParameter
             oParams(0) = New DbParameter("@ID_HDONG", IIf(ID_HDONG > 0, ID_HDONG, Me.ID_HDONG), False)
             liRes = Db.Execute(ls_sp, oParams, False)
-            LogHelper.SaveToDB(40, System.Reflection.MethodBase.GetCurrentMethod.Name & Me.ID_HDONG.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, System.Reflection.MethodBase.GetCurrentMethod.Name & IIf(ID_HDONG > 0, ID_HDONG, Me.ID_HDONG).ToString, "", "", "", "")
 
 
         Catch ex As Exception
