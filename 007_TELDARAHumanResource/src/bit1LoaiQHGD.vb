@@ -86,7 +86,7 @@ Public Class bit1LoaiQHGD
             Dim ParamArr(0) As DbParameter
             ParamArr(0) = New DbParameter("@ID_QHE", ID_QHE, False)
             Delete = Db.Execute(sql, ParamArr, False)
-            LogHelper.SaveToDB(40, "Xóa bản ghi chuyển công tác: ID bản ghi bị xóa " & Me.ID_QHE, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bản ghi chuyển công tác: ID bản ghi bị xóa " & ID_QHE, "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit1LoaiQHGD.Delete", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
