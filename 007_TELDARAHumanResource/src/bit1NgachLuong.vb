@@ -108,7 +108,7 @@ Public Class bit1NgachLuong
             Dim pc(0) As DbParameter
             pc(0) = New DbParameter("ID_NGACH", IIf(ID_NGACH > Nothing, ID_NGACH, Me.ID_NGACH), False)
             mReturn = Db.Execute(mSQL, pc, False)
-            LogHelper.SaveToDB(40, "DELETE HRM_NGACHLUONGall WHERE ID_NGACH=" & Me.ID_NGACH, "", "", "", "")
+            LogHelper.SaveToDB(40, "DELETE HRM_NGACHLUONGall WHERE ID_NGACH=" & IIf(ID_NGACH > Nothing, ID_NGACH, Me.ID_NGACH), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
