@@ -57,7 +57,7 @@ Public Class bit1QuanHuyen
 
     Public Sub Load(Optional ByVal ID_HUYEN As Long = 0)
         Try
-            Dim strSQL As String = "SELECT * FROM dmquanhuyen"
+            Dim strSQL As String = "SELECT * FROM dmquanhuyen WHERE ID_HUYEN=?"
             Dim prm(0) As DbParameter
 
             ' An argument greater than 0 wins; otherwise the instance's own ID is used. For
@@ -121,11 +121,11 @@ Public Class bit1QuanHuyen
         Try
             Dim prm(3) As DbParameter
 
-            prm(0) = New DbParameter("@ID_HUYEN", Me.ID_HUYEN, False)
-            prm(1) = New DbParameter("@MA_HUYEN", Me.MA_HUYEN, False)
+            prm(3) = New DbParameter("@ID_HUYEN", Me.ID_HUYEN, False)
+            prm(0) = New DbParameter("@MA_HUYEN", Me.MA_HUYEN, False)
 
-            prm(2) = New DbParameter("@TEN_HUYEN", Me.TEN_HUYEN, False)
-            prm(3) = New DbParameter("@ID_TINH", Me.ID_TINH, False)
+            prm(1) = New DbParameter("@TEN_HUYEN", Me.TEN_HUYEN, False)
+            prm(2) = New DbParameter("@ID_TINH", Me.ID_TINH, False)
 
             rt = Db.Execute(strSQL, prm, False)
             LogHelper.SaveToDB(31, "MA_HUYEN: " & Me.MA_HUYEN, "", "", "", "")
@@ -155,7 +155,7 @@ Public Class bit1QuanHuyen
     End Function
     Public Function Exist(Optional ByVal ID_HUYEN As Long = 0) As Boolean
         Dim strSQL As String
-        strSQL = "SELECT * FROM DMQUANHUYEN"
+        strSQL = "SELECT * FROM DMQUANHUYEN WHERE ID_HUYEN=?"
         Try
             Dim prm(0) As DbParameter
 
