@@ -119,7 +119,7 @@ Public Class bit1ThanhPhanBanThan
             Else
             End If
             Delete = Db.Execute(qry, mParams)
-            LogHelper.SaveToDB(40, SQL_SELECT_NAME_TPBT + Me.ID_TPBT.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, SQL_SELECT_NAME_TPBT + ID_TPBT.ToString(), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, LogHelper.Types.SAVE, "")
             Fx.Alert(ex.Message)
@@ -157,7 +157,7 @@ Public Class bit1ThanhPhanBanThan
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, LogHelper.Types.SAVE, "")
             Fx.Alert(ex.Message)
-            Exit Function
+            Return True
         End Try
         Return False
     End Function
