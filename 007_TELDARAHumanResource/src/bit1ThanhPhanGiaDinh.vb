@@ -92,7 +92,7 @@ Public Class bit1ThanhPhanGiaDinh
             arrParam(0) = New TELDARA.CoreLib.DbParameter("@MA_TPGD", MA_TPGD, False)
             arrParam(1) = New TELDARA.CoreLib.DbParameter("@TEN_TPGD", TEN_TPGD, False)
             iResult = TELDARA.CoreLib.Db.Execute(strSQL, arrParam, False)
-            TEN_TPGD = CStr(CoreLib.Db.ExecuteScalar("SELECT TEN_TPGD FROM HR.tblCATTPGiaDinh", False))
+            ID_TPGD = CInt(CoreLib.Db.ExecuteScalar("SELECT MAX(ID_TPGD) FROM HR.tblCATTPGiaDinh WHERE MA_TPGD = @MA_TPGD", arrParam, False))
             System.Windows.Forms.Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới thành phần gia đình có ID: " & CStr(ID_TPGD), "", "", "", "")
         Catch ex As Exception
