@@ -100,7 +100,7 @@ Partial Public Class bit1TonGiao
 
             result = TELDARA.CoreLib.Db.Execute(sql, args, False)
 
-            TEN_TGIAO = CStr(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_TGIAO) FROM tonkhau", False))
+            ID_TGIAO = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_TGIAO) FROM tongiao", False))
             Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Tôn giáo : " + CStr(Me.ID_TGIAO), "", "", "", "")
         Catch ex As Exception
@@ -150,7 +150,7 @@ Partial Public Class bit1TonGiao
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_TGIAO", ID_TGIAO, False)
             result = TELDARA.CoreLib.Db.Execute(sql, args, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Tôn giáo : " + CStr(Me.ID_TGIAO), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Tôn giáo : " + CStr(ID_TGIAO), "", "", "", "")
 
         Catch ex As Exception
             TELDARA.CoreLib.LogHelper.SaveToFile(ex.Message, "Module : kehoach , function : Delete", "")
