@@ -142,7 +142,7 @@ Public Class bit1TrDoChinhTri
 
             _Result = CoreLib.Db.Execute(sSQL, _DbParams, False)
 
-            TEN_CTRI = CStr(CoreLib.Db.ExecuteScalar("Proc_Select_CTRI_From_ID", False))
+            ID_CTRI = CInt(CoreLib.Db.ExecuteScalar("Proc_Select_CTRI_From_ID", False))
             Application.DoEvents()
 
             LogHelper.SaveToDB(21, "Create new Nguồn gốc hồ sơ : " & CStr(ID_CTRI), "", "", "", "")
@@ -212,7 +212,7 @@ Public Class bit1TrDoChinhTri
 
             _Result = CoreLib.Db.Execute(sSQL, _DbParams, False)
 
-            LogHelper.SaveToDB(40, "Delete Nguồn gốc hồ sơ : " & CStr(Me.ID_CTRI), "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete Nguồn gốc hồ sơ : " & CStr(ID_CTRI), "", "", "", "")
         Catch vErr As Exception
             LogHelper.SaveToFile(vErr.Message, "... ", " ")
             Fx.Alert(vErr.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
