@@ -113,7 +113,7 @@ Public Class bit1TrDoNgoaiNgu
             dbParams(0) = New TELDARA.CoreLib.DbParameter("@ID_NNGU", ID_NNGU, False)
             Dim result As Integer = Db.Execute(sql, dbParams, False)
             'Save Log.
-            LogHelper.SaveToDB(40, "Delete bit1TrDoNgoaiNgu. ID_NNGU =" & Me.ID_NNGU, "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete bit1TrDoNgoaiNgu. ID_NNGU =" & ID_NNGU, "", "", "", "")
             Return result
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit1TrDoNgoaiNgu", "")
