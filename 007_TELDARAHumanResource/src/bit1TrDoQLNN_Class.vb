@@ -207,7 +207,7 @@ Public Class bit1TrDoQLNN_Class
             iResult = Db.Execute(sSQL, params, False)
 
             'Ghi log
-            CoreLib.LogHelper.SaveToDB(40, "ID_QLNN = " & rbit1TrDoQLNNID_QLNN.ToString, "", "", "", "")
+            CoreLib.LogHelper.SaveToDB(40, "ID_QLNN = " & IIf(ID_QLNN > 0, ID_QLNN, rbit1TrDoQLNNID_QLNN).ToString, "", "", "", "")
         Catch ex As System.Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -264,12 +264,12 @@ Public Class bit1TrDoQLNN_Class
 
         sSQL = "Select [ID_QLNN] " &
                 "From [bit1TrDoQLNN] " &
-                "Where ID_QLNN = @ID_QLNN"
+                "Where ID_QLNN = @ID_QLNN And ID_QLNN <> @ExID_QLNN"
 
         Try
-            Dim params(0) As CoreLib.DbParameter
+            Dim params(1) As CoreLib.DbParameter
             params(0) = New CoreLib.DbParameter("@ID_QLNN", IIf(ID_QLNN > 0, ID_QLNN, rbit1TrDoQLNNID_QLNN), False)
-            params(1) = New CoreLib.DbParameter("@ID_QLNN", IIf(ExID_QLNN > 0, ExID_QLNN, rbit1TrDoQLNNID_QLNN), False)
+            params(1) = New CoreLib.DbParameter("@ExID_QLNN", IIf(ExID_QLNN > 0, ExID_QLNN, rbit1TrDoQLNNID_QLNN), False)
 
             If CInt(Db.ExecuteScalar(sSQL, params, False)) > 0 Then
                 bResult = True
