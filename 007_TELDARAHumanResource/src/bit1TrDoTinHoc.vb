@@ -120,9 +120,11 @@ Public Class bit1TrDoTinHoc
             ' If anything below throws, the result stays 0, the default Integer, because the catch
             ' never assigns it.
             Insert = Db.Execute(sSQL, arrParam, False)
-            ' The new ID is taken as the highest ID in the table. The log entry and the caller see
-            ' the new row's ID only if that row got the highest value.
-            ID_THOC = CInt(Db.ExecuteScalar("SELECT Max(ID_THOC) FROM HRM_TR_THOC", False))
+            ' The new ID is taken as the highest ID among rows with this code, so rows added by
+            ' others with a different code do not affect it.
+            Dim arrKey(0) As CoreLib.DbParameter
+            arrKey(0) = New CoreLib.DbParameter("@MA_THOC", MA_THOC, False)
+            ID_THOC = CInt(Db.LoadTable("SELECT Max(ID_THOC) FROM HRM_TR_THOC WHERE MA_THOC = @MA_THOC", arrKey, False).Rows(0)(0))
             ' Lets pending window messages run before the log write.
             Application.DoEvents()
             LogHelper.SaveToDB(CoreSystem.tActionCode.tAdd, "Them TRINH DO tin hoc:" & ID_THOC, "", "", "", "")
@@ -168,7 +170,7 @@ Public Class bit1TrDoTinHoc
 
             ' Returns 0 when the call throws.
             Delete = Db.Execute(sSQL, arrParam, False)
-            LogHelper.SaveToDB(CoreSystem.tActionCode.tDelete, "Xoa TRINH DO tin hoc:" & Me.ID_THOC, "", "", "", "")
+            LogHelper.SaveToDB(CoreSystem.tActionCode.tDelete, "Xoa TRINH DO tin hoc:" & ID_THOC, "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Qua tri HT: HRM_TR_THOC/delete", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
