@@ -94,7 +94,8 @@ Public Class bit1TrDoVanHoa
             arParams(0) = New DbParameter("@MA_VHOA", MA_VHOA, False)
             arParams(1) = New DbParameter("@TEN_VHOA", TEN_VHOA, False)
             zResult = Db.Execute(sql, arParams, False)
-            TEN_VHOA = Db.ExecuteScalar("SELECT TEN_VHOA FROM bit1_TrDoVanHoa Where ID_VHOA = ", False)
+            Dim dtID As DataTable = Db.LoadTable("SELECT TOP 1 ID_VHOA FROM bit1_TrDoVanHoa WHERE MA_VHOA = @MA_VHOA AND TEN_VHOA = @TEN_VHOA ORDER BY ID_VHOA DESC", arParams, False)
+            If dtID.Rows.Count > 0 Then ID_VHOA = CInt(dtID.Rows(0)("ID_VHOA"))
             ' Lets queued window messages and event handlers run before the change is logged.
             Application.DoEvents()
             LogHelper.SaveToDB(21, "Thêm mới Cấp bậc phí công đoàn" & "ID_VHOA: " & CStr(ID_VHOA), "", "", "", "")
@@ -140,7 +141,7 @@ Public Class bit1TrDoVanHoa
             arParams(0) = New DbParameter("@ID_VHOA", ID_VHOA, False)
             zResult = Db.Execute(sql, arParams, False)
 
-            LogHelper.SaveToDB(40, "Xóa thông tin Cấp bậc phí công đoàn" & "ID_VHOA: " & CStr(Me.ID_VHOA), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa thông tin Cấp bậc phí công đoàn" & "ID_VHOA: " & CStr(ID_VHOA), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit1TrDoVanHoa", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
