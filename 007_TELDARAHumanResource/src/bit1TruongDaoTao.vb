@@ -59,7 +59,7 @@ Public Class bit1TruongDaoTao
   ''' </summary>
   Public Sub Load(ByVal ID_TDTAO As Integer)
     Dim tbl As DataTable
-    Dim strSQL As String = "SELECT * FROM HR_TRUONGDAOTAO WHERE ID_TDTAO = ?id"
+    Dim strSQL As String = "SELECT * FROM HR_TRUONGDAOTAO WHERE ID_TDTAO = @id"
 
     Try
       Dim plstParams(0) As CoreLib.DbParameter
@@ -151,7 +151,7 @@ Public Class bit1TruongDaoTao
       Dim plstParams(0) As CoreLib.DbParameter
       plstParams(0) = New CoreLib.DbParameter("@id", ID_TDTAO, False)
       line = Db.Execute(strSQL, plstParams, False)
-      LogHelper.SaveToDB(40, "Delete TruongDaoTao; id=" & Me.ID_TDTAO, "", "", "", "")
+      LogHelper.SaveToDB(40, "Delete TruongDaoTao; id=" & ID_TDTAO, "", "", "", "")
     Catch ex As Exception
       LogHelper.SaveToFile(ex.Message, "bit1TruongDaoTao.Delete", "")
       Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
