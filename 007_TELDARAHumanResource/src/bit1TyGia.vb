@@ -122,7 +122,7 @@ Public Class bit1TyGia
 
             'Ghi log
 
-            LogHelper.SaveToDB(40, "Xóa bảng tỷ giá tương tác năm " & CStr(Me.NAM), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bảng tỷ giá tương tác năm " & CStr(IIf(NAM > 0, NAM, Me.NAM)), "", "", "", "")
 
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
