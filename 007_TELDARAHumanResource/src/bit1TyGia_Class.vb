@@ -163,7 +163,7 @@ Public Class bit1TyGia_Class
             objParam(0) = New DbParameter("@THANG", IIf(THANG > 0, THANG, Me.THANG))
             objParam(1) = New DbParameter("@NAM", IIf(NAM > 0, NAM, Me.NAM))
             result = Db.Execute(sSQL, objParam)
-            LogHelper.SaveToDB(40, "Xóa tỷ giá" & Me.NAM, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa tỷ giá" & IIf(NAM > 0, NAM, Me.NAM), "", "", "", "")
         Catch ex As Exception
             Dim s As String = ex.Message
             LogHelper.SaveToFile(s, MsgId.Loi, "")
