@@ -395,7 +395,7 @@ Public Class bit2NhanSuBangLuongCols
             Dim sqlParams As New List(Of DbParameter)
             sqlParams.Add(New DbParameter("@Id", IIf(_Id > 0, _Id, Id), False))
             nReturn = Db.Execute(sSql, sqlParams, False)
-            LogHelper.SaveToDB(LogTypes.Delete, "DELETE bit2NhanSuBangLuongCols WHERE Id=" & Id.ToString, "", "", "", "")
+            LogHelper.SaveToDB(LogTypes.Delete, "DELETE bit2NhanSuBangLuongCols WHERE Id=" & IIf(_Id > 0, _Id, Id).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
