@@ -482,7 +482,7 @@ Public Class bit2CongThucLuongBP
             arParam(2) = New TELDARA.CoreLib.DbParameter("@NAM", IIf(NAM > 0, NAM, Me.NAM), False)
 
             iRowsAffected = Db.Execute(sSQL, arParam, False)
-            LogHelper.SaveToDB(40, "- Xóa công thức tính lương phòng ban tháng - " & Me.NAM, "", "", "", "")
+            LogHelper.SaveToDB(40, "- Xóa công thức tính lương phòng ban tháng - " & IIf(NAM > 0, NAM, Me.NAM), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Delete", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -618,7 +618,7 @@ Public Class bit2CongThucLuongBP
             iRowsAffected = Db.Execute(sSQL, arParam, False)
             ' Uses the same log code and text as a single Delete, so the two look alike in the
             ' activity log.
-            LogHelper.SaveToDB(40, "- Xóa công thức tính lương phòng ban tháng - " & Me.NAM, "", "", "", "")
+            LogHelper.SaveToDB(40, "- Xóa công thức tính lương phòng ban tháng - " & IIf(nam > 0, nam, Me.NAM), "", "", "", "")
         Catch ex As Exception
             ' The file log entry is tagged "Delete", the same tag a single Delete writes.
             LogHelper.SaveToFile(ex.Message, "Delete", "")
