@@ -148,7 +148,7 @@ Public Class bit2NhanSuAnhThe
             Dim arrParam(0) As DbParameter
             arrParam(0) = New DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             Delete = Db.Execute(strSQL, arrParam, False)
-            LogHelper.SaveToDB(40, "spPYTinhLuong_CARDSERVICE_Delete_DIEM_DANH_ANH_THE" & " " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, "spPYTinhLuong_CARDSERVICE_Delete_DIEM_DANH_ANH_THE" & " " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
 
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, " Delete error", "")
@@ -180,10 +180,12 @@ Public Class bit2NhanSuAnhThe
             If Not IsDBNull(drlstDT_ANH("ID_DT")) Then
                 Me.ID_DT() = drlstDT_ANH("ID_DT")
             End If
-            ' A null ANH column leaves the current image in place, so reusing an instance can
+            ' A null ANH column clears the current image, so reusing an instance does not
             ' carry an earlier photo onto a later record.
             If Not IsDBNull(drlstDT_ANH("ANH")) Then
                 Me.ANH() = drlstDT_ANH("ANH")
+            Else
+                Me.ANH() = Nothing
             End If
             ' FILENAME has no null check because ToString turns a DB null into an empty string.
             Me.FILENAME() = drlstDT_ANH("FILENAME").ToString
