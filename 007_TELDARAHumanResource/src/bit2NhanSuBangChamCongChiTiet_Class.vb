@@ -299,7 +299,7 @@ Partial Public Class bit2NhanSuBangChamCongChiTiet_Class
             arrDbParamater(0) = New DbParameter("ID_CONG", IIf(ID_CONG > 0, ID_CONG, Me.ID_CONG), False)
 
             Result = Db.Execute(sSQL, arrDbParamater, False)
-            LogHelper.SaveToDB(40, "Delete Item: " & Me.ID_CONG.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete Item: " & IIf(ID_CONG > 0, ID_CONG, Me.ID_CONG).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
