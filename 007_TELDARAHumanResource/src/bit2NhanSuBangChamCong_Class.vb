@@ -538,7 +538,7 @@ Partial Public Class bit2NhanSuBangChamCong_Class
             ' does not need to match the row being deleted.
             Id = Db.Execute(sql, Params, False)
 
-            LogHelper.SaveToDB(40, App.Message_Info_Delete & Me.THANG_NAM.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, App.Message_Info_Delete & THANG_NAM.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.[Alert](App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -1068,7 +1068,7 @@ Partial Public Class bit2NhanSuBangChamCong_Class
             ' those the stored SQL matches for that pair.
             Id = Db.Execute(sql, Params, False)
 
-            LogHelper.SaveToDB(40, App.Message_Info_Delete & Me.THANG_NAM.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, App.Message_Info_Delete & THANG_NAM.ToString, "", "", "", "")
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.[Alert](App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
