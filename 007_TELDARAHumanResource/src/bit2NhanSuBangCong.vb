@@ -189,7 +189,7 @@ Public Class bit2NhanSuBangCong
             cmd.Add(New DbParameter(My.Resources.SQL.bit2NhanSuBangCong_Col_ID_BANG_CONG, IIf(_ID_BANG_CONG > 0, _ID_BANG_CONG, ID_BANG_CONG), False))
             Dim dt As DataTable = TELDARA.CoreLib.Db.LoadTable(sSQL, cmd, False)
             ' When no row matches, every field is cleared, including the ID. When the query
-            ' throws, the fields keep their old values and the caller is not told.
+            ' throws, the fields keep their old values and the exception is passed to the caller.
             If dt.Rows.Count > 0 Then
                 Me.ImportFromDR(dt.Rows(0))
             Else
@@ -198,7 +198,7 @@ Public Class bit2NhanSuBangCong
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-            Exit Sub
+            Throw New Exception(ex.Message)
         End Try
     End Sub
     ''' <summary>Lay danh sách bảng chấm công</summary>
@@ -308,8 +308,7 @@ Public Class bit2NhanSuBangCong
             ' by ID_BANG_CONG.
             cmd.Add(New DbParameter(My.Resources.SQL.bit2NhanSuBangCong_Col_ID_BANG_CONG, IIf(_ID_BANG_CONG > 0, _ID_BANG_CONG, ID_BANG_CONG), False))
             ret = CoreLib.Db.Execute(sSQL, cmd, False)
-            ' The log text always uses the ID_BANG_CONG property, whatever argument was passed in.
-            LogHelper.SaveToDB(40, My.Resources.SQL.bit2NhanSuBangCong_Log_Delete & ID_BANG_CONG.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, My.Resources.SQL.bit2NhanSuBangCong_Log_Delete & IIf(_ID_BANG_CONG > 0, _ID_BANG_CONG, ID_BANG_CONG).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -324,15 +323,15 @@ Public Class bit2NhanSuBangCong
         Try
             Dim cmd As New List(Of DbParameter)
             cmd.Add(New DbParameter(My.Resources.SQL.bit2NhanSuBangCong_Col_ID_BANG_CONG, IIf(_ID_BANG_CONG > 0, _ID_BANG_CONG, ID_BANG_CONG), False))
-            ' Only a positive scalar counts as found. On an exception the function returns False
-            ' after the alert, so False can mean either "not found" or "query failed".
+            ' Only a positive scalar counts as found. On an exception the function passes the
+            ' exception to the caller after the alert, so False means only "not found".
             If CInt(Db.ExecuteScalar(sSQL, cmd, False)) > 0 Then
                 Return True
             End If
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
-            Exit Function
+            Throw New Exception(ex.Message)
         End Try
         Return False
     End Function
