@@ -452,7 +452,7 @@ Public Class bit2NhanSuBangCongChiTiet
             ' Delete returns the result of CoreLib.Db.Execute unchanged. The object is not reset
             ' afterwards and still holds the deleted record's values.
             iReturn = CoreLib.Db.Execute(Command, _Params, False)
-            LogHelper.SaveToDB(40, "Xóa bit2NhanSuBangCongChiTiet ID =" + Me.ID.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bit2NhanSuBangCongChiTiet ID =" + IIf(_ID > 0, _ID, Me.ID).ToString, "", "", "", "")
         Catch ex As Exception
             TELDARA.LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             CoreLib.Fx.Alert(CoreLib.App.Message_Error + ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
