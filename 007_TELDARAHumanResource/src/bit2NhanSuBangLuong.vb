@@ -347,7 +347,7 @@ Public Class bit2NhanSuBangLuong
             ' are not restored here.
             Result = Db.Execute(Db.Prefix & "HR_BANG_LUONG_DELETE_DANHSACHTHUONG", _Parameters)
             Result = Db.Execute(Db.Prefix & "HR_BANG_LUONG_DELETE", _Parameters)
-            LogHelper.SaveToDB(40, "Xóa bảng lương" & "id= " & ID_BANG_LUONG.ToString)
+            LogHelper.SaveToDB(40, "Xóa bảng lương" & "id= " & Db.GetValue(Of Integer)(_Parameters(0).Value, 0).ToString)
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message)
