@@ -1422,7 +1422,7 @@ Public Class bit2NhanSuBangLuong1
             prm(2) = New DbParameter("@NAM", IIf(NAM > 0, NAM, Me.NAM), False)
             result = Db.Execute(strSQL, prm, False)
             ' Runs only when Execute did not throw, so a failed delete leaves no audit entry.
-            LogHelper.SaveToDB(40, "Xóa bảng lương " & Me.NAM, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bảng lương " & IIf(NAM > 0, NAM, Me.NAM), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2NhanSuBangLuong.Create", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
