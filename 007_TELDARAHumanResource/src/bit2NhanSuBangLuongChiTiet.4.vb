@@ -148,7 +148,7 @@ Partial Public Class bit2NhanSuBangLuongChiTiet
 
             ' The procedure's result is ignored. True only means that no exception was thrown, not
             ' that a row was removed.
-            Db.Execute("teldara_bh_hosodtct_del", lstParams, False)
+            Db.Execute("bm_nhansubangluong_ct_del", lstParams, False)
             Return True
         Catch ex As Exception
             Log(ex)
