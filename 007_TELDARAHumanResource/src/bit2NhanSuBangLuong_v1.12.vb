@@ -38,9 +38,9 @@ Partial Public Class bit2NhanSuBangLuong_v1
         Try
             strUPDATE = strUPDATE.Replace("@NAM", CStr(nam))
             strUPDATE = strUPDATE.Replace("@THANG", CStr(thang))
-            strUPDATE = strUPDATE.Replace("@NGAY", CStr(ngay))
+            strUPDATE = strUPDATE.Replace("@NGAY", ngay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture))
             ExecuteNonQuery(strUPDATE)
-            CnHrm.AddLogsDeleteQuery(31, "Cap nhat he thong tinh nam:" & CStr(Me.NAM), "", "", "", "")
+            CnHrm.AddLogsDeleteQuery(31, "Cap nhat he thong tinh nam:" & CStr(nam), "", "", "", "")
         Catch ex As Exception
             WriteExceptionMessage("Exception at (bit1KhenThuong_Load.vb - UpdateAction): " & ex.ToString & "--" & i, ex)
             ShowMessageException(ex)
@@ -135,7 +135,7 @@ Partial Public Class bit2NhanSuBangLuong_v1
             _Params(1) = New DbParameter("@NAM", IIf(NAM > 0, NAM, Me.NAM))
             _Params(2) = New DbParameter("@THANG", IIf(THANG > 0, THANG, Me.THANG))
             Result = ExecuteNonQuery(SQLDelete, _Params)
-            CnHrm.AddLogsDeleteQuery(40, "Xoa bang luong thang:" & CStr(Me.THANG), "", "", "", "")
+            CnHrm.AddLogsDeleteQuery(40, "Xoa bang luong thang:" & CStr(IIf(THANG > 0, THANG, Me.THANG)), "", "", "", "")
         Catch ex As Exception
             WriteExceptionMessage("Load data when drop down", ex)
             ShowMessageException(ex)
