@@ -20,8 +20,8 @@ Partial Public Class bit2NhanSuBangLuong_v1
             ' used. AndAlso short-circuits, so the cell is never read for a missing column.
             ' Contains and the row indexer resolve a column name the same way, so a name that
             ' passes the check can be read on the right-hand side. If drHRM_BangLuong itself
-            ' is Nothing, reading .Table here throws. That exception is caught below, so the
-            ' method returns with no property changed.
+            ' is Nothing, reading .Table here throws. That exception is logged below and passed
+            ' on to the caller, with no property changed.
             If drHRM_BangLuong.Table.Columns.Contains(BangLuongColumns.ID_DT) AndAlso Not IsDBNull(drHRM_BangLuong(BangLuongColumns.ID_DT)) Then ID_DT = drHRM_BangLuong(BangLuongColumns.ID_DT)
             ' IsDBNull is true only for DBNull.Value. An empty string, a zero or a false value
             ' in the cell is still copied and will overwrite a previous value.
@@ -200,11 +200,11 @@ Partial Public Class bit2NhanSuBangLuong_v1
             ' shown to the user, so the log entry is written even if displaying the message
             ' fails.
             Filelog.Logs(InfoForm.File_name, ex)
-            ' The exception is not rethrown. The method returns normally after an error, so
-            ' the caller gets no signal of failure and may go on using a partly updated
-            ' record. The full ex.ToString, including the stack trace, is appended to the
-            ' error text shown to the user.
+            ' The exception is rethrown after it is shown, so the caller learns that the
+            ' record may be only partly updated. The full ex.ToString, including the stack
+            ' trace, is appended to the error text shown to the user.
             ShowMessage(CommonStr.ErrorInForm & ex.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Throw
         End Try
     End Sub
 End Class
