@@ -14,14 +14,15 @@ Partial Public Class bit2NhanSuBangLuong_v1
             args(1) = New DbParameter("@NAM", IIf(NAM > 0, NAM, Me.NAM))
             args(2) = New DbParameter("@THANG", IIf(THANG > 0, THANG, Me.THANG))
             ' Any positive count means the previous month exists. A NULL result makes CInt throw,
-            ' which lands in the catch and yields False.
+            ' which lands in the catch and is passed on to the caller.
             If CInt(Db.Return_Value(sSql, args)) > 0 Then Return True
         Catch ex As Exception
             Log.Error(MethodBase.GetCurrentMethod().Name, ex)
             MessageDialog.Show(Messages.ErrorPrefix & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Throw New Exception(ex.Message)
         End Try
-        ' A False result does not tell "no data" apart from a failed query, because errors are
-        ' only logged and shown here.
+        ' A False result means no data, because errors are logged, shown and then passed on
+        ' to the caller.
         Return False
     End Function
 
@@ -57,7 +58,7 @@ Partial Public Class bit2NhanSuBangLuong_v1
             args(2) = New DbParameter("@NAM", NAM)
             args(3) = New DbParameter("@THANG", THANG)
             result = Db.ExecuteNonQuery(sSql, args)
-            Log.Write(LogEventType.Update, "Update " & Me.THANG, "", "", "", "")
+            Log.Write(LogEventType.Update, "Update " & THANG, "", "", "", "")
         Catch ex As Exception
             Log.Error(MethodBase.GetCurrentMethod().Name, ex)
             MessageDialog.Show(Messages.ErrorPrefix & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -79,7 +80,7 @@ Partial Public Class bit2NhanSuBangLuong_v1
             args(1) = New DbParameter("@NAM", NAM)
             args(2) = New DbParameter("@THANG", THANG)
             result = Db.ExecuteNonQuery(sSql, args)
-            Log.Write(LogEventType.Update, "Update " & Me.THANG, "", "", "", "")
+            Log.Write(LogEventType.Update, "Update " & THANG, "", "", "", "")
         Catch ex As Exception
             Log.Error(MethodBase.GetCurrentMethod().Name, ex)
             MessageDialog.Show(Messages.ErrorPrefix & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
