@@ -758,7 +758,7 @@ Partial Public Class bit2NhanSuBangLuong_v1
                 ' its previous value, even when most of the row was already copied.
                 CONG_CongNhanPV = C1Grid.Item(_row, "_27")
             End If
-        Catch ex As System.Exception : clsMain.DebugApp.Error.WriteUserLog(clsMain.Temp.CurrentUser, ex) : MsgBox(Translate(clsMain, ex.Message), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+        Catch ex As System.Exception : clsMain.DebugApp.Error.WriteUserLog(clsMain.Temp.CurrentUser, ex) : MsgBox(Translate(clsMain, ex.Message), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft) : Throw
         End Try
     End Sub
 End Class
