@@ -296,8 +296,8 @@ Public Class bit2NhanSuBangTinhThueThuNhap
 
 			numrec = Db.Execute(sprocname, args, False)
 
-			' The audit entry records the ID_BANG_TTN property value.
-			LogHelper.SaveToDB(40, "Delete bit2_NS_BangTinhThueThuNhap ID_BANG_TTN=" & Me.ID_BANG_TTN.ToString, "", "", "", "")
+			' The audit entry records the ID that was sent for deletion.
+			LogHelper.SaveToDB(40, "Delete bit2_NS_BangTinhThueThuNhap ID_BANG_TTN=" & CInt(IIf(_ID_BANG_TTN > 0, _ID_BANG_TTN, ID_BANG_TTN)).ToString, "", "", "", "")
 		Catch ex As Exception
 			LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -575,12 +575,7 @@ Public Class bit2NhanSuBangTinhThueThuNhap
 				' portion × so_Thue / 100.
 				dvWDmThue(iSoLuongMucThue)("Tien_Thue") = Tong_Tong - tienGiamTru
 			ElseIf TIEN_TINH_THUE > DataHelper.GetValue(dvWDmThue(iSoLuongMucThue)("Khau_Tru"), 0D) Then
-				If DataHelper.GetValue(dvWDmThue(iSoLuongMucThue)("Tong_Tong"), 0D) <> TIEN_TINH_THUE Then
-					' This writes the input amount into the row's Tong_Tong column, so the stored
-					' table changes. GetDinhMucTinhThue reads that column afterwards.
-					dvWDmThue(iSoLuongMucThue)("Tong_Tong") = TIEN_TINH_THUE
-				End If
-				tienConLai = Db.Round(CDec(DataHelper.GetValue(dvWDmThue(iSoLuongMucThue)("Tong_Tong"), 0D))) - Db.Round(CDec(DataHelper.GetValue(dvWDmThue(iSoLuongMucThue)("Khau_Tru"), 0D)))
+				tienConLai = Db.Round(CDec(TIEN_TINH_THUE)) - Db.Round(CDec(DataHelper.GetValue(dvWDmThue(iSoLuongMucThue)("Khau_Tru"), 0D)))
 				If tienConLai > 0 Then
 					If tienConLai > TIEN_TINH_THUE Then
 						dvWDmThue(iSoLuongMucThue)("Tien_Tinh_Thue") = TIEN_TINH_THUE
