@@ -209,6 +209,7 @@ Public Class bit2NhanSuBangTinhThueThuNhapChiTiet
         sSQL = "EXEC bit2spNhanSuBangTinhThueThuNhapChiTietIns @ID=@ID,@ID_BANG_TTN=@ID_BANG_TTN,@ID_BANG_LUONG=@ID_BANG_LUONG,@ID_DT=@ID_DT,@ID_BP=@ID_BP,@ID_SP=@ID_SP,@ID_KM=@ID_KM,@ID_VV=@ID_VV,@ID_YTP=@ID_YTP,@STT=@STT,@CO_BHXH=@CO_BHXH,@PTR_BHXH=@PTR_BHXH,@TIEN_BHXH=@TIEN_BHXH,@CO_BHYT=@CO_BHYT,@PTR_BHYT=@PTR_BHYT,@TIEN_BHYT=@TIEN_BHYT,@CO_BHTN=@CO_BHTN,@PTR_BHTN=@PTR_BHTN,@TIEN_BHTN=@TIEN_BHTN,@CO_KPCD=@CO_KPCD,@PTR_KPCD=@PTR_KPCD,@TIEN_KPCD=@TIEN_KPCD,@CO_THUE_TN=@CO_THUE_TN,@PTR_THUE_TN=@PTR_THUE_TN,@TONG_THU_NHAP=@TONG_THU_NHAP,@GIAM_TRU_BAN_THAN=@GIAM_TRU_BAN_THAN,@SO_NGUOI_PHU_THUOC=@SO_NGUOI_PHU_THUOC,@GIAM_TRU_PHU_THUOC=@GIAM_TRU_PHU_THUOC,@MIEN_TRU_THUE=@MIEN_TRU_THUE,@THU_NHAP_CHIU_THUE=@THU_NHAP_CHIU_THUE,@THUE_THU_NHAP=@THUE_THU_NHAP,@GHI_CHU=@GHI_CHU"
         Try
             Dim ArrList As New System.Collections.Generic.List(Of DbParameter)
+            ArrList.Add(New CoreLib.DbParameter("@ID", ID, False))
             ArrList.Add(New CoreLib.DbParameter("@ID_BANG_TTN", ID_BANG_TTN, False))
             ArrList.Add(New CoreLib.DbParameter("@ID_BANG_LUONG", ID_BANG_LUONG, False))
             ArrList.Add(New CoreLib.DbParameter("@ID_DT", ID_DT, False))
@@ -323,7 +324,7 @@ Public Class bit2NhanSuBangTinhThueThuNhapChiTiet
             Dim ArrList As New System.Collections.Generic.List(Of DbParameter)
             ArrList.Add(New CoreLib.DbParameter("@ID", IIf(_ID > 0, _ID, ID), False))
             nRet = Db.Execute(sSQL, ArrList, False)
-            LogHelper.SaveToDB(40, "Xóa dữ liệu chi tiết của bảng Thu nhập chịu thuế: " & (ID.ToString), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa dữ liệu chi tiết của bảng Thu nhập chịu thuế: " & CStr(IIf(_ID > 0, _ID, ID)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
