@@ -114,7 +114,7 @@ Public Class bit2NhanSuBangTinhThueThuNhapNhomBangLuong
             ' A zero or negative argument falls back to Me.ID.
             listParam.Add(New DbParameter("ID", IIf(_ID > 0, _ID, Me.ID), False))
             intResult = Db.Execute(strSQL, listParam, False)
-            Call LogHelper.SaveToDB(40, "HumanResource>" & "ID:" & ID.ToString, "", "", "", "")
+            Call LogHelper.SaveToDB(40, "HumanResource>" & "ID:" & CInt(IIf(_ID > 0, _ID, Me.ID)).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
