@@ -666,7 +666,7 @@ Public Class bit2NhanSuHoSo
             prams.Add(New DbParameter("@ID_DT", IIf(_ID_DT > 0, _ID_DT, Me.ID_DT), False))
             nSuccess = Db.Execute(SQL, prams, False)
 
-            LogHelper.SaveToDB(40, "Xoa ho so: " + Me.ID_DT.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xoa ho so: " + IIf(_ID_DT > 0, _ID_DT, Me.ID_DT).ToString, "", "", "", "")
 
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
