@@ -175,7 +175,7 @@ Public Class bit2NhanSuHoSoCols
             ' Same fallback as Load: a positive argument wins over this instance's ID.
             _params(0) = New DbParameter("@ID", IIf(ID > 0, ID, Me.ID), False)
             _Result = Db.Execute(_Query, _params, False)
-            LogHelper.SaveToDB(40, "LST_HRM_HoSoCols: " & CStr(Me.ID), "", "", "", "")
+            LogHelper.SaveToDB(40, "LST_HRM_HoSoCols: " & CStr(IIf(ID > 0, ID, Me.ID)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -209,7 +209,7 @@ Public Class bit2NhanSuHoSoCols
         Try
             Dim _params(1) As DbParameter
             _params(0) = New DbParameter("@ID", IIf(ID > 0, ID, Me.ID), False)
-            _params(1) = New DbParameter("@ID", IIf(ExID > 0, ExID, Me.ID), False)
+            _params(1) = New DbParameter("@ExID", ExID, False)
             If CInt(Db.ExecuteScalar(_Query, _params, False)) > 0 Then
                 Return True
             End If
