@@ -345,8 +345,8 @@ Public Class bit2NhanSuLichLamViec_Class
             Dim pc As New List(Of DbParameter)
             pc.Add(New DbParameter("@ID_LICH_LV", IIf(_ID_LICH_LV > 0, _ID_LICH_LV, Me.ID_LICH_LV), False))
             resval = Db.Execute(sSQL, pc, False)
-            ' The log text is built from the property ID_LICH_LV, not from the optional parameter.
-            LogHelper.SaveToDB(40, "ID_LICH_LV: " & ID_LICH_LV.ToString, "", "", "", "")
+            ' The log text uses the same key that was passed to the delete statement.
+            LogHelper.SaveToDB(40, "ID_LICH_LV: " & IIf(_ID_LICH_LV > 0, _ID_LICH_LV, Me.ID_LICH_LV).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
