@@ -576,7 +576,7 @@ Public Class bit2NhanSuLyLich
             pars(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             result = Db.Execute(sSQL, pars, False)
             ' Logged only after the delete statement has run without error.
-            LogHelper.SaveToDB(40, "Xóa thông tin Nhân sự lý lịch" & Me.ID_DT.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa thông tin Nhân sự lý lịch" & IIf(ID_DT > 0, ID_DT, Me.ID_DT).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
