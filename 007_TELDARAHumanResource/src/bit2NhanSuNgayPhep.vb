@@ -193,7 +193,7 @@ Public Class bit2NhanSuNgayPhep
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_QTNP", IIf((ID_QTNP > 0), ID_QTNP, Me.ID_QTNP), False)
             iReturn = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            LogHelper.SaveToDB(40, "ID_QTNP: " & Me.ID_QTNP, "", "", "", "")
+            LogHelper.SaveToDB(40, "ID_QTNP: " & IIf((ID_QTNP > 0), ID_QTNP, Me.ID_QTNP), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -223,11 +223,11 @@ Public Class bit2NhanSuNgayPhep
     End Function
     Public Function ExistExID(Optional ByVal ID_QTNP As Integer = 0, Optional ByVal ExID_QTNP As Integer = 0) As Boolean
         Dim sSQL As String
-        sSQL = "SELECT * FROM HRM_QTrNghiPhep WHERE ID_QTNP=@ID_QTNP"
+        sSQL = "SELECT * FROM HRM_QTrNghiPhep WHERE ID_QTNP=@ID_QTNP AND ID_QTNP<>@ExID_QTNP"
         Try
             Dim args(1) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_QTNP", IIf((ID_QTNP > 0), ID_QTNP, Me.ID_QTNP), False)
-            args(1) = New TELDARA.CoreLib.DbParameter("@ID_QTNP", IIf((ExID_QTNP > 0), ExID_QTNP, Me.ID_QTNP), False)
+            args(1) = New TELDARA.CoreLib.DbParameter("@ExID_QTNP", IIf((ExID_QTNP > 0), ExID_QTNP, Me.ID_QTNP), False)
             If CInt(TELDARA.CoreLib.Db.ExecuteScalar(sSQL, args, False)) > 0 Then
                 Return True
             End If
@@ -379,7 +379,7 @@ Public Class bit2NhanSuNgayPhep
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", IIf((ID_DT > 0), ID_DT, Me.ID_DT), False)
             iReturn = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            LogHelper.SaveToDB(40, "ID_DT: " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, "ID_DT: " & IIf((ID_DT > 0), ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "ErrQTNPDeleteAll.txt", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -401,7 +401,7 @@ Public Class bit2NhanSuNgayPhep
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", IIf((ID_DT > 0), ID_DT, Me.ID_DT), False)
             iReturn = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            LogHelper.SaveToDB(40, "ID_DT: " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, "ID_DT: " & IIf((ID_DT > 0), ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "ErrQTNP.txt", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -453,10 +453,11 @@ Public Class bit2NhanSuNgayPhep
         sSQL = "UPDATE HRM_QTrNghiPhep SET SO_NGAY_PHEP=@SO_NGAY_PHEP," _
                & "SO_NGAY_NGHI=@SO_NGAY_NGHI WHERE NAM=@NAM and ID_DT=@ID_DT"
         Try
-            Dim args(2) As TELDARA.CoreLib.DbParameter
-            args(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", Me.ID_DT, False)
-            args(1) = New TELDARA.CoreLib.DbParameter("@NAM", Me.NAM, False)
-            args(2) = New TELDARA.CoreLib.DbParameter("@SO_NGAY_NGHI", Me.SO_NGAY_NGHI, False)
+            Dim args(3) As TELDARA.CoreLib.DbParameter
+            args(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", ID_DT, False)
+            args(1) = New TELDARA.CoreLib.DbParameter("@NAM", nam, False)
+            args(2) = New TELDARA.CoreLib.DbParameter("@SO_NGAY_NGHI", SO_NGAY_NGHI, False)
+            args(3) = New TELDARA.CoreLib.DbParameter("@SO_NGAY_PHEP", Me.SO_NGAY_PHEP, False)
             iReturn = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
             LogHelper.SaveToDB(31, "ID_QTNP: " & ID_QTNP, "", "", "", "")
         Catch ex As Exception
