@@ -206,7 +206,7 @@ Public Class bit2NhanSuNghiHuu
             _param(1) = New DbParameter(T.ID_DT, IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
 
             result = Db.Execute(sSQL, _param, False)
-            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU & " " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU & " " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
 
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
@@ -414,7 +414,7 @@ Public Class bit2NhanSuNghiHuu
             ' A value of 0 or less falls back to this object's ID_BP.
             _param(0) = New DbParameter(T.ID_BP, IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
             result = Db.Execute(sSQL, _param, False)
-            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU_ALL & " BP = " & Me.ID_BP, "", "", "", "")
+            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU_ALL & " BP = " & IIf(ID_BP > 0, ID_BP, Me.ID_BP), "", "", "", "")
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -452,7 +452,7 @@ Public Class bit2NhanSuNghiHuu
 
             _param(0) = New DbParameter(T.ID_DT, IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             result = Db.Execute(sSQL, _param, False)
-            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU & " " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, MsgID.DELETE_NS_NGHI_HUU & " " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
 
         Catch ex As Exception
             LogService.[Error](System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
