@@ -213,7 +213,7 @@ Partial Public Class bit2NhanSuNghiViec
             _ID_NS = db.Execute(_sSQL, _params, False)
             ' Logged only after Execute returns, so a failed delete writes no audit entry.
             ' Delete, DeleteALL and DeleteDT all log with code 40.
-            LogHelper.SaveToDB(40, "Xóa dòng dữ liệu có ID_DT: " & CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa dòng dữ liệu có ID_DT: " & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -469,7 +469,7 @@ Partial Public Class bit2NhanSuNghiViec
             _params(0) = New DbParameter(Me.INPUT_ID_BP, IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
 
             _ID_HH = db.Execute(_sSQL, _params, False)
-            LogHelper.SaveToDB(40, "Xóa dữ liệu có ID_BP: " & CStr(Me.ID_BP), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa dữ liệu có ID_BP: " & CStr(IIf(ID_BP > 0, ID_BP, Me.ID_BP)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -512,7 +512,7 @@ Partial Public Class bit2NhanSuNghiViec
             _params(0) = New DbParameter(Me.INPUT_ID_DT, IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
 
             _ID_DT = db.Execute(_sSQL, _params, False)
-            LogHelper.SaveToDB(40, "Xóa dòng dữ liệu có ID_DT: " & CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa dòng dữ liệu có ID_DT: " & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
