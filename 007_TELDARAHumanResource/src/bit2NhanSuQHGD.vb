@@ -304,13 +304,13 @@ Public Class bit2NhanSuQHGD
         Return False
     End Function
     Public Function ExistExID(Optional ByVal ID_DT_QH As Integer = 0, Optional ByVal ID_DT As Integer = 0, Optional ByVal ExID_DT_QH As Integer = 0) As Boolean
-        Dim sSQL As String = "SELECT Count(*) FROM LST_HRM_QHGD WITH (NOLOCK) WHERE (ID_DT= @ID_DT) AND (ID_DT_QH=@ExID_DT_QH)"
+        Dim sSQL As String = "SELECT Count(*) FROM LST_HRM_QHGD WITH (NOLOCK) WHERE (ID_DT= @ID_DT) AND (ID_DT_QH=@ID_DT_QH) AND (ID_DT_QH<>@ExID_DT_QH)"
         Try
             Dim arrDbParam(2) As CoreLib.DbParameter
             arrDbParam(0) = New CoreLib.DbParameter("@ID_DT_QH", IIf(ID_DT_QH > 0, ID_DT_QH, Me.ID_DT_QH))
             arrDbParam(1) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT))
             ' An ExID_DT_QH of 0 falls back to Me.ID_DT_QH. The count covers rows of employee
-            ' @ID_DT with that ID_DT_QH.
+            ' @ID_DT with @ID_DT_QH, leaving out the row @ExID_DT_QH.
             arrDbParam(2) = New CoreLib.DbParameter("@ExID_DT_QH", IIf(ExID_DT_QH > 0, ExID_DT_QH, Me.ID_DT_QH))
 
             If CInt(CoreLib.Db.ExecuteScalar(sSQL, arrDbParam)) > 0 Then
@@ -546,8 +546,7 @@ Public Class bit2NhanSuQHGD
                 ' relation type.
                 arrDbPara(1) = New CoreLib.DbParameter("@ID_QHE", IIf(ID_QHE > 0, ID_QHE, Me.ID_QHE))
                 iResult = CoreLib.Db.Execute(sSQL_QHE, arrDbPara)
-                ' The audit text uses Me.ID_DT and Me.ID_QHE, not the arguments.
-                CoreLib.LogHelper.SaveToDB(40, "ID_DT: " & Me.ID_DT & " ID_QHE: " & Me.ID_QHE, "", "", "", "")
+                CoreLib.LogHelper.SaveToDB(40, "ID_DT: " & IIf(ID_DT > 0, ID_DT, Me.ID_DT) & " ID_QHE: " & IIf(ID_QHE > 0, ID_QHE, Me.ID_QHE), "", "", "", "")
             Catch ex As Exception
                 ' Unlike Delete, errors are not rethrown, and the method then returns 0.
                 CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
@@ -559,7 +558,7 @@ Public Class bit2NhanSuQHGD
                 Dim arrDbPara(0) As CoreLib.DbParameter
                 arrDbPara(0) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT))
                 iResult = CoreLib.Db.Execute(sSQL, arrDbPara)
-                CoreLib.LogHelper.SaveToDB(40, "ID_DT: " & Me.ID_DT, "", "", "", "")
+                CoreLib.LogHelper.SaveToDB(40, "ID_DT: " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
             Catch ex As Exception
                 CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
                 CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Information)
