@@ -89,7 +89,7 @@ Public Class bit2NhanSuQHMR
         Catch objEx As Exception
             TELDARA.LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, objEx)
             Fx.Alert(App.Message_Error & objEx.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-            Exit Sub
+            Throw New Exception(objEx.Message)
         End Try
 
     End Sub
@@ -179,7 +179,7 @@ Public Class bit2NhanSuQHMR
             parameters(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             intRecordsAffected = TELDARA.CoreLib.Db.Execute(strSQL, parameters, False)
 
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "LOGACTION.DeleteImpact_Count,1" & Me.ID_DT, "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "LOGACTION.DeleteImpact_Count,1" & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch objEx As Exception
             TELDARA.LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, objEx)
             Fx.Alert(App.Message_Error & objEx.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -204,9 +204,9 @@ Public Class bit2NhanSuQHMR
         Catch objEx As Exception
             TELDARA.LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, objEx)
             Fx.Alert(App.Message_Error & objEx.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+            Throw New Exception(objEx.Message)
         End Try
-        ' Reached both when no match is found and after any error, so False does not distinguish
-        ' the two.
+        ' Reached only when no match is found.
         Return False
     End Function
 #End Region
