@@ -196,7 +196,7 @@ Public Class bit2NhanSuQHMR_Class
 
             retVal = Db.Execute(sql, arrDbParamater)
             LogHelper.SaveToDB(40, App.Message_ChangeStatus & App.Message_Success & Constants.Token & _
-                               Me.ID_QHMR, "", "", "", "")
+                               IIf(ID_QHMR > 0, ID_QHMR, Me.ID_QHMR), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -223,11 +223,11 @@ Public Class bit2NhanSuQHMR_Class
     End Function
 
     Public Function ExistExID(Optional ByVal ID_QHMR As Integer = 0, Optional ByVal ExID_QHMR As Integer = 0) As Boolean
-        Dim sSQL As String = "SELECT * FROM HRM_DanhSach_QuanHeMoRong WHERE ID_QHMR=@ID_QHMR"
+        Dim sSQL As String = "SELECT * FROM HRM_DanhSach_QuanHeMoRong WHERE ID_QHMR=@ID_QHMR AND ID_QHMR<>@ExID_QHMR"
         Try
             Dim arrDbParamater(1) As DbParameter
             arrDbParamater(0) = New DbParameter("@ID_QHMR", IIf(ID_QHMR > 0, ID_QHMR, Me.ID_QHMR))
-            arrDbParamater(1) = New DbParameter("@ID_QHMR", IIf(ExID_QHMR > 0, ExID_QHMR, Me.ID_QHMR))
+            arrDbParamater(1) = New DbParameter("@ExID_QHMR", IIf(ExID_QHMR > 0, ExID_QHMR, Me.ID_QHMR))
 
             If CInt(Db.ExecuteScalar(sSQL, arrDbParamater)) > 0 Then
                 Return True
