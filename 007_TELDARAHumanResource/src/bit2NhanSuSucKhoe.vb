@@ -197,7 +197,7 @@ Public Class bit2NhanSuSucKhoe
             parameters(0) = New DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
 
             Result = Db.Execute(sSQL, parameters, False)
-            LogHelper.SaveToDB(40, "Xóa thông tin sức khỏe của nhân sự: " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa thông tin sức khỏe của nhân sự: " & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
 
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2NhanSuSucKhoe.Delete", "")
