@@ -219,7 +219,7 @@ Public Class bit2NhanSuThueThuNhap_Class
 
             reVal = Db.Execute(sSql, p, False)
 
-            LogHelper.SaveToDB(40, "THANG_NAM: " & Me.THANG_NAM.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, "THANG_NAM: " & CType(p(1).Value, DateTime).ToString(), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
 
