@@ -159,8 +159,8 @@ Public Class bit2NhanSuTuyenDung
             ' ID_DT.
             ars(0) = New TELDARA.CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             _i = Db.Execute(strSQL, ars, False)
-            ' Delete logs action code 40 with the current ID_DT.
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Mã nhân sự = " & Me.ID_DT, "", "", "", "")
+            ' Delete logs action code 40 with the ID_DT of the row deleted.
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Mã nhân sự = " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -327,11 +327,11 @@ Public Class bit2NhanSuTuyenDung
         Try
             Dim ars() As TELDARA.CoreLib.DbParameter = Nothing
             ' The department is tested as text for blank and then compared numerically with 0.
-            ' With both values set, both parameters are passed. With department "0" and no
+            ' With both values set, both parameters are passed. With department "0" or blank and no
             ' exclusion list, the procedure runs with no parameters. With any other department
             ' and no list, only @ID_BP is passed.
             If strID_BP = "" OrElse Trim(ID_DTs) = "" Then
-                If strID_BP = 0 OrElse Trim(ID_DTs) <> "" Then
+                If strID_BP = "" OrElse strID_BP = 0 OrElse Trim(ID_DTs) <> "" Then
                     If Trim(ID_DTs) <> "" Then
                         ReDim ars(0)
                         ars(0) = New TELDARA.CoreLib.DbParameter("@KHONG_LAY_TRU", ID_DTs, False)
@@ -369,7 +369,7 @@ Public Class bit2NhanSuTuyenDung
         Try
             _dt = Db.LoadTable(strSQL, False)
         Catch ex As Exception
-            TELDARA.CoreLib.LogHelper.SaveToFile(ex.Message, "spd_HRM_0_DanhSach_TuyenDung_Grid", "")
+            TELDARA.CoreLib.LogHelper.SaveToFile(ex.Message, "spd_HRM_0_DanhSach_TuyenDung_Grid_kBP", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             Exit Function
         End Try
