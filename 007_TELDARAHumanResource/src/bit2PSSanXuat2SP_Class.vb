@@ -184,7 +184,7 @@ Public Class bit2PSSanXuat2SP_Class
             Dim _param(0) As DbParameter
             _param(0) = New DbParameter("@ID_PS_SUB2", IIf(_ID_PS_SUB2 > 0, _ID_PS_SUB2, ID_PS_SUB2), False)
             _ret = Db.Execute(SQLScript, _param, False)
-            Call LogHelper.SaveToDB(LogType.Delete, "ID_PS_SUB2 = " & ID_PS_SUB2.ToString, "", "", "", "")
+            Call LogHelper.SaveToDB(LogType.Delete, "ID_PS_SUB2 = " & IIf(_ID_PS_SUB2 > 0, _ID_PS_SUB2, ID_PS_SUB2).ToString, "", "", "", "")
         Catch ex As Exception
             Call LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, System.Drawing.ContentAlignment.MiddleLeft)
