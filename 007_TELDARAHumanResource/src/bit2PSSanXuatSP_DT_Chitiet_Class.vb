@@ -306,7 +306,7 @@ Public Class bit2PSSanXuatSP_DT_Chitiet_Class
             arrParam(0) = New DbParameter("@ID_PS_SUB3", IIf(_ID_PS_SUB3 > 0, _ID_PS_SUB3, Me.ID_PS_SUB3), False)
             Result = Db.Execute(sSQL, arrParam, False)
 
-            LogHelper.SaveToDB(40, "Xóa bit2PSSanXuatSP_DT_Chitiet danh mục với " & "[ID_PS_SUB3]" & "=" & Me.ID_PS_SUB3.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa bit2PSSanXuatSP_DT_Chitiet danh mục với " & "[ID_PS_SUB3]" & "=" & IIf(_ID_PS_SUB3 > 0, _ID_PS_SUB3, Me.ID_PS_SUB3).ToString(), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -501,10 +501,12 @@ Public Class bit2PSSanXuatSP_DT_Chitiet_Class
     ''' On failure this returns Nothing rather than an empty table.
     ''' </summary>
     Public Function LoadTable(ByVal _ID_PS As Integer) As DataTable
-        Dim sSQL As String = "sp_bit2PSSanXuatSP_DT_Chitiet_Load" & " WHERE ID_PS=" & _ID_PS
+        Dim sSQL As String = "select * from bit2PSSanXuatSP_DT_Chitiet WHERE ID_PS=@ID_PS"
         Dim dt As DataTable = Nothing
         Try
-            dt = Db.LoadTable(sSQL, False)
+            Dim arrParam(0) As DbParameter
+            arrParam(0) = New DbParameter("@ID_PS", _ID_PS, False)
+            dt = Db.LoadTable(sSQL, arrParam, False)
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
