@@ -131,7 +131,7 @@ Public Class bit2QTrCongTac
 	End Sub
 
 	Public Sub Load(Optional ByVal _ID_QTCT As Integer = 0)
-		Dim CmdText As String = "SELECT * FROM tbl_bit2HS_QTrCongTac"
+		Dim CmdText As String = "SELECT * FROM tbl_bit2HS_QTrCongTac WHERE ID_QTCT = @ID_QTCT"
 		Try
 			Dim pc As New List(Of TELDARA.CoreLib.DbParameter)
 			' IIf returns Object and evaluates both branches. An argument of 0 or less falls back
@@ -169,7 +169,7 @@ Public Class bit2QTrCongTac
 	Public Function Insert() As Integer
 		Dim ret As Integer
 		Dim cmdText As String = "INSERT INTO tbl_bit2HS_QTrCongTac(ID_DT, NOI_LAM_VIEC, CHUC_VU, TU_NGAY, CONG_VIEC, CHUC_DANH, DEN_NGAY, GHI_CHU)" & _
-								" VALUES(@ID_DT, @NOI_LAM_VIEC, @CHUC_VU, @TU_NGAY, @CONG_VIEC, @CHUC_DANH, @DEN_NGAY, @GHI_CHU)"
+								" VALUES(@ID_DT, @NOI_LAM_VIEC, @CHUC_VU, @TU_NGAY, @CONG_VIEC, @CHUC_DANH, @DEN_NGAY, @GHI_CHU); SELECT SCOPE_IDENTITY()"
 		Try
 			Dim pc As New List(Of TELDARA.CoreLib.DbParameter)
 			pc.Add(New TELDARA.CoreLib.DbParameter("ID_DT", Me.ID_DT, False))
@@ -239,7 +239,7 @@ Public Class bit2QTrCongTac
 			Dim pc As New List(Of TELDARA.CoreLib.DbParameter)
 			pc.Add(New TELDARA.CoreLib.DbParameter("ID_QTCT", IIf(_ID_QTCT > 0, _ID_QTCT, Me.ID_QTCT), False))
 			result = Db.Execute(CmdText, pc, False)
-			LogHelper.SaveToDB(40, "Xóa: " & Me.ID_QTCT.ToString, "", "", "", "")
+			LogHelper.SaveToDB(40, "Xóa: " & IIf(_ID_QTCT > 0, _ID_QTCT, Me.ID_QTCT).ToString, "", "", "", "")
 		Catch ex As Exception
 			LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -294,15 +294,15 @@ Public Class bit2QTrCongTac
 		Try
 			' Each single-line If pairs with its own Else. A missing column throws, and the fields
 			' already set keep their new values.
-			If Not IsDBNull(drbit2QTrCongTac("ID_QTCT")) Then Me.ID_QTCT = drbit2QTrCongTac("ID_QTCT") Else : Me.ID_QTCT = 0
-			If Not IsDBNull(drbit2QTrCongTac("ID_DT")) Then Me.ID_DT = drbit2QTrCongTac("ID_DT") Else : Me.ID_DT = 0
-			If Not IsDBNull(drbit2QTrCongTac("TU_NGAY")) Then Me.TU_NGAY = drbit2QTrCongTac("TU_NGAY") Else : Me.TU_NGAY = Date.MinValue
-			If Not IsDBNull(drbit2QTrCongTac("DEN_NGAY")) Then Me.DEN_NGAY = drbit2QTrCongTac("DEN_NGAY") Else : Me.DEN_NGAY = Date.MinValue
-			If Not IsDBNull(drbit2QTrCongTac("CONG_VIEC")) Then Me.CONG_VIEC = drbit2QTrCongTac("CONG_VIEC") Else : Me.CONG_VIEC = ""
-			If Not IsDBNull(drbit2QTrCongTac("NOI_LAM_VIEC")) Then Me.NOI_LAM_VIEC = drbit2QTrCongTac("NOI_LAM_VIEC") Else : Me.NOI_LAM_VIEC = ""
-			If Not IsDBNull(drbit2QTrCongTac("CHUC_VU")) Then Me.CHUC_VU = drbit2QTrCongTac("CHUC_VU") Else : Me.CHUC_VU = ""
-			If Not IsDBNull(drbit2QTrCongTac("CHUC_DANH")) Then Me.CHUC_DANH = drbit2QTrCongTac("CHUC_DANH") Else : Me.CHUC_DANH = ""
-			If Not IsDBNull(drbit2QTrCongTac("GHI_CHU")) Then Me.GHI_CHU = drbit2QTrCongTac("GHI_CHU") Else : Me.GHI_CHU = ""
+			If Not IsDBNull(drbit2QTrCongTac("ID_QTCT")) Then Me.ID_QTCT = drbit2QTrCongTac("ID_QTCT") Else Me.ID_QTCT = 0
+			If Not IsDBNull(drbit2QTrCongTac("ID_DT")) Then Me.ID_DT = drbit2QTrCongTac("ID_DT") Else Me.ID_DT = 0
+			If Not IsDBNull(drbit2QTrCongTac("TU_NGAY")) Then Me.TU_NGAY = drbit2QTrCongTac("TU_NGAY") Else Me.TU_NGAY = Date.MinValue
+			If Not IsDBNull(drbit2QTrCongTac("DEN_NGAY")) Then Me.DEN_NGAY = drbit2QTrCongTac("DEN_NGAY") Else Me.DEN_NGAY = Date.MinValue
+			If Not IsDBNull(drbit2QTrCongTac("CONG_VIEC")) Then Me.CONG_VIEC = drbit2QTrCongTac("CONG_VIEC") Else Me.CONG_VIEC = ""
+			If Not IsDBNull(drbit2QTrCongTac("NOI_LAM_VIEC")) Then Me.NOI_LAM_VIEC = drbit2QTrCongTac("NOI_LAM_VIEC") Else Me.NOI_LAM_VIEC = ""
+			If Not IsDBNull(drbit2QTrCongTac("CHUC_VU")) Then Me.CHUC_VU = drbit2QTrCongTac("CHUC_VU") Else Me.CHUC_VU = ""
+			If Not IsDBNull(drbit2QTrCongTac("CHUC_DANH")) Then Me.CHUC_DANH = drbit2QTrCongTac("CHUC_DANH") Else Me.CHUC_DANH = ""
+			If Not IsDBNull(drbit2QTrCongTac("GHI_CHU")) Then Me.GHI_CHU = drbit2QTrCongTac("GHI_CHU") Else Me.GHI_CHU = ""
 		Catch ex As Exception
 			LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
 			Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -342,7 +342,7 @@ Public Class bit2QTrCongTac
 			pc(0) = New TELDARA.CoreLib.DbParameter("ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
 			result = Db.Execute(CmdText, pc, False)
 			' This is logged under the same action code as Delete.
-			LogHelper.SaveToDB(40, "Xóa: " & ("Cong tac cua ID_DT = " & Me.ID_DT), "", "", "", "")
+			LogHelper.SaveToDB(40, "Xóa: " & ("Cong tac cua ID_DT = " & IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
 		Catch ex As Exception
 			LogHelper.SaveToFile(ex.Message, System.Reflection.MethodBase.GetCurrentMethod.Name, "")
 			Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
