@@ -229,7 +229,7 @@ Public Class bit2QTrKhenThuong
 
 
             count = Db.Execute(sp, param, False)
-            LogHelper.SaveToDB(40, ("Xoa ID_QTKT : " & Me.ID_QTKT), "", "", "", "")
+            LogHelper.SaveToDB(40, ("Xoa ID_QTKT : " & IIf(ID_QTKT > 0, ID_QTKT, Me.ID_QTKT)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message)
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -325,7 +325,7 @@ Public Class bit2QTrKhenThuong
 
             param(0) = New DbParameter(("ID_DT"), IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             count = Db.Execute(sp, param, False)
-            LogHelper.SaveToDB(40, ("Xoa ID_QTKT : " & Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, ("Xoa ID_QTKT : " & IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message)
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -381,7 +381,7 @@ Public Class bit2QTrKhenThuong
 
 
             count = Db.Execute(sp, param, False)
-            LogHelper.SaveToDB(40, ("Xoa ID_DT : " & Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, ("Xoa ID_DT : " & IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message)
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
