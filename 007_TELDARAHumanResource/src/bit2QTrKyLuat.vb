@@ -206,7 +206,7 @@ Public Class bit2QTrKyLuat
             Dim arrDbParamater(0) As CoreLib.DbParameter
             arrDbParamater(0) = New CoreLib.DbParameter("@ID_QTKL", IIf(ID_QTKL > 0, ID_QTKL, Me.ID_QTKL), False)
             Delete = Db.Execute(sSQL, arrDbParamater, False)
-            LogHelper.SaveToDB(40, " ID_QTKL=" & CStr(Me.ID_QTKL), "", "", "", "")
+            LogHelper.SaveToDB(40, " ID_QTKL=" & CStr(IIf(ID_QTKL > 0, ID_QTKL, Me.ID_QTKL)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2qtrKyLuat.Delete()", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -284,7 +284,7 @@ Public Class bit2QTrKyLuat
             Dim arrDbParamater(0) As CoreLib.DbParameter
             arrDbParamater(0) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             Delete_All = Db.Execute(sSQL, arrDbParamater, False)
-            LogHelper.SaveToDB(40, " ID_DT = " & CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, " ID_DT = " & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2qtrKyLuat.Delete()", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -341,7 +341,7 @@ Public Class bit2QTrKyLuat
 
             arrDbParamater(0) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             Delete_AllQTCT = Db.Execute(sSQL, arrDbParamater, False)
-            LogHelper.SaveToDB(40, "Xóa khen thưởng theo Id_DT =" & CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa khen thưởng theo Id_DT =" & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2qtrKyLuat.Delete()", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
