@@ -236,7 +236,7 @@ Public Class bit2QTrNghiPhep
             ' An argument of 0 or less falls back to Me.ID_QTNP.
             mangThamSo(0) = New DbParameter("@ID_QTNP", IIf(ID_QTNP > 0, ID_QTNP, Me.ID_QTNP), False)
             Delete = Db.Execute(strSQL, mangThamSo, False)
-            LogHelper.SaveToDB(LogTransactionID.Delete, "Xoa Quan Tri HD: ID Quan Tri = " + CStr(Me.ID_QTNP), "", "", "", "")
+            LogHelper.SaveToDB(LogTransactionID.Delete, "Xoa Quan Tri HD: ID Quan Tri = " + CStr(IIf(ID_QTNP > 0, ID_QTNP, Me.ID_QTNP)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -274,7 +274,7 @@ Public Class bit2QTrNghiPhep
         Try
             Dim mangThamSo(1) As DbParameter
             mangThamSo(0) = New DbParameter("@ID_QTNP", IIf(ID_QTNP > 0, ID_QTNP, Me.ID_QTNP), False)
-            mangThamSo(1) = New DbParameter("@ID_QTNP", IIf(ExID_QTNP > 0, ExID_QTNP, Me.ID_QTNP), False)
+            mangThamSo(1) = New DbParameter("@ExID_QTNP", IIf(ExID_QTNP > 0, ExID_QTNP, Me.ID_QTNP), False)
             If CInt(Db.ExecuteScalar(strSQL, mangThamSo, False)) > 0 Then
                 Return True
             End If
@@ -508,7 +508,7 @@ Public Class bit2QTrNghiPhep
             ' ID_DT is a Long here. A value of 0 or less falls back to Me.ID_DT.
             mangThamSo(0) = New DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             Delete_AllQTNP = Db.Execute(strSQL, mangThamSo, False)
-            LogHelper.SaveToDB(LogTransactionID.Delete, "Xoa Quan Tri Nghi Phep: Theo ID_DT = " + CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(LogTransactionID.Delete, "Xoa Quan Tri Nghi Phep: Theo ID_DT = " + CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             ' Unlike Delete, a failure is logged to file and alerted, not rethrown, and 0 is
             ' returned.
