@@ -434,7 +434,7 @@ Public Class bit2QTrPhuCap
             args(0) = New TELDARA.CoreLib.DbParameter("_ID_PC", IIf(ID_PC > 0, ID_PC, Me.ID_PC), False)
 
             iResult = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTrPhuCap" & CStr(Me.ID_PC), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTrPhuCap" & CStr(IIf(ID_PC > 0, ID_PC, Me.ID_PC)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
@@ -917,7 +917,7 @@ Public Class bit2QTrPhuCap
             args(0) = New TELDARA.CoreLib.DbParameter("_ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             iResult = TELDARA.CoreLib.Db.Execute(strSQL, args, False)
             ' The log text has the form "HRM_QTRPC_DELALLQTCT ID_DT = 12".
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTRPC_DELALLQTCT ID_DT = " & CStr(Me.ID_DT), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTRPC_DELALLQTCT ID_DT = " & CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             ' Errors go to the file log and are not rethrown. If Execute itself fails, the
             ' method returns 0, because iResult was never assigned.
@@ -941,7 +941,7 @@ Public Class bit2QTrPhuCap
             args(0) = New TELDARA.CoreLib.DbParameter("_ID_PC", IIf(ID_PC > 0, ID_PC, Me.ID_PC), False)
 
             iResult = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTrPhuCap" & CStr(Me.ID_PC), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "HRM_QTrPhuCap" & CStr(IIf(ID_PC > 0, ID_PC, Me.ID_PC)), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Delete_AllQTCT", "")
             Fx.Alert(ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
