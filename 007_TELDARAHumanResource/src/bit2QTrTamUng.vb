@@ -228,7 +228,7 @@ Public Function Delete(Optional ByVal LAN As Long = 0) As Integer
 		Dim pm(0) As DbParameter
 		pm(0) = New DbParameter(Constants.LAN, IIf(LAN > 0, LAN, Me.LAN), False)
 		result = Db.Execute(Sql, pm, False)
-		LogHelper.SaveToDB(40, Message_MA_Delete & Me.LAN, "", "", "", "")
+		LogHelper.SaveToDB(40, Message_MA_Delete & If(LAN > 0, LAN, Me.LAN), "", "", "", "")
 	Catch ex As Exception
 		LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
 		MsgBox(App.Message_Error & ex.Message)
@@ -305,7 +305,7 @@ Public Function Delete_All(Optional ByVal ID_DT As Long = 0) As Integer
 		Dim pm(0) As DbParameter
 		pm(0) = New DbParameter(Constants.ID_DT, IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
 		result = Db.Execute(Sql, pm, False)
-		LogHelper.SaveToDB(40, Message_MA_Delete & Me.ID_DT, "", "", "", "")
+		LogHelper.SaveToDB(40, Message_MA_Delete & If(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
 	Catch ex As Exception
 		' Errors here go to the log file and a timed alert, not to LogService.
 		LogHelper.SaveToFile(ex.Message, "Modules.SystemAdmin", "")
