@@ -80,11 +80,12 @@ Partial Public Class bit2QTrTangGiamLuong
             result = CInt(Db.ExecuteScalar(strSQL, listParam, False))
             ' The ID must be stored before the next line overwrites result with the success flag.
             _result = result
+            ID_QTTGL = result
             result = 1
 
             ' This runs only after the insert has executed. If it throws, the Catch block reports
             ' an insert error even though the row was already written.
-            LogInsert(eEventName.UPDATE, "MODULE_NGHIEP_VU_HR_TANG_GIAM_LUONG_AN_GDGC" & ID_QTTGL.ToString(), "", "", "", "")
+            LogInsert(eEventName.INSERT, "MODULE_NGHIEP_VU_HR_TANG_GIAM_LUONG_AN_GDGC" & ID_QTTGL.ToString(), "", "", "", "")
         Catch ex As Exception
             WriteLog(GetLogPath, ex)
             ' The message is shown before rethrowing, so the user sees it even if a caller

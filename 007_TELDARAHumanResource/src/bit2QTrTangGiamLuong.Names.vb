@@ -17,6 +17,7 @@ Partial Public Class bit2QTrTangGiamLuong
     Private Const SQL_GET_TTIN_CBO_BY_ID_TGL As String = "SELECT TOP 1 * FROM QD_TANGLUONG WHERE ID_DT = @QTrTang_ID_DT ORDER BY NGAY_TGL DESC, ID_QTTGL DESC"
 
     Private Enum eEventName As Integer
+        INSERT = 21
         UPDATE = 31
     End Enum
 
