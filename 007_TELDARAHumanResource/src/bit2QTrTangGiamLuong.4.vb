@@ -112,7 +112,7 @@ Partial Public Class bit2QTrTangGiamLuong
 
             ' The log entry below is written only when this call returns without throwing.
             Result = Db.Execute(SQL, p, False)
-            appendLog(40, "ID Thay đổi - tăng giảm lương:" & ID_QTTGL.ToString, "", "", "", "")
+            appendLog(40, "ID Thay đổi - tăng giảm lương:" & IIf(_ID_QTTGL > 0, _ID_QTTGL, ID_QTTGL).ToString, "", "", "", "")
         Catch ex As Exception
             HandleException(ex)
             Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_DELETE) & ex.Message.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
