@@ -89,7 +89,7 @@ Partial Public Class bit2QTrTangGiamLuong
             ' Errors are logged and shown, not rethrown, so the caller gets 0 both when nothing
             ' was deleted and when the call failed.
             ret = ExecuteNonQuery(sqlString, params, False)
-            LogActivity(Non_Query, TABLE_DT_QTTGL & ":" & Me.ID_DT, "", "", "", "")
+            LogActivity(Non_Query, TABLE_DT_QTTGL & ":" & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             Logger.LogSqlExceptionInFile(ex.Message, "delete_all_qttgl", "")
             ShowMessage(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -108,7 +108,7 @@ Partial Public Class bit2QTrTangGiamLuong
             Dim params(0) As DbParameter
             params(0) = New DbParameter("QTrTang_ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             ret = ExecuteNonQuery(sqlString, params, False)
-            LogActivity(Non_Query, TABLE_DT_QTTGL & ":" & Me.ID_DT, "", "", "", "")
+            LogActivity(Non_Query, TABLE_DT_QTTGL & ":" & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             Logger.LogSqlExceptionInFile(ex.Message, "delete_all_qttgl", "")
             ShowMessage(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -148,12 +148,12 @@ Partial Public Class bit2QTrTangGiamLuong
 
     Public Function LoadBP(Optional ID_BP_ME As Integer = 0) As DataTable
         Dim mySQL As String
-        ' 0 loads every department; any other value is appended to the command name to load the
-        ' children of that parent.
+        ' 0 loads every department; any other value is passed after the command name as its
+        ' argument to load the children of that parent.
         If ID_BP_ME = 0 Then
             mySQL = "bit_load_bp"
         Else
-            mySQL = "bitsql_load_bp_by_id_bo_phan_me" & ID_BP_ME
+            mySQL = "bitsql_load_bp_by_id_bo_phan_me " & ID_BP_ME
         End If
 
         Dim DT As New DataTable
