@@ -56,9 +56,8 @@ Partial Public Class bit2QTrTangGiamLuong
         Dim sSQL As String
         sSQL = "SELECT * FROM PM_ThueTN where ID_DT=@ID_DT AND PRE='@PRE'"
         sSQL = sSQL.Replace("@ID_DT", CStr(ID_DT))
-        ' The date goes in as the text CStr produces, so its format follows the current thread
-        ' culture.
-        sSQL = sSQL.Replace("@PRE", CStr(PRE))
+        ' The date goes in as ISO 8601 text, so its format does not depend on the thread culture.
+        sSQL = sSQL.Replace("@PRE", PRE.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
 
         Dim dt As New DataTable
 
