@@ -74,7 +74,7 @@ Public Class bit2QtrKhamSucKhoe
     End Property
     Public Sub Load(Optional ByVal ID_QTTTSK As Long = Nothing)
         Dim dtb As DataTable
-        Dim cSql As String = "select TOP 1 * from View_DT_QTTTSK "
+        Dim cSql As String = "select TOP 1 * from View_DT_QTTTSK where ID_QTTTSK=@ID_QTTTSK"
         Try
             Dim prs() As DbParameter
             ReDim prs(0)
@@ -114,7 +114,7 @@ Public Class bit2QtrKhamSucKhoe
         Insert = 0
         Dim cSql As String
 
-        cSql = "INSERT INTO [dbo].DT_QTTTSK ([ID_DT],[NGAY_KHAM],TTSK,[GHICHU]) VALUES (@ID_DT,@NGAY_KHAM,@TTSK,@GHICHU)"
+        cSql = "INSERT INTO [dbo].DT_QTTTSK ([ID_DT],[NGAY_KHAM],TTSK,[GHICHU]) VALUES (@ID_DT,@NGAY_KHAM,@TTSK,@GHICHU); select SCOPE_IDENTITY()"
         Try
 
 
@@ -126,10 +126,10 @@ Public Class bit2QtrKhamSucKhoe
             prs(1) = New DbParameter("NGAY_KHAM", Me.NGAY_KHAM, IIf(Me.NGAY_KHAM <= "01/01/1900", True, False))
             prs(2) = New DbParameter("TTSK", Me.TTSK, False)
             prs(3) = New DbParameter("GHICHU", Me.GHICHU, False)
-            Insert = Db.Execute(cSql, prs, False)
-            ' Runs after the insert so this instance holds the new row's key, and a later Update
-            ' or Delete on it targets that row.
-            Me.ID_QTTTSK = Db.ExecuteScalar("select SCOPE_IDENTITY()", False)
+            ' The key is read in the insert's own batch, so this instance holds the new row's key,
+            ' and a later Update or Delete on it targets that row.
+            Me.ID_QTTTSK = Db.ExecuteScalar(cSql, prs, False)
+            Insert = 1
             Call Application.DoEvents()
             ' Logged only when the insert and key lookup did not throw.
             LogHelper.SaveToDB(21, "Insert ID_QTTTSK: " + CStr(Me.ID_QTTTSK), "", "", "", "")
@@ -175,7 +175,7 @@ Public Class bit2QtrKhamSucKhoe
 
 
             Delete = Db.Execute(cSql, prs, False)
-            LogHelper.SaveToDB(40, "Delete ID_QTTTSK: " + CStr(Me.ID_QTTTSK), "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete ID_QTTTSK: " + CStr(IIf(ID_QTTTSK > 0, ID_QTTTSK, Me.ID_QTTTSK)), "", "", "", "")
         Catch ex As Exception
             Call LogHelper.SaveToFile(ex.Message, "bit2QtrKhamSucKhoe.Delete", "")
             Call Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -183,7 +183,7 @@ Public Class bit2QtrKhamSucKhoe
     End Function
     Public Function Exist(Optional ByVal ID_QTTTSK As Long = Nothing) As Boolean
         Dim csql As String
-        csql = "select TOP 1 * from View_DT_QTTTSK "
+        csql = "select TOP 1 * from View_DT_QTTTSK where ID_QTTTSK=@ID_QTTTSK"
 
 
         Try
@@ -252,7 +252,7 @@ Public Class bit2QtrKhamSucKhoe
 
 
             Delete_AllQTCT = Db.Execute(cSql, prs, False)
-            LogHelper.SaveToDB(40, "Delete_AllQTCT ID_DT: " + CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete_AllQTCT ID_DT: " + CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             Call LogHelper.SaveToFile(ex.Message, "bit2QtrKhamSucKhoe.Delete_AllQTCT", "")
             Call Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -272,7 +272,7 @@ Public Class bit2QtrKhamSucKhoe
 
 
             Delete_All = Db.Execute(cSql, prs, False)
-            LogHelper.SaveToDB(40, "Delete ID_DT: " + CStr(Me.ID_DT), "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete ID_DT: " + CStr(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             Call LogHelper.SaveToFile(ex.Message, "bit2QtrKhamSucKhoe.Delete", "")
             Call Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
