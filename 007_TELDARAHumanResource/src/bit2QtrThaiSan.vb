@@ -120,7 +120,7 @@ Public Class bit2QtrThaiSan
         Try
             Dim args(0) As CoreLib.DbParameter
             args(0) = New CoreLib.DbParameter("@ID_QTTS", IIf(ID_QTTS > 0, ID_QTTS, Me.ID_QTTS), False) : intRows = Db.Execute(sSQL, args, False)
-            LogHelper.SaveToDB(40, "Xóa [ID_QTTS] của bit2QtrThaiSan là  " & Me.ID_QTTS, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa [ID_QTTS] của bit2QtrThaiSan là  " & IIf(ID_QTTS > 0, ID_QTTS, Me.ID_QTTS), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodInfo.GetCurrentMethod.Name, ex)
             Fx.Alert(CoreLib.App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -154,7 +154,7 @@ Public Class bit2QtrThaiSan
         sSQL = "SELECT count(*) FROM [bit2QtrThaiSan] WHERE [ID_QTTS]<>@ExID_QTTS AND [ID_QTTS]=@ID_QTTS"
         Try
             Dim args(1) As CoreLib.DbParameter
-            args(0) = New CoreLib.DbParameter("@ID_QTTS", IIf(ID_QTTS > 0, ID_QTTS, Me.ID_QTTS), False) : args(1) = New CoreLib.DbParameter("@ID_QTTS", IIf(ExID_QTTS > 0, ExID_QTTS, Me.ID_QTTS), False)
+            args(0) = New CoreLib.DbParameter("@ID_QTTS", IIf(ID_QTTS > 0, ID_QTTS, Me.ID_QTTS), False) : args(1) = New CoreLib.DbParameter("@ExID_QTTS", IIf(ExID_QTTS > 0, ExID_QTTS, Me.ID_QTTS), False)
             If CInt(CoreLib.Db.ExecuteScalar(sSQL, args, False)) > 0 Then
                 Return True
             Else
@@ -390,7 +390,7 @@ Public Class bit2QtrThaiSan
         Try
             Dim args(0) As CoreLib.DbParameter
             args(0) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False) : intRows = Db.Execute(sSQL, args, False)
-            LogHelper.SaveToDB(40, "Xóa [ID_DT] của bit2QtrThaiSan là  " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xóa [ID_DT] của bit2QtrThaiSan là  " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, cf_HRM_Sec, "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
