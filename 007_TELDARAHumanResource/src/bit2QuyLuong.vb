@@ -294,8 +294,8 @@ Public Class bit2QuyLuong
 
 
             _rs = CoreLib.Db.Execute(_query, _prm, False)
-            ' The log text uses Me.ID_QL, even when a different ID was passed in as the argument.
-            LogHelper.SaveToDB(LogHelper.LogType.Remove, "Xoá" & CStr(Me.ID_QL), "", "", "", "")
+            ' The log text uses the same ID that was sent to the database.
+            LogHelper.SaveToDB(LogHelper.LogType.Remove, "Xoá" & CStr(If(ID_QL > 0, ID_QL, Me.ID_QL)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -313,8 +313,8 @@ Public Class bit2QuyLuong
 
             _prms(0) = New CoreLib.DbParameter("ID_QL", If(ID_QL > 0, ID_QL, Me.ID_QL), False)
 
-            ' A count above zero means the record exists. On an exception the method also returns
-            ' False, so False does not prove the record is absent.
+            ' A count above zero means the record exists. On an exception the error is rethrown
+            ' after alerting the user.
             rowAffected = CInt(CoreLib.Db.ExecuteScalar(_query, _prms, False))
 
             If rowAffected > 0 Then
@@ -324,6 +324,7 @@ Public Class bit2QuyLuong
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             CoreLib.Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Throw New Exception(ex.Message)
         End Try
         Return False
     End Function
@@ -336,7 +337,7 @@ Public Class bit2QuyLuong
             Dim _prms(1) As CoreLib.DbParameter
 
             _prms(0) = New CoreLib.DbParameter("ID_QL", If(ID_QL > 0, ID_QL, Me.ID_QL), False)
-            _prms(1) = New CoreLib.DbParameter("ID_QL", If(ExID_QL > 0, ExID_QL, Me.ID_QL), False)
+            _prms(1) = New CoreLib.DbParameter("ExID_QL", If(ExID_QL > 0, ExID_QL, Me.ID_QL), False)
 
             rowAffected = CInt(CoreLib.Db.ExecuteScalar(_query, _prms, False))
 
@@ -554,8 +555,8 @@ Public Class bit2QuyLuong
             _prm(0) = New CoreLib.DbParameter("ID_BP", If(ID_BP > 0, ID_BP, Me.ID_BP), False)
 
             _ret = CoreLib.Db.Execute(_query, _prm, False)
-            ' The log text uses Me.ID_BP even when a different department ID was passed in.
-            LogHelper.SaveToDB(LogHelper.LogType.Remove, "Xoá ID_BP = " & CStr(Me.ID_BP), "", "", "", "")
+            ' The log text uses the same department ID that was sent to the database.
+            LogHelper.SaveToDB(LogHelper.LogType.Remove, "Xoá ID_BP = " & CStr(If(ID_BP > 0, ID_BP, Me.ID_BP)), "", "", "", "")
         Catch ex As Exception
             ' Errors are not rethrown, so a return value of 0 can mean either that nothing was
             ' deleted or that the call failed.
