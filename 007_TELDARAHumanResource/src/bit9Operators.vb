@@ -251,7 +251,7 @@ Public Class bit9Operators
 			' An empty argument targets this object's own OprName, as in Load.
 			Params(0) = New DbParameter(COL_HR_SYS_OPERATORS_OPRNAME, IIf(OprName <> "", OprName, Me.OprName), False)
 			intResult = Db.Execute(Str, Params, False)
-			LogHelper.SaveToDB(40, "Delete Sys_Operators" & Me.OprName, "", "", "", "")
+			LogHelper.SaveToDB(40, "Delete Sys_Operators" & IIf(OprName <> "", OprName, Me.OprName), "", "", "", "")
 		Catch ex As Exception
 			LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
 			Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
