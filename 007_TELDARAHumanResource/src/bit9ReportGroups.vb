@@ -193,7 +193,7 @@ Public Class bit9ReportGroups
             ' A GroupID of 0 or less deletes the record held by this instance.
             plist(0) = New DbParameter("@GroupID", IIf(GroupID > 0, GroupID, Me.GroupID))
             lResult = Db.Execute(strSQL, plist, False)
-            CoreLib.LogHelper.SaveToDB(40, "Xóa SYS_ReportGroups: " & Me.GroupID, "", "", "", "")
+            CoreLib.LogHelper.SaveToDB(40, "Xóa SYS_ReportGroups: " & IIf(GroupID > 0, GroupID, Me.GroupID), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error + ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -231,7 +231,7 @@ Public Class bit9ReportGroups
         Try
             Dim plist(1) As DbParameter
             plist(0) = New DbParameter("@GroupID", IIf(GroupID > 0, GroupID, Me.GroupID))
-            plist(1) = New DbParameter("@GroupID", IIf(ExGroupID > 0, ExGroupID, Me.GroupID))
+            plist(1) = New DbParameter("@ExGroupID", IIf(ExGroupID > 0, ExGroupID, Me.GroupID))
             lResult = Db.ExecuteScalar(sSQL, plist, False)
             If lResult > 0 Then
                 Return True
