@@ -151,7 +151,7 @@ Partial Public Class bit9ReportMain
         Dim sql As String = ""
         Try
             Dim params(0) As DbParameter
-            params(0) = New DbParameter("", IIf(GroupID > 0, GroupID, ReportID), False)
+            params(0) = New DbParameter("", IIf(GroupID > 0, GroupID, Me.GroupID), False)
             dt = SqlHelper.ExecuteDataTable(sql, params, False)
         Catch ex As Exception
             Logger.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
@@ -167,7 +167,7 @@ Partial Public Class bit9ReportMain
             Dim params(0) As DbParameter
             params(0) = New DbParameter("", IIf(GroupID > 0, GroupID, Me.GroupID), False)
             result = SqlHelper.ExecuteNonQuery(sql, params, False)
-            SystemLog.WriteAction(40, "" & CStr(GroupID), "", "", "", "")
+            SystemLog.WriteAction(40, "" & CStr(IIf(GroupID > 0, GroupID, Me.GroupID)), "", "", "", "")
         Catch ex As Exception
             Logger.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             MessageHelper.ShowMessage(MessageHelper.ErrorPrefix() & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
