@@ -111,6 +111,8 @@ Partial Public Class bit9ReportMain
 
         If ID_BP <> "" Then
             mSQl &= ",'" & ID_BP.Replace("'", "''") & "'"
+        Else
+            mSQl &= ",''"
         End If
         mSQl &= ", ''"
         mSQl &= "," & thang
