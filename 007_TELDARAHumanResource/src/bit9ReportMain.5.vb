@@ -19,7 +19,7 @@ Partial Public Class bit9ReportMain
         Dim strSQL As String
         strSQL = "Exec pr_Report_THONGBAO"
         If Not strID_DTs = "" Then
-            strSQL &= ", N'" & Replace(strID_DTs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_DTs, "'", "''") & "'"
         Else
             strSQL = ""
         End If
@@ -114,9 +114,9 @@ Partial Public Class bit9ReportMain
         Dim strSQL As String
         strSQL = "exec pr_Report_HSHN"
         If strID_DVs <> "" Then
-            strSQL &= ", N'" & Replace(strID_DVs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_DVs, "'", "''") & "'"
         ElseIf strID_BPs <> "" Then
-            strSQL &= ", N'" & Replace(strID_BPs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'"
         Else
             strSQL = ""
         End If
@@ -143,7 +143,7 @@ Partial Public Class bit9ReportMain
         Dim strSQL As String
         strSQL = "EXEC pr_bit9ReportHR_DanhSachNghiViec"
         If strID_BPs <> "" Then
-            strSQL &= ",N'" & Replace(strID_BPs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'"
         End If
         ' The date arguments are formatted with FormatDateSave.
         If strID_BPs = "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
@@ -166,17 +166,17 @@ Partial Public Class bit9ReportMain
         ' The range is added only when both dates are set. If only one date is set, every branch
         ' fails and the result is empty.
         If strID_DVs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", N'" & Replace(strID_DVs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " N'" & Replace(strID_DVs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_DVs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", N'" & Replace(strID_DVs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_DVs, "'", "''") & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", N'" & Replace(strID_BPs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", N'" & Replace(strID_BPs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", '" & Replace(strID_DTs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " '" & Replace(strID_DTs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", '" & Replace(strID_DTs, "'", "''") & "'"
+            strSQL &= " '" & Replace(strID_DTs, "'", "''") & "'"
         Else
             strSQL = ""
         End If
@@ -191,17 +191,17 @@ Partial Public Class bit9ReportMain
         Dim strSQL As String
         strSQL = "exec pr_rptQTDT"
         If strID_DVs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", N'" & Replace(strID_DVs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " N'" & Replace(strID_DVs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_DVs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", N'" & Replace(strID_DVs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_DVs, "'", "''") & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", N'" & Replace(strID_BPs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", N'" & Replace(strID_BPs, "'", "''") & "'"
+            strSQL &= " N'" & Replace(strID_BPs, "'", "''") & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL &= ", '" & Replace(strID_DTs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
+            strSQL &= " '" & Replace(strID_DTs, "'", "''") & "'" & ", '" & Format$(TuNgay, FormatDateSave) & "'" & ", '" & Format$(DenNgay, FormatDateSave) & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            strSQL &= ", '" & Replace(strID_DTs, "'", "''") & "'"
+            strSQL &= " '" & Replace(strID_DTs, "'", "''") & "'"
         Else
             strSQL = ""
         End If
