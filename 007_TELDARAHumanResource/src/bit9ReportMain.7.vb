@@ -23,13 +23,13 @@ Partial Public Class bit9ReportMain
             ' department condition alone uses the _BP view, and anything else uses the _DT
             ' view. The unit condition wins over the department condition.
             If strID_DVs <> "" Then
-                ' The dates are turned into text in the current culture's format, so the
-                ' database must be able to read that format. BETWEEN keeps rows on both end
+                ' The dates are written in the invariant ISO format, which the database reads
+                ' the same whatever the machine's culture. BETWEEN keeps rows on both end
                 ' dates.
                 strSQL = "select * from VIEW_rptQTNO " &
                             "where " &
                                   strID_DVs &
-                                  " and NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_BPs <> "" Then
                     strSQL = strSQL & " and (" & strID_BPs & ")"
@@ -45,7 +45,7 @@ Partial Public Class bit9ReportMain
                 strSQL = "select * from VIEW_rptQTNO_BP " &
                             "where " &
                                   strID_BPs &
-                                  " and NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
@@ -55,7 +55,7 @@ Partial Public Class bit9ReportMain
 
             Else
                 strSQL = "select * from VIEW_rptQTNO_DT " &
-                            "where  NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+                            "where  NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
@@ -107,22 +107,22 @@ Partial Public Class bit9ReportMain
 
         If TuNgay <> Nothing AndAlso DenNgay <> Nothing AndAlso strID_DVs <> "" Then
             strSQL = strSQL & " where " & strID_DVs &
-                              " and NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+                              " and NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
         ElseIf TuNgay <> Nothing AndAlso DenNgay <> Nothing AndAlso strID_BPs <> "" Then
             strSQL = strSQL & " where " & strID_BPs &
-                              " and NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+                              " and NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
         ElseIf TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            strSQL = strSQL & " where NgayQuyetDinh between '" & TuNgay & "' and '" & DenNgay & "'"
+            strSQL = strSQL & " where NgayQuyetDinh between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
         ElseIf TuNgay <> Nothing AndAlso strID_DVs <> "" Then
             strSQL = strSQL & " where " & strID_DVs &
-                              " and Year(NgayQuyetDinh) between " & TuNgay.Year & " and " & DenNgay.Year
+                              " and Year(NgayQuyetDinh) >= " & TuNgay.Year
 
         ElseIf TuNgay <> Nothing AndAlso strID_BPs <> "" Then
             strSQL = strSQL & " where " & strID_BPs &
-                              " and Year(NgayQuyetDinh) between " & TuNgay.Year & " and " & DenNgay.Year
+                              " and Year(NgayQuyetDinh) >= " & TuNgay.Year
 
         ElseIf strID_DVs <> "" Then
             strSQL = strSQL & " where " & strID_DVs
@@ -169,7 +169,7 @@ Partial Public Class bit9ReportMain
                 strSQL = "select * from VIEW_rptQTPC " &
                             "where " &
                                   strID_DVs &
-                                  " and NgayLuongDauTien between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayLuongDauTien between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_BPs <> "" Then
                     strSQL = strSQL & " and (" & strID_BPs & ")"
@@ -185,7 +185,7 @@ Partial Public Class bit9ReportMain
                 strSQL = "select * from VIEW_rptQTPC_BP " &
                             "where " &
                                   strID_BPs &
-                                  " and NgayLuongDauTien between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayLuongDauTien between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
@@ -195,7 +195,7 @@ Partial Public Class bit9ReportMain
 
             Else
                 strSQL = "select * from VIEW_rptQTPC_DT " &
-                            "where  NgayLuongDauTien between '" & TuNgay & "' and '" & DenNgay & "'"
+                            "where  NgayLuongDauTien between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
@@ -249,7 +249,7 @@ Partial Public Class bit9ReportMain
                 strSQL = "select * from VIEW_rptQTTC " &
                             "where " &
                                   strID_DVs &
-                                  " and NgayVaoCongTy between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayVaoCongTy between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_BPs <> "" Then
                     strSQL = strSQL & " and (" & strID_BPs & ")"
@@ -265,7 +265,7 @@ Partial Public Class bit9ReportMain
                 strSQL = "select * from VIEW_rptQTTC_BP " &
                             "where " &
                                   strID_BPs &
-                                  " and NgayVaoCongTy between '" & TuNgay & "' and '" & DenNgay & "'"
+                                  " and NgayVaoCongTy between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
@@ -275,7 +275,7 @@ Partial Public Class bit9ReportMain
 
             Else
                 strSQL = "select * from VIEW_rptQTTC_DT " &
-                            "where  NgayVaoCongTy between '" & TuNgay & "' and '" & DenNgay & "'"
+                            "where  NgayVaoCongTy between '" & TuNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & DenNgay.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
 
                 If strID_DTs <> "" Then
                     strSQL = strSQL & " and (" & strID_DTs & ")"
