@@ -21,7 +21,7 @@ Partial Public Class bit9ReportMain
                                        , Optional ByVal strID_BPs As String = "" _
                                        , Optional ByVal strID_DTs As String = "") As String
         Dim sqlCommand As String
-        sqlCommand = "EXEC iNQTTGL_TuNgayDenNgay"
+        sqlCommand = "EXEC "
 
         ' Both dates must be set or both left out. If only one is set, no branch matches and the
         ' result is an empty string. An omitted date is DateTime.MinValue, so passing MinValue
@@ -29,19 +29,19 @@ Partial Public Class bit9ReportMain
         If strID_DVs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
             ' Quotes are doubled so the IDs stay inside one quoted literal. In the unit call the
             ' dates are the 4th and 5th positional arguments.
-            sqlCommand = sqlCommand & "UNION iNQTTGL_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DVs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTGL_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
             ' In the department call the IDs are the 2nd argument and the dates the 5th and 6th,
             ' so the NULL placeholders must stay in this order.
-            sqlCommand = sqlCommand & "UNION iNQTTGL_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTGL_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTGL_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTGL_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTGL_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
         Else
             ' The caller gets an empty string, not a command, when no filter list is given or the
             ' dates are half set.
@@ -61,20 +61,20 @@ Partial Public Class bit9ReportMain
                                        , Optional ByVal strID_BPs As String = "" _
                                        , Optional ByVal strID_DTs As String = "") As String
         Dim sqlCommand As String
-        sqlCommand = "EXEC iNQTTTSK_TuNgayDenNgay"
+        sqlCommand = "EXEC "
 
         If strID_DVs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DVs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTTSK_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTTSK_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
         Else
             sqlCommand = ""
         End If
@@ -93,20 +93,20 @@ Partial Public Class bit9ReportMain
                                        , Optional ByVal strID_BPs As String = "" _
                                        , Optional ByVal strID_DTs As String = "") As String
         Dim sqlCommand As String
-        sqlCommand = "EXEC iNQTTChuyen_TuNgayDenNgay"
+        sqlCommand = "EXEC "
 
         If strID_DVs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_DoiTuong '" & strID_DVs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DVs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_DoiTuong '" & strID_DVs.Replace("'", "''") & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_BPs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_BoPhan NULL, '" & strID_BPs.Replace("'", "''") & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay <> Nothing AndAlso DenNgay <> Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "', NULL, NULL, '" & Fx.ToSqlDate(TuNgay, False) & "', '" & Fx.ToSqlDate(DenNgay, False) & "'"
         ElseIf strID_DTs <> "" AndAlso TuNgay = Nothing AndAlso DenNgay = Nothing Then
-            sqlCommand = sqlCommand & "UNION iNQTTChuyen_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
+            sqlCommand = sqlCommand & "iNQTTChuyen_DoiTuong_ID_DT '" & strID_DTs.Replace("'", "''") & "'"
         Else
             sqlCommand = ""
         End If
