@@ -182,7 +182,7 @@ Partial Public Class bit9ReportMain
             Params(0) = New DbParameter((97192).ToLang(), IIf(ReportID > 0, ReportID, Me.ReportID), False)
             Result = DatabaseAccess.ExecuteNonQuery(SQL, Params, False)
 
-            WriteLog(40, (99322).ToLang & Me.ReportID.ToString, "", "", "", "")
+            WriteLog(40, (99322).ToLang & IIf(ReportID > 0, ReportID, Me.ReportID).ToString, "", "", "", "")
         Catch ex As Exception
             Logger.Error(MethodBase.GetCurrentMethod().DeclaringType, ex)
             MessageBox.Show(Setting.ErrorPrefix & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
