@@ -29,10 +29,14 @@ Public Class clsCopy_CongThucLuong
     ''' </summary>
     Public Sub New(ByRef dtDataSource As DataTable, Optional ByVal DefailtValue As String = "", Optional ByVal DefaultSearchColumn As Integer = 0)
         mDataSource = dtDataSource.DefaultView
+        mDefaultValue = DefailtValue
+        mDefaultSearchColumn = DefaultSearchColumn
     End Sub
 
     Public Sub New(ByRef dvDataSource As DataView, Optional ByVal DefailtValue As String = "", Optional ByVal DefaultSearchColumn As Integer = 0)
         mDataSource = dvDataSource
+        mDefaultValue = DefailtValue
+        mDefaultSearchColumn = DefaultSearchColumn
     End Sub
 
     Public Sub New(ByVal SQL_String As String, Optional ByVal DefailtValue As String = "", Optional ByVal DefaultSearchColumn As Integer = 0)
@@ -138,6 +142,7 @@ Public Class clsCopy_CongThucLuong
                 mCheckedItems = CType(frm.c1gSelectedList.DataSource, DataView)
             End If
             frm.Dispose()
+            Return mKetQua_Dialog = DialogResult.OK
         Catch ex As Exception
             ' On any error the caller sees no selection rather than a partial one.
             mCheckedItems = Nothing
