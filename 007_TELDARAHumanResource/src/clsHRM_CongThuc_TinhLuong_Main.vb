@@ -161,9 +161,9 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             Dim _dbParameter(0) As TELDARA.CoreLib.DbParameter
             _dbParameter(0) = New CoreLib.DbParameter("ID_CT_Main", IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main), False)
             _return = Db.Execute(_sSql, _dbParameter, False)
-            ' The log entry uses this object's own ID, which is not the ID that was deleted when
-            ' one is passed in.
-            Call TELDARA.CoreLib.LogHelper.SaveToDB(40, Languages.Resource("delete_Table") & " ID_CT_Main = " & Me.ID_CT_Main, "", "", "", "")
+            ' The log entry uses the ID that was deleted, which is this object's own ID only when
+            ' none is passed in.
+            Call TELDARA.CoreLib.LogHelper.SaveToDB(40, Languages.Resource("delete_Table") & " ID_CT_Main = " & CStr(IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
