@@ -154,7 +154,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Sub
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_CT_Sub", IIf(ID_CT_Sub > 0, ID_CT_Sub, Me.ID_CT_Sub))
             kq = Db.Execute(SQL, args)
-            LogHelper.SaveToDB(40, "Delete công thức tính lương sub: " & CStr(Me.ID_CT_Sub))
+            LogHelper.SaveToDB(40, "Delete công thức tính lương sub: " & CStr(IIf(ID_CT_Sub > 0, ID_CT_Sub, Me.ID_CT_Sub)))
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             TELDARA.CoreLib.Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -381,7 +381,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Sub
             Dim args(0) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_CT_Main", IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main))
             Delete_ID_CT_Main = Db.Execute(SQL, args)
-            LogHelper.SaveToDB(40, "Delete công thức tính lương All: " & CStr(Me.ID_CT_Main))
+            LogHelper.SaveToDB(40, "Delete công thức tính lương All: " & CStr(IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main)))
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             TELDARA.CoreLib.Fx.Alert(TELDARA.CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
