@@ -85,7 +85,7 @@ Public Class clsHRM_DOANHTHU_THANG
 #Region "Reader"
     Public Sub Load(Optional ByVal ID_DTHU As Integer = 0)
         Dim dt As DataTable
-        Dim sSQL As String = "SELECT * FROM HRM_DOANHTHU_THANG"
+        Dim sSQL As String = "SELECT * FROM HRM_DOANHTHU_THANG WHERE ID_DTHU = @ID_DTHU"
         Try
             Dim arrDbParam(0) As Teldara.CoreLib.DbParameter
             ' An ID of zero or less means "use this object's own ID". IIf evaluates both branches
@@ -213,7 +213,7 @@ Public Class clsHRM_DOANHTHU_THANG
             Dim arrDbParam(0) As Teldara.CoreLib.DbParameter
             arrDbParam(0) = New Teldara.CoreLib.DbParameter("@ID_DTHU", IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), False)
             result = Teldara.CoreLib.Db.Execute(sSQL, arrDbParam, False)
-            LogHelper.SaveToDB(40, "Delete => " & Me.ID_DTHU, "", "", "", "")
+            LogHelper.SaveToDB(40, "Delete => " & IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU).ToString(), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -248,7 +248,7 @@ Public Class clsHRM_DOANHTHU_THANG
         Try
             Dim arrDbParam(1) As Teldara.CoreLib.DbParameter
             arrDbParam(0) = New Teldara.CoreLib.DbParameter("@ID_DTHU", IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), False)
-            arrDbParam(1) = New Teldara.CoreLib.DbParameter("@ID_DTHU", IIf(ExID_DTHU > 0, ExID_DTHU, Me.ID_DTHU), False)
+            arrDbParam(1) = New Teldara.CoreLib.DbParameter("@ExID_DTHU", IIf(ExID_DTHU > 0, ExID_DTHU, Me.ID_DTHU), False)
             If CInt(Teldara.CoreLib.Db.ExecuteScalar(sSQL, arrDbParam, False)) > 0 Then
                 result = True
                 Return result
@@ -405,7 +405,7 @@ Public Class clsHRM_DOANHTHU_THANG
         Try
             Dim arrDbParam(0) As Teldara.CoreLib.DbParameter
             arrDbParam(0) = New Teldara.CoreLib.DbParameter("@THANG_AP", THANG_AP, False)
-            If Teldara.CoreLib.Db.Execute(sSQL, arrDbParam, False) > 0 Then
+            If CoreLib.Db.LoadTable(sSQL, arrDbParam, False).Rows.Count > 0 Then
                 result = True
                 Return result
             End If
