@@ -141,7 +141,7 @@ Public Class clsHRM_Doanhthu_Bophan
             arrParam(0) = New DbParameter("@ID_BP", IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
             arrParam(1) = New DbParameter("@ID_DTHU", IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), False)
             iResult = Db.Execute(sSQL, arrParam, False)
-            LogHelper.SaveToDB(40, " Xoá ID Doanh thu: " & Me.ID_DTHU, "", "", "", "")
+            LogHelper.SaveToDB(40, " Xoá ID Doanh thu: " & IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), "", "", "", "")
 
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
@@ -156,7 +156,7 @@ Public Class clsHRM_Doanhthu_Bophan
     ''' failure from "no such pair".
     ''' </summary>
     Public Function Exist(Optional ByVal ID_BP As Integer = 0, Optional ByVal ID_DTHU As Integer = 0) As Boolean
-        Const _SQL As String = "Select * From HRM_DTHU_BP Where ID_BP = @ID_BP And ID_DTHU=@ID_DTHU"
+        Const _SQL As String = "Select Count(*) From HRM_DTHU_BP Where ID_BP = @ID_BP And ID_DTHU=@ID_DTHU"
         Try
             Dim args(1) As DbParameter
             args(0) = New DbParameter("@ID_BP", IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
@@ -377,7 +377,7 @@ Public Class clsHRM_Doanhthu_Bophan
             Dim arrParam(0) As DbParameter
             arrParam(0) = New DbParameter("@ID_DTHU", IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), False)
             iResult = Db.Execute(sSQL, arrParam, False)
-            LogHelper.SaveToDB(40, " Xoá ID Doanh thu: " & Me.ID_DTHU, "", "", "", "")
+            LogHelper.SaveToDB(40, " Xoá ID Doanh thu: " & IIf(ID_DTHU > 0, ID_DTHU, Me.ID_DTHU), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
