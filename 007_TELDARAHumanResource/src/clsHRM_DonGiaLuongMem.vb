@@ -137,7 +137,7 @@ Public Class clsHRM_DonGiaLuongMem
             ' Zero or a negative argument deletes the row held in Me.ID_DGLM.
             _pc(0) = New DbParameter(str.prmID_DGLM, IIf(ID_DGLM > 0, ID_DGLM, Me.ID_DGLM), False)
             _result = Db.Execute(_sqlcmd, _pc, False)
-            Call LogHelper.SaveToDB(LogHelper.ActionType.Delete, App.Message_Deleted & str.prmID_DGLM & " " & Me.ID_DGLM, "", "", "", "")
+            Call LogHelper.SaveToDB(LogHelper.ActionType.Delete, App.Message_Deleted & str.prmID_DGLM & " " & CStr(IIf(ID_DGLM > 0, ID_DGLM, Me.ID_DGLM)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, TELDARA.CoreLib.Fx.MessageType.Error, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -352,7 +352,7 @@ Public Class clsHRM_DonGiaLuongMem
             ' Zero or a negative argument falls back to Me.ID_BP.
             _pc(0) = New DbParameter(str.prmID_BP, IIf(ID_BP > 0, ID_BP, Me.ID_BP), False)
             _result = Db.Execute(_sqlcmd, _pc, False)
-            Call LogHelper.SaveToDB(LogHelper.ActionType.Delete, App.Message_Deleted & str.prmID_BP & " " & Me.ID_BP, "", "", "", "")
+            Call LogHelper.SaveToDB(LogHelper.ActionType.Delete, App.Message_Deleted & str.prmID_BP & " " & CStr(IIf(ID_BP > 0, ID_BP, Me.ID_BP)), "", "", "", "")
         Catch ex As Exception
             ' Errors are not rethrown here, unlike Delete, so a failed bulk delete only shows
             ' as a return of 0.
