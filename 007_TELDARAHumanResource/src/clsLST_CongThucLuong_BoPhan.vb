@@ -141,7 +141,7 @@ Public Class clsLST_CongThucLuong_BoPhan
             arrPara(0) = New DbParameter("@ID_BP", IIf(ID_BP > 0, ID_BP, _ID_BP), False)
 
             iResult = Db.Execute(sSQL, arrPara, False)
-            LogHelper.SaveToDB(40, "@LST_CongThucLuong_BoPhan: " & CStr(_ID_BP), "", "", "", "")
+            LogHelper.SaveToDB(40, "@LST_CongThucLuong_BoPhan: " & CStr(IIf(ID_BP > 0, ID_BP, _ID_BP)), "", "", "", "")
 
             Return iResult
         Catch ex As Exception
