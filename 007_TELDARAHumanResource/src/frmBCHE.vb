@@ -63,13 +63,16 @@ Public Class frmBCHE
             Exit Sub
         End If
         ' Keeps the index inside the list. With 5 items and an index of 5 left after a delete, it
-        ' becomes 4. An empty list gives -1, so no row is loaded.
+        ' becomes 4. An empty list gives -1, clears the boxes and resets the record object.
         If Me.lsvList.Items.Count > 0 Then
             If Me.m_currentIndex >= Me.lsvList.Items.Count Then
                 Me.m_currentIndex = Me.lsvList.Items.Count - 1
             End If
         Else
             Me.m_currentIndex = -1
+            Me.m_Baocaohocvantu = New bit1BienChe
+            Me.txtMA_DM.Clear()
+            Me.txtTEN_DM.Clear()
         End If
         If Me.m_currentIndex >= 0 Then
             Me.lsvList.Items(Me.m_currentIndex).Selected = True
@@ -206,7 +209,7 @@ Public Class frmBCHE
     ''' </summary>
     Private Sub frmBCHE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         'Xu ly cac truong hop tren form
-        If e.KeyCode = Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And Me.btnSave.Visible Then
             Me.btnSave_Click(Me.btnSave, e)
             Exit Sub
         End If
@@ -223,7 +226,7 @@ Public Class frmBCHE
             Me.btnEdit_Click(Me.btnEdit, e)
             Exit Sub
         End If
-        If e.KeyCode = Keys.F4 And Not Me.btnAdd.Visible Then
+        If e.KeyCode = Keys.F4 And Me.btnAdd.Visible Then
             Me.btnAdd_Click(Me.btnAdd, e)
             Exit Sub
         End If
