@@ -45,12 +45,13 @@ Partial Public Class frmBangLuong
         nYEAR.Size = Len(modGlobal.KyLuong.Nam.ToString) : nYEAR.Value = CStr(modGlobal.KyLuong.Nam)
         cmd.Parameters.Add(nYEAR)
 
-        ' Any failure is shown in a message box and is not rethrown, so the sub returns
-        ' normally either way.
+        ' Any failure is shown in a message box and is then rethrown, so the caller
+        ' knows the save did not complete.
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            ShowMessage("LoadData:", MessageBoxButtons.OK, MessageBoxIcon.Error, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            ShowMessage("SaveData: " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            Throw
         End Try
 
     End Sub
