@@ -14,9 +14,9 @@ Partial Public Class frmBangLuong
 #Region "COMMON - FUNCTIONS"
     Private Sub HienThiTangGiamLuong(ByVal t_MaNV As Integer)
         m_TangGiamLuong = New bit2QTrTangGiamLuong
-        ' Both the lookup and the load are keyed on NamHienHanh.
-        If m_TangGiamLuong.Exist_TGL(Me.NamHienHanh) Then
-            m_TangGiamLuong.Load_TGL(Me.NamHienHanh)
+        ' Both the lookup and the load are keyed on the employee.
+        If m_TangGiamLuong.Exist_TGL(t_MaNV) Then
+            m_TangGiamLuong.Load_TGL(t_MaNV)
             Me.txtNgachLuong.Text = m_TangGiamLuong.NgachLuong.ToString
             Me.txtLuongCB.Text = m_TangGiamLuong.LuongCB.ToString
             Me.txtHeSoLuong.Text = m_TangGiamLuong.HeSoLuong.ToString
@@ -65,7 +65,7 @@ Partial Public Class frmBangLuong
         ' A fresh instance each call keeps values from an earlier employee out of m_PhuCap.
         m_PhuCap = New bit2QTrPhuCap
         If m_PhuCap.Exist_PC(t_MaNV) Then
-            m_PhuCap.Load_PC(Me.NamHienHanh)
+            m_PhuCap.Load_PC(t_MaNV)
             DT1 = m_PhuCap
             Me.txtPhuCap1.Text = DT1.PhuCap1.ToString
             Me.txtPhuCap2.Text = DT1.PhuCap2.ToString
