@@ -54,7 +54,7 @@ Partial Public Class frmBaoCao1
             If dt.Rows.Count > 0 Then
                 Dim arrBytImg As Byte() = CType(dt.Rows(0)("Anhthe"), Byte())
                 Dim objMemStream As New System.IO.MemoryStream(arrBytImg)
-                Dim imgImage As Image = Image.FromStream(objMemStream)
+                Dim imgImage As Image = New Bitmap(Image.FromStream(objMemStream))
                 With fPic
                     .Image = imgImage
                     .SizeMode = PictureBoxSizeMode.CenterImage
@@ -133,6 +133,7 @@ Partial Public Class frmBaoCao1
                 .ZoomFactor = 0.9
             End With
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -153,7 +154,7 @@ Partial Public Class frmBaoCao1
         ' Loai_bao_cao is compared with exact, case-sensitive literals, and the literals are
         ' all distinct, so at most one branch runs. An unknown value loads no report and
         ' leaves the preview empty.
-        RptFileName = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
+        RptFileName = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & System.IO.Path.DirectorySeparatorChar
         If Loai_bao_cao = "Phong_ban" Then
             RptName = "gvRPT_Phongban"
             RptFileName = RptFileName & "PhongBan.xml"
@@ -355,6 +356,7 @@ Partial Public Class frmBaoCao1
                     .ZoomFactor = 0.9
                 End With
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
