@@ -58,9 +58,13 @@ Public Class frmCBAC
         End If
 
         ' Keeps PreviousIndex in range after the list shrinks, for example after a delete. An
-        ' empty list gives -1, and index 4 in a list of 4 items becomes 3.
+        ' empty list gives -1, clears the boxes and resets m_dc, and index 4 in a list of 4 items
+        ' becomes 3.
         If lsvList.Items.Count <= 0 Then
             PreviousIndex = -1
+            m_dc = New bit1CapBac
+            txtMA_DM.Clear()
+            txtTEN_DM.Clear()
         End If
         If PreviousIndex >= lsvList.Items.Count Then
             PreviousIndex = lsvList.Items.Count - 1
@@ -181,7 +185,7 @@ Public Class frmCBAC
     End Sub
 
     Private Sub frmCBAC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And Me.btnSave.Visible Then
             SaveRecord(Me.btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnClose.Visible Then
             CloseForm(Me.btnClose, e)
@@ -189,7 +193,7 @@ Public Class frmCBAC
             DeleteRecord(Me.btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And Me.btnEdit.Visible Then
             EditRecord(Me.btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not Me.btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F4 And Me.btnAdd.Visible Then
             AddRecord(Me.btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode, and closes the window otherwise.
