@@ -69,9 +69,13 @@ Partial Public Class frmCMON
         End If
 
         ' Keeps RecordCount a valid index. After deleting the last of 5 items, 4 remain and
-        ' RecordCount drops from 4 to 3; an empty list gives -1 and nothing is selected.
+        ' RecordCount drops from 4 to 3; an empty list gives -1, clears the fields and resets the
+        ' object.
         If Me.lsvList.Items.Count <= 0 Then
             Me.RecordCount = -1
+            Me.objectMOI = New bit1TrDoChuyenMon
+            Me.txtMA_DM.Clear()
+            Me.txtTEN_DM.Clear()
         End If
         If Me.RecordCount >= Me.lsvList.Items.Count Then
             Me.RecordCount = Me.lsvList.Items.Count - 1
@@ -117,7 +121,7 @@ Partial Public Class frmCMON
 #Region "Events Members"
 
     Private Sub frmCMON_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And Me.btnSave.Visible Then
             btnSave_Click(Me.btnSave, e)
             Exit Sub
         ElseIf e.KeyCode = Keys.F10 And Me.btnClose.Visible Then
@@ -129,7 +133,7 @@ Partial Public Class frmCMON
         ElseIf e.KeyCode = Keys.F3 And Me.btnEdit.Visible Then
             btnEdit_Click(Me.btnEdit, e)
             Exit Sub
-        ElseIf e.KeyCode = Keys.F4 And Not Me.btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F4 And Me.btnAdd.Visible Then
             btnAdd_Click(Me.btnAdd, e)
             Exit Sub
         ElseIf e.KeyCode = Keys.Escape Then
