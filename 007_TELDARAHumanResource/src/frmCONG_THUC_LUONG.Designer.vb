@@ -737,12 +737,16 @@ Partial Class frmCONG_THUC_LUONG
         Me.BackColor = System.Drawing.Color.PowderBlue
         Me.ClientSize = New System.Drawing.Size(787, 543)
         Me.Controls.Add(Me.grpMain)
+        Me.Controls.Add(Me.btnEXECUTE)
+        Me.Controls.Add(Me.grpLoaiCongThuc)
         Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Location = New System.Drawing.Point(273, 184)
         Me.Name = "frmCONG_THUC_LUONG"
         Me.Padding = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Controls.SetChildIndex(Me.grpMain, 0)
+        Me.Controls.SetChildIndex(Me.btnEXECUTE, 0)
+        Me.Controls.SetChildIndex(Me.grpLoaiCongThuc, 0)
         Me.grpMain.ResumeLayout(False)
         CType(Me.grdCONG_THUC_LUONG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpLoaiCongThuc.ResumeLayout(False)
