@@ -63,6 +63,9 @@ Public Class frmCTRI
         End If
         If Me.lsvList.Items.Count <= 0 Then
             m_indexCurrentRecord = -1
+            m_objCTRI = New bit1TrDoChinhTri
+            Me.txtMA_DM.Clear()
+            Me.txtTEN_DM.Clear()
         End If
         ' Clamps the index after a delete. For example, with 5 rows left and an index of 5, the
         ' last row (index 4) is selected.
@@ -203,7 +206,7 @@ Public Class frmCTRI
     ''' The form gets keys before its controls because KeyPreview is True.
     ''' </summary>
     Private Sub frmCTRI_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If (e.KeyCode = Keys.F12) And (btnSave.Visible = False) Then
+        If (e.KeyCode = Keys.F12) And (btnSave.Visible = True) Then
             btnSave_Click(btnSave, e)
         ElseIf ((e.KeyCode = Keys.F10) And (btnClose.Visible = True)) Then
             btnClose_Click(btnClose, e)
@@ -211,7 +214,7 @@ Public Class frmCTRI
             btnDelete_Click(btnDelete, e)
         ElseIf ((e.KeyCode = Keys.F3) And (btnEdit.Visible = True)) Then
             btnEdit_Click(btnEdit, e)
-        ElseIf ((e.KeyCode = Keys.F4) And (btnAdd.Visible = False)) Then
+        ElseIf ((e.KeyCode = Keys.F4) And (btnAdd.Visible = True)) Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Esc cancels in add or edit mode and closes the form otherwise.
