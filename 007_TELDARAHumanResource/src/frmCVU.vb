@@ -58,9 +58,12 @@ Public Class frmCVU
             Exit Sub
         End If
         ' Clamps the remembered row to the list. For example, after deleting the last of 5 rows,
-        ' index 5 becomes 4. An empty list gives -1 and leaves the fields as they were.
+        ' index 5 becomes 4. An empty list gives -1, clears the fields and resets the instance.
         If lsvList.Items.Count <= 0 Then
             _iCurrentIndex = -1
+            Instance = New bit1ChucVu
+            txtMA_DM.Clear()
+            txtTEN_DM.Clear()
         End If
         If _iCurrentIndex >= lsvList.Items.Count Then
             _iCurrentIndex = lsvList.Items.Count - 1
