@@ -149,7 +149,7 @@ Partial Public Class frmChitietphieuSPNhanvien
         ' the fallback call at the end.
         If e.KeyCode = Keys.F1 Then
 
-        ElseIf e.KeyCode = Keys.F2 Then
+        ElseIf e.KeyCode = Keys.F2 AndAlso Not Unrof660euRSanmOGTa5(e) Then
             ' A shortcut runs its handler only when both checks on the same button pass.
             If p8VJye60HQc7fJ2Edf3A(lZJZF96P60MuABpM5JAT(Me)) AndAlso msZSBC60ok0lZN12nNle(lZJZF96P60MuABpM5JAT(Me)) Then
                 Rcd35AhbJs(lZJZF96P60MuABpM5JAT(Me), e)
@@ -209,7 +209,7 @@ Partial Public Class frmChitietphieuSPNhanvien
 
         ElseIf Unrof660euRSanmOGTa5(e) AndAlso e.KeyCode = Keys.F2 Then
             If p8VJye60HQc7fJ2Edf3A(XiOIF56PA25Ik05uq9OP(Me)) AndAlso msZSBC60ok0lZN12nNle(XiOIF56PA25Ik05uq9OP(Me)) Then
-                INy3HawF7C(lZJZF96P60MuABpM5JAT(Me), e)
+                INy3HawF7C(XiOIF56PA25Ik05uq9OP(Me), e)
             End If
 
         Else
