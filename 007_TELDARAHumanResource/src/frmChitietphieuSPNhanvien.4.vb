@@ -37,6 +37,7 @@ Partial Public Class frmChitietphieuSPNhanvien
             StartWaiting()
             ChitietphieuSP_Get()
             If Not ValidForm() Then
+                StopWaiting(False)
                 Exit Sub
             End If
             ' FormAction 21 inserts a new header with the form's PT_TINHLUONG; any other
