@@ -40,6 +40,7 @@ Partial Public Class frmChitietphieuSPNhanvien
                         ' Total time is quantity times standard time, rounded the same way; e.g.
                         ' 12 × 3.4 = 40.8 gives 41.
                         .SetData(i.Row, "D_TONGTHOIGIAN", Math.Round(Nz(.GetData(i.Row, "D_SOLUONG"), 0) * Nz(.GetData(i.Row, "D_THOIGIAN"), 0), 0))
+                        TinhTong()
                     End If
                 ' A new quantity or price changes both pay and total time, so both are recomputed
                 ' before the totals.
