@@ -11,21 +11,15 @@ Partial Public Class frmDonGiaLuongMem
     Private Function KiemTraDuLieu() As Boolean
         Dim sLoi As String = ""
         Dim iSoDongXoa As Short = 0
-        Dim iDongCuoi As Integer = DUxdQBnTx6L.Rows.Count - 1
-        For x As Integer = 0 To iDongCuoi
-            If DUxdQBnTx6L.Rows(x).RowState = DataRowState.Deleted Then
-                iSoDongXoa += 1S
-            End If
-        Next
         Dim iSoDong As Integer = DUxdQBnTx6L.Rows.Count - 1
         For z As Integer = 0 To iSoDong
             ' Fields of a deleted DataRow cannot be read, so deleted rows are skipped here and in
             ' the save loop.
-            If DUxdQBnTx6L.Rows(z).RowState = DataRowState.Deleted Then Continue For
+            If DUxdQBnTx6L.Rows(z).RowState = DataRowState.Deleted Then iSoDongXoa += 1S : Continue For
             Dim sDong As String = ""
             If String.IsNullOrEmpty(Convert.ToString(DUxdQBnTx6L.Rows(z)("DonGia"))) Then
-                ' The reported row number is the index plus one minus the count of all deleted
-                ' rows in the table.
+                ' The reported row number is the index plus one minus the count of deleted rows
+                ' above it.
                 sDong = "Dòng " & (z + 1 - iSoDongXoa) & ": chưa nhập đơn giá. "
             End If
             ' When both fields are empty, this message overwrites the price message, so only the
