@@ -33,15 +33,10 @@ Partial Public Class frmQuy_Luong
         Dim bOK As Boolean
         Dim sMessage As String = ""
         Dim id As Short = 0
-        ' Deleted rows are counted first so the reported row numbers can leave them out.
-        For Row As Integer = 0 To _dtAll.Rows.Count - 1
-            If _dtAll.Rows(Row).RowState = DataRowState.Deleted Then
-                id += CShort(1)
-            End If
-        Next
-        ' Deleted rows are skipped because their fields can no longer be read.
+        ' Deleted rows are skipped because their fields can no longer be read. They are
+        ' counted as they pass, so a reported row number leaves out the deleted rows above it.
         For i As Integer = 0 To _dtAll.Rows.Count - 1
-            If _dtAll.Rows(i).RowState = DataRowState.Deleted Then Continue For
+            If _dtAll.Rows(i).RowState = DataRowState.Deleted Then id += CShort(1) : Continue For
             Dim sText As String = ""
             If CBool(_dtAll.Rows(i).Item("")) Then
                 sText = "Dòng thứ " & (i + 1 - id) & " bị trùng tiêu đề"
