@@ -17,7 +17,7 @@ Partial Public Class bit2NhanSuBangLuong_v1
             arrParams(1) = New CoreLib.DbParameter("[NAM]", IIf(NAM > 0, NAM, Me.NAM))
             arrParams(2) = New CoreLib.DbParameter("[THANG]", IIf(THANG > 0, THANG, Me.THANG))
             result = ExecuteNonQuery(sSQL, arrParams)
-            LogDB(TABLE_ID, String.Concat(Me.THANG.ToString))
+            LogDB(TABLE_ID, String.Concat(IIf(THANG > 0, THANG, Me.THANG).ToString))
         Catch ex As Exception
             Log.Error(Reflection.MethodInfo.GetCurrentMethod.DeclaringType, ex)
             MsgBox(Translate(MsgDbErr, ex), MsgBoxStyle.Critical, Translate(MsgTitleError))
@@ -41,9 +41,10 @@ Partial Public Class bit2NhanSuBangLuong_v1
         Catch ex As Exception
             Log.Error(Reflection.MethodInfo.GetCurrentMethod.DeclaringType, ex)
             MsgBox(Translate(MsgDbErr, ex), MsgBoxStyle.Critical, Translate(MsgTitleError))
+            Throw New Exception(Translate(ex))
         End Try
-        ' Reached both when no row matches and when the query fails, because errors are only
-        ' logged and shown here.
+        ' Reached only when no row matches, because errors are logged, shown and then passed on
+        ' to the caller.
         Return False
     End Function
 End Class
