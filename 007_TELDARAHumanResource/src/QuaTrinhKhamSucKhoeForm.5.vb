@@ -44,16 +44,16 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
 			' With m_ID_DT = 0 the result is an empty table with columns, not Nothing.
 			If m_ID_DT <> 0 Then
-				' Find returns Nothing when no row matches, so m_ID_DT and m_ID_DV must both
-				' exist in their tables.
+				' Find returns Nothing when no row matches; the cells that row would fill are
+				' then left DBNull.
 				Dim drDT As DataRow = dtDT.Rows.Find(m_ID_DT)
 				Dim drDV As DataRow = dtDV.Rows.Find(m_ID_DV)
 				Dim drInfo As DataRow = dtInfo.NewRow()
 				' AndAlso keeps the string compare off DBNull values; empty text is stored as
 				' DBNull, not "".
-				drInfo("TEN_DT") = IIf(Not IsDBNull(drDT("TEN_DT")) AndAlso drDT("TEN_DT") <> "", drDT("TEN_DT"), DBNull.Value)
-				drInfo("MA_DT") = IIf(Not IsDBNull(drDT("MA_DT")), drDT("MA_DT"), DBNull.Value)
-				drInfo("TEN_DV") = IIf(Not IsDBNull(drDV("TEN_DV")) AndAlso drDV("TEN_DV") <> "", drDV("TEN_DV"), DBNull.Value)
+				drInfo("TEN_DT") = If(drDT IsNot Nothing AndAlso Not IsDBNull(drDT("TEN_DT")) AndAlso drDT("TEN_DT") <> "", drDT("TEN_DT"), DBNull.Value)
+				drInfo("MA_DT") = If(drDT IsNot Nothing AndAlso Not IsDBNull(drDT("MA_DT")), drDT("MA_DT"), DBNull.Value)
+				drInfo("TEN_DV") = If(drDV IsNot Nothing AndAlso Not IsDBNull(drDV("TEN_DV")) AndAlso drDV("TEN_DV") <> "", drDV("TEN_DV"), DBNull.Value)
 				drInfo("TEN_BP") = IIf(Not IsDBNull(drBP("TEN_BP")) AndAlso drBP("TEN_BP") <> "", drBP("TEN_BP"), DBNull.Value)
 				dtInfo.Rows.Add(drInfo)
 			End If
