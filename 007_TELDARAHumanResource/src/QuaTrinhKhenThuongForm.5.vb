@@ -55,18 +55,18 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
 
         ' When m_ID_DT is 0, the table keeps its four columns but has no rows.
         If Me.m_ID_DT <> 0 Then
-            ' Both IDs must be present: Find returns Nothing on a miss, and reading a column from
-            ' that row would then throw.
+            ' Find returns Nothing on a miss; the cells that row would fill are then left
+            ' DBNull.
             Dim pRow As DataRow = e.Rows.Find(Me.m_ID_DT)
             Dim oRow As DataRow = i.Rows.Find(Me.m_ID_DV)
             Dim row As DataRow = s.NewRow()
 
             ' IIf evaluates every argument, but AndAlso stops before a DBNull is compared with "".
             ' A blank name is stored as DBNull, so blanks and nulls show the same.
-            row(DBTableStruct.NHANSU_QT058.HO_TEN) = IIf(Not IsDBNull(pRow(DBTableStruct.NHANSU_QT058.HO_TEN)) AndAlso pRow(DBTableStruct.NHANSU_QT058.HO_TEN) <> "", pRow(DBTableStruct.NHANSU_QT058.HO_TEN), DBNull.Value)
+            row(DBTableStruct.NHANSU_QT058.HO_TEN) = If(pRow IsNot Nothing AndAlso Not IsDBNull(pRow(DBTableStruct.NHANSU_QT058.HO_TEN)) AndAlso pRow(DBTableStruct.NHANSU_QT058.HO_TEN) <> "", pRow(DBTableStruct.NHANSU_QT058.HO_TEN), DBNull.Value)
             ' The update date comes from the employee row, so e must contain the NGAY_TT column.
-            row(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT) = IIf(Not IsDBNull(pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT)), pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT), DBNull.Value)
-            row(DBTableStruct.DM_BO_PHAN.TEN) = IIf(Not IsDBNull(oRow(DBTableStruct.DM_BO_PHAN.TEN)) AndAlso oRow(DBTableStruct.DM_BO_PHAN.TEN) <> "", oRow(DBTableStruct.DM_BO_PHAN.TEN), DBNull.Value)
+            row(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT) = If(pRow IsNot Nothing AndAlso Not IsDBNull(pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT)), pRow(DBTableStruct.QUY_TRINH_KT_KL.NGAY_TT), DBNull.Value)
+            row(DBTableStruct.DM_BO_PHAN.TEN) = If(oRow IsNot Nothing AndAlso Not IsDBNull(oRow(DBTableStruct.DM_BO_PHAN.TEN)) AndAlso oRow(DBTableStruct.DM_BO_PHAN.TEN) <> "", oRow(DBTableStruct.DM_BO_PHAN.TEN), DBNull.Value)
             ' Only the user name is taken from the passed row o.
             row(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME) = IIf(Not IsDBNull(o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME)) AndAlso o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME) <> "", o(DBTableStruct.QUY_TRINH_KT_KL.USER_NAME), DBNull.Value)
 
