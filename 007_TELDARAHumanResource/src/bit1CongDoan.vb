@@ -151,7 +151,7 @@ Public Class bit1CongDoan
             Dim parameters(0) As DbParameter
             parameters(0) = New DbParameter("@ID_CD", IIf(_ID_CD > 0, _ID_CD, Me.ID_CD), False)
             Delete = TELDARA.CoreLib.Db.Execute(sSQL, parameters, False)
-            LogHelper.SaveToDB(40, "" & Me.ID_CD.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, "" & IIf(_ID_CD > 0, _ID_CD, Me.ID_CD).ToString(), "", "", "", "")
         Catch ex As Exception
             LogManager.LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
