@@ -239,7 +239,7 @@ Public Class bit1CongThucTinhLuong
             Dim aDBParam(0) As DbParameter
             aDBParam(0) = New DbParameter("ID_CT", IIf(ID_CT > 0, ID_CT, Me.ID_CT), False)
             iAffect = Db.Execute(sSql, aDBParam, False)
-            LogHelper.SaveToDB(40, "ID mã Thông số tính lương " & CStr(Me.ID_CT), "", "", "", "")
+            LogHelper.SaveToDB(40, "ID mã Thông số tính lương " & CStr(IIf(ID_CT > 0, ID_CT, Me.ID_CT)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Alert(Message_Error & ex.Message, 5, Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
