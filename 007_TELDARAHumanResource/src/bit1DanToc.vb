@@ -144,7 +144,7 @@ Public Class bit1DanToc
                 myParams(0) = New DbParameter("@ID_DTOC", ID_DTOC)
             End If
             nResult = Db.Execute(SQLString, myParams)
-            LogHelper.SaveToDB(40, "DTOC_Del " & Me.ID_DTOC, "", "", "", "")
+            LogHelper.SaveToDB(40, "DTOC_Del " & ID_DTOC, "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Error occured", "")
             Fx.Alert(ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
