@@ -169,7 +169,7 @@ Public Class bit1ThamSoTinhLuong
             Dim pv(0) As CoreLib.DbParameter
             pv(0) = New CoreLib.DbParameter("@ID_TS", IIf(ID_TS > 0, ID_TS, Me.ID_TS), False)
             ret = CoreLib.Db.Execute(sSQL, pv, False)
-            CoreLib.LogHelper.SaveToDB(40, "ID_TS:" & Me.ID_TS, "", "", "", "")
+            CoreLib.LogHelper.SaveToDB(40, "ID_TS:" & IIf(ID_TS > 0, ID_TS, Me.ID_TS), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
