@@ -142,7 +142,7 @@ Public Class bit1TrDoChuyenMon
             Dim arrPara(0) As DbParameter
             arrPara(0) = New DbParameter("ID_CMON", ID_CMON, False)
             nRet = Db.Execute(sSQL, arrPara, False)
-            LogHelper.SaveToDB(LogHelper.ActionType.Delete, "Thêm mới chuyên môn đào tạo" & Me.ID_CMON, "", "", "", "")
+            LogHelper.SaveToDB(LogHelper.ActionType.Delete, "Thêm mới chuyên môn đào tạo" & ID_CMON, "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "daoDMChuyenMon.Delete", "")
             Fx.Alert(ex.Message, Fx.enuGroupMessage.HeThong, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
