@@ -106,14 +106,14 @@ Public Class bit1BienChe
         Dim kq As Integer
         Dim Query As String
         kq = 0
-        Query = "INSERT INTO tblDMBIENCHE (MA_BCHE, TEN_BCHE) VALUES (@MA_BCHE, @TEN_BCHE);UPDATE tblDMBIENCHE SET ID_BCHE = SCOPE_IDENTITY() WHERE ID_BCHE = SCOPE_IDENTITY()"
+        Query = "INSERT INTO tblDMBIENCHE (MA_BCHE, TEN_BCHE) VALUES (@MA_BCHE, @TEN_BCHE)"
 
         Try
             Dim Params(1) As TELDARA.CoreLib.DbParameter
             Params(0) = New TELDARA.CoreLib.DbParameter("@MA_BCHE", Me.MA_BCHE, False)
             Params(1) = New TELDARA.CoreLib.DbParameter("@TEN_BCHE", Me.TEN_BCHE, False)
             kq = TELDARA.CoreLib.Db.Execute(Query, Params, False)
-            TEN_BCHE = CStr(TELDARA.CoreLib.Db.ExecuteScalar("select dbo.FNC_UNICODE_TO_TCVN3(N'')", False))
+            ID_BCHE = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_BCHE) FROM tblDMBIENCHE", False))
             System.Windows.Forms.Application.DoEvents()
 
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Biên chế: " & CStr(Me.ID_BCHE), "", "", "", "")
@@ -167,7 +167,7 @@ Public Class bit1BienChe
             Dim Params(0) As TELDARA.CoreLib.DbParameter
             Params(0) = New TELDARA.CoreLib.DbParameter("@ID_BCHE", ID_BCHE, False)
             kq = TELDARA.CoreLib.Db.Execute(Query, Params, False)
-            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Biên chế: " & CStr(Me.ID_BCHE), "", "", "", "")
+            TELDARA.CoreLib.LogHelper.SaveToDB(40, "Xóa Biên chế: " & CStr(ID_BCHE), "", "", "", "")
         Catch ex As Exception
             TELDARA.CoreLib.LogHelper.SaveToFile(ex.Message, "bit1BienChe", "")
             TELDARA.CoreLib.Fx.Alert(ex.Message, 5, System.Windows.Forms.MessageBoxIcon.Asterisk, System.Drawing.ContentAlignment.MiddleLeft)
