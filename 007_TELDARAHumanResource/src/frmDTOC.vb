@@ -206,7 +206,7 @@ Public Class frmDTOC
 #End Region
 
     Private Sub frmDTOC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F12 And Not btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And btnSave.Visible Then
             Save(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnClose.Visible Then
             Close(btnClose, e)
@@ -214,7 +214,7 @@ Public Class frmDTOC
             Delete(btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And btnEdit.Visible Then
             Edit(btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F4 And btnAdd.Visible Then
             Add(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode if one is active, and otherwise closes the form.
