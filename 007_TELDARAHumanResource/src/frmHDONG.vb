@@ -203,7 +203,7 @@ Public Class frmHDONG
 
 
     Private Sub frmHDONG_KeyDown(ByVal e As Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If i.KeyCode = Keys.F4 And btnAdd.Visible = False Then
+        If i.KeyCode = Keys.F4 And btnAdd.Visible = True Then
             btnAdd_Click(btnAdd, i)
             Exit Sub
         End If
@@ -228,7 +228,7 @@ Public Class frmHDONG
             btnDelete_Click(btnDelete, i)
             Exit Sub
         End If
-        If i.KeyCode = Keys.F12 And btnSave.Visible = False Then
+        If i.KeyCode = Keys.F12 And btnSave.Visible = True Then
             btnSave_Click(btnSave, i)
             Exit Sub
         End If
