@@ -172,7 +172,7 @@ Partial Public Class frmLHDT
 #Region "Keyboard"
 
     Private Sub frmLHDT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And btnSave.Visible Then
             HS8XDnlu4v(btnSave, e)
             Exit Sub
         End If
@@ -188,7 +188,7 @@ Partial Public Class frmLHDT
             btnEdit_Click(btnEdit, e)
             Exit Sub
         End If
-        If e.KeyCode = Keys.F4 And Not btnAdd.Visible Then
+        If e.KeyCode = Keys.F4 And btnAdd.Visible Then
             btnAdd_Click(btnAdd, e)
             Exit Sub
         End If
