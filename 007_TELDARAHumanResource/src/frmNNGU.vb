@@ -225,7 +225,7 @@ Public Class frmNNGU
 
 #Region "frm_KeyDown"
     Private Sub frmNNGU_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not (btnSave.Visible) Then
+        If e.KeyCode = Keys.F12 And (btnSave.Visible) Then
             btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
@@ -233,7 +233,7 @@ Public Class frmNNGU
             btnDelete_Click(btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And btnEdit.Visible Then
             btnEdit_Click(btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not (btnAdd.Visible) Then
+        ElseIf e.KeyCode = Keys.F4 And (btnAdd.Visible) Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             If ActionState = 21 Or ActionState = 31 Then
