@@ -182,7 +182,7 @@ Public Class frmQHE
     End Sub
 
     Private Sub frmQHE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And Me.btnSave.Visible Then
             Me.btnSave_Click(Me.btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And Me.btnClose.Visible Then
             Me.btnClose_Click(Me.btnClose, e)
