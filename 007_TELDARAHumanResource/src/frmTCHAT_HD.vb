@@ -117,7 +117,7 @@ Public Class frmTCHAT_HD
     End Sub
 
     Private Sub frmTCHAT_HD_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F12 And Not btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And btnSave.Visible Then
             btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
@@ -125,7 +125,7 @@ Public Class frmTCHAT_HD
             btnDelete_Click(btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And btnEdit.Visible Then
             btnEdit_Click(btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F4 And btnAdd.Visible Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels while adding or editing, and otherwise closes the form.
