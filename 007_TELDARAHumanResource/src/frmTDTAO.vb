@@ -24,7 +24,7 @@ Public Class frmTDTAO
     Private Sub frmTDTAO_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         Select Case True
-            Case e.KeyCode = Keys.F12 And Not btnSave.Visible     '' Cập nhật
+            Case e.KeyCode = Keys.F12 And btnSave.Visible     '' Cập nhật
                 btnSave_Click(btnSave, e)
             Case e.KeyCode = Keys.F10 And btnClose.Visible
                 btnClose_Click(btnClose, e)
@@ -32,7 +32,7 @@ Public Class frmTDTAO
                 btnDelete_Click(btnDelete, e)
             Case e.KeyCode = Keys.F3 And btnEdit.Visible     '' Sửa
                 btnEdit_Click(btnEdit, e)
-            Case e.KeyCode = Keys.F4 And Not btnAdd.Visible     '' Thêm mới
+            Case e.KeyCode = Keys.F4 And btnAdd.Visible     '' Thêm mới
                 btnAdd_Click(btnAdd, e)
             Case e.KeyCode = Keys.Escape  '' Thoát
                 ' ActionState 21 is add and 31 is edit; Escape cancels those and closes the form
