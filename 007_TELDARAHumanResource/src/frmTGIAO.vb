@@ -156,7 +156,7 @@ Public Class frmTGIAO
     ''' the first matching key is handled.
     ''' </summary>
     Private Sub frmTGIAO_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = System.Windows.Forms.Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = System.Windows.Forms.Keys.F12 And Me.btnSave.Visible Then
             Me.Bu0HtgZJys(Me.btnSave, e)
             Exit Sub
         End If
@@ -172,7 +172,7 @@ Public Class frmTGIAO
             Me.btnEdit_Click(Me.btnEdit, e)
             Exit Sub
         End If
-        If e.KeyCode = System.Windows.Forms.Keys.F4 And Not Me.btnAdd.Visible Then
+        If e.KeyCode = System.Windows.Forms.Keys.F4 And Me.btnAdd.Visible Then
             Me.btnAdd_Click(Me.btnAdd, e)
             Exit Sub
         End If
