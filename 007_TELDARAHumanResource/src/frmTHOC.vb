@@ -258,7 +258,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
     ''' KeyPreview is on, so these keys reach the form before the focused control.
     ''' </summary>
     Private Sub frmTHOC_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = System.Windows.Forms.Keys.F12 And Not btnSave.Visible Then
+        If e.KeyCode = System.Windows.Forms.Keys.F12 And btnSave.Visible Then
             btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
@@ -266,7 +266,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
             btnDelete_Click(btnDelete, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.F3 And btnEdit.Visible Then
             btnEdit_Click(btnEdit, e)
-        ElseIf e.KeyCode = System.Windows.Forms.Keys.F4 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = System.Windows.Forms.Keys.F4 And btnAdd.Visible Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.Escape Then
             If (Me.ActionState = 21) Or (Me.ActionState = 31) Then
