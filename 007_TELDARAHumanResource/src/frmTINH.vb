@@ -220,7 +220,7 @@ Public Class frmTINH
     End Sub
 
     Private Sub frmTINH_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And btnSave.Visible Then
             btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
@@ -228,7 +228,7 @@ Public Class frmTINH
             btnDelete_Click(btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And btnEdit.Visible Then
             btnEdit_Click(btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F4 And btnAdd.Visible Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode if one is active, and otherwise closes the screen.
