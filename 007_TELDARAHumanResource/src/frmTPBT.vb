@@ -202,7 +202,7 @@ Public Class frmTPBT
     End Sub
 
     Private Sub frmTPBT_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.F12 And Not Me.btnSave.Visible Then
+        If e.KeyCode = Keys.F12 And Me.btnSave.Visible Then
             btnSave_Click(Me.btnSave, e)
             Return
         End If
@@ -218,7 +218,7 @@ Public Class frmTPBT
             btnEdit_Click(Me.btnEdit, e)
             Return
         End If
-        If e.KeyCode = Keys.F4 And Not Me.btnAdd.Visible Then
+        If e.KeyCode = Keys.F4 And Me.btnAdd.Visible Then
             btnAdd_Click(Me.btnAdd, e)
             Return
         End If
