@@ -111,13 +111,13 @@ Public Class frmTPGD
     End Sub
 
     Private Sub frmTPGD_KeyDown(ByVal sender As Object, ByVal e As Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Windows.Forms.Keys.F12 And Not Me.btnSave.Visible Then Call Me.btnSave_Click(Me.btnSave, e) : Exit Sub
+        If e.KeyCode = Windows.Forms.Keys.F12 And Me.btnSave.Visible Then Call Me.btnSave_Click(Me.btnSave, e) : Exit Sub
         If e.KeyCode = Windows.Forms.Keys.F10 And Me.btnClose.Visible Then Call Me.btnClose_Click(Me.btnClose, e) : Exit Sub
         ' Ctrl+F8 deletes only while the Delete button is visible, which rules out the add and
         ' edit states.
         If e.Control And e.KeyCode = Windows.Forms.Keys.F8 And Me.btnDelete.Visible Then Call Me.btnDelete_Click(Me.btnDelete, e) : Exit Sub
         If e.KeyCode = Windows.Forms.Keys.F3 And Me.btnEdit.Visible Then Call Me.btnEdit_Click(Me.btnEdit, e) : Exit Sub
-        If e.KeyCode = Windows.Forms.Keys.F4 And Not Me.btnAdd.Visible Then Call Me.btnAdd_Click(Me.btnAdd, e) : Exit Sub
+        If e.KeyCode = Windows.Forms.Keys.F4 And Me.btnAdd.Visible Then Call Me.btnAdd_Click(Me.btnAdd, e) : Exit Sub
         ' Escape cancels add or edit; in browse state it closes the window.
         If e.KeyCode = Windows.Forms.Keys.Escape Then
             If Me.ActionState = 21 Or Me.ActionState = 31 Then
