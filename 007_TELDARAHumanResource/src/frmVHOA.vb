@@ -172,8 +172,8 @@ Public Class frmVHOA
 
     Private Sub frmDelegate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F3 And btnEdit.Visible = True Then btnEdit_Click(btnEdit, e) : Exit Sub
-        If e.KeyCode = Keys.F12 And btnSave.Visible = False Then btnSave_Click(btnSave, e) : Exit Sub
-        If e.KeyCode = Keys.F4 And btnAdd.Visible = False Then GoTo LOAD_ADD_STATE
+        If e.KeyCode = Keys.F12 And btnSave.Visible = True Then btnSave_Click(btnSave, e) : Exit Sub
+        If e.KeyCode = Keys.F4 And btnAdd.Visible = True Then GoTo LOAD_ADD_STATE
         If e.KeyCode = Keys.F10 And btnClose.Visible = True Then btnClose_Click(btnClose, e) : Exit Sub
         If e.Control And e.KeyCode = Keys.F8 And btnDelete.Visible = True Then btnDelete_Click(btnDelete, e) : Exit Sub
         If e.KeyCode = Keys.Escape Then
