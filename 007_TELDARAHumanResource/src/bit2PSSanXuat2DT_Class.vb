@@ -226,7 +226,7 @@ Public Class bit2PSSanXuat2DT_Class
             arrParams(0) = New DbParameter("ID_PS_SUB1", IIf(_ID_PS_SUB1 > 0, _ID_PS_SUB1, ID_PS_SUB1), False)
 
 			ret = Db.Execute(sqlDelete, arrParams, False)
-			LogHelper.SaveToDB(40, "bit2PSSanXuat2DT" & ": " & ID_PS_SUB1.ToString(), "", "", "", "")
+			LogHelper.SaveToDB(40, "bit2PSSanXuat2DT" & ": " & IIf(_ID_PS_SUB1 > 0, _ID_PS_SUB1, ID_PS_SUB1).ToString(), "", "", "", "")
 		Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
