@@ -226,7 +226,7 @@ Public Class bit2PSSanXuat_Class
             _params(0) = New DbParameter(SQLParamNames.ID_PS, IIf(_ID_PS > 0, _ID_PS, ID_PS), False)
             Delete = DB.Execute(_SQL, _params, False)
 
-            LogHelper.SaveToDB(40, App.MaChucnang_PhanSinhDuLieu_LogName & ID_PS.ToString, "", "", "", "")
+            LogHelper.SaveToDB(40, App.MaChucnang_PhanSinhDuLieu_LogName & IIf(_ID_PS > 0, _ID_PS, ID_PS).ToString, "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
