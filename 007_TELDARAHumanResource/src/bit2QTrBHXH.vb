@@ -273,7 +273,7 @@ Public Class bit2QTrBHXH
             ' held ID.
             pList(0) = New DbParameter("@ID_QTBHXH", IIf(_ID_QTBHXH > 0, _ID_QTBHXH, mID_QTBHXH), False)
             iResult = Db.Execute(sPROC, pList, False)
-            LogHelper.SaveToDB(NghiepVu.Xoa, "spHRM_1QTrBHXH_DEL" & ID_QTBHXH.ToString, "", "", "", "")
+            LogHelper.SaveToDB(NghiepVu.Xoa, "spHRM_1QTrBHXH_DEL" & IIf(_ID_QTBHXH > 0, _ID_QTBHXH, mID_QTBHXH).ToString, "", "", "", "")
             Return iResult
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
@@ -610,8 +610,8 @@ Public Class bit2QTrBHXH
             ' own key.
             pList(0) = New DbParameter("@ID_QTBHXH", IIf(ID_BHXH > 0, ID_BHXH, mID_BHXH), False)
             iResult = Db.Execute(sPROC, pList, False)
-            ' The log entry uses the held mID_BHXH whichever value was sent to the procedure.
-            LogHelper.SaveToDB(NghiepVu.Xoa, "spHRM_1QTrBHXH_DELBYBHXH" & mID_BHXH, "", "", "", "")
+            ' The log entry uses the same value that was sent to the procedure.
+            LogHelper.SaveToDB(NghiepVu.Xoa, "spHRM_1QTrBHXH_DELBYBHXH" & IIf(ID_BHXH > 0, ID_BHXH, mID_BHXH), "", "", "", "")
             Return iResult
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
