@@ -211,7 +211,7 @@ Public Class bit2QTrDaoTao
             Dim [ParamArray](0) As CoreLib.DbParameter
             [ParamArray](0) = New CoreLib.DbParameter("ID_QTDT", IIf(ID_QTDT > 0, ID_QTDT, Me.ID_QTDT))
             Status = CoreLib.Db.Execute(SQL, [ParamArray])
-            CoreLib.LogHelper.SaveToDB(40, "ID_QTDT:= " & Me.ID_QTDT)
+            CoreLib.LogHelper.SaveToDB(40, "ID_QTDT:= " & IIf(ID_QTDT > 0, ID_QTDT, Me.ID_QTDT))
         Catch ex As Exception
             CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -297,7 +297,7 @@ Public Class bit2QTrDaoTao
             [ParamArray](0) = New CoreLib.DbParameter("ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT))
             Status = CoreLib.Db.Execute(SQL, [ParamArray])
 
-            CoreLib.LogHelper.SaveToDB(40, "ID_DT=" & Me.ID_DT)
+            CoreLib.LogHelper.SaveToDB(40, "ID_DT=" & IIf(ID_DT > 0, ID_DT, Me.ID_DT))
         Catch ex As Exception
             CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -318,7 +318,7 @@ Public Class bit2QTrDaoTao
             [ParamArray](0) = New CoreLib.DbParameter("ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT))
             Status = CoreLib.Db.Execute(SQL, [ParamArray])
 
-            CoreLib.LogHelper.SaveToDB(40, "ID_DT:= " & Me.ID_DT)
+            CoreLib.LogHelper.SaveToDB(40, "ID_DT:= " & IIf(ID_DT > 0, ID_DT, Me.ID_DT))
         Catch ex As Exception
             CoreLib.LogHelper.SaveToFile(ex.Message, "", "")
             CoreLib.Fx.Alert(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
