@@ -518,7 +518,7 @@ Public Class bit2QTrHDLD
             ' Same fallback as Load: 0 or less deletes the current ID_QTHDLD.
             args.Add(New DbParameter("@ID_QTHDLD", IIf(_ID_QTHDLD > 0, _ID_QTHDLD, Me.ID_QTHDLD), False))
             count = Db.Execute(sql, args, False)
-            LogHelper.SaveToDB(40, "Xoá (ID = " & Me.ID_QTHDLD.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, "Xoá (ID = " & IIf(_ID_QTHDLD > 0, _ID_QTHDLD, Me.ID_QTHDLD).ToString(), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodInfo.GetCurrentMethod().Name, ex)
             Fx.Alert(CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -759,7 +759,7 @@ Public Class bit2QTrHDLD
             ' without a cast.
             args(0) = New DbParameter("@ID_QTHDLD", IIf(ID_QTHDLD > 0, ID_QTHDLD, Me.m_ID_QTHDLD), False)
             count = Db.Execute(sql, args, False)
-            LogHelper.SaveToDB(40, "Xoá (ID = " & Me.m_ID_QTHDLD, "", "", "", "")
+            LogHelper.SaveToDB(40, "Xoá (ID = " & IIf(ID_QTHDLD > 0, ID_QTHDLD, Me.m_ID_QTHDLD), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Loi trong bit2.bit2QTrHDLD", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -880,8 +880,8 @@ Public Class bit2QTrHDLD
             ' 0 or less falls back to the current ID_DT.
             args(0) = New DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             count = Db.Execute(sql, args, False)
-            ' The log entry records the ID_DT field value.
-            LogHelper.SaveToDB(40, "Xoá (ID = " & Me.ID_DT, "", "", "", "")
+            ' The log entry records the ID_DT that was sent.
+            LogHelper.SaveToDB(40, "Xoá (ID = " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "Loi trong bit2.bit2QTrHDLD", "")
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
