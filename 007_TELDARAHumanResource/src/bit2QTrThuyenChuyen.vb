@@ -269,8 +269,8 @@ Partial Public Class bit2QTrThuyenChuyen
             ' Same fallback as Load: an argument of 0 or less uses Me.ID_QTTCHUYEN.
             _params(0) = New DbParameter("ID_QTTCHUYEN", IIf(ID_QTTCHUYEN > 0, ID_QTTCHUYEN, Me.ID_QTTCHUYEN), False)
             iReturn = Db.Execute(sSQL, _params, False)
-            ' The log records Me.ID_QTTCHUYEN, not the argument passed in.
-            LogHelper.SaveToDB(LogHelper.ActionID.Delete, "ID_QTTCHUYEN: " & Me.ID_QTTCHUYEN, "", "", "", "")
+            ' The log records the same ID that was sent.
+            LogHelper.SaveToDB(LogHelper.ActionID.Delete, "ID_QTTCHUYEN: " & IIf(ID_QTTCHUYEN > 0, ID_QTTCHUYEN, Me.ID_QTTCHUYEN), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2QTrThuyenChuyen.Delete", "")
             Fx.Alert(ex.Message, Fx.Location.Bottom_Right, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -363,10 +363,10 @@ Partial Public Class bit2QTrThuyenChuyen
         sSQL = "DELETE FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @ID_DT"
         Try
             Dim _params As DbParameter() = New DbParameter(0) {}
-            ' An argument of 0 or less uses Me.ID_DT, and the log line records Me.ID_DT.
+            ' An argument of 0 or less uses Me.ID_DT, and the log line records the ID_DT sent.
             _params(0) = New DbParameter("ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             iReturn = Db.Execute(sSQL, _params, False)
-            LogHelper.SaveToDB(LogHelper.ActionID.Delete, "ID_DT: " & Me.ID_DT, "", "", "", "")
+            LogHelper.SaveToDB(LogHelper.ActionID.Delete, "ID_DT: " & IIf(ID_DT > 0, ID_DT, Me.ID_DT), "", "", "", "")
         Catch ex As Exception
             LogHelper.SaveToFile(ex.Message, "bit2QTrThuyenChuyen.Delete", "")
             Fx.Alert(ex.Message, Fx.Location.Bottom_Right, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
