@@ -109,7 +109,7 @@ Partial Public Class QuaTrinhNghiPhepForm
             If Me.c1gNgayPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
                 ' A row whose key cell is empty or null is dropped without asking; any other row
                 ' needs a Yes first.
-                If String.IsNullOrEmpty(CStr(Me.c1gNgayPhep(Me.c1gNgayPhep.Row, ""))) OrElse Me.c1gNgayPhep(Me.c1gNgayPhep.Row, "") Is Nothing Then
+                If String.IsNullOrEmpty(Convert.ToString(Me.c1gNgayPhep(Me.c1gNgayPhep.Row, ""))) OrElse Me.c1gNgayPhep(Me.c1gNgayPhep.Row, "") Is Nothing Then
                     Me.c1gNgayPhep.RemoveItem(Me.c1gNgayPhep.Row)
                 ElseIf MessageBoxEx.Show("" & Me.lblHoTen.Text & "" & Me.objNgonNgu.Data("") & "" _
                         , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
@@ -129,7 +129,7 @@ Partial Public Class QuaTrinhNghiPhepForm
     Private Sub c1gNghiPhep_KeyDown(sender As Object, e As KeyEventArgs) Handles C1NSNghiPhep.KeyDown
         Try
             If Me.C1NSNghiPhep.AllowEditing And (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                If String.IsNullOrEmpty(CStr(Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, ""))) OrElse Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") Is Nothing Then
+                If String.IsNullOrEmpty(Convert.ToString(Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, ""))) OrElse Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") Is Nothing Then
                     Me.C1NSNghiPhep.RemoveItem(Me.C1NSNghiPhep.Row)
                 ElseIf MessageBoxEx.Show("" & Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") & "" & Me.C1NSNghiPhep(Me.C1NSNghiPhep.Row, "") & "" & Me.lblHoTen.Text & "" & "" & Me.objNgonNgu.Data("") & "" _
                         , MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) <> DialogResult.Yes Then
