@@ -30,15 +30,10 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Dim thongBao As String = ""
         Dim soDongXoa As Short = 0
         Dim loi As String
-        ' Deleted rows are counted first so reported row numbers leave them out. With 2 deleted
-        ' rows, index 4 is shown as row 3.
-        For x As Integer = 0 To c71dVALsSdO.Rows.Count - 1
-            If c71dVALsSdO.Rows(x).RowState = DataRowState.Deleted Then
-                soDongXoa += 1S
-            End If
-        Next
+        ' Deleted rows are counted as the loop passes them so reported row numbers leave them
+        ' out. With 2 deleted rows above it, index 4 is shown as row 3.
         For z As Integer = 0 To c71dVALsSdO.Rows.Count - 1
-            If c71dVALsSdO.Rows(z).RowState = DataRowState.Deleted Then Continue For
+            If c71dVALsSdO.Rows(z).RowState = DataRowState.Deleted Then soDongXoa += 1S : Continue For
             loi = ""
             ' A blank second column replaces this message, so each row reports at most one error.
             If IsDBNull(c71dVALsSdO.Rows(z)("COL_272790")) Then
