@@ -27,15 +27,12 @@ Partial Public Class QuaTrinhKyLuatForm
         Dim strLoi As String = ""
         Dim soDongXoa As Short = 0
         ' Deleted rows are hidden from the grid, so their count is subtracted to make the reported
-        ' row numbers closer to what the user sees. For example, with one deleted row, the row at
-        ' index 3 is reported as row 3.
-        For x As Integer = 0 To dtTo.Rows.Count - 1
-            If dtTo.Rows(x).RowState = DataRowState.Deleted Then soDongXoa += 1
-        Next
+        ' row numbers match what the user sees. For example, with one deleted row above it, the
+        ' row at index 3 is reported as row 3.
         For z As Integer = 0 To dtTo.Rows.Count - 1
             ' Reading fields of a deleted DataRow throws, so deleted rows must be skipped before
             ' any value is read.
-            If dtTo.Rows(z).RowState = DataRowState.Deleted Then Continue For
+            If dtTo.Rows(z).RowState = DataRowState.Deleted Then soDongXoa += 1 : Continue For
             Dim strDong As String = ""
             If IsDBNull(dtTo.Rows(z)("NGAY_KQD")) Then
                 strDong = "" & (z + 1 - soDongXoa) & ""
