@@ -73,19 +73,15 @@ Partial Public Class QuaTrinhThuyenChuyenForm
     Private Function IsValid() As Boolean
         Dim lstLoi As New ArrayList()
         Dim soDongXoa As Short = 0
-        ' Deleted rows are counted first so the row numbers shown in messages leave them out.
-        For x As Integer = 0 To Me._vw.Rows.Count - 1
-            If Me._vw.Rows(x).RowState = DataRowState.Deleted Then
-                soDongXoa += 1
-            End If
-        Next
+        ' Deleted rows are counted as the loop passes them so the row numbers shown in messages
+        ' leave them out.
         For z As Integer = 0 To Me._vw.Rows.Count - 1
             ' Reading Item on a deleted row throws, so deleted rows are skipped.
             If Me._vw.Rows(z).RowState <> DataRowState.Deleted Then
                 Dim message As String = ""
                 ' ToString on DBNull gives "", so a missing date is caught here as blank.
                 If Trim(Me._vw.Rows(z).Item("NGAY_QUYET_DINH").ToString()) = "" Then
-                    ' The whole deleted count is subtracted. With two deleted rows, the row at
+                    ' The deleted rows above it are subtracted. With two of them, the row at
                     ' index 4 is reported as row 3.
                     message = "Dòng " & CStr(z + 1 - soDongXoa) & ": [Ngày ký quyết định] bị trống."
                     lstLoi.Add(message)
@@ -107,6 +103,8 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                     message = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa chọn đơn vị chuyển đến."
                     lstLoi.Add(message)
                 End If
+            Else
+                soDongXoa += 1
             End If
         Next
         ' Every problem is collected first and then shown in one box, one per line.
