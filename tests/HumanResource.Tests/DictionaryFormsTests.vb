@@ -290,4 +290,136 @@ Public Class DictionaryFormsTests
         End Using
         Assert.Equal(rows, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM Hru_TinhChatHopDong", False)))
     End Sub
+
+    ' Issue 40's mends of the dictionary classes (bit1*), through the classes as the forms call them.
+
+    ' bit1QuanHuyen.Load reads the district asked for, not the table's first row.
+    <Fact>
+    Public Sub DistrictLoadReadsTheRequestedDistrict()
+        Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {P("@M", Key & "A")}, False)
+        Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {P("@M", Key & "B")}, False)
+        Try
+            Dim district As New bit1QuanHuyen()
+            district.Load(CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {P("@M", Key & "B")}, False)))
+            Assert.Equal(Key & "B", district.MA_HUYEN)
+        Finally
+            Db.Execute("DELETE FROM DMQUANHUYEN WHERE MA_HUYEN LIKE @K", {P("@K", Key & "%")}, False)
+        End Try
+    End Sub
+
+    ' bit1QuanHuyen.Update writes the code, name and province into the district's own row.
+    <Fact>
+    Public Sub DistrictUpdateWritesItsOwnRow()
+        Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {P("@M", Key)}, False)
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_HUYEN FROM DMQUANHUYEN WHERE MA_HUYEN = @M", {P("@M", Key)}, False))
+        Try
+            Dim district As New bit1QuanHuyen(id, Key, "Quận sửa " & Key, 0)
+            district.Update()
+            Dim row = Db.LoadTable("SELECT MA_HUYEN, TEN_HUYEN, ID_TINH FROM DMQUANHUYEN WHERE ID_HUYEN = @H", {P("@H", id)}, False).Rows(0)
+            Assert.Equal({Key, "Quận sửa " & Key, "0"}, {CStr(row(0)), CStr(row(1)), CStr(row(2))})
+        Finally
+            Db.Execute("DELETE FROM DMQUANHUYEN WHERE MA_HUYEN LIKE @K OR TEN_HUYEN LIKE @N", {P("@K", Key & "%"), P("@N", "%" & Key)}, False)
+        End Try
+    End Sub
+
+    ' bit1TrDoVanHoa.Insert saves the row and takes its new ID.
+    <Fact>
+    Public Sub EducationLevelInsertTakesTheNewRowsId()
+        Dim level As New bit1TrDoVanHoa(0, Key, "Văn hóa " & Key)
+        Try
+            Assert.True(level.Insert() > 0)
+            Assert.Equal(CInt(Db.ExecuteScalar("SELECT ID_VHOA FROM bit1_TrDoVanHoa WHERE MA_VHOA = @M", {P("@M", Key)}, False)), level.ID_VHOA)
+        Finally
+            Db.Execute("DELETE FROM bit1_TrDoVanHoa WHERE MA_VHOA = @M", {P("@M", Key)}, False)
+        End Try
+    End Sub
+
+    ' bit1TrDoQLNN_Class.ExistExID finds a stored row other than the one left out.
+    <Fact>
+    Public Sub StateManagementLevelExistExIdFindsAnotherRow()
+        Db.Execute("INSERT INTO bit1TrDoQLNN (MA_QLNN, TEN_QLNN) VALUES (@M, @M)", {P("@M", Key)}, False)
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_QLNN FROM bit1TrDoQLNN WHERE MA_QLNN = @M", {P("@M", Key)}, False))
+        Try
+            Dim level As New bit1TrDoQLNN_Class()
+            Assert.True(level.ExistExID(id, id + 1))
+            Assert.False(level.ExistExID(id, id))
+        Finally
+            Db.Execute("DELETE FROM bit1TrDoQLNN WHERE MA_QLNN = @M", {P("@M", Key)}, False)
+        End Try
+    End Sub
+
+    ' bit1CongThucTinhLuong_Class.Insert saves the formula and takes the stored row's ID.
+    <Fact>
+    Public Sub SalaryFormulaInsertTakesTheNewRowsId()
+        Dim formula As New bit1CongThucTinhLuong_Class() With {.CONG_THUC = "[LCB]*2", .TEN_CONG_THUC = Key}
+        Try
+            Assert.True(formula.Insert() > 0)
+            Assert.Equal(CInt(Db.ExecuteScalar("SELECT ID_CT FROM bit1CongThucTinhLuong WHERE TEN_CONG_THUC = @K", {P("@K", Key)}, False)), formula.ID_CT)
+        Finally
+            Db.Execute("DELETE FROM bit1CongThucTinhLuong WHERE TEN_CONG_THUC = @K", {P("@K", Key)}, False)
+        End Try
+    End Sub
+
+    ' bit1TruongDaoTao.Load reads the school asked for; Delete by ID from a new object logs the ID deleted.
+    <Fact>
+    Public Sub SchoolIsLoadedByIdAndItsDeleteLogsThatId()
+        Db.Execute("INSERT INTO HR_TRUONGDAOTAO (MA_TDTAO, TEN_TDTAO) VALUES (@M, @M)", {P("@M", Key)}, False)
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_TDTAO FROM HR_TRUONGDAOTAO WHERE MA_TDTAO = @M", {P("@M", Key)}, False))
+        Try
+            Dim school As New bit1TruongDaoTao()
+            school.Load(id)
+            Assert.Equal(Key, school.MA_TDTAO)
+            Dim fresh As New bit1TruongDaoTao()
+            Assert.Equal(1, fresh.Delete(id))
+            Assert.Equal("Delete TruongDaoTao; id=" & id, CStr(Db.ExecuteScalar("SELECT TOP 1 NOI_DUNG FROM sysLog WHERE ACTION_ID = 40 ORDER BY ID_LOG DESC", False)))
+        Finally
+            Db.Execute("DELETE FROM HR_TRUONGDAOTAO WHERE MA_TDTAO = @M", {P("@M", Key)}, False)
+        End Try
+    End Sub
+
+    ' The same forms driven by their shortcut keys: F4 in the list starts a new row, F4 again while adding keeps the
+    ' typed text, F12 saves the row.
+    Private Shared Sub Press(f As Form, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
+        Application.DoEvents()
+    End Sub
+
+    <Theory>
+    <InlineData(GetType(frmCMON))>
+    <InlineData(GetType(frmBCHE))>
+    <InlineData(GetType(frmCBAC))>
+    <InlineData(GetType(frmCTRI))>
+    <InlineData(GetType(frmTINH))>
+    <InlineData(GetType(frmDTOC))>
+    <InlineData(GetType(frmLHDT))>
+    <InlineData(GetType(frmNNGU))>
+    <InlineData(GetType(frmVHOA))>
+    <InlineData(GetType(frmTDTAO))>
+    <InlineData(GetType(frmTPGD))>
+    <InlineData(GetType(frmTPBT))>
+    <InlineData(GetType(frmTGIAO))>
+    <InlineData(GetType(frmTHOC))>
+    <InlineData(GetType(frmHDONG))>
+    Public Sub DictionaryFormAddsARowWithTheF4AndF12Keys(form As Type)
+        Using answering = Answer(), f = CType(Activator.CreateInstance(form), Form)
+            f.Show()
+            Application.DoEvents()
+            Dim list = Ctl(Of ListView)(f, "lsvList")
+            Dim before = list.Items.Count
+            Dim boxes = f.GetType().GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.PropertyType Is GetType(TextBox)).ToList()
+            Dim code = CType(boxes.First(Function(b) b.Name.StartsWith("txtMA")).GetValue(f), TextBox)
+            Press(f, Keys.F4)
+            code.Text = Key & "1"
+            CType(boxes.First(Function(b) b.Name.StartsWith("txtTEN")).GetValue(f), TextBox).Text = "Một " & Key
+            Press(f, Keys.F4)
+            Assert.Equal(Key & "1", code.Text)
+            Press(f, Keys.F12)
+            Assert.Equal(before + 1, list.Items.Count)
+            Assert.Contains(Key & "1|Một " & Key, Texts(list))
+            Pick(list, Key & "1")
+            Reply = DialogResult.Yes
+            Click(f, "btnDelete")
+            Assert.Equal(before, list.Items.Count)
+        End Using
+    End Sub
 End Class

@@ -70,4 +70,21 @@ Public Class HistoryContractWorkTests
     Public Sub Contracts_ListedAndDeletedOnlyWhenConfirmedThroughQuaTrinhHopDongForm()
         ListedAndDeletedOnlyWhenConfirmed(Of QuaTrinhHopDongForm)("bit2_QT_HDLD", "trvBP", "c1gQTHDLD", "btnDelete")
     End Sub
+
+    ' A work-history record added through its class takes the new row's key, and a record loaded by its key is that
+    ' row, not the table's first.
+    <Fact>
+    Public Sub WorkHistory_AddedThroughItsClassTakesItsKeyAndIsTheOneLoadedBack()
+        Dim ids = NewPerson("W" & Guid.NewGuid().ToString("N").Substring(0, 7))
+        Dim keys As New List(Of Integer)
+        For Each place In {"Hà Nội", "Huế"}
+            Dim work As New bit2QTrCongTac With {.ID_DT = ids(1), .NOI_LAM_VIEC = place, .TU_NGAY = #1/1/2020#, .DEN_NGAY = #1/1/2021#}
+            work.Insert()
+            Assert.Equal(place, CStr(Sql("SELECT NOI_LAM_VIEC FROM tbl_bit2HS_QTrCongTac WHERE ID_QTCT = @0", work.ID_QTCT)))
+            keys.Add(work.ID_QTCT)
+        Next
+        Dim loaded As New bit2QTrCongTac
+        loaded.Load(keys(1))
+        Assert.Equal("Huế", loaded.NOI_LAM_VIEC)
+    End Sub
 End Class

@@ -239,4 +239,54 @@ Public Class HistoryFormsTests
             f.Close()
         End Try
     End Sub
+
+    ' Issue 40's mends (B): what a history form shows after another department or person is picked.
+
+    ' A department of unit 1 with nobody in it; returns its ID_BP.
+    Private Shared Function EmptyDepartment(key As String) As Integer
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Return CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+    End Function
+
+    <Fact>
+    Public Sub InsuranceBook_DateOfTheBookNotCarriedToAPersonWithoutOneByQuaTrinhBHXHForm()
+        Dim key = "U" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        ' A second person of the department, whose book has no date (shown as today); the first one's was filled in on 1 May 2020.
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key & "2"), P("@BP", ids(0))}, False)
+        Dim second = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key & "2")}, False))
+        Db.Execute("INSERT INTO bit2NhanSuBHXH (ID_DT, MA_BHXH, NGAY_BHXH) VALUES (@DT, 'a', @D)", {P("@DT", ids(1)), P("@D", #5/1/2020#)}, False)
+        Db.Execute("INSERT INTO bit2NhanSuBHXH (ID_DT, MA_BHXH) VALUES (@DT, 'b')", {P("@DT", second)}, False)
+        Dim f = Open(Of QuaTrinhBHXHForm)(ids, "BoPhanMainControl")
+        Try
+            Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gDanhSach")
+            Dim book = Ctl(Of C1.Win.C1Input.C1DateEdit)(f, "C1DtNGAY_BHXH")
+            For Each id In {ids(1), second}
+                g.Select(g.FindRow(id, g.Rows.Fixed, g.Cols("ID_DT").Index, False), g.Cols.Fixed + 1)
+                Application.DoEvents()
+                Assert.Equal(If(id = second, Today, #5/1/2020#), CDate(book.Value))
+            Next
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Leave_TimesOffNotCarriedToADepartmentWithNobodyByQuaTrinhNghiPhepForm()
+        Dim ids = NewPerson("Z" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim empty = EmptyDepartment("Z" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim args = {P("@DT", ids(1)), P("@D", Today)}
+        Db.Execute("INSERT INTO bit2NhanSuBHXH (ID_DT, MA_BHXH) VALUES (@DT, 'x')", args, False)
+        Db.Execute("INSERT INTO bit2QTrNghiPhep (ID_DT, TU_NGAY, DEN_NGAY, SO_NGAY_NGHI, ID_LOAI_NGHI) SELECT @DT, @D, @D, 3, ID_LOAI_NP FROM LST_HRM_LOAINGHIPHEP WHERE MA_LOAI_NP IN ('P', 'O')", args, False)
+        Dim f = Open(Of QuaTrinhNghiPhepForm)(ids, "tvBoPhan")
+        Try
+            Assert.Equal("2", Ctl(Of Label)(f, "txtSoLanNghi").Text)
+            Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "tvBoPhan")
+            tv.SelectedNode = tv.SearchNode(empty, tv.Nodes)
+            Application.DoEvents()
+            Assert.Equal("", Ctl(Of Label)(f, "txtSoLanNghi").Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

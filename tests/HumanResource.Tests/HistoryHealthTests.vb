@@ -34,7 +34,7 @@ Public Class HistoryHealthTests
     Public Sub Holiday_AddedEditedAndDeletedThroughLichNghiForm_OneWithoutACountIsNotSaved()
         Dim code = "H" & Guid.NewGuid().ToString("N").Substring(0, 7)
         Const ROW As String = "SELECT IFNULL(MAX(CONCAT(TEN_LICHNGHI, ' ', CAST(HESO_CONG AS SIGNED))), '-') FROM bit1LichNghi WHERE MA_LICHNGHI = @K"
-        ' The form deletes no entry while the list holds only one, so another stands beside it, with every field the form writes.
+        ' Another entry stands beside it, with every field the form writes.
         Db.Execute("INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI, DIEN_GIAI, LAP_THU, LAP_NGAY, LAP_THANG, LAP_NAM) VALUES (@K, @K, '', 0, 0, 0, 0)", {New DbParameter("@K", "x" & code, False)}, False)
         Dim f As New LichNghiForm()
         Use(f, Sub()
@@ -114,6 +114,81 @@ Public Class HistoryHealthTests
             Answer(DialogResult.Yes)
             Click(f, "ToolStripButton4")
             Assert.Equal("0", Value(CHECKS, ids(1)))
+        End Sub)
+    End Sub
+
+    ' Issue 40's mends.
+    <Fact>
+    Public Sub Holiday_DeletedThroughLichNghiForm_LeavesTheListWithoutItAndWithTheRowsAfterIt()
+        Dim code = "H" & Guid.NewGuid().ToString("N").Substring(0, 7)
+        Const INS As String = "INSERT INTO bit1LichNghi (MA_LICHNGHI, TEN_LICHNGHI, DIEN_GIAI, LAP_THU, LAP_NGAY, LAP_THANG, LAP_NAM, HESO_CONG) VALUES (@K, @K, '', 0, 0, 0, 0, 1)"
+        ' The entry to delete, and another added after it, so the deleted one is not the list's last.
+        Db.Execute(INS, {New DbParameter("@K", code, False)}, False)
+        Db.Execute(INS, {New DbParameter("@K", "z" & code, False)}, False)
+        Dim f As New LichNghiForm()
+        Try
+            Use(f, Sub()
+                Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "flx1")
+                Dim find = Function(k As String) grid.FindRow(k, grid.Rows.Fixed, grid.Cols("MA_LICHNGHI").Index, False)
+                grid.Select(find(code), 1)
+                Answer(DialogResult.Yes)
+                Click(f, "btnDelete")
+                Assert.Equal("-", Value("SELECT IFNULL(MAX(TEN_LICHNGHI), '-') FROM bit1LichNghi WHERE MA_LICHNGHI = @K", code))
+                ' The list shows what the table holds: the deleted entry is gone, the one after it stays.
+                Assert.Equal(-1, find(code))
+                Assert.True(find("z" & code) >= grid.Rows.Fixed)
+            End Sub)
+        Finally
+            Db.Execute("DELETE FROM bit1LichNghi WHERE MA_LICHNGHI = @K", {New DbParameter("@K", "z" & code, False)}, False)
+        End Try
+    End Sub
+
+    ' A health check is loaded and found by its own key: another person's check is not read in its place, and a key
+    ' with no check is not found.
+    <Fact>
+    Public Sub HealthChecks_LoadedAndFoundByTheirOwnKey()
+        Dim ids = Woman("S")
+        Dim keys As New List(Of Integer)
+        For Each state In {"Loại 1", "Loại 2"}
+            Dim check As New bit2QtrKhamSucKhoe With {.ID_DT = ids(1), .NGAY_KHAM = #4/1/2026#, .TTSK = state, .GHICHU = ""}
+            check.Insert()
+            keys.Add(CInt(Value("SELECT MAX(ID_QTTTSK) FROM DT_QTTTSK WHERE ID_DT = @K", ids(1))))
+        Next
+        Dim loaded As New bit2QtrKhamSucKhoe
+        loaded.Load(keys(1))
+        Assert.Equal("Loại 2", loaded.TTSK)
+        Assert.True(loaded.Exist(keys(1)))
+        Assert.False(loaded.Exist(keys(1) + 1000))
+    End Sub
+
+    ' A maternity record other than the one left out is found; the record itself, left out, is not.
+    <Fact>
+    Public Sub Maternity_FoundByExistExIDUnlessItIsTheOneLeftOut()
+        Dim ids = Woman("E")
+        Db.Execute("INSERT INTO bit2QtrThaiSan (ID_DT, SO_NGAY_NGHI) VALUES (@K, 30)", {P("@K", ids(1))}, False)
+        Dim id = CInt(Value("SELECT MAX(ID_QTTS) FROM bit2QtrThaiSan WHERE ID_DT = @K", ids(1)))
+        Dim maternity As New bit2QtrThaiSan
+        Assert.True(maternity.ExistExID(id, id + 1))
+        Assert.False(maternity.ExistExID(id, id))
+    End Sub
+
+    ' Issue 40's mends (B): what the maternity form shows after a department with nobody in it is picked.
+    <Fact>
+    Public Sub Maternity_InsuranceNumberNotCarriedToADepartmentWithNobodyByQuaTrinhThaiSanForm()
+        Dim ids = Woman("I")
+        Dim book = "S" & Guid.NewGuid().ToString("N").Substring(0, 7)
+        Db.Execute("INSERT INTO bit2NhanSuBHXH (ID_DT, MA_BHXH) VALUES (@K, @B)", {New DbParameter("@K", ids(1), False), New DbParameter("@B", book, False)}, False)
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @K, @K)", {New DbParameter("@K", book & "E", False)}, False)
+        Dim empty = CInt(Value("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @K", book & "E"))
+        Dim f As New QuaTrinhThaiSanForm()
+        Use(f, Sub()
+            Dim tree = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "TreeDataEntry")
+            tree.SelectedNode = tree.SearchNode(ids(0), tree.Nodes)
+            Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gDanhSach").Select(1, 1)
+            Assert.Equal(book, Ctl(Of Label)(f, "lblSoBHXH").Text)
+            tree.SelectedNode = tree.SearchNode(empty, tree.Nodes)
+            Application.DoEvents()
+            Assert.Equal("", Ctl(Of Label)(f, "lblSoBHXH").Text)
         End Sub)
     End Sub
 End Class

@@ -221,4 +221,41 @@ Public Class PayrollTests
             second.Close()
         End Try
     End Sub
+
+    ' Issue 40's mends (E). Working out one income's tax leaves the loaded brackets' limits as they are, so
+    ' the next amount still falls in its own bracket (8M in bracket 2, above 5M up to 10M).
+    <Fact>
+    Public Sub TaxWorkedOutForOneIncomeLeavesTheBracketOfTheNextAmount()
+        Dim tax As New bit2NhanSuBangTinhThueThuNhap
+        Assert.Equal(2, CInt(tax.GetDinhMucTinhThue(8000000D)("TT")))
+        Assert.Equal(513000D, tax.TinhThueThuNhap(7630000D))
+        Assert.Equal(2, CInt(tax.GetDinhMucTinhThue(8000000D)("TT")))
+    End Sub
+
+    ' Issue 40's mends.
+    <Fact>
+    Public Sub SalaryParameterValueIsLockedLikeTheOtherFieldsOutsideEditing()
+        Dim f As New ThamSoTinhLuongForm
+        f.Show() : Application.DoEvents()
+        Try
+            Dim value = Ctl(Of C1.Win.C1Input.C1NumericEdit)(f, "c1nGia_Tri")
+            Assert.True(Ctl(Of TextBox)(f, "txtMA_TS").ReadOnly)
+            Assert.True(value.ReadOnly)
+            RunHandler(f, "btnEdit_Click")
+            Assert.False(value.ReadOnly)
+            RunHandler(f, "btnCancel_Click")
+            Assert.True(value.ReadOnly)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' The detail lines of a production slip are read for that slip.
+    <Fact>
+    Public Sub ProductionSlipDetailLinesAreReadForTheirSlip()
+        Dim slip = CInt(Db.ExecuteScalar("SELECT IFNULL(MAX(ID_PS), 0) + 1000 FROM bit2PSSanXuatSP_DT_Chitiet", False))
+        Db.Execute("INSERT INTO bit2PSSanXuatSP_DT_Chitiet (ID_PS, SO_LUONG) VALUES (@P, 3), (@P, 4), (@P + 1, 5)", {New DbParameter("@P", slip, False)}, False)
+        Dim lines = New bit2PSSanXuatSP_DT_Chitiet_Class().LoadTable(slip)
+        Assert.Equal({3D, 4D}, lines.Rows.Cast(Of DataRow)().Select(Function(r) CDec(r("SO_LUONG"))).OrderBy(Function(x) x).ToArray())
+    End Sub
 End Class

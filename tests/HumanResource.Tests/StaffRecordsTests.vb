@@ -260,4 +260,19 @@ Public Class StaffRecordsTests
             list.Close()
         End Try
     End Sub
+
+    ' Issue 40's mends (E). A relative's row checked for a clash while leaving itself out clashes with no
+    ' row, though the employee has a second relative; checked against that other row it is found.
+    <Fact>
+    Public Sub RelativeCheckedLeavingItselfOut_ClashesWithNoOtherRelative()
+        Dim id As Integer = NewPerson("S" & Guid.NewGuid().ToString("N").Substring(0, 6))(1)
+        For Each name In {"Mai", "Lan"}
+            Db.Execute("INSERT INTO LST_HRM_QHGD (ID_DT, ID_QHE, HO_TEN, NAM_SINH) VALUES (@ID, 2, @T, '1960')", {P("@ID", id), P("@T", name)}, False)
+        Next
+        Dim rows = Db.LoadTable("SELECT ID_DT_QH FROM LST_HRM_QHGD WHERE ID_DT = @ID ORDER BY ID_DT_QH", {P("@ID", id)}, False).Rows
+        Dim first As Integer = CInt(rows(0)(0)), second As Integer = CInt(rows(1)(0))
+        Dim relative As New bit2NhanSuQHGD
+        Assert.False(relative.ExistExID(first, id, first))
+        Assert.True(relative.ExistExID(first, id, second))
+    End Sub
 End Class
