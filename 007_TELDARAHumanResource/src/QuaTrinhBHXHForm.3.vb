@@ -110,21 +110,11 @@ Partial Public Class QuaTrinhBHXHForm
         Dim bolResult As Boolean
         Dim strMsg As String
         Dim intSoDongXoa As Short
-        Dim TongLuoi As Integer
-        Dim DongKiemTra As Integer
         Dim TongDong As Integer
         Dim DongHienTaiTrenLuoi As Integer
         Dim strLoi As String
 
         strMsg = ""
-        intSoDongXoa = 0
-        ' First pass counts deleted rows in the whole table.
-        TongLuoi = m_dtSourCeBHXH.Rows.Count - 1
-        For DongKiemTra = 0 To TongLuoi
-            If m_dtSourCeBHXH.Rows(DongKiemTra).RowState = DataRowState.Deleted Then
-                intSoDongXoa += 1
-            End If
-        Next
 
         ' Row numbers in messages are the table index plus one minus the count of deleted rows
         ' before it. For example, index 4 with 2 deleted rows before it is reported as row 3.

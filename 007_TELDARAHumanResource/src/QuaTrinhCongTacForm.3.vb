@@ -78,13 +78,6 @@ Partial Public Class QuaTrinhCongTacForm
         Dim soDongXoa As Short = 0
         Dim loi As String = Nothing
 
-        For i As Integer = 0 To sLrd6NHBKCY.Rows.Count - 1
-            If sLrd6NHBKCY.Rows(i).RowState = DataRowState.Deleted Then
-                soDongXoa += 1
-            End If
-        Next
-
-        soDongXoa = 0
         ' Deleted rows are skipped because reading fields of a Deleted DataRow throws.
         For j As Integer = 0 To sLrd6NHBKCY.Rows.Count - 1
             If sLrd6NHBKCY.Rows(j).RowState <> DataRowState.Deleted Then

@@ -39,14 +39,6 @@ Partial Public Class QuaTrinhDaoTaoForm
         msg = ""
         c1 = 0
         c = WgodUoHZtxF.Rows.Count - 1
-        For j As Integer = 0 To c
-            If WgodUoHZtxF.Rows(j).RowState = DataRowState.Deleted Then
-                c1 += 1
-            End If
-        Next
-
-        c1 = 0
-        c = WgodUoHZtxF.Rows.Count - 1
         For i As Integer = 0 To c
             ' Deleted rows must be skipped, because reading a field of a deleted DataRow throws
             ' DeletedRowInaccessibleException.

@@ -38,7 +38,6 @@ Partial Public Class QuaTrinhHopDongForm
        Dim strLoi As String
        Dim iSoDongXoa As Short
        Dim iSoDongTrong As Short
-       Dim k As Integer
        Dim i As Integer
        Dim strDong As String
 
@@ -46,18 +45,12 @@ Partial Public Class QuaTrinhHopDongForm
        iSoDongXoa = 0
        iSoDongTrong = 0
 
+       ' Deleted rows are counted as the loop passes them so that row numbers in the message
+       ' match the rows the user can still see.
        For i = 0 To CP7dU8kLmc6.Rows.Count - 1
            ' A deleted DataRow throws when its fields are read, so it is skipped.
            If CP7dU8kLmc6.Rows(i).RowState <> DataRowState.Deleted Then
                strDong = ""
-               ' Deleted rows above this one are counted first so that row numbers in the message
-               ' match the rows the user can still see.
-               iSoDongXoa = 0
-               For k = 0 To i - 1
-                   If CP7dU8kLmc6.Rows(k).RowState = DataRowState.Deleted Then
-                       iSoDongXoa += 1
-                   End If
-               Next
                If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
                    ' Counts rows with this field empty; more than one adds an extra error at the
                    ' end.
@@ -118,6 +111,8 @@ Partial Public Class QuaTrinhHopDongForm
                        CP7dU8kLmc6.Rows(i)("") = m_ID_DT
                    End If
                End If
+           Else
+               iSoDongXoa += 1
            End If
        Next
 

@@ -59,23 +59,17 @@ Partial Public Class QuaTrinhKhenThuongForm
     Private Function CheckInput() As Boolean
         Dim msg As String = ""
         Dim iDaXoa As Int16 = 0
-        Dim iTruoc As Int16 = 0
         Dim sDong As String
-        For i As Integer = 0 To dtKhenThuong.Rows.Count - 1
-            If dtKhenThuong.Rows(i).RowState = DataRowState.Deleted Then
-                iDaXoa += 1
-            End If
-        Next
         For j As Integer = 0 To dtKhenThuong.Rows.Count - 1
             If dtKhenThuong.Rows(j).RowState <> DataRowState.Deleted Then
                 sDong = ""
                 If IsDBNull(dtKhenThuong.Rows(j)("NgayKhenThuong")) Then
-                    sDong = "Dòng " & CStr(j + 1 - iTruoc) & ": chưa nhập ngày khen thưởng. "
+                    sDong = "Dòng " & CStr(j + 1 - iDaXoa) & ": chưa nhập ngày khen thưởng. "
                 End If
                 ' When both fields are missing, this message replaces the date message, so each
                 ' row reports one problem.
                 If Trim(dtKhenThuong.Rows(j)("NoiDung").ToString) = "" Then
-                    sDong = "Dòng " & CStr(j + 1 - iTruoc) & ": chưa nhập nội dung khen thưởng. "
+                    sDong = "Dòng " & CStr(j + 1 - iDaXoa) & ": chưa nhập nội dung khen thưởng. "
                 End If
                 If sDong <> "" Then
                     msg = msg & sDong
@@ -84,7 +78,7 @@ Partial Public Class QuaTrinhKhenThuongForm
                     End If
                 End If
             Else
-                iTruoc += 1
+                iDaXoa += 1
             End If
         Next
         ' Every failing row is listed in a single message, and saving is refused.

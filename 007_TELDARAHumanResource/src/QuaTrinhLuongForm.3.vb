@@ -77,15 +77,8 @@ Partial Public Class QuaTrinhLuongForm
         Dim strAll As String
 
         arrMsg = New ArrayList
-        iDeleted = 0
         ' Deleted rows stay in the table until changes are accepted and their field values
-        ' cannot be read, so they are counted here and skipped in the checks below.
-        For i As Integer = 0 To g1.Rows.Count - 1
-            If g1.Rows(i).RowState = DataRowState.Deleted Then
-                iDeleted += 1
-            End If
-        Next
-
+        ' cannot be read, so they are counted and skipped in the checks below.
         iDeleted = 0
         For i As Integer = 0 To g1.Rows.Count - 1
             If g1.Rows(i).RowState <> DataRowState.Deleted Then
@@ -151,13 +144,6 @@ Partial Public Class QuaTrinhLuongForm
         Dim strAll As String
 
         arrMsg = New ArrayList
-        iDeleted = 0
-        For i As Integer = 0 To g2.Rows.Count - 1
-            If g2.Rows(i).RowState = DataRowState.Deleted Then
-                iDeleted += 1
-            End If
-        Next
-
         iDeleted = 0
         ' Each check adds its own entry, so one row can appear in the message several times.
         For i As Integer = 0 To g2.Rows.Count - 1

@@ -15,15 +15,8 @@ Partial Public Class QuaTrinhNghiPhepForm
     Private Function CheckInvalidData_PhieuDuyetNghiPhep() As Boolean
         Dim result As Boolean, cMsg As String = ""
         Dim counter As Short = 0
-        For j As Integer = 0 To Me.dtPhieuDuyetNghiPhep.Rows.Count - 1
-            ' Deleted rows stay in Rows until changes are accepted. Reading their fields
-            ' throws, so they are counted here and skipped below.
-            If Me.dtPhieuDuyetNghiPhep.Rows(j).RowState = DataRowState.Deleted Then
-                counter += 1S
-            End If
-        Next
-
-        counter = 0S
+        ' Deleted rows stay in Rows until changes are accepted. Reading their fields
+        ' throws, so they are counted and skipped below.
         For i As Integer = 0 To Me.dtPhieuDuyetNghiPhep.Rows.Count - 1
             If Me.dtPhieuDuyetNghiPhep.Rows(i).RowState = DataRowState.Deleted Then
                 counter += 1S
@@ -138,13 +131,6 @@ Partial Public Class QuaTrinhNghiPhepForm
     Private Function CheckInvalidData_SoNghiPhepNam() As Boolean
         Dim result As Boolean, cMsg As String = ""
         Dim counter As Short = 0
-        For j As Integer = 0 To Me.dtSoNghiPhepNam.Rows.Count - 1
-            If Me.dtSoNghiPhepNam.Rows(j).RowState = DataRowState.Deleted Then
-                counter += 1S
-            End If
-        Next
-
-        counter = 0S
         For i As Integer = 0 To Me.dtSoNghiPhepNam.Rows.Count - 1
             If Me.dtSoNghiPhepNam.Rows(i).RowState = DataRowState.Deleted Then
                 counter += 1S

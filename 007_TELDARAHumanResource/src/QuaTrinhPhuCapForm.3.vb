@@ -44,12 +44,6 @@ Partial Public Class QuaTrinhPhuCapForm
         Dim result As Boolean
         Dim sMaxCode As String = ""
         Dim iDeleted As Short = 0
-        For iRow As Integer = 0 To m_dtDetail.Rows.Count - 1
-            If m_dtDetail.Rows(iRow).RowState = DataRowState.Deleted Then
-                iDeleted += 1
-            End If
-        Next
-        iDeleted = 0
         For i As Integer = 0 To m_dtDetail.Rows.Count - 1
             ' Rows marked Deleted stay in the table until changes are accepted, and reading their
             ' fields throws. They must be skipped before any Item access.

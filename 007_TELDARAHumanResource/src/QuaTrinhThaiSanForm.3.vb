@@ -17,20 +17,12 @@ Partial Public Class QuaTrinhThaiSanForm
         Dim bKetQua As Boolean
         Dim sLoi As String
         Dim soDongXoa As Short
-        Dim soDongCuoi, i, soDong, j As Integer
+        Dim soDong, j As Integer
         Dim sLoiDong As String
 
         sLoi = ""
-        soDongXoa = 0
-        ' Every row marked Deleted is counted up front. The validation loop below counts them again
-        ' as it goes, so each row number in the error list is shifted only by the deleted rows above it.
-        soDongCuoi = m_dtThaiSan.Rows.Count - 1
-        For i = 0 To soDongCuoi
-            If m_dtThaiSan.Rows(i).RowState = DataRowState.Deleted Then
-                soDongXoa = CShort(soDongXoa + 1)
-            End If
-        Next
-
+        ' The validation loop below counts the rows marked Deleted as it goes, so each row number in
+        ' the error list is shifted only by the deleted rows above it.
         soDongXoa = 0
         soDong = m_dtThaiSan.Rows.Count - 1
         For j = 0 To soDong

@@ -83,15 +83,9 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Private Function AfterCheck() As Boolean
         Dim arrMsg As ArrayList = New ArrayList
         Dim iDeleted As Short = 0
-        Dim iDeletedBefore As Short = 0
         Dim sMsg As String
-        ' Deleted rows are counted first. The row numbers in the messages depend on the
-        ' deleted rows that come before each row.
-        For x As Integer = 0 To m_DataTable.Rows.Count - 1
-            If m_DataTable.Rows(x).RowState = DataRowState.Deleted Then
-                iDeleted += 1
-            End If
-        Next
+        ' Deleted rows are counted as the loop passes them. The row numbers in the messages
+        ' depend on the deleted rows that come before each row.
         For z As Integer = 0 To m_DataTable.Rows.Count - 1
             ' Fields of a Deleted DataRow cannot be read (DeletedRowInaccessibleException), so
             ' deleted rows are skipped before any field access.
@@ -105,16 +99,16 @@ Partial Public Class QuaTrinhThangGiamCapForm
                 If Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Not IsDBNull(m_DataTable.Rows(z)("")) AndAlso Trim(CStr(m_DataTable.Rows(z)(""))) = Trim(CStr(m_DataTable.Rows(z)(""))) Then
                     ' The reported number is the 1-based position minus the deleted rows before
                     ' it. For example, z = 4 with 2 deleted rows before it gives 3.
-                    sMsg = "" & CStr(z + 1 - iDeletedBefore) & ""
+                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
                     arrMsg.Add(sMsg)
                 End If
                 ' A null in this field is reported as a missing value.
                 If IsDBNull(m_DataTable.Rows(z)("")) Then
-                    sMsg = "" & CStr(z + 1 - iDeletedBefore) & ""
+                    sMsg = "" & CStr(z + 1 - iDeleted) & ""
                     arrMsg.Add(sMsg)
                 End If
             Else
-                iDeletedBefore += 1
+                iDeleted += 1
             End If
         Next
         ' Every report is joined into one dialog, and any report makes the check return False.

@@ -54,7 +54,10 @@ Partial Public Class frmBaoCao1
             If dt.Rows.Count > 0 Then
                 Dim arrBytImg As Byte() = CType(dt.Rows(0)("Anhthe"), Byte())
                 Dim objMemStream As New System.IO.MemoryStream(arrBytImg)
-                Dim imgImage As Image = New Bitmap(Image.FromStream(objMemStream))
+                Dim imgImage As Image
+                Using img As Image = Image.FromStream(objMemStream)
+                    imgImage = New Bitmap(img)
+                End Using
                 With fPic
                     .Image = imgImage
                     .SizeMode = PictureBoxSizeMode.CenterImage
