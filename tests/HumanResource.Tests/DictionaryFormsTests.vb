@@ -96,10 +96,14 @@ Public Class DictionaryFormsTests
         Application.DoEvents()
     End Sub
 
+    ' The form's first text box whose name starts with the prefix (txtMA: the code, txtTEN: the name).
+    Private Shared Function Box(f As Form, prefix As String) As TextBox
+        Return CType(f.GetType().GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).First(Function(p) p.PropertyType Is GetType(TextBox) AndAlso p.Name.StartsWith(prefix)).GetValue(f), TextBox)
+    End Function
+
     Private Sub Enter(f As Form, code As String, name As String)
-        Dim boxes = f.GetType().GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.PropertyType Is GetType(TextBox)).ToList()
-        CType(boxes.First(Function(b) b.Name.StartsWith("txtMA")).GetValue(f), TextBox).Text = code
-        CType(boxes.First(Function(b) b.Name.StartsWith("txtTEN")).GetValue(f), TextBox).Text = name
+        Box(f, "txtMA").Text = code
+        Box(f, "txtTEN").Text = name
         Click(f, "btnSave")
     End Sub
 
@@ -406,13 +410,11 @@ Public Class DictionaryFormsTests
             Application.DoEvents()
             Dim list = Ctl(Of ListView)(f, "lsvList")
             Dim before = list.Items.Count
-            Dim boxes = f.GetType().GetProperties(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(p) p.PropertyType Is GetType(TextBox)).ToList()
-            Dim code = CType(boxes.First(Function(b) b.Name.StartsWith("txtMA")).GetValue(f), TextBox)
             Press(f, Keys.F4)
-            code.Text = Key & "1"
-            CType(boxes.First(Function(b) b.Name.StartsWith("txtTEN")).GetValue(f), TextBox).Text = "Một " & Key
+            Box(f, "txtMA").Text = Key & "1"
+            Box(f, "txtTEN").Text = "Một " & Key
             Press(f, Keys.F4)
-            Assert.Equal(Key & "1", code.Text)
+            Assert.Equal(Key & "1", Box(f, "txtMA").Text)
             Press(f, Keys.F12)
             Assert.Equal(before + 1, list.Items.Count)
             Assert.Contains(Key & "1|Một " & Key, Texts(list))

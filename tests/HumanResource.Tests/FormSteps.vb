@@ -24,12 +24,17 @@ Friend Module FormSteps
         Return CDec(Db.ExecuteScalar(sql, {P("@K", k)}, False))
     End Function
 
+    ' A department of unit 1 with nobody in it; returns its ID_BP.
+    Friend Function EmptyDepartment(key As String) As Integer
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
+        Return CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+    End Function
+
     ' A department and one person in it; returns (ID_BP, ID_DT).
     Friend Function NewPerson(key As String) As Integer()
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
-        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
-        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
+        Dim bp = EmptyDepartment(key)
         Db.Execute("INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) VALUES (@MA, @MA, @MA, @BP, 1)", {P("@MA", key), P("@BP", bp)}, False)
         Return {bp, CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = @MA", {P("@MA", key)}, False))}
     End Function

@@ -242,12 +242,6 @@ Public Class HistoryFormsTests
 
     ' Issue 40's mends (B): what a history form shows after another department or person is picked.
 
-    ' A department of unit 1 with nobody in it; returns its ID_BP.
-    Private Shared Function EmptyDepartment(key As String) As Integer
-        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (1, @MA, @MA)", {P("@MA", key)}, False)
-        Return CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", key)}, False))
-    End Function
-
     <Fact>
     Public Sub InsuranceBook_DateOfTheBookNotCarriedToAPersonWithoutOneByQuaTrinhBHXHForm()
         Dim key = "U" & Guid.NewGuid().ToString("N").Substring(0, 6)
