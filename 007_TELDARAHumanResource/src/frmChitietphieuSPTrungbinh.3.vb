@@ -88,7 +88,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
     ''' </summary>
     Private Sub ShortkeyFromForm(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F1 Then
-        ElseIf e.KeyCode = Keys.F2 Then
+        ElseIf e.KeyCode = Keys.F2 AndAlso Not e.Control Then
             If Me.cmdIn.Visible AndAlso Me.cmdIn.Enabled Then
                 cmdIn_Click(Me.cmdIn, e)
             End If
