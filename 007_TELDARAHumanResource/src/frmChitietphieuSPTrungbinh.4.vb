@@ -52,7 +52,10 @@ Partial Public Class frmChitietphieuSPTrungbinh
             WaitingStart()
             ChitietphieuSP_Get()
 
-            If Not ValidForm() Then Return
+            If Not ValidForm() Then
+                WaitingEnd(False)
+                Return
+            End If
             ' The header is written before any line because new lines copy its sMa2PS.
             If GetFormState() = 21 Then
                 sping_tk.Insert()
