@@ -38,8 +38,8 @@ Partial Public Class frmChitietphieuSPTrungbinh
         colName = sender.Cols(e.Col).Name.ToString()
         Select Case colName
             Case "SanPham", "CongDoan", "Bac"
-                If fGridWoCu(e.Row, "SanPham").ToString() = "" Then Exit Sub
-                If fGridWoCu(e.Row, "CongDoan").ToString() = "" Then Exit Sub
+                If Nz(fGridWoCu(e.Row, "SanPham"), "").ToString() = "" Then Exit Sub
+                If Nz(fGridWoCu(e.Row, "CongDoan"), "").ToString() = "" Then Exit Sub
                 ' The guard above tests the SanPham and CongDoan columns, but the lookup reads
                 ' MaSanPham and MaCongDoan. An empty Bac is passed as 0.
                 fGridWoCu(e.Row, "DonGia") = clsBitDonGiaCongDoan.GetDonGia(fGridWoCu(e.Row, "MaSanPham"), fGridWoCu(e.Row, "MaCongDoan"), Nz(fGridWoCu(e.Row, "Bac"), 0))
@@ -49,6 +49,7 @@ Partial Public Class frmChitietphieuSPTrungbinh
                 fGridWoCu(e.Row, "ThanhTien") = Math.Round(Nz(fGridWoCu(e.Row, "Soluong"), 0) * Nz(fGridWoCu(e.Row, "DonGia"), 0), 0)
                 fGridWoCu(e.Row, "DonGiaTB") = clsBitDonGiaCongDoan.GetDonGiaTB(fGridWoCu(e.Row, "MaSanPham"), fGridWoCu(e.Row, "MaCongDoan"))
                 fGridWoCu(e.Row, "ThanhTienTB") = Math.Round(Nz(fGridWoCu(e.Row, "Soluong"), 0) * Nz(fGridWoCu(e.Row, "DonGiaTB"), 0), 0)
+                TinhTong()
             Case "Soluong", "DonGia"
                 fGridWoCu(e.Row, "ThanhTien") = Math.Round(Nz(fGridWoCu(e.Row, "Soluong"), 0) * Nz(fGridWoCu(e.Row, "DonGia"), 0), 0)
                 fGridWoCu(e.Row, "ThanhTienTB") = Math.Round(Nz(fGridWoCu(e.Row, "Soluong"), 0) * Nz(fGridWoCu(e.Row, "DonGiaTB"), 0), 0)
@@ -74,8 +75,8 @@ Partial Public Class frmChitietphieuSPTrungbinh
                                 GridWo(GridWo.Row, "Link") = -1
                                 GridWo.Rows(GridWo.Row).Visible = False
                                 GridWo.Rows.Add()
-                                GridWo(GridWo.Row, "Link") = 0
-                                GridWo.Select(GridWo.Row, GridWo.Cols.Fixed + 1)
+                                GridWo(GridWo.Rows.Count - 1, "Link") = 0
+                                GridWo.Select(GridWo.Rows.Count - 1, GridWo.Cols.Fixed + 1)
                             Else
                                 GridWo.Rows(GridWo.Row).Clear(ClearFlags.All)
                                 GridWo(GridWo.Row, "Link") = 0
@@ -97,8 +98,8 @@ Partial Public Class frmChitietphieuSPTrungbinh
                                 fGridWoCu(fGridWoCu.Row, "Link") = -1
                                 fGridWoCu.Rows(fGridWoCu.Row).Visible = False
                                 fGridWoCu.Rows.Add()
-                                fGridWoCu(fGridWoCu.Row, "Link") = 0
-                                fGridWoCu.Select(fGridWoCu.Row, fGridWoCu.Cols.Fixed + 1)
+                                fGridWoCu(fGridWoCu.Rows.Count - 1, "Link") = 0
+                                fGridWoCu.Select(fGridWoCu.Rows.Count - 1, fGridWoCu.Cols.Fixed + 1)
                             Else
                                 fGridWoCu.Rows(fGridWoCu.Row).Clear(ClearFlags.All)
                                 fGridWoCu(fGridWoCu.Row, "Link") = 0
