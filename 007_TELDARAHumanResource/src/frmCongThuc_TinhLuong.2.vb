@@ -66,7 +66,7 @@ Partial Public Class frmCongThuc_TinhLuong
     Private Sub Load_toData()
 
         m_objCongThuc_TinhLuong_Main.CongThuc = CStr(IIf(txtCongThuc.Text = "", "", txtCongThuc.Text))
-        m_objCongThuc_TinhLuong_Main.NgayThucHien = CDate(IIf(c1dNGAY_LAP.ValueIsDbNull, DateTime.MinValue, CDate(c1dNGAY_LAP.Value)))
+        m_objCongThuc_TinhLuong_Main.NgayThucHien = CDate(If(c1dNGAY_LAP.ValueIsDbNull, DateTime.MinValue, CDate(c1dNGAY_LAP.Value)))
 
     End Sub
 
