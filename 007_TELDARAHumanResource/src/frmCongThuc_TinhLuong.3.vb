@@ -71,7 +71,7 @@ Partial Public Class frmCongThuc_TinhLuong
                 If p_obj_Sub.IsValidTrans(dt_LoadDetails.Rows(lngRowCurrent), dt_LoadDetails, strTenLoi) < 1 Then
                     i += 1
                     ErrorProvider1.SetError(grdDetail, "")
-                    strMessage = strMessage & "" & grdDetail.Row & "" & strTenLoi
+                    strMessage = strMessage & "" & (lngRowCurrent + grdDetail.Rows.Fixed) & "" & strTenLoi
                     Exit For
                 End If
             End If
@@ -142,14 +142,13 @@ Partial Public Class frmCongThuc_TinhLuong
         Dim strTemp As String
         'strTemp LA CHU CAI CUOI CUNG
         strTemp = ""
-        ' Without this guard an empty string would reach Substring with -1 and throw.
-        If str = "" Then
+        ' Without this guard an empty or all-space string would reach Substring with -1 and throw.
+        If Trim(str) = "" Then
             kiem_tra_CT = False
             Exit Function
         End If
-        ' Takes the character at index one less than the trimmed length, counted in the untrimmed
-        ' string.
-        strTemp = str.Substring(str.Trim.Length - 1)
+        ' Takes the last character of the trimmed string.
+        strTemp = Trim(str).Substring(Trim(str).Length - 1)
         Select Case strTemp
             Case "+", "T", "-", "", "", ""
                 kiem_tra_CT = True
