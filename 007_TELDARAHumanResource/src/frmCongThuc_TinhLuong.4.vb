@@ -69,24 +69,27 @@ Partial Public Class frmCongThuc_TinhLuong
                     ShowWaitForm()
                     ' Detail lines and the grid row are removed only when the main delete reports
                     ' at least one affected row.
-                    If vmCongThuc_Main.Delete(vmCongThuc_Main.Id) > 0 Then
-                        vmCongThuc_Sub.Delete_ID_CT_Main(vmCongThuc_Main.Id)
-                        dgvCongThuc_Main.Rows.Remove(dgvCongThuc_Main.Row)
-                        ShowAlert("Đã xóa công thức.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                    Try
+                        If vmCongThuc_Main.Delete(vmCongThuc_Main.Id) > 0 Then
+                            vmCongThuc_Sub.Delete_ID_CT_Main(vmCongThuc_Main.Id)
+                            dgvCongThuc_Main.Rows.Remove(dgvCongThuc_Main.Row)
+                            ShowAlert("Đã xóa công thức.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
+                        End If
+                    Finally
                         CloseWaitForm(False)
+                    End Try
+                    ' After a delete, the last remaining formula is selected and its details reloaded.
+                    ' If none remain, the model and the detail grid are cleared.
+                    If dgvCongThuc_Main.Rows.Count > dgvCongThuc_Main.Rows.Fixed Then
+                        dgvCongThuc_Main.Select(dgvCongThuc_Main.Rows.Count - 1, dgvCongThuc_Main.Cols.Fixed)
+                        vmCongThuc_Main.GetDataFromGrid(dgvCongThuc_Main.Row, dgvCongThuc_Main)
+                        ClearControls()
+                        Load_CongThuc_CT(vmCongThuc_Main.Id)
+                    Else
+                        vmCongThuc_Main.Clear()
+                        ClearControls()
+                        Load_CongThuc_CT(vmCongThuc_Main.Id)
                     End If
-                End If
-                ' After a delete, the last remaining formula is selected and its details reloaded.
-                ' If none remain, the model and the detail grid are cleared.
-                If dgvCongThuc_Main.Rows.Count > dgvCongThuc_Main.Rows.Fixed Then
-                    dgvCongThuc_Main.Select(dgvCongThuc_Main.Rows.Count - 1, dgvItemCongThuc.Cols("MaCT").Index)
-                    vmCongThuc_Main.GetDataFromGrid(dgvCongThuc_Main.Row, dgvCongThuc_Main)
-                    ClearControls()
-                    Load_CongThuc_CT(vmCongThuc_Main.Id)
-                Else
-                    vmCongThuc_Main.Clear()
-                    ClearControls()
-                    Load_CongThuc_CT(vmCongThuc_Main.Id)
                 End If
             Catch ex As Exception
                 CurentVoucherIsUpdate(False)
@@ -116,8 +119,8 @@ Partial Public Class frmCongThuc_TinhLuong
             Exit Sub
         End If
 
-        lastRow = dgvItemCongThuc.Row
-        ' The duplicate check covers rows 0 through the current grid row.
+        lastRow = dgvItemCongThuc.Rows.Count - 1
+        ' The duplicate check covers every row of the detail grid.
         For i As Integer = 0 To lastRow
             If CheckDuplicate(i, -1, Nothing) <> "" Then
                 ShowMessage("Dữ liệu chi tiết bị trùng.", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
@@ -165,12 +168,12 @@ Partial Public Class frmCongThuc_TinhLuong
                             result = vmCongThuc_Sub.Update()
                         End If
                     End If
+                    If result <= 0 Then Exit For
                 Next
-                ' result holds only the value from the last detail operation in the loop. The
-                ' success alert and the state reset depend on it.
+                ' The loop stops at the first operation that affects no row, so result is positive
+                ' only if every operation succeeded. The success alert and the state reset depend on it.
                 If result > 0 Then
                     ShowAlert("Cập nhật công thức thành công.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-                    CloseWaitForm(False)
                     _trangthai = 0
                     btnGetStatus(_trangthai)
                 End If
@@ -181,6 +184,8 @@ Partial Public Class frmCongThuc_TinhLuong
         Catch ex As Exception
             ShowError(CoreLib.Language.GetError(ex.Message), "", "")
             CurentVoucherIsUpdate(False)
+        Finally
+            CloseWaitForm(False)
         End Try
 
         ' Runs whether or not the save succeeded.
