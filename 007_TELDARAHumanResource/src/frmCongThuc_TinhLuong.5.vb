@@ -46,7 +46,7 @@ Partial Public Class frmCongThuc_TinhLuong
 
         ' In mode 21, changing the master row does not reload detail lines.
         If mCurReport = 21 Then Exit Sub
-        If grdMaster.Rows.Count < grdMaster.Rows.Fixed Then Exit Sub
+        If grdMaster.Rows.Count <= grdMaster.Rows.Fixed Then Exit Sub
 
         _range = i.OldRange
         _row = _range.TopRow
@@ -80,7 +80,7 @@ Partial Public Class frmCongThuc_TinhLuong
                 grdDetail(grdDetail.Row, "RowState") = -1
                 grdDetail.Rows(grdDetail.Row).Visible = False
                 grdDetail.Rows.Add()
-                grdDetail.Select(grdDetail.Row, grdDetail.Cols("sCode").Index)
+                grdDetail.Select(grdDetail.Rows.Count - 1, grdDetail.Cols("sCode").Index)
             Else
                 grdDetail.Rows(grdDetail.Row).Clear(ClearFlags.All)
                 grdDetail(grdDetail.Row, "RowState") = 0
@@ -125,7 +125,7 @@ Partial Public Class frmCongThuc_TinhLuong
                 ' open.
                 If r Is Nothing Then
                     i.Cancel = True
-                Else
+                ElseIf CheckDuplicate(i.Row, i.Col, grdDetail.Editor.Text) = "" Then
                     grdDetail(grdDetail.Row, "sCode") = r("MaCT")
                     If objDetail.SysCodeName <> "" Then
                         grdDetail(grdDetail.Row, "fieldName") = objDetail.SysCodeName
