@@ -66,11 +66,13 @@ Partial Public Class frmCopy_PreviousMonth : Inherits TELDARA.CoreLib.FormBase16
 
       ' A Boolean CHK column, defaulting to False, is added only when the loaded table has none.
       ' The query and a file saved from it already carry CHK.
-      blnColExist = ds.Tables(0).Columns.Contains("CHK")
-      If blnColExist.Equals(False) Then
-         column = New DataColumn("CHK", GetType(Boolean))
-         column.DefaultValue = False
-         ds.Tables(0).Columns.Add(column)
+      If ds.Tables.Count > 0 Then
+         blnColExist = ds.Tables(0).Columns.Contains("CHK")
+         If blnColExist.Equals(False) Then
+            column = New DataColumn("CHK", GetType(Boolean))
+            column.DefaultValue = False
+            ds.Tables(0).Columns.Add(column)
+         End If
       End If
       c1gField_Copy.RestoreCaption(Nothing, AutoSizeModeEnum.AllCells)
    End Sub
@@ -147,6 +149,7 @@ Partial Public Class frmCopy_PreviousMonth : Inherits TELDARA.CoreLib.FormBase16
       Dim column As DataColumn
       Dim blnColExist As Boolean
       Try
+         ds.Clear()
          If Directory.Exists(aCode) Then
             If File.Exists(CStr(aCode & XML_FILE_COPY)) Then
                ds.ReadXml(CStr(aCode & XML_FILE_COPY))
