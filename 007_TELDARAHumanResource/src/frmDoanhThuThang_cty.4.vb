@@ -189,7 +189,7 @@ Partial Public Class frmDoanhThuThang_cty
                     drow("") = False
                     drow("") = 2
                     oLbdEUOlHYG.Rows.Add(drow)
-                Else
+                ElseIf dr("Select") = 3 Then
                     ' Each code is prefixed with a comma, so the warning text starts with one.
                     strWhere = strWhere & "," & GetBoPhanChuaCoKeHoach(CStr(dr("MaBP")), oLbdEUOlHYG)
                 End If
