@@ -146,19 +146,21 @@ Public Class frmDoanhThu_BoPhan_HRM
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' thuc hien cap nhat
         Dim dt As DataTable
-        Dim i, iCount As Integer
+        Dim i, iCount, iFail As Integer
 
         ' Save runs only in edit mode (flag 31); F12 also reaches it only while btnSave is visible
         ' and enabled.
         If Me.flag <> 31 Then Exit Sub
 
         iCount = 0
+        iFail = 0
         c1gCongThuc_CT.FinishEditing()
         Me.BindingContext(DTB).EndCurrentEdit()
         dt = DTB
         Try
             Db.BeginTransaction()
             If dt Is Nothing Then
+                Db.RollBack(False)
                 flag = 0
                 Me.RedefsF(flag)
             Else
@@ -171,22 +173,27 @@ Public Class frmDoanhThu_BoPhan_HRM
                         CT.ID_DTHU = 0
                         CT.ImportFromDR(dt.Rows(i))
                         iCount = CT.Update()
+                        If iCount <= 0 Then iFail += 1
                     ElseIf dt.Rows(i)("pic") = 1 Then
                         If Not IsDBNull(dt.Rows(i)("ID_DTHU")) Then
                             CT.ImportFromDR(dt.Rows(i))
                             CT.Delete(CT.ID_BP, 0)
                             iCount = CT.Insert()
+                            If iCount <= 0 Then iFail += 1
                         End If
                     End If
                 Next
 
-                ' iCount holds only the result of the last processed row; commit, the success
-                ' alert and flag 12 happen only when it is above zero.
-                If iCount > 0 Then
+                ' iFail counts rows whose update returned zero; commit, the success alert and
+                ' flag 12 happen only when none failed and a row was saved, else the transaction
+                ' is rolled back.
+                If iCount > 0 AndAlso iFail = 0 Then
                     Fx.Alert("Cập nhật dữ liệu thành công.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                     Db.Commit(False)
                     flag = 12
                     Me.RedefsF(flag)
+                Else
+                    Db.RollBack(False)
                 End If
             End If
 
@@ -196,6 +203,7 @@ Public Class frmDoanhThu_BoPhan_HRM
         Catch ex As Exception
             LogHelper.SaveToFile(App.Message_Error & ex.Message, "", "")
             Db.RollBack(False)
+            Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Error, ContentAlignment.MiddleLeft)
         End Try
 
         ' Runs after both commit and rollback, so the pic marks stay in the table.
