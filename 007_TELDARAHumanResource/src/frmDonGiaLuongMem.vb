@@ -46,7 +46,6 @@ Partial Public Class frmDonGiaLuongMem
 
         'Add any initialization after the InitializeComponent() call
         m_ID_BP = mID_BP
-        m_ID_BP = m_ID_DT
         m_ID_DV = mID_DV
 
     End Sub
