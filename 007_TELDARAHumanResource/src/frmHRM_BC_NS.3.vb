@@ -29,7 +29,6 @@ Partial Public Class frmHRM_BC_NS
         Dim SoCot As Integer
         Dim SoCotdem As Integer
         Dim SoDong As Integer
-        Dim SoDongKiemTra As Integer
         Dim SoDongdem As Integer
         Dim SoDongBatdau As Integer
         Dim SoDongCuoi As Integer
@@ -37,14 +36,9 @@ Partial Public Class frmHRM_BC_NS
         Dim SotableGhide As Integer
 
         SoCot = 0
-        SoDong = 0
-        ' SoDong counts only rows whose second column is non-blank, and it sizes the borders
-        ' below, while the write loop further down puts out every row.
-        For SoDongKiemTra = 0 To dt.Rows.Count - 1
-            If dt.Rows(SoDongKiemTra)(1).ToString <> "" Then
-                SoDong = SoDong + 1
-            End If
-        Next
+        ' SoDong is the number of rows the write loop further down puts out, and it sizes the
+        ' borders below.
+        SoDong = dt.Rows.Count
 
         For SoCotdem = 0 To dt.Columns.Count - 1
             SoCot = SoCot + 1
