@@ -88,7 +88,7 @@ Partial Public Class frmHRM_BC_NS
                     End If
                     treBP.ExpandAll()
                     If treBP.getSelectedData IsNot Nothing Then
-                        m_ID_BP = CInt(treBP.getSelectedData("TEN_BP"))
+                        m_ID_BP = CInt(treBP.getSelectedData("ID_BP"))
                     Else
                         m_ID_BP = 0
                     End If
