@@ -186,14 +186,14 @@ Partial Public Class frmHRM_BC_NS
                             End If
                         Case "str_510816"
                             m_ReportCode = "str_514990"
-                            If m_ID_DV = 0 Then
+                            If m_ID_BP = 0 Then
                                 datasoure.str = "str_515036"
                             Else
                                 datasoure.str = "str_515108" & m_ID_BP
                             End If
                         Case "str_510856"
                             m_ReportCode = "str_515210"
-                            If m_ID_DV = 0 Then
+                            If m_ID_BP = 0 Then
                                 datasoure.str = "str_515244"
                             Else
                                 datasoure.str = "str_515310" & m_ID_BP
