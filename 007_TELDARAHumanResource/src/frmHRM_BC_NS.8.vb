@@ -22,8 +22,11 @@ Partial Public Class frmHRM_BC_NS
 #Region "Form processing"
     Private Sub InBaoCaoLuong()
         Me.Cursor = Cursors.WaitCursor
-        XuLyBC_Luong()
-        Me.Cursor = Cursors.Default
+        Try
+            XuLyBC_Luong()
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 #End Region
 #Region "Event"
