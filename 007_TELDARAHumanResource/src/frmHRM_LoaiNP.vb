@@ -200,7 +200,7 @@ Public Class frmHRM_LoaiNP
         ' is hidden. Delete, Edit and Add work only while viewing, when Cancel is hidden.
         If e.KeyCode = System.Windows.Forms.Keys.F12 And Not btnAdd.Visible Then
             btnSave_Click(btnSave, e)
-        ElseIf e.KeyCode = System.Windows.Forms.Keys.F10 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = System.Windows.Forms.Keys.F10 And Not btnCancel.Visible Then
             btnClose_Click(btnClose, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.F8 And Not btnCancel.Visible Then
             btnDelete_Click(btnDelete, e)
