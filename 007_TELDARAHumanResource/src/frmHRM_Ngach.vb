@@ -162,6 +162,7 @@ Public Class frmHRM_Ngach
                 Fx.SetReloadState(Me.Owner, True)
             End If
             DsList = mObjectNguyenTac.LoadTable()
+            Dim viTri As Integer = idx
             lsvList.Items.Clear()
             Me.ActionState = 0
 
@@ -171,6 +172,7 @@ Public Class frmHRM_Ngach
                 mLoaded = False
                 lsvList.Fill(DsList)
                 mLoaded = True
+                idx = viTri
             Else
                 lsvList.Enabled = False
             End If
@@ -227,7 +229,7 @@ Public Class frmHRM_Ngach
         If e.KeyCode = Keys.F12 And Not btnAdd.Visible Then
             btnSave_Click(btnSave, e)
 
-        ElseIf e.KeyCode = Keys.F10 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F10 And Not btnCancel.Visible Then
             btnClose_Click(btnClose, e)
 
         ElseIf e.KeyCode = Keys.F8 And Not btnCancel.Visible Then
