@@ -26,8 +26,8 @@ Partial Public Class frmHRM_ReportDetail_Salary
         Me.grdDetail.Clear()
         tblYear = oReportGroups.LoadTableChiTietNhat(0)
         dvSalary = New DataView()
-        ' An extra "(All)" row with ID -2 goes first in the year list. Its ID is what the row
-        ' filter below gets when it is picked.
+        ' An extra "(All)" row with ID -2 goes first in the year list. When it is picked, the row
+        ' filter below is cleared.
         drAll = tblYear.NewRow()
         drAll("Nam") = "(All)"
         drAll("ID") = -2
@@ -48,7 +48,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
         ' ToTable copy instead, so grid changes after a reload do not reach tblSalary_Children.
         dvSalary = tblSalary_Children.DefaultView
         ' The filter uses the combo's ID value, so the year list must be bound before this runs.
-        dvSalary.RowFilter = "Period_Time_ = " & cbPYear.Value.ToString()
+        dvSalary.RowFilter = If(cbPYear.Value.ToString() = "-2", "", "Period_Time_ = " & cbPYear.Value.ToString())
         Me.grdDetail.DataSource = dvSalary
         Call TELDARA.CoreLib.AutoSizeColumns(Me.grdDetail, Nothing, AutoSizeModeEnum.AllCells)
         Me.grdDetail.AutoResize = True
@@ -205,7 +205,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
     Private Sub grdDetail_RowColChange(ByVal sender As Object, ByVal e As EventArgs) Handles grdDetail.RowColChange
         ' While adding, picking a row must not overwrite the new entry with that row's values.
         If Me.ReportDataState = enmReportState.Add Then Exit Sub
-        If Me.grdDetail.IsLoading Or Me.grdDetail.Row <= Me.grdDetail.Rows.Fixed Then Exit Sub
+        If Me.grdDetail.IsLoading Or Me.grdDetail.Row < Me.grdDetail.Rows.Fixed Then Exit Sub
 
         oReportMain.GetDataFromGrid(Me.grdDetail.Row, Me.grdDetail)
         Call ShowDataToControls(oReportMain)
@@ -220,7 +220,7 @@ Partial Public Class frmHRM_ReportDetail_Salary
 
         Me.grdDetail.Clear()
         tblSalary_Children = oReportMain.LoadTable(0)
-        tblSalary_Children.DefaultView.RowFilter = "Period_Time_ = " & cbPYear.Value.ToString()
+        tblSalary_Children.DefaultView.RowFilter = If(cbPYear.Value.ToString() = "-2", "", "Period_Time_ = " & cbPYear.Value.ToString())
         tblSalaryDetail = tblSalary_Children.DefaultView.ToTable()
         Me.grdDetail.DataSource = tblSalaryDetail
         Call TELDARA.CoreLib.AutoSizeColumns(Me.grdDetail, Nothing, AutoSizeModeEnum.AllCells)
