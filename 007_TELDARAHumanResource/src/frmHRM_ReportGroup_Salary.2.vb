@@ -60,7 +60,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
             cboParent.ReadOnly = True
             txtReportGroupCode.ReadOnly = True
             txtReportGroupName.ReadOnly = True
-            chkAllowExportExcel.Enabled = True
+            chkAllowExportExcel.Enabled = False
             ErrorProvider1.Clear()
             SetButtonVisible(True, btnAdd, btnEdit, btnDelete, btnRefresh, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetButtonVisible(False, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
