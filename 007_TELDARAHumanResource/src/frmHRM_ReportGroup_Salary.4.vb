@@ -51,11 +51,11 @@ Partial Public Class frmHRM_ReportGroup_Salary
 
                 ' The parent is checked first against the selected node, then against that
                 ' node's parent. Only otherwise is the whole tree searched.
-                If cboParentGroup.SelectedValue = tvwGroups.SelectedItem("GROUP_ID") Then
+                If tvwGroups.SelectedNode IsNot Nothing AndAlso cboParentGroup.SelectedValue = tvwGroups.SelectedItem("GROUP_ID") Then
                     tvwGroups.SelectedNode.Nodes.Add(tnNew)
                     tvwGroups.SelectedNode.Expand()
                     RememberGroup(tvwGroups.SelectedItem("GROUP_ID"))
-                ElseIf tvwGroups.SelectedNode.Parent IsNot Nothing AndAlso cboParentGroup.SelectedValue = tnParent.Row("GROUP_ID") Then
+                ElseIf tvwGroups.SelectedNode IsNot Nothing AndAlso tvwGroups.SelectedNode.Parent IsNot Nothing AndAlso cboParentGroup.SelectedValue = tnParent.Row("GROUP_ID") Then
                     tvwGroups.SelectedNode.Parent.Nodes.Add(tnNew)
                     tvwGroups.SelectedNode.Parent.Expand()
                     RememberGroup(tnParent.Row("GROUP_ID"))
@@ -79,6 +79,10 @@ Partial Public Class frmHRM_ReportGroup_Salary
             If _dtMembers.Rows.Count > 0 Then
                 chkHasMembers.Checked = True
                 _bit9RunningGroups.HasMember = True
+            End If
+
+            If tvwGroups.SelectedNode.Parent IsNot Nothing Then
+                iOldParentID = CInt(CType(tvwGroups.SelectedNode.Parent, TreeNodeEx).Row("GROUP_ID"))
             End If
 
             _bit9RunningGroups.Update()
