@@ -76,19 +76,18 @@ Partial Public Class frmHRM_ReportGroup_Salary
 				' account.
 				drList("tml_Account") = Me.UserInfo.UserName
 				'Join Data
-				drList("ID") = grdData(grdData.Row, "ID")
-				drList("KRy") = grdData(grdData.Row, "KRy")
-				drList("KRow") = grdData(grdData.Row, "KRow")
-				drList("KCol") = grdData(grdData.Row, "KCol")
-				drList("KCod") = grdData(grdData.Row, "KCod")
-				drList("Sht_ID") = grdData(grdData.Row, "Sht_ID")
-				drList("Rpr_ID") = grdData(grdData.Row, "Rpr_ID")
-				drList("Pst_ID") = grdData(grdData.Row, "Pst_ID")
-				drList("tml_GrpId") = grdData(grdData.Row, "tml_GrpId")
-				drList("Obj_ID") = grdData(grdData.Row, "Obj_ID")
-				drList("tml_Active") = grdData(grdData.Row, "tml_Active")
+				drList("ID") = grdData(aRow, "ID")
+				drList("KRy") = grdData(aRow, "KRy")
+				drList("KRow") = grdData(aRow, "KRow")
+				drList("KCol") = grdData(aRow, "KCol")
+				drList("KCod") = grdData(aRow, "KCod")
+				drList("Sht_ID") = grdData(aRow, "Sht_ID")
+				drList("Rpr_ID") = grdData(aRow, "Rpr_ID")
+				drList("Pst_ID") = grdData(aRow, "Pst_ID")
+				drList("tml_GrpId") = grdData(aRow, "tml_GrpId")
+				drList("Obj_ID") = grdData(aRow, "Obj_ID")
+				drList("tml_Active") = grdData(aRow, "tml_Active")
 				dt_Templates.Rows.Add(drList)
-				grdData.RemoveItem(grdData.Row)
 			End If
 			aRow = aRow - 1
 		End While
@@ -124,9 +123,9 @@ Partial Public Class frmHRM_ReportGroup_Salary
 				sValue = InputString.Substring(iStart + Len(_StartNode) - 1, iEnd - iStart - Len(_EndNode) + 1)
 				sValue = _StartNode & sValue & _EndNode
 				InputString = InputString.Replace(sValue, _StartNode & _NodeNewValue & _EndNode)
-				' The next search starts after the old end position, measured before the
-				' replacement changed the length.
-				iStart = InStr(iEnd + 1, InputString, _StartNode, CompareMethod.Binary)
+				' The next search starts after the replaced section, measured in the new
+				' string.
+				iStart = InStr(iStart + Len(_StartNode) + Len(_NodeNewValue) + Len(_EndNode), InputString, _StartNode, CompareMethod.Binary)
 				iEnd = InStr(iStart + 1, InputString, _EndNode, CompareMethod.Binary)
 			End While
 			Return InputString
@@ -169,7 +168,7 @@ Partial Public Class frmHRM_ReportGroup_Salary
 				End If
 				sValue = _StartNode & sValue & _EndNode
 				InputString = InputString.Replace(_StartNode & sNode & _EndNode, sValue)
-				iStart = InStr(iEnd + 1, InputString, _StartNode, CompareMethod.Binary)
+				iStart = InStr(iStart + Len(sValue), InputString, _StartNode, CompareMethod.Binary)
 				iEnd = InStr(iStart + 1, InputString, _EndNode, CompareMethod.Binary)
 			End While
 			Return InputString
