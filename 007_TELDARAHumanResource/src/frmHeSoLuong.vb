@@ -146,11 +146,11 @@ Public Class frmHeSoLuong
     End Sub
 
     Private Sub frmHeSoLuong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        ' F12 and F10 act only while editing, when btnAdd is hidden. F8, F3 and F4 act only while
-        ' browsing, when btnCancel is hidden. This relies on KeyPreview being set on the form.
+        ' F12 acts only while editing (btnAdd hidden), F10 in either mode. F8, F3 and F4 act only
+        ' while browsing (btnCancel hidden). This relies on KeyPreview being set on the form.
         If e.KeyCode = Keys.F12 And Not btnAdd.Visible Then
             btnSave_Click(btnSave, e)
-        ElseIf e.KeyCode = Keys.F10 And Not btnAdd.Visible Then
+        ElseIf e.KeyCode = Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
         ElseIf e.KeyCode = Keys.F8 And Not btnCancel.Visible Then
             btnDelete_Click(btnDelete, e)
@@ -276,7 +276,8 @@ Public Class frmHeSoLuong
             c1gList.FinishEditing()
             Me.BindingContext(dt).EndCurrentEdit()
             If Not ValidInput() Then Exit Sub
-            If Db.UpdateAdapter("HU_HESO_LUONG", dt, Nothing) > 0 Then
+            iCount = CInt(Db.UpdateAdapter("HU_HESO_LUONG", dt, Nothing))
+            If iCount > 0 Then
                 Fx.Alert("Cập nhật dữ liệu thành công!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 c1gList_Load()
             Else
