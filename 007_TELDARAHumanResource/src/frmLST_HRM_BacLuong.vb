@@ -153,7 +153,9 @@ Public Class frmLST_HRM_BacLuong
         End If
 
         _Table = _Bac_Luong.LoadTable()
+        Dim mCurrentItem As Integer = _CurrentItem
         lsvList.Items.Clear()
+        _CurrentItem = mCurrentItem
         Me.ActionState = 0
 
         If _Table.Rows.Count > 0 Then
@@ -214,14 +216,14 @@ Public Class frmLST_HRM_BacLuong
     End Sub
 
     Private Sub frmLST_HRM_BacLuong_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        ' The visibility of btnAdd and btnCancel doubles as the mode test. F12 and F10 act only in
-        ' add/edit mode; F8, F3 and F4 act only in view mode.
+        ' The visibility of btnAdd and btnCancel doubles as the mode test. F12 acts only in
+        ' add/edit mode; F10, F8, F3 and F4 act only in view mode.
         If e.KeyCode = Keys.F12 And Not btnAdd.Visible Then
             btnSave_Click(btnSave, e)
             Exit Sub
         End If
 
-        If e.KeyCode = Keys.F10 And Not btnAdd.Visible Then
+        If e.KeyCode = Keys.F10 And Not btnCancel.Visible Then
             btnClose_Click(btnClose, e)
             Exit Sub
         End If
