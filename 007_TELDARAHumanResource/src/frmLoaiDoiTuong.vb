@@ -102,14 +102,14 @@ Public Class frmLoaiDoiTuong
             Next
             If nEmpty > 0 Then
                 ' A row with every key blank is dropped, except the add-new row, which is kept. A
-                ' row with only some keys blank is reported by grid index plus one, followed by
-                ' the missing captions.
+                ' row with only some keys blank is reported by the same row number as the
+                ' duplicate check, followed by the missing captions.
                 If nEmpty = cKey.Length Then
                     If Not Me.c1gList.Rows(iRowCount).IsNew Then
                         Me.c1gList.RemoveItem(iRowCount)
                     End If
                 ElseIf cCDErr <> "" Then
-                    cErr = cErr & "" & CStr(iRowCount + 1) & "" & cCDErr
+                    cErr = cErr & "" & CStr(iRowCount - Me.c1gList.Rows.Fixed + 1) & "" & cCDErr
                 End If
             End If
         Next
@@ -138,13 +138,13 @@ Public Class frmLoaiDoiTuong
     End Sub
 
     Private Sub frmLoaiDoiTuong_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' F12 and F10 work only in edit mode (Add hidden). F8, F3 and F4 work only in view mode
-        ' (Cancel hidden).
+        ' F12 works only in edit mode (Add hidden), F10 in either mode. F8, F3 and F4 work only in
+        ' view mode (Cancel hidden).
         If e.KeyCode = Keys.F12 And Not btnAdd.Visible Then
             btnSave_Click(btnSave, e)
             Exit Sub
         End If
-        If e.KeyCode = Keys.F10 And Not btnAdd.Visible Then
+        If e.KeyCode = Keys.F10 And btnClose.Visible Then
             btnClose_Click(btnClose, e)
             Exit Sub
         End If
