@@ -19,7 +19,7 @@ Partial Public Class frmPrint_Luong_BP
         dtb = GetDataTable("", False)
         If dtb.Rows.Count > 0 Then
             ' Sizing the grid to the table keeps grid row i matched to table row i; with no rows
-            ' the grid is left as it was.
+            ' the grid is emptied.
             gridDetail.Rows.Count = dtb.Rows.Count
             For i = 0 To dtb.Rows.Count - 1
                 row = gridDetail.Rows(i)
@@ -36,6 +36,8 @@ Partial Public Class frmPrint_Luong_BP
 
                 row = Nothing
             Next
+        Else
+            gridDetail.Rows.Count = 0
         End If
 
         InitControls()
@@ -134,7 +136,7 @@ Partial Public Class frmPrint_Luong_BP
             ' Ticking the current row clears the tick on every other row, so only one unit is
             ' chosen at a time; an unticked current row leaves Great_Id unchanged.
             If grid.Rows(grid.Row).Item("") = True Then
-                Great_Id = "" & grid.Rows(grid.Row).Item(COL_Diem_tu_chamcong) & ""
+                Great_Id = "" & grid.Rows(grid.Row).Item(COL_BP_danhgia_id) & ""
                 For i As Integer = 0 To grid.Rows.Count - 1
                     If i <> grid.Row Then
                         grid.Rows(i).Item("") = False
