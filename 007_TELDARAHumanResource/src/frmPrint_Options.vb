@@ -199,8 +199,7 @@ Public Class frmPrint_Options
                     Case LOAI_HD.TV
                         .RPT_NAME = UCase("DanhSachQuaTrinhHopDong_ThuViec")
                         .FILE_NAME = Application.StartupPath & ""
-                    Case LOAI_HD.HDKHOAN
-                    Case LOAI_HD.NONE
+                    Case LOAI_HD.HDKHOAN, LOAI_HD.NONE
                         .RPT_NAME = UCase("DanhSachQuaTrinhHopDong")
                         .FILE_NAME = Application.StartupPath & ""
                     Case LOAI_HD.MV
