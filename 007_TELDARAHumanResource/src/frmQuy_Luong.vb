@@ -51,7 +51,6 @@ Partial Public Class frmQuy_Luong
     Public Sub New(ByVal m_ID_DT As Integer, ByVal mID_BP As Integer, ByVal mID_DV As Integer)
         InitializeComponent()
         m_ID_BP = mID_BP
-        Me.m_ID_BP = m_ID_DT
         m_ID_DV = mID_DV
     End Sub
 
