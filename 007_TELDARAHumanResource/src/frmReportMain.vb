@@ -167,7 +167,7 @@ Public Class frmReportMain
         odt = mobj.dt.Copy
         Try
             For Each Column As System.Data.DataColumn In mobj.dt.Columns
-                ' Only String columns are converted. DBNull, numeric and date values in them
+                ' Only String columns are converted. DBNull values in them
                 ' become empty text.
                 If Type.GetTypeCode(Column.DataType) = TypeCode.String Then
                     For i As Integer = 0 To mobj.dt.Rows.Count - 1
@@ -214,7 +214,7 @@ Public Class frmReportMain
                     Me.RPTS.SetValue(c1r_, ii)
                     ii += 1
                 Next
-                ' Company details go only into RPT, so the reports built into RPTS get none.
+                ' Company details go into RPT and into every report built into RPTS.
                 Me.LOAD_COMPANY_INFO()
             ElseIf Not mobj.dt Is Nothing Then
                 Me.RPT.Load(Me.FILE_NAME, Me.RPT_NAME)
@@ -245,21 +245,26 @@ Public Class frmReportMain
     Private Sub LOAD_COMPANY_INFO()
         Try
             If Me.COMPANY_ROW Is Nothing Then Exit Sub
-            If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_5")) Then
-                LOAD_DATA_TO_FIELD(Me.RPT, "UNREADABLE_6", CStr(Me.COMPANY_ROW("UNREADABLE_5")))
-            End If
-            If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_7")) Then
-                LOAD_DATA_TO_FIELD(Me.RPT, "UNREADABLE_8", CStr(Me.COMPANY_ROW("UNREADABLE_7")))
-            End If
-            If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_9")) Then
-                LOAD_DATA_TO_FIELD(Me.RPT, "UNREADABLE_10", CStr(Me.COMPANY_ROW("UNREADABLE_9")))
-            End If
-            If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_11")) Then
-                LOAD_DATA_TO_FIELD(Me.RPT, "UNREADABLE_12", CStr(Me.COMPANY_ROW("UNREADABLE_11")))
-            End If
-            If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_13")) Then
-                LOAD_DATA_TO_FIELD(Me.RPT, "UNREADABLE_14", CStr(Me.COMPANY_ROW("UNREADABLE_13")))
-            End If
+            Dim targets As New List(Of C1.C1Report.C1Report)
+            targets.Add(Me.RPT)
+            If Not Me.RPTS Is Nothing Then targets.AddRange(Me.RPTS)
+            For Each target As C1.C1Report.C1Report In targets
+                If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_5")) Then
+                    LOAD_DATA_TO_FIELD(target, "UNREADABLE_6", CStr(Me.COMPANY_ROW("UNREADABLE_5")))
+                End If
+                If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_7")) Then
+                    LOAD_DATA_TO_FIELD(target, "UNREADABLE_8", CStr(Me.COMPANY_ROW("UNREADABLE_7")))
+                End If
+                If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_9")) Then
+                    LOAD_DATA_TO_FIELD(target, "UNREADABLE_10", CStr(Me.COMPANY_ROW("UNREADABLE_9")))
+                End If
+                If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_11")) Then
+                    LOAD_DATA_TO_FIELD(target, "UNREADABLE_12", CStr(Me.COMPANY_ROW("UNREADABLE_11")))
+                End If
+                If Not IsDBNull(Me.COMPANY_ROW("UNREADABLE_13")) Then
+                    LOAD_DATA_TO_FIELD(target, "UNREADABLE_14", CStr(Me.COMPANY_ROW("UNREADABLE_13")))
+                End If
+            Next
         Catch ex As Exception
             Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
@@ -343,8 +348,7 @@ Public Class frmReportMain
             If Not mrpt Is Nothing Then
                 ' A field name the report lacks is skipped silently.
                 If mrpt.Fields.Contains(strFieldName) Then
-                    ' The value passes through TextToAsc, so a numeric or date company value is
-                    ' written as empty text.
+                    ' The value passes through TextToAsc before it is written.
                     mrpt.Fields(strFieldName).Text = TextToAsc(strFieldValue)
                 End If
             End If
@@ -361,7 +365,7 @@ Public Class frmReportMain
             If IsDBNull(str) Then
                 Return str1
             End If
-            If str = "" Or IsNumeric(str) Or IsDate(str) Then
+            If str = "" Then
                 Return str1
             End If
             Dim cvAsc As Integer()
