@@ -4,6 +4,7 @@ Partial Public Class frmReport_Options
     Shared StrTableName As String = Application.StartupPath & "\Config"
     Shared tblConfig As New DataTable
     Shared _TuyChonIn As Options_Print
+    Private _TuyChonInTruoc As Options_Print
     Public Enum Options_Print
         None
         ID_DV
@@ -25,6 +26,7 @@ Partial Public Class frmReport_Options
     End Property
 
     Private Sub frmReport_Options_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        _TuyChonInTruoc = _TuyChonIn
         C1hienthi.BackupCaption()
         LoadGridLayout()
         If tblConfig IsNot Nothing Then
@@ -120,6 +122,7 @@ Partial Public Class frmReport_Options
     Private Sub btnHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHuy.Click
         If Me.Owner IsNot Nothing Then Me.Owner.Activate()
         tblConfig.RejectChanges()
+        _TuyChonIn = _TuyChonInTruoc
         Me.Close()
     End Sub
 #End Region
