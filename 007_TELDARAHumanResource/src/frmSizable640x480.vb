@@ -49,7 +49,7 @@ Partial Public Class frmSizable640x480
             Dim fpath As String = folderLog & "\logxuat.xml"
             If Not System.IO.Directory.Exists(folderLog) Then
                 System.IO.Directory.CreateDirectory(folderLog)
-                System.IO.File.Create(fpath)
+                System.IO.File.Create(fpath).Close()
             Else
                 Dim ds As New DataSet
                 ds.ReadXml(fpath)
@@ -76,7 +76,7 @@ Partial Public Class frmSizable640x480
             System.IO.Directory.GetDirectories(folderLog)
 
         Catch ex As Exception
-            Fx.ThongBao("", MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
+            Fx.ThongBao("" & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         End Try
     End Sub
 
