@@ -24,7 +24,7 @@ Partial Public Class frmThiet_lap_tinh_luong_BP
                 StartUp(True)
             End If
         Catch ex As Exception
-
+            ShowMessage(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
         End Try
     End Sub
     Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
