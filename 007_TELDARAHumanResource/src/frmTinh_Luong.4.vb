@@ -143,10 +143,11 @@ Partial Public Class frmTinh_Luong
                         st1 = Split(CStr(dtbChiTiet.Rows(0)("")), "")
                         If st1.Length > 0 Then
                             For j As Integer = 0 To st1.Length - 1
-                                ' Each item must contain the separator, because st(1) is read
-                                ' without a length check.
+                                ' Items without the separator are skipped.
                                 st = Split(st1(j), "")
-                                CapNhatKhoanThuNhapKhac(Trim(st(0)), Trim(st(1)), CStr(dtbNhanVien.Rows(i)("")))
+                                If st.Length > 1 Then
+                                    CapNhatKhoanThuNhapKhac(Trim(st(0)), Trim(st(1)), CStr(dtbNhanVien.Rows(i)("")))
+                                End If
                             Next
                         End If
                     End If
