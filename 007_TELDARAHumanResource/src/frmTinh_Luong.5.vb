@@ -78,7 +78,7 @@ Partial Public Class frmTinh_Luong
         sCommand.Parameters.Add(pMaDonVi)
 
         Try
-            sCommand.ExecuteReader()
+            sCommand.ExecuteNonQuery()
 
         Catch ex As Exception
             ' Any failure of the procedure is shown as a message and not rethrown, so the caller
