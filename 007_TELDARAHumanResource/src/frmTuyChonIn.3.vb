@@ -50,19 +50,20 @@ Partial Public Class frmTuyChonIn
                         X = Nothing
                         MyInt = 0
                     End If
-                Case TUY_CHON.ID_DT : Dim MyInt As Integer = 0
+                Case TUY_CHON.ID_DT : Dim MyInt As Integer = 0 : Dim X(-1) As String
                     For Each ROD As C1.Win.C1FlexGrid.Row In flgDT.Rows
                         ' Row 0 is the grid's header row.
                         If ROD.Index > 0 Then
                             If ROD(KEY_DT.IS_DT_DAC_BIET) = True Then
                                 ' Grows by one slot and keeps earlier entries; for example, length
                                 ' 2 becomes 3.
-                                ReDim Preserve arrDataHR(arrDataHR.Length)
-                                AddtoArr(arrDataHR, ROD(KEY_DT.MA_NV).ToString, MyInt)
+                                ReDim Preserve X(X.Length)
+                                AddtoArr(X, ROD(KEY_DT.MA_NV).ToString, MyInt)
                                 MyInt += 1
                             End If
                         End If
                     Next
+                    If X.Length > 0 Then ArrNV = X
                     MyInt = 0
             End Select
         Catch ex As Exception
