@@ -92,12 +92,13 @@ Partial Public Class frmTuyChonIn
                     Else
                         Dim frmNghiViec As New DanhSachNghiViecReportForm
                         mTuNgayNghiViec = DateTime.MinValue
-                        mTuNgayNghiViec = DateTime.MinValue
+                        mDenNgayNghiViec = DateTime.MinValue
                         ' mHuyIn is reset before the dialog opens, so a cancel from an earlier
                         ' run does not stop this one.
                         mHuyIn = False
                         frmNghiViec.dlgNgayThoiViec = New DanhSachNghiViecReportForm.NgayThoiViec(AddressOf Get_DateTime_NghiViec)
                         frmNghiViec.ShowDialog(Me)
+                        frmNghiViec.Dispose()
                         ' A cancel leaves the method without any message.
                         If mHuyIn Then
                             Exit Sub
