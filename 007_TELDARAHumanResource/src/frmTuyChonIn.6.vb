@@ -117,7 +117,7 @@ Partial Public Class frmTuyChonIn
                         Case TUY_CHON.ID_DT
                             If DTG.CoLuaChon AndAlso DTG.DaChonDanhSach Then Exit Sub
                             For Each itm As C1.Win.C1FlexGrid.Row In c1gDanhSach.Rows
-                                itm.Item("Checked") = True
+                                If itm.Index >= c1gDanhSach.Rows.Fixed Then itm.Item("Checked") = True
                             Next
                             DTG.DaChonDanhSach = True
                     End Select
@@ -144,7 +144,7 @@ Partial Public Class frmTuyChonIn
                         Case TUY_CHON.ID_DT
                             If DTG.CoLuaChon AndAlso Not DTG.DaChonDanhSach Then Exit Sub
                             For Each itm As C1.Win.C1FlexGrid.Row In c1gDanhSach.Rows
-                                itm.Item("Checked") = False
+                                If itm.Index >= c1gDanhSach.Rows.Fixed Then itm.Item("Checked") = False
                             Next
                             DTG.DaChonDanhSach = False
                         Case TUY_CHON.NONE, TUY_CHON.THONG_TIN_KHAC
