@@ -146,7 +146,7 @@ Partial Class frm_BHXH_BHYT
         Me.cmbID_DT.GridLineVertical = False
         Me.cmbID_DT.IsBusy = False
         Me.cmbID_DT.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.Manual
-        Me.cmbID_DT.Location = New System.Drawing.Point(140, 68)
+        Me.cmbID_DT.Location = New System.Drawing.Point(140, 41)
         Me.cmbID_DT.LockItem = False
         Me.cmbID_DT.ManagingFastMouseMoving = True
         Me.cmbID_DT.ManagingFastMouseMovingInterval = 30
@@ -174,7 +174,7 @@ Partial Class frm_BHXH_BHYT
         Me.cmbID_BP.GridLineVertical = False
         Me.cmbID_BP.IsBusy = False
         Me.cmbID_BP.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.Manual
-        Me.cmbID_BP.Location = New System.Drawing.Point(140, 41)
+        Me.cmbID_BP.Location = New System.Drawing.Point(140, 17)
         Me.cmbID_BP.LockItem = False
         Me.cmbID_BP.ManagingFastMouseMoving = True
         Me.cmbID_BP.ManagingFastMouseMovingInterval = 30
@@ -189,7 +189,7 @@ Partial Class frm_BHXH_BHYT
         Me.dtmTuNgay.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.dtmTuNgay.CustomFormat = "dd/MM/yyyy"
         Me.dtmTuNgay.FormatType = C1.Win.C1Input.FormatTypeEnum.CustomFormat
-        Me.dtmTuNgay.Location = New System.Drawing.Point(140, 17)
+        Me.dtmTuNgay.Location = New System.Drawing.Point(140, 68)
         Me.dtmTuNgay.Name = "dtmTuNgay"
         Me.dtmTuNgay.Size = New System.Drawing.Size(154, 19)
         Me.dtmTuNgay.TabIndex = 4
