@@ -100,7 +100,7 @@ Inherits TELDARA.CoreLib.FormBase16
         cmbID_BP.ValueMember = ""
         cmbID_BP.Datasource = New BoPhanClass().LoadTableByDonVi(28)
         If cmbID_BP.Items.Count > 0 Then
-            cmbID_BP.SelectedIndex = 1
+            cmbID_BP.SelectedIndex = 0
             cmbID_BP.Items.Add("")
             cmbID_DT.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.Manual
             cmbID_DT.DataColumns = New String() {"NAME_DT", "CAP_QUAN_LY"}
