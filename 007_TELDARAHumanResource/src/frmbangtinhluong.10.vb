@@ -14,6 +14,7 @@ Partial Public Class frmbangtinhluong
 #Region "Const"
     Private mVouchers As bit2NhanSuBangLuong_v1
     Private mThangTruoc As Integer
+    Private mNamTruoc As Integer
     Private mDtDetail As DataTable
     Private mDtDetailTinhLuong As DataTable
     Private mDtMain As DataTable
@@ -30,9 +31,9 @@ Partial Public Class frmbangtinhluong
     End Sub
 
     Private Sub c1dThang_Nam_Validating(sender As Object, e As CancelEventArgs) Handles c1dThang_Nam.Validating
-        ' Only the month is compared, so the grid reloads only when the month differs from the
+        ' The month and year are compared, so the grid reloads only when either differs from the
         ' last one loaded.
-        If Month(CDate(c1dThang_Nam.Value)) = mThangTruoc Then
+        If Month(CDate(c1dThang_Nam.Value)) = mThangTruoc AndAlso Year(CDate(c1dThang_Nam.Value)) = mNamTruoc Then
             Exit Sub
         End If
         DisableBlackForm(Me, True)
@@ -42,9 +43,10 @@ Partial Public Class frmbangtinhluong
         mDtMain = Nothing
         mDtTableThuNhapCaNhan = Nothing
         load_DSBangLuong()
-        ' The month is recorded only after the reload, so leaving the same month again skips the
-        ' reload.
+        ' The month and year are recorded only after the reload, so leaving the same month and
+        ' year again skips the reload.
         mThangTruoc = Month(CDate(c1dThang_Nam.Value))
+        mNamTruoc = Year(CDate(c1dThang_Nam.Value))
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -91,7 +93,7 @@ Partial Public Class frmbangtinhluong
             For j As Integer = 1 To mGrid.Rows.Count - 1
                 If dtData.Rows(i)("") = mGrid(j, "") Then
                     For k As Integer = 0 To dtData.Columns.Count - 1
-                        mGrid(j, dtData.Columns(k).ColumnName) = CStr(dtData.Rows(i)(k))
+                        mGrid(j, dtData.Columns(k).ColumnName) = Convert.ToString(dtData.Rows(i)(k))
                     Next
                 End If
             Next
@@ -157,6 +159,9 @@ Partial Public Class frmbangtinhluong
     End Sub
 
     Private Sub mGrid_Paint(sender As Object, e As System.EventArgs)
+        If mGrid.Editor Is Nothing Then
+            Exit Sub
+        End If
         Dim graphicsMain As Graphics = mGrid.CreateGraphics
 
         Dim sf As New System.Drawing.StringFormat
@@ -164,6 +169,8 @@ Partial Public Class frmbangtinhluong
         Dim _width As System.Int32 = mGrid.Cols(mGrid.Col).Width - 2
         Dim _value As System.String = mGrid.Editor.Text
         Dim sz As System.Drawing.SizeF = graphicsMain.MeasureString(_value, mGrid.Font, _width, sf)
+        sf.Dispose()
+        graphicsMain.Dispose()
         Dim _row As Row = mGrid.Rows(mGrid.Row)
         ' The row only grows to fit the editor text and never shrinks. For example, text measured
         ' 30 high sets a 20-high row to 34.
