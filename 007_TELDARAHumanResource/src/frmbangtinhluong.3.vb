@@ -65,10 +65,12 @@ Partial Public Class frmbangtinhluong
                         Phep_N = tb_PhepN.Rows(0).Item("Phep_Nam_Truoc_Chuyen")
                     End If
                     Dim Phep_M As Integer
-                    ' Worked example: Phep_N = 12 gives DivRem quotient 2, so (12 - 2) / 5 = 2
-                    ' extra days. CInt rounds any fraction, and the remainder that DivRem writes
-                    ' into Phep_M is overwritten.
-                    Phep_M = CInt((Phep_N - Math.DivRem(Phep_N, 5, Phep_M)) / 5)
+                    ' Worked example: Phep_N = 12 gives DivRem remainder 2, so (12 - 2) / 5 = 2
+                    ' extra days. The subtraction leaves a multiple of five, so CInt has no
+                    ' fraction to round.
+                    Dim Phep_R As Integer
+                    Math.DivRem(Phep_N, 5, Phep_R)
+                    Phep_M = CInt((Phep_N - Phep_R) / 5)
                     ' The first row of the leave parameters must exist. Its base day count plus
                     ' the carried-over bonus becomes the new yearly balance.
                     daPhep.Insert_Nam_DoiTuong(ID_DT, nam, Ngay_Phep_Thang_Nay, tb_Phepqua.Rows(0).Item("So_Ngay_Phep") + Phep_M)
