@@ -39,7 +39,7 @@ Partial Public Class frmbangtinhluong
         Get_SoCotNgay()
         colCount = Get_SoDong() + 4
 
-        ' Grid row i lands on sheet row iRow + i, so grid row 1 goes to row 6.
+        ' The n-th exported grid row lands on sheet row iRow + n, so the first goes to row 6.
         iRow = 5 ' Ka bat dau viet dong tiep theo
         If eApp.Workbooks.Count > 0 Then
             eApp.Sheets(ws.Name).Select()
@@ -61,20 +61,23 @@ Partial Public Class frmbangtinhluong
 
             'Viết dữ liệu
             jCol = 0
-            For i = 1 To Get_SoDong()
+            Dim iOut As Integer = 0
+            For i = 1 To grdMaster.Rows.Count - 1
+                If grdMaster.Rows(i)("") = 0 Then Continue For
+                iOut = iOut + 1
                 ' Columns 0 and the last one are skipped. Column A holds the row number, so the
                 ' k-th visible column goes to sheet column k + 1.
                 For j = 1 To grdMaster.Cols.Count - 2
                     If grdMaster.Cols(j).Visible Then
                         jCol = jCol + 1
                         If UCase(grdMaster.Cols(j).DataType.ToString) = "" And Not IsNothing(grdMaster(i, j)) Then
-                            eApp.Cells(iRow + i, jCol + 1).Value = Format(grdMaster(i, j), "")
+                            eApp.Cells(iRow + iOut, jCol + 1).Value = Format(grdMaster(i, j), "")
                         Else
-                            eApp.Cells(iRow + i, jCol + 1).Value = grdMaster(i, j).ToString
+                            eApp.Cells(iRow + iOut, jCol + 1).Value = Convert.ToString(grdMaster(i, j))
                         End If
                     End If
                 Next
-                eApp.Cells(iRow + i, 1).Value = i
+                eApp.Cells(iRow + iOut, 1).Value = iOut
                 ' Reset for every row so each row starts again in column B.
                 jCol = 0
             Next
