@@ -131,7 +131,7 @@ Partial Public Class frmbangtinhluong
                     If Kieu_Nhap = 0 Then
                         dtChange.Rows(iRow)("Trang_Thai") = 1
                         dtChange.Rows(iRow)("ID_NV_Goc") = dtChange.Rows(iRow)("ID_NV")
-                        If ctrList.Rows(iRow + 1).ToString() = "" Then
+                        If IsDBNull(dtChange.Rows(iRow)("Ghi_Chu")) OrElse dtChange.Rows(iRow)("Ghi_Chu").ToString() = "" Then
                             dtChange.Rows(iRow)("Ghi_Chu") = ""
                         End If
                     End If
