@@ -167,7 +167,7 @@ Public Class lstBH_CLS
             ' The zero-or-negative argument falls back to the instance ID exactly as in Load.
             args(0) = New CoreLib.DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, Me.ID_DT), False)
             _result = CoreLib.Db.Execute(sSQL, args, False)
-            CoreLib.LogHelper.SaveToDB(40, "HRM_BHXH: " & Me.ID_DT, "", "", "", "")
+            CoreLib.LogHelper.SaveToDB(40, "HRM_BHXH: " & CInt(IIf(ID_DT > 0, ID_DT, Me.ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogManager.LogService.Error(MethodBase.GetCurrentMethod.Name, ex)
             CoreLib.Fx.Alert(CoreLib.App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
