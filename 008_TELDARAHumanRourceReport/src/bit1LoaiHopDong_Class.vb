@@ -144,7 +144,7 @@ Public Class bit1LoaiHopDong_Class
             Dim arrParam(0) As DbParameter
             arrParam(0)=New DbParameter(c_P_ID_HDONG,IIf(ID_HDONG>0,ID_HDONG, pID_HDONG), False)
             ret=Db.Execute(strSQL, arrParam, False)
-            LogHelper.SaveToDB(40, "ID_HDONG:" & pID_HDONG.ToString(), "", "", "", "")
+            LogHelper.SaveToDB(40, "ID_HDONG:" & CStr(IIf(ID_HDONG>0,ID_HDONG, pID_HDONG)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
