@@ -486,7 +486,7 @@ Public Class bit2NhanSuHoSo_Class
             dpc(29) = New DbParameter("@GHICHU_CHEDO", pGHICHU_CHEDO, False)
 
             result = Db.Execute(strSql, dpc, False)
-            EmployeeId = CInt(Db.ExecuteScalar("SELECT scope_identity()", False))
+            EmployeeId = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
             LogHelper.SaveToDB(21, "THEM THONG TIN HO SO: " & EmployeeId, "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
@@ -562,7 +562,7 @@ Public Class bit2NhanSuHoSo_Class
             Dim dpc As DbParameter() = New DbParameter(0) {}
             dpc(0) = New DbParameter("@ID_DT", IIf(ID_DT > 0, ID_DT, _ID_DT), False)
             result = Db.Execute(strSql, dpc, False)
-            LogHelper.SaveToDB(40, "XOA THONG TIN HO SO: " & EmployeeId, "", "", "", "")
+            LogHelper.SaveToDB(40, "XOA THONG TIN HO SO: " & CInt(IIf(ID_DT > 0, ID_DT, _ID_DT)), "", "", "", "")
         Catch ex As Exception
             LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -601,13 +601,13 @@ Public Class bit2NhanSuHoSo_Class
 
         ' Each condition is switched off when its parameter is NULL. A NULL code matches any code,
         ' and a NULL ID excludes no row.
-        strSql = "EXISTS(SELECT ID_DT FROM TELDARA_HR_HoSo " & _
-                                "WHERE (MA_DT = @MA_DT OR @MA_DT IS Null) AND (ID_DT <> @ID_DT OR @ID_DT IS Null))"
+        strSql = "SELECT CASE WHEN EXISTS(SELECT ID_DT FROM TELDARA_HR_HoSo " & _
+                                "WHERE (MA_DT = @MA_DT OR @MA_DT IS Null) AND (ID_DT <> @ID_DT OR @ID_DT IS Null)) THEN 1 ELSE 0 END"
         Try
             Dim dpc As DbParameter() = New DbParameter(1) {}
             ' An empty MA_DT argument falls back to the code already held in _MA_DT.
             dpc(0) = New DbParameter("@MA_DT", IIf(DataHelper.IsEmpty(MA_DT), _MA_DT, MA_DT), False)
-            dpc(1) = New DbParameter("@ID_DT", IIf(DataHelper.IsEmpty(ExID_DT), ExID_DT, _ID_DT), False)
+            dpc(1) = New DbParameter("@ID_DT", IIf(DataHelper.IsEmpty(ExID_DT), _ID_DT, ExID_DT), False)
             If CInt(Db.ExecuteScalar(strSql, dpc, False)) > 0 Then
                 result = True
             End If
