@@ -307,7 +307,7 @@ Public Class clsSYS_ReportMains
             Dim Params(0) As DbParameter
             Params(0) = New DbParameter("ReportID", IIf(ReportID > 0, ReportID, pReportID), False)
             RowsAffected = Db.Execute(strSQL, Params, False)
-            LogHelper.SaveToDB(40, "ReportID = " & pReportID, "", "", "", "")
+            LogHelper.SaveToDB(40, "ReportID = " & IIf(ReportID > 0, ReportID, pReportID), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -559,7 +559,7 @@ Public Class clsSYS_ReportMains
         LoadGroupReport = Nothing
         Try
             Dim Params(0) As DbParameter
-            Params(0) = New DbParameter("ReportID", IIf(GroupID > 0, GroupID, pReportID), False)
+            Params(0) = New DbParameter("ReportID", IIf(GroupID > 0, GroupID, pGroupID), False)
             LoadGroupReport = Db.LoadTable(strSQL, Params, False)
 
         Catch ex As Exception
@@ -579,7 +579,7 @@ Public Class clsSYS_ReportMains
             Dim Params(0) As DbParameter
             Params(0) = New DbParameter("GroupID", IIf(GroupID > 0, GroupID, pGroupID), False)
             RowsAffected = Db.Execute(strSQL, Params, False)
-            LogHelper.SaveToDB(40, "GroupID = " & pGroupID, "", "", "", "")
+            LogHelper.SaveToDB(40, "GroupID = " & IIf(GroupID > 0, GroupID, pGroupID), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
             Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
