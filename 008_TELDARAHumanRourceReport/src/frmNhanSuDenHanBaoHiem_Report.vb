@@ -110,12 +110,14 @@ Public Class frmNhanSuDenHanBaoHiem_Report
             Dim varTU_NGAY As String = ""
             ' Segments are appended in a fixed order: the two dates, then the contract type, which
             ' has no Tag check and is always added. Department and group follow only when chosen,
-            ' so an omitted department moves the group code into its place.
+            ' but an empty department segment is kept when a group is chosen so the group stays in place.
             varTU_NGAY = Fx.CrystalDate(C1dTU_NGAY.Value) & Fx.CrystalDate(c1dDEN_NGAY.Value) & "" & "_" & c1ddLOAI_HOP_DONG.Value.ToString() & ""
             ' Validated sets Tag to 0 when the box is emptied, so a cleared department is left out
             ' of the source string.
             If GetValue(c1ddBO_PHAN.Tag, 0) <> 0 Then
                 varTU_NGAY = varTU_NGAY & "_" & c1ddBO_PHAN.Value.ToString() & ""
+            ElseIf GetValue(c1ddDT.Tag, 0) <> 0 Then
+                varTU_NGAY = varTU_NGAY & "_" & ""
             End If
             If GetValue(c1ddDT.Tag, 0) <> 0 Then
                 varTU_NGAY = varTU_NGAY & "_" & c1ddDT.Value.ToString() & ""
