@@ -31,7 +31,7 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
 
     Private Sub LoadDepartments(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.ModalButtonClick
         Dim a As New TELDARA.Dictionary.BoPhanClass
-        a.SelectList(Me, sender, _departmentTable, "MA_LOAI_HD", "", Nothing, False, 0)
+        a.SelectList(Me, sender, _departmentTable, "MA_BP", "", Nothing, False, 0)
     End Sub
 
     Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.Validated
