@@ -28,16 +28,16 @@ Public Class frmNhanSuThongKeTheoDoTuoi_Report
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim _sofT As String = ""
-            ' The age filter is strict at both ends, so an age range of 20 to 30 keeps N1 values
-            ' 21 through 29 only.
+            ' The age filter is inclusive at both ends, so an age range of 20 to 30 keeps N1 values
+            ' 20 through 30.
             _sofT = "{tblTangNguoi_BangTinhTuoi.NAM_TUOI}='" & Year(c1ddNAM_TUOI.Value) & _
                 "'" & _
                 " and not isnull({tblTangNguoi_BangTinhTuoi.N1})" & _
                 " and not isnull({tblTangNguoi_BangTinhTuoi.NAM_TUOI})" & _
                 " and {tblTangNguoi_BangTinhTuoi.NAM_TUOI}" & _
                 "<='" & Year(c1ddNAM_TUOI.Value) & _
-                "' and ({tblTangNguoi_BangTinhTuoi.N1}>" & c1nTUOI_TU.Value & _
-                " and {tblTangNguoi_BangTinhTuoi.N1}<" & c1nTUOI_DEN.Value & _
+                "' and ({tblTangNguoi_BangTinhTuoi.N1}>=" & c1nTUOI_TU.Value & _
+                " and {tblTangNguoi_BangTinhTuoi.N1}<=" & c1nTUOI_DEN.Value & _
                 ")"
             ' Validated resets Tag to 0 when the box is emptied, so an empty department box adds
             ' no filter.
@@ -66,6 +66,7 @@ Public Class frmNhanSuThongKeTheoDoTuoi_Report
             Me.Cursor = Cursors.Default
             rpt.ShowPreview(Me)
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
