@@ -81,6 +81,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
@@ -103,6 +104,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
@@ -125,6 +127,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
@@ -147,6 +150,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
@@ -169,6 +173,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
@@ -191,6 +196,7 @@ Public Class frmReportNhanSuTongHop
                 Me.Cursor = Cursors.Default
                 objReports.ShowPreview(Me)
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
                 Fx.Alert(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             End Try
         End If
