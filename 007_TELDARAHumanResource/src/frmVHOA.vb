@@ -139,7 +139,7 @@ Public Class frmVHOA
             Case 0
                 Exit Sub
             Case 21
-                If voFUNC.Exist(voFUNC.MA_VHOA) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : ActionState = 31 : Exit Sub
+                If voFUNC.Exist(voFUNC.MA_VHOA) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
                 i = voFUNC.Insert()
             Case 31
                 ' In edit, the record's own id is passed along with the code for the duplicate
