@@ -180,7 +180,7 @@ Partial Class frmBC_LuongNoiVu
         Me.cmbID_BP.GridLineVertical = False
         Me.cmbID_BP.IsBusy = False
         Me.cmbID_BP.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.ComboBox
-        Me.cmbID_BP.Location = New System.Drawing.Point(140, 54)
+        Me.cmbID_BP.Location = New System.Drawing.Point(140, 22)
         Me.cmbID_BP.LockItem = False
         Me.cmbID_BP.ManagingFastMouseMoving = True
         Me.cmbID_BP.ManagingFastMouseMovingInterval = 30
@@ -195,7 +195,7 @@ Partial Class frmBC_LuongNoiVu
         Me.dtmTuNgay.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.dtmTuNgay.CustomFormat = "dd/MM/yyyy"
         Me.dtmTuNgay.FormatType = C1.Win.C1Input.FormatTypeEnum.CustomFormat
-        Me.dtmTuNgay.Location = New System.Drawing.Point(140, 22)
+        Me.dtmTuNgay.Location = New System.Drawing.Point(140, 54)
         Me.dtmTuNgay.Name = "dtmTuNgay"
         Me.dtmTuNgay.Size = New System.Drawing.Size(154, 19)
         Me.dtmTuNgay.TabIndex = 4
