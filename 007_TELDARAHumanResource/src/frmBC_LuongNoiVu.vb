@@ -89,7 +89,7 @@ Public Class frmBC_LuongNoiVu
         cmbID_BP.Datasource = New BoPhanClass().LoadTableByDonVi(28)
 
         If cmbID_BP.Items.Count > 0 Then
-            cmbID_BP.SelectedIndex = 1
+            cmbID_BP.SelectedIndex = 0
 
             cmbID_DT.LoadingType = TELDARA.Controls.BitsComboBox.enmDataSourceType.ComboBox
             cmbID_DT.DataColumns = New String() {"MA_NHOM", "TEN_NHOM"}
