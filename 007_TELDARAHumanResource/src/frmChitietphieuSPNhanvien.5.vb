@@ -28,7 +28,7 @@ Partial Public Class frmChitietphieuSPNhanvien
         With fgrdCT
             Select Case s
                 Case "M_THE", "M_CONGDOAN", "D_HESO"
-                    If .GetData(i.Row, "M_THE").ToString <> "" AndAlso .GetData(i.Row, "M_CONGDOAN").ToString <> "" Then
+                    If Nz(.GetData(i.Row, "M_THE"), "").ToString <> "" AndAlso Nz(.GetData(i.Row, "M_CONGDOAN"), "").ToString <> "" Then
                         ' The unit price depends on product, stage and coefficient, and an empty
                         ' coefficient is passed as 0.
                         .SetData(i.Row, "D_DONGIA", dongiacongdoan.GetDonGia(CStr(.GetData(i.Row, "MA_THE")), CStr(.GetData(i.Row, "MA_CONGDOAN")), CDbl(Nz(.GetData(i.Row, "D_HESO"), 0))))
@@ -69,7 +69,6 @@ Partial Public Class frmChitietphieuSPNhanvien
                 .SetData(.Row, "TRANGTHAI", -1)
                 .Rows(.Row).Visible = False
                 .Rows.ResetIndex()
-                .SetData(.Row, "TRANGTHAI", 0)
                 .Select(.Row, .Cols.Fixed + 1)
             Else
                 .Rows(.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
@@ -118,7 +117,6 @@ Partial Public Class frmChitietphieuSPNhanvien
                 .SetData(.Row, "TRANGTHAI", -1)
                 .Rows(.Row).Visible = False
                 .Rows.ResetIndex()
-                .SetData(.Row, "TRANGTHAI", 0)
                 .Select(.Row, .Cols.Fixed + 1)
             Else
                 .Rows(.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
