@@ -23,7 +23,7 @@ Partial Public Class frmPrint_Thue_TN
         dtDate = CType(GetDataTable("", False), DataTable)
         If dtDate.Rows.Count > 0 Then
             ' The grid gets exactly one row per data row, so index i addresses the same record in
-            ' both. An empty table leaves the grid's row count as it was.
+            ' both. An empty table empties the grid.
             Me.uGRDData.Rows.Count = dtDate.Rows.Count
             dongcuoi = dtDate.Rows.Count - 1
             For i = 0 To dongcuoi
@@ -37,6 +37,8 @@ Partial Public Class frmPrint_Thue_TN
                 End If
                 gr = Nothing
             Next
+        Else
+            Me.uGRDData.Rows.Count = 0
         End If
     End Sub
 
