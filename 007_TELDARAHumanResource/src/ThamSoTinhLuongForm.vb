@@ -177,14 +177,14 @@ Public Class ThamSoTinhLuongForm
     End Sub
 
     Private Sub FormBase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' While editing, Edit is hidden, so F12 saves; F3 and F8 below act only in view mode, when
-        ' Cancel is hidden.
+        ' While editing, Edit is hidden, so F12 saves; F10, F3 and F8 below act only in view mode,
+        ' when Cancel is hidden.
         If (e.KeyCode = Windows.Forms.Keys.F12) And (Not Me.btnEdit.Visible) Then
             Me.btnSave_Click(Me.btnSave, e)
             Exit Sub
         End If
 
-        If (e.KeyCode = Windows.Forms.Keys.F10) And (Not Me.btnEdit.Visible) Then
+        If (e.KeyCode = Windows.Forms.Keys.F10) And (Not Me.btnCancel.Visible) Then
             Me.btnClose_Click(Me.btnClose, e)
             Exit Sub
         End If
