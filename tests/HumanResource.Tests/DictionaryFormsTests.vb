@@ -424,4 +424,50 @@ Public Class DictionaryFormsTests
             Assert.Equal(before, list.Items.Count)
         End Using
     End Sub
+    ' F10 closes these forms from their list; while adding, the list forms stay open with the typed code.
+    <Theory>
+    <InlineData(GetType(frmHRM_LoaiNP), True)>
+    <InlineData(GetType(frmHRM_Ngach), True)>
+    <InlineData(GetType(frmLST_HRM_BacLuong), True)>
+    <InlineData(GetType(frmLoaiDoiTuong), False)>
+    <InlineData(GetType(frmHeSoLuong), False)>
+    <InlineData(GetType(ThamSoTinhLuongForm), False)>
+    Public Sub DictionaryFormClosesWithF10FromItsList(form As Type, adding As Boolean)
+        Using f = CType(Activator.CreateInstance(form), Form)
+            f.Show()
+            Application.DoEvents()
+            If adding Then
+                Press(f, Keys.F4)
+                Box(f, "txtMA").Text = Key & "1"
+                Press(f, Keys.F10)
+                Assert.False(f.IsDisposed)
+                Assert.Equal(Key & "1", Box(f, "txtMA").Text)
+                Press(f, Keys.Escape)
+            End If
+            Press(f, Keys.F10)
+            Assert.True(f.IsDisposed)
+        End Using
+    End Sub
+
+    ' frmVHOA: a new row refused for its code is saved once the code is changed.
+    <Fact>
+    Public Sub EducationLevelIsAddedOnceItsDuplicateCodeIsChanged()
+        Try
+            Using answering = Answer(), f As New frmVHOA()
+                f.Show()
+                Application.DoEvents()
+                Dim list = Ctl(Of ListView)(f, "lsvList")
+                Click(f, "btnAdd") : Enter(f, Key & "1", "Một " & Key)
+                Dim before = list.Items.Count
+                Click(f, "btnAdd") : Enter(f, Key & "1", "Hai " & Key)
+                Assert.Equal(before, list.Items.Count)
+                Box(f, "txtMA").Text = Key & "2"
+                Click(f, "btnSave")
+                Assert.Equal(before + 1, list.Items.Count)
+                Assert.Contains(Key & "2|Hai " & Key, Texts(list))
+            End Using
+        Finally
+            Db.Execute("DELETE FROM bit1_TrDoVanHoa WHERE MA_VHOA LIKE @K", {P("@K", Key & "%")}, False)
+        End Try
+    End Sub
 End Class

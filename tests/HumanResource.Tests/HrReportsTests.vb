@@ -84,6 +84,31 @@ Public Class HrReportsTests
     End Sub
 
     <Fact>
+    Public Sub ReportOptions_CancelKeepsTheOptionChosenBefore()
+        frmReport_Options.TuyChonIn = frmReport_Options.Options_Print.ID_BP
+        Dim f As New frmReport_Options()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = CType(f.Controls.Find("C1hienthi", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+            ' Ticking option 4, then cancelling.
+            grid.StartEditing(4, grid.Cols("IsUsed").Index)
+            CType(f.Controls.Find("btnHuy", True)(0), Button).PerformClick()
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal(frmReport_Options.Options_Print.ID_BP, frmReport_Options.TuyChonIn)
+    End Sub
+
+    <Fact>
+    Public Sub ReportViewer_WritesAPhoneNumberOrDateCharacterByCharacterLikeOtherText()
+        Using f As New frmReportMain()
+            Assert.Equal(f.TextToAsc("T") & f.TextToAsc("0912345678"), f.TextToAsc("T0912345678"))
+            Assert.Equal(f.TextToAsc("T") & f.TextToAsc("01/02/2006"), f.TextToAsc("T01/02/2006"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReportDictionary_FirstOpenedListsEachFieldOnce()
         Db.ConnectionString = "Data Source=127.0.0.1,11433;Initial Catalog=" &
             If(Environment.GetEnvironmentVariable("TELDARA_TEST_CATALOG"), "TELDARA") & ";User ID=sa;Password=sa"
@@ -121,6 +146,27 @@ Public Class HrReportsTests
         Finally
             f.Close()
         End Try
+    End Sub
+
+    ' The caption's middle falls within the box's height.
+    Private Shared Function Beside(f As Form, caption As String, box As String) As Boolean
+        Dim c = f.Controls.Find(caption, True)(0), b = f.Controls.Find(box, True)(0)
+        Return b.Top <= c.Top + c.Height \ 2 AndAlso c.Top + c.Height \ 2 <= b.Bottom
+    End Function
+
+    ' The insurance and the home-affairs salary reports' dialogs: each box sits on the line of its own caption.
+    <Fact>
+    Public Sub InsuranceAndHomeAffairsSalaryReports_EachBoxSitsBesideItsCaption()
+        Using f As New frm_BHXH_BHYT()
+            Assert.True(Beside(f, "Label1", "cmbID_BP"))   ' Bộ phận
+            Assert.True(Beside(f, "Label2", "cmbID_DT"))   ' Diện quản lý
+            Assert.True(Beside(f, "Label3", "dtmTuNgay"))  ' Từ ngày
+        End Using
+        Using f As New frmBC_LuongNoiVu()
+            Assert.True(Beside(f, "Label1", "cmbID_BP"))   ' Bộ phận
+            Assert.True(Beside(f, "Label2", "dtmTuNgay"))  ' Từ ngày
+            Assert.True(Beside(f, "Label3", "cmbID_DT"))   ' Đối tượng
+        End Using
     End Sub
 
 End Class

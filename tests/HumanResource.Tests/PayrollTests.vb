@@ -80,6 +80,31 @@ Public Class PayrollTests
         Assert.True(ds.Tables(0).Columns.Contains("CHK"))
     End Sub
 
+    <Fact>
+    Public Sub FieldsToCopyFromThePreviousMonthAreListedOnceAfterCancel()
+        Dim key As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Db.Execute("INSERT INTO HR_REF_Field_MonthData (FieldCode, FieldName) VALUES (@A, @A), (@B, @B)", {P("@A", key & "A"), P("@B", key & "B")}, False)
+        Dim file As String = IO.Path.Combine(Application.StartupPath, "XML", "Copy_PreviousMonth.xml")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim f As New frmCopy_PreviousMonth
+        Try
+            f.Show() : Application.DoEvents()
+            Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gField_Copy")
+            Dim listed = Function() Enumerable.Range(grd.Rows.Fixed, grd.Rows.Count - grd.Rows.Fixed).Count(Function(r) CStr(grd(r, "FieldCode")).StartsWith(key))
+            Assert.Equal(2, listed())
+            ' Cancel reloads from the database, then, once saved, from the file.
+            RunHandler(f, "btnCancel_Click")
+            Assert.Equal(2, listed())
+            RunHandler(f, "btnSave_Click")
+            RunHandler(f, "btnCancel_Click")
+            Assert.Equal(2, listed())
+        Finally
+            f.Close()
+            Db.Execute("DELETE FROM HR_REF_Field_MonthData WHERE FieldCode LIKE @K", {P("@K", key & "%")}, False)
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        End Try
+    End Sub
+
     ' Three people of a new department with salary records, a timesheet and a payroll sheet on it;
     ' the sheet is computed when first loaded. By hand (26 standard days; insurance 8 / 1.5 / 1 %,
     ' BHXH/BHYT on at most 46.8M; deductions 11M + 4.4M a dependant; PIT by the brackets):

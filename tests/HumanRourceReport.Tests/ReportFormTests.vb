@@ -103,4 +103,45 @@ Public Class ReportFormTests
         End Try
     End Sub
 
+    ''' <summary>Empties the date box, clicks OK and returns the form's cursor once the error is shown.</summary>
+    Private Shared Function CursorAfterOKWithEmptyDate(f As Form, dateBox As String) As Cursor
+        Try
+            f.Show()
+            Application.DoEvents()
+            Box(f, dateBox).Value = DBNull.Value
+            CType(f.GetType().GetProperty("btnOK", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripItem).PerformClick()
+            Return f.Cursor
+        Finally
+            Application.OpenForms.OfType(Of Form)().Where(Function(a) a.GetType().Name = "AlertForm").ToList().ForEach(Sub(a) a.Dispose())
+            f.Dispose()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub AnEmptyDateLeavesNoWaitCursor()
+        Assert.Equal(Cursors.Default, CursorAfterOKWithEmptyDate(New frmReportNhanSuTongHop() With {.m_FormType = "00020"}, "c1dTU_NGAY"))
+        Assert.Equal(Cursors.Default, CursorAfterOKWithEmptyDate(New frmReportNhanSuTongHop(), "c1dTU_NGAY"))
+    End Sub
+
+    <Fact>
+    Public Sub StaffCodeIsFoundUnlessItIsTheOneLeftOut()
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_DT FROM bit2NhanSuHoSo WHERE MA_DT = '" & Key & "A'", False))
+        Dim h As New bit2NhanSuHoSo_Class
+        Assert.True(h.ExistExID(Key & "A"))
+        Assert.False(h.ExistExID(Key & "A", id))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteLogsTheIdItDeleted()
+        Dim logged = Function(text As String) CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM sysLog WHERE ACTION_ID = 40 AND NOI_DUNG = @T", {New DbParameter("@T", text, False)}, False))
+        Dim h As New bit2NhanSuHoSo_Class With {.EmployeeCode = Key & "D", .FullName = "Người D", .pNGAY_SINH = #1/1/1980#, .pNGAY_VAOCTY = #1/1/2015#, .pNGAY_CAP_CMT = #1/1/2010#}
+        h.Insert()
+        Call New bit2NhanSuHoSo_Class().Delete(h.EmployeeId)
+        Assert.Equal(1, logged("XOA THONG TIN HO SO: " & h.EmployeeId))
+        Dim t As New bit1LoaiHopDong_Class With {.pMA_HDONG = Key, .pTEN_HDONG = "Hợp đồng thử"}
+        t.Insert()
+        Call New bit1LoaiHopDong_Class().Delete(t.pID_HDONG)
+        Assert.Equal(1, logged("ID_HDONG:" & t.pID_HDONG))
+    End Sub
+
 End Class
