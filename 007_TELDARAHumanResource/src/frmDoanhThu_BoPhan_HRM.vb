@@ -184,7 +184,7 @@ Public Class frmDoanhThu_BoPhan_HRM
                     End If
                 Next
 
-                ' iFail counts rows whose update returned zero; commit, the success alert and
+                ' iFail counts rows whose save returned zero; commit, the success alert and
                 ' flag 12 happen only when none failed and a row was saved, else the transaction
                 ' is rolled back.
                 If iCount > 0 AndAlso iFail = 0 Then

@@ -279,7 +279,6 @@ Public Class frmHeSoLuong
             iCount = CInt(Db.UpdateAdapter("HU_HESO_LUONG", dt, Nothing))
             If iCount > 0 Then
                 Fx.Alert("Cập nhật dữ liệu thành công!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-                c1gList_Load()
             Else
                 Fx.Alert("Cập nhật dữ liệu không thành công!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
             End If
