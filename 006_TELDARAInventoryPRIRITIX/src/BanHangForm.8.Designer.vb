@@ -1,4 +1,0 @@
-Partial Class BanHangForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
