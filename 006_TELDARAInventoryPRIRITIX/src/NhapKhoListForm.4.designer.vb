@@ -1,4 +1,0 @@
-Partial Class NhapKhoListForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
