@@ -1,4 +1,0 @@
-Partial Class frmbangtinhluong
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
