@@ -1,4 +1,0 @@
-Partial Public Class BangLuongConfigForm
-    Inherits TELDARA.CoreLib.DetailFormBase
-
-End Class
