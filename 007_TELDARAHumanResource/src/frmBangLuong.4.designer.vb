@@ -1,4 +1,0 @@
-Partial Class frmBangLuong
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
