@@ -1,4 +1,0 @@
-Partial Class BangTinhThueThuNhapChiTietForm
-    Inherits TELDARA.CoreLib.DetailFormBase
-
-End Class
