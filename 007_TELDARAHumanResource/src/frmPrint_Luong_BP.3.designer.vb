@@ -1,4 +1,0 @@
-Partial Class frmPrint_Luong_BP
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
