@@ -7,7 +7,7 @@ Partial Public Class BangLuongForm
 
 #Region " Declare Variables "
     '//Local variable
-    Private IkW7ADp6bQ As bit2NhanSuBangLuong
+    Private oBangLuong As bit2NhanSuBangLuong
 #End Region 'Khai bao bien
 
 
@@ -65,9 +65,9 @@ Partial Public Class BangLuongForm
                     Next
                 Next
             Next
-            ' Commits the pending edit on the binding for MaR7nTgwY9 so the ticked values reach
+            ' Commits the pending edit on the binding for oFlexTable so the ticked values reach
             ' the table.
-            Me.BindingContext(MaR7nTgwY9).EndCurrentEdit()
+            Me.BindingContext(oFlexTable).EndCurrentEdit()
         End If
 
     End Sub
@@ -206,7 +206,7 @@ Partial Public Class BangLuongForm
         arrParamValue = New List(Of DbParameter)
         ' The report reads the payroll key under this parameter name and the employee codes as one
         ' comma-separated string.
-        arrParamValue.Add(New DbParameter("@MaLyDoNghiGiuaCa", Me.IkW7ADp6bQ.MaBangLuong, False))
+        arrParamValue.Add(New DbParameter("@MaLyDoNghiGiuaCa", Me.oBangLuong.MaBangLuong, False))
         arrParamValue.Add(New DbParameter("@MaNhanSu", strSQL.ToString, False))
         ReportManager.Instance.ShowReport("bangluong_nhansu", arrParamValue)
     End Sub

@@ -2,7 +2,7 @@ Partial Public Class BangLuongForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Private VTN7mXTvIp As DataTable
-    Private MaR7nTgwY9 As DataTable
+    Private oFlexTable As DataTable
 
     ''' <summary>
     ''' Merges the stored column settings in ColumnInfo with the layout that LoadGridData returns.
@@ -10,11 +10,11 @@ Partial Public Class BangLuongForm
     ''' </summary>
     Public Sub LoadBangLuongLayout()
         Me.LoadGridData(Me.FlexData, "")
-        Me.MaR7nTgwY9 = CType(Me.FlexData.DataSource, DataTable)
+        Me.oFlexTable = CType(Me.FlexData.DataSource, DataTable)
 
         Dim col As New DataColumn("INFO_INDEX", GetType(Integer))
         col.DefaultValue = -1
-        Me.MaR7nTgwY9.Columns.Add(col)
+        Me.oFlexTable.Columns.Add(col)
 
         ' DISPLAY_ORDER is added only when absent, so an existing settings table is reused without
         ' a duplicate-column error.
@@ -25,40 +25,40 @@ Partial Public Class BangLuongForm
         End If
 
         Dim value As Integer
-        For rowIndex As Integer = 0 To Me.MaR7nTgwY9.Rows.Count - 1
-            Dim infoIndex As Integer = FindRowIndex(Me.ColumnInfo, "COLUMN_NAME", Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_NAME"))
+        For rowIndex As Integer = 0 To Me.oFlexTable.Rows.Count - 1
+            Dim infoIndex As Integer = FindRowIndex(Me.ColumnInfo, "COLUMN_NAME", Me.oFlexTable.Rows(rowIndex)("COLUMN_NAME"))
 
             If infoIndex >= 0 Then
-                Me.ColumnInfo.Rows(infoIndex)("DISPLAY_ORDER") = Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_ORDER")
+                Me.ColumnInfo.Rows(infoIndex)("DISPLAY_ORDER") = Me.oFlexTable.Rows(rowIndex)("COLUMN_ORDER")
                 ' A stored DEFAULT_ORDER is kept, and only a null one takes the grid's order.
                 ' USER_ORDER then falls back to DEFAULT_ORDER, so both are set after this block.
                 If IsDBNull(Me.ColumnInfo.Rows(infoIndex)("DEFAULT_ORDER")) Then
-                    Me.ColumnInfo.Rows(infoIndex)("DEFAULT_ORDER") = Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_ORDER")
+                    Me.ColumnInfo.Rows(infoIndex)("DEFAULT_ORDER") = Me.oFlexTable.Rows(rowIndex)("COLUMN_ORDER")
                 End If
                 If IsDBNull(Me.ColumnInfo.Rows(infoIndex)("USER_ORDER")) Then
                     Me.ColumnInfo.Rows(infoIndex)("USER_ORDER") = Me.ColumnInfo.Rows(infoIndex)("DEFAULT_ORDER")
                 End If
 
-                Me.MaR7nTgwY9.Rows(rowIndex)("FORMAT") = Me.ColumnInfo.Rows(infoIndex)("FORMAT")
+                Me.oFlexTable.Rows(rowIndex)("FORMAT") = Me.ColumnInfo.Rows(infoIndex)("FORMAT")
 
                 ' A non-empty stored caption overrides the grid caption. An empty one is filled
                 ' from the grid instead.
                 If String.IsNullOrEmpty(Me.ColumnInfo.Rows(infoIndex)("CAPTION").ToString()) Then
-                    Me.ColumnInfo.Rows(infoIndex)("CAPTION") = Me.MaR7nTgwY9.Rows(rowIndex)("CAPTION")
+                    Me.ColumnInfo.Rows(infoIndex)("CAPTION") = Me.oFlexTable.Rows(rowIndex)("CAPTION")
                 Else
-                    Me.MaR7nTgwY9.Rows(rowIndex)("CAPTION") = Me.ColumnInfo.Rows(infoIndex)("CAPTION")
+                    Me.oFlexTable.Rows(rowIndex)("CAPTION") = Me.ColumnInfo.Rows(infoIndex)("CAPTION")
                 End If
 
                 ' A null or zero stored order keeps the grid's own COLUMN_ORDER.
                 value = CInt(Nz(Me.ColumnInfo.Rows(infoIndex)("DEFAULT_ORDER"), 0))
                 If value <> 0 Then
-                    Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_ORDER") = value
+                    Me.oFlexTable.Rows(rowIndex)("COLUMN_ORDER") = value
                 End If
 
                 ' A null, zero or negative stored width keeps the grid's width.
                 value = CInt(Nz(Me.ColumnInfo.Rows(infoIndex)("WIDTH"), 0))
                 If value > 0 Then
-                    Me.MaR7nTgwY9.Rows(rowIndex)("WIDTH") = value
+                    Me.oFlexTable.Rows(rowIndex)("WIDTH") = value
                 End If
 
                 ' A null VISIBLE is written back as 1, so the column is shown and the settings
@@ -66,38 +66,38 @@ Partial Public Class BangLuongForm
                 If Convert.IsDBNull(Me.ColumnInfo.Rows(infoIndex)("VISIBLE")) Then
                     Me.ColumnInfo.Rows(infoIndex)("VISIBLE") = 1
                 End If
-                Me.MaR7nTgwY9.Rows(rowIndex)("VISIBLE") = CBool(Nz(Me.ColumnInfo.Rows(infoIndex)("VISIBLE"), 0))
+                Me.oFlexTable.Rows(rowIndex)("VISIBLE") = CBool(Nz(Me.ColumnInfo.Rows(infoIndex)("VISIBLE"), 0))
 
                 If Convert.IsDBNull(Me.ColumnInfo.Rows(infoIndex)("ALLOW_EDIT")) Then
                     Me.ColumnInfo.Rows(infoIndex)("ALLOW_EDIT") = 1
                 End If
-                Me.MaR7nTgwY9.Rows(rowIndex)("ALLOW_EDIT") = CBool(Nz(Me.ColumnInfo.Rows(infoIndex)("ALLOW_EDIT"), 0))
+                Me.oFlexTable.Rows(rowIndex)("ALLOW_EDIT") = CBool(Nz(Me.ColumnInfo.Rows(infoIndex)("ALLOW_EDIT"), 0))
 
-                Me.MaR7nTgwY9.Rows(rowIndex)("INFO_INDEX") = infoIndex
+                Me.oFlexTable.Rows(rowIndex)("INFO_INDEX") = infoIndex
             Else
                 ' A grid column with no stored settings gets a new settings row copied from the
                 ' grid. Its user order starts equal to its default order.
                 Dim newRow As DataRow = Me.ColumnInfo.NewRow
-                newRow("DISPLAY_ORDER") = Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_ORDER")
-                newRow("DEFAULT_ORDER") = Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_ORDER")
+                newRow("DISPLAY_ORDER") = Me.oFlexTable.Rows(rowIndex)("COLUMN_ORDER")
+                newRow("DEFAULT_ORDER") = Me.oFlexTable.Rows(rowIndex)("COLUMN_ORDER")
                 newRow("FORM_NAME") = GetType(BangLuongForm).FullName
-                newRow("COLUMN_NAME") = Me.MaR7nTgwY9.Rows(rowIndex)("COLUMN_NAME")
-                newRow("FORMAT") = Me.MaR7nTgwY9.Rows(rowIndex)("FORMAT")
-                newRow("ALLOW_EDIT") = Me.MaR7nTgwY9.Rows(rowIndex)("ALLOW_EDIT")
-                newRow("CAPTION") = Me.MaR7nTgwY9.Rows(rowIndex)("CAPTION")
-                newRow("VISIBLE") = Me.MaR7nTgwY9.Rows(rowIndex)("VISIBLE")
+                newRow("COLUMN_NAME") = Me.oFlexTable.Rows(rowIndex)("COLUMN_NAME")
+                newRow("FORMAT") = Me.oFlexTable.Rows(rowIndex)("FORMAT")
+                newRow("ALLOW_EDIT") = Me.oFlexTable.Rows(rowIndex)("ALLOW_EDIT")
+                newRow("CAPTION") = Me.oFlexTable.Rows(rowIndex)("CAPTION")
+                newRow("VISIBLE") = Me.oFlexTable.Rows(rowIndex)("VISIBLE")
                 newRow("USER_ORDER") = newRow("DEFAULT_ORDER")
-                Me.MaR7nTgwY9.Rows(rowIndex)("INFO_INDEX") = Me.ColumnInfo.Rows.Count
+                Me.oFlexTable.Rows(rowIndex)("INFO_INDEX") = Me.ColumnInfo.Rows.Count
                 Me.ColumnInfo.Rows.Add(newRow)
             End If
         Next
     End Sub
 
     Public Sub SetBangLuongLayout()
-        ' MaR7nTgwY9 must already be filled by LoadBangLuongLayout, because it drives the
+        ' oFlexTable must already be filled by LoadBangLuongLayout, because it drives the
         ' formatting.
         Me.FlexData.DataSource = Me.VTN7mXTvIp
-        FormatGrid(Me.FlexData, Me.MaR7nTgwY9, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
+        FormatGrid(Me.FlexData, Me.oFlexTable, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
         ' This needs an EMPLOYEE_NAME column, since reading Index on a missing column fails.
         Me.FlexData.Cols.Frozen = Me.FlexData.Cols("EMPLOYEE_NAME").Index
         Me.FlexLookup.DataSource = Me.ColumnInfo
