@@ -4,8 +4,8 @@ Imports TELDARA.CoreLib
 Partial Public Class frmBangLuong
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private Escd4X0D6rk As bit2NhanSuBangLuong1
-    Private w5Ed4Lrq1SQ As Integer
+    Private m_BangLuong As bit2NhanSuBangLuong1
+    Private m_StaffID As Integer
 
 #Region "METHOD"
 
@@ -34,7 +34,7 @@ Partial Public Class frmBangLuong
         nNOIDUNG.Size = Len(NOIDUNG_) : nNOIDUNG.Value = NOIDUNG_
         cmd.Parameters.Add(nNOIDUNG)
 
-        nID.Size = Len(w5Ed4Lrq1SQ.ToString) : nID.Value = CStr(w5Ed4Lrq1SQ)
+        nID.Size = Len(m_StaffID.ToString) : nID.Value = CStr(m_StaffID)
         cmd.Parameters.Add(nID)
 
         ' Month and year are sent as plain digits with no leading zero. For example, month 7
@@ -85,15 +85,15 @@ Partial Public Class frmBangLuong
     End Function
 
     ''' <summary>
-    ''' Fills the form from the saved record keyed by w5Ed4Lrq1SQ and the global pay period.
+    ''' Fills the form from the saved record keyed by m_StaffID and the global pay period.
     ''' </summary>
     Private Sub XuatDuLieu(ByVal staffid As Integer, ByVal thang As Integer, ByVal nam As Integer)
-        Escd4X0D6rk = New bit2NhanSuBangLuong1
-        Dim objLuong As bit2NhanSuBangLuong1 = Escd4X0D6rk
+        m_BangLuong = New bit2NhanSuBangLuong1
+        Dim objLuong As bit2NhanSuBangLuong1 = m_BangLuong
         ' When no record exists, no field is touched, so the form keeps whatever values it
         ' already showed.
-        If objLuong.Exist(w5Ed4Lrq1SQ, modGlobal.KyLuong.Thang, modGlobal.KyLuong.Nam) Then
-            objLuong.Load(w5Ed4Lrq1SQ, modGlobal.KyLuong.Thang, modGlobal.KyLuong.Nam)
+        If objLuong.Exist(m_StaffID, modGlobal.KyLuong.Thang, modGlobal.KyLuong.Nam) Then
+            objLuong.Load(m_StaffID, modGlobal.KyLuong.Thang, modGlobal.KyLuong.Nam)
 
             lueADDITION1.Text = objLuong.ADDITION1.ToString
             lueADDITION2.Text = objLuong.ADDITION2.ToString
@@ -156,7 +156,7 @@ Partial Public Class frmBangLuong
             txtTRANGTHAI.Text = objLuong.TRANGTHAI.ToString
             ithunhap.Value = objLuong.THUNHAP
         End If
-        ' This only clears the local variable. Escd4X0D6rk still refers to the loaded object.
+        ' This only clears the local variable. m_BangLuong still refers to the loaded object.
         objLuong = Nothing
     End Sub
 #End Region
