@@ -74,12 +74,12 @@ Partial Public Class QuaTrinhTamUngForm
         ' The mode returns to 0 only after a save got this far, so a failed check leaves the form
         ' in its editing state.
         fEDIT_MODE = 0
-        Me.aaZdmwPKJ3m = False
+        Me.m_TamUngLoaded = False
         yHHMf4b3hlvIQ1pkOjqx(nKVAy2bHhekB3T2fIJuw(Me))
         lstTU = New bit2QTrTamUng
-        KfMdmHhsMxA = w78TptbehHHKyytpOpRn(XQkkVjbe75vS7KoufUEP(dFBvJWbHN63GAKfXXkMJ(585162), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT)), False)
-        b8ZdAanSObO(KfMdmHhsMxA)
-        YgLeCBbe0ExGAhWaOQi9(QX3T8ZbHuQqP1FwiBTRn(Me), KfMdmHhsMxA)
+        m_dtTamUng = w78TptbehHHKyytpOpRn(XQkkVjbe75vS7KoufUEP(dFBvJWbHN63GAKfXXkMJ(585162), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT)), False)
+        b8ZdAanSObO(m_dtTamUng)
+        YgLeCBbe0ExGAhWaOQi9(QX3T8ZbHuQqP1FwiBTRn(Me), m_dtTamUng)
         E9iyerbeGHEtMduoBdcs(QX3T8ZbHuQqP1FwiBTRn(Me), Nothing, AutoSizeModeEnum.AllCells)
         ' fLAN follows the row that is about to be reselected. It becomes 0 when nothing was
         ' saved.
@@ -91,7 +91,7 @@ Partial Public Class QuaTrinhTamUngForm
         Else
             C9Wd8tbenabOGAOv3q6y(QX3T8ZbHuQqP1FwiBTRn(Me), 1, -1)
         End If
-        Me.aaZdmwPKJ3m = True
+        Me.m_TamUngLoaded = True
     End Sub
     Private Sub DK9dAAs6AN5(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -104,12 +104,12 @@ Partial Public Class QuaTrinhTamUngForm
             ' row of the employee query. Otherwise the chosen record is loaded.
             If Me.fLAN = 0 Then
                 Me.i8tdAH0yOqB()
-                Me.KfMdmHhsMxA = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
-                ' If the query returns rows, its first row sets Q0LdmaS9qrI and decides which of
+                Me.m_dtTamUng = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
+                ' If the query returns rows, its first row sets m_SoTien and decides which of
                 ' the two flags starts set. If it returns none, AF75HDbHOQVBDdbaJDh3 is set.
-                If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA)) > 0 Then
-                    Me.Q0LdmaS9qrI = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
-                    If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
+                If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng)) > 0 Then
+                    Me.m_SoTien = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
+                    If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
                         Me.yu9xKKbeoSXZ85GUhtHJ(AF75HDbHOQVBDdbaJDh3(Me), True)
                     Else
                         Me.yu9xKKbeoSXZ85GUhtHJ(FdUegcbHrlZJHCOoh0uV(Me), True)
@@ -125,10 +125,10 @@ Partial Public Class QuaTrinhTamUngForm
             Me.JtuL16beFfvZk8hAQnIE(nKVAy2bHhekB3T2fIJuw(Me), False)
             Me.JtuL16beFfvZk8hAQnIE(QX3T8ZbHuQqP1FwiBTRn(Me), False)
         ElseIf yN0Ui6b3PBUSUnj6t4wT(yTKCBxbHG6Y5Yfpq1qv9(Me)) = 1 And fEDIT_MODE = 21 Then
-            Me.KfMdmHhsMxA = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
-            If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA)) > 0 Then
-                Me.Q0LdmaS9qrI = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
-                If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
+            Me.m_dtTamUng = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
+            If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng)) > 0 Then
+                Me.m_SoTien = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
+                If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
                     Me.yu9xKKbeoSXZ85GUhtHJ(AF75HDbHOQVBDdbaJDh3(Me), True)
                 Else
                     Me.yu9xKKbeoSXZ85GUhtHJ(FdUegcbHrlZJHCOoh0uV(Me), True)
@@ -152,10 +152,10 @@ Partial Public Class QuaTrinhTamUngForm
 
         Me.i8tdAH0yOqB()
         If Me.yN0Ui6b3PBUSUnj6t4wT(yTKCBxbHG6Y5Yfpq1qv9(Me)) = 1 Then
-            Me.KfMdmHhsMxA = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
-            If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA)) > 0 Then
-                Me.Q0LdmaS9qrI = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
-                If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.KfMdmHhsMxA), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
+            Me.m_dtTamUng = w78TptbehHHKyytpOpRn(tmAYY5beIosqivdYkdhn(dFBvJWbHN63GAKfXXkMJ(585608), WaLLk5beQUHkPBc1gAIJ(Me.m_ID_DT), dFBvJWbHN63GAKfXXkMJ(42944)), False)
+            If SFMMHMbeNVrhBY77JeLY(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng)) > 0 Then
+                Me.m_SoTien = GAG1D9bed163IdDE988q(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(26256)))
+                If TXBHH2beHuvniL8cR5Hs(R3mdDubeE5QKHeMTTIbH(CcTW2Ebe9qOknM0Bwpj3(h9YNu0beLeW3WJGtul4q(Me.m_dtTamUng), 0), dFBvJWbHN63GAKfXXkMJ(417372)), False, False) Then
                     Me.yu9xKKbeoSXZ85GUhtHJ(AF75HDbHOQVBDdbaJDh3(Me), True)
                 Else
                     Me.yu9xKKbeoSXZ85GUhtHJ(FdUegcbHrlZJHCOoh0uV(Me), True)

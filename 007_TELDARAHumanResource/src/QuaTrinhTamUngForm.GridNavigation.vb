@@ -5,7 +5,7 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhTamUngForm
     Inherits FormBase16
 
-    Private KfMdmHhsMxA As DataTable
+    Private m_dtTamUng As DataTable
 
 #Region "Function"
     Private Sub LoadData(ByVal m_Result As DataTable)
@@ -47,12 +47,12 @@ Partial Public Class QuaTrinhTamUngForm
 
     Private Sub fgDanhSach_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
         Dim _dt As DataTable
-        If Not Me.BZ5dm56Z7DT Then Exit Sub
+        If Not Me.m_NhanVienLoaded Then Exit Sub
         Me.lstTU = New bit2QTrTamUng
         _dt = New DataTable
         ' Keep this flag off while fg is rebound and reselected, so fg_AfterRowColChange ignores
         ' the row changes this causes. It is set back on at the end.
-        Me.aaZdmwPKJ3m = False
+        Me.m_TamUngLoaded = False
         If Me.grNhanVien.Row >= Me.grNhanVien.Rows.Fixed And Me.grNhanVien(Me.grNhanVien.Row, "IDTT") <> 0 Then
             Me.m_ID_DT = WeKnow.SafeCell_Int32(Me.grNhanVien(Me.grNhanVien.Row, "IDTT"))
             Me.lblLienKet.Text = CStr(Me.grNhanVien(Me.grNhanVien.Row, "Name"))
@@ -77,13 +77,13 @@ Partial Public Class QuaTrinhTamUngForm
                 Me.SetMenuState(False, False, False)
             End If
         End If
-        Me.aaZdmwPKJ3m = True
+        Me.m_TamUngLoaded = True
         Me.fg.Select(Me.fg.Rows.Fixed, -1)
         Me.fg.AllowEditing = False
     End Sub
 
     Private Sub fgDanhSach_BeforeRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
-        If Not Me.BZ5dm56Z7DT Then Exit Sub
+        If Not Me.m_NhanVienLoaded Then Exit Sub
         ' A move onto an employee row whose IDTT is 0 is cancelled, so the selection never lands
         ' on a blank row.
         If e.OldRange.TopRow = e.NewRange.TopRow Or e.NewRange.TopRow <= Me.grNhanVien.Rows.Fixed Then Exit Sub
@@ -94,7 +94,7 @@ Partial Public Class QuaTrinhTamUngForm
     End Sub
 
     Private Sub fg_AfterRowColChange(ByVal sender As Object, ByVal e As RangeEventArgs)
-        If Not Me.aaZdmwPKJ3m Then Exit Sub
+        If Not Me.m_TamUngLoaded Then Exit Sub
         Me.lstTU = New bit2QTrTamUng
         If Me.fg.Row > -1 And Me.fg.Row < Me.fg.Rows.Count Then
             If Me.fg.Row >= Me.fg.Rows.Fixed And Me.fg(Me.fg.Row, "STT") <> 0 Then
@@ -134,10 +134,10 @@ Partial Public Class QuaTrinhTamUngForm
         ' The grid is reloaded whether or not the user confirmed, and the first row's STT decides
         ' the menus again.
         Me.tabInfo.SelectedIndex = 0
-        Me.aaZdmwPKJ3m = False
-        Me.KfMdmHhsMxA = CType(WeKnow.ExecuteQuery("SELECT * FROM bhsQuaTrinhTamUng WHERE IDTT = " & Me.m_ID_DT, False), DataTable)
-        Me.LoadData(Me.KfMdmHhsMxA)
-        Me.fg.DataSource = Me.KfMdmHhsMxA
+        Me.m_TamUngLoaded = False
+        Me.m_dtTamUng = CType(WeKnow.ExecuteQuery("SELECT * FROM bhsQuaTrinhTamUng WHERE IDTT = " & Me.m_ID_DT, False), DataTable)
+        Me.LoadData(Me.m_dtTamUng)
+        Me.fg.DataSource = Me.m_dtTamUng
         Me.fg.AutoSizeCols(Nothing, AutoSizeModeEnum.AllCells)
         Me.fg.Select(1, -1)
         If Me.fg.Rows(1)("STT") = 0 Then
@@ -147,7 +147,7 @@ Partial Public Class QuaTrinhTamUngForm
             Me.SetMenuState(True, True, True)
             Me.fLAN = WeKnow.SafeCell_Int32(Me.fg.Rows(1)("STT"))
         End If
-        Me.aaZdmwPKJ3m = True
+        Me.m_TamUngLoaded = True
     End Sub
 
 #End Region

@@ -10,11 +10,11 @@ Imports TELDARA.ExcelHelper
 Partial Public Class QuaTrinhTamUngForm
     Inherits FormBase16
 
-    Dim HKldmWtUa5h As ThongTinNhanSuClass
+    Dim m_ThongTinNhanVien As ThongTinNhanSuClass
     Dim E64dm1hZhBC As String
-    Dim BZ5dm56Z7DT As Boolean
-    Dim aaZdmwPKJ3m As Boolean
-    Dim Q0LdmaS9qrI As Double
+    Dim m_NhanVienLoaded As Boolean
+    Dim m_TamUngLoaded As Boolean
+    Dim m_SoTien As Double
 
     Private Sub QuaTrinhNoCongTacForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.F12 And grChiTiet.Focused Then
@@ -51,14 +51,14 @@ Partial Public Class QuaTrinhTamUngForm
         ' With no department selected, both grids are reset to padded empty tables. The employee
         ' and record IDs return to 0.
         If grQUA_TRINH.SelectedItem Is Nothing Then
-            dtNhanVien = HKldmWtUa5h.LayDanhSachNhanVien(0, 0)
+            dtNhanVien = m_ThongTinNhanVien.LayDanhSachNhanVien(0, 0)
             AddEmptyRows(dtNhanVien)
-            BZ5dm56Z7DT = False
+            m_NhanVienLoaded = False
             grNhanVien.DataSource = dtNhanVien
             AutoSizeGrid(grNhanVien, Nothing, AutoSizeModeEnum.Both)
             dtTamUng = GetDataTable("", False)
             b8ZdAanSObO(dtTamUng)
-            aaZdmwPKJ3m = False
+            m_TamUngLoaded = False
             GridTamUng.DataSource = dtTamUng
             AutoSizeGrid(GridTamUng, Nothing, AutoSizeModeEnum.Both)
             Me.m_ID_DT = 0
@@ -66,8 +66,8 @@ Partial Public Class QuaTrinhTamUngForm
             lblNhanVien.Text = ""
             lblBoPhan.Text = ""
             SetControlsEnabled(False, False, False)
-            BZ5dm56Z7DT = True
-            aaZdmwPKJ3m = True
+            m_NhanVienLoaded = True
+            m_TamUngLoaded = True
             Exit Sub
         End If
 
@@ -75,15 +75,15 @@ Partial Public Class QuaTrinhTamUngForm
         Me.m_ID_BP = CInt(grQUA_TRINH.SelectedItem(""))
         strMa = ""
         If strMa = "" Then
-            dtNhanVien = HKldmWtUa5h.LayDanhSachNhanVien(NamHienHanh(), m_ID_BP)
+            dtNhanVien = m_ThongTinNhanVien.LayDanhSachNhanVien(NamHienHanh(), m_ID_BP)
         Else
             strMa = GetValue(strMa, "", CStr(m_ID_DT))
-            dtNhanVien = HKldmWtUa5h.LayDanhSachNhanVien(NamHienHanh(), CInt(strMa))
+            dtNhanVien = m_ThongTinNhanVien.LayDanhSachNhanVien(NamHienHanh(), CInt(strMa))
         End If
         AddEmptyRows(dtNhanVien)
         ' This stays False while the grid is rebound and sized. It is set True only at the end of
         ' the method.
-        BZ5dm56Z7DT = False
+        m_NhanVienLoaded = False
         grNhanVien.DataSource = dtNhanVien
         AutoSizeGrid(grNhanVien, Nothing, AutoSizeModeEnum.Both)
         grNhanVien.Select(grNhanVien.Rows.Fixed, grNhanVien.Cols.Fixed)
@@ -105,10 +105,10 @@ Partial Public Class QuaTrinhTamUngForm
         dtTamUng = GetDataTable("" & m_ID_DT, False)
         b8ZdAanSObO(dtTamUng)
         ' This is held False only around the rebinding of grTamUng.
-        aaZdmwPKJ3m = False
+        m_TamUngLoaded = False
         GridTamUng.DataSource = dtTamUng
         AutoSizeGrid(GridTamUng, Nothing, AutoSizeModeEnum.Both)
-        aaZdmwPKJ3m = True
+        m_TamUngLoaded = True
         ' The first advance row sets fLAN. All three areas are enabled only when a record exists.
         ' An employee with no records gets only tb_NANG_LUONG.
         If GridTamUng(1, "") <> 0 Then
@@ -124,7 +124,7 @@ Partial Public Class QuaTrinhTamUngForm
         End If
         GridTamUng.Select(GridTamUng.Rows.Fixed, GridTamUng.Cols.Fixed)
         GridTamUng.AllowEditing = False
-        BZ5dm56Z7DT = True
+        m_NhanVienLoaded = True
     End Sub
 
     Private Sub SelectGridCell(ByVal row As Integer, ByVal col As Integer)
@@ -160,7 +160,7 @@ Partial Public Class QuaTrinhTamUngForm
         ' An empty table leaves every control unchanged.
         If dt.Rows.Count <= 0 Then Exit Sub
         row = dt.Rows(0)
-        Q0LdmaS9qrI = CDbl(row(""))
+        m_SoTien = CDbl(row(""))
         If IsEmptyDate(CDate(row(""))) Then
             dtNgay.IsEmpty = True
         Else
@@ -188,7 +188,7 @@ Partial Public Class QuaTrinhTamUngForm
         item.ID = id
         ' The amount comes from the last record loaded by Get_value_controls, not from an edit
         ' field.
-        item.SO_TIEN = Q0LdmaS9qrI
+        item.SO_TIEN = m_SoTien
         If rdoTamUng.Checked Then
             item.QUYET_TOAN = False
             item.NOI_DUNG = Trim(txtNoiDungTamUng.Text)
