@@ -73,7 +73,7 @@ Partial Public Class QuaTrinhNghiPhepForm
             Me.m_ID_DV = CInt(Me.cboDonVi.SelectedValue)
         End If
 
-        Dim dtBoPhan As DataTable = CType(m_BoPhan.LoadTableByDonVi(Me.m_ID_DV), DataTable)
+        Dim dtBoPhan As DataTable = m_BoPhan.LoadTableByDonVi(Me.m_ID_DV)
         Me.tvBoPhan.Nodes.Clear()
         Me.tvBoPhan.AddTreeNode(dtBoPhan, "TEN_BP", "ID_BP", "ID_BP_ME")
 
@@ -127,7 +127,7 @@ Partial Public Class QuaTrinhNghiPhepForm
         End If
         m_bLoaded = False
 
-        Dim dtData As DataTable = CType(m_ThongTinNhanSu.LoadTable(ID_DV, ID_BP), DataTable)
+        Dim dtData As DataTable = m_ThongTinNhanSu.LoadTable(ID_DV, ID_BP)
         Me.grdDanhSach.Redraw = False
         Me.grdDanhSach.DataSource = dtData
         Me.grdDanhSach.AutoSizeColumns(Nothing, AutoSizeModeEnum.All)

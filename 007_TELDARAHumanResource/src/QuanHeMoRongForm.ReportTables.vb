@@ -10,12 +10,12 @@ Partial Public Class QuanHeMoRongForm
 
 #Region "Attribute"
     Private Function GetCurrentDV(ByVal e As DataTable) As Int32
-        If e Is Nothing Then Return CInt(0)
+        If e Is Nothing Then Return 0
         Return e.Rows.Count
     End Function
 
     Private Function GetColumnCount(ByVal e As DataTable) As Int32
-        If e Is Nothing Then Return CInt(0)
+        If e Is Nothing Then Return 0
         Return e.Columns.Count
     End Function
 
