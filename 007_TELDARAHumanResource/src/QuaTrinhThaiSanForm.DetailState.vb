@@ -14,7 +14,7 @@ Partial Public Class QuaTrinhThaiSanForm
     ''' </summary>
     Private Sub Change_state_childform(ByVal e As Integer)
         Me.Change_state_form(e)
-        If Me.FunctionMode = 21 Or Me.FunctionMode = 31 Then
+        If Me.FunctionMode = FormState.Insert Or Me.FunctionMode = FormState.Edit Then
             Me.btnPrint.Enabled = False
             Me.btnClose.Enabled = False
             Me.grdLuoi.AllowEditing = True

@@ -45,7 +45,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
         SetMode(iMode)
         ' In modes 21 and 31 the grid is editable and add, edit and delete are off, so only
         ' Save or Cancel ends the edit.
-        If Mode = 21 Or Mode = 31 Then
+        If Mode = eFunction.eThangChuc_InsertNew Or Mode = eFunction.eThangChuc_UpdateNew Then
             btnAddNew.Enabled = False
             btnEdit.Enabled = False
             btnDelete.Enabled = False
