@@ -12,7 +12,7 @@ Partial Public Class QuaTrinhThangGiamCapForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Dim m_bLoading As Boolean
-    Dim cnPass As System.Data.DataTable
+    Dim dtQuaTrinh As System.Data.DataTable
 
     Private Sub frm_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Each shortcut fires only while its toolbar button is enabled, so keys follow the
@@ -116,9 +116,9 @@ Partial Public Class QuaTrinhThangGiamCapForm
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        If cnPass IsNot Nothing Then
-            ' Restores cnPass to its last accepted state and drops rows added since then.
-            cnPass.RejectChanges()
+        If dtQuaTrinh IsNot Nothing Then
+            ' Restores dtQuaTrinh to its last accepted state and drops rows added since then.
+            dtQuaTrinh.RejectChanges()
         End If
         ErrorProvider1.Clear()
         Me.FunctionMode = eFunction.eNone
@@ -129,10 +129,10 @@ Partial Public Class QuaTrinhThangGiamCapForm
 
         Try
             ' Commit the open cell edit and the pending binding edit first. Otherwise the last
-            ' typed value is not yet in cnPass, and GetChanges may return Nothing or miss it.
+            ' typed value is not yet in dtQuaTrinh, and GetChanges may return Nothing or miss it.
             grdQuaTrinh.FinishEditing(False)
-            Me.BindingContext(cnPass).EndCurrentEdit()
-            If cnPass.GetChanges() Is Nothing Then
+            Me.BindingContext(dtQuaTrinh).EndCurrentEdit()
+            If dtQuaTrinh.GetChanges() Is Nothing Then
                 MessageBox2.Warning("Không có dữ liệu được lưu.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 Me.SetControlState(Me.FunctionMode)
                 Exit Sub
@@ -140,19 +140,19 @@ Partial Public Class QuaTrinhThangGiamCapForm
             If Not AfterCheck() Then
                 Exit Sub
             End If
-            For nR As Integer = 0 To cnPass.Rows.Count - 1
+            For nR As Integer = 0 To dtQuaTrinh.Rows.Count - 1
                 ' A deleted DataRow throws if its fields are read, so deleted rows are skipped
                 ' here. They still reach UpdateTable as deletions.
-                If cnPass.Rows(nR).RowState <> DataRowState.Deleted Then
+                If dtQuaTrinh.Rows(nR).RowState <> DataRowState.Deleted Then
                     ' Rows with no ID_DT value are new ones and get the current m_ID_DT, so
                     ' they are saved under this record.
-                    If String.IsNullOrEmpty(Convert.ToString(cnPass.Rows(nR)("ID_DT"))) Then
-                        cnPass.Rows(nR)("ID_DT") = m_ID_DT
+                    If String.IsNullOrEmpty(Convert.ToString(dtQuaTrinh.Rows(nR)("ID_DT"))) Then
+                        dtQuaTrinh.Rows(nR)("ID_DT") = m_ID_DT
                     End If
                 End If
             Next
             ' A result of zero or less means no row was written.
-            If DataProvider.UpdateTable("HRM_QTrThangCap", cnPass, Nothing) <= 0 Then
+            If DataProvider.UpdateTable("HRM_QTrThangCap", dtQuaTrinh, Nothing) <= 0 Then
                 MessageBox2.Warning("Không có dữ liệu được lưu.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Else
                 MessageBox2.Warning("Lưu dữ liệu thành công.", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)

@@ -184,12 +184,12 @@ Partial Public Class QuaTrinhThangGiamCapForm
             m_ID_DT = CIntDef(grdNhanVien(grdNhanVien.Row, "ID_DT"), 0)
             If grdNhanVien.Cols.Contains("HO_TEN") Then lblNhanVien.Text = CStrSafe(grdNhanVien(grdNhanVien.Row, "HO_TEN"))
         End If
-        cnPass = HRM_QTrThangCap.LoadID_DT(m_ID_DT)
-        m_DataTable = cnPass
-        grdQuaTrinh.DataSource = cnPass
+        dtQuaTrinh = HRM_QTrThangCap.LoadID_DT(m_ID_DT)
+        m_DataTable = dtQuaTrinh
+        grdQuaTrinh.DataSource = dtQuaTrinh
         grdQuaTrinh.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         SetEnabled(m_ID_DT <> 0, btnAddNew)
-        SetEnabled(cnPass.Rows.Count > 0, btnEdit, btnDelete)
+        SetEnabled(dtQuaTrinh.Rows.Count > 0, btnEdit, btnDelete)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
