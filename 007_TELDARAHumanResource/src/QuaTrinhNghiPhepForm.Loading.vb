@@ -217,10 +217,10 @@ Partial Public Class QuaTrinhNghiPhepForm
             txtSoLanNghi.Text = ""
             Exit Sub
         End If
-        Dim dtNgoaiNgu As DataTable = New bit2NhanSuBHXH().LoadTable(m_ID_DT)
-        If dtNgoaiNgu.Rows.Count > 0 Then
-            txtSoLanNghi.Text = dtNgoaiNgu.Rows(0).Item("SoLanNghiPhep").ToString()
-            CapNhatNgayPhepConLai(dtNgoaiNgu.Rows(0).Item("NgayPhepConLai").ToString())
+        Dim dtBHXH As DataTable = New bit2NhanSuBHXH().LoadTable(m_ID_DT)
+        If dtBHXH.Rows.Count > 0 Then
+            txtSoLanNghi.Text = dtBHXH.Rows(0).Item("SoLanNghiPhep").ToString()
+            CapNhatNgayPhepConLai(dtBHXH.Rows(0).Item("NgayPhepConLai").ToString())
         Else
             txtSoLanNghi.Text = ""
         End If
