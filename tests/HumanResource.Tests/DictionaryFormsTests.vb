@@ -295,7 +295,7 @@ Public Class DictionaryFormsTests
         Assert.Equal(rows, CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM Hru_TinhChatHopDong", False)))
     End Sub
 
-    ' Issue 40's mends of the dictionary classes (bit1*), through the classes as the forms call them.
+    ' The dictionary classes (bit1*), through the classes as the forms call them.
 
     ' bit1QuanHuyen.Load reads the district asked for, not the table's first row.
     <Fact>

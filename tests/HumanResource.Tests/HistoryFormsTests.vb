@@ -240,7 +240,7 @@ Public Class HistoryFormsTests
         End Try
     End Sub
 
-    ' Issue 40's mends (B): what a history form shows after another department or person is picked.
+    ' What a history form shows after another department or person is picked.
 
     <Fact>
     Public Sub InsuranceBook_DateOfTheBookNotCarriedToAPersonWithoutOneByQuaTrinhBHXHForm()

@@ -117,7 +117,7 @@ Public Class HistoryHealthTests
         End Sub)
     End Sub
 
-    ' Issue 40's mends.
+    ' A holiday deleted through its form leaves the list without it, with the rows after it.
     <Fact>
     Public Sub Holiday_DeletedThroughLichNghiForm_LeavesTheListWithoutItAndWithTheRowsAfterIt()
         Dim code = "H" & Guid.NewGuid().ToString("N").Substring(0, 7)
@@ -172,7 +172,7 @@ Public Class HistoryHealthTests
         Assert.False(maternity.ExistExID(id, id))
     End Sub
 
-    ' Issue 40's mends (B): what the maternity form shows after a department with nobody in it is picked.
+    ' What the maternity form shows after a department with nobody in it is picked.
     <Fact>
     Public Sub Maternity_InsuranceNumberNotCarriedToADepartmentWithNobodyByQuaTrinhThaiSanForm()
         Dim ids = Woman("I")

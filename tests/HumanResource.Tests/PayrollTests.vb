@@ -247,7 +247,7 @@ Public Class PayrollTests
         End Try
     End Sub
 
-    ' Issue 40's mends (E). Working out one income's tax leaves the loaded brackets' limits as they are, so
+    ' Working out one income's tax leaves the loaded brackets' limits as they are, so
     ' the next amount still falls in its own bracket (8M in bracket 2, above 5M up to 10M).
     <Fact>
     Public Sub TaxWorkedOutForOneIncomeLeavesTheBracketOfTheNextAmount()
@@ -257,7 +257,7 @@ Public Class PayrollTests
         Assert.Equal(2, CInt(tax.GetDinhMucTinhThue(8000000D)("TT")))
     End Sub
 
-    ' Issue 40's mends.
+    ' The salary parameter's value is locked like the other fields outside editing.
     <Fact>
     Public Sub SalaryParameterValueIsLockedLikeTheOtherFieldsOutsideEditing()
         Dim f As New ThamSoTinhLuongForm

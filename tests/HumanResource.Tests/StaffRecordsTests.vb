@@ -261,7 +261,7 @@ Public Class StaffRecordsTests
         End Try
     End Sub
 
-    ' Issue 40's mends (E). A relative's row checked for a clash while leaving itself out clashes with no
+    ' A relative's row checked for a clash while leaving itself out clashes with no
     ' row, though the employee has a second relative; checked against that other row it is found.
     <Fact>
     Public Sub RelativeCheckedLeavingItselfOut_ClashesWithNoOtherRelative()
