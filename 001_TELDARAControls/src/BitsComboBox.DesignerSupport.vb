@@ -1,4 +1,4 @@
-''' <summary>LoadingType under the name the parts' designers set, and the designers' BeginInit/EndInit (added with the base libraries).</summary>
+''' <summary>LoadingType under the name the parts' designers set, and the designers' BeginInit/EndInit.</summary>
 Partial Public Class BitsComboBox
     Implements ComponentModel.ISupportInitialize
 

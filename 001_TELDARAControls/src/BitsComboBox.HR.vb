@@ -1,4 +1,4 @@
-''' <summary>Settings the HR part's (007) designers give the combo, and members its code calls (added with the base libraries).</summary>
+''' <summary>Settings the HR part's (007) designers give the combo, and members its code calls.</summary>
 Partial Public Class BitsComboBox
 
     ''' <summary>Whether the value is the item's code (the designers set Code).</summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The program's date box (added with the base libraries; 007 uses it): a date picker whose
+''' The program's date box (007 uses it): a date picker whose
 ''' CurrentDate is its value. FillMode Auto fills today's date when the box is created; Manual leaves
 ''' it to the user. TextDataMember/ValueDataMember name the bound fields for Text and CurrentDate.
 ''' </summary>

@@ -1,4 +1,4 @@
-''' <summary>The program's label (added with the base libraries; 007 uses it): a Label.</summary>
+''' <summary>The program's label (007 uses it): a Label.</summary>
 Public Class BitsLabel
     Inherits System.Windows.Forms.Label
 End Class

@@ -1,4 +1,4 @@
-''' <summary>The program's plain text box with its own border setting (added with the base libraries; 007 uses it).</summary>
+''' <summary>The program's plain text box with its own border setting (007 uses it).</summary>
 Public Class BitsTextBox
     Inherits System.Windows.Forms.TextBox
 

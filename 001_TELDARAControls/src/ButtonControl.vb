@@ -1,4 +1,4 @@
-''' <summary>The program's push button: a standard Button (added with the base libraries; 002 and 007 use it), with the designers' BeginInit/EndInit.</summary>
+''' <summary>The program's push button: a standard Button (002 and 007 use it), with the designers' BeginInit/EndInit.</summary>
 Public Class ButtonControl
     Inherits System.Windows.Forms.Button
     Implements System.ComponentModel.ISupportInitialize

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The program's check box (added with the base libraries; 002 and 003 use it): a CheckBox whose
+''' The program's check box (002 and 003 use it): a CheckBox whose
 ''' Value is its checked state as an object, Nothing/DBNull reading as unchecked, for data binding.
 ''' BorderStyle is kept for the designer; a check box draws no border.
 ''' </summary>

@@ -1,4 +1,4 @@
-''' <summary>The program's date picker (added with the base libraries; 007 uses it): DateFormat picks the shown pattern.</summary>
+''' <summary>The program's date picker (007 uses it): DateFormat picks the shown pattern.</summary>
 Public Class DateTimePicker
     Inherits System.Windows.Forms.DateTimePicker
 

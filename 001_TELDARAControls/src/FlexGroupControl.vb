@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 ''' <summary>
-''' The program's grouping grid (added with the base libraries; 003 uses it): a GridControl under a
+''' The program's grouping grid (003 uses it): a GridControl under a
 ''' group band. Groups lists the grouped column names (',' or ';' between them); the grid shows
 ''' them as outline levels through SetupGroupOn. A column header dragged onto the band is added to
 ''' Groups; a double click on a group in the band removes it. The band shows GroupMessage while no

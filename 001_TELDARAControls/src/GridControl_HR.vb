@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 
-''' <summary>Settings the HR part's (007) designers give the grid, and members its code calls (added with the base libraries).</summary>
+''' <summary>Settings the HR part's (007) designers give the grid, and members its code calls.</summary>
 Partial Public Class GridControl
 
     ''' <summary>Number format a designer names instead of a format string.</summary>

@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 
-''' <summary>SetupSubtotals and SaveToExcel as 003 and 007 call them (added with the base libraries).</summary>
+''' <summary>SetupSubtotals and SaveToExcel as 003 and 007 call them.</summary>
 Partial Public Class GridControl
 
     ''' <summary>Asks for a file and saves the grid to Excel, as SaveExcelByTELDARA does.</summary>

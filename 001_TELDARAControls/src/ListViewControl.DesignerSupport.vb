@@ -1,4 +1,4 @@
-''' <summary>The designers' BeginInit/EndInit (added with the base libraries; 007's designers call them).</summary>
+''' <summary>The designers' BeginInit/EndInit (007's designers call them).</summary>
 Partial Public Class ListViewControl
     Implements ComponentModel.ISupportInitialize
 

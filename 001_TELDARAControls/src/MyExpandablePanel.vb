@@ -1,4 +1,4 @@
-''' <summary>The program's panel that groups a form's parts (added with the base libraries; 007 uses it): a Panel.</summary>
+''' <summary>The program's panel that groups a form's parts (007 uses it): a Panel.</summary>
 Public Class MyExpandablePanel
     Inherits System.Windows.Forms.Panel
 End Class

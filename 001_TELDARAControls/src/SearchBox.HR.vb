@@ -1,4 +1,4 @@
-''' <summary>Settings the HR part's (007) designers give the search box, and members its code calls (added with the base libraries).</summary>
+''' <summary>Settings the HR part's (007) designers give the search box, and members its code calls.</summary>
 Partial Public Class SearchBox
 
     ' Kept as the designers set them; the control's drawing and loading do not depend on them.

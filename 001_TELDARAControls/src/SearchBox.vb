@@ -1,4 +1,4 @@
-''' <summary>The program's search text box (added with the base libraries; 007 uses it).</summary>
+''' <summary>The program's search text box (007 uses it).</summary>
 Public Class SearchBox
     Inherits System.Windows.Forms.TextBox
 

@@ -1,4 +1,4 @@
-''' <summary>The program's passing message under the controls' name (added with the base libraries; 007 uses it).</summary>
+''' <summary>The program's passing message under the controls' name (007 uses it).</summary>
 Public NotInheritable Class TeldaraMsgBox
     ''' <summary>Shows the message for the given seconds, as Fx.Alert does.</summary>
     Public Shared Sub Msg(ByVal message As String, ByVal seconds As Integer, ByVal icon As MessageBoxIcon, ByVal align As ContentAlignment)

@@ -1,4 +1,4 @@
-''' <summary>The program's tool bar (added with the base libraries; 007 uses it): a ToolStrip.</summary>
+''' <summary>The program's tool bar (007 uses it): a ToolStrip.</summary>
 Public Class ToolStripEx
     Inherits System.Windows.Forms.ToolStrip
 

@@ -1,4 +1,4 @@
-''' <summary>Members the HR part (007) calls on tree nodes (added with the base libraries).</summary>
+''' <summary>Members the HR part (007) calls on tree nodes.</summary>
 Partial Public Class TreeNodeEx
 
     ''' <summary>The node's row (RowInfo), under the names the HR part uses.</summary>

@@ -1,4 +1,4 @@
-''' <summary>Settings the HR part's (007) designers give the tree, and members its code calls (added with the base libraries).</summary>
+''' <summary>Settings the HR part's (007) designers give the tree, and members its code calls.</summary>
 Partial Public Class TreeViewControl
 
     ' Other names of settings the control already has.
