@@ -326,8 +326,7 @@ Public Class ComboListControl
         If SelectedIndex >= 0 AndAlso Not String.IsNullOrEmpty(Me.DisplayMember) Then
             ' If the lookup fails, GetValue yields an empty string, so the text is cleared instead
             ' of an exception.
-            Dim txtDisplay As String = CStr(GetValue(Me.DisplayMember, String.Empty))
-            Me.Text = txtDisplay
+            Me.Text = CStr(GetValue(Me.DisplayMember, String.Empty))
         End If
     End Sub
     

@@ -706,8 +706,7 @@ Partial Public Class GridControl
     End Function
 
     Public Overloads Function SelectItem(Value As Object, ByVal ColumnName As String, ByVal Optional rowStart As Integer = -1) As Integer
-        Dim colIndex As Integer = Me.Cols(ColumnName).Index
-        Return SelectItem(Value, colIndex, rowStart)
+        Return SelectItem(Value, Me.Cols(ColumnName).Index, rowStart)
     End Function
 
 

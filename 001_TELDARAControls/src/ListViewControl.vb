@@ -75,8 +75,7 @@ Partial Public Class ListViewControl
             ' shown, and Nothing is returned.
             If FocusedItem IsNot Nothing Then
                 Try
-                    Dim result As ListViewItemEx = DirectCast(FocusedItem, ListViewItemEx)
-                    Return result
+                    Return DirectCast(FocusedItem, ListViewItemEx)
                 Catch ex As Exception
                     LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
                     MsgBox("Không phải kiểu BitsListViewItem" & vbCrLf & ex.Message)
@@ -103,8 +102,7 @@ Partial Public Class ListViewControl
         Get
             If FocusedItem IsNot Nothing Then
                 Try
-                    Dim result As ListViewItemEx = DirectCast(FocusedItem, ListViewItemEx)
-                    Return result.RowInfo
+                    Return DirectCast(FocusedItem, ListViewItemEx).RowInfo
                 Catch ex As Exception
                     LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
                     MsgBox("Không phải kiểu BitsListViewItem" & vbCrLf & ex.Message)
@@ -306,8 +304,7 @@ Partial Public Class ListViewControl
                 Return Nothing
             End If
             Try
-                Dim result As ListViewItemEx = DirectCast(FocusedItem, ListViewItemEx)
-                Return result.KeyValue
+                Return DirectCast(FocusedItem, ListViewItemEx).KeyValue
             Catch ex As Exception
                 LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
                 MsgBox("Không phải kiểu BitsListViewItem" & vbCrLf & ex.Message)

@@ -28,8 +28,7 @@ Partial Public Class TreeViewControl
             ' Nothing.
             If Not TopNode Is Nothing Then
                 Try
-                    Dim Result As TreeNodeEx = CType(TopNode, TreeNodeEx)
-                    Return Result
+                    Return CType(TopNode, TreeNodeEx)
                 Catch ex As Exception
                     LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
                     Return Nothing
@@ -47,8 +46,7 @@ Partial Public Class TreeViewControl
         Get
             If Not SelectedNode Is Nothing Then
                 Try
-                    Dim Result As TreeNodeEx = CType(SelectedNode, TreeNodeEx)
-                    Return Result
+                    Return CType(SelectedNode, TreeNodeEx)
                 Catch ex As Exception
                     LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
                     Return Nothing
@@ -81,8 +79,7 @@ Partial Public Class TreeViewControl
         Get
             If Not SelectedNode Is Nothing Then
                 Try
-                    Dim Result As DataRow = CType(SelectedNode, TreeNodeEx).RowInfo
-                    Return Result
+                    Return CType(SelectedNode, TreeNodeEx).RowInfo
                 Catch ex As Exception
                     LogManager.LogService.Error(Reflection.MethodBase.GetCurrentMethod().Name, ex)
                     Return Nothing
@@ -95,8 +92,7 @@ Partial Public Class TreeViewControl
             ' With no selected node the value is dropped. Only RowInfo changes; the node's text
             ' and image are not recomputed from the new row.
             If SelectedNode IsNot Nothing Then
-                Dim TEX As TreeNodeEx = CType(SelectedNode, TreeNodeEx)
-                TEX.RowInfo = Value
+                CType(SelectedNode, TreeNodeEx).RowInfo = Value
             End If
         End Set
     End Property

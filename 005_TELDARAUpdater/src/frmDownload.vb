@@ -324,8 +324,7 @@ Public Class frmDownload
 
     End Sub
     Sub setUpdateState()
-        Dim bCanUpdate As Boolean = (mCanUpdate And Me.chkForceUpdate.Checked And Not mProcessing)
-        btnUpdate.Visible = bCanUpdate
+        btnUpdate.Visible = (mCanUpdate And Me.chkForceUpdate.Checked And Not mProcessing)
         btnCheckUpdate.Visible = Not btnUpdate.Visible
     End Sub
 
