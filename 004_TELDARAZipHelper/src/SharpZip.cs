@@ -78,8 +78,7 @@ namespace TELDARA.ZipHelper
             zipStream.Close();
 
             DateTime end = DateTime.Now;
-            string time = ((end - start).TotalMilliseconds).ToString("F") + " ms";
-            return time;
+            return ((end - start).TotalMilliseconds).ToString("F") + " ms";
         }
 
         /// <summary>
@@ -145,8 +144,7 @@ namespace TELDARA.ZipHelper
             }
             DateTime end = DateTime.Now;
             TimeSpan ts = end - start;
-            string time = (ts.TotalMilliseconds).ToString("F") + " ms";
-            return time;
+            return (ts.TotalMilliseconds).ToString("F") + " ms";
 
         }
 
