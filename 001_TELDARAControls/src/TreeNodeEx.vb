@@ -196,7 +196,7 @@ Public Class TreeNodeEx
         ' The base Clone creates the copy through the default constructor, so the copy's DataIndex
         ' stays -1.
         Dim OtherNode As TreeNodeEx = CType(MyBase.Clone(), TreeNodeEx)
-        OtherNode.RowInfo = CType(RowInfo, DataRow)
+        OtherNode.RowInfo = RowInfo
         Return OtherNode
     End Function
 #End Region
