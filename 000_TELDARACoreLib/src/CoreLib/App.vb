@@ -39,8 +39,8 @@ Namespace CoreLib
         Public Shared Property BackColorAlternate As Color = Color.FromArgb(240, 245, 255)
 
         ''' <summary>Report definition files are zipped under these extensions (tried after .flxr/.xml).</summary>
-        Public Shared Property ReportExtensionX As String = ".flxz"
-        Public Shared Property ReportExtension As String = ".rptz"
+        Public Shared Property ReportExtensionX As String = ".flxrx"
+        Public Shared Property ReportExtension As String = ".rptx"
         ''' <summary>FontMode.None keeps the fonts of the report definitions.</summary>
         Public Shared Property FontMode As Integer = 0
         ''' <summary>True when the program runs with /debug: errors show their details.</summary>

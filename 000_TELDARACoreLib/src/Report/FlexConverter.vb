@@ -21,7 +21,7 @@ Namespace Report.Converter
 
     ''' <summary>
     ''' Converts report definition files of a folder from an older extension to a newer one. The
-    ''' definitions are the report designer's XML; a zipped kind (the extensions ending in "z":
+    ''' definitions are the report designer's XML; a zipped kind (the extensions ending in "x":
     ''' App.ReportExtension, App.ReportExtensionX) holds it as the first entry of a zip archive,
     ''' opened with Password. Each conversion reads the XML (from the zip when the source is one) and
     ''' writes it in the destination's kind under the destination extension.
@@ -36,7 +36,7 @@ Namespace Report.Converter
         Public ReadOnly Property StringAppender As New StringAppender()
 
         Private Shared Function IsZipped(ByVal ext As String) As Boolean
-            Return ext IsNot Nothing AndAlso ext.EndsWith("z", StringComparison.OrdinalIgnoreCase)
+            Return ext IsNot Nothing AndAlso ext.EndsWith("x", StringComparison.OrdinalIgnoreCase)
         End Function
 
         ''' <summary>Converts every srcDir\*srcExt into dstDir\*dstExt; returns the number converted.</summary>
