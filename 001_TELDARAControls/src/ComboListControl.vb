@@ -37,7 +37,7 @@ Public Class ComboListControl
     End Property
 
     Public Sub New()
-        SelectListMode = 1
+        SelectListMode = SelectListModeEnum.LIST
     End Sub
     
     Public Property TableName As String
