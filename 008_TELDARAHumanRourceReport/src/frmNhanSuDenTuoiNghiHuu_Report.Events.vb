@@ -34,7 +34,7 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
         a.SelectList(Me, sender, _departmentTable, "MA_BP", "", Nothing, False, 0)
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.Validated
+    Private Sub c1ddBoPhan_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddBoPhan.Validated
         ' Late-bound call: sender must expose IsToString and Value at run time. An emptied code
         ' resets to 0 and clears the name, so no stale name stays shown.
         If sender.IsToString = "" Then
@@ -43,7 +43,7 @@ Partial Public Class frmNhanSuDenTuoiNghiHuu_Report
         End If
     End Sub
 
-    Private Sub RefreshView(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddDoiTuong.Validated
+    Private Sub c1ddDoiTuong_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles c1ddDoiTuong.Validated
         If sender.IsToString = "" Then
             sender.Value = 0
             txtTenDt.Text = ""
