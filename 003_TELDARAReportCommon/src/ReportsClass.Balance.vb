@@ -26,7 +26,7 @@ Partial Public Class ReportsClass
             ' The result of GetVar is written back into the public field on every read, so
             ' other code reading the field sees the last value read here.
             m_TenNguoiLapPhieu = CType(ReportVars.GetVar("TenNguoiLapPhieu", m_TenNguoiLapPhieu, m_TenNguoiLapPhieu), String)
-            Return CType(m_TenNguoiLapPhieu, String)
+            Return m_TenNguoiLapPhieu
         End Get
         Set(ByVal Value As String)
             m_TenNguoiLapPhieu = Value
@@ -39,7 +39,7 @@ Partial Public Class ReportsClass
             ' getters pass the field itself. The getter stores the result back into the field,
             ' so a value assigned through the setter may differ on the next read.
             StorekeeperTitle = CType(ReportVars.GetVar("ThuKho", StorekeeperTitle, ReportVars.KyGhiRoHoTen), String)
-            Return CType(StorekeeperTitle, String)
+            Return StorekeeperTitle
         End Get
         Set(ByVal Value As String)
             StorekeeperTitle = Value
@@ -49,7 +49,7 @@ Partial Public Class ReportsClass
     Public Property varTenThuKho() As String
         Get
             StorekeeperName = CType(ReportVars.GetVar("TenThuKho", StorekeeperName, StorekeeperName), String)
-            Return CType(StorekeeperName, String)
+            Return StorekeeperName
         End Get
         Set(ByVal Value As String)
             StorekeeperName = Value
@@ -59,7 +59,7 @@ Partial Public Class ReportsClass
     Public Property varNguoiNhanHang() As String
         Get
             m_NguoiNhanHang = CType(ReportVars.GetVar("NguoiNhanHang", m_NguoiNhanHang, ReportVars.KyGhiRoHoTen), String)
-            Return CType(m_NguoiNhanHang, String)
+            Return m_NguoiNhanHang
         End Get
         Set(ByVal Value As String)
             m_NguoiNhanHang = Value
@@ -69,7 +69,7 @@ Partial Public Class ReportsClass
     Public Property varTenNguoiNhanHang() As String
         Get
             m_TenNguoiNhanHang = CType(ReportVars.GetVar("TenNguoiNhanHang", m_TenNguoiNhanHang, m_TenNguoiNhanHang), String)
-            Return CType(m_TenNguoiNhanHang, String)
+            Return m_TenNguoiNhanHang
         End Get
         Set(ByVal Value As String)
             m_TenNguoiNhanHang = Value
@@ -79,7 +79,7 @@ Partial Public Class ReportsClass
     Public Property varNguoiMuaHang() As String
         Get
             m_NguoiMuaHang = CType(ReportVars.GetVar("NguoiMuaHang", m_NguoiMuaHang, ReportVars.KyGhiRoHoTen), String)
-            Return CType(m_NguoiMuaHang, String)
+            Return m_NguoiMuaHang
         End Get
         Set(ByVal Value As String)
             m_NguoiMuaHang = Value
@@ -89,7 +89,7 @@ Partial Public Class ReportsClass
     Public Property varTenNguoiMuaHang() As String
         Get
             m_TenNguoiMuaHang = CType(ReportVars.GetVar("TenNguoiMuaHang", m_TenNguoiMuaHang, m_TenNguoiMuaHang), String)
-            Return CType(m_TenNguoiMuaHang, String)
+            Return m_TenNguoiMuaHang
         End Get
         Set(ByVal Value As String)
             m_TenNguoiMuaHang = Value
@@ -99,7 +99,7 @@ Partial Public Class ReportsClass
     Public Property varNguoiNopTien() As String
         Get
             m_NguoiNopTien = CType(ReportVars.GetVar("NguoiNopTien", m_NguoiNopTien, ReportVars.KyGhiRoHoTen), String)
-            Return CType(m_NguoiNopTien, String)
+            Return m_NguoiNopTien
         End Get
         Set(ByVal Value As String)
             m_NguoiNopTien = Value
@@ -109,7 +109,7 @@ Partial Public Class ReportsClass
     Public Property varTenNguoiNopTien() As String
         Get
             m_TenNguoiNopTien = CType(ReportVars.GetVar("TenNguoiNopTien", m_TenNguoiNopTien, m_TenNguoiNopTien), String)
-            Return CType(m_TenNguoiNopTien, String)
+            Return m_TenNguoiNopTien
         End Get
         Set(ByVal Value As String)
             m_TenNguoiNopTien = Value
