@@ -414,7 +414,7 @@ Public Class NhomNguonLucClass
         Dim strSQL As String = "SELECT * FROM [bit1NguonLucGroup] " & IIf(bit_loai_nl <> 0, "WHERE BIT_LOAI_NL & " & CType(bit_loai_nl, Integer) & " <> 0 ", "") & "ORDER BY MA_NHOM_NL"
         Dim dtTemp As DataTable = Nothing
         Try
-            Dim strCheckSumKey As String = CType(strSQL, String).GetHashCode()
+            Dim strCheckSumKey As String = strSQL.GetHashCode()
             dtTemp = CType(DefaultCache.GetCache(strCheckSumKey), DataTable)
             If dtTemp Is Nothing OrElse (dtTemp IsNot Nothing And Db.CompareChanged(strCheckSumKey, TableName) < 0) Then
                 dtTemp = Db.LoadTable(strSQL, False)
@@ -448,7 +448,7 @@ Public Class NhomNguonLucClass
         End If
         Dim dtTemp As DataTable = Nothing
         Try
-            Dim strCheckSumKey As String = CType(strSql, String).GetHashCode()
+            Dim strCheckSumKey As String = strSql.GetHashCode()
             dtTemp = CType(DefaultCache.GetCache(strCheckSumKey), DataTable)
 
             If dtTemp Is Nothing OrElse (dtTemp IsNot Nothing And Db.CompareChanged(strCheckSumKey, TableName) < 0) Then
