@@ -743,7 +743,7 @@ Partial Public Class ReportsClass
                 For n As Integer = 0 To lstGOCol.Count - 1
                     Dim col As DataField = lstGOCol(n)
                     cRight.X = 0
-                    cRight.Width = CInt(col.WidthInTwips)
+                    cRight.Width = col.WidthInTwips
                     ' The group caption is drawn at x 0 with the group column's width. The
                     ' totals loop then starts again at x 0, so a TotalOn column at index 0
                     ' shares that cell.
@@ -764,7 +764,7 @@ Partial Public Class ReportsClass
                         'Trả kết quả theo nhóm hiện tại
                         For r As Integer = 0 To ContentColumns.Count - 1
                             Dim colChild As DataField = ContentColumns(r)
-                            cRight.Width = CInt(colChild.WidthInTwips)
+                            cRight.Width = colChild.WidthInTwips
                             ' Only TotalOn columns get a group subtotal, placed at their own x
                             ' position in the group header.
                             If (colChild.TotalOn) Then
@@ -822,7 +822,7 @@ Partial Public Class ReportsClass
                     Dim fldR2 As Field = CreateField(secFooter, fldT2, cRight, GroupFont, False, False, True, False, True, False, True, True)
                     For r As Integer = 0 To ContentColumns.Count - 1
                         Dim col As DataField = ContentColumns(r)
-                        cRight.Width = CInt(col.WidthInTwips)
+                        cRight.Width = col.WidthInTwips
                         If (col.TotalOn) Then
                             fRight = CreateField(secFooter, col, cRight, FooterFont, True, False, True, False, False, False, True, True)
 
