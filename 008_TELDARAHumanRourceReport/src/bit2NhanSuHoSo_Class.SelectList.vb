@@ -19,7 +19,7 @@ Partial Public Class bit2NhanSuHoSo_Class
     Friend Shared Function SelectUnitRow(ByVal OwnerForm As Object, ByVal ControlObject As Object, ByVal DataSource As DataTable, ByVal ResultColumns As String, ByVal KeyColumn As String, ByVal IdColumn As String, ByRef KeyValue As Object, ByVal ShowAll As Boolean) As DataRow
         Dim filter As String = ""
         If Not ShowAll AndAlso DataSource IsNot Nothing AndAlso DataSource.Columns.Contains("ID_DV") Then
-            filter = "ID_DV = 0 OR ID_DV = " & CInt(TELDARA.CoreLib.SessionHelper.ID_DV)
+            filter = "ID_DV = 0 OR ID_DV = " & TELDARA.CoreLib.SessionHelper.ID_DV
         End If
         Dim row As DataRow = TELDARA.Dictionary.SelectListForm.SelectRow(OwnerForm, ControlObject, DataSource, ResultColumns, KeyColumn, KeyValue, filter)
         If row IsNot Nothing AndAlso TypeOf ControlObject Is Control Then DirectCast(ControlObject, Control).Tag = row(IdColumn)
