@@ -83,7 +83,7 @@ Partial Public Class NguonLucForm
         Dim BoolEnable As Boolean = False
         ' States 21 and 31 are the editing states. The grid is disabled so the selected row cannot
         ' change while fields are being edited.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             BoolEnable = True
             If c1tMain.SelectedTab.Name <> tpgDetail.Name Then
                 c1tMain.SelectedTab = tpgDetail
