@@ -208,7 +208,7 @@ Partial Public Class TimKiemChungTuForm
     Private Sub frmForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only in ActionState 21 or 31 does closing ask for confirmation. Any answer but Yes
         ' cancels the close.
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             If Dialogs.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft) <> DialogResult.Yes Then
                 e.Cancel = True
             End If
