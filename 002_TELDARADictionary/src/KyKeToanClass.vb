@@ -965,8 +965,7 @@ Public Class KyKeToanClass
 		args.Add(New DbParameter("@ID_HDONG", ID_HDONG))
 		args.Add(New DbParameter("@ID_LO", ID_LO))
 
-		Dim dt As DataTable = Db.SelectTableSP("dbo.spConvertCuoiKyKhoChiTiet_Lo", args)
-		Return dt
+		Return Db.SelectTableSP("dbo.spConvertCuoiKyKhoChiTiet_Lo", args)
 	End Function
 
 #End Region

@@ -672,8 +672,7 @@ Public Class TienTeClass
         Dim StrSQL As String = "SELECT  * FROM bit1TienTe WHERE ID_TT = @ID_TT"
         ' This query bypasses the cache and has no error handling, so database exceptions
         ' reach the caller.
-        Dim dt As DataTable = Db.LoadTable(StrSQL, New DbParameter() {New DbParameter("@ID_TT", ID_TT)})
-        Return dt
+        Return Db.LoadTable(StrSQL, New DbParameter() {New DbParameter("@ID_TT", ID_TT)})
     End Function
     Public Sub LocalizedData(sourceTable As DataTable, sourceColumn As String, transformMappings As String,
                              languageModeValue As Integer)
