@@ -2,11 +2,11 @@
 ''' What BangChamCongForm's pieces call under other names or write nowhere, joined onto the layout
 ''' that InitializeComponent builds (month box, unit combo and department tree, the timesheet grid
 ''' with the days VALUE1..VALUE31, the day-rows grid below it, the toolbar): the form's load, which
-''' wires the handlers .5.vb writes without Handles, NapDuLieu (the month's timesheet), HienThiChiTiet
+''' wires the handlers BangChamCongForm.Commands.vb writes without Handles, NapDuLieu (the month's timesheet), HienThiChiTiet
 ''' (the current person's day rows) and the form state.
 ''' </summary>
 Partial Public Class BangChamCongForm
-    ''' <summary>Only .5.vb's delete reads it; the layout has no employee box nor delete button.</summary>
+    ''' <summary>Only BangChamCongForm.Commands.vb's delete reads it; the layout has no employee box nor delete button.</summary>
     Friend WithEvents cboNhanVien As TELDARA.Controls.BitsComboBox
     ''' <summary>The form state: 31 entering days (FormBase16's code), 0 or 12 viewing.</summary>
     Private TrangThai As Integer
