@@ -42,7 +42,7 @@ Partial Public Class DanhSachHetHanHopDongForm
 End Class
 
 ''' <summary>
-''' The names the pieces read (Designer.vb) joined to the controls InitializeComponent builds (.2.Designer.vb):
+''' The names the pieces read (DanhSachHetHanHopDongForm.Designer.vb) joined to the controls InitializeComponent builds (DanhSachHetHanHopDongForm.Layout.Designer.vb):
 ''' the list grid, the from/to dates, the calendar and the count label.
 ''' </summary>
 Partial Public Class DanhSachHetHanHopDongForm
