@@ -37,7 +37,7 @@ Partial Public Class BangChamCongForm
         Else
             _idDonVi = 0
         End If
-        _dtBoPhan = CType(New BoPhanClass().GetTableBoPhan(_idDonVi), DataTable)
+        _dtBoPhan = New BoPhanClass().GetTableBoPhan(_idDonVi)
         treeView1.Nodes.Clear()
         treeView1.AddTreeNode(_dtBoPhan, "ID", "TenBoPhan", "IDDonVi")
         treeView1.ExpandAll()
