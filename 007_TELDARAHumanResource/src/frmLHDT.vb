@@ -12,7 +12,7 @@ Partial Public Class frmLHDT
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        AddHandler btnSave.Click, AddressOf HS8XDnlu4v
+        AddHandler btnSave.Click, AddressOf btnSave_Click
     End Sub
 
 #End Region
@@ -173,7 +173,7 @@ Partial Public Class frmLHDT
 
     Private Sub frmLHDT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F12 And btnSave.Visible Then
-            HS8XDnlu4v(btnSave, e)
+            btnSave_Click(btnSave, e)
             Exit Sub
         End If
         If e.KeyCode = Keys.F10 And btnClose.Visible Then
@@ -207,7 +207,7 @@ Partial Public Class frmLHDT
 #End Region
 
 #Region "Controls"
-    Private Sub HS8XDnlu4v(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer = 0
         GetData(m_Dictionary)
         Select Case Me.ActionState

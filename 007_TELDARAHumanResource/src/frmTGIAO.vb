@@ -20,7 +20,7 @@ Public Class frmTGIAO
 
     Sub New()
         InitializeComponent()
-        AddHandler btnSave.Click, AddressOf Bu0HtgZJys
+        AddHandler btnSave.Click, AddressOf btnSave_Click
     End Sub
 
     ''' <summary>
@@ -157,7 +157,7 @@ Public Class frmTGIAO
     ''' </summary>
     Private Sub frmTGIAO_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.F12 And Me.btnSave.Visible Then
-            Me.Bu0HtgZJys(Me.btnSave, e)
+            Me.btnSave_Click(Me.btnSave, e)
             Exit Sub
         End If
         If e.KeyCode = System.Windows.Forms.Keys.F10 And Me.btnClose.Visible Then
@@ -201,7 +201,7 @@ Public Class frmTGIAO
 #End Region
 
 #Region "Close form"
-    Private Sub Bu0HtgZJys(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer = 0
         GetData(Me.mItem)
         Select Case Me.ActionState
