@@ -2,7 +2,7 @@ Option Explicit On
 Option Infer On
 
 Imports TELDARA.HumanResource
-Namespace Global.AbK8nY1GIKeZVRcapO
+Namespace My.Resources.Icon
 
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
