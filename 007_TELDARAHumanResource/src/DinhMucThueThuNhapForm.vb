@@ -259,7 +259,7 @@ Public Class DinhMucThueThuNhapForm
 
     Private Sub LoadForm1()
         ' Rebinding throws away any edits not yet saved.
-        dtDonVi = CType(LoadTable("DM_GET_DINH_MUC_TTN", False), DataTable)
+        dtDonVi = LoadTable("DM_GET_DINH_MUC_TTN", False)
 
         With Me.c1nPTR_TTN
             .DataSource = dtDonVi

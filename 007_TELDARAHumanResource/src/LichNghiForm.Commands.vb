@@ -71,7 +71,7 @@ Partial Public Class LichNghiForm
             End If
             Call cmdSearch_Click(eventSender, eventArgs)
 
-            mDtLnngay = CType(fOBJ.DBTable(), DataTable)
+            mDtLnngay = fOBJ.DBTable()
             ' loaded stays False while the data source is swapped and the columns are resized.
             loaded = False
             flx1.DataSource = mDtLnngay

@@ -74,7 +74,7 @@ Partial Public Class LichNghiForm
     Private Sub ctlFetchData(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         flx1.Clear()
         m_Mode = MenuSelection.VIEW
-        dt = CType(fOBJ.GetDataTable(), DataTable) : mDtLnngay = dt
+        dt = fOBJ.GetDataTable() : mDtLnngay = dt
         flx1.DataSource = dt
         flx1.AutoSizeColumns(Nothing, AutoSizeModeEnum.AllCells)
         flx1.AutoSizeRows()

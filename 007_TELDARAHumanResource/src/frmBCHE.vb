@@ -104,7 +104,7 @@ Public Class frmBCHE
     Private Sub frmBCHE_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' Replaces the designer's plain column list with "column=caption" pairs.
         Me.lsvList.DataColumns = New String() {Me.strColKey & ";" & Me.strCaptionMa, Me.strColKeyTen & ";" & Me.strCaptionTen}
-        Me.m_Table = CType(Me.m_Baocaohocvantu.LoadTable(), DataTable)
+        Me.m_Table = Me.m_Baocaohocvantu.LoadTable()
         Me.ActionState = 0
         ' An empty table leaves the list disabled and never touches Items(0).
         If Me.m_Table.Rows.Count > 0 Then
@@ -154,7 +154,7 @@ Public Class frmBCHE
                     If Not Me.Owner Is Nothing Then
                         Fx.SetReloadState(Me.Owner, True)
                     End If
-                    Me.m_Table = CType(Me.m_Baocaohocvantu.LoadTable(), DataTable)
+                    Me.m_Table = Me.m_Baocaohocvantu.LoadTable()
                     Me.lsvList.Items.Clear()
                     Me.ActionState = 0
                     If Me.m_Table.Rows.Count > 0 Then

@@ -96,7 +96,7 @@ Public Class frmHDONG
     Private Sub frmHDONG_Shown(ByVal e As System.Object, ByVal i As System.EventArgs) Handles Me.Shown
         lsvList.DataColumns = New String() {strF7 & "" & strColMA, strError & "" & strColTEN}
 
-        tbData = CType(BLL.LoadTable(), DataTable)
+        tbData = BLL.LoadTable()
         ActionState = 0
 
         If tbData.Rows.Count > 0 Then
@@ -158,7 +158,7 @@ Public Class frmHDONG
             End If
 
             'Refresh
-            tbData = CType(BLL.LoadTable(), DataTable)
+            tbData = BLL.LoadTable()
             lsvList.Items.Clear()
             ActionState = 0
             If tbData.Rows.Count <= 0 Then

@@ -98,7 +98,7 @@ Public Class frmHRM_LoaiNP
     ''' </summary>
     Private Sub frmHRM_LoaiNP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         lsvList.DataColumns = New String() {"MA_LOAI_NP;" & FormCaption, "TEN_LOAI_NP;" & ThongBao}
-        dt = CType(objLC.LoadTable(), DataTable)
+        dt = objLC.LoadTable()
         Me.ActionState = 0
         If dt.Rows.Count > 0 Then
             lsvList.Fill(dt)
@@ -148,7 +148,7 @@ Public Class frmHRM_LoaiNP
             System.Drawing.ContentAlignment.MiddleLeft, _
             "", eDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
             objLC.Delete(objLC.ID_LOAI_NP)
-            dt = CType(objLC.LoadTable(), DataTable)
+            dt = objLC.LoadTable()
             lsvList.Items.Clear()
             Me.ActionState = 0
             If dt.Rows.Count > 0 Then

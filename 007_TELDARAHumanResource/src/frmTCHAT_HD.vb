@@ -95,7 +95,7 @@ Public Class frmTCHAT_HD
     Private Sub frmTCHAT_HD_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         ' Column names in the same order as colMA_DM and colTEN_DM.
         Me.lsvList.DataColumns = New String() {const_Col_MA, const_Col_TEN}
-        _tblData = CType(_Data.LoadTable(), System.Data.DataTable)
+        _tblData = _Data.LoadTable()
         Me.ActionState = 0
         If _tblData.Rows.Count > 0 Then
             Me.lsvList.Fill(_tblData)
@@ -197,7 +197,7 @@ Public Class frmTCHAT_HD
                 ' The owner is flagged to reload, since the list it depends on has changed.
                 Fx.SetReloadState(Me.Owner, True)
             End If
-            _tblData = CType(_Data.LoadTable(), System.Data.DataTable)
+            _tblData = _Data.LoadTable()
             ' _curIndex is kept, so SetFormState selects the row now at that position or the new
             ' last row.
             Me.lsvList.Items.Clear()
