@@ -110,8 +110,8 @@ Public Class ThamSoTinhLuongForm
     ''' Copies the edited fields into the given object before it is saved.
     ''' </summary>
     Private Sub GetBoValueFromReceiving(ByRef oReceive As bit1ThamSoTinhLuong)
-        oReceive.MA_TS = CType(Me.txtMA_TS.Text, String)
-        oReceive.DIEN_GIAI = CType(Me.txtDien_Giai.Text, String)
+        oReceive.MA_TS = Me.txtMA_TS.Text
+        oReceive.DIEN_GIAI = Me.txtDien_Giai.Text
         oReceive.GIA_TRI = CType(Me.c1nGia_Tri.Value, Decimal)
     End Sub
 

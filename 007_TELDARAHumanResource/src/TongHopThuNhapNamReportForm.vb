@@ -71,7 +71,7 @@ Public Class TongHopThuNhapNamReportForm
                 If C1Bo_Phan.Rows(i)("Chon") = True Then
                     ' Quotes the code as a SQL string literal, doubling any embedded single quote;
                     ' the month and year go through CInt, so only digits reach the command text.
-                    maBoPhan = CStr("'" & CStr(C1Bo_Phan.Rows(i)("Ma_Bo_Phan") & "").Replace("'", "''") & "'")
+                    maBoPhan = "'" & CStr(C1Bo_Phan.Rows(i)("Ma_Bo_Phan") & "").Replace("'", "''") & "'"
                     If fReport = 1 Then
                         _Datatable = Db.LoadTable("EXEC hrmTongHopThuNhapNam " & CStr(CInt(cmbtuthang.Text)) & "," & CStr(CInt(cmbdenthang.Text)) & "," & CStr(CInt(cmbNam.Text)) & "," & maBoPhan & " ", False)
                     ElseIf fReport = 2 Then

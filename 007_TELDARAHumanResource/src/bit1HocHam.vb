@@ -76,7 +76,7 @@ Public Class bit1HocHam
   ''' </summary>
   ''' -----------------------------------------------------------------------------
   Public Sub Load(Optional ByVal ID_HH As Integer = 0)
-    Dim dt As DataTable : Dim cmdText As [String] = CStr("sp_D_1HocHam_GET")
+    Dim dt As DataTable : Dim cmdText As [String] = "sp_D_1HocHam_GET"
     Try
       Dim dbParams(0) As DbParameter
       ' An argument of 0 or less falls back to the current ID_HH, so Load(5) reads title 5 while
@@ -102,7 +102,7 @@ Public Class bit1HocHam
   ''' </summary>
   Public Function LoadTable() As DataTable
     Dim dt As DataTable
-    Dim cmdTExt As String = CStr("sp_D_1HocHam_GET")
+    Dim cmdTExt As String = "sp_D_1HocHam_GET"
     dt = Nothing
     Try
       dt = Db.LoadTable(cmdTExt)
@@ -121,7 +121,7 @@ Public Class bit1HocHam
   Public Function Insert() As Integer
     Dim ret As Integer = 0
 
-    Dim cmdText As String = CStr("sp_D_1HocHam_INS")
+    Dim cmdText As String = "sp_D_1HocHam_INS"
     Try
       Dim dbParams(1) As DbParameter
 
@@ -154,7 +154,7 @@ Public Class bit1HocHam
   Public Function Update() As Integer
     Dim ret As Integer = 0
 
-    Dim cmdText As String = CStr("sp_D_1HocHam_UPD")
+    Dim cmdText As String = "sp_D_1HocHam_UPD"
     Try
       Dim dbParams(2) As DbParameter
 
@@ -185,7 +185,7 @@ Public Class bit1HocHam
   Public Function Delete(Optional ByVal ID_HH As Integer = 0) As Integer
     Dim ret As Integer = 0
 
-    Dim cmdText As String = CStr("sp_D_1HocHam_DEL")
+    Dim cmdText As String = "sp_D_1HocHam_DEL"
     Try
       Dim dbParams(0) As DbParameter
 
@@ -209,7 +209,7 @@ Public Class bit1HocHam
   ''' </summary>
   ''' -----------------------------------------------------------------------------
   Public Function Exist(Optional ByVal ID_HH As Int32 = 0) As Boolean
-    Dim cmdText As String = CStr("sp_D_1HocHam_EXIST")
+    Dim cmdText As String = "sp_D_1HocHam_EXIST"
     Try
       Dim dbParams(0) As DbParameter
 
@@ -232,7 +232,7 @@ Public Class bit1HocHam
   End Function
 
   Public Function ExistExID(Optional ByVal ID_HH As Int32 = 0, Optional ByVal ExID_HH As Int32 = 0) As Boolean
-    Dim cmdText As String = CStr("sp_D_1HocHam_EXID")
+    Dim cmdText As String = "sp_D_1HocHam_EXID"
     Try
       Dim dbParams(1) As DbParameter
 

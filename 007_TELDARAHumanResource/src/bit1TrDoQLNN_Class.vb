@@ -294,17 +294,17 @@ Public Class bit1TrDoQLNN_Class
             ' properties never receive DBNull. If a column is missing from the row, the error is
             ' caught and fields already assigned keep their new values.
             If IsDBNull(drbit1TrDoQLNN("ID_QLNN")) Then
-                ID_QLNN = CInt(0)
+                ID_QLNN = 0
             Else
                 ID_QLNN = CInt(drbit1TrDoQLNN("ID_QLNN"))
             End If
             If IsDBNull(drbit1TrDoQLNN("MA_QLNN")) Then
-                MA_QLNN = CStr("")
+                MA_QLNN = ""
             Else
                 MA_QLNN = CStr(drbit1TrDoQLNN("MA_QLNN"))
             End If
             If IsDBNull(drbit1TrDoQLNN("TEN_QLNN")) Then
-                TEN_QLNN = CStr("")
+                TEN_QLNN = ""
             Else
                 TEN_QLNN = CStr(drbit1TrDoQLNN("TEN_QLNN"))
             End If
