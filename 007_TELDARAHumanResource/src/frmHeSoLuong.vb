@@ -237,8 +237,8 @@ Public Class frmHeSoLuong
                     Exit Sub
                 End If
             ElseIf columnName = "MASO" Then
-                Dim t2HESOLUONG As New bit1NgachLuong
-                Dim r As DataRow = t2HESOLUONG.SelectList(Me, sender, dNgachLuong, "IDNGACHLUONG, IDHESOLUONG, MASO, TENNGACH, TENHESO, TENBACLUONG, VALUE", "MASO", Me.c1gList.Editor.Text, False)
+                Dim ngach As New bit1NgachLuong
+                Dim r As DataRow = ngach.SelectList(Me, sender, dNgachLuong, "IDNGACHLUONG, IDHESOLUONG, MASO, TENNGACH, TENHESO, TENBACLUONG, VALUE", "MASO", Me.c1gList.Editor.Text, False)
                 If r Is Nothing Then
                     e.Cancel = True
                     Exit Sub
