@@ -433,7 +433,7 @@ Public Class bit9Operators
 			End If
 
 			If rowIndex >= 0 Then
-				rowFound = CType(oDataSource.DefaultView(rowIndex).Row, DataRow)
+				rowFound = oDataSource.DefaultView(rowIndex).Row
 			End If
 
 			' Set find result: return datarow, and keyvalue (if target key is different with postback key)

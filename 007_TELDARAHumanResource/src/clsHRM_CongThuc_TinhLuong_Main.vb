@@ -81,7 +81,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Call ResetValue()
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -95,7 +95,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
         Try
             _dt = Db.LoadTable(_sSql, False)
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return _dt
@@ -118,7 +118,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             Me.ID_CT_Main = CInt(Db.ExecuteScalar(Languages.Resource("cmdGetNewID_HRM_CongThuc_TinhLuong_Main"), False))
             Call TELDARA.CoreLib.LogHelper.SaveToDB(21, Languages.Resource("insert_Table") & " ID_CT_Main = " & ID_CT_Main, "", "", "", "")
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' Insert, Update and Delete both alert the user and rethrow, so a caller must catch
             ' and should not show the error a second time. Only the message text is carried into
@@ -143,7 +143,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             _return = Db.Execute(_sSql, _dbParameter, False)
             Call TELDARA.CoreLib.LogHelper.SaveToDB(31, Languages.Resource("update_Table") & " ID_CT_Main = " & ID_CT_Main, "", "", "", "")
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Throw New Exception(ex.Message)
         End Try
@@ -165,7 +165,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             ' none is passed in.
             Call TELDARA.CoreLib.LogHelper.SaveToDB(40, Languages.Resource("delete_Table") & " ID_CT_Main = " & CStr(IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main)), "", "", "", "")
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Throw New Exception(ex.Message)
         End Try
@@ -188,7 +188,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Return True
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return False
@@ -209,7 +209,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Return True
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return False
@@ -237,7 +237,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Me.NGAY_LAP = Nothing
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -264,7 +264,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Me.NGAY_LAP = Nothing
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -279,7 +279,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             dr(Languages.Resource("hrm_CongThuc_TinhLuong_Main_TEN_CT")) = Me.TEN_CT
             dr(Languages.Resource("hrm_CongThuc_TinhLuong_Main_NGAY_LAP")) = Me.NGAY_LAP
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -294,7 +294,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             C1Grid(_row, Languages.Resource("hrm_CongThuc_TinhLuong_Main_TEN_CT")) = Me.TEN_CT
             C1Grid(_row, Languages.Resource("hrm_CongThuc_TinhLuong_Main_NGAY_LAP")) = Me.NGAY_LAP
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -305,7 +305,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             Me.TEN_CT = ""
             Me.NGAY_LAP = Today
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
     End Sub
@@ -333,7 +333,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
             ' Nothing before using the table.
             _dt = Db.LoadTable(_sSql, False)
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return _dt
@@ -356,7 +356,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
         Try
             _dt = Db.LoadTable(_sSql, False)
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return _dt
@@ -386,7 +386,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
                 Return True
             End If
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return False
@@ -403,7 +403,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
         Try
             _dt = Db.LoadTable(_sSql, False)
         Catch ex As Exception
-            LogService.Error(CType(MethodBase.GetCurrentMethod().Name, String), ex)
+            LogService.Error(MethodBase.GetCurrentMethod().Name, ex)
             Call Fx.Alert(App.Message_Error & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End Try
         Return _dt
