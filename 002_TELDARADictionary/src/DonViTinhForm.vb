@@ -38,7 +38,7 @@ Public Class DonViTinhForm
     ''' </summary>
     Private Sub FORM_VIEW(ByVal action As Integer)
         ActionState = action
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             txtMADVT.ReadOnly = False
             txtTENDVT.ReadOnly = False
 
@@ -53,7 +53,7 @@ Public Class DonViTinhForm
             ' fOBJDVT mid-edit.
             lsvList.Enabled = False
 
-            If ActionState = 21 Then
+            If ActionState = EActionState.actionStateNew Then
                 txtMADVT.Clear()
                 txtTENDVT.Clear()
             End If
@@ -121,13 +121,13 @@ Public Class DonViTinhForm
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         Call FORM_VIEW(ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
         If lsvList.Items.Count > 0 Then
-            ActionState = 31
+            ActionState = EActionState.actionStateUpdate
             Dim i As Integer
             ' This remembers the list position of the current record, so Cancel and Save can
             ' reselect it. If no row matches, index keeps its old value.
@@ -167,7 +167,7 @@ Public Class DonViTinhForm
             Exit Sub
         End If
 
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             If Not fOBJDVT.Exist(txtMADVT.Text) Then
                 fOBJDVT.Insert()
             Else
@@ -175,7 +175,7 @@ Public Class DonViTinhForm
                                 "Mã đơn vị tính đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
                 Exit Sub
             End If
-        ElseIf ActionState = 31 Then
+        ElseIf ActionState = EActionState.actionStateUpdate Then
             ' On edit the duplicate check also takes the record's own ID_DVT. On add only the code
             ' is passed.
             If Not fOBJDVT.Exist(fOBJDVT.MA_DVT, fOBJDVT.ID_DVT) Then
@@ -264,7 +264,7 @@ Public Class DonViTinhForm
         If e.KeyCode = Keys.Escape Then
             ' Escape cancels an add or edit in progress. Otherwise it goes through the close
             ' logic.
-            If ActionState = 31 Or ActionState = 21 Then
+            If ActionState = EActionState.actionStateUpdate Or ActionState = EActionState.actionStateNew Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

@@ -25,7 +25,7 @@ Public Class NhomVATForm
     ''' </summary>
     Private Sub setFormState(ByVal action As Integer)
         ActionState = action
-        If (ActionState = 21) Or (ActionState = 31) Then
+        If (ActionState = EActionState.actionStateNew) Or (ActionState = EActionState.actionStateUpdate) Then
             SetControlsVisible(False, btnAdd, btnEdit, btnDelete, btnPrint)
             SetControlsVisible(True, btnSave, btnCancel)
             txtMA_NHOM_VAT.ReadOnly = False
@@ -81,7 +81,7 @@ Public Class NhomVATForm
             Return
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels the edit while adding or editing, and closes the form otherwise.
-            If (ActionState = 21) Or (ActionState = 31) Then
+            If (ActionState = EActionState.actionStateNew) Or (ActionState = EActionState.actionStateUpdate) Then
                 If btnCancel.Visible AndAlso btnCancel.Enabled Then btnCancel_Click(btnCancel, e)
             Else
                 If btnClose.Visible AndAlso btnClose.Enabled Then btnClose_Click(btnClose, e)
@@ -94,7 +94,7 @@ Public Class NhomVATForm
 
     Private Sub frmForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         'Kiểm tra xem tình trạng DataForm có đang thay đổi dữ liệu mà không ghi lại không?
-        If (ActionState = 21) Or (ActionState = 31) Then
+        If (ActionState = EActionState.actionStateNew) Or (ActionState = EActionState.actionStateUpdate) Then
             ' Any answer but Yes keeps the form open, and the unsaved input stays.
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
                 e.Cancel = True
@@ -111,7 +111,7 @@ Public Class NhomVATForm
         'Thêm mới dữ liệu
         m_NhomVAT.ResetValue()
         showNhomVAT()
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         setFormState(ActionState)
     End Sub
 
@@ -119,7 +119,7 @@ Public Class NhomVATForm
         'Bắt đầu sửa dữ liệu
         If m_NhomVAT.ID_NHOM_VAT = 0 Then Exit Sub
         showNhomVAT()
-        ActionState = 31
+        ActionState = EActionState.actionStateUpdate
         setFormState(ActionState)
     End Sub
 
@@ -172,7 +172,7 @@ Public Class NhomVATForm
         End If
         ' Copy the input into m_NhomVAT first, so the duplicate check uses the code just typed.
         TranformToObj(m_NhomVAT)
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             ' When adding, any existing group with this code blocks the save.
             If (m_NhomVAT.Exist(m_NhomVAT.MA_NHOM_VAT)) Then
                 Fx.ThongBao("Mã " & m_NhomVAT.MA_NHOM_VAT.ToString() & " đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -182,7 +182,7 @@ Public Class NhomVATForm
                 m_NhomVAT.Insert()
             End If
 
-        ElseIf ActionState = 31 Then
+        ElseIf ActionState = EActionState.actionStateUpdate Then
 
             ' When editing, the group's own ID is excluded, so keeping the same code is allowed.
             If (m_NhomVAT.Exist(m_NhomVAT.MA_NHOM_VAT, m_NhomVAT.ID_NHOM_VAT)) Then
@@ -221,7 +221,7 @@ Public Class NhomVATForm
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         'Bỏ qua thao tác hiện tại
-        If (ActionState = 21) Or (ActionState = 31) Then
+        If (ActionState = EActionState.actionStateNew) Or (ActionState = EActionState.actionStateUpdate) Then
             ' Cancel only works while adding or editing, and only after the user confirms.
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub

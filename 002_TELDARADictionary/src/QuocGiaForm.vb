@@ -15,7 +15,7 @@ Partial Public Class QuocGiaForm
         Me.ActionState = action
         ' 21 is the add mode and 31 the edit mode, as set by btnAdd and btnEdit; any other value
         ' is the view mode.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint)
             Me.SetControlsVisible(True, btnCancel, btnSave)
             txtTEN_DM.ReadOnly = False
@@ -30,7 +30,7 @@ Partial Public Class QuocGiaForm
             lsvList.Enabled = True
         End If
 
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             ' A fresh object for the add mode, so the insert does not carry over the ID of the row
             ' shown before.
             fOBJ = New QuocGiaClass
@@ -49,7 +49,7 @@ Partial Public Class QuocGiaForm
                 txtMA_DM.Text = fOBJ.MA_QGIA
                 txtTEN_DM.Text = fOBJ.TEN_QGIA
             End If
-            If Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateUpdate Then
                 txtMA_DM.Focus()
             Else
                 lsvList.Focus()
@@ -95,13 +95,13 @@ Partial Public Class QuocGiaForm
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         FORM_VIEW(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If fdtData.Rows.Count <= 0 Then Exit Sub
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         FORM_VIEW(Me.ActionState)
     End Sub
 
@@ -111,13 +111,13 @@ Partial Public Class QuocGiaForm
             Exit Sub
         End If
         TranformToObj(fOBJ)
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             If fOBJ.Exist(fOBJ.MA_QGIA) Then
                 Fx.ThongBao("Mã quốc gia đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             fOBJ.Insert()
-        ElseIf Me.ActionState = 31 Then
+        ElseIf Me.ActionState = EActionState.actionStateUpdate Then
             If fOBJ.Exist(fOBJ.MA_QGIA, fOBJ.ID_QGIA) Then
                 Fx.ThongBao("Mã quốc gia đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -213,7 +213,7 @@ Partial Public Class QuocGiaForm
             If btnSave.Visible AndAlso btnSave.Enabled Then btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels while adding or editing, and otherwise closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 If btnCancel.Visible AndAlso btnCancel.Enabled Then btnCancel_Click(btnCancel, e)
             Else
                 If btnClose.Visible AndAlso btnClose.Enabled Then btnClose_Click(btnClose, e)

@@ -35,7 +35,7 @@ Public Class TaiKhoanTreeForm
 
     Private Sub frmForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing during add or edit needs an explicit Yes. Any other answer cancels the close.
-        If (ActionState = 21 Or ActionState = 31) AndAlso Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> System.Windows.Forms.DialogResult.Yes Then
+        If (ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate) AndAlso Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> System.Windows.Forms.DialogResult.Yes Then
             e.Cancel = True
         End If
     End Sub
@@ -128,7 +128,7 @@ Public Class TaiKhoanTreeForm
     ''' </summary>
     Private Sub setFormState(ByVal action As Integer)
         ActionState = action
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, btnAdd, btnEdit, btnDelete, btnPrint, btnCRDB, btnSumary, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             trvList.Enabled = False
@@ -195,7 +195,7 @@ Public Class TaiKhoanTreeForm
         ElseIf e.KeyCode = Keys.F12 Then 'Save
             If btnSave.Visible AndAlso btnSave.Enabled Then btnSave_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.Escape Then 'ESC
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 If btnCancel.Visible AndAlso btnCancel.Enabled Then btnCancel_Click(btnCancel, e)
             Else
                 If btnClose.Visible AndAlso btnClose.Enabled Then btnClose_Click(btnClose, e)
@@ -214,7 +214,7 @@ Public Class TaiKhoanTreeForm
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         m_clsTK.ResetValue()
         bit1TaiKhoan_Show()
         setFormState(ActionState)
@@ -229,7 +229,7 @@ Public Class TaiKhoanTreeForm
         m_clsTK.ImportFromDR(trvList.SelectedRow)
         ' An ID_TK of 0 counts as no account identified.
         If m_clsTK.ID_TK Then
-            ActionState = 31
+            ActionState = EActionState.actionStateUpdate
             setFormState(ActionState)
         Else
             Fx.Alert("Chương trình chưa xác định tài khoản cần sửa", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
@@ -244,7 +244,7 @@ Public Class TaiKhoanTreeForm
         If Not bit1TaiKhoan_ValidInput() Then Return
         Dim Index As Integer = -1
         Dim Id_TK As Integer = 0
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             ' Doi voi nguoi dung chuong trinh, Ho them moi mot tai khoan, mac dinh nguoi dung muon danh them
             ' Tai khoan nay vao ben trong tai khoan da duoc chon. Do vay, thuoc tinh CT cua tai khoan duoc chon
             ' se dc danh dau la Tai khoan phi cap. Thong tin nay update vao bang vat ly neu nhu thay doi
@@ -312,7 +312,7 @@ Public Class TaiKhoanTreeForm
 
             ' Cap nhat Cap cua tai khoan vat ly tuong ung
             Db.Execute("UPDATE bit1TaiKhoan SET CT = " & nodeNew.Level & " WHERE ID_TK = " & m_clsTK.ID_TK, False)
-        ElseIf ActionState = 31 Then
+        ElseIf ActionState = EActionState.actionStateUpdate Then
             m_clsTK.Update()
             Dim Index_Old As Integer = Db.RowIndex(m_dtTK, "ID_TK", m_clsTK.ID_TK)
             ' Cap nhat DataTable
@@ -373,7 +373,7 @@ Public Class TaiKhoanTreeForm
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        If (ActionState = 21 Or ActionState = 31) AndAlso Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+        If (ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate) AndAlso Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
             ActionState = 0
             setFormState(ActionState)
         End If

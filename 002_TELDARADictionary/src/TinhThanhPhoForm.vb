@@ -32,7 +32,7 @@ Public Class TinhThanhPhoForm
         If fLoaded = False Then Return
         'FORM_VIEW(0) -> Hiển thị dữ liệu
         Me.ActionState = action
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.btnAdd.Visible = False
             Me.btnEdit.Visible = False
             Me.btnDelete.Visible = False
@@ -54,7 +54,7 @@ Public Class TinhThanhPhoForm
             Me.txtTEN_DM.ReadOnly = True
             Me.lsvList.Enabled = True
         End If
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             ' A new object drops the previous row's ID, so the later insert does not carry it.
             fOBJ = New TinhThanhPhoClass
             Me.txtMA_DM.Clear()
@@ -76,7 +76,7 @@ Public Class TinhThanhPhoForm
                 Me.txtTEN_DM.Text = fOBJ.TEN_TINH
 
             End If
-            If Me.ActionState = 31 Then Me.txtMA_DM.Focus() : Return
+            If Me.ActionState = EActionState.actionStateUpdate Then Me.txtMA_DM.Focus() : Return
 
         End If
         Me.lsvList.Focus()
@@ -125,13 +125,13 @@ Public Class TinhThanhPhoForm
         If Not Me.Owner Is Nothing Then Me.Owner.Activate()
     End Sub
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         FORM_VIEW(Me.ActionState)
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
 
         If fdtData.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             FORM_VIEW(Me.ActionState)
         End If
 
@@ -147,7 +147,7 @@ Public Class TinhThanhPhoForm
         End If
         ' Copies the text boxes into fOBJ so the duplicate check sees the typed code.
         TranformToObj(fOBJ)
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             If fOBJ.Exist(fOBJ.MA_TINH) Then
                 TELDARA.CoreLib.Fx.ThongBao("Mã " + m_INLINE_TEXT + " đã tồn tại!",
                                         MessageBoxButtons.OK, MessageBoxIcon.Information,
@@ -156,7 +156,7 @@ Public Class TinhThanhPhoForm
             End If
             fOBJ.Insert()
 
-        ElseIf Me.ActionState = 31 Then
+        ElseIf Me.ActionState = EActionState.actionStateUpdate Then
             ' Edit also passes the record's own ID to the check.
             If fOBJ.Exist(fOBJ.MA_TINH, fOBJ.ID_TINH) Then
                 TELDARA.CoreLib.Fx.ThongBao("Mã " + m_INLINE_TEXT + " này đã tồn tại!",
@@ -261,7 +261,7 @@ Public Class TinhThanhPhoForm
             If Me.btnSave.Visible = True And Me.btnSave.Enabled = True Then btnSave_Click(btnSave, e) : Exit Sub
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels while adding or editing and closes the form otherwise.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 If Me.btnCancel.Visible = True And Me.btnCancel.Enabled = True Then btnCancel_Click(btnCancel, e) : Exit Sub
             Else
                 If Me.btnClose.Visible = True And Me.btnClose.Enabled = True Then btnClose_Click(btnClose, e) : Exit Sub

@@ -37,7 +37,7 @@ Public Class CongThucTinhLuongForm
         ActionState = pAction
         InitControl()
         c1gThamSo_CongThuc.AllowEditing = False
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, btnEdit, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_CT.Enabled = True

@@ -40,7 +40,7 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
     Private Sub SettingAction(ByVal e As Integer)
         Me.ActionState = e
         If FirstLoad Then
-            If (Me.ActionState = 21 Or Me.ActionState = 31) Then
+            If (Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate) Then
                 c1gDanhSach.Cols("STT").Visible = True
                 c1gDanhSach.AllowEditing = True
                 c1gDanhSach.AllowDelete = True
@@ -147,7 +147,7 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
     ''' </summary>
     Private Sub DanhSachDeNghiHuongCheDoOmDauForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            If (Me.ActionState = 21 Or Me.ActionState = 31) Then
+            If (Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate) Then
                 Dim editor As Object = Me.c1gDanhSach.Editor
             Else
                 btnClose_Click(btnClose, e)
@@ -160,7 +160,7 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
     ''' answers No, which cancels the close.
     ''' </summary>
     Private Sub DanhSachDeNghiHuongCheDoOmDauForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If (Me.ActionState = 21 Or Me.ActionState = 31) Then
+        If (Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate) Then
             If TELDARA.CoreLib.Fx.ThongBao(TELDARA.CoreLib.App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2) = DialogResult.No Then
                 e.Cancel = True
             End If

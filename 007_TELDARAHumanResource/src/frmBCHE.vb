@@ -31,7 +31,7 @@ Public Class frmBCHE
             Exit Sub
         End If
         Me.ActionState = state
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             'Che do nhap lieu
             Me.btnAdd.Visible = False
             Me.btnEdit.Visible = False
@@ -55,7 +55,7 @@ Public Class frmBCHE
         End If
         ' In add state the record object is replaced and the boxes are cleared, so values from the
         ' selected row do not carry over. It returns before any row is selected.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             Me.m_Baocaohocvantu = New bit1BienChe
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -83,7 +83,7 @@ Public Class frmBCHE
             Me.txtMA_DM.Text = Me.m_Baocaohocvantu.MA_BCHE
             Me.txtTEN_DM.Text = Me.m_Baocaohocvantu.TEN_BCHE
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -127,13 +127,13 @@ Public Class frmBCHE
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Me.LoadReviewState(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If Me.m_Table.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             Me.LoadReviewState(Me.ActionState)
         End If
     End Sub
@@ -177,10 +177,10 @@ Public Class frmBCHE
         Dim i As Integer = 0
         Me.SetData(Me.m_Baocaohocvantu)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.m_Baocaohocvantu.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Me.m_Baocaohocvantu.Exist(Me.m_Baocaohocvantu.MA_BCHE, Me.m_Baocaohocvantu.ID_BCHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.m_Baocaohocvantu.Update()
             Case Else
@@ -232,7 +232,7 @@ Public Class frmBCHE
         End If
         'Va can phim escape thoat khoi form
         If e.KeyCode = Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Me.btnCancel_Click(Me.btnCancel, e)
             Else
                 Me.btnClose_Click(Me.btnClose, e)

@@ -32,7 +32,7 @@ Public Class frmCBAC
         Me.ActionState = pState
         ' 21 is add mode and 31 is edit mode, as set by AddRecord and EditRecord; any other state
         ' is browse mode with the list enabled and the text boxes read-only.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_DM.ReadOnly = False
@@ -49,7 +49,7 @@ Public Class frmCBAC
 
         ' Add mode starts from a new bit1CapBac and empty boxes, and returns before the selected
         ' row is reloaded over them.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             m_dc = New bit1CapBac
             txtMA_DM.Clear()
             txtTEN_DM.Clear()
@@ -79,7 +79,7 @@ Public Class frmCBAC
             txtTEN_DM.Text = m_dc.TEN_CBAC
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
             Exit Sub
         End If
@@ -112,13 +112,13 @@ Public Class frmCBAC
     End Sub
 
     Private Sub AddRecord(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         ApplyActionState(Me.ActionState)
     End Sub
 
     Private Sub EditRecord(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If dtList.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             ApplyActionState(Me.ActionState)
         End If
     End Sub
@@ -161,10 +161,10 @@ Public Class frmCBAC
         Dim i As Integer = 0
         AcceptData(m_dc)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_dc.Exist(m_dc.MA_CBAC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_dc.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_dc.Exist(m_dc.MA_CBAC, m_dc.ID_CBAC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_dc.Update()
             Case Else
@@ -197,7 +197,7 @@ Public Class frmCBAC
             AddRecord(Me.btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode, and closes the window otherwise.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 CancelRecord(Me.btnCancel, e)
             Else
                 CloseForm(Me.btnClose, e)

@@ -43,7 +43,7 @@ Partial Public Class frmCMON
         Me.ActionState = eact
         ' While adding or editing, only Save and Cancel are shown and the list is disabled, so the
         ' selection cannot move away from the record being entered.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnCancel, Me.btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -60,7 +60,7 @@ Partial Public Class frmCMON
 
         ' Add starts from a new, empty object and leaves without loading the selected row, so the
         ' fields stay blank.
-        If Me.ActionState = 21 Then  ''THEM MOI
+        If Me.ActionState = EActionState.actionStateNew Then  ''THEM MOI
             Me.objectMOI = New bit1TrDoChuyenMon
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -90,7 +90,7 @@ Partial Public Class frmCMON
             Me.txtTEN_DM.Text = Me.objectMOI.TEN_CMON
         End If
 
-        If Me.ActionState = 31 Then 'SUA
+        If Me.ActionState = EActionState.actionStateUpdate Then 'SUA
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -138,7 +138,7 @@ Partial Public Class frmCMON
             Exit Sub
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels while adding or editing and closes the form otherwise.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(Me.btnCancel, e)
                 Exit Sub
             End If
@@ -165,7 +165,7 @@ Partial Public Class frmCMON
 #Region "Handles Toolstrip"
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Call Me.SETREFRESH(Me.ActionState)
     End Sub
 
@@ -204,7 +204,7 @@ Partial Public Class frmCMON
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If Me.m_Table.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             Call Me.SETREFRESH(Me.ActionState)
         End If
     End Sub
@@ -218,10 +218,10 @@ Partial Public Class frmCMON
         Dim i As Integer = 0
         _NewObject(Me.objectMOI)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Me.objectMOI.Exist(Me.objectMOI.MA_CMON) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.objectMOI.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Me.objectMOI.Exist(Me.objectMOI.MA_CMON, Me.objectMOI.ID_CMON) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.objectMOI.Update()
             Case Else

@@ -38,7 +38,7 @@ Public Class frmCTRI
     Private Sub UpdateControlState(ByVal intState As Integer)
         If Not m_blnLoaded Then Exit Sub
         Me.ActionState = intState
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnCancel, Me.btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -54,7 +54,7 @@ Public Class frmCTRI
         End If
         ' Add mode starts from a new object and blank fields. It exits before the selection sync
         ' below, which would refill the fields.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             m_objCTRI = New bit1TrDoChinhTri
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -81,7 +81,7 @@ Public Class frmCTRI
             Me.txtMA_DM.Text = m_objCTRI.MA_CTRI
             Me.txtTEN_DM.Text = m_objCTRI.TEN_CTRI
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -120,13 +120,13 @@ Public Class frmCTRI
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Me.UpdateControlState(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If m_dt.Rows.Count <= 0 Then Exit Sub
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         Me.UpdateControlState(Me.ActionState)
     End Sub
 
@@ -164,10 +164,10 @@ Public Class frmCTRI
         Dim i As Integer = 0
         SetClassProperties(m_objCTRI)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_objCTRI.Exist(m_objCTRI.MA_CTRI) Then TELDARA.CoreLib.Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_objCTRI.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_objCTRI.Exist(m_objCTRI.MA_CTRI, m_objCTRI.ID_CTRI) Then TELDARA.CoreLib.Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_objCTRI.Update()
             Case Else
@@ -218,7 +218,7 @@ Public Class frmCTRI
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Esc cancels in add or edit mode and closes the form otherwise.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

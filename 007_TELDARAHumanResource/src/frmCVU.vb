@@ -28,7 +28,7 @@ Public Class frmCVU
             Exit Sub
         End If
         ActionState = iState
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             btnAdd.Visible = False
             btnEdit.Visible = False
             btnDelete.Visible = False
@@ -48,7 +48,7 @@ Public Class frmCVU
             txtTEN_DM.ReadOnly = True
             lsvList.Enabled = True
         End If
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             ' Add starts from a fresh instance so the save does not reuse the last selected
             ' record.
             Instance = New bit1ChucVu
@@ -76,7 +76,7 @@ Public Class frmCVU
             txtMA_DM.Text = Instance.MA_CVU
             txtTEN_DM.Text = Instance.TEN_CVU
         End If
-        If ActionState = 31 Then
+        If ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -114,13 +114,13 @@ Public Class frmCVU
 
 #Region "Hàm xử lý các sự kiện Click của mỗi button trên ribbon bar và TableDetails"
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         ClickIcon(ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If _dtbSource.Rows.Count > 0 Then
-            ActionState = 31
+            ActionState = EActionState.actionStateUpdate
             ClickIcon(ActionState)
         End If
     End Sub
@@ -165,10 +165,10 @@ Public Class frmCVU
         Dim i As Integer = 0
         GetInfo(Instance)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Instance.Exist(Instance.MA_CVU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = Instance.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Instance.Exist(Instance.MA_CVU, Instance.ID_CVU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = Instance.Update()
             Case Else
@@ -205,7 +205,7 @@ Public Class frmCVU
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels an add or edit, and otherwise closes the form.
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

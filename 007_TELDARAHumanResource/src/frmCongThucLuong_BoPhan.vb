@@ -18,7 +18,7 @@ Public Class frmCongThucLuong_BoPhan
     Private Sub SetFormState(ByVal intActionState As Integer)
         Me.ActionState = intActionState
         ' Set control state on form
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             ' Set common control state for Add/Edit state.
             Me.SetControlsVisible(False, Me.btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)

@@ -69,7 +69,7 @@ Public Class frmDTOC
         If Not m_bLoaded Then Exit Sub
 
         Me.ActionState = iAction
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_DTOC.ReadOnly = False
@@ -86,7 +86,7 @@ Public Class frmDTOC
 
         ' Add mode replaces the record loaded from the selection with a new instance and leaves
         ' the fields blank, so nothing from the current row is carried over.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             m_bit1DanToc = New bit1DanToc
             txtMA_DTOC.Clear()
             txtTEN_DTOC.Clear()
@@ -112,7 +112,7 @@ Public Class frmDTOC
             txtTEN_DTOC.Text = m_bit1DanToc.TEN_DTOC
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DTOC.Focus()
         Else
             lsvList.Focus()
@@ -125,13 +125,13 @@ Public Class frmDTOC
     End Sub
 
     Private Sub Add(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Call ActionControls(Me.ActionState)
     End Sub
 
     Private Sub Edit(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
         If m_tblGioiTinh.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             Call ActionControls(Me.ActionState)
         End If
     End Sub
@@ -172,10 +172,10 @@ Public Class frmDTOC
         Dim i As Integer = 0
         GETinfo(m_bit1DanToc)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DTOC.Select() : Exit Sub
                 i = m_bit1DanToc.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_bit1DanToc.Exist(m_bit1DanToc.MA_DTOC, m_bit1DanToc.ID_DTOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DTOC.Select() : Exit Sub
                 i = m_bit1DanToc.Update()
             Case Else
@@ -218,7 +218,7 @@ Public Class frmDTOC
             Add(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode if one is active, and otherwise closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Cancel(btnCancel, e)
             Else
                 Close(btnClose, e)

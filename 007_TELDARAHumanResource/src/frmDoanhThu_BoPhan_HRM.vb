@@ -304,7 +304,7 @@ Public Class frmDoanhThu_BoPhan_HRM
         Me.ActionState = tmp
         ' 21 and 31 show Save and Cancel and allow grid editing; every other value shows Edit and
         ' makes the grid read-only.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnEdit, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.c1gCongThuc_CT.AllowEditing = True

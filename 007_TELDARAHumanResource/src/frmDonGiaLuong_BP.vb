@@ -35,7 +35,7 @@ Partial Public Class frmDonGiaLuong_BP
     Private Sub ShowControls(ByVal iAction As Integer)
         Me.ActionState = iAction
         ' 21 is set by Add and 31 by Edit. Any other value means view mode.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             'Sua va Them
             Me.trvCD.Enabled = False
             Me.c1Danhsach.Enabled = True
@@ -109,11 +109,11 @@ Partial Public Class frmDonGiaLuong_BP
         End Try
     End Sub
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         ShowControls(Me.ActionState)
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         ShowControls(Me.ActionState)
     End Sub
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click

@@ -37,8 +37,8 @@ Public Class frmHDONG
 
         ' State 21 is add and 31 is edit, as set by the Add and Edit buttons. Any other value is
         ' plain viewing, with the list enabled and fields read-only.
-        If ActionState = 21 _
-            Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew _
+            Or ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_DM.ReadOnly = False
@@ -53,7 +53,7 @@ Public Class frmHDONG
             lsvList.Enabled = True
         End If
 
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             ' A fresh instance, so no values from the previously selected row carry into the new
             ' record.
             BLL = New bit1LoaiHopDongNhanSu
@@ -80,7 +80,7 @@ Public Class frmHDONG
             txtTEN_DM.Text = BLL.TEN_HDONG
         End If
 
-        If ActionState = 31 Then
+        If ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -118,7 +118,7 @@ Public Class frmHDONG
     End Sub
 
     Private Sub btnAdd_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         ProcessAction(ActionState)
     End Sub
 
@@ -126,7 +126,7 @@ Public Class frmHDONG
         If tbData.Rows.Count <= 0 Then
             Return
         End If
-        ActionState = 31
+        ActionState = EActionState.actionStateUpdate
         ProcessAction(ActionState)
     End Sub
 
@@ -178,10 +178,10 @@ Public Class frmHDONG
         Dim i As Integer = 0
         MapControlsToData(BLL)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If BLL.ExistExID(BLL.MA_HDONG, 0) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = BLL.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If BLL.ExistExID(BLL.MA_HDONG, BLL.ID_HDONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = BLL.Update()
             Case Else
@@ -212,8 +212,8 @@ Public Class frmHDONG
             Exit Sub
         End If
         If i.KeyCode = Keys.Escape Then
-            If ActionState = 21 _
-                Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew _
+                Or ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, i)
             Else
                 btnClose_Click(btnClose, i)

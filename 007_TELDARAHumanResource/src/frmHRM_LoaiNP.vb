@@ -28,7 +28,7 @@ Public Class frmHRM_LoaiNP
         ' list. This keeps selection events raised during a fill from re-entering this method.
         If Not Busy Then Exit Sub
         Me.ActionState = state
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             btnAdd.Visible = False
             btnEdit.Visible = False
             btnDelete.Visible = False
@@ -51,7 +51,7 @@ Public Class frmHRM_LoaiNP
 
         ' Add mode starts from a new object, so a later Delete or Save cannot reuse the ID of the
         ' row that was selected before.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             objLC = New bit1LoaiNghiPhep()
             txtMA_DM.Clear()
             txtTEN_DM.Clear()
@@ -76,7 +76,7 @@ Public Class frmHRM_LoaiNP
             txtMA_DM.Text = objLC.MA_LOAI_NP
             txtTEN_DM.Text = objLC.TEN_LOAI_NP
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -121,13 +121,13 @@ Public Class frmHRM_LoaiNP
 #End Region
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         ControlStateChange(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If dt.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             ControlStateChange(Me.ActionState)
         End If
     End Sub
@@ -171,10 +171,10 @@ Public Class frmHRM_LoaiNP
         Dim i As Integer = 0
         GetInputs(objLC)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If objLC.Exist(objLC.MA_LOAI_NP) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = objLC.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If objLC.ExistExID(objLC.MA_LOAI_NP, objLC.ID_LOAI_NP) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = objLC.Update()
             Case Else
@@ -209,7 +209,7 @@ Public Class frmHRM_LoaiNP
         ElseIf e.KeyCode = System.Windows.Forms.Keys.F4 And Not btnCancel.Visible Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

@@ -63,7 +63,7 @@ Public Class frmHRM_Ngach
 
         Me.ActionState = e
 
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             btnAdd.Visible = False
             btnEdit.Visible = False
             btnDelete.Visible = False
@@ -84,7 +84,7 @@ Public Class frmHRM_Ngach
             lsvList.Enabled = True
         End If
 
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             ' Leaves before the selected row is loaded, so the boxes stay empty for the new entry.
             mObjectNguyenTac = New bit1NgachLuong
             txtMA_KLUAT.Clear()
@@ -109,7 +109,7 @@ Public Class frmHRM_Ngach
             txtTEN_KLUAT.Text = mObjectNguyenTac.TEN_NGACH
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_KLUAT.Focus()
         Else
             lsvList.Focus()
@@ -121,7 +121,7 @@ Public Class frmHRM_Ngach
 #Region "Them"
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         HienThi(Me.ActionState)
 
     End Sub
@@ -131,7 +131,7 @@ Public Class frmHRM_Ngach
 #Region "Sua"
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If DsList.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             HienThi(Me.ActionState)
         End If
 
@@ -188,10 +188,10 @@ Public Class frmHRM_Ngach
         Dim i As Integer = 0
         GanDuLieu(mObjectNguyenTac)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If mObjectNguyenTac.Exist(mObjectNguyenTac.MA_NGACH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_KLUAT.Select() : Exit Sub
                 i = mObjectNguyenTac.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 i = mObjectNguyenTac.Update()
             Case Else
                 Exit Sub
@@ -242,7 +242,7 @@ Public Class frmHRM_Ngach
             btnAdd_Click(btnAdd, e)
 
         ElseIf e.KeyCode = Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

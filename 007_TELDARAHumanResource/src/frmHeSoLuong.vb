@@ -19,11 +19,11 @@ Public Class frmHeSoLuong
     Private Sub SetActionState(ByVal iState As Integer)
         ActionState = iState
         ' 21 is add mode and 31 is edit mode; any other value returns to browse mode.
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, Me.btnAdd, Me.btnEdit, Me.btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, Me.btnSave, Me.btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             c1gList.AllowEditing = True
-            If ActionState = 21 Then
+            If ActionState = EActionState.actionStateNew Then
                 c1gList.AllowAddNew = True
                 ' Places the cursor on the add-new row at the last grid row, in the first
                 ' non-fixed column.
@@ -161,7 +161,7 @@ Public Class frmHeSoLuong
         ElseIf e.KeyCode = Keys.Escape Then
             ' While a cell editor is open, Escape is left to close that editor. Only a second
             ' Escape cancels the whole edit session.
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 If c1gList.Editor Is Nothing Then
                     btnCancel_Click(btnCancel, e)
                 End If
@@ -174,7 +174,7 @@ Public Class frmHeSoLuong
     End Sub
 
     Private Sub frmHeSoLuong_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Information, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 ' Choosing No keeps the form open with its unsaved changes.
                 e.Cancel = True

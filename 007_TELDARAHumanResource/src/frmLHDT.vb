@@ -42,7 +42,7 @@ Partial Public Class frmLHDT
         ' it.
         If Not bCancelDelete Then Exit Sub
         ActionState = iAction
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_DM.ReadOnly = False
@@ -57,7 +57,7 @@ Partial Public Class frmLHDT
             lsvList.Enabled = True
         End If
 
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             ' Add starts from a new object so the entry last loaded from the list is not carried
             ' into the new one.
             m_Dictionary = New bit1LoaiHinhDaoTao
@@ -81,7 +81,7 @@ Partial Public Class frmLHDT
             txtTEN_DM.Text = m_Dictionary.TEN_LHDT
         End If
 
-        If ActionState = 31 Then
+        If ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
             Exit Sub
         End If
@@ -121,13 +121,13 @@ Partial Public Class frmLHDT
 
     'Add, Update and Insert
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         SetState(ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If dt_DanhMuc.Rows.Count <= 0 Then Exit Sub
-        ActionState = 31
+        ActionState = EActionState.actionStateUpdate
         SetState(ActionState)
     End Sub
 
@@ -194,7 +194,7 @@ Partial Public Class frmLHDT
         End If
         ' Escape cancels an add or edit in progress; otherwise it closes the window.
         If e.KeyCode = Keys.Escape Then
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
                 Exit Sub
             End If
@@ -211,10 +211,10 @@ Partial Public Class frmLHDT
         Dim i As Integer = 0
         GetData(m_Dictionary)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_Dictionary.Exist(m_Dictionary.MA_LHDT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_Dictionary.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_Dictionary.Exist(m_Dictionary.MA_LHDT, m_Dictionary.ID_LHDT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = m_Dictionary.Update()
             Case Else

@@ -29,7 +29,7 @@ Public Class frmLST_HRM_BacLuong
 
         ' 21 is set by btnAdd and 31 by btnEdit. Both lock the list and unlock the text boxes;
         ' every other state is view mode.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             btnAdd.Visible = False
             btnEdit.Visible = False
             btnDelete.Visible = False
@@ -52,7 +52,7 @@ Public Class frmLST_HRM_BacLuong
 
         ' Add mode starts from a new object and empty fields. It returns before reselecting a row,
         ' so the selected record is not copied back into the fields.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             _Bac_Luong = New bit1BacLuong
             txtMA_DD.Clear()
             txtTEN_DD.Clear()
@@ -75,7 +75,7 @@ Public Class frmLST_HRM_BacLuong
             txtTEN_DD.Text = _Bac_Luong.TEN_BAC_LUONG
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DD.Focus()
         Else
             lsvList.Focus()
@@ -124,14 +124,14 @@ Public Class frmLST_HRM_BacLuong
 #Region "Form Control | Button Events"
 
     Private Sub btnAdd_Click(sender As Object, e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Call InvalidFormState(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(sender As Object, e As System.EventArgs) Handles btnEdit.Click
         If _Table.Rows.Count <= 0 Then Exit Sub
 
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         Call InvalidFormState(Me.ActionState)
     End Sub
 
@@ -173,10 +173,10 @@ Public Class frmLST_HRM_BacLuong
         Dim i As Integer = 0
         GetDataFromControls(_Bac_Luong)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DD.Select() : Exit Sub
                 i = _Bac_Luong.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If _Bac_Luong.Exist(_Bac_Luong.MA_BAC_LUONG, _Bac_Luong.ID_BAC_LUONG) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DD.Select() : Exit Sub
                 i = _Bac_Luong.Update()
             Case Else
@@ -245,7 +245,7 @@ Public Class frmLST_HRM_BacLuong
 
         ' Escape cancels add/edit and otherwise closes. Any other key goes to tab navigation.
         If e.KeyCode = Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

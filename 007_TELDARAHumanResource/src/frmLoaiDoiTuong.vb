@@ -12,11 +12,11 @@ Public Class frmLoaiDoiTuong
     ''' </summary>
     Private Sub SetActionState(ByVal nState As Integer)
         Me.ActionState = nState
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, btnAdd, btnEdit, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, btnSave, btnCancel, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.c1gList.AllowEditing = True
-            If Me.ActionState = 21 Then
+            If Me.ActionState = EActionState.actionStateNew Then
                 Me.c1gList.AllowAddNew = True
                 ' In add mode the cursor moves to the last row and the first non-fixed column,
                 ' ready for the new entry.
@@ -161,7 +161,7 @@ Public Class frmLoaiDoiTuong
             Exit Sub
         End If
         If e.KeyCode = Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 ' While a cell editor is open, Escape is left to the grid, so the first press
                 ' closes the editor and a second press cancels.
                 If Me.c1gList.Editor Is Nothing Then
@@ -176,7 +176,7 @@ Public Class frmLoaiDoiTuong
     End Sub
 
     Private Sub frmLoaiDoiTuong_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             ' Answering No keeps the form open with the edits intact.
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Information, System.Drawing.ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 e.Cancel = True

@@ -42,7 +42,7 @@ Public Class frmNNGU
 
         Me.ActionState = action
         'Xac dinh trang thai cua Form (Add, Edit, Delete, View)
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then 'Add Or Edit
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then 'Add Or Edit
             Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint)
             Me.SetControlsVisible(True, btnCancel, btnSave)
             Me.txtTEN_DM.ReadOnly = False
@@ -58,7 +58,7 @@ Public Class frmNNGU
             Me.lsvList.Enabled = True
         End If
 
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             ' A fresh object, so the previously shown record is not carried into the new entry.
             p_dt_NNGU = New bit1TrDoNgoaiNgu
             Me.txtMA_DM.Clear()
@@ -78,7 +78,7 @@ Public Class frmNNGU
                 txtMA_DM.Text = p_dt_NNGU.MA_NNGU
                 txtTEN_DM.Text = p_dt_NNGU.TEN_NNGU
             End If
-            If Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateUpdate Then
                 Me.txtMA_DM.Focus()
             Else
                 Me.lsvList.Focus()
@@ -136,7 +136,7 @@ Public Class frmNNGU
 #Region "btnEdit_Click"
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If dt_Temp.Rows.Count > 0 Then
-            ActionState = 31
+            ActionState = EActionState.actionStateUpdate
             SetActionState(ActionState)
         End If
     End Sub
@@ -176,7 +176,7 @@ Public Class frmNNGU
 
 #Region "btnAdd_Click"
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         SetActionState(ActionState)
     End Sub
 #End Region
@@ -186,10 +186,10 @@ Public Class frmNNGU
         Dim i As Integer = 0
         SET_ObjectDataBinding(p_dt_NNGU)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = p_dt_NNGU.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If p_dt_NNGU.Exist(p_dt_NNGU.MA_NNGU, p_dt_NNGU.ID_NNGU) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = p_dt_NNGU.Update()
             Case Else
@@ -236,7 +236,7 @@ Public Class frmNNGU
         ElseIf e.KeyCode = Keys.F4 And (btnAdd.Visible) Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

@@ -46,7 +46,7 @@ Public Class frmQHE
             Exit Sub
         End If
         Me.ActionState = intAction
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -62,7 +62,7 @@ Public Class frmQHE
         End If
         ' Add mode swaps in a new business object and returns before a row is reloaded, so the
         ' blank boxes are not refilled from the selected item.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             m_bQHE = New bit1LoaiQHGD
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -88,7 +88,7 @@ Public Class frmQHE
             Me.txtMA_DM.Text = m_bQHE.MA_QHE
             Me.txtTEN_DM.Text = m_bQHE.TEN_QHE
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -110,10 +110,10 @@ Public Class frmQHE
         Dim i As Integer = 0
         FillInfoToBusinessObject(m_bQHE)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_bQHE.Exist(m_bQHE.MA_QHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_bQHE.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_bQHE.Exist(m_bQHE.MA_QHE, m_bQHE.ID_QHE) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_bQHE.Update()
             Case Else
@@ -164,12 +164,12 @@ Public Class frmQHE
         End If
     End Sub
     Private Sub btnAdd_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Me.MoveNext(Me.ActionState)
     End Sub
     Private Sub btnEdit_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnEdit.Click
         If m_tblQHE.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             Me.MoveNext(Me.ActionState)
         End If
     End Sub
@@ -194,7 +194,7 @@ Public Class frmQHE
             Me.btnEdit_Click(Me.btnEdit, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels an add or edit, and in any other state it closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Me.btnCancel_Click(Me.btnCancel, e)
             Else
                 Me.btnClose_Click(Me.btnClose, e)

@@ -97,7 +97,7 @@ Partial Public Class frmSizable640x480
         ElseIf e.KeyCode = Keys.Escape Then
             ' States 21 and 31 are set by __New and __Edit and mean unsaved edits, so Escape
             ' cancels them; in any other state it closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 If Not btnCancel.Visible OrElse Not btnCancel.Enabled Then Exit Sub
                 __Cancel(btnCancel, e)
             Else
@@ -115,7 +115,7 @@ Partial Public Class frmSizable640x480
 
     Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Answering No keeps the form open with the edits intact.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 e.Cancel = True
             End If
@@ -131,12 +131,12 @@ Partial Public Class frmSizable640x480
 #Region "   Events - Double click in my code   "
 
     Private Sub __New(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         SetState(ActionState)
     End Sub
 
     Private Sub __Edit(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         SetState(ActionState)
     End Sub
     Private Sub __Approve(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -171,7 +171,7 @@ Partial Public Class frmSizable640x480
 
 
     Private Sub __Cancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             ' Any answer other than Yes keeps the edits.
             If Fx.ThongBao(App.Message_ConfirmCancelUpdate, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub

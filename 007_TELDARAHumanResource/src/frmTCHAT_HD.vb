@@ -37,7 +37,7 @@ Public Class frmTCHAT_HD
             Me.ActionState = newState
             ' States 21 (add) and 31 (edit) are the editing states. The list is disabled so the
             ' selection cannot change under an unsaved record.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Me.SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Me.SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 Me.txtTEN_DM.ReadOnly = False
@@ -52,7 +52,7 @@ Public Class frmTCHAT_HD
                 Me.lsvList.Enabled = True
             End If
 
-            If Me.ActionState = 21 Then
+            If Me.ActionState = EActionState.actionStateNew Then
                 ' A fresh object, so values from the row last shown do not carry into the new
                 ' entry.
                 _Data = New bit1TinhChatHopDong
@@ -76,7 +76,7 @@ Public Class frmTCHAT_HD
                     Me.txtMA_DM.Text = _Data.MA_TCHAT_HD
                     Me.txtTEN_DM.Text = _Data.TEN_TCHAT_HD
                 End If
-                If Me.ActionState = 31 Then
+                If Me.ActionState = EActionState.actionStateUpdate Then
                     Me.txtMA_DM.Focus()
                 Else
                     Me.lsvList.Focus()
@@ -129,7 +129,7 @@ Public Class frmTCHAT_HD
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape cancels while adding or editing, and otherwise closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)
@@ -158,10 +158,10 @@ Public Class frmTCHAT_HD
         Dim i As Integer = 0
         GetIDNews(_Data)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If _Data.MA_TCHAT_HD.Trim() = "" Then Fx.Alert(const_Alert_MA_KHONG_DUOC_TRONG, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft) : Me.txtMA_DM.Select() : Exit Sub
                 i = _Data.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If _Data.MA_TCHAT_HD.Trim() = "" Then Fx.Alert(const_Alert_MA_KHONG_DUOC_TRONG, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft) : Me.txtMA_DM.Select() : Exit Sub
                 i = _Data.Update()
             Case Else
@@ -217,12 +217,12 @@ Public Class frmTCHAT_HD
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         ' Edit needs at least one row to work on.
         If _tblData.Rows.Count <= 0 Then Exit Sub
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         SetFormState(Me.ActionState)
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         SetFormState(Me.ActionState)
     End Sub
 #End Region

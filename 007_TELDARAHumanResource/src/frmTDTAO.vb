@@ -37,7 +37,7 @@ Public Class frmTDTAO
             Case e.KeyCode = Keys.Escape  '' Thoát
                 ' ActionState 21 is add and 31 is edit; Escape cancels those and closes the form
                 ' otherwise.
-                If ActionState = 21 Or ActionState = 31 Then
+                If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                     btnCancel_Click(btnCancel, e)
                 Else
                     btnClose_Click(btnClose, e)
@@ -75,7 +75,7 @@ Public Class frmTDTAO
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         UpdateFormState(ActionState)
     End Sub
 
@@ -85,7 +85,7 @@ Public Class frmTDTAO
             Case True
                 Exit Sub
             Case False
-                ActionState = 31
+                ActionState = EActionState.actionStateUpdate
                 UpdateFormState(ActionState)
         End Select
 
@@ -133,10 +133,10 @@ Public Class frmTDTAO
         Dim i As Integer = 0
         GetDataFromForm(clsTDTAO)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If clsTDTAO.Exist(clsTDTAO.MA_TDTAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = clsTDTAO.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If clsTDTAO.Exist(clsTDTAO.MA_TDTAO, clsTDTAO.ID_TDTAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = clsTDTAO.Update()
             Case Else
@@ -163,7 +163,7 @@ Public Class frmTDTAO
         If Not blnLoaded Then Exit Sub
         ActionState = e
 
-        If ActionState = 21 Or ActionState = 31 Then  '' Thêm mới hoặc sửa
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then  '' Thêm mới hoặc sửa
             SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -178,7 +178,7 @@ Public Class frmTDTAO
             lsvList.Enabled = True
         End If
 
-        If ActionState = 21 Then  '' Thêm mới...
+        If ActionState = EActionState.actionStateNew Then  '' Thêm mới...
             ' A fresh object for the new record, so it doesn't carry the values of the row that
             ' was selected.
             clsTDTAO = New bit1TruongDaoTao
@@ -205,7 +205,7 @@ Public Class frmTDTAO
             Me.txtTEN_DM.Text = clsTDTAO.TEN_TDTAO
         End If
 
-        If ActionState = 31 Then  '' Update ... thuc su
+        If ActionState = EActionState.actionStateUpdate Then  '' Update ... thuc su
             Me.txtMA_DM.Focus()
         Else
             lsvList.Focus()

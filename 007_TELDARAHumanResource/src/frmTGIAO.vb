@@ -31,7 +31,7 @@ Public Class frmTGIAO
     Private Sub ViewControls(ByVal action As Integer)
         If Not Me.mLoaded Then Exit Sub
         Me.ActionState = action
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnCancel, Me.btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -47,7 +47,7 @@ Public Class frmTGIAO
         End If
         ' In add mode the item is replaced and the boxes cleared. Exiting here stops the selected
         ' row from being copied back into the empty boxes.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             Me.mItem = New bit1TonGiao
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -71,7 +71,7 @@ Public Class frmTGIAO
             Me.txtMA_DM.Text = Me.mItem.MA_TGIAO
             Me.txtTEN_DM.Text = Me.mItem.TEN_TGIAO
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -107,13 +107,13 @@ Public Class frmTGIAO
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         ViewControls(Me.ActionState)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If Me.mTable.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             ViewControls(Me.ActionState)
         End If
     End Sub
@@ -178,7 +178,7 @@ Public Class frmTGIAO
         End If
         ' Escape cancels while adding or editing and closes the form otherwise.
         If e.KeyCode = System.Windows.Forms.Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Me.btnCancel_Click(Me.btnCancel, e)
             Else
                 Me.btnClose_Click(Me.btnClose, e)
@@ -205,10 +205,10 @@ Public Class frmTGIAO
         Dim i As Integer = 0
         GetData(Me.mItem)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Me.mItem.Exist(Me.mItem.MA_TGIAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.mItem.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Me.mItem.Exist(Me.mItem.MA_TGIAO, Me.mItem.ID_TGIAO) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.mItem.Update()
             Case Else

@@ -70,7 +70,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
     Private Sub UpdateFormState(ByVal e As Integer)
         If Not m_blnLoad Then Return
         Me.ActionState = e
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False _
                                , btnAdd _
                                , btnDelete _
@@ -123,7 +123,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
 
         ' Add mode starts from a new object and empty boxes. It returns early so the selected row
         ' is not copied back into the cleared fields.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             _OBJ = New bit1TrDoTinHoc
             txtMA_DM.Clear()
             txtTEN_DM.Clear()
@@ -149,7 +149,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
             txtTEN_DM.Text = _OBJ.TEN_THOC
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -172,13 +172,13 @@ Partial Public Class frmTHOC : Inherits FormBase16
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
         ' Edit needs a row to load, so it is refused on an empty table.
         If bm_Table.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             UpdateFormState(Me.ActionState)
         End If
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         UpdateFormState(Me.ActionState)
     End Sub
 
@@ -227,10 +227,10 @@ Partial Public Class frmTHOC : Inherits FormBase16
         Dim i As Integer = 0
         INPUTPROCESS(_OBJ)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If _OBJ.Exist(_OBJ.MA_THOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = _OBJ.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If _OBJ.Exist(_OBJ.MA_THOC, _OBJ.ID_THOC) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : txtMA_DM.Select() : Exit Sub
                 i = _OBJ.Update()
             Case Else
@@ -269,7 +269,7 @@ Partial Public Class frmTHOC : Inherits FormBase16
         ElseIf e.KeyCode = System.Windows.Forms.Keys.F4 And btnAdd.Visible Then
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.Escape Then
-            If (Me.ActionState = 21) Or (Me.ActionState = 31) Then
+            If (Me.ActionState = EActionState.actionStateNew) Or (Me.ActionState = EActionState.actionStateUpdate) Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

@@ -39,7 +39,7 @@ Public Class frmTINH
         ActionState = state
         ' 21 is the add state and 31 the edit state. The list is locked during both so the
         ' selection cannot change under the entry fields.
-        If ActionState = 21 Or ActionState = 31 Then
+        If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
             btnAdd.Visible = False
             btnEdit.Visible = False
             btnDelete.Visible = False
@@ -61,7 +61,7 @@ Public Class frmTINH
         End If
 
         ' Adding starts from a fresh object and blank fields, and skips loading the selected row.
-        If ActionState = 21 Then
+        If ActionState = EActionState.actionStateNew Then
             m_Tinh = New TinhThanhPhoClass
             txtMA_DM.Clear()
             txtTEN_DM.Clear()
@@ -87,7 +87,7 @@ Public Class frmTINH
             txtTEN_DM.Text = m_Tinh.TEN_TINH
         End If
 
-        If ActionState = 31 Then
+        If ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -139,7 +139,7 @@ Public Class frmTINH
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21
+        ActionState = EActionState.actionStateNew
         RefreshControls(ActionState)
     End Sub
 
@@ -153,7 +153,7 @@ Public Class frmTINH
         If m_Table.Rows.Count <= 0 Then
             Exit Sub
         End If
-        ActionState = 31
+        ActionState = EActionState.actionStateUpdate
         RefreshControls(ActionState)
     End Sub
 
@@ -196,10 +196,10 @@ Public Class frmTINH
         Dim i As Integer = 0
         GetData(m_Tinh)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If m_Tinh.Exist(m_Tinh.MA_TINH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_Tinh.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If m_Tinh.ExistExID(m_Tinh.MA_TINH, m_Tinh.ID_TINH) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = m_Tinh.Update()
             Case Else
@@ -232,7 +232,7 @@ Public Class frmTINH
             btnAdd_Click(btnAdd, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape leaves add or edit mode if one is active, and otherwise closes the screen.
-            If ActionState = 21 Or ActionState = 31 Then
+            If ActionState = EActionState.actionStateNew Or ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(btnCancel, e)
             Else
                 btnClose_Click(btnClose, e)

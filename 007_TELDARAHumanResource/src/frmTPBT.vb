@@ -32,7 +32,7 @@ Public Class frmTPBT
 
         Me.ActionState = state
 
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnCancel, Me.btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
@@ -53,7 +53,7 @@ Public Class frmTPBT
 
         ' A new object for state 21 keeps the fields and ID of the selected row out of the new
         ' entry.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             Me.TPBT = New bit1ThanhPhanBanThan
             Me.txtMA_DM.Clear()
             Me.txtTEN_DM.Clear()
@@ -79,7 +79,7 @@ Public Class frmTPBT
                 Me.txtTEN_DM.Text = Me.TPBT.TEN_TPBT
             End If
 
-            If Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateUpdate Then
                 Me.txtMA_DM.Focus()
             Else
                 Me.lsvList.Focus()
@@ -98,7 +98,7 @@ Public Class frmTPBT
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         SetFormState(Me.ActionState)
     End Sub
 
@@ -106,7 +106,7 @@ Public Class frmTPBT
         If Me.tblList.Rows.Count <= 0 Then
             Return
         End If
-        Me.ActionState = 31
+        Me.ActionState = EActionState.actionStateUpdate
         SetFormState(Me.ActionState)
     End Sub
 
@@ -178,10 +178,10 @@ Public Class frmTPBT
         Dim i As Integer = 0
         GetInputData(Me.TPBT)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Me.TPBT.Exist(Me.TPBT.MA_TPBT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.TPBT.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Me.TPBT.Exist(Me.TPBT.MA_TPBT, Me.TPBT.ID_TPBT) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.TPBT.Update()
             Case Else
@@ -224,7 +224,7 @@ Public Class frmTPBT
         End If
         ' Escape leaves add or edit without closing; in browse state it closes the window.
         If e.KeyCode = Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 btnCancel_Click(Me.btnCancel, e)
             Else
                 btnClose_Click(Me.btnClose, e)

@@ -59,7 +59,7 @@ Public Class frmTPGD
         Me.ActionState = iState
         ' 21 is the add state and 31 the edit state, as set by btnAdd_Click and btnEdit_Click; any
         ' other value is browsing with read-only fields.
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             Me.SetControlsVisible(False, Me.btnAdd, Me.btnDelete, Me.btnEdit, Me.btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.SetControlsVisible(True, Me.btnCancel, Me.btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Me.txtTEN_DM.ReadOnly = False
@@ -74,7 +74,7 @@ Public Class frmTPGD
             Me.lsvList.Enabled = True
         End If
 
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             ' A fresh entity so the new entry does not reuse the selected record's object.
             Me.ThanhPhanGiaDinh = New bit1ThanhPhanGiaDinh()
             Me.txtMA_DM.Clear()
@@ -103,7 +103,7 @@ Public Class frmTPGD
             Me.txtTEN_DM.Text = Me.ThanhPhanGiaDinh.TEN_TPGD
         End If
 
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             Me.txtMA_DM.Focus()
         Else
             Me.lsvList.Focus()
@@ -120,7 +120,7 @@ Public Class frmTPGD
         If e.KeyCode = Windows.Forms.Keys.F4 And Me.btnAdd.Visible Then Call Me.btnAdd_Click(Me.btnAdd, e) : Exit Sub
         ' Escape cancels add or edit; in browse state it closes the window.
         If e.KeyCode = Windows.Forms.Keys.Escape Then
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
                 Call Me.btnCancel_Click(Me.btnCancel, e)
             Else
                 Call Me.btnClose_Click(Me.btnClose, e)
@@ -147,10 +147,10 @@ Public Class frmTPGD
         Dim i As Integer = 0
         BindingInfoFrom_TPGD(Me.ThanhPhanGiaDinh)
         Select Case Me.ActionState
-            Case 21
+            Case EActionState.actionStateNew
                 If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.ThanhPhanGiaDinh.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 If Me.ThanhPhanGiaDinh.Exist(Me.ThanhPhanGiaDinh.MA_TPGD, Me.ThanhPhanGiaDinh.ID_TPGD) Then Fx.ThongBao("Mã đã tồn tại!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) : Me.txtMA_DM.Select() : Exit Sub
                 i = Me.ThanhPhanGiaDinh.Update()
             Case Else
@@ -206,13 +206,13 @@ Public Class frmTPGD
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
         If Me.M_DataTable.Rows.Count > 0 Then
-            Me.ActionState = 31
+            Me.ActionState = EActionState.actionStateUpdate
             Call Me.SetFormState(Me.ActionState)
         End If
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Me.ActionState = 21
+        Me.ActionState = EActionState.actionStateNew
         Call Me.SetFormState(Me.ActionState)
     End Sub
 

@@ -28,7 +28,7 @@ Public Class frmVHOA
         ' after a delete raise SelectedIndexChanged, and this keeps those events from switching
         ' buttons or reloading the boxes halfway through.
         If Not IsDelete Then Exit Sub
-        If Me.ActionState = 21 Or Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then
             SetControlsVisible(False, btnAdd, btnDelete, btnEdit, btnPrint, Nothing, Nothing, Nothing, Nothing, Nothing)
             SetControlsVisible(True, btnCancel, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtTEN_DM.ReadOnly = False
@@ -44,7 +44,7 @@ Public Class frmVHOA
         End If
         ' Add starts from a new object, so no ID_VHOA carries over from the selected row. It
         ' returns before a row is reselected, which would refill the cleared boxes.
-        If Me.ActionState = 21 Then
+        If Me.ActionState = EActionState.actionStateNew Then
             voFUNC = New bit1TrDoVanHoa
             txtMA_DM.Clear()
             txtTEN_DM.Clear()
@@ -62,7 +62,7 @@ Public Class frmVHOA
             txtMA_DM.Text = voFUNC.MA_VHOA
             txtTEN_DM.Text = voFUNC.TEN_VHOA
         End If
-        If Me.ActionState = 31 Then
+        If Me.ActionState = EActionState.actionStateUpdate Then
             txtMA_DM.Focus()
         Else
             lsvList.Focus()
@@ -96,11 +96,11 @@ Public Class frmVHOA
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        ActionState = 21 : Call SearchMode(Me.ActionState)
+        ActionState = EActionState.actionStateNew : Call SearchMode(Me.ActionState)
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If dtB.Rows.Count <= 0 Then Exit Sub
-        Me.ActionState = 31 : Call SearchMode(Me.ActionState)
+        Me.ActionState = EActionState.actionStateUpdate : Call SearchMode(Me.ActionState)
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -138,10 +138,10 @@ Public Class frmVHOA
         Select Case ActionState
             Case 0
                 Exit Sub
-            Case 21
+            Case EActionState.actionStateNew
                 If voFUNC.Exist(voFUNC.MA_VHOA) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
                 i = voFUNC.Insert()
-            Case 31
+            Case EActionState.actionStateUpdate
                 ' In edit, the record's own id is passed along with the code for the duplicate
                 ' check.
                 If voFUNC.Exist(voFUNC.MA_VHOA, voFUNC.ID_VHOA) Then ShowMsg(ReturnMsgString(enumMessage.ExistCode, , "Mã")) : txtMA_DM.Select() : Exit Sub
@@ -178,7 +178,7 @@ Public Class frmVHOA
         If e.Control And e.KeyCode = Keys.F8 And btnDelete.Visible = True Then btnDelete_Click(btnDelete, e) : Exit Sub
         If e.KeyCode = Keys.Escape Then
             ' Escape first leaves add or edit mode. A second press closes the form.
-            If Me.ActionState = 21 Or Me.ActionState = 31 Then btnCancel_Click(btnCancel, e) : Exit Sub
+            If Me.ActionState = EActionState.actionStateNew Or Me.ActionState = EActionState.actionStateUpdate Then btnCancel_Click(btnCancel, e) : Exit Sub
             btnClose_Click(btnClose, e) : Exit Sub
         End If
         Call Fx.HandleNextTAB(sender, e)
