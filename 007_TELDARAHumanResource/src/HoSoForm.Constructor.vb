@@ -11,7 +11,7 @@ Partial Public Class HoSoForm
 
     Private maadkUcE127 As Object = Nothing
     Private dkBdk9CA9js As Boolean = False
-    Private VPmdk7pPl7l As ThongKeNhanSu = New ThongKeNhanSu()
+    Private oComboLoader As ThongKeNhanSu = New ThongKeNhanSu()
     Public bit2NhanSuHoSo As bit2NhanSuHoSo = New bit2NhanSuHoSo()
     Public HRM_SoYeu As bit2NhanSuLyLich = New bit2NhanSuLyLich()
     Public bit2NhanSuQHGD As bit2NhanSuQHGD = New bit2NhanSuQHGD()

@@ -164,7 +164,7 @@ Partial Public Class HoSoForm
             vHoSoVlbUtils.LoadCbo(cboTinhTrangHonNhan, "tcTinhTrangHonNhan_XemList", "TinhTrangHonNhan_MaQM", "Ten_TinhTrangHonNhan", "", -1)
             vHoSoVlbUtils.LoadCbo(cboDanToc, "tcDanToc_XemList", "DanToc_MaQM", "Ten_DanToc", "", -1)
             vHoSoVlbUtils.LoadCbo(cboVi_tri_tuyen_dung, "tcViTriTuyenDung_Xemlist", "ViTriTuyenDung_MaQM", "Ten_ViTriTuyenDung", "", -1)
-            VPmdk7pPl7l.LoadCbo(cmbBP, "bit1BoPhan", "ID_BP", "TEN_BP")
+            oComboLoader.LoadCbo(cmbBP, "bit1BoPhan", "ID_BP", "TEN_BP")
             nFirstTabSelected = 1
         End If
 

@@ -13,15 +13,15 @@ Partial Public Class HoSoForm
     Private iAsdkS4KtQk As Boolean
 
     Sub c1tpgDanhSach_Load()
-        VPmdk7pPl7l.LoadCbo(c1cboLIST_DVI, "VTVL_ID_TO", "VTVL_TEN_TO", "VTVL_CNHANH", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboID_CTMY, "CTMY_ID", "CTMY_TEN", "ID", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboPHONG_BAN, "PBAN_ID_PHONG", "PBAN_TEN_PHONG", "PBAN_CNHANH", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboID_CV, "CV_ID", "CV_TEN", "CV_VTRI", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboID_NGACH, "NGACH_ID", "NGACH_TEN", "NGACH_FLAG", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboID_PHAN_LOAI, "ID", "NAME", "PLDS_LHINH", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboID_PHAN_LOAI_NV, "ID", "NAME", "PLDS_LHINH", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboNHOM_NHAN_VIEN, "NNV_ID", "NNV_TEN", "NNV_CNHANH", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cmbChucVuKV_ID, "CVKV_ID", "CVKV_TEN", "CVKV_FLAG", "", True)
+        oComboLoader.LoadCbo(c1cboLIST_DVI, "VTVL_ID_TO", "VTVL_TEN_TO", "VTVL_CNHANH", "", True)
+        oComboLoader.LoadCbo(c1cboID_CTMY, "CTMY_ID", "CTMY_TEN", "ID", "", True)
+        oComboLoader.LoadCbo(c1cboPHONG_BAN, "PBAN_ID_PHONG", "PBAN_TEN_PHONG", "PBAN_CNHANH", "", True)
+        oComboLoader.LoadCbo(c1cboID_CV, "CV_ID", "CV_TEN", "CV_VTRI", "", True)
+        oComboLoader.LoadCbo(c1cboID_NGACH, "NGACH_ID", "NGACH_TEN", "NGACH_FLAG", "", True)
+        oComboLoader.LoadCbo(c1cboID_PHAN_LOAI, "ID", "NAME", "PLDS_LHINH", "", True)
+        oComboLoader.LoadCbo(c1cboID_PHAN_LOAI_NV, "ID", "NAME", "PLDS_LHINH", "", True)
+        oComboLoader.LoadCbo(c1cboNHOM_NHAN_VIEN, "NNV_ID", "NNV_TEN", "NNV_CNHANH", "", True)
+        oComboLoader.LoadCbo(c1cmbChucVuKV_ID, "CVKV_ID", "CVKV_TEN", "CVKV_FLAG", "", True)
 
     End Sub
     Sub c1tpgQHGD_Load()
@@ -68,8 +68,8 @@ Partial Public Class HoSoForm
         Dim dts As bit2QTrTangGiamLuong
         Dim dtpc As bit2QTrPhuCap
 
-        VPmdk7pPl7l.LoadCbo(c1cboLOAI_HD, "", "", "", "", True)
-        VPmdk7pPl7l.LoadCbo(c1cboCC_THUONG_TRU, "ID", "NAME", "CC_TINH_QUAN_PHUONG", "", True)
+        oComboLoader.LoadCbo(c1cboLOAI_HD, "", "", "", "", True)
+        oComboLoader.LoadCbo(c1cboCC_THUONG_TRU, "ID", "NAME", "CC_TINH_QUAN_PHUONG", "", True)
 
         txtTEN_NV_BHXH.Text = fTen_DT
         dtBHXH = bit2NhanSuBHXH.Load_BHXH_Info(m_ID_DT)
