@@ -50,7 +50,7 @@ Partial Public Class HoSoForm
     Private rZKdITrGGCH As Integer = 0
     Private h9JdIoVqVge As Boolean = False
     Private vt2dIppsH9s As TELDARA.Dictionary.BoPhanClass = New TELDARA.Dictionary.BoPhanClass()
-    Private yhCdIvwJ3q3 As DataSet = New DataSet()
+    Private ds_SettingFile As DataSet = New DataSet()
 
     Public Sub New()
         MyBase.New()
@@ -99,21 +99,21 @@ Partial Public Class HoSoForm
 
             ' The dataset is reloaded only when it is Nothing or has no tables; otherwise the
             ' loaded one is reused.
-            If yhCdIvwJ3q3 Is Nothing OrElse yhCdIvwJ3q3.Tables.Count <= 0 Then
+            If ds_SettingFile Is Nothing OrElse ds_SettingFile.Tables.Count <= 0 Then
                 Setting_Load(False)
             End If
 
             Setting_Get()
 
             ' Writing the schema lets the file be read back with its column types intact.
-            yhCdIvwJ3q3.WriteXml(strFilename + ".xml", XmlWriteMode.WriteSchema)
+            ds_SettingFile.WriteXml(strFilename + ".xml", XmlWriteMode.WriteSchema)
 
             MessageBoxC1("", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
 
         Catch ex As Exception
             ' Dropping the dataset after any failure makes the next save reach the reload
             ' branch above instead of reusing a partly filled dataset.
-            yhCdIvwJ3q3 = Nothing
+            ds_SettingFile = Nothing
             MessageBoxC1(ex.Message, 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
         End Try
         ' Runs after success and failure alike, so the form always returns to the viewing
