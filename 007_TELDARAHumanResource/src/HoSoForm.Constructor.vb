@@ -10,7 +10,7 @@ Partial Public Class HoSoForm
     Inherits TELDARA.CoreLib.FormBase16
 
     Private maadkUcE127 As Object = Nothing
-    Private dkBdk9CA9js As Boolean = False
+    Private fFollowListRow As Boolean = False
     Private oComboLoader As ThongKeNhanSu = New ThongKeNhanSu()
     Public bit2NhanSuHoSo As bit2NhanSuHoSo = New bit2NhanSuHoSo()
     Public HRM_SoYeu As bit2NhanSuLyLich = New bit2NhanSuLyLich()

@@ -175,7 +175,7 @@ Partial Public Class HoSoForm
 
     Private Sub TDBG_RowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs)
         'ket chuyen ten đối tượng trên list sang chi tiết 
-        If Not dkBdk9CA9js Then Exit Sub
+        If Not fFollowListRow Then Exit Sub
 
         ' Fixed rows are left out of the count, so a grid with only header rows counts as
         ' empty. For example, 1 fixed row out of 1 row leaves 0 data rows. Row -1 means no row
