@@ -66,7 +66,7 @@ Partial Public Class frmPXA : Inherits FormBase16
             dgdMain.Rows(fIndex).Focused = True
             ' fOBJ_PXA is reloaded from the current row. This means Cancel after Add puts the
             ' selected ward back in place of the new, empty object.
-            fOBJ_PXA.GETfromDR(CType(dgdMain.CurrentDataRow, DataRow))
+            fOBJ_PXA.GETfromDR(dgdMain.CurrentDataRow)
             If cboSearchField.Tag = 1 Then cboSearchField.SelectedValue = fOBJ_PXA.ID_HUYEN
             txtCode.Text = fOBJ_PXA.MA_PXA
             txtName.Text = fOBJ_PXA.TEN_PXA
@@ -90,7 +90,7 @@ Partial Public Class frmPXA : Inherits FormBase16
 
 #Region "Cac su kien cua chuong trinh"
     Private Sub frmPXA_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        M_QH = CType(M_OBJ_QH.LoadHuyen(), DataTable)
+        M_QH = M_OBJ_QH.LoadHuyen()
         With cboSearchField
             .DataSourceType = BitsComboBox.enmDataSourceType.DataView
             .DisplayColumns = New String() {"TEN_HUYEN"}
