@@ -188,7 +188,7 @@ Partial Public Class HoSoForm
     ''' </summary>
     Private Sub LoadBHXH(ByVal bhxh As bit2NhanSuBHXH)
         With bhxh
-            txtSoSoBHXH.Text = CStr(.MA_BHXH)
+            txtSoSoBHXH.Text = .MA_BHXH
             If IsNothing(.NGAY_BHXH) Then
                 C1Date_BD_BHXH.ValueIsDbNull = True
             ' DateTime.MinValue counts as unset like Nothing, so the field is left empty rather
@@ -199,7 +199,7 @@ Partial Public Class HoSoForm
             Else
                 C1Date_BD_BHXH.ValueIsDbNull = True
             End If
-            txtNoiCapSo.Text = CStr(.NoiCapSo)
+            txtNoiCapSo.Text = .NoiCapSo
             If IsNothing(.NGAY_BATDAU) Then
                 dtpNgayThamGia.ValueIsDbNull = True
             ElseIf .NGAY_BATDAU <> DateTime.MinValue Then

@@ -99,7 +99,7 @@ Partial Public Class HoSoForm
 
         mnuitem = CType(sender, MenuItem)
         form = New Form
-        text = CStr(mnuitem.Text)
+        text = mnuitem.Text
 
         ' The clicked caption is matched against ucDSNhanVienContextName, so entry order
         ' decides the form opened: index 0 opens transfers through index 10 for health checks.

@@ -112,7 +112,7 @@ Partial Public Class HoSoForm
         dts = bit2QTrTangGiamLuong
         c1txtHSL_CU.Text = dts.HeSoLuongCu.ToString()
         c1txtHSL_MOI.Text = dts.HeSoLuongMoi.ToString()
-        c1txtSO_QD.Text = CStr(dts.SoQuyetDinh)
+        c1txtSO_QD.Text = dts.SoQuyetDinh
         c1txtMUC_LUONG.Text = dts.MucLuong.ToString()
         If dts.NgayHieuLuc > #1/1/1001# Then
             c1dtNGAY_HL_TGL.Value = dts.NgayHieuLuc

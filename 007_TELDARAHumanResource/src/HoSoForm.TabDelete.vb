@@ -228,7 +228,7 @@ Partial Public Class HoSoForm
 
                     ' The new ID and name are read back from the record object after Insert.
                     m_ID_DT = Me.bit2NhanSuHoSo.ID_DT
-                    fTen_DT = CStr(Me.bit2NhanSuHoSo.Ten_DT)
+                    fTen_DT = Me.bit2NhanSuHoSo.Ten_DT
                 Case 31
                     ' Update works on the ID set on the object, so it must be copied first.
                     Me.bit2NhanSuHoSo.ID_DT = m_ID_DT
