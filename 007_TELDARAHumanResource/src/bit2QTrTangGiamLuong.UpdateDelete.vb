@@ -83,10 +83,10 @@ Partial Public Class bit2QTrTangGiamLuong
             Result = Db.Execute(SQL, p, False)
 
             'save log
-            appendLog(31, "ID Thay đổi - tăng giảm lương:" & ID_QTTGL.ToString, "", "", "", "")
+            appendLog(eEventName.UPDATE, "ID Thay đổi - tăng giảm lương:" & ID_QTTGL.ToString, "", "", "", "")
         Catch ex As Exception
             HandleException(ex)
-            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_SAVE) & ex.Message.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_SAVE) & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             ' The user has already seen the alert, but callers must still catch this. The new
             ' Exception carries only the message text.
             Throw New Exception(ex.Message)
@@ -115,7 +115,7 @@ Partial Public Class bit2QTrTangGiamLuong
             appendLog(40, "ID Thay đổi - tăng giảm lương:" & IIf(_ID_QTTGL > 0, _ID_QTTGL, ID_QTTGL).ToString, "", "", "", "")
         Catch ex As Exception
             HandleException(ex)
-            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_DELETE) & ex.Message.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_DELETE) & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Throw New Exception(ex.Message)
         End Try
 
@@ -148,7 +148,7 @@ Partial Public Class bit2QTrTangGiamLuong
             ' A failed query alerts the user and returns False instead of throwing, so to callers
             ' it looks the same as a missing record.
             HandleException(ex)
-            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_EXIST) & ex.Message.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_EXIST) & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Result = False
         End Try
         Return Result
@@ -179,7 +179,7 @@ Partial Public Class bit2QTrTangGiamLuong
             End If
         Catch ex As Exception
             HandleException(ex)
-            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_EXIST) & ex.Message.ToString, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
+            Core.MsgAlert(SystemMessage.GetString(CoreMessage.ERROR_EXIST) & ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             Result = False
         End Try
         Return Result
