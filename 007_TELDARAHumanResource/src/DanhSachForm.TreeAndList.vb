@@ -120,7 +120,7 @@ Partial Public Class DanhSachForm
     Private Sub LoadDanhSach()
         Dim tmpDcDGrid, DcImage As DataColumn
 
-        dtGrid = CType(mThongTin.LoadVHOTREE(ID_DV, ID_BP), DataTable)
+        dtGrid = mThongTin.LoadVHOTREE(ID_DV, ID_BP)
 
         ' The loaded table must not already hold "chon" or "hinh_anh", or Columns.Add throws.
         tmpDcDGrid = New DataColumn("chon", GetType(Boolean))
