@@ -6,12 +6,12 @@ Imports TELDARA.Extensions
 Partial Public Class DanhSachForm
     Inherits FormBase16
 
-    Private ODEDJTUgNm As ThongTinNhanSuClass
-    Private dplDhmrv27 As DataTable
-    Private U86D1dZf73 As DataTable
-    Private JFmDHn3BxM As bit2NhanSuHoSo
-    Private ItmD56ZmGJ As String
-    Private AZADyWluu5 As bit2NhanSuLyLich
+    Private oThongTinNhanSu As ThongTinNhanSuClass
+    Private m_dtHoSo As DataTable
+    Private m_dtCot As DataTable
+    Private m_HoSo As bit2NhanSuHoSo
+    Private m_CotFile As String
+    Private m_LichSu As bit2NhanSuLyLich
 
 #Region "Event"
 
@@ -21,14 +21,14 @@ Partial Public Class DanhSachForm
         m_TabName = tabMain.SelectedTab.Name
 
         If m_TabName = tpThongTin.Name Then
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
+            If Not DataHelper.IsEmpty(m_HoSo.ID_DT) Then
                 If ShowMessageBox(GetString(476930) & grdData(grdData.Row, GetString(46698)).ToString() & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteThongTin(JFmDHn3BxM.ID_DT)
+                    oThongTinNhanSu.DeleteThongTin(m_HoSo.ID_DT)
                     ' The grid row is removed before GetCurrentID_DT, so the record loaded next
                     ' follows the grid's new current row.
                     grdData.RemoveItem(grdData.Row)
                     GetCurrentID_DT()
-                    LoadThongTin(JFmDHn3BxM.ID_DT)
+                    LoadThongTin(m_HoSo.ID_DT)
                 End If
             End If
 
@@ -36,18 +36,18 @@ Partial Public Class DanhSachForm
             ' On the history tab, deleting does nothing while the history panel is hidden.
             If Not pnlLichSu.Visible Then Exit Sub
 
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
-                If ShowMessageBox(GetString(477080) & JFmDHn3BxM.TEN_DT & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteLichSu(JFmDHn3BxM.ID_DT)
+            If Not DataHelper.IsEmpty(m_HoSo.ID_DT) Then
+                If ShowMessageBox(GetString(477080) & m_HoSo.TEN_DT & GetString(456036), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                    oThongTinNhanSu.DeleteLichSu(m_HoSo.ID_DT)
                     GetCurrentID_DT()
-                    If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID_DT)
+                    If pnlLichSu.Visible Then LoadLichSu(m_HoSo.ID_DT)
                 End If
             End If
 
         Else
-            If Not DataHelper.IsEmpty(JFmDHn3BxM.ID_DT) Then
-                If ShowMessageBox(GetString(477192) & JFmDHn3BxM.TEN_DT & GetString(477276), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    ODEDJTUgNm.DeleteHoSo(JFmDHn3BxM.ID_DT)
+            If Not DataHelper.IsEmpty(m_HoSo.ID_DT) Then
+                If ShowMessageBox(GetString(477192) & m_HoSo.TEN_DT & GetString(477276), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
+                    oThongTinNhanSu.DeleteHoSo(m_HoSo.ID_DT)
                     grdData.RemoveItem(grdData.Row)
                     GetCurrentID_DT()
                 End If
@@ -56,7 +56,7 @@ Partial Public Class DanhSachForm
 
         ' Runs whichever branch was taken. Only rows marked deleted are accepted, so other pending
         ' edits on this table stay in GetChanges until they are saved.
-        For Each m_Row As DataRow In dplDhmrv27.Select("", "", DataViewRowState.Deleted)
+        For Each m_Row As DataRow In m_dtHoSo.Select("", "", DataViewRowState.Deleted)
             m_Row.AcceptChanges()
         Next
     End Sub
@@ -74,22 +74,22 @@ Partial Public Class DanhSachForm
                 GetThongTin()
                 If Not KiemTraThongTin() Then Exit Sub
 
-                JFmDHn3BxM.ID_DV = ID_DV
-                JFmDHn3BxM.ID_BP = ID_BP
+                m_HoSo.ID_DV = ID_DV
+                m_HoSo.ID_BP = ID_BP
 
                 ' An ID of 0 marks a new record. Only an insert reloads the list, so the new row
                 ' appears in the grid.
-                If JFmDHn3BxM.ID_DT = 0 Then
-                    m_Count += JFmDHn3BxM.Insert()
+                If m_HoSo.ID_DT = 0 Then
+                    m_Count += m_HoSo.Insert()
                     If m_Count > 0 Then ReloadDanhSach()
                 Else
-                    m_Count += JFmDHn3BxM.Update()
+                    m_Count += m_HoSo.Update()
                 End If
 
                 ' m_Count holds the number of rows written, and that number is appended to the
                 ' notification.
                 If m_Count > 0 Then
-                    pnlThongTin.Tag = JFmDHn3BxM.ID_DT
+                    pnlThongTin.Tag = m_HoSo.ID_DT
                     grdData.Tag = 15
                     ShowNotification(GetUpdateMessage() & CStr(m_Count), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 End If
@@ -100,10 +100,10 @@ Partial Public Class DanhSachForm
 
                 ' History is saved by deleting and re-inserting the same ID. When the ID is 0
                 ' nothing is written and no notification is shown.
-                If AZADyWluu5.ID <> 0 Then
-                    AZADyWluu5.Delete(AZADyWluu5.ID)
-                    m_Count += AZADyWluu5.Insert()
-                    pnlLichSu.Tag = AZADyWluu5.ID
+                If m_LichSu.ID <> 0 Then
+                    m_LichSu.Delete(m_LichSu.ID)
+                    m_Count += m_LichSu.Insert()
+                    pnlLichSu.Tag = m_LichSu.ID
                     grdData.Tag = 15
                 End If
 
@@ -130,7 +130,7 @@ Partial Public Class DanhSachForm
         Dim m_Count As Integer
 
         If chkHoSo.Checked Then
-            m_Changes = dplDhmrv27.GetChanges()
+            m_Changes = m_dtHoSo.GetChanges()
 
             ' GetChanges returns Nothing when no row was added, changed or deleted.
             If m_Changes Is Nothing Then
@@ -144,7 +144,7 @@ Partial Public Class DanhSachForm
                 ShowNotification(GetUpdateMessage() & CStr(m_Count), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
                 ' Changes are accepted only after at least one row was written, so a save that
                 ' writes nothing leaves them pending.
-                dplDhmrv27.AcceptChanges()
+                m_dtHoSo.AcceptChanges()
             End If
         End If
     End Sub
@@ -159,11 +159,11 @@ Partial Public Class DanhSachForm
         m_TabName = tabMain.SelectedTab.Name
 
         If m_TabName = tpThongTin.Name Then
-            LoadThongTin(JFmDHn3BxM.ID_DT)
+            LoadThongTin(m_HoSo.ID_DT)
         ElseIf m_TabName = tpLichSu.Name Then
-            If pnlLichSu.Visible Then LoadLichSu(JFmDHn3BxM.ID_DT)
+            If pnlLichSu.Visible Then LoadLichSu(m_HoSo.ID_DT)
         Else
-            dplDhmrv27.RejectChanges()
+            m_dtHoSo.RejectChanges()
         End If
     End Sub
 
@@ -217,11 +217,11 @@ Partial Public Class DanhSachForm
 
     Private Sub btnLuuCot_Click(sender As Object, e As EventArgs)
         Try
-            SaveColumnSettings(U86D1dZf73, GetType(DanhSachForm).FullName)
+            SaveColumnSettings(m_dtCot, GetType(DanhSachForm).FullName)
 
             ' The schema is written with the data, so reading the file back restores the column
             ' types.
-            U86D1dZf73.WriteXml(ItmD56ZmGJ, XmlWriteMode.WriteSchema)
+            m_dtCot.WriteXml(m_CotFile, XmlWriteMode.WriteSchema)
 
             pnlCot.Visible = Not pnlCot.Visible
 
@@ -238,7 +238,7 @@ Partial Public Class DanhSachForm
             GetCurrentID_DT()
             ' The form number comes from a property of the clicked menu item, read by name, so
             ' each menu item carries its own number.
-            NhanSuFormHelper.OpenForm(CInt(CallByName(sender, GetString(248720), CallType.Get) + ""), JFmDHn3BxM.ID_DT, ID_BP, ID_DV)
+            NhanSuFormHelper.OpenForm(CInt(CallByName(sender, GetString(248720), CallType.Get) + ""), m_HoSo.ID_DT, ID_BP, ID_DV)
         Else
             ShowNotification(GetString(477424), 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
         End If
