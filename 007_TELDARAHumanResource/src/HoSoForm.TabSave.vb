@@ -151,8 +151,7 @@ Partial Public Class HoSoForm
         Dim bSaveSuccess As Boolean = False
         ' The selected tab decides which save runs. An unmatched tab leaves bSaveSuccess
         ' False, so nothing happens.
-        Dim sTabName As String = tabCtrlMain.SelectedTab.Name
-        Select Case sTabName
+        Select Case tabCtrlMain.SelectedTab.Name
             Case tpgLyLich.Name
                 bSaveSuccess = c1tpgLylich_Save()
             Case tpgQHGD.Name
