@@ -51,8 +51,7 @@ Partial Public Class DanhSachForm
     Private Sub KetQuaSearchChiTietGrid_ValidateEdit(sender As System.Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
         ' A column with no UserData gives an empty name here, matches no case, and the edit
         ' proceeds without a lookup.
-        Dim ColName As String = CStr(KetQuaSearchChiTietGrid.Cols(e.Col).UserData + "")
-        Select Case ColName
+        Select Case CStr(KetQuaSearchChiTietGrid.Cols(e.Col).UserData + "")
             Case "Ma_TonGiao"
                 Dim frmTonGiaoSearch As New bit1TonGiao
                 frmTonGiaoSearch.SelectList(Me, KetQuaSearchChiTietGrid, dtTonGiao, "TonGiao_Key", "TonGiao_Column", KetQuaSearchChiTietGrid.Editor.Text)
@@ -77,8 +76,7 @@ Partial Public Class DanhSachForm
     End Sub
 
     Private Sub KetQuaSearchChiTietGrid_BeforeEdit(sender As System.Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
-        Dim ColName As String = CStr(KetQuaSearchChiTietGrid.Cols(e.Col).UserData + "")
-        Select Case ColName
+        Select Case CStr(KetQuaSearchChiTietGrid.Cols(e.Col).UserData + "")
             Case "Ma_TonGiao"
                 Dim frmTonGiao As New bit1TonGiao
                 frmTonGiao.SelectList(Me, KetQuaSearchChiTietGrid, dtTonGiao, "TonGiao_Key", "TonGiao_Column", Nothing)
