@@ -47,7 +47,7 @@ Partial Public Class frmPXA
 
     End Sub
 
-    Private Sub lsvList_SelectedIndexChanged(ByVal sender As Object, _
+    Private Sub dgdMain_SelectedIndexChanged(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles dgdMain.SelectedIndexChanged
 
         If dgdMain.Items.Count > 0 Then
@@ -62,19 +62,19 @@ Partial Public Class frmPXA
 
     End Sub
 
-    Private Sub lsvList_Enter(ByVal sender As Object, _
+    Private Sub dgdMain_Enter(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles dgdMain.Enter
 
         cboSearchField.Tag = 1
     End Sub
 
-    Private Sub cmbID_PXA_Enter(ByVal sender As Object, _
+    Private Sub cboSearchField_Enter(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles cboSearchField.Enter
 
         cboSearchField.Tag = 0
     End Sub
 
-    Private Sub cmbID_PXA_SelectedIndexChanged(ByVal sender As Object, _
+    Private Sub cboSearchField_SelectedIndexChanged(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles cboSearchField.SelectedIndexChanged
 
         If Not _bLoad Then Exit Sub

@@ -110,11 +110,11 @@ Partial Public Class frmPXA : Inherits FormBase16
         fltAdd = True
         FormMode = 0
         UpdateData(FormMode)
-        ' From here on a district picked in cboSearchField lists its wards (cmbID_PXA_SelectedIndexChanged).
+        ' From here on a district picked in cboSearchField lists its wards (cboSearchField_SelectedIndexChanged).
         _bLoad = True
     End Sub
 
-    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles MyBase.Closed
+    Private Sub frmPXA_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         If CallerForm IsNot Nothing Then
             CallerForm.Activate()
         End If
