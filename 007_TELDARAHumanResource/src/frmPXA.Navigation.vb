@@ -34,7 +34,7 @@ Partial Public Class frmPXA
 
         ElseIf e.KeyCode = Keys.Escape Then
             ' Escape during an add or edit cancels the edit instead of closing the screen.
-            If FormMode = 21 Or FormMode = 31 Then
+            If FormMode = enmFormState.fsAdd Or FormMode = enmFormState.fsEdit Then
                 cmdCancel_Click(tstRefresh, e)
             Else
                 btnClose_Click(tstClose, e)

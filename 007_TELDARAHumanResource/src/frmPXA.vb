@@ -27,13 +27,13 @@ Partial Public Class frmPXA : Inherits FormBase16
         ' and again while Save or Delete rebinds it.
         If Not fltAdd Then Exit Sub
         FormMode = nMode
-        If FormMode = 21 Or FormMode = 31 Then
+        If FormMode = enmFormState.fsAdd Or FormMode = enmFormState.fsEdit Then
             EnableControls(False, tstNew, tstEdit, tstDelete, tstClose, Nothing, Nothing, Nothing, Nothing, Nothing)
             EnableControls(True, tstSave, tstRefresh, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             txtName.ReadOnly = False
             txtCode.ReadOnly = False
             txtCode.Focus()
-            If FormMode = 21 Then
+            If FormMode = enmFormState.fsAdd Then
                 txtCode.Clear()
                 txtName.Clear()
             End If
@@ -46,7 +46,7 @@ Partial Public Class frmPXA : Inherits FormBase16
             dgdMain.Enabled = True
         End If
 
-        If FormMode = 21 Then
+        If FormMode = enmFormState.fsAdd Then
             ' A new object is created so that Insert does not reuse the ID or values of the
             ' selected ward.
             fOBJ_PXA = New bit1PhuongXa
@@ -72,7 +72,7 @@ Partial Public Class frmPXA : Inherits FormBase16
             txtName.Text = fOBJ_PXA.TEN_PXA
         End If
 
-        If FormMode = 31 Then
+        If FormMode = enmFormState.fsEdit Then
             txtCode.Focus()
         Else
             dgdMain.Focus()
@@ -121,7 +121,7 @@ Partial Public Class frmPXA : Inherits FormBase16
     End Sub
 
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles tstNew.Click
-        FormMode = 21
+        FormMode = enmFormState.fsAdd
         UpdateData(FormMode)
     End Sub
 
@@ -129,7 +129,7 @@ Partial Public Class frmPXA : Inherits FormBase16
         If M_TABLE.Rows.Count <= 0 Then Exit Sub
         If fIndex >= dgdMain.Rows.Count Then fIndex = dgdMain.Rows.Count - 1
         If dgdMain.Rows.Count <= 0 Or fIndex < 0 Then Exit Sub
-        FormMode = 31
+        FormMode = enmFormState.fsEdit
         UpdateData(FormMode)
     End Sub
 
@@ -175,13 +175,13 @@ Partial Public Class frmPXA : Inherits FormBase16
         End If
 
         UpdateLanguageID(fOBJ_PXA)
-        If FormMode = 21 Then
+        If FormMode = enmFormState.fsAdd Then
             If fOBJ_PXA.Exist(fOBJ_PXA.MA_PXA) Then
                 ShowMessage("", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2)
                 Exit Sub
             End If
             fOBJ_PXA.Insert()
-        ElseIf FormMode = 31 Then
+        ElseIf FormMode = enmFormState.fsEdit Then
             ' The ward's own ID is passed so its unchanged code is not counted as a duplicate. Add
             ' has no ID to pass, so it checks the code against every ward.
             If fOBJ_PXA.Exist(fOBJ_PXA.MA_PXA, fOBJ_PXA.ID_PXA) Then
