@@ -94,7 +94,7 @@ Partial Public Class HoSoForm
 
         ElseIf e.KeyCode = Keys.Escape Then
             ' Under function code 21 or 31, Escape cancels; otherwise it acts as the Top button.
-            If MaChucNang = 21 Or MaChucNang = 31 Then
+            If MaChucNang = enmFormState.fsAdd Or MaChucNang = enmFormState.fsEdit Then
                 btnHuy_Click(btnHuy, e)
             Else
                 btnTop_Click(btnTop, e)
@@ -142,7 +142,7 @@ Partial Public Class HoSoForm
         If bNewInsert = True Then
             ' While function code is 21 or 31, moving to any tab other than general information is
             ' cancelled with a message.
-            If c1TabHSN.TabPages(eventArgs.NewIndex).Name <> c1tpgThongTinChung.Name And (MaChucNang = 21 Or MaChucNang = 31) Then
+            If c1TabHSN.TabPages(eventArgs.NewIndex).Name <> c1tpgThongTinChung.Name And (MaChucNang = enmFormState.fsAdd Or MaChucNang = enmFormState.fsEdit) Then
                 MsgBox("Không có quyền chỉnh sửa phần sơ yếu lý lịch khi đang được điều chỉnh" _
                        , 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 eventArgs.Cancel = True
@@ -169,7 +169,7 @@ Partial Public Class HoSoForm
         End If
 
         'Load data theo hớp đồng lao đồng đã chọn
-        If m_ID_DT <> 0 And MaChucNang <> 21 Then
+        If m_ID_DT <> 0 And MaChucNang <> enmFormState.fsAdd Then
             If m_ID_DT <> Me.bit2NhanSuHoSo.ID_DT Then
                 'Load Hồ sơ nhân viên lý lịch của hợp đồng đã chọn
                 Me.bit2NhanSuHoSo.Load(m_ID_DT)

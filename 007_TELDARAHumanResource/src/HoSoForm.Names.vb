@@ -705,7 +705,7 @@ Partial Public Class HoSoForm
         End Sub
 
         Public Sub SetButtonState(ByVal state As Integer)
-            Dim editing As Boolean = (state = 21 OrElse state = 31)
+            Dim editing As Boolean = (state = enmFormState.fsAdd OrElse state = enmFormState.fsEdit)
             m_Form.btnSave.Enabled = editing
             m_Form.btnCancel.Enabled = editing
             m_Form.btnAdd.Enabled = Not editing

@@ -46,7 +46,7 @@ Partial Public Class HoSoForm
             Case c1tpgQHGD.Name
                 ' Code 21 (new entry) and 31 (edit) are the only modes in which the relations grid
                 ' accepts edits or new rows.
-                If Code = 21 Or Code = 31 Then
+                If Code = enmFormState.fsAdd Or Code = enmFormState.fsEdit Then
                     c1FgridQuanhe.AllowEditing = True
                     c1FgridQuanhe.AllowAddNew = True
                 Else
@@ -59,7 +59,7 @@ Partial Public Class HoSoForm
 
         ' In edit modes pnlHoanThanh keeps whatever visibility it had; it is hidden only outside
         ' them.
-        If Code = 21 Or Code = 31 Then
+        If Code = enmFormState.fsAdd Or Code = enmFormState.fsEdit Then
             pnlXuLy.Visible = True
         Else
             pnlXuLy.Visible = False
@@ -75,7 +75,7 @@ Partial Public Class HoSoForm
 #Region "Xu ly lu do da"
 
     Private Sub CmdTiepNhan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Code = 21
+        Code = enmFormState.fsAdd
         Select Case c1tsqtct.SelectedTabPage.Name
             Case c1tpgLylich.Name
                 c1tpgLylich_Load()
@@ -106,7 +106,7 @@ Partial Public Class HoSoForm
         End If
         ' On other tabs the ID already in m_ID_DT is edited as is.
         If Not m_ID_DT = 0 Then
-            Code = 31
+            Code = enmFormState.fsEdit
             If c1tsqtct.SelectedTabPage Is c1tpgTinhTrang Then
                 c1tsqtct.SelectedTabPage = c1tpgLylich
             End If
@@ -216,7 +216,7 @@ Partial Public Class HoSoForm
             End If
 
             Select Case Code
-                Case 21
+                Case enmFormState.fsAdd
                     Me.bit2NhanSuHoSo.Insert()
 
                     ' The photo is saved only when a path is given and an image is loaded.
@@ -229,7 +229,7 @@ Partial Public Class HoSoForm
                     ' The new ID and name are read back from the record object after Insert.
                     m_ID_DT = Me.bit2NhanSuHoSo.ID_DT
                     fTen_DT = Me.bit2NhanSuHoSo.Ten_DT
-                Case 31
+                Case enmFormState.fsEdit
                     ' Update works on the ID set on the object, so it must be copied first.
                     Me.bit2NhanSuHoSo.ID_DT = m_ID_DT
                     Me.bit2NhanSuHoSo.Update()

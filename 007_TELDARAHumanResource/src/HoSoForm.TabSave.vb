@@ -59,7 +59,7 @@ Partial Public Class HoSoForm
         Try
             ' Everything below runs only in the two states in which Cancel also asks before
             ' discarding edits. In any other state this returns True without writing anything.
-            If FormStatus = 31 Or FormStatus = 21 Then
+            If FormStatus = enmFormState.fsEdit Or FormStatus = enmFormState.fsAdd Then
                 ' The check runs before any values are read or written, so a failed check
                 ' saves nothing.
                 If Not CheckBHXH() Then Return False
@@ -173,7 +173,7 @@ Partial Public Class HoSoForm
 
 
     Private Sub c1DTInd_Cancel(ByVal sender As Object, ByVal e As System.EventArgs)
-        If FormStatus = 21 Or FormStatus = 31 Then
+        If FormStatus = enmFormState.fsAdd Or FormStatus = enmFormState.fsEdit Then
             If Messenger.Show(FormText.XacNhan, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then Exit Sub
             ErrorProvider1.Clear()
             FormStatus = 0

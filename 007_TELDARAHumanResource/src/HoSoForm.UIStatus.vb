@@ -15,7 +15,7 @@ Partial Public Class HoSoForm
     Private Sub UpdateUIStatus()
         ' Only TinhTrang 21 or 31 locks the first group and opens the second. Any other value
         ' takes the Else branch.
-        If Me.TinhTrang = 21 Or Me.TinhTrang = 31 Then
+        If Me.TinhTrang = enmFormState.fsAdd Or Me.TinhTrang = enmFormState.fsEdit Then
             Me.Setup_EnableControls(False, _
                                     Me.txt_Ngay_PV_KTu(), _
                                     Me.cmbNoi_GioiThieu(), _

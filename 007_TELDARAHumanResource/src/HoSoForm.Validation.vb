@@ -41,7 +41,7 @@ Partial Public Class HoSoForm
         End If
         ' Mode 21 passes 0 to ExistHOSO, and mode 31 passes m_ID_DT to both duplicate checks. Any
         ' other mode skips the duplicate checks entirely.
-        If Me.FormMode = 21 Then
+        If Me.FormMode = enmFormState.fsAdd Then
             If bit2NhanSuHoSo.ExistExID(Trim(txtMaNhanVien.Text), 0) And Trim(txtMaNhanVien.Text) <> "" Then
                 i += 1
                 SetErrorProvider(txtMaNhanVien, ErrorProvider1, "" & Trim(txtMaNhanVien.Text) & "", ErrorIconAlignment.MiddleLeft)
@@ -54,7 +54,7 @@ Partial Public Class HoSoForm
                 txtSoHoSo.Focus()
                 o = o & "" & Trim(txtSoHoSo.Text) & ""
             End If
-        ElseIf Me.FormMode = 31 Then
+        ElseIf Me.FormMode = enmFormState.fsEdit Then
             If Trim(txtMaNhanVien.Text) <> "" And bit2NhanSuHoSo.ExistExID(Trim(txtMaNhanVien.Text), m_ID_DT) Then
                 i += 1
                 SetErrorProvider(txtMaNhanVien, ErrorProvider1, "" & Trim(txtMaNhanVien.Text) & "", ErrorIconAlignment.MiddleLeft)
