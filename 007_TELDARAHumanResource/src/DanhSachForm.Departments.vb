@@ -159,7 +159,7 @@ Partial Public Class DanhSachForm
             Exit Sub
         End If
 
-        MoChucNang(21)
+        MoChucNang(enmFormState.fsAdd)
     End Sub
 
     Private Sub MenuItemEdit_Click(sender As Object, e As EventArgs)
@@ -183,7 +183,7 @@ Partial Public Class DanhSachForm
             Exit Sub
         End If
 
-        MoChucNang(31)
+        MoChucNang(enmFormState.fsEdit)
     End Sub
 #End Region
 

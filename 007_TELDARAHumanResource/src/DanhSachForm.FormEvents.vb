@@ -53,7 +53,7 @@ Partial Public Class DanhSachForm
         laSua = False
         ' 21 and 31 are the only states treated as editing here. KeyDown and FormClosing test the
         ' same pair, so change all three together.
-        If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
+        If Me.TrangThai = enmFormState.fsAdd Or Me.TrangThai = enmFormState.fsEdit Then
             laSua = True
         End If
         Me.SetButtonsEnabled(Not laSua, Me.btnSua, Me.btnThem, Me.btnXoa, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -141,7 +141,7 @@ Partial Public Class DanhSachForm
         ElseIf e.KeyCode = Keys.F4 And Me.btnSua.Enabled And Me.btnSua.Visible Then
             btnSua_Click(Me.btnSua, e)
         ElseIf e.KeyCode = Keys.Escape Then
-            If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
+            If Me.TrangThai = enmFormState.fsAdd Or Me.TrangThai = enmFormState.fsEdit Then
                 btnHuy_Click(Me.btnHuy, e)
             Else
                 btnDong_Click(Me.btnDong, e)
@@ -151,7 +151,7 @@ Partial Public Class DanhSachForm
         End If
     End Sub
     Private Sub DanhSachForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If Me.TrangThai = 21 Or Me.TrangThai = 31 Then
+        If Me.TrangThai = enmFormState.fsAdd Or Me.TrangThai = enmFormState.fsEdit Then
             ' Answering No keeps the form open. Outside the edit states the form closes without
             ' asking.
             If ShowMessage(XacNhanThoat(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then

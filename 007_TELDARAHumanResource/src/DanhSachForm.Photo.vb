@@ -205,7 +205,7 @@ Partial Public Class DanhSachForm
     Private Sub Ctrl_DangCanCong(ByVal sender As Object, ByVal e As C1.Win.C1Command.SelectedIndexChangingEventArgs)
         ' For form types 21 and 31 the tab change is cancelled, so the selected tab stays the
         ' same.
-        If Me.FrameFormType = 21 Or Me.FrameFormType = 31 Then
+        If Me.FrameFormType = enmFormState.fsAdd Or Me.FrameFormType = enmFormState.fsEdit Then
             MyLib.ShowMsg("Không sử được chức năng này!", 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
             e.Cancel = True
         End If

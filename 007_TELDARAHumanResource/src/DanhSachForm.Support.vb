@@ -315,7 +315,7 @@ Partial Public Class DanhSachForm
     ''' <summary>Opens the staff record to add (21) an employee to the picked department or edit (31) the picked one.</summary>
     Private Sub MoChucNang(ByVal mode As Integer)
         GetCurrentID_DT()
-        Dim frm As New HoSoForm(If(mode = 21, 0, nhanSuHoSo.ID_DT), ID_BP, ID_DV)
+        Dim frm As New HoSoForm(If(mode = enmFormState.fsAdd, 0, nhanSuHoSo.ID_DT), ID_BP, ID_DV)
         frm.OpenMode(mode)
         AddHandler frm.FormClosed, AddressOf RefreshList
         frm.Show()
