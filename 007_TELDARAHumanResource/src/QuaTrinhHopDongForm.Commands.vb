@@ -4,7 +4,7 @@ Imports TELDARA.ExcelHelper
 Imports TELDARA.Dictionary
 Partial Public Class QuaTrinhHopDongForm
     Inherits FormBase16
-    Private Shared yTEdU0rT0PW As PrintHD
+    Private Shared m_Chon As PrintHD
 
     Private Sub XoaHopDong(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim id As Integer
@@ -18,33 +18,33 @@ Partial Public Class QuaTrinhHopDongForm
         ' not change between these calls.
         Me.bit2QTrHDLD.Delete(id)
         JTRhTPjaF4e6SA5GgLiO(M8hIsnj9smK6E0s547tx(Me), Jdv1G0jc4JN0baO9xKB9(M8hIsnj9smK6E0s547tx(Me)))
-        N7vOVIjaXxMfOtdA1taT(CP7dU8kLmc6)
+        N7vOVIjaXxMfOtdA1taT(dtHopDong)
     End Sub
 
     Private Sub ThemMoi(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' faction is form-wide state: 31 here, 0 on cancel and after a save. AqTdUYPD5yf gets it
+        ' faction is form-wide state: 31 here, 0 on cancel and after a save. ThietLapTrangThai gets it
         ' each time.
         faction = 31
-        AqTdUYPD5yf(faction)
+        ThietLapTrangThai(faction)
     End Sub
 
     Private Sub HuyThaoTac(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The table may not exist yet, so it is checked before the call.
-        If CP7dU8kLmc6 IsNot Nothing Then
-            N7tbTpjabuHwFjZ09vb2(CP7dU8kLmc6)
+        If dtHopDong IsNot Nothing Then
+            N7tbTpjabuHwFjZ09vb2(dtHopDong)
         End If
         fJgJgujaj3DYQRJJyQJL(IKs0Ltj9GGYD8gEfooqA(Me))
         faction = 0
-        AqTdUYPD5yf(faction)
+        ThietLapTrangThai(faction)
     End Sub
 
     Private Sub LuuDuLieu(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             d0TD09jaB6CblLYXspn7(M8hIsnj9smK6E0s547tx(Me), False)
-            tsxb7hjaPVQsqVqvYeaE(Wk3BZFja8aAs4oRoqMYc(SH1xfcjaRewdTotRRwf4(Me), CP7dU8kLmc6))
-            Dim dtChange As DataTable = wGuHC9jauERtfBvKlTal(CP7dU8kLmc6)
+            tsxb7hjaPVQsqVqvYeaE(Wk3BZFja8aAs4oRoqMYc(SH1xfcjaRewdTotRRwf4(Me), dtHopDong))
+            Dim dtChange As DataTable = wGuHC9jauERtfBvKlTal(dtHopDong)
             If dtChange IsNot Nothing Then
-                If Not VYOdUPBjH1D() Then Return
+                If Not KiemTraDuLieu() Then Return
                 Dim nhap As Integer = 0
                 Dim idXoa As Integer = 0
                 For Each r As DataRow In NRblJKjcT5qqQoPyEhv2(dtChange)
@@ -80,15 +80,15 @@ Partial Public Class QuaTrinhHopDongForm
                 Else
                     oE6CFPjcgpnBJFJhOei6(bfVVhrj9ZyejxfyoWT8D(263976), 5, System.Windows.Forms.MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 End If
-                ' Success ends like a cancel: faction goes back to 0 and AqTdUYPD5yf is called
+                ' Success ends like a cancel: faction goes back to 0 and ThietLapTrangThai is called
                 ' with it.
                 XJMdUpkedP1()
                 faction = 0
-                AqTdUYPD5yf(faction)
+                ThietLapTrangThai(faction)
             Else
-                ' Nothing to save still calls AqTdUYPD5yf, with faction unchanged.
+                ' Nothing to save still calls ThietLapTrangThai, with faction unchanged.
                 oE6CFPjcgpnBJFJhOei6(bfVVhrj9ZyejxfyoWT8D(263976), 5, System.Windows.Forms.MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
-                AqTdUYPD5yf(faction)
+                ThietLapTrangThai(faction)
             End If
         Catch ex As Exception
             oE6CFPjcgpnBJFJhOei6(bUVIAYjc2DKfAsu4ruB8(bfVVhrj9ZyejxfyoWT8D(505258), CQGgfyjaIZr7XLnaqVe6(ex)), 5, System.Windows.Forms.MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
@@ -146,7 +146,7 @@ Partial Public Class QuaTrinhHopDongForm
     Public Shared Function StrDK() As String
         Dim s As String = ""
         Try
-            Select Case yTEdU0rT0PW
+            Select Case m_Chon
                 Case PrintHD.ID_DV ''phòng ban
                     s = bUVIAYjc2DKfAsu4ruB8(bfVVhrj9ZyejxfyoWT8D(620006), OaGH62jaLM4qXDACxb1L().ToString())
                 Case PrintHD.ID_DT ''nhóm LV
@@ -170,10 +170,10 @@ Partial Public Class QuaTrinhHopDongForm
 
     Public Shared Property CHON As PrintHD
         Get
-            Return yTEdU0rT0PW
+            Return m_Chon
         End Get
         Set(value As PrintHD)
-            yTEdU0rT0PW = value
+            m_Chon = value
         End Set
     End Property
 

@@ -5,14 +5,14 @@ Partial Public Class QuaTrinhHopDongForm
    Inherits FormBase16
 
 #Region " Khai báo biến & hằng số "
-   Private SFFdUsDCAZd As Boolean
-   Private CP7dU8kLmc6 As DataTable
+   Private m_FormLoaded As Boolean
+   Private dtHopDong As DataTable
 #End Region
 
    Private Sub ThietLapTrangThai(ByVal iAction As Integer)
        ' The flag is off while the form loads, so events raised by filling the controls do not
        ' change button states.
-       If Not SFFdUsDCAZd Then Exit Sub
+       If Not m_FormLoaded Then Exit Sub
        ' During actions 21 and 31 the unit and department pickers are locked, so the list cannot
        ' be reloaded over unsaved edits.
        If iAction = 21 Or iAction = 31 Then
@@ -47,16 +47,16 @@ Partial Public Class QuaTrinhHopDongForm
 
        ' Deleted rows are counted as the loop passes them so that row numbers in the message
        ' match the rows the user can still see.
-       For i = 0 To CP7dU8kLmc6.Rows.Count - 1
+       For i = 0 To dtHopDong.Rows.Count - 1
            ' A deleted DataRow throws when its fields are read, so it is skipped.
-           If CP7dU8kLmc6.Rows(i).RowState <> DataRowState.Deleted Then
+           If dtHopDong.Rows(i).RowState <> DataRowState.Deleted Then
                strDong = ""
-               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+               If IsDBNull(dtHopDong.Rows(i)("")) Then
                    ' Counts rows with this field empty; more than one adds an extra error at the
                    ' end.
                    iSoDongTrong += 1
                End If
-               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+               If IsDBNull(dtHopDong.Rows(i)("")) Then
                    If i = 0 Then
                        strDong = "" & CStr(i + 1) & ""
                    Else
@@ -65,16 +65,16 @@ Partial Public Class QuaTrinhHopDongForm
                        strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
                    End If
                End If
-               If CP7dU8kLmc6.Rows(i)("").ToString() = "" Then
+               If dtHopDong.Rows(i)("").ToString() = "" Then
                    If i = 0 Then
                        strDong = "" & CStr(i + 1) & ""
                    Else
                        strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
                    End If
                End If
-               If Not IsDBNull(CP7dU8kLmc6.Rows(i)("")) AndAlso Not IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+               If Not IsDBNull(dtHopDong.Rows(i)("")) AndAlso Not IsDBNull(dtHopDong.Rows(i)("")) Then
                    ' The row fails if the first date is later than the second; equal dates pass.
-                   If DateTime.Compare(CDate(CP7dU8kLmc6.Rows(i)("")), CDate(CP7dU8kLmc6.Rows(i)(""))) > 0 Then
+                   If DateTime.Compare(CDate(dtHopDong.Rows(i)("")), CDate(dtHopDong.Rows(i)(""))) > 0 Then
                        If i = 0 Then
                            strDong = "" & CStr(i + 1) & ""
                        Else
@@ -82,21 +82,21 @@ Partial Public Class QuaTrinhHopDongForm
                        End If
                    End If
                End If
-               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+               If IsDBNull(dtHopDong.Rows(i)("")) Then
                    If i = 0 Then
                        strDong = "" & CStr(i + 1) & ""
                    Else
                        strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
                    End If
                End If
-               If IsDBNull(CP7dU8kLmc6.Rows(i)("")) Then
+               If IsDBNull(dtHopDong.Rows(i)("")) Then
                    If i = 0 Then
                        strDong = "" & CStr(i + 1) & ""
                    Else
                        strDong = "" & CStr(i + 1 - iSoDongXoa) & ""
                    End If
                End If
-               If CP7dU8kLmc6.Rows(i)("").ToString() = "" Then
+               If dtHopDong.Rows(i)("").ToString() = "" Then
                    If i = 0 Then
                        strDong = "" & CStr(i + 1) & ""
                    Else
@@ -107,8 +107,8 @@ Partial Public Class QuaTrinhHopDongForm
                ' of appending to it.
                If strDong <> "" Then
                    strLoi = strLoi & strDong
-                   If CP7dU8kLmc6.Rows(i).RowState = DataRowState.Added Then
-                       CP7dU8kLmc6.Rows(i)("") = m_ID_DT
+                   If dtHopDong.Rows(i).RowState = DataRowState.Added Then
+                       dtHopDong.Rows(i)("") = m_ID_DT
                    End If
                End If
            Else
@@ -133,10 +133,10 @@ Partial Public Class QuaTrinhHopDongForm
        PhanQuyen(Me, btnAdd, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
        ' The flag stays False until LoadDonVi finishes, so selection handlers ignore the initial
        ' fill.
-       SFFdUsDCAZd = False
+       m_FormLoaded = False
        trvBP.Select()
        Me.LoadDonVi()
-       SFFdUsDCAZd = True
+       m_FormLoaded = True
    End Sub
 
    Private Sub QuaTrinhHopDongForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
@@ -165,7 +165,7 @@ Partial Public Class QuaTrinhHopDongForm
    End Sub
 
    Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbID_DV.SelectedValueChanged
-       If Not SFFdUsDCAZd Then Exit Sub
+       If Not m_FormLoaded Then Exit Sub
        If KiemTraThayDoi() Then
            LoadBoPhan()
        Else

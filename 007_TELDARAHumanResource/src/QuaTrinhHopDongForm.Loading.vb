@@ -167,7 +167,7 @@ Partial Public Class QuaTrinhHopDongForm
             lblNV.Text = ""
         End If
 
-        dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT) : CP7dU8kLmc6 = dtQuaTrinh : bsHopDong.DataSource = dtQuaTrinh
+        dtQuaTrinh = bit2QTrHDLD.LoadID_DT(m_ID_DT) : dtHopDong = dtQuaTrinh : bsHopDong.DataSource = dtQuaTrinh
         c1gQTHDLD.DataSource = dtQuaTrinh
         If c1gQTHDLD.DataSource IsNot Nothing Then
             c1gQTHDLD.AutoSizeGrid(Nothing, AutoSizeModeEnum.All)
