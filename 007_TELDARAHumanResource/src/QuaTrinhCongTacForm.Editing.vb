@@ -79,22 +79,22 @@ Partial Public Class QuaTrinhCongTacForm
         Dim loi As String = Nothing
 
         ' Deleted rows are skipped because reading fields of a Deleted DataRow throws.
-        For j As Integer = 0 To sLrd6NHBKCY.Rows.Count - 1
-            If sLrd6NHBKCY.Rows(j).RowState <> DataRowState.Deleted Then
+        For j As Integer = 0 To dtQuaTrinh.Rows.Count - 1
+            If dtQuaTrinh.Rows(j).RowState <> DataRowState.Deleted Then
                 ' Each check below overwrites loi, so a row reports only its last failing check.
                 loi = ""
-                If IsDBNull(sLrd6NHBKCY.Rows(j)("")) Then
+                If IsDBNull(dtQuaTrinh.Rows(j)("")) Then
                     ' The shown row number is the 1-based position minus the deleted rows before it. For
                     ' example, j = 3 with one deleted row gives 3.
                     loi = "" & (j + 1 - soDongXoa) & ""
                 End If
                 ' DBNull.ToString() is "", so a null cell also fails here.
-                If Trim(sLrd6NHBKCY.Rows(j)("").ToString()) = "" Then
+                If Trim(dtQuaTrinh.Rows(j)("").ToString()) = "" Then
                     loi = "" & (j + 1 - soDongXoa) & ""
                 End If
-                If Not IsDBNull(sLrd6NHBKCY.Rows(j)("")) AndAlso Not IsDBNull(sLrd6NHBKCY.Rows(j)("")) Then
+                If Not IsDBNull(dtQuaTrinh.Rows(j)("")) AndAlso Not IsDBNull(dtQuaTrinh.Rows(j)("")) Then
                     ' Equal dates pass; only a start after the end fails.
-                    If Date.Compare(CDate(sLrd6NHBKCY.Rows(j)("")), CDate(sLrd6NHBKCY.Rows(j)(""))) > 0 Then
+                    If Date.Compare(CDate(dtQuaTrinh.Rows(j)("")), CDate(dtQuaTrinh.Rows(j)(""))) > 0 Then
                         loi = "" & (j + 1 - soDongXoa) & ""
                     End If
                 End If
@@ -117,12 +117,12 @@ Partial Public Class QuaTrinhCongTacForm
 
     Private Sub QuaTrinhCongTacForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Me.SetPermission(Me, Me.ToolStripButton_New, Me.ToolStripButton_Delete, Me.ToolStripButton_Save, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ' dfed6hEqrOb stays False through ClearItems and LoadDonVi and is True only after they
+        ' m_CanLoad stays False through ClearItems and LoadDonVi and is True only after they
         ' finish.
-        dfed6hEqrOb = False
+        m_CanLoad = False
         Me.ComboBox_HinhThucQuyetDinh_Id.ClearItems()
         LoadDonVi()
-        dfed6hEqrOb = True
+        m_CanLoad = True
     End Sub
 
     Private Sub QuaTrinhCongTacForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown

@@ -8,17 +8,17 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhCongTacForm
     Inherits FormBase16
 
-    Private lkQd6XWD5vd As New ThongTinNhanSuClass
+    Private m_ThongTinNhanSu As New ThongTinNhanSuClass
 
-    Private RU8d6JVKse9 As New BoPhanClass
+    Private m_BoPhan As New BoPhanClass
 
     ''' <summary>
     ''' Each loader below exits while this flag is False and clears it while it rebinds, so it
     ''' is not rerun during its own rebinding. It must be True again before the next loader in
     ''' the chain is called.
     ''' </summary>
-    Private dfed6hEqrOb As Boolean
-    Private sLrd6NHBKCY As DataTable
+    Private m_CanLoad As Boolean
+    Private dtQuaTrinh As DataTable
 
     Private Function KiemTraDonVi() As Boolean
         Dim idDonVi As Integer = SystemInfo.ID_DV
@@ -31,7 +31,7 @@ Partial Public Class QuaTrinhCongTacForm
     End Function
 
     Public Sub LoadDonVi()
-        dfed6hEqrOb = False
+        m_CanLoad = False
         Me.ComboBox_HinhThucQuyetDinh_Id.DataSourceType = BitsComboBox.enmDataSourceType.Program
         Me.ComboBox_HinhThucQuyetDinh_Id.DictionaryForm = New String() {"TELDARA.Dictionary", "TELDARA.Dictionary.NhiemKyForm"}
         Me.ComboBox_HinhThucQuyetDinh_Id.ValueMember = "ID_DV"
@@ -57,21 +57,21 @@ Partial Public Class QuaTrinhCongTacForm
         End If
 
         ' This must be set before LoadBoPhan, or LoadBoPhan exits at once.
-        dfed6hEqrOb = True
+        m_CanLoad = True
         LoadBoPhan()
     End Sub
 
     Public Sub LoadBoPhan()
-        If Not dfed6hEqrOb Then Exit Sub
+        If Not m_CanLoad Then Exit Sub
 
-        dfed6hEqrOb = False
+        m_CanLoad = False
         ' Stays 0 when no unit is selected.
         m_ID_DV = 0
         If Me.ComboBox_HinhThucQuyetDinh_Id.SelectedIndex <> -1 Then
             m_ID_DV = CInt(Me.ComboBox_HinhThucQuyetDinh_Id.SelectedValue)
         End If
 
-        Dim dt As DataTable = Me.RU8d6JVKse9.LoadTableByDonVi(m_ID_DV) : Me.cboBoPhan.DataSource = dt
+        Dim dt As DataTable = Me.m_BoPhan.LoadTableByDonVi(m_ID_DV) : Me.cboBoPhan.DataSource = dt
 
         Me.TreeView_Grid.Nodes.Clear()
         Me.TreeView_Grid.AddTreeNode(dt, "TEN_BP", "ID_BP", "ID_BP_ME")
@@ -83,7 +83,7 @@ Partial Public Class QuaTrinhCongTacForm
             End If
         End If
 
-        dfed6hEqrOb = True
+        m_CanLoad = True
         Me.TreeView_Grid.ExpandAll()
         Me.c1gDanhSach_Load()
     End Sub
@@ -110,13 +110,13 @@ Partial Public Class QuaTrinhCongTacForm
     End Property
 
     Public Sub c1gDanhSach_Load()
-        If Not dfed6hEqrOb Then Exit Sub
+        If Not m_CanLoad Then Exit Sub
 
-        dfed6hEqrOb = False
+        m_CanLoad = False
 
         'Load du lieu
         '------------
-        Dim dtDonVi As DataTable = Me.lkQd6XWD5vd.LoadQuaTrinhCongTac(ID_DV, ID_BP)
+        Dim dtDonVi As DataTable = Me.m_ThongTinNhanSu.LoadQuaTrinhCongTac(ID_DV, ID_BP)
 
         Me.Grid_Grid_TreeView.Redraw = False
         Me.Grid_Grid_TreeView.DataSource = dtDonVi
@@ -126,7 +126,7 @@ Partial Public Class QuaTrinhCongTacForm
 
         ' This is restored before LoadChiTiet is called at the end of this method, or that
         ' call would exit without loading anything.
-        dfed6hEqrOb = True
+        m_CanLoad = True
 
         If m_ID_DT <> 0 Then
             ' Selects the grid row whose ID_DT matches the previously loaded record.
@@ -143,9 +143,9 @@ Partial Public Class QuaTrinhCongTacForm
     End Sub
 
     Private Sub LoadChiTiet()
-        If Not dfed6hEqrOb Then Exit Sub
+        If Not m_CanLoad Then Exit Sub
 
-        dfed6hEqrOb = False
+        m_CanLoad = False
         m_ID_DT = 0
 
         ' Row - 1 assumes one fixed header row, so grid row 3 maps to DataTable row 2.
@@ -157,8 +157,8 @@ Partial Public Class QuaTrinhCongTacForm
             Me.cboBoPhan.SelID = ""
         End If
 
-        sLrd6NHBKCY = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT) : m_Table = sLrd6NHBKCY : bsQuaTrinh.DataSource = sLrd6NHBKCY
-        Me.SGrid_Grid.DataSource = sLrd6NHBKCY
+        dtQuaTrinh = Me.bit2QTrCongTac.LoadID_DT(m_ID_DT) : m_Table = dtQuaTrinh : bsQuaTrinh.DataSource = dtQuaTrinh
+        Me.SGrid_Grid.DataSource = dtQuaTrinh
 
         ' A grid with a Tag is only resized. Otherwise InitGrid sets it up.
         If Me.SGrid_Grid.Tag IsNot Nothing Then
@@ -167,7 +167,7 @@ Partial Public Class QuaTrinhCongTacForm
             Me.InitGrid(Me.SGrid_Grid, "")
         End If
 
-        dfed6hEqrOb = True
+        m_CanLoad = True
 
         ' VB's Or evaluates both sides, so IsLocked runs even when m_ID_DT is 0.
         If m_ID_DT = 0 Or Me.IsLocked(m_ID_DT) Then
@@ -176,7 +176,7 @@ Partial Public Class QuaTrinhCongTacForm
             Me.EnableControls(True, Me.btnSua, Me.ToolStripButton_Delete)
         End If
 
-        If sLrd6NHBKCY.Rows.Count > 0 Then
+        If dtQuaTrinh.Rows.Count > 0 Then
             Me.EnableControls(True, Me.ToolStripButton_Delete)
         Else
             Me.EnableControls(False, Me.ToolStripButton_Delete)
