@@ -5,9 +5,9 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhKhamSucKhoeForm
     Inherits CoreLib.FormBase16
 
-    Private mDQdVBhTLFM As Boolean
+    Private m_FormLoaded As Boolean
 
-    Private c71dVALsSdO As DataTable
+    Private dtKhamSucKhoe As DataTable
 
     Private Function CountValidRows() As Integer
         Dim i As Integer = 0
@@ -32,21 +32,21 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         Dim loi As String
         ' Deleted rows are counted as the loop passes them so reported row numbers leave them
         ' out. With 2 deleted rows above it, index 4 is shown as row 3.
-        For z As Integer = 0 To c71dVALsSdO.Rows.Count - 1
-            If c71dVALsSdO.Rows(z).RowState = DataRowState.Deleted Then soDongXoa += 1S : Continue For
+        For z As Integer = 0 To dtKhamSucKhoe.Rows.Count - 1
+            If dtKhamSucKhoe.Rows(z).RowState = DataRowState.Deleted Then soDongXoa += 1S : Continue For
             loi = ""
             ' A blank second column replaces this message, so each row reports at most one error.
-            If IsDBNull(c71dVALsSdO.Rows(z)("COL_272790")) Then
+            If IsDBNull(dtKhamSucKhoe.Rows(z)("COL_272790")) Then
                 loi = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa có dữ liệu. "
             End If
-            If Trim(c71dVALsSdO.Rows(z)("COL_406404").ToString()) = "" Then
+            If Trim(dtKhamSucKhoe.Rows(z)("COL_406404").ToString()) = "" Then
                 loi = "Dòng " & CStr(z + 1 - soDongXoa) & ": chưa nhập thông tin. "
             End If
             If loi <> "" Then
                 thongBao = thongBao & loi
                 ' Added rows that fail a check still get the parent id assigned.
-                If c71dVALsSdO.Rows(z).RowState = DataRowState.Added Then
-                    c71dVALsSdO.Rows(z)("TELDARA_ID_DT") = m_ID_DT
+                If dtKhamSucKhoe.Rows(z).RowState = DataRowState.Added Then
+                    dtKhamSucKhoe.Rows(z)("TELDARA_ID_DT") = m_ID_DT
                 End If
             End If
         Next
@@ -63,11 +63,11 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         SetPermission(Me, ToolStripButton5, ToolStripButton4, ToolStripButton3, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' The flag stays False while LoadDonVi fills the combo, so cboDonVi_SelectedValueChanged
         ' ignores those changes.
-        mDQdVBhTLFM = False
+        m_FormLoaded = False
         GridControl.Refresh()
         GridChiTiet.Refresh()
         LoadDonVi()
-        mDQdVBhTLFM = True
+        m_FormLoaded = True
     End Sub
 
     Private Sub QuaTrinhKhamSucKhoeForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
@@ -94,7 +94,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     End Sub
 
     Private Sub cboDonVi_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboCorporationID.SelectedValueChanged
-        If mDQdVBhTLFM Then
+        If m_FormLoaded Then
             If CheckDonVi() Then
                 LoadBoPhan()
             Else
@@ -175,8 +175,8 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
     Private Sub btnHuy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton2.Click
         ' RejectChanges restores edited and deleted rows and drops added ones.
-        If c71dVALsSdO IsNot Nothing Then
-            c71dVALsSdO.RejectChanges()
+        If dtKhamSucKhoe IsNot Nothing Then
+            dtKhamSucKhoe.RejectChanges()
         End If
         GridControl.Focus()
         Mode = 0
@@ -190,11 +190,11 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             ' Commit any open cell edit and the binding's pending edit first, so GetChanges sees a
             ' value still in the editor.
             GridChiTiet.FinishEditing(False)
-            Me.BindingContext(c71dVALsSdO).EndCurrentEdit()
+            Me.BindingContext(dtKhamSucKhoe).EndCurrentEdit()
 
             ' Nothing means no row was added, changed or deleted. The form stays in its current
             ' mode and nothing is saved.
-            If c71dVALsSdO.GetChanges() Is Nothing Then
+            If dtKhamSucKhoe.GetChanges() Is Nothing Then
                 ShowMessage("Giá trị bảng khác Nothing. Vui lòng nhập dữ liệu trước khi lưu.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 SetControlState(Me.Mode)
                 Return
@@ -204,17 +204,17 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             ' user can correct them.
             If Not ValidateRows() Then Return
 
-            For i As Integer = 0 To c71dVALsSdO.Rows.Count - 1
+            For i As Integer = 0 To dtKhamSucKhoe.Rows.Count - 1
 
                 ' Deleted rows are skipped because reading a field of a deleted DataRow throws.
-                If c71dVALsSdO.Rows(i).RowState = DataRowState.Deleted Then Continue For
-                If IsDBNull(c71dVALsSdO.Rows(i)("TELDARA_ID_DT")) Then _
-                    c71dVALsSdO.Rows(i)("TELDARA_ID_DT") = m_ID_DT
+                If dtKhamSucKhoe.Rows(i).RowState = DataRowState.Deleted Then Continue For
+                If IsDBNull(dtKhamSucKhoe.Rows(i)("TELDARA_ID_DT")) Then _
+                    dtKhamSucKhoe.Rows(i)("TELDARA_ID_DT") = m_ID_DT
 
             Next
 
             ' Only a positive count is treated as success. Mode returns to 0 either way.
-            If UpdateDataTable("GET_ISTRANSFERS", c71dVALsSdO, Nothing) > 0 Then
+            If UpdateDataTable("GET_ISTRANSFERS", dtKhamSucKhoe, Nothing) > 0 Then
                 ShowMessage("Lưu dữ liệu thành công.", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 LoadQuaTrinh()
             Else

@@ -135,7 +135,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
             m_ID_DT = CInt(GridControl.GetData(GridControl.Row, LanguageKey.ID_DT))
             Me.txtKetQua.Text = CStr(GridControl.GetData(GridControl.RowSel, LanguageKey.TEN_DT))
         End If
-        dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT) : c71dVALsSdO = dtQuaTrinh
+        dtQuaTrinh = HRM_QTrTTSK.LoadID_DT(m_ID_DT) : dtKhamSucKhoe = dtQuaTrinh
         GridChiTiet.DataSource = dtQuaTrinh
         FormatGrid(GridChiTiet, Nothing, TELDARA.CoreLib.AutoSizeModeEnum.AllCells)
         If m_ID_DT = 0 Or IsDBNull(m_ID_DT) Then
