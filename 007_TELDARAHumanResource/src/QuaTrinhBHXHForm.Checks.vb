@@ -23,7 +23,7 @@ Partial Public Class QuaTrinhBHXHForm
     ''' </summary>
     Private Sub SetComboBox()
         Dim dtCombo As DataTable
-        dtCombo = CType(ComboDanhMuc("DM_DonVi", False), DataTable)
+        dtCombo = ComboDanhMuc("DM_DonVi", False)
         cboDonVi.SetDataSourceType(BitsComboBox.enmDataSourceType.Datasource)
         cboDonVi.AddColumnNameForComboBox(New String() {"Ma_DonVi", "Ten_DonVi"})
         ' The selected value is ID_Company, the key the required-field check tests for Nothing.

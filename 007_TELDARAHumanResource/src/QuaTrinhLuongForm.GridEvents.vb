@@ -81,7 +81,7 @@ Partial Public Class QuaTrinhLuongForm
 
 		' The lookup table is read once per form instance and then shared by later calls.
 		If m_dtMaQD Is Nothing Then
-			m_dtMaQD = CType(getDataTable("spd_ReadQD_BoPhanCoBan", False), DataTable)
+			m_dtMaQD = getDataTable("spd_ReadQD_BoPhanCoBan", False)
 		End If
 
 		zsID = New String() {"Ky_Ma", "Decription"}
