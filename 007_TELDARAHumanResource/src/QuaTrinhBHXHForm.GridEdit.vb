@@ -21,7 +21,7 @@ Partial Public Class QuaTrinhBHXHForm
             If grvQuaTrinhBHXH.Enabled Then
                 ' Ctrl and Alt combinations are ignored.
                 If grvQuaTrinhBHXH.Focused AndAlso Not e.Control AndAlso Not e.Alt AndAlso (e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete) Then
-                    If CurrentAction = 31 Then
+                    If CurrentAction = EActionState.actionStateUpdate Then
                         ' A row without an ID is removed without confirmation.
                         If IsDBNull(grvQuaTrinhBHXH.GetData(grvQuaTrinhBHXH.Row, ID_QT_BH)) OrElse grvQuaTrinhBHXH.GetData(grvQuaTrinhBHXH.Row, ID_QT_BH) Is Nothing Then
                             grvQuaTrinhBHXH.RemoveItem(grvQuaTrinhBHXH.Row)
@@ -52,7 +52,7 @@ Partial Public Class QuaTrinhBHXHForm
         Try
             ' AllowEditing applies to the whole column, so it is set again for each row before
             ' every edit.
-            If Not m_IsEditMode Or CurrentAction <> 31 Then Return
+            If Not m_IsEditMode Or CurrentAction <> EActionState.actionStateUpdate Then Return
             ' Until both dates are present, the amount, rate and THU_MOI_DONG_BH cells are
             ' cleared and locked.
             If IsDBNull(grvQuaTrinhBHXH.Rows(e.Row)(TU_NGAY)) Or IsDBNull(grvQuaTrinhBHXH.Rows(e.Row)(DEN_NGAY)) Then

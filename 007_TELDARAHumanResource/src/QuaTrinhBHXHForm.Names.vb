@@ -252,7 +252,7 @@ Partial Public Class QuaTrinhBHXHForm
 
     ''' <summary>Buttons by state: add/edit/delete while viewing an employee; save/cancel while editing.</summary>
     Private Sub SetUpEdittingToolBar(ByVal bar As ToolStrip)
-        Dim dangSua As Boolean = (EditMode = 21 Or EditMode = 31)
+        Dim dangSua As Boolean = (EditMode = EActionState.actionStateNew Or EditMode = EActionState.actionStateUpdate)
         SetVisible(Not dangSua, btnAdd, btnEdit, btnDelete, btnPrint, btnRefresh)
         SetVisible(dangSua, btnSave, btnCancel)
         SetEnabled(m_ID_DT <> 0, btnAdd, btnEdit)
@@ -261,7 +261,7 @@ Partial Public Class QuaTrinhBHXHForm
         c1gDanhSach.Enabled = Not dangSua
         cboDonVi.Enabled = Not dangSua
         grvQuaTrinhBHXH.AllowEditing = dangSua
-        grvQuaTrinhBHXH.AllowAddNew = (EditMode = 21)
+        grvQuaTrinhBHXH.AllowAddNew = (EditMode = EActionState.actionStateNew)
         txtMA_BHXH.ReadOnly = Not dangSua
         txtMA_BHYT.ReadOnly = Not dangSua
         txtGhiChu.ReadOnly = Not dangSua
@@ -401,12 +401,12 @@ Partial Public Class QuaTrinhBHXHForm
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        EditMode = 21
+        EditMode = EActionState.actionStateNew
         CapNhatTrangThai()
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click
-        EditMode = 31
+        EditMode = EActionState.actionStateUpdate
         m_IsEditMode = True
         CapNhatTrangThai()
     End Sub

@@ -38,7 +38,7 @@ Partial Public Class QuaTrinhCongTacForm
         Me.ID = trangThai
         ' IDs 21 and 31 are edit mode. Only then are the grid editable and Save/Cancel enabled,
         ' with the employee and unit pickers locked so the selection cannot change mid-edit.
-        If Me.ID = 21 Or Me.ID = 31 Then
+        If Me.ID = EActionState.actionStateNew Or Me.ID = EActionState.actionStateUpdate Then
             Me.Grid_Grid_TreeView.Enabled = False
             Me.ComboBox_HinhThucQuyetDinh_Id.Enabled = False
             Me.SGrid_Grid.AllowEditing = True
@@ -136,7 +136,7 @@ Partial Public Class QuaTrinhCongTacForm
         ElseIf e.KeyCode = Keys.F3 And Me.ToolStripButton_New.Enabled Then
             btnThem_Click(Me.ToolStripButton_New, e)
         ElseIf e.KeyCode = Keys.Escape Then
-            If Me.ID = 21 Or Me.ID = 31 Then
+            If Me.ID = EActionState.actionStateNew Or Me.ID = EActionState.actionStateUpdate Then
                 ' While a cell editor is open, Escape is left to the grid instead of cancelling
                 ' the edit.
                 If Me.SGrid_Grid.Editor Is Nothing Then

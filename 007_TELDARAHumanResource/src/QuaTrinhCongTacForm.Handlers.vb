@@ -27,7 +27,7 @@ Partial Public Class QuaTrinhCongTacForm
     End Sub
 
     Private Sub QuaTrinhCongTacForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If Me.Mode = 21 Or Me.Mode = 31 Then
+        If Me.Mode = EActionState.actionStateNew Or Me.Mode = EActionState.actionStateUpdate Then
             If MessageBoxHelper.Show(CommonMessage.ConfirmExit(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", TELDARA.CoreLib.eDefaultButton.Button2) = DialogResult.No Then
                 e.Cancel = True
             End If
@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhCongTacForm
                 Return
             End If
         End If
-        Me.Mode = 31
+        Me.Mode = EActionState.actionStateUpdate
         SetStatus(Me.Mode)
     End Sub
 

@@ -83,7 +83,7 @@ Partial Public Class QuaTrinhCongTacForm
 
     ''' <summary>Adds a work-history row for the picked employee.</summary>
     Private Sub btnThem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton_New.Click
-        Me.Mode = 21
+        Me.Mode = EActionState.actionStateNew
         SetStatus(Me.Mode)
     End Sub
 

@@ -15,7 +15,7 @@ Partial Public Class QuaTrinhHopDongForm
        If Not m_FormLoaded Then Exit Sub
        ' During actions 21 and 31 the unit and department pickers are locked, so the list cannot
        ' be reloaded over unsaved edits.
-       If iAction = 21 Or iAction = 31 Then
+       If iAction = EActionState.actionStateNew Or iAction = EActionState.actionStateUpdate Then
            trvBP.Enabled = False
            trvBP.Enabled = False
            EnableControls(False, btnAdd, btnDelete, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
@@ -152,7 +152,7 @@ Partial Public Class QuaTrinhHopDongForm
            'Them
            cmdThem_Click(btnAdd, e)
        ElseIf e.KeyCode = Keys.Escape Then
-           If faction = 21 Or faction = 31 Then
+           If faction = EActionState.actionStateNew Or faction = EActionState.actionStateUpdate Then
                ' While a cell editor is open, Escape only closes that editor instead of
                ' cancelling every pending change.
                If c1gDanhSach.Editor Is Nothing Then
@@ -184,7 +184,7 @@ Partial Public Class QuaTrinhHopDongForm
    End Sub
 
    Private Sub QuaTrinhHopDongForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-       If faction = 21 Or faction = 31 Then
+       If faction = EActionState.actionStateNew Or faction = EActionState.actionStateUpdate Then
            ' Answering No keeps the form open with its edits intact.
            If MessageBoxEx.Show(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                e.Cancel = True

@@ -34,7 +34,7 @@ Partial Public Class QuaTrinhHopDongForm
     End Sub
 
     Private Sub cmdThem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        ThietLapTrangThai(21)
+        ThietLapTrangThai(EActionState.actionStateNew)
     End Sub
 
     Private Sub cmdHuy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click

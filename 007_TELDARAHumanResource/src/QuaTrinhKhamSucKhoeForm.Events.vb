@@ -81,7 +81,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         ElseIf e.KeyCode = Keys.F3 And ToolStripButton5.Selected Then
             btnSua_Click(ToolStripButton5, e)
         ElseIf e.KeyCode = Keys.Escape Then
-            If Mode = 21 Or Mode = 31 Then
+            If Mode = EActionState.actionStateNew Or Mode = EActionState.actionStateUpdate Then
                 ' With a cell editor open, Escape leaves the form in edit mode instead of
                 ' cancelling.
                 If GridChiTiet.Editor Is Nothing Then
@@ -114,7 +114,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     End Sub
 
     Private Sub QuaTrinhKhamSucKhoeForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If (Mode = 21 Or Mode = 31) Then
+        If (Mode = EActionState.actionStateNew Or Mode = EActionState.actionStateUpdate) Then
 
             ' Answering No keeps the form open while in mode 21 or 31.
             If (ShowMessageBox(GetConfirmCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", CoreLib.eDefaultButton.Button1) = DialogResult.No) Then
@@ -158,7 +158,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         If m_ID_DT > 0 Then
 
             If Me.bit2QTrHDLD.CheckQuaTrinhKhamSkBD(m_ID_DT) Then
-                Mode = 31
+                Mode = EActionState.actionStateUpdate
             Else
                 ShowMessage("Thông tin quá trình này không cho phép sửa", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                 Return
@@ -166,7 +166,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
         Else
 
-            Mode = 31
+            Mode = EActionState.actionStateUpdate
 
         End If
 

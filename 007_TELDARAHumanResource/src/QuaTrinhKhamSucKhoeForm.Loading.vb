@@ -180,7 +180,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
         SetMode(key)
         ' In modes 21 and 31 the tree and employee grid are locked, so the person cannot
         ' change during an edit, and only Save and Cancel are shown.
-        If GetMode = 21 Or GetMode = 31 Then
+        If GetMode = EActionState.actionStateNew Or GetMode = EActionState.actionStateUpdate Then
             Me.TreeViewMaDonVi.Enabled = False
             Me.GridControl.Enabled = False
             Me.GridChiTiet.AllowEditing = True

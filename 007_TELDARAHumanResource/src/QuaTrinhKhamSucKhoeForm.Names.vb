@@ -33,7 +33,7 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
 
     ''' <summary>The unit may change only while nothing is being added or edited.</summary>
     Private Function CheckDonVi() As Boolean
-        Return Not (Mode = 21 OrElse Mode = 31)
+        Return Not (Mode = EActionState.actionStateNew OrElse Mode = EActionState.actionStateUpdate)
     End Function
 
     Private Sub WriteToErrorLog(ByVal source As String, ByVal ex As Exception)

@@ -16,7 +16,7 @@ Partial Public Class QuaTrinhKhenThuongForm
     ''' </summary>
     Private Sub GoFormState(ByVal e As Integer)
         FormState = e
-        If FormState = 21 Or FormState = 31 Then
+        If FormState = EActionState.actionStateNew Or FormState = EActionState.actionStateUpdate Then
             tvBoPhan.Enabled = False
             c1gDanhSach.Enabled = False
             c1gList.AllowEditing = True
@@ -119,7 +119,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         ' In edit mode, Escape cancels only when no cell editor is open, so the first press just
         ' ends the cell edit.
         If e.KeyCode = Keys.Escape Then
-            If FormState = 21 Or FormState = 31 Then
+            If FormState = EActionState.actionStateNew Or FormState = EActionState.actionStateUpdate Then
                 If c1gList.Editor Is Nothing Then
                     ActionPanel1_ClickCancel(btnCancel, e)
                 End If
@@ -151,7 +151,7 @@ Partial Public Class QuaTrinhKhenThuongForm
     End Sub
 
     Private Sub Me_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If FormState = 21 Or FormState = 31 Then
+        If FormState = EActionState.actionStateNew Or FormState = EActionState.actionStateUpdate Then
             ' Answering No keeps the form open with its edits.
             If ShowMsg(C_MSG_HAS_CHANGE, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 e.Cancel = True
@@ -180,7 +180,7 @@ Partial Public Class QuaTrinhKhenThuongForm
         End If
     End Sub
     Private Sub ActionPanel1_ClickEdit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        FormState = 31
+        FormState = EActionState.actionStateUpdate
         GoFormState(FormState)
     End Sub
     Private Sub ActionPanel1_ClickCancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click

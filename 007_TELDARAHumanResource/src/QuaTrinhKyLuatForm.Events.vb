@@ -80,7 +80,7 @@ Partial Public Class QuaTrinhKyLuatForm
         ElseIf e.KeyCode = Keys.Escape Then
             ' In modes 21 and 31, Escape returns to the list only when no cell editor is open. In
             ' any other mode it closes the form.
-            If CurrentType = 21 Or CurrentType = 31 Then
+            If CurrentType = EActionState.actionStateNew Or CurrentType = EActionState.actionStateUpdate Then
                 If c1QuaTrinhKyLuat.Editor Is Nothing Then
                     btnQuayLai_Click(btnCancel, e)
                 End If
@@ -116,7 +116,7 @@ Partial Public Class QuaTrinhKyLuatForm
 
     Private Sub QuaTrinhKyLuatForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' In modes 21 and 31, answering No cancels the close.
-        If Me.CurrentType = 21 Or Me.CurrentType = 31 Then
+        If Me.CurrentType = EActionState.actionStateNew Or Me.CurrentType = EActionState.actionStateUpdate Then
             If MessageBox.Show(GetCloseMessage(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = DialogResult.No Then
                 e.Cancel = True
             End If
@@ -149,7 +149,7 @@ Partial Public Class QuaTrinhKyLuatForm
 
 #Region "Sổ"
     Private Sub tslSoQTCT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bSua.Click
-        Me.CurrentType = 31
+        Me.CurrentType = EActionState.actionStateUpdate
         ChangeCurrentType(Me.CurrentType)
     End Sub
 #End Region

@@ -214,7 +214,7 @@ Partial Public Class QuaTrinhKyLuatForm
 
         ' States 21 and 31 enter edit mode. The tree and employee grid are locked so the selected
         ' employee cannot change while records are entered.
-        If TrangThaiForm = 21 Or TrangThaiForm = 31 Then
+        If TrangThaiForm = EActionState.actionStateNew Or TrangThaiForm = EActionState.actionStateUpdate Then
             trvBP.Enabled = False
             c1gDanhSach.Enabled = False
 

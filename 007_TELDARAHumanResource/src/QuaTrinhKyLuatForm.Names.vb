@@ -108,7 +108,7 @@ Partial Public Class QuaTrinhKyLuatForm
 
     ''' <summary>Adds a discipline row for the picked employee.</summary>
     Private Sub bThem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bThem.Click
-        Me.CurrentType = 21
+        Me.CurrentType = EActionState.actionStateNew
         ChangeCurrentType(Me.CurrentType)
     End Sub
 

@@ -81,7 +81,7 @@ Partial Public Class QuaTrinhLuongForm
     Private Sub c1Flex_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles _GridMain.ValidateEdit
         ' And binds tighter than Or, so this exits when the grid is read-only or the status is
         ' neither 21 nor 31.
-        If Me._GridMain.ReadOnly Or Not (Me.FormStatus = 21) And Not (Me.FormStatus = 31) Then
+        If Me._GridMain.ReadOnly Or Not (Me.FormStatus = EActionState.actionStateNew) And Not (Me.FormStatus = EActionState.actionStateUpdate) Then
             Exit Sub
         End If
         ' A negative row means there is no current row to check.

@@ -33,7 +33,7 @@ Partial Public Class QuaTrinhLuongForm
             ' In states 21 and 31, Escape cancels the edits, but only once no grid cell editor is
             ' open. The first Escape closes the cell editor and the next one cancels. In any other
             ' state Escape closes the form.
-            If FormStatus = 21 Or FormStatus = 31 Then
+            If FormStatus = EActionState.actionStateNew Or FormStatus = EActionState.actionStateUpdate Then
                 If c1gLuong.Editor Is Nothing Then
                     btnHuy_Click(btnHuy, e)
                 End If
@@ -59,7 +59,7 @@ Partial Public Class QuaTrinhLuongForm
 
         ' Only states 21 and 31 hold unsaved edits. Answering No keeps the form open. btnThoat and
         ' the shortcuts also close through here, so they get the same prompt.
-        If FormStatus = 21 Or FormStatus = 31 Then
+        If FormStatus = EActionState.actionStateNew Or FormStatus = EActionState.actionStateUpdate Then
             If ShowMessageBox(CoreLib.MsgExitForm, MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
             End If
@@ -113,7 +113,7 @@ Partial Public Class QuaTrinhLuongForm
 
     Private Sub btnThem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThem.Click
         ' State 31 is treated as an edit state by the close prompt and the Escape key.
-        FormStatus = 31
+        FormStatus = EActionState.actionStateUpdate
         SetControlStatus(FormStatus)
     End Sub
 

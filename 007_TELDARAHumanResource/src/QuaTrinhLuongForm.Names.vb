@@ -399,7 +399,7 @@ Partial Public Class QuaTrinhLuongForm
 #Region "Commands"
     Private Sub btnSua_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSua.Click
         If m_ID_DT = 0 Then Exit Sub
-        FormStatus = 31
+        FormStatus = EActionState.actionStateUpdate
         SetControlStatus(FormStatus)
     End Sub
 

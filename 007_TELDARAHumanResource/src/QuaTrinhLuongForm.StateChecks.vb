@@ -22,7 +22,7 @@ Partial Public Class QuaTrinhLuongForm
         ' Status 21 or 31 makes both detail grids editable. It also locks the employee tree
         ' and grdFrom, so the selected record cannot change during an edit. Every other status
         ' restores the read-only view.
-        If FormStatus = 21 Or FormStatus = 31 Then
+        If FormStatus = EActionState.actionStateNew Or FormStatus = EActionState.actionStateUpdate Then
             EmployeeTreeView.Enabled = False
             grdFrom.Enabled = False
             _GridMain.AllowEditing = True
