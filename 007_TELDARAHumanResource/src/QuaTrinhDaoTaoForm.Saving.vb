@@ -7,7 +7,7 @@ Partial Public Class QuaTrinhDaoTaoForm
     Inherits FormBase16
     Private moTraCuuTable As DataTable
 
-    Private Sub btnLuu_Click(ByVal e As System.Object, ByVal i As System.EventArgs) Handles btnSave.Click
+    Private Sub btnLuu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             c1gChiTiet.FinishEditing(False)
             ' Commits the pending grid edit and the binding edit first. Otherwise the last
@@ -48,13 +48,13 @@ Partial Public Class QuaTrinhDaoTaoForm
         End Try
     End Sub
     '============
-    Private Sub QuaTrinhDaoTaoGrid_KeyDown(ByVal e As System.Object, ByVal i As System.Windows.Forms.KeyEventArgs) Handles c1gChiTiet.KeyDown
+    Private Sub QuaTrinhDaoTaoGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c1gChiTiet.KeyDown
         Try
             If Not mControlGotFocus(c1gChiTiet) Then Exit Sub
             If Not c1gChiTiet.AllowDelete Then Exit Sub
-            If i.Control Then Exit Sub
-            If i.Alt Then Exit Sub
-            If i.KeyCode = Keys.F8 Or i.KeyCode = Keys.Delete Then
+            If e.Control Then Exit Sub
+            If e.Alt Then Exit Sub
+            If e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete Then
                 ' A row with a non-blank, non-zero key is already saved, so the user is asked
                 ' before it is removed. A row without one is new and is dropped without
                 ' asking.
@@ -76,7 +76,7 @@ Partial Public Class QuaTrinhDaoTaoForm
         End Try
     End Sub
     '============
-    Private Sub QuaTrinhDaoTaoGrid_ValidateEdit(ByVal e As System.Object, ByVal i As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub QuaTrinhDaoTaoGrid_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs)
     End Sub
 
 
