@@ -338,8 +338,8 @@ Partial Public Class QuaTrinhLuongForm
         End If
         dtQuaTrinhLuong = HRM_QTTGL.LoadID_DT(m_ID_DT)
         dtQuaTrinhLuongTN = HRM_QTTGL.LoadID_DT_KN(m_ID_DT)
-        g1 = dtQuaTrinhLuong
-        g2 = dtQuaTrinhLuongTN
+        m_QuaTrinhLuong = dtQuaTrinhLuong
+        m_QuaTrinhLuongTN = dtQuaTrinhLuongTN
         _GridMain.DataSource = dtQuaTrinhLuong
         grdDetails2.DataSource = dtQuaTrinhLuongTN
         ' Each column's style carries its name, the tag the edit handler reads.

@@ -11,8 +11,8 @@ Partial Public Class QuaTrinhLuongForm
     Inherits FormBase16
 
 #Region "Declarations"
-    Dim g1 As DataTable
-    Dim g2 As DataTable
+    Dim m_QuaTrinhLuong As DataTable
+    Dim m_QuaTrinhLuongTN As DataTable
 #End Region
 
 #Region "Init"
@@ -62,7 +62,7 @@ Partial Public Class QuaTrinhLuongForm
 #Region "Các hàm kiểm tra bảng"
 
     ''' <summary>
-    ''' Checks every non-deleted g1 row for a missing Ngayhl, or one outside the bounds from
+    ''' Checks every non-deleted m_QuaTrinhLuong row for a missing Ngayhl, or one outside the bounds from
     ''' bit2QTrHDLD for m_ID_DT. Problems are gathered first and shown together in one message.
     ''' An empty table returns True.
     ''' </summary>
@@ -80,20 +80,20 @@ Partial Public Class QuaTrinhLuongForm
         ' Deleted rows stay in the table until changes are accepted and their field values
         ' cannot be read, so they are counted and skipped in the checks below.
         iDeleted = 0
-        For i As Integer = 0 To g1.Rows.Count - 1
-            If g1.Rows(i).RowState <> DataRowState.Deleted Then
+        For i As Integer = 0 To m_QuaTrinhLuong.Rows.Count - 1
+            If m_QuaTrinhLuong.Rows(i).RowState <> DataRowState.Deleted Then
                 strMsg = ""
-                If IsDBNull(g1.Rows(i)("Ngayhl")) Then
+                If IsDBNull(m_QuaTrinhLuong.Rows(i)("Ngayhl")) Then
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
-                If Not IsDBNull(g1.Rows(i)("Ngayhl")) Then
+                If Not IsDBNull(m_QuaTrinhLuong.Rows(i)("Ngayhl")) Then
                     dtNgayHieuLuc = bit2QTrHDLD.NGAY_HIEU_LUC(m_ID_DT)
                     ' MinValue means no lower bound was returned, and the lower-bound check is
                     ' skipped. Comparing .Date ignores the time of day, so an Ngayhl on the
                     ' effective date itself passes.
                     If dtNgayHieuLuc.Date <> DateTime.MinValue Then
-                        dtNgay = CDate(g1.Rows(i)("Ngayhl"))
+                        dtNgay = CDate(m_QuaTrinhLuong.Rows(i)("Ngayhl"))
                         If dtNgay.Date < dtNgayHieuLuc.Date Then
                             strMsg = "" & i + 1 - iDeleted & ""
                             arrMsg.Add(strMsg)
@@ -103,7 +103,7 @@ Partial Public Class QuaTrinhLuongForm
                     ' MinValue means no upper bound was returned, and the upper-bound check is
                     ' skipped.
                     If dtNgayMax.Date <> DateTime.MinValue Then
-                        dtNgay = CDate(g1.Rows(i)("Ngayhl"))
+                        dtNgay = CDate(m_QuaTrinhLuong.Rows(i)("Ngayhl"))
                         If dtNgay.Date > dtNgayMax.Date Then
                             strMsg = "" & i + 1 - iDeleted & ""
                             arrMsg.Add(strMsg)
@@ -130,7 +130,7 @@ Partial Public Class QuaTrinhLuongForm
     End Function
 
     ''' <summary>
-    ''' Runs the same date checks on g2 and adds further null checks on each non-deleted row. An
+    ''' Runs the same date checks on m_QuaTrinhLuongTN and adds further null checks on each non-deleted row. An
     ''' empty table returns True.
     ''' </summary>
     Private Function CheckDataTable2() As Boolean
@@ -146,17 +146,17 @@ Partial Public Class QuaTrinhLuongForm
         arrMsg = New ArrayList
         iDeleted = 0
         ' Each check adds its own entry, so one row can appear in the message several times.
-        For i As Integer = 0 To g2.Rows.Count - 1
-            If g2.Rows(i).RowState <> DataRowState.Deleted Then
+        For i As Integer = 0 To m_QuaTrinhLuongTN.Rows.Count - 1
+            If m_QuaTrinhLuongTN.Rows(i).RowState <> DataRowState.Deleted Then
                 strMsg = ""
-                If IsDBNull(g2.Rows(i)("")) Then
+                If IsDBNull(m_QuaTrinhLuongTN.Rows(i)("")) Then
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
-                If Not IsDBNull(g2.Rows(i)("")) Then
+                If Not IsDBNull(m_QuaTrinhLuongTN.Rows(i)("")) Then
                     dtNgayHieuLuc = bit2QTrHDLD.NGAY_HIEU_LUC(m_ID_DT)
                     If dtNgayHieuLuc.Date <> DateTime.MinValue Then
-                        dtNgay = CDate(g2.Rows(i)(""))
+                        dtNgay = CDate(m_QuaTrinhLuongTN.Rows(i)(""))
                         If dtNgay.Date < dtNgayHieuLuc.Date Then
                             strMsg = "" & i + 1 - iDeleted & ""
                             arrMsg.Add(strMsg)
@@ -164,22 +164,22 @@ Partial Public Class QuaTrinhLuongForm
                     End If
                     dtNgayMax = bit2QTrHDLD.NgayhieuluckkThucMax(m_ID_DT)
                     If dtNgayMax.Date <> DateTime.MinValue Then
-                        dtNgay = CDate(g2.Rows(i)(""))
+                        dtNgay = CDate(m_QuaTrinhLuongTN.Rows(i)(""))
                         If dtNgay.Date > dtNgayMax.Date Then
                             strMsg = "" & i + 1 - iDeleted & ""
                             arrMsg.Add(strMsg)
                         End If
                     End If
                 End If
-                If IsDBNull(g2.Rows(i)("")) Then
+                If IsDBNull(m_QuaTrinhLuongTN.Rows(i)("")) Then
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
-                If IsDBNull(g2.Rows(i)("")) Then
+                If IsDBNull(m_QuaTrinhLuongTN.Rows(i)("")) Then
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
-                If IsDBNull(g2.Rows(i)("")) Then
+                If IsDBNull(m_QuaTrinhLuongTN.Rows(i)("")) Then
                     strMsg = "" & i + 1 - iDeleted & ""
                     arrMsg.Add(strMsg)
                 End If
