@@ -8,8 +8,8 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class QuaTrinhDaoTaoForm
     Inherits TELDARA.CoreLib.FormBase16
 
-    Private fN0dUTHUbPr As Boolean
-    Private WgodUoHZtxF As DataTable
+    Private m_FormLoaded As Boolean
+    Private dtDaoTao As DataTable
 
     Private Function CountFilledRows() As Integer
         Dim index As Integer = 0
@@ -38,32 +38,32 @@ Partial Public Class QuaTrinhDaoTaoForm
 
         msg = ""
         c1 = 0
-        c = WgodUoHZtxF.Rows.Count - 1
+        c = dtDaoTao.Rows.Count - 1
         For i As Integer = 0 To c
             ' Deleted rows must be skipped, because reading a field of a deleted DataRow throws
             ' DeletedRowInaccessibleException.
-            If WgodUoHZtxF.Rows(i).RowState <> DataRowState.Deleted Then
+            If dtDaoTao.Rows(i).RowState <> DataRowState.Deleted Then
                 rowMsg = ""
 
                 ' Each later failing check overwrites rowMsg, so a row reports only the last
                 ' problem found, not every problem.
-                If IsDBNull(WgodUoHZtxF.Rows(i)(GetText(367080))) Then
+                If IsDBNull(dtDaoTao.Rows(i)(GetText(367080))) Then
                     rowMsg = GetText(460142) & (i + 1 - c1) & GetText(617740)
                 End If
 
-                If IsDBNull(WgodUoHZtxF.Rows(i)(GetText(367102))) Then
+                If IsDBNull(dtDaoTao.Rows(i)(GetText(367102))) Then
                     rowMsg = GetText(460142) & (i + 1 - c1) & GetText(617866)
                 End If
 
-                If Trim(WgodUoHZtxF.Rows(i)(GetText(367124)).ToString()) = "" Then
+                If Trim(dtDaoTao.Rows(i)(GetText(367124)).ToString()) = "" Then
                     rowMsg = GetText(460142) & (i + 1 - c1) & GetText(617996)
                 End If
 
                 ' The dates are compared only when both are present; a missing date is reported by
                 ' the checks above. A row fails when the first date is later than the second, and
                 ' equal dates pass.
-                If Not IsDBNull(WgodUoHZtxF.Rows(i)(GetText(367080))) AndAlso Not IsDBNull(WgodUoHZtxF.Rows(i)(GetText(367102))) Then
-                    If Date.Compare(CDate(WgodUoHZtxF.Rows(i)(GetText(367080))), CDate(WgodUoHZtxF.Rows(i)(GetText(367102)))) > 0 Then
+                If Not IsDBNull(dtDaoTao.Rows(i)(GetText(367080))) AndAlso Not IsDBNull(dtDaoTao.Rows(i)(GetText(367102))) Then
+                    If Date.Compare(CDate(dtDaoTao.Rows(i)(GetText(367080))), CDate(dtDaoTao.Rows(i)(GetText(367102)))) > 0 Then
                         rowMsg = GetText(460142) & (i + 1 - c1) & GetText(618106)
                     End If
                 End If
@@ -71,8 +71,8 @@ Partial Public Class QuaTrinhDaoTaoForm
                 If rowMsg <> "" Then
                     msg = msg & rowMsg
                 End If
-                If WgodUoHZtxF.Rows(i).RowState = DataRowState.Added Then
-                    WgodUoHZtxF.Rows(i)(GetText(6688)) = m_ID_DT
+                If dtDaoTao.Rows(i).RowState = DataRowState.Added Then
+                    dtDaoTao.Rows(i)(GetText(6688)) = m_ID_DT
                 End If
             Else
                 c1 += 1
@@ -93,11 +93,11 @@ Partial Public Class QuaTrinhDaoTaoForm
         Me.InitButtons(Me, btnAdd, btnDelete, btnSave, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         ' The flag stays False while the grids and list load, so DonVi_SelectedNodeChanged ignores
         ' the selection events fired during setup.
-        fN0dUTHUbPr = False
+        m_FormLoaded = False
         FormatGrid(C1ChiTiet)
         FormatGrid(c1gDanhSach)
         LoadDonVi()
-        fN0dUTHUbPr = True
+        m_FormLoaded = True
     End Sub
 
     Private Sub QuaTrinhDaoTaoForm_OnEditItemKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -123,7 +123,7 @@ Partial Public Class QuaTrinhDaoTaoForm
     End Sub
 
     Private Sub DonVi_SelectedNodeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not fN0dUTHUbPr Then Exit Sub
+        If Not m_FormLoaded Then Exit Sub
         If PvBd61i1MWI() Then
             LoadBoPhan()
         Else
@@ -187,10 +187,10 @@ Partial Public Class QuaTrinhDaoTaoForm
     End Sub
 
     Private Sub btnHuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If WgodUoHZtxF IsNot Nothing Then
+        If dtDaoTao IsNot Nothing Then
             ' RejectChanges puts back deleted rows, drops added rows and restores edited values. A
             ' table that was never loaded is allowed.
-            WgodUoHZtxF.RejectChanges()
+            dtDaoTao.RejectChanges()
         End If
         C1ChiTiet.Refresh()
 
