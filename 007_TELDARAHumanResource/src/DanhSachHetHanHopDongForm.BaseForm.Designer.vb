@@ -1,4 +1,0 @@
-Partial Class DanhSachHetHanHopDongForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class

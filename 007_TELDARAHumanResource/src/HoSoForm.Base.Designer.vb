@@ -1,4 +1,0 @@
-Partial Class HoSoForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class QuaTrinhTamUngForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class

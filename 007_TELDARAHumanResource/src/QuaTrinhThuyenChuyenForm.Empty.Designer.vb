@@ -1,4 +1,0 @@
-Partial Class QuaTrinhThuyenChuyenForm
-    Inherits TELDARA.CoreLib.FormBase16
-
-End Class
