@@ -45,9 +45,9 @@ Partial Public Class HoSoForm
     Private xepdIQAEVRL As Boolean = False
     Private odMdIE0tvNO As Boolean = False
     Private s6HdIlSADJW As Integer = 0
-    Private Q2HdIfqiFxc As Integer = 0
-    Private v2UdIedCwSW As Integer = 0
-    Private rZKdITrGGCH As Integer = 0
+    Private m_ID_PC As Integer = 0
+    Private m_ID_TGL As Integer = 0
+    Private m_ID_QTHDLD As Integer = 0
     Private h9JdIoVqVge As Boolean = False
     Private vt2dIppsH9s As TELDARA.Dictionary.BoPhanClass = New TELDARA.Dictionary.BoPhanClass()
     Private ds_SettingFile As DataSet = New DataSet()

@@ -10,7 +10,7 @@ Partial Public Class HoSoForm
 
     '-----------Thông tin cá nhân----------
 
-    Private iAsdkS4KtQk As Boolean
+    Private fKhoa As Boolean
 
     Sub c1tpgDanhSach_Load()
         oComboLoader.LoadCbo(c1cboLIST_DVI, "VTVL_ID_TO", "VTVL_TEN_TO", "VTVL_CNHANH", "", True)
@@ -104,7 +104,7 @@ Partial Public Class HoSoForm
             c1cboLOAI_HD.SelectedIndex = -1
         End If
         ' The contract record ID is kept in a field before the local reference is dropped.
-        rZKdITrGGCH = dt.ID_QTHDLD
+        m_ID_QTHDLD = dt.ID_QTHDLD
         dt = Nothing
 
         bit2QTrTangGiamLuong = New bit2QTrTangGiamLuong()
@@ -120,7 +120,7 @@ Partial Public Class HoSoForm
             c1dtNGAY_HL_TGL.Value = DBNull.Value
         End If
         ' The pay change record ID is kept in a field before the local reference is dropped.
-        v2UdIedCwSW = dts.ID
+        m_ID_TGL = dts.ID
         dts = Nothing
 
         bit2QTrPhuCap = New bit2QTrPhuCap()
@@ -150,7 +150,7 @@ Partial Public Class HoSoForm
             c1dtNGAY_HL_PC.Value = DBNull.Value
         End If
         ' The allowance record ID is kept in a field before the local reference is dropped.
-        Q2HdIfqiFxc = dtpc.ID
+        m_ID_PC = dtpc.ID
         dtpc = Nothing
 
         ' The tab's Tag records which employee's data the tab now holds.
@@ -183,7 +183,7 @@ Partial Public Class HoSoForm
         If grdThongKe.Rows.Count - grdThongKe.Rows.Fixed > 0 AndAlso grdThongKe.Row <> -1 Then
             m_ID_DT = CInt(grdThongKe(grdThongKe.Row, "ID"))
             fTen_DT = CStr(grdThongKe(grdThongKe.Row, "HO_TEN"))
-            iAsdkS4KtQk = CBool(grdThongKe(grdThongKe.Row, "KHOA"))
+            fKhoa = CBool(grdThongKe(grdThongKe.Row, "KHOA"))
         Else
             ' An ID of 0 keeps the profile report from opening, because printing requires a
             ' positive ID.
