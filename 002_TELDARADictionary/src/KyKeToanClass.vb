@@ -832,8 +832,7 @@ Public Class KyKeToanClass
 		args.Add(New DbParameter("@ID_TT", ID_TT))
 		args.Add(New DbParameter("@ID_NHOM_DT", ID_NHOM_DT))
 		args.Add(New DbParameter("@ID_NHOM_SP", ID_NHOM_SP))
-		Dim dt As DataTable = Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoanChiTiet", args)
-		Return dt
+		Return Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoanChiTiet", args)
 	End Function
 
 	Public Function LoadCuoiKyTaiKhoanChiTiet_DoiTuong(ByVal DEN_NGAY As Date, ByVal ID_DV As Int32, ByVal MA_TK As String) As DataTable
@@ -857,8 +856,7 @@ Public Class KyKeToanClass
 		args.Add(New DbParameter("@ID_TT", ID_TT))
 		args.Add(New DbParameter("@ID_NHOM_DT", ID_NHOM_DT))
 		args.Add(New DbParameter("@ID_NHOM_SP", ID_NHOM_SP))
-		Dim dt As DataTable = Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoan_DoiTuong", args)
-		Return dt
+		Return Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoan_DoiTuong", args)
 	End Function
 
 	Public Function LoadCuoiKyTaiKhoanChiTiet_DoiTuong_SanPham(ByVal DEN_NGAY As Date, ByVal ID_DV As Int32, ByVal MA_TK As String) As DataTable
@@ -882,8 +880,7 @@ Public Class KyKeToanClass
 		args.Add(New DbParameter("@ID_TT", ID_TT))
 		args.Add(New DbParameter("@ID_NHOM_DT", ID_NHOM_DT))
 		args.Add(New DbParameter("@ID_NHOM_SP", ID_NHOM_SP))
-		Dim dt As DataTable = Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoan_DoiTuong_SanPham", args)
-		Return dt
+		Return Db.SelectTableSP("dbo.spConvertCuoiKyTaiKhoan_DoiTuong_SanPham", args)
 	End Function
 
 	''' <summary>
@@ -947,8 +944,7 @@ Public Class KyKeToanClass
 		args.Add(New DbParameter("@ID_HDONG", ID_HDONG))
 		args.Add(New DbParameter("@ID_LO", ID_LO))
 
-		Dim dt As DataTable = Db.SelectTableSP("dbo.spConvertCuoiKyKhoChiTiet", args)
-		Return dt
+		Return Db.SelectTableSP("dbo.spConvertCuoiKyKhoChiTiet", args)
 	End Function
 
 	''' <summary>
