@@ -9,7 +9,7 @@ Public Class NhomNguonLucComboList
 
     Public Sub New()
         MyBase.New()
-        Me.TableName = "bit1DonVi"
+        Me.TableName = "bit1NguonLucGroup"
         Me.ValueMember = "ID_NHOM_NL"
         Me.DisplayMember = "MA_NHOM_NL"
         Me.LinkField = "TEN_NHOM_NL"
