@@ -463,7 +463,7 @@ Public Class TaiKhoanForm: Inherits FormBase16
     End Sub
 
     'Xác định đúng quan hệ mẹ con cho các tài khoản trong danh mục sau khi đã thực hiện đồng bộ danh mục
-    Private Sub btnCheckAndFix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckAndFix.Click, btnClose.Click, btnCancel.Click, Me.FormClosing, Me.FormClosed
+    Private Sub btnCheckAndFix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckAndFix.Click
         Dim ma_tk_me As System.Collections.Specialized.ListDictionary
         Dim BAC_TK, ID_TK_ME As Integer
         For MyIndex As Integer = 0 To m_dtTK.Rows.Count - 1
