@@ -335,6 +335,7 @@ Public Class TaiKhoanTreeForm
                     ' Cap nhat truong CT cua Tai khoan cha
                     Db.Execute("UPDATE bit1TaiKhoan SET CT = 1 WHERE ID_TK = " & old_ID_TK_MA, False)
                 End If
+                m_dtTK.DefaultView.RowFilter = ""
                 ' The new parent now has at least one child, so it stops being a detail account
                 ' (CT = 0). The cached row is updated to match.
                 Db.Execute("UPDATE bit1TaiKhoan SET CT = 0 WHERE ID_TK = " & m_clsTK.ID_TK_ME, False)
