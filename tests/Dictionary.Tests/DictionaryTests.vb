@@ -557,4 +557,68 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    ' A goods group set in its list before the list is loaded is read from the group table and shown.
+    <Fact>
+    Public Sub GoodsGroupChosenBeforeItsListLoadsIsShown()
+        Dim g As New NhomNguonLucClass With {.MA_NHOM_NL = Code(), .TEN_NHOM_NL = "Nhóm thử", .BIT_LOAI_NL = 32}
+        g.Insert()
+        Try
+            Using f As New Form, c As New NhomNguonLucComboList
+                f.Controls.Add(c)
+                f.Show()
+                c.SelectedValue = g.ID_NHOM_NL
+                Assert.Equal(g.MA_NHOM_NL, c.Text)
+                Assert.Equal(g.ID_NHOM_NL, c.SelectedValue)
+            End Using
+        Finally
+            g.Delete(g.ID_NHOM_NL)
+        End Try
+    End Sub
+
+    ' Opening and closing the account form writes nothing to the accounts.
+    <Fact>
+    Public Sub AccountFormClosedWithoutSavingWritesNothing()
+        SessionHelper.Load("admin", 1)
+        Dim m = Code()
+        Db.Execute("INSERT INTO bit1TaiKhoan (MA_TK, TEN_TK) VALUES (@M, @M)", New DbParameter("@M", m))
+        Try
+            Using f As New TaiKhoanForm
+                f.Show()
+                Application.DoEvents()
+                CType(Ctl(f, "btnClose"), ToolStripButton).PerformClick()
+            End Using
+            Assert.False(CBool(Db.ExecuteScalar("SELECT CT FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m))))
+        Finally
+            Db.Execute("DELETE FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m))
+        End Try
+    End Sub
+
+    ' An account whose new code puts it under its own child is not moved in the tree; the parent list still offers every account.
+    <Fact>
+    Public Sub AccountTreeKeepsTheWholeParentListWhenAMoveIsRefused()
+        SessionHelper.Load("admin", 1)
+        Dim m = Code()
+        Db.Execute("INSERT INTO bit1TaiKhoan (MA_TK, TEN_TK, CT) VALUES (@M, @M, 0)", New DbParameter("@M", m))
+        Db.Execute("INSERT INTO bit1TaiKhoan (ID_TK_ME, MA_TK, TEN_TK, BAC_TK, CT) SELECT ID_TK, CONCAT(MA_TK, '1'), MA_TK, 2, 1 FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m))
+        Dim id = CInt(Db.ExecuteScalar("SELECT ID_TK FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m)))
+        Dim t As Timer = Nothing
+        Try
+            Using f As New TaiKhoanTreeForm
+                f.Show()
+                Application.DoEvents()
+                Dim tree = CType(Ctl(f, "trvList"), TELDARA.Controls.TreeViewControl)
+                tree.SelectedNode = tree.SearchNode(id, tree.Nodes, Nothing)
+                CType(Ctl(f, "btnEdit"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "txtMa_tk"), TextBox).Text = m & "11"
+                t = AnswerYes()
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+                Dim parents = CType(Ctl(f, "cmbID_tk_me"), ComboBox)
+                Assert.Equal(CType(parents.DataSource, DataTable).Rows.Count, parents.Items.Count)
+            End Using
+        Finally
+            If t IsNot Nothing Then t.Stop()
+            Db.Execute("DELETE FROM bit1TaiKhoan WHERE ID_TK = @ID OR ID_TK_ME = @ID", New DbParameter("@ID", id))
+        End Try
+    End Sub
+
 End Class
