@@ -180,7 +180,7 @@ Public Class NumberSpellingClass
             End If
 
 
-            decimalNumb = decimalNumb.Replace(decimalSymBol, "")
+            decimalNumb = Left(decimalNumb.Replace(decimalSymBol, "") & "0", 2)
             If decimalNumb <> "" Then
                 If Decimal.Parse(decimalNumb) <> 0 Then
                     ' "và" joins the parts only when integer words exist.
@@ -191,8 +191,8 @@ Public Class NumberSpellingClass
                         decimalNumb = " (phần thập phân không hợp lệ)"
                     Else
                         Decimal.Parse(decimalNumb)
-                        ' Cents are read as a whole number, not digit by digit, so "05" and
-                        ' "5" both read "năm".
+                        ' The fraction was padded or cut to two digits above, so cents are
+                        ' read as a whole number: "05" reads "năm" and "5" "năm mươi".
                         decimalNumb = NumberToWord(decimalNumb)
                         decimalNumb = decimalNumb & " sen"
                     End If
