@@ -324,7 +324,7 @@ Public Class TreePreviewForm
 	End Sub
 
 	Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
-		Dialogs.ShowForm("TELDARA.teldaraReportSystem.frmSearchBiLL", Nothing, False, FormStartPosition.CenterScreen, True)
+		Dialogs.ShowForm("TELDARA.Report.Common.TimKiemChungTuForm", Nothing, "", False, FormStartPosition.CenterScreen, True)
 		Exit Sub
 	End Sub
 	Private Sub btnBitsOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBitsOption.Click
@@ -345,7 +345,7 @@ Public Class TreePreviewForm
 
 				Me.Cursor = Cursors.WaitCursor
 				If ExpressExport Then
-					Me.ReportObject.SaveExcel(dtReportSet, "", "", "")
+					Me.ReportObject.SaveExcel(strExportFile, dtReportSet.DefaultView, "", "", "")
 				Else
 					c1gData.SaveExcelByTELDARA("")
 				End If
