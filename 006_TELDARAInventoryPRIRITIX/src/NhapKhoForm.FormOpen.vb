@@ -98,7 +98,7 @@ Partial Public Class NhapKhoForm
             SetCpTab(_voucher, True)
         End If
         If ToBoolValue(GetDataValue(GetRawValue(GetHashtableItem(GetParameters(Me), LookupText(31122))), 0)) Then
-            SetCpTab(_voucher, True)
+            SetTnkTab(_voucher, True)
         End If
         If ToBoolValue(GetDataValue(GetRawValue(GetHashtableItem(GetParameters(Me), LookupText(31132))), 0)) Then
             SetTdbTab(_voucher, True)
