@@ -196,6 +196,17 @@ Public Class ReportCommonTests
         Assert.Equal("Hai mươi mốt nghìn một trăm linh năm đồng", s.SpellMoney(21105))
         Assert.Equal("", s.SpellMoney("abc"))
     End Sub
+
+    ' Dollars read their fraction as cents: one digit is tens of cents, and digits past the second are dropped.
+    <Fact>
+    Public Sub DollarFractionsAreReadAsCents()
+        App.CultureInfo = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        Dim s As New NumberSpellingClass
+        Assert.Equal("Mười đô la Mỹ và năm mươi sen", s.SpellMoneyUSD("10.5"))
+        Assert.Equal("Mười đô la Mỹ và năm sen", s.SpellMoneyUSD("10.05"))
+        Assert.Equal("Mười đô la Mỹ và năm mươi sen", s.SpellMoneyUSD("10.505"))
+        Assert.Equal("Mười đô la Mỹ", s.SpellMoneyUSD("10.001"))
+    End Sub
     ' A report text not stored yet is stored once with its default, however often it is read.
     <Fact>
     Public Sub AMissingReportTextIsStoredOnce()
@@ -266,6 +277,34 @@ Public Class ReportCommonTests
                 CType(f.Controls.Find("ToolStrip", True)(0), ToolStrip).Items("btnClose").PerformClick()
                 Assert.True(f.IsDisposed, f.Name)
             Next
+        End Using
+    End Sub
+
+    ' The tree preview's Excel (Express) export writes the file picked in its save dialog, and its search button (F7)
+    ' opens the voucher search.
+    <Fact>
+    Public Sub TreePreviewExportsToThePickedFile()
+        Dim table As New DataTable
+        table.Columns.Add("SO_CT") : table.Columns.Add("TIEN", GetType(Decimal))
+        table.Rows.Add(P.Account & "A", 500D)
+        Dim rpt As New ReportsClass With {.Name = P.Account, .ReportSourceSet = table, .ColumnInfo = Dialogs.GetColumnInfo("SO_CT:Số CT;TIEN:Tiền")}
+        Dim file = Path.Combine(Path.GetTempPath(), P.Account & "T.xls")
+        Try
+            Using t = CloseDialogs(), f As New TreePreviewForm With {.ReportObject = rpt}
+                f.GetType().GetMethod("ExportReportSource", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {file, "xls", True})
+            End Using
+            Assert.True(IO.File.Exists(file))
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TreePreviewSearchOpensTheVoucherSearch()
+        Using f As New TreePreviewForm With {.ReportObject = New ReportsClass}
+            f.GetType().GetMethod("btnSearch_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+            Dim search = Application.OpenForms.OfType(Of TimKiemChungTuForm)().Single()
+            search.Dispose()
         End Using
     End Sub
 End Class
