@@ -18,7 +18,7 @@ Public Class DanhSachDieuChinhBaoHiemForm
     Public m_ID_DTs As String = ""
     Dim mFind As Boolean
     ''' <summary>
-    ''' NewId of the current grid row, set in c1gDanhSach_RowColChange.
+    ''' id_dt of the current grid row, set in c1gDanhSach_RowColChange.
     ''' </summary>
     Dim viT As Integer
     Dim dtSource, dt_PhuCap, dt_VuotKhung As DataTable
@@ -69,8 +69,9 @@ Public Class DanhSachDieuChinhBaoHiemForm
 #Region "Event Handler"
     Private Sub FormView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Me.SetPermission(Me, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ' mFind gates both CapNhapDanhSach and RowColChange. While it is False, neither one acts.
-        mFind = False
+        ' mFind gates both CapNhapDanhSach and RowColChange. CapNhapDanhSach acts only while it is
+        ' True and clears it itself while it binds the grid.
+        mFind = True
         c1gDanhSach.BackupCaption()
 
         CapNhapDanhSach()
@@ -145,10 +146,10 @@ Public Class DanhSachDieuChinhBaoHiemForm
             ' Row is -1 when no row is current.
             If Me.c1gDanhSach.Row <> -1 Then
 
-                ' Fixed header rows are counted in Rows.Count. NewId is read only when at least
-                ' one data row exists. CInt throws if NewId is DBNull.
+                ' Fixed header rows are counted in Rows.Count. id_dt is read only when at least
+                ' one data row exists. CInt throws if id_dt is DBNull.
                 If (Me.c1gDanhSach.Rows.Count - Me.c1gDanhSach.Rows.Fixed) > 0 Then
-                    viT = CInt(Me.c1gDanhSach.Rows(Me.c1gDanhSach.Row).Item("NewId"))
+                    viT = CInt(Me.c1gDanhSach.Rows(Me.c1gDanhSach.Row).Item("id_dt"))
                 End If
 
             End If
@@ -164,6 +165,7 @@ Public Class DanhSachDieuChinhBaoHiemForm
         If mFind Then
             ' Cleared while rebinding, because setting DataSource raises RowColChange.
             mFind = False
+            dtSource = HRM_DSDC_BHXH_BHYT.Load_DSDC_BHXH_BHYT()
             If Not dtSource.Columns.Contains("Selected") Then
                 col = New DataColumn("Selected", GetType(Boolean))
                 ' Rows that have no value yet show as selected.
