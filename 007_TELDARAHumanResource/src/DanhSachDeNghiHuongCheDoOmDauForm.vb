@@ -25,9 +25,9 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
     ''' </summary>
     Private Sub DanhSachTuyenDungForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.SetPermission(Me, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-        ' SettingAction and RowColChange do nothing while FirstLoad is False, and the flag is True
-        ' again once this handler ends.
-        FirstLoad = False
+        ' SettingAction and RowColChange do nothing while FirstLoad is False; c1gDanhSach_Init acts
+        ' only while it is True and clears it itself while it binds the grid.
+        FirstLoad = True
         c1gDanhSach.BackupCaption()
         c1gDanhSach_Init()
         FirstLoad = True
@@ -119,6 +119,7 @@ Public Class DanhSachDeNghiHuongCheDoOmDauForm
 
         If FirstLoad Then
             FirstLoad = False
+            DTbGridDS = HRM_DSDC_BHXH_BHYT.Load_DSDC_BHXH_BHYT()
             ' STT is added only when missing, because adding a second column with the same name to
             ' a DataTable throws.
             If Not DTbGridDS.Columns.Contains("STT") Then
