@@ -26,7 +26,7 @@ Partial Class DanhSachNghiHuuForm
         _Quyen = UserInfo.Quyen
         _DaKiemTra = False
         _KetQua = False
-        If _ID_DV = Me.cbxOrganization.SelectedValue Then
+        If _ID_DV <> Me.cbxOrganization.SelectedValue Then
             If _DaKiemTra Then
                 _KetQua = True
             Else
