@@ -32,9 +32,10 @@ Partial Public Class DanhSachNghiViecForm
     End Sub
     Private Sub C1gDanhSach_NghiViec_ValidateEdit(sender As Object, e As ValidateEditEventArgs) Handles grdDanhSach.ValidateEdit
         Dim s As String = ""
-        ' This compares the displayed text, so a cell holding only spaces is not treated as blank.
-        If Me.grdDanhSach.GetDataDisplay(e.Row, e.Col).ToString() = s Then
+        ' This compares the editor's text, so a cell holding only spaces is not treated as blank.
+        If Me.grdDanhSach.Editor IsNot Nothing AndAlso Me.grdDanhSach.Editor.Text = s Then
             MyBase.ShowError("hrs.Col_Cannot_Empty", grdDanhSach.Cols(e.Col).Caption)
+            e.Cancel = True
         End If
     End Sub
 #End Region
