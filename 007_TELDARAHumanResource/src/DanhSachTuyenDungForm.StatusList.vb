@@ -15,8 +15,8 @@ Partial Public Class DanhSachTuyenDungForm
 #End Region
 
 	Private Sub AddTrangThai()
-		' Re-entry guard: cleared while the lists are rebuilt and set back only at the end of a
-		' run that did not throw.
+		' Re-entry guard: cleared while the lists are rebuilt and set back at the end of the run,
+		' also of one that threw.
 		If Not blnFillGrid Then Exit Sub
 		Try
 			Dim DS As DataTable
@@ -108,6 +108,7 @@ Partial Public Class DanhSachTuyenDungForm
 			Me.setDataMapDefault()
 			blnFillGrid = True
 		Catch ex As Exception
+			blnFillGrid = True
 			ShowNotification(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
 			LogManager.GetLogger(MethodBase.GetCurrentMethod()).Error(ex)
 		End Try
@@ -222,6 +223,7 @@ Partial Public Class DanhSachTuyenDungForm
 			Me.setDataMapDefault()
 			blnFillGrid = True
 		Catch ex As Exception
+			blnFillGrid = True
 			ShowNotification(ex.Message, 5, MessageBoxIcon.Asterisk, ContentAlignment.MiddleLeft)
 			LogManager.GetLogger(MethodBase.GetCurrentMethod()).Error(ex)
 		End Try
