@@ -402,8 +402,8 @@ Module HumanResourceFunctions
         If Not String.IsNullOrEmpty(strFileName) Then
             lblText = String.Format("<b>Đang xuất danh sách ""{0}""</b>", sheetName)
             ' ExportToExcel_DoWork reads these arguments by position: template path first, output
-            ' path second, parameter list fourth.
-            result = WaitWindow.Show(AddressOf ExportToExcel_DoWork, "Đang xử lý dữ liệu...", mainDoc, strFileName, lblText, Params)
+            ' path second, the procedure (named as the sheet) third, parameter list fourth.
+            result = WaitWindow.Show(AddressOf ExportToExcel_DoWork, "Đang xử lý dữ liệu...", mainDoc, strFileName, sheetName, Params)
             If Not String.IsNullOrEmpty(CStr(result)) Then
                 If Fx.ThongBao("Xuất tập tin thành công!<br/>Bạn có muốn mở tập tin vừa xuất?" & result, MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     ReportsClass.ShowExcelFile(result)
