@@ -193,7 +193,7 @@ Partial Public Class HeSoLuongForm
         If Action = 21 Or Action = 31 Then
             If ShowMessageBox(MsgUnsavedData(), MessageBoxButtons.YesNo, MessageBoxIcon.Question, ContentAlignment.MiddleLeft, "", eDefaultButton.Button2) = DialogResult.Yes Then
                 Action = 0
-                If grdDetail.Row > grdDetail.Rows.Fixed And grdDetail.Row < grdDetail.Rows.Count - 1 Then
+                If grdDetail.Row >= grdDetail.Rows.Fixed And grdDetail.Row <= grdDetail.Rows.Count - 1 Then
                     HeSoLuong.LoadFromRow(grdDetail.Rows(grdDetail.Row))
                     ShowData()
                 Else
