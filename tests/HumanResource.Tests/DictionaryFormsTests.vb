@@ -449,6 +449,29 @@ Public Class DictionaryFormsTests
         End Using
     End Sub
 
+    ' HeSoLuongForm: an edit cancelled on the list's first or last row shows that row's coefficient again.
+    <Fact>
+    Public Sub SalaryCoefficientEditCancelledOnTheFirstOrLastRowShowsThatRowAgain()
+        Db.Execute("INSERT INTO BIT1_HE_SO_LUONG (ID_NGACH_LUONG, ID_BAC_LUONG, HE_SO_LUONG, MA_HE_SO_LUONG) VALUES (0, 0, 2.5, @K)", {P("@K", Key)}, False)
+        Try
+            Using answering = Answer(), f As New HeSoLuongForm()
+                f.Show()
+                Application.DoEvents()
+                Dim g = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDetail")
+                For Each r In {g.Rows.Fixed, g.Rows.Count - 1}
+                    g.Select(r, g.Cols.Fixed)
+                    Click(f, "btnEdit")
+                    Reply = DialogResult.Yes
+                    Click(f, "btnCancel")
+                    Dim shown = CType(f.GetType().GetField("HeSoLuong", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), bit1HeSoLuong)
+                    Assert.Equal(CInt(g(r, "ID_HE_SO_LUONG")), shown.ID)
+                Next
+            End Using
+        Finally
+            Db.Execute("DELETE FROM BIT1_HE_SO_LUONG WHERE MA_HE_SO_LUONG = @K", {P("@K", Key)}, False)
+        End Try
+    End Sub
+
     ' frmVHOA: a new row refused for its code is saved once the code is changed.
     <Fact>
     Public Sub EducationLevelIsAddedOnceItsDuplicateCodeIsChanged()

@@ -97,6 +97,31 @@ Public Class StaffListsTests
         End Try
     End Sub
 
+    ' A leaver's cell emptied while the list is edited is refused with a message and keeps its value.
+    <Fact>
+    Public Sub Leavers_AnEmptiedCellIsRefusedAndKeepsItsValue()
+        Dim k = Key(), id = Setup(k, Young)
+        Dim nv As New bit2NhanSuNghiViec(id(0), id(2), "QD-" & k, Date.Today, Date.Today, 0, k)
+        nv.Insert()
+        Dim f As New DanhSachNghiViecForm(0, id(0), 1)
+        Try
+            f.Show()
+            Application.DoEvents()
+            RunHandler(f, "btnEdit_Click")
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "grdDanhSach")
+            Dim r = grid.Rows.Fixed, c = grid.Cols("GHI_CHU").Index
+            Assert.True(grid.StartEditing(r, c))
+            grid.Editor.Text = ""
+            Answer(DialogResult.OK)
+            Assert.False(grid.FinishEditing())
+            Assert.Equal(k, Convert.ToString(grid(r, c)))
+            grid.FinishEditing(True)
+            RunHandler(f, "btnHuy_Click")
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Retirement_ListsTheDepartmentsRetireesAndOffersThoseOfRetirementAge()
         Dim t = Date.Today, k = Key()
@@ -140,6 +165,56 @@ Public Class StaffListsTests
             Assert.Equal(id(0), CInt(Num("SELECT ID_BP FROM OBDANOR.hrm_nghi_huu WHERE ID_DT = @K", id(2))))
         Finally
             pick.Dispose()
+            f.Close()
+        End Try
+    End Sub
+
+    ' A user who is not an administrator picking another unit is put back to their own, whose departments stay listed.
+    <Fact>
+    Public Sub Retirement_AnOrdinaryUserIsKeptToTheirOwnUnit()
+        Dim k = Key(), id = Setup(k, Young)
+        Db.Execute("INSERT INTO bit1DonVi (MA_DV, TEN_DV) VALUES (@MA, @MA)", {P("@MA", k)}, False)
+        Dim other = CInt(Db.ExecuteScalar("SELECT ID_DV FROM bit1DonVi WHERE MA_DV = @MA", {P("@MA", k)}, False))
+        Dim admin = SessionHelper.IsAdmin, unit = SessionHelper.ID_DV
+        SessionHelper.IsAdmin = False : SessionHelper.ID_DV = 1
+        Dim f As New DanhSachNghiHuuForm(0, id(0), 1)
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim units = Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cbxOrganization")
+            units.SelectedValue = other
+            Application.DoEvents()
+            Assert.Equal(1, CInt(units.SelectedValue))
+            Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "tvwDepartment")
+            Assert.NotNull(tv.SearchNode(id(0), tv.Nodes))
+        Finally
+            f.Close()
+            SessionHelper.IsAdmin = admin : SessionHelper.ID_DV = unit
+            Db.Execute("DELETE FROM bit1DonVi WHERE ID_DV = @DV", {P("@DV", other)}, False)
+        End Try
+    End Sub
+
+    ' The insurance adjustment list, and the sick-pay request list built on the same adjustments, show each
+    ' change of an insured salary as they open; picking another row reads its staff id.
+    <Theory>
+    <InlineData(GetType(DanhSachDieuChinhBaoHiemForm))>
+    <InlineData(GetType(DanhSachDeNghiHuongCheDoOmDauForm))>
+    Public Sub InsuranceAdjustments_ListEachChangeOfAnInsuredSalary(form As Type)
+        Dim k = Key(), id = Setup(k, Young)
+        For Each s In {({#1/1/2024#, 5000000}), ({#1/1/2025#, 6000000})}
+            Db.Execute("INSERT INTO QD_TANGLUONG (ID_DT, NGAY_TGL, MUC_LUONG, CO_BHXH, Huy) VALUES (@DT, @NG, @ML, 1, 0)", {P("@DT", id(2)), P("@NG", s(0)), P("@ML", s(1))}, False)
+        Next
+        Dim f = CType(Activator.CreateInstance(form), Form)
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gDanhSach")
+            Dim rows = CType(grid.DataSource, DataTable)
+            Assert.Equal({k & "A"}, Codes(rows, "Ma_so", k))
+            Assert.Equal(2, rows.Select("Ma_so = '" & k & "A'").Length)
+            grid.Select(grid.Rows.Count - 1, grid.Cols.Fixed)
+            grid.Select(grid.Rows.Fixed, grid.Cols.Fixed)
+        Finally
             f.Close()
         End Try
     End Sub
