@@ -13,17 +13,17 @@ Partial Public Class QuaTrinhKhamSucKhoeForm
     Private dtQuaTrinh As DataTable
 
     ''' <summary>
-    ''' Returns True at once when the chosen unit differs from the user's own unit; otherwise
-    ''' the combo is reset to that unit and the result depends on the user type.
+    ''' Returns True at once when the chosen unit is the user's own unit or the user type is 64;
+    ''' otherwise the combo is reset to the user's unit and the result is False.
     ''' </summary>
     Private Function validateSave() As Boolean
         Dim idDonVi As Integer = GetID_DonViNguoiDung()
         Dim loaiNguoiDung As Integer = GetLoaiNguoiDung()
-        If Not idDonVi = cboCorporationID.SelectedValue Then
+        If idDonVi = cboCorporationID.SelectedValue OrElse loaiNguoiDung = 64 Then
             Return True
         End If
         cboCorporationID.Value = idDonVi
-        Return loaiNguoiDung = 64
+        Return False
     End Function
 
     Public Sub LoadDonVi()
