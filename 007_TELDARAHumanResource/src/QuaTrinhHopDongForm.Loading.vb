@@ -21,14 +21,15 @@ Partial Public Class QuaTrinhHopDongForm
         isReadOnly = False
         bCheckValid = False
 
-        ' The result is True when the selected unit is not the user's own unit, or when the user's
-        ' rights value is 64. Otherwise it is False, and the user's unit is selected again.
-        If ID_DV_User = cmbID_DV.SelectedValue Then
+        ' The result is True when the selected unit is the user's own unit, or when the user's
+        ' rights value is 64. Otherwise it is False, and the user's unit is kept in Tag, from which
+        ' the unit combo's handler selects it again.
+        If ID_DV_User <> cmbID_DV.SelectedValue AndAlso iQuyen <> 64 Then
             If isReadOnly Then
                 bCheckValid = True
             Else
                 bCheckValid = False
-                cmbID_DV.SelectedValue = ID_DV_User
+                cmbID_DV.Tag = ID_DV_User
             End If
             If iQuyen = 64 Then
                 bCheckValid = True
