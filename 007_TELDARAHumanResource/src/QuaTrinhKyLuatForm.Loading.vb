@@ -14,19 +14,19 @@ Partial Public Class QuaTrinhKyLuatForm
     Private qtkl As DataTable
 
     ''' <summary>
-    ''' Returns True whenever the selected unit differs from the login unit. For the login's own
-    ''' unit it records that unit in the combo's Tag and returns True only when Quyen is 64.
+    ''' Returns True whenever the selected unit is the login unit or Quyen is 64. For another unit
+    ''' it records the login's own unit in the combo's Tag and returns False.
     ''' </summary>
     Private Function KiemTraDonVi() As Boolean
         Dim idDonVi As Integer = ThongTinDangNhap.ID_DV
         Dim quyen As Integer = ThongTinDangNhap.Quyen
 
-        If Not (idDonVi = cboDonVi.SelectedValue) Then
+        If idDonVi = cboDonVi.SelectedValue OrElse quyen = 64 Then
             Return True
         End If
 
         cboDonVi.Tag = idDonVi
-        Return quyen = 64
+        Return False
     End Function
 
     Public Property ID_DV As Integer
