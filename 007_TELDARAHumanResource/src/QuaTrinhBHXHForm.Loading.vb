@@ -19,15 +19,15 @@ Partial Public Class QuaTrinhBHXHForm
     Private m_BHXHInfoTable As DataTable, m_QuaTrinhBHXHTable As DataTable, m_DanhSachTable As DataTable
 
     ''' <summary>
-    ''' Returns True when the unit combo differs from the current unit. Otherwise it sets the combo
-    ''' to that unit and returns True only for permission value 64.
+    ''' Returns True when the unit combo holds the current unit or the permission value is 64.
+    ''' Otherwise it sets the combo to that unit and returns False.
     ''' </summary>
     Private Function KiemTraDonViHienTai() As Boolean
         Dim maDonVi As Integer, quyen As Integer, _tmo As Boolean
         maDonVi = ID_DonViHienTai
         quyen = QuyenNguoiDung
         _tmo = False
-        If Not (maDonVi = Me.cboDonVi.SelectedValue) Then
+        If maDonVi = Me.cboDonVi.SelectedValue OrElse quyen = 64 Then
             Return (True)
         End If
         Me.cboDonVi.Value = maDonVi
