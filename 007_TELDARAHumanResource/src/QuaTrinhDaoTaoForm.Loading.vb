@@ -18,9 +18,9 @@ Partial Public Class QuaTrinhDaoTaoForm
         quyen = GetQuyenNguoiDung()
         daChon = False
         result = False
-        ' When the chosen unit is the user's own, the combo is reset to it. The result is then
-        ' True only when the permission equals 64.
-        If idDonVi = ctrDonVi.Value Then
+        ' When the chosen unit is not the user's own and the permission is not 64, the combo is
+        ' reset to the user's unit and the result is False.
+        If idDonVi <> ctrDonVi.Value AndAlso quyen <> 64 Then
             If daChon Then
                 result = True
             Else
