@@ -16,9 +16,8 @@ Partial Public Class QuanHeMoRong2Form
 #Region "functions"
 
     ''' <summary>
-    ''' Returns True when the selected unit differs from the user's own unit. When they match, it
-    ''' resets the combo to the user's unit and returns False unless the user's permission value is
-    ''' 64.
+    ''' Returns True when the selected unit is the user's own unit or the user's permission value is
+    ''' 64. Otherwise it resets the combo to the user's unit and returns False.
     ''' </summary>
     Private Function KiemTraDonVi() As Boolean
         Dim iID_DV As Integer = GetID_DVNguoiDung()
@@ -26,7 +25,7 @@ Partial Public Class QuanHeMoRong2Form
         Dim bThayDoi As Boolean = False
         Dim bKetQua As Boolean = False
 
-        If iID_DV = DonVi1.GetValue Then
+        If iID_DV <> DonVi1.GetValue AndAlso iQuyen <> 64 Then
             If bThayDoi Then
                 bKetQua = True
             Else
