@@ -140,6 +140,6 @@ Partial Public Class QuaTrinhKhenThuongForm : Inherits FormBase16
 #End Region
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        LogHelper.Show_Log_Update(GetType(QuaTrinhHopDongForm).FullName, m_ID_DT, 0, 0)
+        LogHelper.Show_Log_Update(GetType(QuaTrinhKhenThuongForm).FullName, m_ID_DT, 0, 0)
     End Sub
 End Class
