@@ -27,9 +27,9 @@ Partial Public Class QuaTrinhKyLuatForm
                         If Not e.Shift Then
                             If e.KeyCode = Keys.F8 Or e.KeyCode = Keys.Delete Then
                                 ' OrElse matters here: a DBNull ID is never compared with 0. A
-                                ' null or nonzero ID is removed at once; only an ID of 0 asks for
-                                ' confirmation.
-                                If IsDBNull(c1gDanhSach(c1gDanhSach.Row, "ID")) OrElse Not (c1gDanhSach(c1gDanhSach.Row, "ID") = 0) Then
+                                ' null or 0 ID (a row never saved) is removed at once; a saved
+                                ' row's nonzero ID asks for confirmation.
+                                If IsDBNull(c1gDanhSach(c1gDanhSach.Row, "ID")) OrElse c1gDanhSach(c1gDanhSach.Row, "ID") = 0 Then
                                     c1gDanhSach.Rows(c1gDanhSach.Row).Clear(ClearFlags.All)
                                     c1gDanhSach.RemoveItem(c1gDanhSach.Row)
                                     ' Row is read again after RemoveItem, so the selection moves
