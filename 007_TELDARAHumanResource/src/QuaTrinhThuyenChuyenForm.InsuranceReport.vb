@@ -59,7 +59,7 @@ Partial Public Class QuaTrinhThuyenChuyenForm
             ' Find returns Nothing when no key matches; the cells that row would fill are then
             ' left DBNull.
             Dim rActive As DataRow = dtTTCN.Rows.Find(m_ID_DT)
-            Dim vBPTT As DataRow = dtDieuChinh.Rows.Find(m_ID_DV)
+            Dim vBPTT As DataRow = dtDieuChinh.Rows.Find(m_ID_DT)
             rReturn = dtReturn.NewRow()
             With rReturn
                 ' Empty strings are stored as DBNull so the report shows a blank cell.
