@@ -40,7 +40,7 @@ Partial Public Class QuanHeMoRong2Form
             ' made after this point.
             .dtQHMR.AcceptChanges()
             Call LoadDMToC1(.c1gDanhSach)
-            .SetTinhTrang(0)
+            .SetTinhTrang(31)
             .SetTrangThaiToolbar(.TinhTrang)
         End With
     End Sub
