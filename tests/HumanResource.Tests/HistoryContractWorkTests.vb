@@ -71,6 +71,55 @@ Public Class HistoryContractWorkTests
         ListedAndDeletedOnlyWhenConfirmed(Of QuaTrinhHopDongForm)("bit2_QT_HDLD", "trvBP", "c1gQTHDLD", "btnDelete")
     End Sub
 
+    ' A user who is no administrator, working in unit 1 and allowed a second one, keeps to unit 1 in a history
+    ' form: the second unit picked in its unit combo is refused and unit 1 comes back with its departments.
+    Private Shared Sub AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of T As Form)(tree As String, unitCombo As String)
+        Dim key As String = "V" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids = NewPerson(key)
+        Sql("INSERT INTO bit1DonVi (MA_DV, TEN_DV) VALUES (@0, @0)", key)
+        Dim unit = CInt(Sql("SELECT ID_DV FROM bit1DonVi WHERE MA_DV = @0", key))
+        Sql("INSERT INTO sysUser (USER_NAME, FULL_NAME, PASSWORD, IS_ADMIN) VALUES (@0, @0, 'x', 0)", key)
+        Dim user = CInt(Sql("SELECT USER_ID FROM sysUser WHERE USER_NAME = @0", key))
+        Sql("INSERT INTO sysUserDonVi (USER_ID, ID_DV) VALUES (@0, 1), (@0, @1)", user, unit)
+        SessionHelper.Load(key, 1)
+        Dim f = Open(Of T)(ids, tree)
+        Try
+            Dim combo = Ctl(Of TELDARA.Controls.BitsComboBox)(f, unitCombo)
+            combo.SelectedValue = unit
+            Application.DoEvents()
+            Assert.Equal(1, CInt(combo.SelectedValue))
+            Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
+            Assert.NotNull(tv.SearchNode(ids(0), tv.Nodes))
+        Finally
+            f.Close()
+            SessionHelper.Load("admin", 1)
+            For Each t In {"sysUserDonVi", "sysUser"}
+                Sql("DELETE FROM " & t & " WHERE USER_ID = @0", user)
+            Next
+            Sql("DELETE FROM bit1DonVi WHERE ID_DV = @0", unit)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Contracts_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhHopDongForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhHopDongForm)("trvBP", "cmbID_DV")
+    End Sub
+
+    <Fact>
+    Public Sub Discipline_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhKyLuatForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhKyLuatForm)("trvBP", "cboDonVi")
+    End Sub
+
+    <Fact>
+    Public Sub InsuranceBook_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhBHXHForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhBHXHForm)("BoPhanMainControl", "cboDonVi")
+    End Sub
+
+    <Fact>
+    Public Sub Training_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhDaoTaoForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhDaoTaoForm)("ctrBoPhan", "ctrDonVi")
+    End Sub
+
     ' A work-history record added through its class takes the new row's key, and a record loaded by its key is that
     ' row, not the table's first.
     <Fact>
