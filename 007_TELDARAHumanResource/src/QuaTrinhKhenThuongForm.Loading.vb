@@ -39,14 +39,14 @@ Partial Public Class QuaTrinhKhenThuongForm
         tmpLoai = GetLoaiNguoiDung()
         tmpOK = False
         tmpResult = False
-        If tmpID_DV = Me.luDonVi.SelectedValue Then
+        If tmpID_DV <> Me.luDonVi.SelectedValue Then
             If tmpOK Then
                 tmpResult = True
             Else
                 tmpResult = False
-                Me.luDonVi.SelectedValue = tmpID_DV
+                Me.luDonVi.Tag = tmpID_DV
             End If
-            ' When the default unit is selected, only user type 64 gets True.
+            ' When another unit is selected, only user type 64 gets True.
             If tmpLoai = 64 Then
                 tmpResult = True
             End If
