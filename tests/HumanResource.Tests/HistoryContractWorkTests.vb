@@ -120,6 +120,11 @@ Public Class HistoryContractWorkTests
         AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhDaoTaoForm)("ctrBoPhan", "ctrDonVi")
     End Sub
 
+    <Fact>
+    Public Sub Awards_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhKhenThuongForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhKhenThuongForm)("tvBoPhan", "luDonVi")
+    End Sub
+
     ' A work-history record added through its class takes the new row's key, and a record loaded by its key is that
     ' row, not the table's first.
     <Fact>
