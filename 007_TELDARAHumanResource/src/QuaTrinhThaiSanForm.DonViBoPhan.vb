@@ -19,9 +19,9 @@ Partial Public Class QuaTrinhThaiSanForm
         idDonVi = UserInfo.ID_DonVi
         quyen = UserInfo.ID_Quyen
         KiemTraDonVi = False
-        ' True when another unit is selected, or when the user's own unit is selected and the user
-        ' has right 64.
-        If idDonVi = Me.obbDonVi.SelectedValue Then
+        ' True when the user's own unit is selected, or when the user has right 64; otherwise the
+        ' own unit is selected again.
+        If idDonVi <> Me.obbDonVi.SelectedValue AndAlso quyen <> 64 Then
             Me.obbDonVi.SelectedValue = idDonVi
             If quyen = 64 Then
                 KiemTraDonVi = True
