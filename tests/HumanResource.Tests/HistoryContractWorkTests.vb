@@ -125,6 +125,11 @@ Public Class HistoryContractWorkTests
         AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhKhenThuongForm)("tvBoPhan", "luDonVi")
     End Sub
 
+    <Fact>
+    Public Sub Maternity_AnotherUnitIsRefusedToAUserWhoIsNoAdministratorByQuaTrinhThaiSanForm()
+        AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of QuaTrinhThaiSanForm)("TreeDataEntry", "obbDonVi")
+    End Sub
+
     ' A work-history record added through its class takes the new row's key, and a record loaded by its key is that
     ' row, not the table's first.
     <Fact>
