@@ -20,9 +20,10 @@ Partial Public Class QuaTrinhThaiSanForm
         quyen = UserInfo.ID_Quyen
         KiemTraDonVi = False
         ' True when the user's own unit is selected, or when the user has right 64; otherwise the
-        ' own unit is selected again.
+        ' own unit is selected again and its text kept in Tag.
         If idDonVi <> Me.obbDonVi.SelectedValue AndAlso quyen <> 64 Then
             Me.obbDonVi.SelectedValue = idDonVi
+            Me.obbDonVi.Tag = Me.obbDonVi.Text
             If quyen = 64 Then
                 KiemTraDonVi = True
             End If
