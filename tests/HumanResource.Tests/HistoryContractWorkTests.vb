@@ -72,7 +72,7 @@ Public Class HistoryContractWorkTests
     End Sub
 
     ' A user who is no administrator, working in unit 1 and allowed a second one, keeps to unit 1 in a history
-    ' form: the second unit picked in its unit combo is refused and unit 1 comes back with its departments.
+    ' form: the second unit picked in its unit combo is refused and unit 1 comes back, shown, with its departments.
     Private Shared Sub AnotherUnitRefusedToAUserWhoIsNoAdministrator(Of T As Form)(tree As String, unitCombo As String)
         Dim key As String = "V" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim ids = NewPerson(key)
@@ -88,6 +88,7 @@ Public Class HistoryContractWorkTests
             combo.SelectedValue = unit
             Application.DoEvents()
             Assert.Equal(1, CInt(combo.SelectedValue))
+            Assert.NotEqual("", combo.Text)
             Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, tree)
             Assert.NotNull(tv.SearchNode(ids(0), tv.Nodes))
         Finally
