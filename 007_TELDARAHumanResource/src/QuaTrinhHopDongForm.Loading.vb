@@ -24,7 +24,7 @@ Partial Public Class QuaTrinhHopDongForm
         ' The result is True when the selected unit is the user's own unit, or when the user's
         ' rights value is 64. Otherwise it is False, and the user's unit is kept in Tag, from which
         ' the unit combo's handler selects it again.
-        If ID_DV_User <> cmbID_DV.SelectedValue AndAlso iQuyen <> 64 Then
+        If ID_DV_User <> cmbID_DV.SelectedValue Then
             If isReadOnly Then
                 bCheckValid = True
             Else
