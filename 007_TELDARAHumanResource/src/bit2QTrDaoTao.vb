@@ -110,7 +110,7 @@ Public Class bit2QTrDaoTao
 #End Region
 
     Public Sub Load(Optional ByVal ID_QTDT As Long = 0)
-        Dim SQL As String = "Select * from DT_QuaTrinh where 1=1"
+        Dim SQL As String = "Select * from DT_QuaTrinh where 1=1 AND ID_QTDT = @ID_QTDT"
         Try
             Dim [ParamArray](0) As CoreLib.DbParameter
             ' An argument above zero wins; otherwise the current ID_QTDT is used. For example,
@@ -206,7 +206,7 @@ Public Class bit2QTrDaoTao
 
         Status = 0
 
-        SQL = "Delete DT_QuaTrinh where 1=1"
+        SQL = "Delete DT_QuaTrinh where 1=1 AND ID_QTDT = @ID_QTDT"
         Try
             Dim [ParamArray](0) As CoreLib.DbParameter
             [ParamArray](0) = New CoreLib.DbParameter("ID_QTDT", IIf(ID_QTDT > 0, ID_QTDT, Me.ID_QTDT))
@@ -220,12 +220,12 @@ Public Class bit2QTrDaoTao
         Return Status
     End Function
     Public Function Exist(Optional ByVal ID_QTDT As Long = 0) As Boolean
-        Dim SQL As String = "Select * from DT_QuaTrinh where 1=1"
+        Dim SQL As String = "Select * from DT_QuaTrinh where 1=1 AND ID_QTDT = @ID_QTDT"
         Try
             Dim [ParamArray](0) As CoreLib.DbParameter
             [ParamArray](0) = New CoreLib.DbParameter("ID_QTDT", IIf(ID_QTDT > 0, ID_QTDT, Me.ID_QTDT))
 
-            ' Any row at all counts as a match.
+            ' A row with that key counts as a match.
             If (CoreLib.Db.LoadTable(SQL, [ParamArray]).Rows.Count > 0) Then
                 Exist = True
                 Exit Function
@@ -311,7 +311,7 @@ Public Class bit2QTrDaoTao
 
         Status = 0
 
-        SQL = "Delete DT_QuaTrinh where 1=1"
+        SQL = "Delete DT_QuaTrinh where 1=1 AND ID_DT = @ID_DT"
 
         Try
             Dim [ParamArray](0) As CoreLib.DbParameter
