@@ -263,7 +263,7 @@ Partial Public Class bit2QTrThuyenChuyen
     Public Function Delete(Optional ID_QTTCHUYEN As Long = 0) As Integer
         Dim iReturn As Integer
         Dim sSQL As String
-        sSQL = "DELETE FROM DT_QTTHUYENCHUYEN"
+        sSQL = "DELETE FROM DT_QTTHUYENCHUYEN WHERE ID_QTTCHUYEN = @ID_QTTCHUYEN"
         Try
             Dim _params As DbParameter() = New DbParameter(0) {}
             ' Same fallback as Load: an argument of 0 or less uses Me.ID_QTTCHUYEN.
