@@ -947,7 +947,7 @@ Public Class bit2QTrHDLD
     Public Function MinNGAY_BDHD(ByVal ID_DT As Integer) As Date
         Dim return_value As Date
         Dim dt As DataTable
-        Dim sql As String = "spt_bit2_QT_HDLD_min_NGAY_BDHD_ed" & ID_DT & ",''"
+        Dim sql As String = "spt_bit2_QT_HDLD_min_NGAY_BDHD_ed " & ID_DT & ",''"
         Try
             ' Any failure in this load jumps to the handler before return_value is set.
             dt = Db.LoadTable(sql, False)
@@ -973,13 +973,13 @@ Public Class bit2QTrHDLD
         Dim return_value As Date
         Dim sql As String
         Dim sql1 As String
-        sql1 = "spt_bit2_QT_HDLD_max_NGAY_KTHD_ed" & ID_DT & ",''"
+        sql1 = "spt_bit2_QT_HDLD_max_NGAY_KTHD_ed " & ID_DT & ",''"
         sql = "select count(NGAY_KTHD) as count_ from bit2_QT_HDLD where ID_DT = " & ID_DT
 
         Try
             ' The count query and the date procedure are both built from the Integer ID_DT.
             Dim dt As DataTable = Db.LoadTable(sql, False)
-            If dt.Rows.Count > 0 Then
+            If CInt(dt.Rows(0)("count_")) = 0 Then
                 return_value = System.DateTime.MinValue
             Else
                 dt = Db.LoadTable(sql1, False)
