@@ -42,8 +42,8 @@ Partial Public Class QuanHeMoRongForm
         ' Skips when only fixed header rows remain, so there is no data row to read.
         If GridControl1.Rows.Count - GridControl1.Rows.Fixed <= 0 Then Exit Sub
 
-        ' ID_Dt must hold a number here; CInt throws on DBNull.
-        m_ID_DT = CInt(GridControl1.Rows(GridControl1.Row)("ID_Dt"))
+        ' A new row has no ID_Dt yet (DBNull) and gives 0, as when no row is chosen.
+        m_ID_DT = If(IsDBNull(GridControl1.Rows(GridControl1.Row)("ID_Dt")), 0, CInt(GridControl1.Rows(GridControl1.Row)("ID_Dt")))
     End Sub
 
     Private Sub QuanHeMoRongForm_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GridControl1.ValidateEdit
