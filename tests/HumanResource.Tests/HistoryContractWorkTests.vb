@@ -147,4 +147,22 @@ Public Class HistoryContractWorkTests
         loaded.Load(keys(1))
         Assert.Equal("Huế", loaded.NOI_LAM_VIEC)
     End Sub
+
+    ' A transfer deleted through its class by its key is that row alone.
+    <Fact>
+    Public Sub Transfer_DeletedThroughItsClassByItsKeyOnly()
+        Dim ids = NewPerson("D" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Sql("INSERT INTO DT_QTTHUYENCHUYEN (ID_DT, ID_BP_CU, ID_BP_MOI) VALUES (@0, @1, @1), (@0, @1, @1)", ids(1), ids(0))
+        Call New bit2QTrThuyenChuyen().Delete(CInt(Sql("SELECT MIN(ID_QTTCHUYEN) FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @0", ids(1))))
+        Assert.Equal(1L, CLng(Sql("SELECT COUNT(*) FROM DT_QTTHUYENCHUYEN WHERE ID_DT = @0", ids(1))))
+    End Sub
+
+    ' A person's contracts give their first start and their last end through the contract class.
+    <Fact>
+    Public Sub Contracts_FirstStartAndLastEndReadThroughItsClass()
+        Dim ids = NewPerson("E" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Sql("INSERT INTO bit2_QT_HDLD (ID_DT, NGAY_BDHD, NGAY_KTHD) VALUES (@0, '2020-01-01', '2021-12-31'), (@0, '2022-01-01', '2023-06-30')", ids(1))
+        Assert.Equal(#1/1/2020#, New bit2QTrHDLD().MinNGAY_BDHD(ids(1)))
+        Assert.Equal(#6/30/2023#, New bit2QTrHDLD().MaxNGAY_KTHD(ids(1)))
+    End Sub
 End Class

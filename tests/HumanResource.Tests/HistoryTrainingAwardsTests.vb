@@ -61,4 +61,27 @@ Public Class HistoryTrainingAwardsTests
             f.Close()
         End Try
     End Sub
+
+    ' Training records kept through their class: the one loaded, checked or deleted by its key, or all of one
+    ' person's, is that record or person alone.
+    <Fact>
+    Public Sub Training_LoadedCheckedAndDeletedThroughItsClassByItsKeyOrPersonOnly()
+        Dim a = NewPerson("T" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim b = NewPerson("U" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Dim keys As New List(Of Integer)
+        For Each id In {a(1), a(1), b(1)}
+            Dim t As New bit2QTrDaoTao With {.ID_DT = id, .ND_DT = "K" & keys.Count, .NGAYBD_DT = #1/1/2020#, .NGAYKT_DT = #1/1/2021#}
+            t.Insert()
+            keys.Add(t.ID_QTDT)
+        Next
+        Dim one As New bit2QTrDaoTao
+        one.Load(keys(1))
+        Assert.Equal("K1", one.ND_DT)
+        one.Delete(keys(0))
+        Assert.False(one.Exist(keys(0)))
+        Assert.True(one.Exist(keys(1)))
+        one.Delete_All(b(1))
+        Assert.Equal(1L, CLng(Value("SELECT COUNT(*) FROM DT_QuaTrinh WHERE ID_DT = @ID", a(1))))
+        Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM DT_QuaTrinh WHERE ID_DT = @ID", b(1))))
+    End Sub
 End Class
