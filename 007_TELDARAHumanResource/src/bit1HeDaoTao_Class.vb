@@ -200,7 +200,7 @@ Public Class bit1HeDaoTao_Class
         Try
             Dim dbParameters As DbParameter() = New DbParameter(1) {}
             dbParameters(0) = New DbParameter("@ID_HDTAO", IIf(ID_HDTAO > 0, ID_HDTAO, Me.ID_HDTAO))
-            dbParameters(1) = New DbParameter("@ID_HDTAO", IIf(ExID_HDTAO > 0, ExID_HDTAO, Me.ID_HDTAO))
+            dbParameters(1) = New DbParameter("@ExID_HDTAO", IIf(ExID_HDTAO > 0, ExID_HDTAO, Me.ID_HDTAO))
             If CInt(Db.ExecuteScalar(sSQL, dbParameters)) > 0 Then
                 Return True
             End If
