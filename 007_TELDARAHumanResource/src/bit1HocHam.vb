@@ -237,7 +237,7 @@ Public Class bit1HocHam
       Dim dbParams(1) As DbParameter
 
       dbParams(0) = New DbParameter("ID_HH", CType(IIf(ID_HH > 0, ID_HH, Me.ID_HH), [Object]))
-      dbParams(1) = New DbParameter("ID_HH", CType(IIf(ExID_HH > 0, ExID_HH, Me.ID_HH), [Object]))
+      dbParams(1) = New DbParameter("ExID_HH", CType(IIf(ExID_HH > 0, ExID_HH, Me.ID_HH), [Object]))
 
       If CInt(Db.ExecuteScalar(cmdText, dbParams)) > 0 Then
         Return True
