@@ -1,5 +1,5 @@
 ''' <summary>
-''' The statements bit1LoaiDaoDuc runs on its table; parameters are the columns' names.
+''' The statements bit1LoaiDaoDuc runs on its table; parameters are the columns' names, @ExID_DDUC the ID left out.
 ''' </summary>
 Partial Public Class bit1LoaiDaoDuc
     Private NotInheritable Class SQL
@@ -10,6 +10,6 @@ Partial Public Class bit1LoaiDaoDuc
         Public Const bit1LoaiDaoDuc_Update As String = "UPDATE bit1LoaiDaoDuc SET MA_DDUC = @MA_DDUC, TEN_DDUC = @TEN_DDUC WHERE ID_DDUC = @ID_DDUC"
         Public Const bit1LoaiDaoDuc_Delete As String = "DELETE FROM bit1LoaiDaoDuc WHERE ID_DDUC = @ID_DDUC"
         Public Const bit1LoaiDaoDuc_Exist As String = "SELECT COUNT(*) FROM bit1LoaiDaoDuc WHERE ID_DDUC = @ID_DDUC"
-        Public Const bit1LoaiDaoDuc_ExistExID As String = "SELECT COUNT(*) FROM bit1LoaiDaoDuc WHERE ID_DDUC = @ID_DDUC"
+        Public Const bit1LoaiDaoDuc_ExistExID As String = "SELECT COUNT(*) FROM bit1LoaiDaoDuc WHERE ID_DDUC = @ID_DDUC AND ID_DDUC <> @ExID_DDUC"
     End Class
 End Class

@@ -192,7 +192,7 @@ Public Class bit1LoaiDaoDuc
            Try
                Dim params(1) As DbParameter
                params(0) = New DbParameter(SQLParam.ID_DDUC, IIf(ID_DDUC > 0, ID_DDUC, Me.ID_DDUC), False)
-               params(1) = New DbParameter(SQLParam.ID_DDUC, IIf(ExID_DDUC > 0, ExID_DDUC, Me.ID_DDUC), False)
+               params(1) = New DbParameter(SQLParam.ExID_DDUC, IIf(ExID_DDUC > 0, ExID_DDUC, Me.ID_DDUC), False)
 
                If CInt(Db.ExecuteScalar(sSQL, params, False)) > 0 Then
                    Return True
