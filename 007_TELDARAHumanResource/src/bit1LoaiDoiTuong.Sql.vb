@@ -1,5 +1,5 @@
 ''' <summary>
-''' The statements bit1LoaiDoiTuong runs on table bit1LoaiDoiTuong; parameters are the columns' names.
+''' The statements bit1LoaiDoiTuong runs on table bit1LoaiDoiTuong; parameters are the columns' names, @ExID_LOAI_DT the ID left out.
 ''' </summary>
 Partial Public Class bit1LoaiDoiTuong
     Private NotInheritable Class SQLS
@@ -10,6 +10,6 @@ Partial Public Class bit1LoaiDoiTuong
         Public Const bit1LoaiDoiTuong_Update As String = "UPDATE bit1LoaiDoiTuong SET TEN_LOAI_DT = @TEN_LOAI_DT WHERE ID_LOAI_DT = @ID_LOAI_DT"
         Public Const bit1LoaiDoiTuong_Delete As String = "DELETE FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
         Public Const bit1LoaiDoiTuong_Exist As String = "SELECT COUNT(*) FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
-        Public Const bit1LoaiDoiTuong_ExistExID As String = "SELECT COUNT(*) FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
+        Public Const bit1LoaiDoiTuong_ExistExID As String = "SELECT COUNT(*) FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT AND ID_LOAI_DT <> @ExID_LOAI_DT"
     End Class
 End Class

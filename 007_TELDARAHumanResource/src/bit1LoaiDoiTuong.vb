@@ -198,7 +198,7 @@ Public Class bit1LoaiDoiTuong
         Try
             Dim objParam(1) As DbParameter
             objParam(0) = New DbParameter(ParamName.ID_LOAI_DT, IIf(ID_LOAI_DT > 0, ID_LOAI_DT, Me.ID_LOAI_DT), False)
-            objParam(1) = New DbParameter(ParamName.ID_LOAI_DT, IIf(ExID_LOAI_DT > 0, ExID_LOAI_DT, Me.ID_LOAI_DT), False)
+            objParam(1) = New DbParameter(ParamName.ExID_LOAI_DT, IIf(ExID_LOAI_DT > 0, ExID_LOAI_DT, Me.ID_LOAI_DT), False)
 
             nResult = CInt(Db.ExecuteScalar(sSQL, objParam, False))
             If nResult > 0 Then
