@@ -136,7 +136,7 @@ Public Class bit1NgachLuong
         Try
             Dim pc(1) As DbParameter
             pc(0) = New DbParameter("ID_NGACH", IIf(ID_NGACH > Nothing, ID_NGACH, Me.ID_NGACH), False)
-            pc(1) = New DbParameter("ID_NGACH", IIf(ExID_NGACH > Nothing, ExID_NGACH, Me.ID_NGACH), False)
+            pc(1) = New DbParameter("ExID_NGACH", IIf(ExID_NGACH > Nothing, ExID_NGACH, Me.ID_NGACH), False)
             If CInt(Db.ExecuteScalar(mSql, pc, False)) > 0 Then
                 Return True
             End If
