@@ -3193,9 +3193,9 @@ DELIMITER ;
 -- clsHRM_CongThuc_TinhLuong_Main.ExistExID (clsHRM_CongThuc_TinhLuong_Main.vb)
 DROP PROCEDURE IF EXISTS cmdHRM_CongThuc_TinhLuong_Main_ExistExID;
 DELIMITER //
-CREATE PROCEDURE cmdHRM_CongThuc_TinhLuong_Main_ExistExID(IN ID_CT_Main INT)
+CREATE PROCEDURE cmdHRM_CongThuc_TinhLuong_Main_ExistExID(IN ID_CT_Main INT, IN ExID_CT_Main INT)
 BEGIN
-  SELECT COUNT(*) FROM clsHRM_CongThuc_TinhLuong_Main t WHERE t.ID_CT_Main <> ID_CT_Main;
+  SELECT COUNT(*) FROM clsHRM_CongThuc_TinhLuong_Main t WHERE t.ID_CT_Main = ID_CT_Main AND t.ID_CT_Main <> ExID_CT_Main;
 END //
 DELIMITER ;
 

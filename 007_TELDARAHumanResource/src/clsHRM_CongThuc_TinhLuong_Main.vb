@@ -203,7 +203,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Main
         Try
             Dim _dbParameter(1) As TELDARA.CoreLib.DbParameter
             _dbParameter(0) = New CoreLib.DbParameter("ID_CT_Main", IIf(ID_CT_Main > 0, ID_CT_Main, Me.ID_CT_Main), False)
-            _dbParameter(1) = New CoreLib.DbParameter("ID_CT_Main", IIf(ExID_CT_Main > 0, ExID_CT_Main, Me.ID_CT_Main), False)
+            _dbParameter(1) = New CoreLib.DbParameter("ExID_CT_Main", IIf(ExID_CT_Main > 0, ExID_CT_Main, Me.ID_CT_Main), False)
             _return = CInt(Db.ExecuteScalar(_sSql, _dbParameter, False))
             If _return > 0 Then
                 Return True
