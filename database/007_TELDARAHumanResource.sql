@@ -3248,9 +3248,9 @@ DELIMITER ;
 -- clsHRM_CongThuc_TinhLuong_Sub.ExistExID (clsHRM_CongThuc_TinhLuong_Sub.vb)
 DROP PROCEDURE IF EXISTS HRM_CongThuc_TinhLuong_Sub_ExistExID;
 DELIMITER //
-CREATE PROCEDURE HRM_CongThuc_TinhLuong_Sub_ExistExID(IN ID_CT_Sub INT)
+CREATE PROCEDURE HRM_CongThuc_TinhLuong_Sub_ExistExID(IN ID_CT_Sub INT, IN ExID_CT_Sub INT)
 BEGIN
-  SELECT COUNT(*) FROM HRM_CongThuc_TinhLuong_Sub t WHERE t.ID_CT_Sub <> ID_CT_Sub;
+  SELECT COUNT(*) FROM HRM_CongThuc_TinhLuong_Sub t WHERE t.ID_CT_Sub = ID_CT_Sub AND t.ID_CT_Sub <> ExID_CT_Sub;
 END //
 DELIMITER ;
 

@@ -184,7 +184,7 @@ Public Class clsHRM_CongThuc_TinhLuong_Sub
         Try
             Dim args(1) As TELDARA.CoreLib.DbParameter
             args(0) = New TELDARA.CoreLib.DbParameter("@ID_CT_Sub", IIf(ID_CT_Sub > 0, ID_CT_Sub, Me.ID_CT_Sub))
-            args(1) = New TELDARA.CoreLib.DbParameter("@ID_CT_Sub", IIf(ExID_CT_Sub > 0, ExID_CT_Sub, Me.ID_CT_Sub))
+            args(1) = New TELDARA.CoreLib.DbParameter("@ExID_CT_Sub", IIf(ExID_CT_Sub > 0, ExID_CT_Sub, Me.ID_CT_Sub))
             If CInt(Db.ExecuteScalar(SQL, args)) > 0 Then
                 Return True
             End If
