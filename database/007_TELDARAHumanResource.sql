@@ -5399,13 +5399,13 @@ BEGIN
 END //
 DELIMITER ;
 
--- clsHRM_DonGiaLuongMem.ExistExID: another price than ID_DGLM on the same date and department
+-- clsHRM_DonGiaLuongMem.ExistExID: a price other than ExID_DGLM on ID_DGLM's date and department
 DROP PROCEDURE IF EXISTS HRM_DonGiaLuongMem_ExistByDATE;
 DELIMITER //
-CREATE PROCEDURE HRM_DonGiaLuongMem_ExistByDATE(IN p_ID_DGLM INT)
+CREATE PROCEDURE HRM_DonGiaLuongMem_ExistByDATE(IN p_ID_DGLM INT, IN p_ExID_DGLM INT)
 BEGIN
   SELECT COUNT(*) FROM HRM_DonGiaLuongMem t JOIN HRM_DonGiaLuongMem x ON x.ID_DGLM = p_ID_DGLM
-   WHERE t.ID_DGLM <> x.ID_DGLM AND t.ID_BP = x.ID_BP AND DATE(t.NGAY_AP_DUNG) = DATE(x.NGAY_AP_DUNG);
+   WHERE t.ID_DGLM <> p_ExID_DGLM AND t.ID_BP = x.ID_BP AND DATE(t.NGAY_AP_DUNG) = DATE(x.NGAY_AP_DUNG);
 END //
 DELIMITER ;
 

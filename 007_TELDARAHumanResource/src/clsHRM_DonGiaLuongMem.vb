@@ -168,7 +168,7 @@ Public Class clsHRM_DonGiaLuongMem
             Dim _pc(1) As DbParameter
             ' A value of zero or below falls back to the matching property of this object.
             _pc(0) = New DbParameter(str.prmID_DGLM, IIf(ID_DGLM > 0, ID_DGLM, Me.ID_DGLM), False)
-            _pc(1) = New DbParameter(str.prmID_DGLM, IIf(ExID_DGLM > 0, ExID_DGLM, Me.ID_DGLM), False)
+            _pc(1) = New DbParameter("ExID_DGLM", IIf(ExID_DGLM > 0, ExID_DGLM, Me.ID_DGLM), False)
             If CInt(Db.ExecuteScalar(_sqlcmd, _pc, False)) > 0 Then Return True
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
