@@ -352,6 +352,31 @@ Public Class DictionaryFormsTests
         End Try
     End Sub
 
+    ' The other HR dictionaries' ExistExID: a stored row is found unless it is the one left out; an ID not stored is not.
+    <Fact>
+    Public Sub DictionariesExistExIdFindARowUnlessItIsTheOneLeftOut()
+        ExistExIdCase("bit1HeDaoTao", "ID_HDTAO", Function(i, x) New bit1HeDaoTao_Class().ExistExID(i, x), "MA_HDTAO")
+        ExistExIdCase("bit1HocHam", "ID_HH", Function(i, x) New bit1HocHam().ExistExID(i, x), "MA_HH")
+        ExistExIdCase("bit1LoaiDaoDuc", "ID_DDUC", Function(i, x) New bit1LoaiDaoDuc().ExistExID(i, x), "MA_DDUC")
+        ExistExIdCase("bit1LoaiDoiTuong", "ID_LOAI_DT", Function(i, x) New bit1LoaiDoiTuong().ExistExID(i, x), "TEN_LOAI_DT")
+        ExistExIdCase("tblHRM_NAMNGACHLUONG", "ID_NGACH", Function(i, x) New bit1NgachLuong().ExistExID(i, x), "MA_NGACH")
+        ExistExIdCase("clsHRM_CongThuc_TinhLuong_Main", "ID_CT_Main", Function(i, x) New clsHRM_CongThuc_TinhLuong_Main().ExistExID(i, x), "TEN_CT")
+        ExistExIdCase("HRM_CongThuc_TinhLuong_Sub", "ID_CT_Sub", Function(i, x) New clsHRM_CongThuc_TinhLuong_Sub().ExistExID(i, x), "KET_QUA")
+        ExistExIdCase("HRM_DonGiaLuongMem", "ID_DGLM", Function(i, x) New clsHRM_DonGiaLuongMem().ExistExID(i, x), "NGAY_AP_DUNG, GHI_CHU", "'2001-02-03', @M")
+    End Sub
+
+    Private Sub ExistExIdCase(table As String, idColumn As String, check As Func(Of Integer, Integer, Boolean), columns As String, Optional values As String = "@M")
+        Db.Execute("INSERT INTO " & table & " (" & columns & ") VALUES (" & values & ")", {P("@M", Key)}, False)
+        Dim id = CInt(Db.ExecuteScalar("SELECT MAX(" & idColumn & ") FROM " & table, False))
+        Try
+            Assert.True(check(id, id + 1), table)
+            Assert.False(check(id, id), table)
+            Assert.False(check(id + 1, id + 2), table)
+        Finally
+            Db.Execute("DELETE FROM " & table & " WHERE " & idColumn & " = @I", {P("@I", id)}, False)
+        End Try
+    End Sub
+
     ' bit1CongThucTinhLuong_Class.Insert saves the formula and takes the stored row's ID.
     <Fact>
     Public Sub SalaryFormulaInsertTakesTheNewRowsId()
