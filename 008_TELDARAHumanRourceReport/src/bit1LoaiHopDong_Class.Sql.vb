@@ -29,7 +29,7 @@ Partial Public Class bit1LoaiHopDong_Class
             Case "SELECT_BY_PK"
                 Return "SELECT COUNT(*) FROM bit1LoaiHopDongNhanSu WHERE ID_HDONG = @ID_HDONG"
             Case "SELECT_EXIST"
-                Return "SELECT COUNT(*) FROM bit1LoaiHopDongNhanSu WHERE ID_HDONG = @ID_HDONG"
+                Return "SELECT COUNT(*) FROM bit1LoaiHopDongNhanSu WHERE ID_HDONG = @ID_HDONG AND ID_HDONG <> @ExID_HDONG"
         End Select
         Throw New ArgumentException(key, "key")
     End Function

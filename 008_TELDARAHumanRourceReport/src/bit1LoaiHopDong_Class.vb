@@ -173,7 +173,7 @@ Public Class bit1LoaiHopDong_Class
         Try
             Dim arrParam(1) As DbParameter
             arrParam(0)=New DbParameter(c_P_ID_HDONG,IIf(ID_HDONG>0,ID_HDONG, pID_HDONG), False)
-            arrParam(1)=New DbParameter(c_P_ID_HDONG,IIf(ExID_HDONG>0,ExID_HDONG, pID_HDONG), False)
+            arrParam(1)=New DbParameter("@ExID_HDONG",IIf(ExID_HDONG>0,ExID_HDONG, pID_HDONG), False)
             If CInt(Db.ExecuteScalar(strSQL, arrParam, False)) > 0 Then
                 Return True
             End If

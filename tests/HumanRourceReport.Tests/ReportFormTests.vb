@@ -132,6 +132,14 @@ Public Class ReportFormTests
     End Sub
 
     <Fact>
+    Public Sub ContractTypeIsFoundUnlessItIsTheOneLeftOut()
+        Dim t As New bit1LoaiHopDong_Class With {.pMA_HDONG = Key & "E", .pTEN_HDONG = "Hợp đồng E"}
+        t.Insert()
+        Assert.True(t.ExistExID(t.pID_HDONG, t.pID_HDONG + 1))
+        Assert.False(t.ExistExID(t.pID_HDONG, t.pID_HDONG))
+    End Sub
+
+    <Fact>
     Public Sub DeleteLogsTheIdItDeleted()
         Dim logged = Function(text As String) CInt(Db.ExecuteScalar("SELECT COUNT(*) FROM sysLog WHERE ACTION_ID = 40 AND NOI_DUNG = @T", {New DbParameter("@T", text, False)}, False))
         Dim h As New bit2NhanSuHoSo_Class With {.EmployeeCode = Key & "D", .FullName = "Người D", .pNGAY_SINH = #1/1/1980#, .pNGAY_VAOCTY = #1/1/2015#, .pNGAY_CAP_CMT = #1/1/2010#}
