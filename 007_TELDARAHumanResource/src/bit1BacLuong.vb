@@ -133,9 +133,8 @@ Public Class bit1BacLuong
             prlst(0) = New DbParameter("@MA_BAC_LUONG", MA_BAC_LUONG, False)
             prlst(1) = New DbParameter("@TEN_BAC_LUONG", TEN_BAC_LUONG, False)
             iResult = Db.Execute(Sqlcommand, prlst, False)
-            ' The new id is taken as the largest id in the table after the insert, and this
-            ' object's id is set to it.
-            ID_BAC_LUONG = CInt(Db.ExecuteScalar("SELECT max(ID_BAC_LUONG) FROM ReportDA.hr_LST_BacLuong", False))
+            ' The new id is the one this session's insert made, and this object's id is set to it.
+            ID_BAC_LUONG = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
             ' The audit key is the table name with the id appended, for example id 7 gives
             ' "LST_HRM_BacLuong7".
             LogHelper.SaveToDB(21, "LST_HRM_BacLuong" & CStr(ID_BAC_LUONG), "", "", "", "")
