@@ -115,7 +115,7 @@ Public Class bit1LoaiNghiPhep
             _params(1) = New CoreLib.DbParameter("p_TEN_LOAI_NP", Me.TEN_LOAI_NP, False)
             _params(2) = New CoreLib.DbParameter("p_GHI_CHU", Me.GHI_CHU, False)
             _iNum = CoreLib.Db.Execute(_sFth, _params, False)
-            Me.ID_LOAI_NP = CInt(TELDARA.CoreLib.Db.ExecuteScalar("Select 0", False))
+            Me.ID_LOAI_NP = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             ' This is reached only after Execute returns. If the audit write throws, the row is
             ' already saved but the caller still gets an exception.
             LogHelper.SaveToDB(21, "Thêm mới loại nghỉ phép [" & Me.MA_LOAI_NP & "]", "", "", "", "")
