@@ -162,9 +162,9 @@ Public Class bit2QTrKyLuat
             Insert = Db.Execute(sSQL, arrDbParamater, False)
 
 
-            ' ID_QTKL becomes the largest key in DT_QTKYLUAT after the insert, so the log line
-            ' below and later Update or Delete calls use it.
-            Me.ID_QTKL = Db.ExecuteScalar("SELECT MAX(ID_QTKL) FROM DT_QTKYLUAT", False)
+            ' ID_QTKL becomes the key this session's insert made, so the log line below and
+            ' later Update or Delete calls use it.
+            Me.ID_QTKL = Db.ExecuteScalar("SELECT @@IDENTITY", False)
 
             Application.DoEvents()
             LogHelper.SaveToDB(21, " Nhân viên Id =" & CStr(ID_QTKL), "", "", "", "")
