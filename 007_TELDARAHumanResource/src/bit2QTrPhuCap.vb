@@ -356,10 +356,10 @@ Public Class bit2QTrPhuCap
             args(21) = New TELDARA.CoreLib.DbParameter("_GHI_CHU", GHI_CHU, False)
 
             iResult = TELDARA.CoreLib.Db.Execute(sSQL, args, False)
-            ' This must run after the insert has executed, because it reads the table's
-            ' current identity value into ID_PC. The log call below depends on it, and so does
+            ' This must run after the insert has executed, because it reads the identity value
+            ' this session's insert made into ID_PC. The log call below depends on it, and so does
             ' any caller that goes on to Update or Delete this object.
-            ID_PC = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT IDENT_CURRENT('HRM_QTrPhuCap')", False))
+            ID_PC = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             ' The log key is the table name with the ID appended and no separator. For
             ' example, ID_PC 57 gives "HRM_QTrPhuCap57". If Execute throws, nothing is logged.
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "HRM_QTrPhuCap" & CStr(ID_PC), "", "", "", "")
