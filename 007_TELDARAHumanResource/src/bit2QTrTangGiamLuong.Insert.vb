@@ -10,7 +10,7 @@ Partial Public Class bit2QTrTangGiamLuong
     ''' </summary>
     Public Function Insert() As Integer
         Dim result As Integer = 0
-        Dim strSQL As String = ""
+        Dim strSQL As String = "Hr2QTrTangGiamLuong_Insert"
 
         Try
             ' Each parameter is named after the property it carries, so a new field needs a
