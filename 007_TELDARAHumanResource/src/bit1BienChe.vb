@@ -113,7 +113,7 @@ Public Class bit1BienChe
             Params(0) = New TELDARA.CoreLib.DbParameter("@MA_BCHE", Me.MA_BCHE, False)
             Params(1) = New TELDARA.CoreLib.DbParameter("@TEN_BCHE", Me.TEN_BCHE, False)
             kq = TELDARA.CoreLib.Db.Execute(Query, Params, False)
-            ID_BCHE = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_BCHE) FROM tblDMBIENCHE", False))
+            ID_BCHE = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             System.Windows.Forms.Application.DoEvents()
 
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Biên chế: " & CStr(Me.ID_BCHE), "", "", "", "")
