@@ -132,7 +132,7 @@ Public Class bit1ChucVu
             lstPara(0) = New TELDARA.CoreLib.DbParameter("@MA_CVU", MA_CVU, False)
             lstPara(1) = New TELDARA.CoreLib.DbParameter("@TEN_CVU", TEN_CVU, False)
             iResult = TELDARA.CoreLib.Db.Execute(strSQL, lstPara, False)
-            ID_CVU = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_CVU) FROM PM_1CHUCVU", False))
+            ID_CVU = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Chức vụ ID_CVU = " & ID_CVU, "", "", "", "")
         Catch ex As Exception
