@@ -110,8 +110,8 @@ Public Class bit1ThamSoTinhLuong
             pv(2) = New CoreLib.DbParameter("@DIEN_GIAI", Me.DIEN_GIAI, False)
 
             ret = CoreLib.Db.Execute(sSQL, pv, False)
-            ' The new ID_TS is taken as the highest ID_TS in the table right after the insert.
-            Me.ID_TS = CoreLib.Db.ExecuteScalar("SELECT Max(ID_TS) FROM LST_ThamSoHT_TinhLuong", False)
+            ' The new ID_TS is the one this session's insert made, read right after the insert.
+            Me.ID_TS = CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False)
             CoreLib.LogHelper.SaveToDB(21, "ID_TS:" & Me.ID_TS, "", "", "", "")
 
         Catch ex As Exception
