@@ -172,9 +172,9 @@ Public Class bit2QTrKhenThuong
             param(6) = New DbParameter(("GHICHU"), Me.GHICHU, False)
 
             count = Db.Execute(sp, param, False)
-            ' The new key is read back as the largest ID_QTKT in the table, not returned by the
-            ' procedure. The audit line below uses it, so it must stay after this read.
-            Me.ID_QTKT = CInt(Db.ExecuteScalar(("select max(ID_QTKT) from DT_NV_QTKT"), False))
+            ' The new key is read back as the identity this session's insert made, not returned
+            ' by the procedure. The audit line below uses it, so it must stay after this read.
+            Me.ID_QTKT = CInt(Db.ExecuteScalar(("SELECT @@IDENTITY"), False))
             Application.DoEvents()
 
             LogHelper.SaveToDB(21, ("Thêm ID_QTKT : " & Me.ID_QTKT), "", "", "", "")
