@@ -66,9 +66,9 @@ Public Class bit1TrDoNgoaiNgu
             dbParams(0) = New TELDARA.CoreLib.DbParameter("@MA_NNGU", Me.MA_NNGU, False)
             dbParams(1) = New TELDARA.CoreLib.DbParameter("@TEN_NNGU", Me.TEN_NNGU, False)
             Dim result As Integer = Db.Execute(sql, dbParams, False)
-            ' Me.ID_NNGU is set to the highest ID_NNGU in DM_NGOAINGU after the insert, so the log
-            ' line below records that value.
-            Me.ID_NNGU = CInt(Db.ExecuteScalar("SELECT MAX(ID_NNGU) FROM DM_NGOAINGU", False))
+            ' Me.ID_NNGU is set to the ID_NNGU this session's insert made, so the log line below
+            ' records that value.
+            Me.ID_NNGU = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
             Application.DoEvents()
             'Save Log.
             LogHelper.SaveToDB(21, "Insert bit1TrDoNgoaiNgu. ID_NNGU =" & Me.ID_NNGU, "", "", "", "")
