@@ -100,7 +100,7 @@ Partial Public Class bit1TonGiao
 
             result = TELDARA.CoreLib.Db.Execute(sql, args, False)
 
-            ID_TGIAO = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT MAX(ID_TGIAO) FROM tongiao", False))
+            ID_TGIAO = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "Thêm mới Tôn giáo : " + CStr(Me.ID_TGIAO), "", "", "", "")
         Catch ex As Exception
