@@ -91,10 +91,10 @@ Public Class bit1TinhChatHopDong
             p(0) = New CoreLib.DbParameter("@MA_TCHAT_HD", MA_TCHAT_HD, False)
             p(1) = New CoreLib.DbParameter("@TEN_TCHAT_HD", TEN_TCHAT_HD, False)
             ret = TELDARA.CoreLib.Db.Execute(strSql, p, False)
-            ' The new row's ID is read back as the largest ID in the table once the insert has
-            ' run. If this query fails after the insert, ret is already nonzero but no audit entry
-            ' is written.
-            ID_TCHAT_HD = CInt(TELDARA.CoreLib.Db.ExecuteScalar("select MAX(ID_TCHAT_HD) from dbo.Hru_TinhChatHopDong", False))
+            ' The new row's ID is read back as the identity this session's insert made, once the
+            ' insert has run. If this query fails after the insert, ret is already nonzero but no
+            ' audit entry is written.
+            ID_TCHAT_HD = CInt(TELDARA.CoreLib.Db.ExecuteScalar("SELECT @@IDENTITY", False))
             Application.DoEvents()
             TELDARA.CoreLib.LogHelper.SaveToDB(21, "ID_TCHAT_HD = " & ID_TCHAT_HD, "", "", "", "")
         Catch ex As Exception
