@@ -143,10 +143,10 @@ Public Class bit1TrDoQLNN_Class
             params(0) = New CoreLib.DbParameter("@MA_QLNN", MA_QLNN, False)
             params(1) = New CoreLib.DbParameter("@TEN_QLNN", TEN_QLNN, False)
             iResult = Db.Execute(sSQL, params, False)
-            ' After the insert, the instance ID is set to the largest ID in the table, and the
-            ' audit entry below records that value. Insert itself returns the affected row count,
-            ' not the ID.
-            rbit1TrDoQLNNID_QLNN = CInt(Db.ExecuteScalar("SELECT MAX(ID_QLNN) FROM [bit1TrDoQLNN]", False))
+            ' After the insert, the instance ID is set to the ID this session's insert made, and
+            ' the audit entry below records that value. Insert itself returns the affected row
+            ' count, not the ID.
+            rbit1TrDoQLNNID_QLNN = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
 
             'Ghi log
             CoreLib.LogHelper.SaveToDB(21, "ID_QLNN = " & rbit1TrDoQLNNID_QLNN.ToString, "", "", "", "")
