@@ -127,7 +127,7 @@ Public Class bit1CongThucTinhLuong_Class
 
             ' rt keeps its initial 0 when Execute or a later step throws, so 0 also means failure.
             rt = Db.Execute(m_sSQL, p)
-            ID_CT = Db.ExecuteScalar("SELECT ISNULL(MAX(ID_CT),0) FROM tblCONG_THUC_TINH_LUONG", False)
+            ID_CT = Db.ExecuteScalar("SELECT @@IDENTITY", False)
             Application.DoEvents()
 
             LogHelper.SaveToDB(21, "Thêm mới công thức tính lương: " & ID_CT & "", "", "", "", "")
