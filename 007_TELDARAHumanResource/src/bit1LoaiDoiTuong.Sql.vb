@@ -6,7 +6,7 @@ Partial Public Class bit1LoaiDoiTuong
         Public Const bit1LoaiDoiTuong_Load As String = "SELECT ID_LOAI_DT, TEN_LOAI_DT FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
         Public Const bit1LoaiDoiTuong_LoadTable As String = "SELECT ID_LOAI_DT, TEN_LOAI_DT FROM bit1LoaiDoiTuong ORDER BY TEN_LOAI_DT"
         Public Const bit1LoaiDoiTuong_Insert As String = "INSERT INTO bit1LoaiDoiTuong (TEN_LOAI_DT) VALUES (@TEN_LOAI_DT)"
-        Public Const bit1LoaiDoiTuong_GetNewIDLoaiDT As String = "SELECT MAX(ID_LOAI_DT) FROM bit1LoaiDoiTuong"
+        Public Const bit1LoaiDoiTuong_GetNewIDLoaiDT As String = "SELECT @@IDENTITY"
         Public Const bit1LoaiDoiTuong_Update As String = "UPDATE bit1LoaiDoiTuong SET TEN_LOAI_DT = @TEN_LOAI_DT WHERE ID_LOAI_DT = @ID_LOAI_DT"
         Public Const bit1LoaiDoiTuong_Delete As String = "DELETE FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
         Public Const bit1LoaiDoiTuong_Exist As String = "SELECT COUNT(*) FROM bit1LoaiDoiTuong WHERE ID_LOAI_DT = @ID_LOAI_DT"
