@@ -187,7 +187,7 @@ Public Class bit2QTrNghiPhep
             mangThamSo(7) = New DbParameter("@GHI_CHU", Me.GHI_CHU, False)
             Insert = Db.Execute(strSQL, mangThamSo, False)
             'Lay ID vua them vao San sua Dong nay tai vi du Insert ID tren trang su dung
-            Me.ID_QTNP = CInt(Db.ExecuteScalar("select Ident_Current('dbo.HRM_QTrNghiOm')", False))
+            Me.ID_QTNP = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
             LogHelper.SaveToDB(LogTransactionID.Insert, "Them Moi Quan Tri Nghi Phep: ID Quan Tri = " + CStr(ID_QTNP), "", "", "", "")
         Catch ex As Exception
             LogService.Error(System.Reflection.MethodInfo.GetCurrentMethod.Name, ex)
