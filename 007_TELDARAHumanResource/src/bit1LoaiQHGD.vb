@@ -51,9 +51,9 @@ Public Class bit1LoaiQHGD
             ParamArr(0) = New DbParameter("@MA_QHE", MA_QHE, False)
             ParamArr(1) = New DbParameter("@TEN_QHE", TEN_QHE, False)
             Insert = Db.Execute(sql, ParamArr, False)
-            ' ID_QHE is refilled from the table's current identity right after the insert, so the
-            ' audit entry and the caller see the new id.
-            ID_QHE = CInt(Db.ExecuteScalar("SELECT IDENT_CURRENT('dcQHGD')", False))
+            ' ID_QHE is refilled from the identity this session's insert made, right after the
+            ' insert, so the audit entry and the caller see the new id.
+            ID_QHE = CInt(Db.ExecuteScalar("SELECT @@IDENTITY", False))
             Application.DoEvents()
             LogHelper.SaveToDB(21, "Thêm mới bản ghi bảng lịch sử quan hệ gia đình: ID mới của bản ghi " & ID_QHE, "", "", "", "")
         Catch ex As Exception
