@@ -251,7 +251,7 @@ Public Class clsSYS_ReportMains
             Params(10) = New DbParameter("UserID", pUserID, False)
             RowsAffected = Db.Execute(strSQL, Params, False)
             'Lấy ROW_IDENTITY
-            pReportID = Db.ExecuteScalar("SELECT MAX(ReportID) FROM [dbo].[Sys_ReportMains]", False)
+            pReportID = Db.ExecuteScalar("SELECT @@IDENTITY", False)
             ' The audit text has the form "ReportID = 7".
             LogHelper.SaveToDB(21, "ReportID = " & pReportID, "", "", "", "")
         Catch ex As Exception
