@@ -93,4 +93,13 @@ Public Class HistorySalaryTests
             f.Close()
         End Try
     End Sub
+
+    ' A pay-grade change the staff record adds is saved, under the id its object then holds.
+    <Fact>
+    Public Sub GradeChange_AddedIsSavedUnderTheIdItsObjectHolds()
+        Dim id = NewPerson("I" & Guid.NewGuid().ToString("N").Substring(0, 6))(1)
+        Dim g As New bit2QTrTangGiamLuong With {.ID_DT = id, .HE_SO_LUONG = 2.34D}
+        g.Insert()
+        Assert.Equal(CDec(id), Num("SELECT ID_DT FROM QD_TANGLUONG WHERE ID_QTTGL = @K", g.ID_QTTGL))
+    End Sub
 End Class
