@@ -116,7 +116,7 @@ Public Class bit1HeDaoTao_Class
             result = Db.Execute(sql, dbParameters)
             ' Must follow the insert so that ID_HDTAO holds the new record's key for the audit
             ' entry and for later Update or Delete calls.
-            ID_HDTAO = CInt(Db.ExecuteScalar("@@IDENTITY"))
+            ID_HDTAO = CInt(Db.ExecuteScalar("SELECT @@IDENTITY"))
             LogHelper.SaveToDB(21, "Insert Trình độ học vấn" & "ID=" & ID_HDTAO.ToString)
 
         Catch ex As Exception
