@@ -389,6 +389,14 @@ Public Class DictionaryFormsTests
         End Try
     End Sub
 
+    ' bit1HeDaoTao_Class.Insert saves the training system and takes the stored row's ID.
+    <Fact>
+    Public Sub TrainingSystemInsertTakesTheNewRowsId()
+        Dim system As New bit1HeDaoTao_Class() With {.MA_HDTAO = Key, .TEN_HDTAO = Key}
+        system.Insert()
+        Assert.Equal(Key, CStr(Db.ExecuteScalar("SELECT MA_HDTAO FROM bit1HeDaoTao WHERE ID_HDTAO = @I", {P("@I", system.ID_HDTAO)}, False)))
+    End Sub
+
     ' bit1TruongDaoTao.Load reads the school asked for; Delete by ID from a new object logs the ID deleted.
     <Fact>
     Public Sub SchoolIsLoadedByIdAndItsDeleteLogsThatId()
