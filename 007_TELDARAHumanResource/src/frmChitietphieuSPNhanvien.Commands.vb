@@ -96,14 +96,14 @@ Partial Public Class frmChitietphieuSPNhanvien
                                     _bit2PSSanXuatSP_DT_Chitiet.PhieuID = _bit2PSSanXuat.ID
                                     _bit2PSSanXuatSP_DT_Chitiet.Insert()
                                 End If
-                            Else
+                            ElseIf Nz(dtTemp.Rows(detailIndex)("ID_CT"), 0) > 0 Then
                                 ' Unticked detail rows are deleted by ID_CT; a row never saved
-                                ' passes 0.
+                                ' is skipped, as Delete(0) would delete the detail saved last.
                                 _bit2PSSanXuatSP_DT_Chitiet.Delete(CInt(Nz(dtTemp.Rows(detailIndex)("ID_CT"), 0)))
                             End If
                         Next
-                    Else
-                        _bit2PSSanXuatSP_DT_Chitiet.Delete(CInt(Nz(dtNgach.Rows(rowIndex)("ID"), 0)))
+                    ElseIf Nz(dtNgach.Rows(rowIndex)("ID"), 0) > 0 Then
+                        _bit2PSSanXuat2DT.Delete(CInt(Nz(dtNgach.Rows(rowIndex)("ID"), 0)))
                     End If
                 Next
             End If
