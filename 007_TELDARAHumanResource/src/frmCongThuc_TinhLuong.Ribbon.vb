@@ -168,8 +168,9 @@ Partial Public Class frmCongThuc_TinhLuong
         Dim _row_index As Integer
         Dim _row_count As Integer
 
-        ' Same shared reference as in mark: cut marks and hides rows in the main table itself.
-        _TableCongThucTinhLuong_Paste = _tableCongThucTinhLuong
+        ' Unlike mark, cut keeps a copy for paste: the main table's rows keep their -1 cut mark and
+        ' are hidden, while the copy's rows are marked 3.
+        _TableCongThucTinhLuong_Paste = _tableCongThucTinhLuong.Copy()
         _row_index_bd = grvCongThucTinhLuong.Selection.TopRow
         _row_index_kt = grvCongThucTinhLuong.Selection.BottomRow
 
@@ -179,8 +180,8 @@ Partial Public Class frmCongThuc_TinhLuong
 
         For _row_count = _row_index_bd To _row_index_kt
             grvCongThucTinhLuong(_row_count, "In_luong") = -1
-            ' Cut rows are only hidden, not removed. They are marked 3 below so paste can still
-            ' copy them.
+            ' Cut rows are only hidden, not removed. They are marked 3 in the copy below so paste
+            ' can still copy them.
             grvCongThucTinhLuong.Rows(_row_count).Visible = False
         Next
 
