@@ -71,6 +71,9 @@ Partial Public Class frmDonGiaLuong_BP
         Me.Close()
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        ' The stage's list is read again, so the rows added or changed since Add/Edit are dropped and
+        ' the next save does not store them.
+        If Me.trvCD.SelectedInfo IsNot Nothing Then Load_DanhSach(CInt(Me.trvCD.SelectedInfo("ID_BP")))
         Me.ActionState = 0
         ShowControls(Me.ActionState)
     End Sub
