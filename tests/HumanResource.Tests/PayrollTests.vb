@@ -148,7 +148,8 @@ Public Class PayrollTests
     End Sub
 
     ' The price goes under a stage that database/007 seeds (no form in the build adds one); a second price added
-    ' and saved in the same opening adds one row, not the first again.
+    ' and saved in the same opening adds one row, not the first again; a price added and then cancelled is not
+    ' saved by the next save.
     <Fact>
     Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
         Dim stage As New bit1CongDoan With {.ID_CD = CInt(Db.ExecuteScalar("SELECT ID_CD FROM bit1CongDoan WHERE MA_CD = 'CD01'", False))}
@@ -159,17 +160,17 @@ Public Class PayrollTests
             tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Chuẩn bị" AndAlso CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1Danhsach")
-            Dim addPrice = Sub(note As String)   ' a price added and saved
+            Dim addPrice = Sub(note As String, button As String)   ' a price added, then saved or cancelled
                                RunHandler(f, "btnAdd_Click")
                                Assert.True(grd.Enabled)
                                ' it is typed into the grid's empty new row
                                Dim newRow = grd.Rows.Count - 1
                                grd(newRow, "GIA1") = 1500 : grd(newRow, "GIA2") = 1800 : grd(newRow, "GHI_CHU") = note
                                grd.StartEditing(newRow, grd.Cols("MA_NL").Index) : grd.Editor.Text = "THEP01" : grd.FinishEditing()   ' the product by its catalogue code
-                               grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended
-                               RunHandler(f, "btnSave_Click")
+                               If button = "btnSave_Click" Then grd.Row = grd.Rows.Count - 1    ' the cursor moves on to the next empty row: the price is ended (Cancel is clicked in its row)
+                               RunHandler(f, button)
                            End Sub
-            addPrice("Sợi 30") : addPrice("Sợi 31")   ' two prices, one after the other in this opening
+            addPrice("Sợi 30", "btnSave_Click") : addPrice("Sợi 31", "btnSave_Click")   ' two prices, one after the other in this opening
             Assert.Equal({"1500.0000 Thép tấm 5mm Sợi 30", "1500.0000 Thép tấm 5mm Sợi 31"}, Db.LoadTable("SELECT CONCAT(g.GIA1, ' ', n.TEN_NL, ' ', g.GHI_CHU) FROM bit1DongiaCongdoan g JOIN bit1NguonLuc n ON n.ID_NL = g.ID_NL WHERE g.ID_CD = @CD AND g.GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
             tree.SelectedNode = Nothing : tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) CInt(CType(n, TELDARA.Controls.TreeNodeEx).RowInfo("ID_CD")) = stage.ID_CD)
             Application.DoEvents()
@@ -178,7 +179,7 @@ Public Class PayrollTests
             Assert.True(grd.Enabled)
             grd.Row = grd.FindRow("Sợi 31", grd.Rows.Fixed, grd.Cols("GHI_CHU").Index, False)
             Answer(DialogResult.Yes) : RunHandler(f, "btnDelete_Click")
-            addPrice("Sợi 32")
+            addPrice("Sợi 39", "btnCancel_Click") : addPrice("Sợi 32", "btnSave_Click")
             Assert.Equal({"Sợi 30", "Sợi 32"}, Db.LoadTable("SELECT GHI_CHU FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
         Finally
             f.Close()
