@@ -6350,8 +6350,7 @@ WHERE NOT EXISTS (SELECT 1 FROM sys_Operators o);
 
 -- ---------------------------------------------------------------- not served here (callers named)
 -- Statements a caller builds so that no procedure can answer them as written (the VB text would
--- have to change first): bit2QTrHDLD.MinNGAY_BDHD / MaxNGAY_KTHD glue the id to the name
--- ("spt_bit2_DTHDLD_s1" & ID_DT, no space; the procedures exist with (ID_DT, text));
+-- have to change first):
 -- bit1PhuongXa.LoadPXA appends " WHERE ..." to "ListPXA_GetData" (the procedure takes @ID_HUYEN);
 -- clsHRM_DonGiaLuongMem.LoadID_DonGiaLuongMem and LoadTable_BP glue ids into the name;
 -- bit2QuyLuong.Load_QuyLuong_Thang / Exist_THANG / Update ("`TELDARA.HRM_QuyLuong.Update") and

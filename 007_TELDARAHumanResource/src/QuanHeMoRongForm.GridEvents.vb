@@ -43,7 +43,7 @@ Partial Public Class QuanHeMoRongForm
         If GridControl1.Rows.Count - GridControl1.Rows.Fixed <= 0 Then Exit Sub
 
         ' A new row has no ID_Dt yet (DBNull) and gives 0, as when no row is chosen.
-        m_ID_DT = If(IsDBNull(GridControl1.Rows(GridControl1.Row)("ID_Dt")), 0, CInt(GridControl1.Rows(GridControl1.Row)("ID_Dt")))
+        m_ID_DT = CInt(Nz(GridControl1.Rows(GridControl1.Row)("ID_Dt"), 0))
     End Sub
 
     Private Sub QuanHeMoRongForm_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GridControl1.ValidateEdit
