@@ -373,6 +373,8 @@ Public Class KyKeToanForm
                 '-- End Confirm
                 ActionState = enmActionState.View
 
+                ' An add cleared m_clsKKT; take the selected row's period back before the buttons read it.
+                Dim ID As Int32 = Me.SelectedKyKeToan.ID_KKT
                 setFormState(ActionState)
 
             End If
