@@ -269,6 +269,40 @@ Public Class DictionaryTests
         End Using
     End Sub
 
+    ' A period locked after an add was started and cancelled is locked in the database, not only in the grid.
+    <Fact>
+    Public Sub AccountingPeriodLockedAfterACancelledAddIsLockedInTheDatabase()
+        SessionHelper.Load("admin", 1)
+        Dim year = 2100 + New Random().Next(800)
+        Dim k As New KyKeToanClass With {.TU_NGAY = New Date(year, 1, 1), .DEN_NGAY = New Date(year, 12, 31), .ID_DV = 1}
+        k.Insert()
+        Dim t As Timer = Nothing
+        Try
+            Using f As New KyKeToanForm
+                f.Show()
+                Application.DoEvents()
+                Dim grid = CType(Ctl(f, "grdList"), TELDARA.Controls.GridControl)
+                grid.Row = grid.FindRow(year, grid.Rows.Fixed, grid.Cols("NAM_TC").Index, False)
+                CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+                t = AnswerYes()
+                CType(Ctl(f, "btnCancel"), ToolStripButton).PerformClick()
+                t.Stop()
+                t = New Timer With {.Interval = 200}
+                AddHandler t.Tick, Sub()
+                                       For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If w.GetType().Name = "InputForm" Then w.Controls.OfType(Of TextBox)().First().Text = "admin" : w.DialogResult = DialogResult.OK
+                                       Next
+                                   End Sub
+                t.Start()
+                CType(Ctl(f, "btnKhoaSo"), ToolStripButton).PerformClick()
+            End Using
+            Assert.True(CBool(Db.ExecuteScalar("SELECT DA_KHOA FROM bit1KyKeToan WHERE ID_KKT = @ID", New DbParameter("@ID", k.ID_KKT))))
+        Finally
+            If t IsNot Nothing Then t.Stop()
+            k.Delete(k.ID_KKT)
+        End Try
+    End Sub
+
     ' Goods imported from Excel through the goods form's own button (NguonLucForm → importFromExcel → ImportDataForm).
     <Fact>
     Public Sub ImportedGoodsTakeTheShownGroupAndAreListed()
