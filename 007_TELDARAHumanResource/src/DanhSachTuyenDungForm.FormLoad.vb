@@ -22,7 +22,7 @@ Partial Public Class DanhSachTuyenDungForm
         Dim daChon As Boolean = False
         Dim ketQua As Boolean = False
 
-        If idDonVi <> cboTimKiem.SelectedValue Then
+        If idDonVi <> cboTimKiem.SelectedValue AndAlso capQuyen <> 64 Then
             If daChon Then
                 ketQua = True
             Else
