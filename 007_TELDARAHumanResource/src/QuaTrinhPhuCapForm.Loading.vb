@@ -111,7 +111,7 @@ Partial Public Class QuaTrinhPhuCapForm
         ' history for ID 0 is loaded.
         If c1gDanhSach.Row <> -1 AndAlso c1gDanhSach.Rows.Count - c1gDanhSach.Rows.Fixed > 0 Then
             m_ID_DT = CInt(c1gDanhSach(c1gDanhSach.Row, "ID_DT"))
-            lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.RowSel, "HO_TEN"))
+            lblNV.Text = CStr(c1gDanhSach(c1gDanhSach.Row, "HO_TEN"))
         Else
             lblNV.Text = ""
         End If
