@@ -27,13 +27,13 @@ Partial Public Class QuaTrinhThuyenChuyenForm
                 .NGAY_CHUYEN = CDate(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGAY_HIEU_LUC"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))) <> "" Then
-                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))
+                .SO_QD = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "SO_QUYET_DINH"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))) <> "" Then
-                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))
+                .LYDO_CHUYEN = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "LY_DO"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))) <> "" Then
-                .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))
+                .NGUOI_KQD = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "NGUOI_KY"))
             End If
             If Not IsDBNull(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU")) AndAlso Trim(CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))) <> "" Then
                 .GHICHU = CStr(Me.grdQuaTrinhThuyenChuyen(Me.grdQuaTrinhThuyenChuyen.Row, "GHI_CHU"))
