@@ -77,6 +77,23 @@ Public Class HistorySalaryTests
         End Try
     End Sub
 
+    ' Picking a range of people in the allowance form names the person whose history it loads: the cursor's row.
+    <Fact>
+    Public Sub Allowances_ARangePickedNamesThePersonWhoseHistoryIsShownByQuaTrinhPhuCapForm()
+        Dim id As Integer, key = "R" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim f = Open(Of QuaTrinhPhuCapForm)(key, id, "INSERT INTO bit2NhanSuHoSo (MA_HS, MA_DT, TEN_DT, ID_BP, ID_DV) SELECT CONCAT(MA_DT, 'B'), CONCAT(MA_DT, 'B'), CONCAT(TEN_DT, 'B'), ID_BP, ID_DV FROM bit2NhanSuHoSo WHERE ID_DT = @DT")
+        Try
+            Dim g = Ctl(Of TELDARA.Controls.GridControl)(f, "ogData")
+            Dim a = g.FindRow(id, g.Rows.Fixed, g.Cols("ID_DT").Index, False)
+            Dim b = If(a = g.Rows.Fixed, a + 1, g.Rows.Fixed)
+            g.Select(b, g.Cols.Fixed)
+            g.Select(a, g.Cols.Fixed, b, g.Cols.Fixed)
+            Assert.Equal(key, Ctl(Of Label)(f, "lblThongTin").Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' Pay-grade changes as a user reaches them: F3 adds, Ctrl+F8 deletes (the layout hides both buttons).
     <Fact>
     Public Sub GradeChanges_BegunOnlyUnderContractAndDeletedThroughQuaTrinhThangGiamCapForm()

@@ -236,6 +236,35 @@ Public Class StaffListsTests
         End Try
     End Sub
 
+    ' An administrator picking another unit in the recruitment list keeps it, and its departments are listed.
+    <Fact>
+    Public Sub Recruitment_AnAdministratorKeepsAnotherUnitPicked()
+        Dim k = Key()
+        Setup(k, Young)
+        Db.Execute("INSERT INTO bit1DonVi (MA_DV, TEN_DV) VALUES (@MA, @MA)", {P("@MA", k)}, False)
+        Dim other = CInt(Db.ExecuteScalar("SELECT ID_DV FROM bit1DonVi WHERE MA_DV = @MA", {P("@MA", k)}, False))
+        Db.Execute("INSERT INTO bit1BoPhan (ID_DV, MA_BP, TEN_BP) VALUES (@DV, @MA, @MA)", {P("@DV", other), P("@MA", k & "X")}, False)
+        Dim bp = CInt(Db.ExecuteScalar("SELECT ID_BP FROM bit1BoPhan WHERE MA_BP = @MA", {P("@MA", k & "X")}, False))
+        Dim admin = SessionHelper.IsAdmin, unit = SessionHelper.ID_DV
+        SessionHelper.IsAdmin = True : SessionHelper.ID_DV = 1
+        Dim f As New DanhSachTuyenDungForm()
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim units = Ctl(Of TELDARA.Controls.BitsComboBox)(f, "cboTimKiem")
+            units.SelectedValue = other
+            Application.DoEvents()
+            Assert.Equal(other, CInt(units.SelectedValue))
+            Dim tv = Ctl(Of TELDARA.Controls.TreeViewControl)(f, "trvDanhMuc")
+            Assert.NotNull(tv.SearchNode(bp, tv.Nodes))
+        Finally
+            f.Close()
+            SessionHelper.IsAdmin = admin : SessionHelper.ID_DV = unit
+            Db.Execute("DELETE FROM bit1BoPhan WHERE ID_BP = @BP", {P("@BP", bp)}, False)
+            Db.Execute("DELETE FROM bit1DonVi WHERE ID_DV = @DV", {P("@DV", other)}, False)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Advances_ListsTheMonthsAdvancesOfTheTickedDepartments()
         Dim k = Key(), id = Setup(k, Young)
