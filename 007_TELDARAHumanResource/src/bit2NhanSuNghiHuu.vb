@@ -367,9 +367,9 @@ Public Class bit2NhanSuNghiHuu
             ID_DTs = SafeIdList(ID_DTs)
             If ID_BP = 0 OrElse Trim(ID_DTs) = "" Then
                 ' Without a department the cleaned list is matched against DT.ID_BP, so here the
-                ' ids are read as departments, not employees. With a department but no list, only
-                ' that department is filtered.
-                If ID_BP = 0 OrElse Trim(ID_DTs) <> "" Then
+                ' ids are read as departments, not employees. With no list, only that department
+                ' (0 too) is filtered.
+                If Trim(ID_DTs) <> "" Then
                     sSQL = sSQL & " AND DT.ID_BP IN (" & ID_DTs & ") "
                 Else
                     sSQL = sSQL & " AND DT.ID_BP = " & ID_BP
