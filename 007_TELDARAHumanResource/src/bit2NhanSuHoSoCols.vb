@@ -120,16 +120,17 @@ Public Class bit2NhanSuHoSoCols
         Dim _Query As String
         _Query = "{call sp_LST_HRM_HoSoColsInsert(@FName,@FCaption,@FState,@FTag,@new_ID OUTPUT)}"
         Try
-            Dim _params(3) As DbParameter
+            Dim _params(4) As DbParameter
             _params(0) = New DbParameter("@FName", FName, False)
             _params(1) = New DbParameter("@FCaption", FCaption, False)
             _params(2) = New DbParameter("@FState", FState, False)
             _params(3) = New DbParameter("@FTag", FTag, False)
+            _params(4) = New DbParameter("@new_ID", 0, False) With {.Direction = ParameterDirection.Output}
             _Result = Db.Execute(_Query, _params, False)
 
-            ' ID is assigned only after the insert call returns. If either step throws, ID
-            ' keeps its previous value.
-            ID = CInt(Db.ExecuteScalar("@new_ID", False))
+            ' ID is assigned only after the insert call returns. If it throws, ID keeps its
+            ' previous value.
+            ID = CInt(_params(4).Value)
             LogHelper.SaveToDB(21, "LST_HRM_HoSoCols: " & CStr(ID), "", "", "", "")
         Catch ex As Exception
             LogService.Error(Reflection.MethodBase.GetCurrentMethod.Name, ex)
