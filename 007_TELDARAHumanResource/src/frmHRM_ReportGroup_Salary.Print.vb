@@ -31,10 +31,8 @@ Partial Public Class frmHRM_ReportGroup_Salary
                 rptNode = ReplaceNodeValues(rptNode, "<REPORT_CMD>", "<VALUEID>", strSQL)
                 myReport.m_ReportNode = rptNode
                 myReport.ShowReport(c1gListReport(c1gListReport.RowSel, 2))
+                myReport.Show(Me)
             End If
-            ' Other commands also reach this, showing the report without a prepared query or
-            ' title.
-            myReport.Show(Me)
         Else
             CreateForm(c1gListReport(c1gListReport.RowSel, 4).ToString, Me, False, FormStartPosition.CenterScreen, True)
         End If
