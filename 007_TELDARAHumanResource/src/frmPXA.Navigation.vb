@@ -17,7 +17,7 @@ Partial Public Class frmPXA
     Private Sub frmPXA_KeyDown(ByVal sender As Object, _
         ByVal e As KeyEventArgs) Handles MyBase.KeyDown
 
-        If e.KeyCode = Keys.F12 And Not tstSave.Enabled Then
+        If e.KeyCode = Keys.F12 And tstSave.Enabled Then
             cmdSave_Click(tstSave, e)
 
         ElseIf e.KeyCode = Keys.F10 And tstClose.Enabled Then
@@ -29,7 +29,7 @@ Partial Public Class frmPXA
         ElseIf e.KeyCode = Keys.F3 And tstEdit.Enabled Then
             cmdEdit_Click(tstEdit, e)
 
-        ElseIf e.KeyCode = Keys.F4 And Not tstNew.Enabled Then
+        ElseIf e.KeyCode = Keys.F4 And tstNew.Enabled Then
             cmdAdd_Click(tstNew, e)
 
         ElseIf e.KeyCode = Keys.Escape Then
