@@ -91,9 +91,9 @@ Partial Public Class frmPrint_Thue_TN
         End If
         ctl = Nothing
 
-        ' thang holds the chosen report type. Zero is rejected by uKiemTraRaThond, Case 3 opens
+        ' loaiIn holds the chosen report type. Zero is rejected by uKiemTraRaThond, Case 3 opens
         ' nothing, and values outside 1 to 7 fall through with no report.
-        Select Case thang
+        Select Case loaiIn
 
             Case 1
                 str_loai_chung_tu = ""
@@ -154,7 +154,7 @@ Partial Public Class frmPrint_Thue_TN
         dem = 0
         ' Checks run in a fixed order: report type, month, year, then marked rows. The first
         ' failure shows a message, focuses that input where there is one, and returns False.
-        If thang = 0 Then
+        If loaiIn = 0 Then
             ThongBao("", MessageBoxButtons.OK, MessageBoxIcon.Hand, ContentAlignment.MiddleLeft, "", eDefaultButton.Button1)
             Me.uBaoThueTN.Focus()
             bln_1 = False
