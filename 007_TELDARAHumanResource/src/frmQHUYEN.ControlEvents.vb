@@ -9,7 +9,7 @@ Partial Public Class frmQHUYEN
     End Sub
 
     Private Sub frmQHUYEN_KeyDown(ByVal e As Object, ByVal i As KeyEventArgs) Handles MyBase.KeyDown
-        If i.KeyCode = Keys.F12 And Not btnSave.Enabled Then
+        If i.KeyCode = Keys.F12 And btnSave.Enabled Then
             frmQHUYEN_Save(btnSave, i)
         ElseIf i.KeyCode = Keys.F10 And btnClose.Enabled Then
             btnClose_Click(btnClose, i)
@@ -17,7 +17,7 @@ Partial Public Class frmQHUYEN
             frmQHUYEN_Delete(btnDelete, i)
         ElseIf i.KeyCode = Keys.F3 And btnAdd.Enabled Then
             frmQHUYEN_AddNew(btnAdd, i)
-        ElseIf i.KeyCode = Keys.F4 And Not btnEdit.Enabled Then
+        ElseIf i.KeyCode = Keys.F4 And btnEdit.Enabled Then
             frmQHUYEN_Edit(btnEdit, i)
         ElseIf i.KeyCode = Keys.Escape Then
             ' Escape cancels only in status 21 or 31; any other status closes the form.
