@@ -68,7 +68,7 @@ Partial Public Class frmTTHANH
     End Sub
 
     Private Sub FormBase11_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.F12 And Not btnSave.Enabled Then
+        If e.KeyCode = Keys.F12 And btnSave.Enabled Then
             btnGhi_Click(btnSave, e)
         ElseIf e.KeyCode = Keys.F10 And btnClose.Enabled Then
             btnThoat_Click(btnClose, e)
@@ -76,7 +76,7 @@ Partial Public Class frmTTHANH
             btnDelete_Click(btnDelete, e)
         ElseIf e.KeyCode = Keys.F3 And btnEdit.Enabled Then
             btnSua_Click(btnEdit, e)
-        ElseIf e.KeyCode = Keys.F4 And Not btnNew.Enabled Then
+        ElseIf e.KeyCode = Keys.F4 And btnNew.Enabled Then
             btnThem_Click(btnNew, e)
         ElseIf e.KeyCode = Keys.Escape Then
             ' In modes 21 and 31, Escape cancels the edit. In any other mode it closes the
