@@ -221,7 +221,7 @@ Public Class DictionaryFormsTests
     End Sub
 
     ' frmPXA lists wards with their district (one stands there already, another district's ward too): picking the
-    ' district lists only its ward; a ward is added under the chosen district, renamed, then deleted.
+    ' district lists only its ward; a ward is added under the chosen district, renamed, deleted, then added by its keys.
     <Fact>
     Public Sub WardIsAddedUnderTheChosenDistrictEditedAndDeleted()
         Db.Execute("INSERT INTO DMQUANHUYEN (MA_HUYEN, TEN_HUYEN, ID_TINH) VALUES (@M, @M, 0)", {New DbParameter("@M", Key, False)}, False)
@@ -255,6 +255,11 @@ Public Class DictionaryFormsTests
                 Reply = DialogResult.Yes
                 Click(f, "tstDelete")
                 Assert.Null(Db.ExecuteScalar(ward, args, False))
+                ' The shortcut keys do the same: F4 in the list starts a new ward, F12 saves it.
+                Press(f, Keys.F4)
+                Ctl(Of TextBox)(f, "txtCode").Text = Key & "1" : Ctl(Of TextBox)(f, "txtName").Text = "Phường Ba"
+                Press(f, Keys.F12)
+                Assert.Equal("Phường Ba", CStr(Db.ExecuteScalar(ward, args, False)))
             End Using
         Finally
             Db.Execute("DELETE FROM ListPXA_Master WHERE ID_HUYEN = @H OR MA_PXA = @M", {New DbParameter("@H", district, False), New DbParameter("@M", Key, False)}, False)
