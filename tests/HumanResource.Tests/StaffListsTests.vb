@@ -316,7 +316,6 @@ Public Class StaffListsTests
         End Try
     End Sub
 
-#Region "Retirement with no department chosen"
     ' Opened from the menu with no department chosen, the pick offers those of no department who are due to retire.
     <Fact>
     Public Sub Retirement_WithNoDepartmentChosen_PickOffersThoseOfNoDepartment()
@@ -346,5 +345,4 @@ Public Class StaffListsTests
             f.Close()
         End Try
     End Sub
-#End Region
 End Class
