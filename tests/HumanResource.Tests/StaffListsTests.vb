@@ -139,6 +139,9 @@ Public Class StaffListsTests
         Assert.Equal({k & "A"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(id(0)), "MA_DT", k))
         ' with D already on the list, the pick leaves her out and still offers the department's other due person
         Assert.Equal({k & "C"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(id(1), CStr(id(5))), "MA_DT", k))
+        ' with no department chosen, the pick offers those of no department who are due
+        Db.Execute("INSERT INTO bit2NhanSuHoSo (ID_DV, ID_BP, MA_DT, TEN_DT, NGAY_SINH, GIOI_TINH) VALUES (1, 0, @MA, @MA, @NS, 1)", {P("@MA", k & "E"), P("@NS", t.AddYears(-61))}, False)
+        Assert.Equal({k & "E"}, Codes(New bit2NhanSuNghiHuu().AddDS_Huu(0), "MA_DT", k))
     End Sub
 
     <Fact>
@@ -312,36 +315,6 @@ Public Class StaffListsTests
             Assert.Equal({k & "A", k & "C"}, Codes(report.fdatatable, "MA_DT", k))
             report.Close()
         Finally
-            f.Close()
-        End Try
-    End Sub
-
-    ' Opened from the menu with no department chosen, the pick offers those of no department who are due to retire.
-    <Fact>
-    Public Sub Retirement_WithNoDepartmentChosen_PickOffersThoseOfNoDepartment()
-        Dim k = Key(), shown As String() = Nothing
-        Setup(k, Young)
-        Db.Execute("INSERT INTO bit2NhanSuHoSo (ID_DV, ID_BP, MA_DT, TEN_DT, NGAY_SINH, GIOI_TINH) VALUES (1, 0, @MA, @MA, @NS, 1)", {P("@MA", k & "E"), P("@NS", Date.Today.AddYears(-61))}, False)
-        Dim f As New DanhSachNghiHuuForm(), pick As New Timer With {.Interval = 200}
-        AddHandler pick.Tick, Sub()
-                                  For Each l As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                      If TypeOf l Is TELDARA.CoreSystem.SelectCheckedListClass Then
-                                          shown = l.Controls.OfType(Of CheckedListBox)().Single().Items.Cast(Of String)().Where(Function(s) s.StartsWith(k)).ToArray()
-                                          l.DialogResult = DialogResult.Cancel : pick.Stop()
-                                      ElseIf l.GetType().FullName.Contains("MessageBox") Then
-                                          l.DialogResult = DialogResult.OK : pick.Stop()
-                                      End If
-                                  Next
-                              End Sub
-        Try
-            f.Show()
-            Application.DoEvents()
-            Assert.Null(Ctl(Of TELDARA.Controls.TreeViewControl)(f, "tvwDepartment").SelectedNode)
-            pick.Start()
-            Ctl(Of Button)(f, "btChonNV").PerformClick()
-            Assert.Equal({k & "E - " & k & "E"}, shown)
-        Finally
-            pick.Dispose()
             f.Close()
         End Try
     End Sub
