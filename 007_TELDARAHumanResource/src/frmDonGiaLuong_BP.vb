@@ -85,7 +85,8 @@ Partial Public Class frmDonGiaLuong_BP
             Me.c1Danhsach.BindingContext(Me.dt).EndCurrentEdit()
             Dim myDThienTai As DataTable
             myDThienTai = Nothing
-            myDThienTai = Me.dt.GetChanges
+            ' With nothing changed GetChanges gives Nothing: an empty copy then saves no row.
+            myDThienTai = If(Me.dt.GetChanges, Me.dt.Clone)
             Dim i As Integer
             For i = 0 To myDThienTai.Rows.Count - 1
                 Db.ImportFromDR(myDThienTai.Rows(i))
