@@ -112,20 +112,23 @@ Partial Public Class frmHRM_ReportGroup_Salary
         End If
 
         ' Members are rewritten, not merged: every stored member of the group is deleted and
-        ' each row now in the members table is inserted again. The first insert that affects
-        ' no rows returns at once, so the form stays in edit mode with only part of the
-        ' members stored.
+        ' each row now in the members table is inserted again, in one transaction. The first
+        ' insert that affects no rows returns at once and the delete is rolled back, so the
+        ' form stays in edit mode with the stored members as they were.
         _dtGroups.GetChanges()
         _dtGroups.AcceptChanges()
+        Db.BeginTransaction()
         _bit9Main.DeleteGroup(_bit9RunningGroups.GetGroupID())
 
         For iRow = 0 To _dtMembers.Rows.Count - 1
             _bit9Main.LoadFromDR(_dtMembers.Rows(iRow))
             _bit9Main.Insert(0)
             If _bit9Main.RecordsAffected = 0 Then
+                Db.RollBack()
                 Return
             End If
         Next
+        Db.Commit()
 
         _dtGroups.DefaultView.Sort = "ORDER_NO"
         ' The parent combo is bound to a copy, so later edits to the group table do not show
