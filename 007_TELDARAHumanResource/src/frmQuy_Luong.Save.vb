@@ -104,9 +104,9 @@ Partial Public Class frmQuy_Luong
                     _Grid(_Grid.Row, "So_Nguoi") = 0
                 End If
                 _Grid(_Grid.Row, "Don_Gia") = FieldValue(KeyValue(_Grid.DataTable.DefaultView, _Grid(_Grid.Row, "Ty_Le")), 100)
-                ' Thanh_Tien is Muc_Luong times the looked-up Don_Gia. For example, 2 × 150 gives
-                ' 150 × 2 = 300.
-                _Grid(_Grid.Row, "Thanh_Tien") = _Grid(_Grid.Row, "Muc_Luong") * _Grid(_Grid.Row, "Don_Gia")
+                ' Thanh_Tien is the number of people being typed (the cell still holds the old one
+                ' here) times the looked-up Don_Gia. For example, 2 × 150 gives 300.
+                _Grid(_Grid.Row, "Thanh_Tien") = Val(_Grid.Editor.Text) * _Grid(_Grid.Row, "Don_Gia")
             ElseIf sColName = "Ma_Quy" Then
                 ' A new Ma_Quy is checked against the other lines in the grid's view.
                 CheckDuplicate(e.Row, e.Col, _Grid.DataTable.DefaultView)
