@@ -184,12 +184,14 @@ Public Class frmCongThucLuong_BoPhan
                     End If
                 Next
                 ' intResult holds only the result of the last Update or Insert in the loop. Commit
-                ' runs only when it is above 0.
+                ' runs only when it is above 0; otherwise the transaction is rolled back.
                 If intResult > 0 Then
                     TELDARA.CoreLib.Fx.Alert("Cập nhật dữ liệu thành công!", 5, MessageBoxIcon.Information, ContentAlignment.MiddleLeft)
                     TELDARA.CoreLib.Db.Commit(False)
                     mintFormActionState = 12
                     SetFormState(mintFormActionState)
+                Else
+                    TELDARA.CoreLib.Db.RollBack(False)
                 End If
             Else
                 mintFormActionState = 0
