@@ -149,7 +149,7 @@ Public Class PayrollTests
 
     ' The price goes under a stage that database/007 seeds (no form in the build adds one); a second price added
     ' and saved in the same opening adds one row, not the first again; a price added and then cancelled is not
-    ' saved by the next save.
+    ' saved by the next save; a save with nothing changed is no error.
     <Fact>
     Public Sub PiecePriceAddedUnderAStageIsSavedAndListedUnderIt()
         Dim stage As New bit1CongDoan With {.ID_CD = CInt(Db.ExecuteScalar("SELECT ID_CD FROM bit1CongDoan WHERE MA_CD = 'CD01'", False))}
@@ -181,6 +181,8 @@ Public Class PayrollTests
             Answer(DialogResult.Yes) : RunHandler(f, "btnDelete_Click")
             addPrice("Sợi 39", "btnCancel_Click") : addPrice("Sợi 32", "btnSave_Click")
             Assert.Equal({"Sợi 30", "Sợi 32"}, Db.LoadTable("SELECT GHI_CHU FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_' ORDER BY 1", {New DbParameter("@CD", stage.ID_CD, False)}, False).Rows.Cast(Of DataRow)().Select(Function(x) CStr(x(0))).ToArray())
+            RunHandler(f, "btnEdit_Click") : RunHandler(f, "btnSave_Click")   ' a save with nothing changed is told so, not that a price could not be deleted
+            Assert.DoesNotContain("Đơn giá không xóa được vì không đủ quyền hạn bạn xóa dữ liệu", Application.OpenForms.OfType(Of Form)().Where(Function(a) a.GetType().Name = "AlertForm").Select(Function(a) a.Controls(0).Text))
         Finally
             f.Close()
             Db.Execute("DELETE FROM bit1DongiaCongdoan WHERE ID_CD = @CD AND GHI_CHU LIKE 'Sợi 3_'", {New DbParameter("@CD", stage.ID_CD, False)}, False)
@@ -196,10 +198,15 @@ Public Class PayrollTests
         Dim f As New CongThucTinhLuongForm
         f.Show() : Application.DoEvents()
         Try
+            ' The first unit's department formulas saved with none marked, and a delete answered No, first: the save
+            ' still reaches the database (read on a connection of its own).
+            Db.Execute("INSERT INTO LST_CongThucLuong_BoPhan (ID_BP, ID_CT) VALUES (1, @ID)", {New DbParameter("@ID", id, False)}, False)
+            Using d As New frmCongThucLuong_BoPhan
+                d.Show() : Application.DoEvents() : RunHandler(d, "btnEdit_Click") : RunHandler(d, "btnSave_Click")
+            End Using
             Dim grd = Ctl(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "c1gThamSo_CongThuc")
             grd.Select(grd.FindRow(code, grd.Rows.Fixed, grd.Cols("MA_CT").Index, False), grd.Cols.Fixed)
             Application.DoEvents()
-            ' A delete answered No first: the save still reaches the database (read on a connection of its own).
             Answer(DialogResult.No) : RunHandler(f, "btnDelete_Click")
             RunHandler(f, "btnEdit_Click")
             Ctl(Of TextBox)(f, "txtCong_Thuc").Text = "[MUC_LUONG]*[CONG_TINH_LUONG]/[CONG_CHUAN]"
@@ -213,6 +220,7 @@ Public Class PayrollTests
         Finally
             f.Close()
             Db.RollBack()
+            Db.Execute("DELETE FROM LST_CongThucLuong_BoPhan WHERE ID_CT = @ID", {New DbParameter("@ID", id, False)}, False)
         End Try
     End Sub
 
