@@ -36,16 +36,13 @@ Partial Public Class QuanHeMoRong2Form
 
     Private Sub btnEdit_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnEdit.Click
         With Me
-            ' AcceptChanges marks every current row unchanged, so a later Save sends only edits
-            ' made after this point.
-            .dtQHMR.AcceptChanges()
             Call LoadDMToC1(.c1gDanhSach)
             .SetTinhTrang(31)
             .SetTrangThaiToolbar(.TinhTrang)
         End With
     End Sub
 
-    Private Sub btnSave_Click(ByVal e As Object, ByVal i As EventArgs)
+    Private Sub btnSave_Click(ByVal e As Object, ByVal i As EventArgs) Handles btnSave.Click
         With Me
             Try
                 ' Commit the open cell edit and the binding edit first; otherwise the last typed
