@@ -17,8 +17,8 @@ Partial Public Class SearchForm
 
 #Region "Form Event"
     ''' <summary>
-    ''' Escape goes through both If chains. The first calls CloseBtn_Click every time, and the
-    ''' second picks Cancel or Close by FormStatus.
+    ''' F7 opens the settings. The chain below picks Cancel or Close for Escape by FormStatus, and
+    ''' passes each key it does not handle to BaseFormKeyDown once.
     ''' </summary>
     Private Sub SearchForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Delete Then
@@ -30,14 +30,8 @@ Partial Public Class SearchForm
                 End If
             End If
         End If
-        If e.KeyCode = Keys.Escape Then
-            CloseBtn_Click(CloseBtn, e)
-        ElseIf e.KeyCode = Keys.F7 Then
+        If e.KeyCode = Keys.F7 Then
             SettingBtn_Click(SettingBtn, e)
-        Else
-            ' Keys other than Escape and F7 reach BaseFormKeyDown here. Keys not handled by the
-            ' second chain reach it again below.
-            BaseFormKeyDown(DirectCast(sender, Form), e)
         End If
 
         ' Any open popup is closed on every key press, after the first dispatch has run.
