@@ -334,7 +334,7 @@ Public Class bit1LoaiNghiPhep
     ''' back to the current ID_LOAI_NP.
     ''' </summary>
     Public Function Exist_LoaiNP(Optional ByVal MA_LOAI_NP As String = "", Optional ByVal ID_LOAI_NP As String = "") As Boolean
-        Dim _sSQL As String = "SELECT MA_LOAI_NP FROM LST_HRM_LOAINGHIPHEP WHERE MA_LOAI_NP=:MA_LOAI_NP AND ID_LOAI_NP<>:ID_LOAI_NP"
+        Dim _sSQL As String = "SELECT COUNT(*) FROM LST_HRM_LOAINGHIPHEP WHERE MA_LOAI_NP=@p_MA_LOAI_NP AND ID_LOAI_NP<>@p_ID_LOAI_NP"
 
         Try
             Dim _params(1) As CoreLib.DbParameter
