@@ -44,17 +44,17 @@ Partial Public Class frmQHUYEN
     End Sub
 
     Private Sub cmbID_TINH_Enter(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.Enter
-        cboTEN_TINH.Tag = 1
+        cboTEN_TINH.Tag = 0
     End Sub
 
     Private Sub cmbID_TINH_Leave(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.Leave
-        cboTEN_TINH.Tag = 0
+        cboTEN_TINH.Tag = 1
     End Sub
 
     Private Sub cmbID_TINH_SelectedIndexChanged(ByVal e As Object, ByVal i As EventArgs) Handles cboTEN_TINH.SelectedIndexChanged
         If Not fCanLoad Then Exit Sub
-        ' Tag is 1 only while the combo has focus, so picks made while the user is in it do
-        ' not reload; the reload waits for a change raised once focus has left.
+        ' Tag is 0 only while the combo has focus, so a province the user picks reloads the
+        ' list; ShowFormStatus moving the combo to a row's province (Tag 1) does not.
         If cboTEN_TINH.Tag = 1 Then Exit Sub
         If cboTEN_TINH.SelectedIndex >= 0 Then
             dtHuyen = fOBJ_HUYEN.LoadHuyen(CInt(cboTEN_TINH.SelectedItem("")))
