@@ -132,6 +132,8 @@ Partial Public Class frmQHUYEN
         Me.fLoaded = True
         Me.FormStatus = 0
         ShowFormStatus(Me.FormStatus)
+        ' From here on a province picked in cboTEN_TINH lists its districts (cmbID_TINH_SelectedIndexChanged).
+        Me.fCanLoad = True
     End Sub
 
     Private Sub frmQHUYEN_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
