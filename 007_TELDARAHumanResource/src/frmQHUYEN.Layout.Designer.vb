@@ -173,7 +173,7 @@ Partial Class frmQHUYEN
         Me.cboTEN_TINH.SelectedInfo = Nothing
         Me.cboTEN_TINH.Size = New System.Drawing.Size(121, 20)
         Me.cboTEN_TINH.TabIndex = 10
-        Me.cboTEN_TINH.Tag = "CS"
+        Me.cboTEN_TINH.Tag = 1
         '
         'MA_HUYEN
         '
