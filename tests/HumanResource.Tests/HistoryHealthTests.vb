@@ -191,12 +191,13 @@ Public Class HistoryHealthTests
         End Sub)
     End Sub
 
-    ' A leave type the dictionary adds is the one it renames next.
+    ' A leave type the dictionary adds is the one it renames next, and its code counts as taken.
     <Fact>
     Public Sub LeaveType_AddedIsTheOneItsObjectRenames()
         Dim code = "N" & Guid.NewGuid().ToString("N").Substring(0, 7)
         Dim t As New bit1LoaiNghiPhep With {.MA_LOAI_NP = code, .TEN_LOAI_NP = "Nghỉ thử", .GHI_CHU = ""}
         t.Insert()
+        Assert.True(New bit1LoaiNghiPhep().Exist_LoaiNP(code))
         t.TEN_LOAI_NP = "Nghỉ bù"
         t.Update()
         Assert.Equal("Nghỉ bù", Value("SELECT TEN_LOAI_NP FROM LST_HRM_LOAINGHIPHEP WHERE MA_LOAI_NP = @K", code))
