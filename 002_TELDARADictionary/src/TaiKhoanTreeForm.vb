@@ -311,7 +311,8 @@ Public Class TaiKhoanTreeForm
             End If
 
             ' Cap nhat Cap cua tai khoan vat ly tuong ung
-            Db.Execute("UPDATE bit1TaiKhoan SET CT = " & nodeNew.Level & " WHERE ID_TK = " & m_clsTK.ID_TK, False)
+            drNew("BAC_TK") = nodeNew.Level + 1
+            Db.Execute("UPDATE bit1TaiKhoan SET BAC_TK = @BAC_TK WHERE ID_TK = @ID_TK", New DbParameter() {New DbParameter("@BAC_TK", drNew("BAC_TK")), New DbParameter("@ID_TK", m_clsTK.ID_TK)})
         ElseIf ActionState = EActionState.actionStateUpdate Then
             m_clsTK.Update()
             Dim Index_Old As Integer = Db.RowIndex(m_dtTK, "ID_TK", m_clsTK.ID_TK)
@@ -342,10 +343,13 @@ Public Class TaiKhoanTreeForm
                 ' Cap nhat du lieu vao DataTable
                 Index = Db.RowIndex(m_dtTK, "ID_TK", m_clsTK.ID_TK_ME)
                 If Index >= 0 Then m_dtTK.Rows(Index).Item("CT") = False
-                ' The CT column of the moved account is written only when the tree move succeeds.
-                ' Otherwise the method returns while still in edit state.
+                ' The level (BAC_TK) of the moved account, read from its node at the new place, is
+                ' written only when the tree move succeeds. Otherwise the method returns while still
+                ' in edit state. The move removes the selected node, and AfterSelect may then load
+                ' another account into m_clsTK, so the moved account is named by Id_TK.
                 If trvList.MoveNode(m_clsTK.ID_TK, m_clsTK.ID_TK_ME, False, False) Then
-                    Db.Execute("UPDATE bit1TaiKhoan SET CT = " & trvList.SelectedNode.Level & " WHERE ID_TK = " & m_clsTK.ID_TK, False)
+                    m_dtTK.Rows(Index_Old).Item("BAC_TK") = trvList.SearchNode(Id_TK, trvList.Nodes, Nothing).Level + 1
+                    Db.Execute("UPDATE bit1TaiKhoan SET BAC_TK = @BAC_TK WHERE ID_TK = @ID_TK", New DbParameter() {New DbParameter("@BAC_TK", m_dtTK.Rows(Index_Old).Item("BAC_TK")), New DbParameter("@ID_TK", Id_TK)})
                 Else
                     Return
                 End If
