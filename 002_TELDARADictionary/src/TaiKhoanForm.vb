@@ -380,10 +380,12 @@ Public Class TaiKhoanForm: Inherits FormBase16
                 ElseIf Fx.ThongBao("Quý vị có chắc chắn muốn xóa tài khoản " & c1gData(c1gData.Row, "MA_TK").ToString & "(" & c1gData(c1gData.Row, "TEN_TK").ToString & ") không ?", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
                     m_clsTK.Delete(ID_TK)
 
-                    ' The list view removes the grid row, while the tree view removes the node.
+                    ' The list view removes the grid row and with it the table row, while the tree view
+                    ' removes the node and deletes the table row that the node shows.
                     If c1gData.Tree.Style = C1.Win.C1FlexGrid.TreeStyleFlags.None Then
                         c1gData.RemoveItem(c1gData.Row)
                     Else
+                        CType(c1gData.Rows(c1gData.Row).UserData, DataRow).Delete()
                         c1gData.Rows(c1gData.Row).Node.RemoveNode()
                     End If
                     m_dtTK.AcceptChanges()
