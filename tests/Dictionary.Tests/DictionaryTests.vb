@@ -655,4 +655,60 @@ Public Class DictionaryTests
         End Try
     End Sub
 
+    ' An account added under 111 in the tree, then moved to the top, stays a detail account and takes its level from the tree;
+    ' 112, the node that the move selects, is left as it was.
+    <Fact>
+    Public Sub AccountAddedOrMovedInTheTreeStaysADetailAccountAndTakesItsLevel()
+        SessionHelper.Load("admin", 1)
+        Dim n = Code()
+        Dim ctLevel = Function(c As String) Db.ExecuteScalar("SELECT CONCAT(CT, '/', BAC_TK) FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", c)).ToString()
+        Try
+            Using f As New TaiKhoanTreeForm
+                f.Show()
+                Application.DoEvents()
+                CType(Ctl(f, "btnAdd"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "txtMa_tk"), TextBox).Text = "111" & n
+                CType(Ctl(f, "txtTen_tk"), TextBox).Text = n
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+                Assert.Equal("1/2", ctLevel("111" & n))
+                Dim tree = CType(Ctl(f, "trvList"), TELDARA.Controls.TreeViewControl)
+                tree.SelectedNode = tree.SearchNode(CInt(Db.ExecuteScalar("SELECT ID_TK FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", "111" & n))), tree.Nodes, Nothing)
+                CType(Ctl(f, "btnEdit"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "txtMa_tk"), TextBox).Text = n
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+            End Using
+            Assert.Equal("1/1", ctLevel(n))
+            Assert.Equal("1/1", ctLevel("112"))
+        Finally
+            Db.Execute("DELETE FROM bit1TaiKhoan WHERE MA_TK LIKE @M", New DbParameter("@M", "%" & n))
+        End Try
+    End Sub
+
+    ' A sub-account deleted in the tree stays gone when another account is saved, and its parent is a detail account again.
+    <Fact>
+    Public Sub AccountDeletedInTheTreeStaysGoneAndItsParentIsADetailAccountAgain()
+        SessionHelper.Load("admin", 1)
+        Dim m = Code()
+        Db.Execute("INSERT INTO bit1TaiKhoan (MA_TK, TEN_TK, CT) VALUES (@M, @M, 0)", New DbParameter("@M", m))
+        Db.Execute("INSERT INTO bit1TaiKhoan (ID_TK_ME, MA_TK, TEN_TK, BAC_TK, CT) SELECT ID_TK, CONCAT(MA_TK, '1'), MA_TK, 2, 1 FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m))
+        Dim t As Timer = AnswerYes()
+        Try
+            Using f As New TaiKhoanForm
+                f.Show()
+                Application.DoEvents()
+                Dim grid = CType(Ctl(f, "c1gData"), TELDARA.Controls.GridControl)
+                grid.Row = grid.FindRow(m & "1", grid.Rows.Fixed, grid.Cols("MA_TK").Index, False)
+                CType(Ctl(f, "btnDelete"), ToolStripButton).PerformClick()
+                grid.Row = grid.FindRow(m, grid.Rows.Fixed, grid.Cols("MA_TK").Index, False)
+                CType(Ctl(f, "btnEdit"), ToolStripButton).PerformClick()
+                CType(Ctl(f, "btnSave"), ToolStripButton).PerformClick()
+                Assert.Equal(-1, grid.FindRow(m & "1", grid.Rows.Fixed, grid.Cols("MA_TK").Index, False))
+            End Using
+            Assert.True(CBool(Db.ExecuteScalar("SELECT CT FROM bit1TaiKhoan WHERE MA_TK = @M", New DbParameter("@M", m))))
+        Finally
+            t.Stop()
+            Db.Execute("DELETE FROM bit1TaiKhoan WHERE MA_TK LIKE @M", New DbParameter("@M", m & "%"))
+        End Try
+    End Sub
+
 End Class
